@@ -12,9 +12,9 @@ Partial Public Class Frm_spreadbalancesheet
         ' from an earlier call, because it is a field and is not reset here.
         If YearMode = App.ManifestKeyHolder.GetInt(318712) Then
             PeriodYear = App.CodeConverter.ToInt(App.AppSettings.Original)
-        ElseIf App.StringComparer.CompareString(App.ComboValueReader.ReadValue(App.ComboSelection.GetText(cmb_year)), App.ManifestDataHolder.GetString2(128871), App.ManifestKeyHolder.GetInt(318716) <> 0) = 0 Then
+        ElseIf App.StringComparer.CompareString(App.UpperCaseConverter.ReadValue(App.ComboSelection.GetText(cmb_year)), App.ManifestDataHolder.GetString2(128871), App.ManifestKeyHolder.GetInt(318716) <> 0) = 0 Then
             PeriodYear = App.CodeConverter.ToInt(App.AppSettings.Original)
-        ElseIf App.StringComparer.CompareString(App.ComboValueReader.ReadValue(App.ComboSelection.GetText(cmb_year)), App.ManifestDataHolder.GetString2(128896), App.ManifestKeyHolder.GetInt(318720) <> 0) = 0 Then
+        ElseIf App.StringComparer.CompareString(App.UpperCaseConverter.ReadValue(App.ComboSelection.GetText(cmb_year)), App.ManifestDataHolder.GetString2(128896), App.ManifestKeyHolder.GetInt(318720) <> 0) = 0 Then
             PeriodYear = App.CodeConverter.ToInt(App.AppSettings.Current)
         End If
         ' The worksheet is validated only when SessionKey matches this key. A failed
@@ -61,21 +61,21 @@ Partial Public Class Frm_spreadbalancesheet
                         Dim xcl As Integer = App.ManifestKeyHolder.GetInt(318748)
                         ' RowVal starts as the label at r1's column in row EndColumn, and
                         ' ColVal as the label in column StartColumn at r2's row.
-                        Dim RowVal As String = App.StringConverter.ToText(App.HashLookup.GetValue(_cellValues, App.FilterBuilder.BuildFilter(ColumnLetter(App.IntConverter.ToInteger(App.ByRefReader.GetValue(DirectCast(r1, DictionaryEntry)))), App.TextConverter.Normalize(EndColumn))))
-                        Dim ColVal As String = App.StringConverter.ToText(App.HashLookup.GetValue(_cellValues, App.StringJoiner2.Join(ColumnLetter(App.CodeConverter.ToInt(App.TextConverter.Normalize(StartColumn))), App.ByRefReader.GetValue(DirectCast(r2, DictionaryEntry)))))
+                        Dim RowVal As String = App.StringConverter.ToText(App.HashLookup.GetValue(_cellValues, App.FilterBuilder.BuildFilter(ColumnLetter(App.IntConverter.ToInteger(App.DictionaryEntryReader.GetValue(DirectCast(r1, DictionaryEntry)))), App.TextConverter.Normalize(EndColumn))))
+                        Dim ColVal As String = App.StringConverter.ToText(App.HashLookup.GetValue(_cellValues, App.StringJoiner2.Join(ColumnLetter(App.CodeConverter.ToInt(App.TextConverter.Normalize(StartColumn))), App.DictionaryEntryReader.GetValue(DirectCast(r2, DictionaryEntry)))))
                         ' Walks from StartColumn until a non-empty label is found. The test
                         ' runs before the read, so the value read on the final pass is kept
                         ' even if it is empty. A search that finds nothing leaves ColVal
                         ' empty, and an empty ColVal still forms a key.
                         For xrw = App.CodeConverter.ToInt(StartColumn) To -If(CUInt(If(xrw = App.ManifestKeyHolder.GetInt(318752), 1, 0)) > CUInt(App.ManifestKeyHolder.GetInt(318756) And &HFFFFFFFFL), 1, 0) Step App.ManifestKeyHolder.GetInt(318764)
                             If App.StringComparer.CompareString(ColVal, "", App.ManifestKeyHolder.GetInt(318760) <> 0) <> 0 Then : Exit For : End If
-                            ColVal = App.StringConverter.ToText(App.HashLookup.GetValue(_cellValues, App.StringJoiner2.Join(ColumnLetter(App.CodeConverter.ToInt(App.IndexBoxer.Box(xrw))), App.ByRefReader.GetValue(DirectCast(r2, DictionaryEntry)))))
+                            ColVal = App.StringConverter.ToText(App.HashLookup.GetValue(_cellValues, App.StringJoiner2.Join(ColumnLetter(App.CodeConverter.ToInt(App.IndexBoxer.Box(xrw))), App.DictionaryEntryReader.GetValue(DirectCast(r2, DictionaryEntry)))))
                         Next
                         ' The same search for RowVal, across the cells of r1's column starting
                         ' at EndColumn; the value read on the final pass is kept here too.
                         For xcl = App.CodeConverter.ToInt(EndColumn) To -If(CUInt(If(xcl = App.ManifestKeyHolder.GetInt(318768), 1, 0)) > CUInt(App.ManifestKeyHolder.GetInt(318772) And &HFFFFFFFFL), 1, 0) Step App.ManifestKeyHolder.GetInt(318780)
                             If App.StringComparer.CompareString(RowVal, "", App.ManifestKeyHolder.GetInt(318776) <> 0) <> 0 Then : Exit For : End If
-                            RowVal = App.StringConverter.ToText(App.HashLookup.GetValue(_cellValues, App.FilterBuilder.BuildFilter(ColumnLetter(App.IntConverter.ToInteger(App.ByRefReader.GetValue(DirectCast(r1, DictionaryEntry)))), App.IndexBoxer.Box(xcl))))
+                            RowVal = App.StringConverter.ToText(App.HashLookup.GetValue(_cellValues, App.FilterBuilder.BuildFilter(ColumnLetter(App.IntConverter.ToInteger(App.DictionaryEntryReader.GetValue(DirectCast(r1, DictionaryEntry)))), App.IndexBoxer.Box(xcl))))
                         Next
                         If UseMemberFilter Then
                             ' The pieces are ColVal, separator, cmb_memb text, separator,
@@ -99,18 +99,18 @@ Partial Public Class Frm_spreadbalancesheet
                         ' constant gives the fixed string. Otherwise the underlying value is
                         ' formatted with the stored format. Each test re-reads the cell from
                         ' the sheet.
-                        If TypeOf App.RangeValueReader.GetRangeValue(App.RangeAccessor.GetRange(App.SheetAccessor.GetWorksheet(ExcelObj), App.FilterBuilder.BuildFilter(ColumnLetter(App.IntConverter.ToInteger(App.ByRefReader.GetValue(DirectCast(r1, DictionaryEntry)))), App.KeyConverter.ToKey(App.ByRefReader.GetValue(DirectCast(r2, DictionaryEntry)))), App.ValueUnwrapper.GetObject(Missing.Value)), App.ValueUnwrapper.GetObject(Missing.Value)) Is Double Or TypeOf App.RangeValueReader.GetRangeValue(App.RangeAccessor.GetRange(App.SheetAccessor.GetWorksheet(ExcelObj), App.FilterBuilder.BuildFilter(ColumnLetter(App.IntConverter.ToInteger(App.ByRefReader.GetValue(DirectCast(r1, DictionaryEntry)))), App.KeyConverter.ToKey(App.ByRefReader.GetValue(DirectCast(r2, DictionaryEntry)))), App.ValueUnwrapper.GetObject(Missing.Value)), App.ValueUnwrapper.GetObject(Missing.Value)) Is Decimal Then
-                            If App.StringComparer.CompareString(App.StringConverter2.AsString(App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RangeContentReader.GetRangeText(App.RangeAccessor.GetRange(App.SheetAccessor.GetWorksheet(ExcelObj), App.FilterBuilder.BuildFilter(ColumnLetter(App.IntConverter.ToInteger(App.ByRefReader.GetValue(DirectCast(r1, DictionaryEntry)))), App.KeyConverter.ToKey(App.ByRefReader.GetValue(DirectCast(r2, DictionaryEntry)))), App.ValueUnwrapper.GetObject(Missing.Value)))))), "", App.ManifestKeyHolder.GetInt(318808) <> 0) = 0 Then
+                        If TypeOf App.RangeValueReader.GetRangeValue(App.RangeAccessor.GetRange(App.SheetAccessor.GetWorksheet(ExcelObj), App.FilterBuilder.BuildFilter(ColumnLetter(App.IntConverter.ToInteger(App.DictionaryEntryReader.GetValue(DirectCast(r1, DictionaryEntry)))), App.KeyConverter.ToKey(App.DictionaryEntryReader.GetValue(DirectCast(r2, DictionaryEntry)))), App.ValueUnwrapper.GetObject(Missing.Value)), App.ValueUnwrapper.GetObject(Missing.Value)) Is Double Or TypeOf App.RangeValueReader.GetRangeValue(App.RangeAccessor.GetRange(App.SheetAccessor.GetWorksheet(ExcelObj), App.FilterBuilder.BuildFilter(ColumnLetter(App.IntConverter.ToInteger(App.DictionaryEntryReader.GetValue(DirectCast(r1, DictionaryEntry)))), App.KeyConverter.ToKey(App.DictionaryEntryReader.GetValue(DirectCast(r2, DictionaryEntry)))), App.ValueUnwrapper.GetObject(Missing.Value)), App.ValueUnwrapper.GetObject(Missing.Value)) Is Decimal Then
+                            If App.StringComparer.CompareString(App.StringConverter2.AsString(App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RangeContentReader.GetRangeText(App.RangeAccessor.GetRange(App.SheetAccessor.GetWorksheet(ExcelObj), App.FilterBuilder.BuildFilter(ColumnLetter(App.IntConverter.ToInteger(App.DictionaryEntryReader.GetValue(DirectCast(r1, DictionaryEntry)))), App.KeyConverter.ToKey(App.DictionaryEntryReader.GetValue(DirectCast(r2, DictionaryEntry)))), App.ValueUnwrapper.GetObject(Missing.Value)))))), "", App.ManifestKeyHolder.GetInt(318808) <> 0) = 0 Then
                                 Val = ""
-                            ElseIf App.NumberConverter.Format(App.StringConverter2.AsString(App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RangeContentReader.GetRangeText(App.RangeAccessor.GetRange(App.SheetAccessor.GetWorksheet(ExcelObj), App.FilterBuilder.BuildFilter(ColumnLetter(App.IntConverter.ToInteger(App.ByRefReader.GetValue(DirectCast(r1, DictionaryEntry)))), App.KeyConverter.ToKey(App.ByRefReader.GetValue(DirectCast(r2, DictionaryEntry)))), App.ValueUnwrapper.GetObject(Missing.Value))))))) = App.ManifestKeyHolder.GetConstant(318812) Then
+                            ElseIf App.NumberConverter.Format(App.StringConverter2.AsString(App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RangeContentReader.GetRangeText(App.RangeAccessor.GetRange(App.SheetAccessor.GetWorksheet(ExcelObj), App.FilterBuilder.BuildFilter(ColumnLetter(App.IntConverter.ToInteger(App.DictionaryEntryReader.GetValue(DirectCast(r1, DictionaryEntry)))), App.KeyConverter.ToKey(App.DictionaryEntryReader.GetValue(DirectCast(r2, DictionaryEntry)))), App.ValueUnwrapper.GetObject(Missing.Value))))))) = App.ManifestKeyHolder.GetConstant(318812) Then
                                 Val = App.ManifestDataHolder.GetString2(45514)
                             Else
-                                xeq = App.DoubleConverter.ToDouble(App.ValueUnwrapper.GetObject(App.RangeValueReader.GetRangeValue(App.RangeAccessor.GetRange(App.SheetAccessor.GetWorksheet(ExcelObj), App.FilterBuilder.BuildFilter(ColumnLetter(App.IntConverter.ToInteger(App.ByRefReader.GetValue(DirectCast(r1, DictionaryEntry)))), App.KeyConverter.ToKey(App.ByRefReader.GetValue(DirectCast(r2, DictionaryEntry)))), App.ValueUnwrapper.GetObject(Missing.Value)), App.ValueUnwrapper.GetObject(Missing.Value))))
+                                xeq = App.DoubleConverter.ToDouble(App.ValueUnwrapper.GetObject(App.RangeValueReader.GetRangeValue(App.RangeAccessor.GetRange(App.SheetAccessor.GetWorksheet(ExcelObj), App.FilterBuilder.BuildFilter(ColumnLetter(App.IntConverter.ToInteger(App.DictionaryEntryReader.GetValue(DirectCast(r1, DictionaryEntry)))), App.KeyConverter.ToKey(App.DictionaryEntryReader.GetValue(DirectCast(r2, DictionaryEntry)))), App.ValueUnwrapper.GetObject(Missing.Value)), App.ValueUnwrapper.GetObject(Missing.Value))))
                                 Val = App.NumberFormatter.FormatValue(xeq, App.ManifestDataHolder.GetString2(130849))
                             End If
                         Else
                             ' A non-numeric cell is saved as its cleaned value text.
-                            Val = App.StringConverter2.AsString(App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RangeValueReader.GetRangeValue(App.RangeAccessor.GetRange(App.SheetAccessor.GetWorksheet(ExcelObj), App.FilterBuilder.BuildFilter(ColumnLetter(App.IntConverter.ToInteger(App.ByRefReader.GetValue(DirectCast(r1, DictionaryEntry)))), App.KeyConverter.ToKey(App.ByRefReader.GetValue(DirectCast(r2, DictionaryEntry)))), App.ValueUnwrapper.GetObject(Missing.Value)), App.ValueUnwrapper.GetObject(Missing.Value)))))
+                            Val = App.StringConverter2.AsString(App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RangeValueReader.GetRangeValue(App.RangeAccessor.GetRange(App.SheetAccessor.GetWorksheet(ExcelObj), App.FilterBuilder.BuildFilter(ColumnLetter(App.IntConverter.ToInteger(App.DictionaryEntryReader.GetValue(DirectCast(r1, DictionaryEntry)))), App.KeyConverter.ToKey(App.DictionaryEntryReader.GetValue(DirectCast(r2, DictionaryEntry)))), App.ValueUnwrapper.GetObject(Missing.Value)), App.ValueUnwrapper.GetObject(Missing.Value)))))
                         End If
 
                         Dim strFinalSheetAddress As String = App.FilterBuilder2.Build(App.FilterBuilder.BuildFilter(App.ManifestDataHolder.GetString2(12799), App.SessionState.ToStr(App.ValueUnwrapper.GetObject(App.ReferenceValueReader.GetKey(DirectCast(r2, DictionaryEntry))))), App.ManifestDataHolder.GetString2(443027), App.SessionState.ToStr(App.ValueUnwrapper.GetObject(App.ReferenceValueReader.GetKey(DirectCast(r1, DictionaryEntry)))), App.ManifestDataHolder.GetString2(4552))
@@ -118,7 +118,7 @@ Partial Public Class Frm_spreadbalancesheet
                         ' unchanged. If that Val is empty, one command keyed by Formula and
                         ' SessionKey still runs; any other unchanged Val sends nothing for the
                         ' cell.
-                        If App.NullChecker.IsEqual(App.HashLookup.GetValue(SavedValues, Formula), Val, App.ManifestKeyHolder.GetInt(318820) <> 0) Then
+                        If App.ConditionalEqualityChecker.IsEqual(App.HashLookup.GetValue(SavedValues, Formula), Val, App.ManifestKeyHolder.GetInt(318820) <> 0) Then
                             If App.StringComparer.CompareString(Val, "", App.ManifestKeyHolder.GetInt(318824) <> 0) = 0 Then
                                 ' A new command is created for each use, so it carries only
                                 ' the parameters added to it here. AddWithValue appends, so
@@ -126,11 +126,11 @@ Partial Public Class Frm_spreadbalancesheet
                                 ' cells.
                                 updatecmd1 = App.CommandFactory.Create()
                                 App.CommandTextSetter.SetText(updatecmd1, App.ManifestDataHolder.GetString2(443034))
-                                Dim dae As OleDbParameter = App.ParameterFactory2.AddWithValue(App.CommandAccessor.GetParameters(updatecmd1), App.ManifestDataHolder.GetString2(131084), Formula)
-                                Dim daff As OleDbParameter = App.ParameterFactory2.AddWithValue(App.CommandAccessor.GetParameters(updatecmd1), App.ManifestDataHolder.GetString2(330230), SessionKey)
+                                Dim dae As OleDbParameter = App.ParameterValueAdder.AddWithValue(App.CommandAccessor.GetParameters(updatecmd1), App.ManifestDataHolder.GetString2(131084), Formula)
+                                Dim daff As OleDbParameter = App.ParameterValueAdder.AddWithValue(App.CommandAccessor.GetParameters(updatecmd1), App.ManifestDataHolder.GetString2(330230), SessionKey)
                                 ' This path passes AppSettings.Original, not PeriodYear,
                                 ' whatever year was chosen above.
-                                Dim daaa As OleDbParameter = App.ParameterFactory2.AddWithValue(App.CommandAccessor.GetParameters(updatecmd1), App.ManifestDataHolder.GetString2(131124), App.NumberConverter.Format(App.AppSettings.Original))
+                                Dim daaa As OleDbParameter = App.ParameterValueAdder.AddWithValue(App.CommandAccessor.GetParameters(updatecmd1), App.ManifestDataHolder.GetString2(131124), App.NumberConverter.Format(App.AppSettings.Original))
                                 Dim eqin As Integer = App.StringComparer.CompareString(App.TextNormalizer.Normalize(Formula), App.TextNormalizer.NormalizeKey(App.ManifestDataHolder.GetString2(443208)), App.ManifestKeyHolder.GetInt(318828) <> 0)
                                 ' Every execute is preceded by InitialiseConn with the same
                                 ' connection arguments; only the last integer differs between
@@ -140,7 +140,7 @@ Partial Public Class Frm_spreadbalancesheet
                                 ' ConnectionStatus that compares as the constant. Anything
                                 ' else shows ConnectionStatus and the walk moves on to the
                                 ' next cell, so one failed command does not stop the save.
-                                If App.IntConverter.ToInteger(_remoteServer.ExecuteNonQueryNew(App.AppSettings.Connection, App.CommandArgs.GetCommandText(updatecmd1), App.AppSettings.ConnectionStatus, App.SessionState.GetParameterArray(updatecmd1))) > App.ManifestKeyHolder.GetInt(318836) Or App.StringComparer.CompareString(App.StringConverter2.AsString(App.AppSettings.ConnectionStatus), "", App.ManifestKeyHolder.GetInt(318840) <> 0) = App.ManifestKeyHolder.GetInt(318844) Then
+                                If App.IntConverter.ToInteger(_remoteServer.ExecuteNonQueryNew(App.AppSettings.Connection, App.CommandTextReader.GetCommandText(updatecmd1), App.AppSettings.ConnectionStatus, App.SessionState.GetParameterArray(updatecmd1))) > App.ManifestKeyHolder.GetInt(318836) Or App.StringComparer.CompareString(App.StringConverter2.AsString(App.AppSettings.ConnectionStatus), "", App.ManifestKeyHolder.GetInt(318840) <> 0) = App.ManifestKeyHolder.GetInt(318844) Then
                                 Else
                                     Dim l_DialogResult As DialogResult = App.MessageDisplayer.Show(App.AppSettings.ConnectionStatus)
                                 End If
@@ -154,18 +154,18 @@ Partial Public Class Frm_spreadbalancesheet
                                     ' With LayoutMode 0, valct is taken from RowVal up to the
                                     ' marker and valfs from ColVal. This relies on RowVal
                                     ' containing the marker.
-                                    valct = App.StringReplacer2.Slice(RowVal, App.ManifestKeyHolder.GetInt(318848), (App.IndexFinder.IndexOf(RowVal, App.ManifestDataHolder.GetString2(26361)) - App.ManifestKeyHolder.GetInt(318852)))
+                                    valct = App.SubstringExtractor.Slice(RowVal, App.ManifestKeyHolder.GetInt(318848), (App.IndexFinder.IndexOf(RowVal, App.ManifestDataHolder.GetString2(26361)) - App.ManifestKeyHolder.GetInt(318852)))
                                     valfs = App.StringSlicer.Substring(ColVal, App.ManifestKeyHolder.GetInt(318856))
                                     ' Cuts valfs at the separator, dropping any suffix that
                                     ' was added with it, so the lookup uses the bare label.
-                                    If App.StringMatcher.Contains(valfs, App.ManifestDataHolder.GetString2(12799)) Then : valfs = App.StringReplacer2.Slice(valfs, App.ManifestKeyHolder.GetInt(318860), App.IndexFinder.IndexOf(valfs, App.ManifestDataHolder.GetString2(12799))) : End If
+                                    If App.StringMatcher.Contains(valfs, App.ManifestDataHolder.GetString2(12799)) Then : valfs = App.SubstringExtractor.Slice(valfs, App.ManifestKeyHolder.GetInt(318860), App.IndexFinder.IndexOf(valfs, App.ManifestDataHolder.GetString2(12799))) : End If
                                 Else
                                     ' Otherwise the roles swap: valfs comes from RowVal and
                                     ' valct from ColVal up to the marker, and valct is then
                                     ' cut at the separator.
                                     valfs = App.StringSlicer.Substring(RowVal, App.ManifestKeyHolder.GetInt(318864))
-                                    valct = App.StringReplacer2.Slice(ColVal, App.ManifestKeyHolder.GetInt(318868), (App.IndexFinder.IndexOf(ColVal, App.ManifestDataHolder.GetString2(26361)) - App.ManifestKeyHolder.GetInt(318872)))
-                                    If App.StringMatcher.Contains(valct, App.ManifestDataHolder.GetString2(12799)) Then : valct = App.StringReplacer2.Slice(valct, App.ManifestKeyHolder.GetInt(318876), App.IndexFinder.IndexOf(valct, App.ManifestDataHolder.GetString2(12799))) : End If
+                                    valct = App.SubstringExtractor.Slice(ColVal, App.ManifestKeyHolder.GetInt(318868), (App.IndexFinder.IndexOf(ColVal, App.ManifestDataHolder.GetString2(26361)) - App.ManifestKeyHolder.GetInt(318872)))
+                                    If App.StringMatcher.Contains(valct, App.ManifestDataHolder.GetString2(12799)) Then : valct = App.SubstringExtractor.Slice(valct, App.ManifestKeyHolder.GetInt(318876), App.IndexFinder.IndexOf(valct, App.ManifestDataHolder.GetString2(12799))) : End If
                                 End If
                             End If
                             ' The current LookupData table is filtered by valfs and valct. A
@@ -196,10 +196,10 @@ Partial Public Class Frm_spreadbalancesheet
                                     ' PeriodYear goes into the command text itself, while
                                     ' Formula and SessionKey travel as parameters.
                                     App.CommandTextSetter.SetText(updatecmd1, App.FilterBuilder.BuildFilter(App.ManifestDataHolder.GetString2(443490), App.IndexFormatter.ToText(PeriodYear)) & "")
-                                    Dim dae As OleDbParameter = App.ParameterFactory2.AddWithValue(App.CommandAccessor.GetParameters(updatecmd1), App.ManifestDataHolder.GetString2(131084), Formula)
-                                    Dim daff As OleDbParameter = App.ParameterFactory2.AddWithValue(App.CommandAccessor.GetParameters(updatecmd1), App.ManifestDataHolder.GetString2(330230), SessionKey)
+                                    Dim dae As OleDbParameter = App.ParameterValueAdder.AddWithValue(App.CommandAccessor.GetParameters(updatecmd1), App.ManifestDataHolder.GetString2(131084), Formula)
+                                    Dim daff As OleDbParameter = App.ParameterValueAdder.AddWithValue(App.CommandAccessor.GetParameters(updatecmd1), App.ManifestDataHolder.GetString2(330230), SessionKey)
                                     _remoteServer.InitialiseConn(App.AppSettings.Connection, App.FilterBuilder3.BuildFilter(App.AppSettings.ConnectionString, App.AppSettings.CompanyId, App.ManifestDataHolder.GetString2(45517)), App.AppPaths2.GetPath(), App.ManifestKeyHolder.GetInt(318908))
-                                    If App.IntConverter.ToInteger(_remoteServer.ExecuteNonQueryNew(App.AppSettings.Connection, App.CommandArgs.GetCommandText(updatecmd1), App.AppSettings.ConnectionStatus, App.SessionState.GetParameterArray(updatecmd1))) > App.ManifestKeyHolder.GetInt(318912) Or App.StringComparer.CompareString(App.StringConverter2.AsString(App.AppSettings.ConnectionStatus), "", App.ManifestKeyHolder.GetInt(318916) <> 0) = App.ManifestKeyHolder.GetInt(318920) Then
+                                    If App.IntConverter.ToInteger(_remoteServer.ExecuteNonQueryNew(App.AppSettings.Connection, App.CommandTextReader.GetCommandText(updatecmd1), App.AppSettings.ConnectionStatus, App.SessionState.GetParameterArray(updatecmd1))) > App.ManifestKeyHolder.GetInt(318912) Or App.StringComparer.CompareString(App.StringConverter2.AsString(App.AppSettings.ConnectionStatus), "", App.ManifestKeyHolder.GetInt(318916) <> 0) = App.ManifestKeyHolder.GetInt(318920) Then
                                     Else
                                         Dim l_DialogResult As DialogResult = App.MessageDisplayer.Show(App.AppSettings.ConnectionStatus)
                                     End If
@@ -208,12 +208,12 @@ Partial Public Class Frm_spreadbalancesheet
                                     ' Parameters are added as Formula, Val, PeriodYear,
                                     ' SessionKey. OLE DB binds parameters by position, not by
                                     ' name, so this order matters.
-                                    Dim da As OleDbParameter = App.ParameterFactory2.AddWithValue(App.CommandAccessor.GetParameters(updatecmd), App.ManifestDataHolder.GetString2(131084), Formula)
-                                    Dim daa As OleDbParameter = App.ParameterFactory2.AddWithValue(App.CommandAccessor.GetParameters(updatecmd), App.ManifestDataHolder.GetString2(131109), Val)
-                                    Dim daaa As OleDbParameter = App.ParameterFactory2.AddWithValue(App.CommandAccessor.GetParameters(updatecmd), App.ManifestDataHolder.GetString2(131124), PeriodYear)
-                                    Dim dab As OleDbParameter = App.ParameterFactory2.AddWithValue(App.CommandAccessor.GetParameters(updatecmd), App.ManifestDataHolder.GetString2(330230), SessionKey)
+                                    Dim da As OleDbParameter = App.ParameterValueAdder.AddWithValue(App.CommandAccessor.GetParameters(updatecmd), App.ManifestDataHolder.GetString2(131084), Formula)
+                                    Dim daa As OleDbParameter = App.ParameterValueAdder.AddWithValue(App.CommandAccessor.GetParameters(updatecmd), App.ManifestDataHolder.GetString2(131109), Val)
+                                    Dim daaa As OleDbParameter = App.ParameterValueAdder.AddWithValue(App.CommandAccessor.GetParameters(updatecmd), App.ManifestDataHolder.GetString2(131124), PeriodYear)
+                                    Dim dab As OleDbParameter = App.ParameterValueAdder.AddWithValue(App.CommandAccessor.GetParameters(updatecmd), App.ManifestDataHolder.GetString2(330230), SessionKey)
                                     _remoteServer.InitialiseConn(App.AppSettings.Connection, App.FilterBuilder3.BuildFilter(App.AppSettings.ConnectionString, App.AppSettings.CompanyId, App.ManifestDataHolder.GetString2(45517)), App.AppPaths2.GetPath(), App.ManifestKeyHolder.GetInt(318928))
-                                    Dim i As Integer = App.IntConverter.ToInteger(_remoteServer.ExecuteNonQueryNew(App.AppSettings.Connection, App.CommandArgs.GetCommandText(updatecmd), App.AppSettings.ConnectionStatus, App.SessionState.GetParameterArray(updatecmd)))
+                                    Dim i As Integer = App.IntConverter.ToInteger(_remoteServer.ExecuteNonQueryNew(App.AppSettings.Connection, App.CommandTextReader.GetCommandText(updatecmd), App.AppSettings.ConnectionStatus, App.SessionState.GetParameterArray(updatecmd)))
                                     ' IsLockedData is overwritten after every value write. The
                                     ' message after the loop therefore reflects the last cell
                                     ' that reached this write, or the value set at the top of
@@ -232,10 +232,10 @@ Partial Public Class Frm_spreadbalancesheet
                                     updatecmd1 = App.CommandFactory.Create()
                                     Dim updatecmd8 As OleDbCommand = App.CommandFactory.Create()
                                     App.CommandTextSetter.SetText(updatecmd1, App.FilterBuilder.BuildFilter(App.ManifestDataHolder.GetString2(443490), App.IndexFormatter.ToText(PeriodYear)) & "")
-                                    Dim dae As OleDbParameter = App.ParameterFactory2.AddWithValue(App.CommandAccessor.GetParameters(updatecmd1), App.ManifestDataHolder.GetString2(131084), Formula)
-                                    Dim daff As OleDbParameter = App.ParameterFactory2.AddWithValue(App.CommandAccessor.GetParameters(updatecmd1), App.ManifestDataHolder.GetString2(330230), SessionKey)
+                                    Dim dae As OleDbParameter = App.ParameterValueAdder.AddWithValue(App.CommandAccessor.GetParameters(updatecmd1), App.ManifestDataHolder.GetString2(131084), Formula)
+                                    Dim daff As OleDbParameter = App.ParameterValueAdder.AddWithValue(App.CommandAccessor.GetParameters(updatecmd1), App.ManifestDataHolder.GetString2(330230), SessionKey)
                                     _remoteServer.InitialiseConn(App.AppSettings.Connection, App.FilterBuilder3.BuildFilter(App.AppSettings.ConnectionString, App.AppSettings.CompanyId, App.ManifestDataHolder.GetString2(45517)), App.AppPaths2.GetPath(), App.ManifestKeyHolder.GetInt(318944))
-                                    Dim i As Integer = App.IntConverter.ToInteger(_remoteServer.ExecuteNonQueryNew(App.AppSettings.Connection, App.CommandArgs.GetCommandText(updatecmd1), App.AppSettings.ConnectionStatus, App.SessionState.GetParameterArray(updatecmd1)))
+                                    Dim i As Integer = App.IntConverter.ToInteger(_remoteServer.ExecuteNonQueryNew(App.AppSettings.Connection, App.CommandTextReader.GetCommandText(updatecmd1), App.AppSettings.ConnectionStatus, App.SessionState.GetParameterArray(updatecmd1)))
                                     If i > App.ManifestKeyHolder.GetInt(318948) Or App.StringComparer.CompareString(App.StringConverter2.AsString(App.AppSettings.ConnectionStatus), "", App.ManifestKeyHolder.GetInt(318952) <> 0) = App.ManifestKeyHolder.GetInt(318956) Then
                                     Else
                                         Dim l_DialogResult As DialogResult = App.MessageDisplayer.Show(App.AppSettings.ConnectionStatus)
@@ -251,17 +251,17 @@ Partial Public Class Frm_spreadbalancesheet
                         ' xcl is a Short in this mode, so the row search is limited to the
                         ' Short range, unlike the Integer counter in the other mode.
                         Dim xcl As Short = CShort(App.ManifestKeyHolder.GetInt(318972))
-                        Dim RowVal As String = App.StringConverter.ToText(App.HashLookup.GetValue(_cellValues, App.FilterBuilder.BuildFilter(ColumnLetter(App.IntConverter.ToInteger(App.ByRefReader.GetValue(DirectCast(r1, DictionaryEntry)))), App.TextConverter.Normalize(EndColumn))))
-                        Dim ColVal As String = App.StringConverter.ToText(App.HashLookup.GetValue(_cellValues, App.StringJoiner2.Join(ColumnLetter(App.CodeConverter.ToInt(App.TextConverter.Normalize(StartColumn))), App.ByRefReader.GetValue(DirectCast(r2, DictionaryEntry)))))
+                        Dim RowVal As String = App.StringConverter.ToText(App.HashLookup.GetValue(_cellValues, App.FilterBuilder.BuildFilter(ColumnLetter(App.IntConverter.ToInteger(App.DictionaryEntryReader.GetValue(DirectCast(r1, DictionaryEntry)))), App.TextConverter.Normalize(EndColumn))))
+                        Dim ColVal As String = App.StringConverter.ToText(App.HashLookup.GetValue(_cellValues, App.StringJoiner2.Join(ColumnLetter(App.CodeConverter.ToInt(App.TextConverter.Normalize(StartColumn))), App.DictionaryEntryReader.GetValue(DirectCast(r2, DictionaryEntry)))))
                         For xrw = App.CodeConverter.ToInt(StartColumn) To -If(CUInt(If(xrw = App.ManifestKeyHolder.GetInt(318976), 1, 0)) > CUInt(App.ManifestKeyHolder.GetInt(318980) And &HFFFFFFFFL), 1, 0) Step App.ManifestKeyHolder.GetInt(318988)
                             If App.StringComparer.CompareString(ColVal, "", App.ManifestKeyHolder.GetInt(318984) <> 0) <> 0 Then : Exit For : End If
-                            ColVal = App.StringConverter.ToText(App.HashLookup.GetValue(_cellValues, App.StringJoiner2.Join(ColumnLetter(App.CodeConverter.ToInt(App.IndexBoxer.Box(xrw))), App.ByRefReader.GetValue(DirectCast(r2, DictionaryEntry)))))
+                            ColVal = App.StringConverter.ToText(App.HashLookup.GetValue(_cellValues, App.StringJoiner2.Join(ColumnLetter(App.CodeConverter.ToInt(App.IndexBoxer.Box(xrw))), App.DictionaryEntryReader.GetValue(DirectCast(r2, DictionaryEntry)))))
                         Next
                         ' EndColumn is converted to Short as the start of the search, so it
                         ' must lie within the Short range.
                         For xcl = App.ShortConverter.ToShort(EndColumn) To CShort(-If(CUInt(If(xcl = App.ManifestKeyHolder.GetInt(318992), 1, 0)) > CUInt(App.ManifestKeyHolder.GetInt(318996) And &HFFFFFFFFL), 1, 0)) Step CShort(App.ManifestKeyHolder.GetInt(319004))
                             If App.StringComparer.CompareString(RowVal, "", App.ManifestKeyHolder.GetInt(319000) <> 0) <> 0 Then : Exit For : End If
-                            RowVal = App.StringConverter.ToText(App.HashLookup.GetValue(_cellValues, App.FilterBuilder.BuildFilter(ColumnLetter(App.IntConverter.ToInteger(App.ByRefReader.GetValue(DirectCast(r1, DictionaryEntry)))), App.ShortFormatter.ToText(xcl))))
+                            RowVal = App.StringConverter.ToText(App.HashLookup.GetValue(_cellValues, App.FilterBuilder.BuildFilter(ColumnLetter(App.IntConverter.ToInteger(App.DictionaryEntryReader.GetValue(DirectCast(r1, DictionaryEntry)))), App.ShortFormatter.ToText(xcl))))
                         Next
 
                         If UseMemberFilter Then
@@ -273,32 +273,32 @@ Partial Public Class Frm_spreadbalancesheet
                         ' Here RowVal leads the key, the reverse of the other mode, so the
                         ' same pair of labels yields different keys in the two modes.
                         Dim Formula As String = App.FilterBuilder.BuildFilter(App.TextConverter.Normalize(App.SessionState.Clean(RowVal)), App.TextConverter.Normalize(App.SessionState.Clean(ColVal)))
-                        If TypeOf App.RangeValueReader.GetRangeValue(App.RangeAccessor.GetRange(App.SheetAccessor.GetWorksheet(ExcelObj), App.FilterBuilder.BuildFilter(ColumnLetter(App.IntConverter.ToInteger(App.ByRefReader.GetValue(DirectCast(r1, DictionaryEntry)))), App.KeyConverter.ToKey(App.ByRefReader.GetValue(DirectCast(r2, DictionaryEntry)))), App.ValueUnwrapper.GetObject(Missing.Value)), App.ValueUnwrapper.GetObject(Missing.Value)) Is Double Or TypeOf App.RangeValueReader.GetRangeValue(App.RangeAccessor.GetRange(App.SheetAccessor.GetWorksheet(ExcelObj), App.FilterBuilder.BuildFilter(ColumnLetter(App.IntConverter.ToInteger(App.ByRefReader.GetValue(DirectCast(r1, DictionaryEntry)))), App.KeyConverter.ToKey(App.ByRefReader.GetValue(DirectCast(r2, DictionaryEntry)))), App.ValueUnwrapper.GetObject(Missing.Value)), App.ValueUnwrapper.GetObject(Missing.Value)) Is Decimal Then
-                            If App.StringComparer.CompareString(App.StringConverter2.AsString(App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RangeContentReader.GetRangeText(App.RangeAccessor.GetRange(App.SheetAccessor.GetWorksheet(ExcelObj), App.FilterBuilder.BuildFilter(ColumnLetter(App.IntConverter.ToInteger(App.ByRefReader.GetValue(DirectCast(r1, DictionaryEntry)))), App.KeyConverter.ToKey(App.ByRefReader.GetValue(DirectCast(r2, DictionaryEntry)))), App.ValueUnwrapper.GetObject(Missing.Value)))))), "", App.ManifestKeyHolder.GetInt(319032) <> 0) = 0 Then
+                        If TypeOf App.RangeValueReader.GetRangeValue(App.RangeAccessor.GetRange(App.SheetAccessor.GetWorksheet(ExcelObj), App.FilterBuilder.BuildFilter(ColumnLetter(App.IntConverter.ToInteger(App.DictionaryEntryReader.GetValue(DirectCast(r1, DictionaryEntry)))), App.KeyConverter.ToKey(App.DictionaryEntryReader.GetValue(DirectCast(r2, DictionaryEntry)))), App.ValueUnwrapper.GetObject(Missing.Value)), App.ValueUnwrapper.GetObject(Missing.Value)) Is Double Or TypeOf App.RangeValueReader.GetRangeValue(App.RangeAccessor.GetRange(App.SheetAccessor.GetWorksheet(ExcelObj), App.FilterBuilder.BuildFilter(ColumnLetter(App.IntConverter.ToInteger(App.DictionaryEntryReader.GetValue(DirectCast(r1, DictionaryEntry)))), App.KeyConverter.ToKey(App.DictionaryEntryReader.GetValue(DirectCast(r2, DictionaryEntry)))), App.ValueUnwrapper.GetObject(Missing.Value)), App.ValueUnwrapper.GetObject(Missing.Value)) Is Decimal Then
+                            If App.StringComparer.CompareString(App.StringConverter2.AsString(App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RangeContentReader.GetRangeText(App.RangeAccessor.GetRange(App.SheetAccessor.GetWorksheet(ExcelObj), App.FilterBuilder.BuildFilter(ColumnLetter(App.IntConverter.ToInteger(App.DictionaryEntryReader.GetValue(DirectCast(r1, DictionaryEntry)))), App.KeyConverter.ToKey(App.DictionaryEntryReader.GetValue(DirectCast(r2, DictionaryEntry)))), App.ValueUnwrapper.GetObject(Missing.Value)))))), "", App.ManifestKeyHolder.GetInt(319032) <> 0) = 0 Then
                                 Val = ""
-                            ElseIf App.NumberConverter.Format(App.StringConverter2.AsString(App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RangeContentReader.GetRangeText(App.RangeAccessor.GetRange(App.SheetAccessor.GetWorksheet(ExcelObj), App.FilterBuilder.BuildFilter(ColumnLetter(App.IntConverter.ToInteger(App.ByRefReader.GetValue(DirectCast(r1, DictionaryEntry)))), App.KeyConverter.ToKey(App.ByRefReader.GetValue(DirectCast(r2, DictionaryEntry)))), App.ValueUnwrapper.GetObject(Missing.Value))))))) = App.ManifestKeyHolder.GetConstant(319036) Then
+                            ElseIf App.NumberConverter.Format(App.StringConverter2.AsString(App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RangeContentReader.GetRangeText(App.RangeAccessor.GetRange(App.SheetAccessor.GetWorksheet(ExcelObj), App.FilterBuilder.BuildFilter(ColumnLetter(App.IntConverter.ToInteger(App.DictionaryEntryReader.GetValue(DirectCast(r1, DictionaryEntry)))), App.KeyConverter.ToKey(App.DictionaryEntryReader.GetValue(DirectCast(r2, DictionaryEntry)))), App.ValueUnwrapper.GetObject(Missing.Value))))))) = App.ManifestKeyHolder.GetConstant(319036) Then
                                 Val = App.ManifestDataHolder.GetString2(45514)
                             Else
-                                xeq = App.DoubleConverter.ToDouble(App.ValueUnwrapper.GetObject(App.RangeValueReader.GetRangeValue(App.RangeAccessor.GetRange(App.SheetAccessor.GetWorksheet(ExcelObj), App.FilterBuilder.BuildFilter(ColumnLetter(App.IntConverter.ToInteger(App.ByRefReader.GetValue(DirectCast(r1, DictionaryEntry)))), App.KeyConverter.ToKey(App.ByRefReader.GetValue(DirectCast(r2, DictionaryEntry)))), App.ValueUnwrapper.GetObject(Missing.Value)), App.ValueUnwrapper.GetObject(Missing.Value))))
+                                xeq = App.DoubleConverter.ToDouble(App.ValueUnwrapper.GetObject(App.RangeValueReader.GetRangeValue(App.RangeAccessor.GetRange(App.SheetAccessor.GetWorksheet(ExcelObj), App.FilterBuilder.BuildFilter(ColumnLetter(App.IntConverter.ToInteger(App.DictionaryEntryReader.GetValue(DirectCast(r1, DictionaryEntry)))), App.KeyConverter.ToKey(App.DictionaryEntryReader.GetValue(DirectCast(r2, DictionaryEntry)))), App.ValueUnwrapper.GetObject(Missing.Value)), App.ValueUnwrapper.GetObject(Missing.Value))))
                                 Val = App.NumberFormatter.FormatValue(xeq, App.ManifestDataHolder.GetString2(130849))
                             End If
                         Else
                             ' Unlike the other mode, the value text here is not passed through
                             ' Clean.
-                            Val = App.StringConverter.ToText(App.RangeValueReader.GetRangeValue(App.RangeAccessor.GetRange(App.SheetAccessor.GetWorksheet(ExcelObj), App.FilterBuilder.BuildFilter(ColumnLetter(App.IntConverter.ToInteger(App.ByRefReader.GetValue(DirectCast(r1, DictionaryEntry)))), App.KeyConverter.ToKey(App.ByRefReader.GetValue(DirectCast(r2, DictionaryEntry)))), App.ValueUnwrapper.GetObject(Missing.Value)), App.ValueUnwrapper.GetObject(Missing.Value)))
+                            Val = App.StringConverter.ToText(App.RangeValueReader.GetRangeValue(App.RangeAccessor.GetRange(App.SheetAccessor.GetWorksheet(ExcelObj), App.FilterBuilder.BuildFilter(ColumnLetter(App.IntConverter.ToInteger(App.DictionaryEntryReader.GetValue(DirectCast(r1, DictionaryEntry)))), App.KeyConverter.ToKey(App.DictionaryEntryReader.GetValue(DirectCast(r2, DictionaryEntry)))), App.ValueUnwrapper.GetObject(Missing.Value)), App.ValueUnwrapper.GetObject(Missing.Value)))
                         End If
                         Dim strFinalSheetAddress As String = App.FilterBuilder2.Build(App.FilterBuilder.BuildFilter(App.ManifestDataHolder.GetString2(12799), App.SessionState.ToStr(App.ValueUnwrapper.GetObject(App.ReferenceValueReader.GetKey(DirectCast(r1, DictionaryEntry))))), App.ManifestDataHolder.GetString2(443027), App.SessionState.ToStr(App.ValueUnwrapper.GetObject(App.ReferenceValueReader.GetKey(DirectCast(r2, DictionaryEntry)))), App.ManifestDataHolder.GetString2(4552))
-                        If App.NullChecker.IsEqual(App.HashLookup.GetValue(SavedValues, Formula), Val, App.ManifestKeyHolder.GetInt(319044) <> 0) Then
+                        If App.ConditionalEqualityChecker.IsEqual(App.HashLookup.GetValue(SavedValues, Formula), Val, App.ManifestKeyHolder.GetInt(319044) <> 0) Then
                             If App.StringComparer.CompareString(Val, "", App.ManifestKeyHolder.GetInt(319048) <> 0) = 0 Then
                                 updatecmd1 = App.CommandFactory.Create()
                                 ' In this mode the unchanged-and-empty path runs the year
                                 ' command with PeriodYear. The other mode runs its own command
                                 ' with AppSettings.Original instead.
                                 App.CommandTextSetter.SetText(updatecmd1, App.FilterBuilder.BuildFilter(App.ManifestDataHolder.GetString2(443490), App.IndexFormatter.ToText(PeriodYear)) & "")
-                                Dim dae As OleDbParameter = App.ParameterFactory2.AddWithValue(App.CommandAccessor.GetParameters(updatecmd1), App.ManifestDataHolder.GetString2(131084), Formula)
-                                Dim daff As OleDbParameter = App.ParameterFactory2.AddWithValue(App.CommandAccessor.GetParameters(updatecmd1), App.ManifestDataHolder.GetString2(330230), SessionKey)
+                                Dim dae As OleDbParameter = App.ParameterValueAdder.AddWithValue(App.CommandAccessor.GetParameters(updatecmd1), App.ManifestDataHolder.GetString2(131084), Formula)
+                                Dim daff As OleDbParameter = App.ParameterValueAdder.AddWithValue(App.CommandAccessor.GetParameters(updatecmd1), App.ManifestDataHolder.GetString2(330230), SessionKey)
                                 _remoteServer.InitialiseConn(App.AppSettings.Connection, App.FilterBuilder3.BuildFilter(App.AppSettings.ConnectionString, App.AppSettings.CompanyId, App.ManifestDataHolder.GetString2(45517)), App.AppPaths2.GetPath(), App.ManifestKeyHolder.GetInt(319052))
-                                If App.IntConverter.ToInteger(_remoteServer.ExecuteNonQueryNew(App.AppSettings.Connection, App.CommandArgs.GetCommandText(updatecmd1), App.AppSettings.ConnectionStatus, App.SessionState.GetParameterArray(updatecmd1))) > App.ManifestKeyHolder.GetInt(319056) Or App.StringComparer.CompareString(App.StringConverter2.AsString(App.AppSettings.ConnectionStatus), "", App.ManifestKeyHolder.GetInt(319060) <> 0) = App.ManifestKeyHolder.GetInt(319064) Then
+                                If App.IntConverter.ToInteger(_remoteServer.ExecuteNonQueryNew(App.AppSettings.Connection, App.CommandTextReader.GetCommandText(updatecmd1), App.AppSettings.ConnectionStatus, App.SessionState.GetParameterArray(updatecmd1))) > App.ManifestKeyHolder.GetInt(319056) Or App.StringComparer.CompareString(App.StringConverter2.AsString(App.AppSettings.ConnectionStatus), "", App.ManifestKeyHolder.GetInt(319060) <> 0) = App.ManifestKeyHolder.GetInt(319064) Then
                                 Else
                                     Dim l_DialogResult As DialogResult = App.MessageDisplayer.Show(App.AppSettings.ConnectionStatus)
                                 End If
@@ -308,16 +308,16 @@ Partial Public Class Frm_spreadbalancesheet
                             Dim valct As String = ""
                             If UseMemberFilter = False Then
                                 If LayoutMode = 0 Then
-                                    valct = App.StringReplacer2.Slice(RowVal, App.ManifestKeyHolder.GetInt(319068), (App.IndexFinder.IndexOf(RowVal, App.ManifestDataHolder.GetString2(26361)) - App.ManifestKeyHolder.GetInt(319072)))
+                                    valct = App.SubstringExtractor.Slice(RowVal, App.ManifestKeyHolder.GetInt(319068), (App.IndexFinder.IndexOf(RowVal, App.ManifestDataHolder.GetString2(26361)) - App.ManifestKeyHolder.GetInt(319072)))
                                     valfs = App.StringSlicer.Substring(ColVal, App.ManifestKeyHolder.GetInt(319076))
-                                    If App.StringMatcher.Contains(valfs, App.ManifestDataHolder.GetString2(12799)) Then : valfs = App.StringReplacer2.Slice(valfs, App.ManifestKeyHolder.GetInt(319080), App.IndexFinder.IndexOf(valfs, App.ManifestDataHolder.GetString2(12799))) : End If
+                                    If App.StringMatcher.Contains(valfs, App.ManifestDataHolder.GetString2(12799)) Then : valfs = App.SubstringExtractor.Slice(valfs, App.ManifestKeyHolder.GetInt(319080), App.IndexFinder.IndexOf(valfs, App.ManifestDataHolder.GetString2(12799))) : End If
                                 Else
                                     ' In this mode a LayoutMode other than 0 takes valfs from
                                     ' RowVal up to the marker and valct from ColVal, then cuts
                                     ' valct at the separator.
-                                    valfs = App.StringReplacer2.Slice(RowVal, App.ManifestKeyHolder.GetInt(319084), (App.IndexFinder.IndexOf(RowVal, App.ManifestDataHolder.GetString2(26361)) - App.ManifestKeyHolder.GetInt(319088)))
+                                    valfs = App.SubstringExtractor.Slice(RowVal, App.ManifestKeyHolder.GetInt(319084), (App.IndexFinder.IndexOf(RowVal, App.ManifestDataHolder.GetString2(26361)) - App.ManifestKeyHolder.GetInt(319088)))
                                     valct = App.StringSlicer.Substring(ColVal, App.ManifestKeyHolder.GetInt(319092))
-                                    If App.StringMatcher.Contains(valct, App.ManifestDataHolder.GetString2(12799)) Then : valct = App.StringReplacer2.Slice(valct, App.ManifestKeyHolder.GetInt(319096), App.IndexFinder.IndexOf(valct, App.ManifestDataHolder.GetString2(12799))) : End If
+                                    If App.StringMatcher.Contains(valct, App.ManifestDataHolder.GetString2(12799)) Then : valct = App.SubstringExtractor.Slice(valct, App.ManifestKeyHolder.GetInt(319096), App.IndexFinder.IndexOf(valct, App.ManifestDataHolder.GetString2(12799))) : End If
                                 End If
                             End If
                             Dim drs As DataTable = App.TableLookup.GetTable(App.DataSetAccessor.GetTables(LookupData), App.ManifestDataHolder.GetString2(441647))
@@ -333,21 +333,21 @@ Partial Public Class Frm_spreadbalancesheet
                                     updatecmd1 = App.CommandFactory.Create()
                                     Dim updatecmd8 As OleDbCommand = App.CommandFactory.Create()
                                     App.CommandTextSetter.SetText(updatecmd1, App.FilterBuilder.BuildFilter(App.ManifestDataHolder.GetString2(443490), App.IndexFormatter.ToText(PeriodYear)) & "")
-                                    Dim dae As OleDbParameter = App.ParameterFactory2.AddWithValue(App.CommandAccessor.GetParameters(updatecmd1), App.ManifestDataHolder.GetString2(131084), Formula)
-                                    Dim daff As OleDbParameter = App.ParameterFactory2.AddWithValue(App.CommandAccessor.GetParameters(updatecmd1), App.ManifestDataHolder.GetString2(330230), SessionKey)
+                                    Dim dae As OleDbParameter = App.ParameterValueAdder.AddWithValue(App.CommandAccessor.GetParameters(updatecmd1), App.ManifestDataHolder.GetString2(131084), Formula)
+                                    Dim daff As OleDbParameter = App.ParameterValueAdder.AddWithValue(App.CommandAccessor.GetParameters(updatecmd1), App.ManifestDataHolder.GetString2(330230), SessionKey)
                                     _remoteServer.InitialiseConn(App.AppSettings.Connection, App.FilterBuilder3.BuildFilter(App.AppSettings.ConnectionString, App.AppSettings.CompanyId, App.ManifestDataHolder.GetString2(45517)), App.AppPaths2.GetPath(), App.ManifestKeyHolder.GetInt(319128))
-                                    If App.IntConverter.ToInteger(_remoteServer.ExecuteNonQueryNew(App.AppSettings.Connection, App.CommandArgs.GetCommandText(updatecmd1), App.AppSettings.ConnectionStatus, App.SessionState.GetParameterArray(updatecmd1))) > App.ManifestKeyHolder.GetInt(319132) Or App.StringComparer.CompareString(App.StringConverter2.AsString(App.AppSettings.ConnectionStatus), "", App.ManifestKeyHolder.GetInt(319136) <> 0) = App.ManifestKeyHolder.GetInt(319140) Then
+                                    If App.IntConverter.ToInteger(_remoteServer.ExecuteNonQueryNew(App.AppSettings.Connection, App.CommandTextReader.GetCommandText(updatecmd1), App.AppSettings.ConnectionStatus, App.SessionState.GetParameterArray(updatecmd1))) > App.ManifestKeyHolder.GetInt(319132) Or App.StringComparer.CompareString(App.StringConverter2.AsString(App.AppSettings.ConnectionStatus), "", App.ManifestKeyHolder.GetInt(319136) <> 0) = App.ManifestKeyHolder.GetInt(319140) Then
                                     Else
                                         Dim l_DialogResult As DialogResult = App.MessageDisplayer.Show(App.AppSettings.ConnectionStatus)
                                     End If
                                     App.CommandTextSetter.SetText(updatecmd, App.ManifestDataHolder.GetString2(443654))
                                     Dim IsNumeric As Integer = App.StringComparer.CompareString(App.StringConverter2.AsString(Val), "", App.ManifestKeyHolder.GetInt(319144) <> 0)
-                                    Dim da As OleDbParameter = App.ParameterFactory2.AddWithValue(App.CommandAccessor.GetParameters(updatecmd), App.ManifestDataHolder.GetString2(131084), Formula)
-                                    Dim daa As OleDbParameter = App.ParameterFactory2.AddWithValue(App.CommandAccessor.GetParameters(updatecmd), App.ManifestDataHolder.GetString2(131109), Val)
-                                    Dim daaa As OleDbParameter = App.ParameterFactory2.AddWithValue(App.CommandAccessor.GetParameters(updatecmd), App.ManifestDataHolder.GetString2(131124), PeriodYear)
-                                    Dim dab As OleDbParameter = App.ParameterFactory2.AddWithValue(App.CommandAccessor.GetParameters(updatecmd), App.ManifestDataHolder.GetString2(330230), SessionKey)
+                                    Dim da As OleDbParameter = App.ParameterValueAdder.AddWithValue(App.CommandAccessor.GetParameters(updatecmd), App.ManifestDataHolder.GetString2(131084), Formula)
+                                    Dim daa As OleDbParameter = App.ParameterValueAdder.AddWithValue(App.CommandAccessor.GetParameters(updatecmd), App.ManifestDataHolder.GetString2(131109), Val)
+                                    Dim daaa As OleDbParameter = App.ParameterValueAdder.AddWithValue(App.CommandAccessor.GetParameters(updatecmd), App.ManifestDataHolder.GetString2(131124), PeriodYear)
+                                    Dim dab As OleDbParameter = App.ParameterValueAdder.AddWithValue(App.CommandAccessor.GetParameters(updatecmd), App.ManifestDataHolder.GetString2(330230), SessionKey)
                                     _remoteServer.InitialiseConn(App.AppSettings.Connection, App.FilterBuilder3.BuildFilter(App.AppSettings.ConnectionString, App.AppSettings.CompanyId, App.ManifestDataHolder.GetString2(45517)), App.AppPaths2.GetPath(), App.ManifestKeyHolder.GetInt(319148))
-                                    Dim i As Integer = App.IntConverter.ToInteger(_remoteServer.ExecuteNonQueryNew(App.AppSettings.Connection, App.CommandArgs.GetCommandText(updatecmd), App.AppSettings.ConnectionStatus, App.SessionState.GetParameterArray(updatecmd)))
+                                    Dim i As Integer = App.IntConverter.ToInteger(_remoteServer.ExecuteNonQueryNew(App.AppSettings.Connection, App.CommandTextReader.GetCommandText(updatecmd), App.AppSettings.ConnectionStatus, App.SessionState.GetParameterArray(updatecmd)))
                                     If i > App.ManifestKeyHolder.GetInt(319152) Then
                                         IsLockedData = (App.ManifestKeyHolder.GetInt(319156) And &HFF) <> 0
                                     Else
@@ -360,10 +360,10 @@ Partial Public Class Frm_spreadbalancesheet
                                     App.KeyedValueSetter.SetItem(SavedValues, Formula, Val) '''Save Val
                                     updatecmd1 = App.CommandFactory.Create()
                                     App.CommandTextSetter.SetText(updatecmd1, App.FilterBuilder.BuildFilter(App.ManifestDataHolder.GetString2(443846), App.IndexFormatter.ToText(PeriodYear)) & "")
-                                    Dim dae As OleDbParameter = App.ParameterFactory2.AddWithValue(App.CommandAccessor.GetParameters(updatecmd1), App.ManifestDataHolder.GetString2(131084), Formula)
-                                    Dim daff As OleDbParameter = App.ParameterFactory2.AddWithValue(App.CommandAccessor.GetParameters(updatecmd1), App.ManifestDataHolder.GetString2(330230), SessionKey)
+                                    Dim dae As OleDbParameter = App.ParameterValueAdder.AddWithValue(App.CommandAccessor.GetParameters(updatecmd1), App.ManifestDataHolder.GetString2(131084), Formula)
+                                    Dim daff As OleDbParameter = App.ParameterValueAdder.AddWithValue(App.CommandAccessor.GetParameters(updatecmd1), App.ManifestDataHolder.GetString2(330230), SessionKey)
                                     _remoteServer.InitialiseConn(App.AppSettings.Connection, App.FilterBuilder3.BuildFilter(App.AppSettings.ConnectionString, App.AppSettings.CompanyId, App.ManifestDataHolder.GetString2(45517)), App.AppPaths2.GetPath(), App.ManifestKeyHolder.GetInt(319164))
-                                    Dim i As Integer = App.IntConverter.ToInteger(_remoteServer.ExecuteNonQueryNew(App.AppSettings.Connection, App.CommandArgs.GetCommandText(updatecmd1), App.AppSettings.ConnectionStatus, App.SessionState.GetParameterArray(updatecmd1)))
+                                    Dim i As Integer = App.IntConverter.ToInteger(_remoteServer.ExecuteNonQueryNew(App.AppSettings.Connection, App.CommandTextReader.GetCommandText(updatecmd1), App.AppSettings.ConnectionStatus, App.SessionState.GetParameterArray(updatecmd1)))
                                     If i > App.ManifestKeyHolder.GetInt(319168) Or App.StringComparer.CompareString(App.StringConverter2.AsString(App.AppSettings.ConnectionStatus), "", App.ManifestKeyHolder.GetInt(319172) <> 0) = App.ManifestKeyHolder.GetInt(319176) Then
                                     Else
                                         Dim l_DialogResult As DialogResult = App.MessageDisplayer.Show(App.AppSettings.ConnectionStatus)

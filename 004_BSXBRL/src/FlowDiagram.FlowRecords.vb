@@ -18,7 +18,7 @@ Partial Public Class FlowDiagram
             ' This must run before the column setup and before every AddRow below, since all
             ' of them go through this Connection. Each call replaces it with a new object from
             ' the factory, and the five columns are added to that object.
-            AppHelpers.ReportStateOne.Connection = AppHelpers.ConnectionFactory.Create()
+            AppHelpers.ReportStateOne.Connection = AppHelpers.DataTableFactory.Create()
             ' rowValues is an Object array passed whole to AddRow. Its slot indices must stay
             ' in step with the order in which the columns are added here. Four columns share
             ' one type name; the label column uses a different one.
@@ -51,7 +51,7 @@ Partial Public Class FlowDiagram
                             ' text. Any change to the slice offset therefore also moves where
                             ' the cut lands.
                             parentKey = AppHelpers.StringSlicer.Substring(AppHelpers.KeyConverter.ToKey(AppHelpers.RowFieldReader.GetColumnValue(entryRow, AppHelpers.ManifestDataHolder.GetString2(12743))), AppHelpers.EnumLookup.GetInt(13056))
-                            parentKey = AppHelpers.StringReplacer2.Extract(parentKey, AppHelpers.EnumLookup.GetInt(13060), AppHelpers.IndexFinder.IndexOf(parentKey, AppHelpers.ManifestDataHolder.GetString2(12799)))
+                            parentKey = AppHelpers.SubstringExtractor.Extract(parentKey, AppHelpers.EnumLookup.GetInt(13060), AppHelpers.IndexFinder.IndexOf(parentKey, AppHelpers.ManifestDataHolder.GetString2(12799)))
                             ' Fetched again before each add, so every row goes to the rows of
                             ' the Connection set at the start of this call.
                             targetRows = AppHelpers.RowCollectionProvider.GetRows(AppHelpers.ReportStateOne.Connection)
@@ -80,7 +80,7 @@ Partial Public Class FlowDiagram
                     ' and records nothing.
                     childKey = AppHelpers.StringSlicer.Substring(AppHelpers.KeyConverter.ToKey(AppHelpers.RowFieldReader.GetColumnValue(entryRow, AppHelpers.ManifestDataHolder.GetString2(12743))), AppHelpers.EnumLookup.GetInt(13092))
                     ' Derived the same way as parentKey, but with its own offset lookups.
-                    childKey = AppHelpers.StringReplacer2.Extract(childKey, AppHelpers.EnumLookup.GetInt(13096), AppHelpers.IndexFinder.IndexOf(childKey, AppHelpers.ManifestDataHolder.GetString2(12799)))
+                    childKey = AppHelpers.SubstringExtractor.Extract(childKey, AppHelpers.EnumLookup.GetInt(13096), AppHelpers.IndexFinder.IndexOf(childKey, AppHelpers.ManifestDataHolder.GetString2(12799)))
                     ' Only the first equal comparison in this chain runs. A childKey that
                     ' matches none of the listed values produces no issue. The comparisons are
                     ' plain string equality, so any extra text left after the slice and cut

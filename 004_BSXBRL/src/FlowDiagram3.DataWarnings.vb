@@ -14,7 +14,7 @@ Partial Public Class FlowDiagram3
         Try
             ' Every warning in this method is appended to the object created here. This
             ' assignment must therefore come before the column setup and before any check.
-            AppHelpers.ReportStateOne.Connection = AppHelpers.ConnectionFactory.Create()
+            AppHelpers.ReportStateOne.Connection = AppHelpers.DataTableFactory.Create()
 
             ' The five alert columns are added to the new object before any row is written.
             ' Every warning below fills five slots of an Object array, and one of those slots
@@ -66,7 +66,7 @@ Partial Public Class FlowDiagram3
                             strvw = AppHelpers.StringSlicer.Substring(AppHelpers.KeyConverter.ToKey(AppHelpers.RowFieldReader.GetColumnValue(clr0, AppHelpers.ManifestDataHolder.GetString2(12743))), AppHelpers.ManifestKeyHolder.GetInt(4996))
                             ' IndexOf runs on the already-cut string. The position it returns
                             ' is therefore relative to the substring, not to the full key.
-                            strvw = AppHelpers.StringReplacer2.Substring(strvw, AppHelpers.ManifestKeyHolder.GetInt(5000), AppHelpers.IndexFinder.IndexOf(strvw, AppHelpers.ManifestDataHolder.GetString2(12799)))
+                            strvw = AppHelpers.SubstringExtractor.Substring(strvw, AppHelpers.ManifestKeyHolder.GetInt(5000), AppHelpers.IndexFinder.IndexOf(strvw, AppHelpers.ManifestDataHolder.GetString2(12799)))
                             rows = AppHelpers.RowCollectionProvider.GetRows(AppHelpers.ReportStateOne.Connection)
                             values = New Object(AppHelpers.ManifestKeyHolder.GetInt(5004) - 1) {}
                             ' The message is built with the same BuildFilter helper the
@@ -91,7 +91,7 @@ Partial Public Class FlowDiagram3
                     ' 12130 has at least one row matching the 12743 value. strvw is then
                     ' compared against each fixed string in turn.
                     strvw = AppHelpers.StringSlicer.Substring(AppHelpers.KeyConverter.ToKey(AppHelpers.RowFieldReader.GetColumnValue(clr0, AppHelpers.ManifestDataHolder.GetString2(12743))), AppHelpers.ManifestKeyHolder.GetInt(5032))
-                    strvw = AppHelpers.StringReplacer2.Substring(strvw, AppHelpers.ManifestKeyHolder.GetInt(5036), AppHelpers.IndexFinder.IndexOf(strvw, AppHelpers.ManifestDataHolder.GetString2(12799)))
+                    strvw = AppHelpers.SubstringExtractor.Substring(strvw, AppHelpers.ManifestKeyHolder.GetInt(5036), AppHelpers.IndexFinder.IndexOf(strvw, AppHelpers.ManifestDataHolder.GetString2(12799)))
                     ' Each fixed string below has its own test. A strvw that matches none of
                     ' them adds no warning, and the loop moves on.
                     If AppHelpers.StringComparer.CompareString(strvw, AppHelpers.ManifestDataHolder.GetString2(12913), AppHelpers.ManifestKeyHolder.GetInt(5040) <> 0) = 0 Then

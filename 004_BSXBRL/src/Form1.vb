@@ -318,14 +318,14 @@ Public Class Form1
             If String.Compare(TextNormalizer.Normalize(CStr(WebCombo1.SelectedItem)), ManifestDataHolder.GetString2(28232), ManifestKeyHolder.GetInt(484560) <> 0) = 0 Then
                 command.CommandText = ManifestDataHolder.GetString2(564022)
                 remote.InitialiseConn(AppSettings.ReportSubtitle, AppSettings.ReportFolder, AppPaths2.GetConnectionName(), ManifestKeyHolder.GetInt(484564))
-                If Not CBool(BoolConverter.Combine(Coalesce.Equal(remote.ExecuteNonQueryNew(AppSettings.ReportSubtitle, command.CommandText, AppSettings.LastMessage, Nothing), ManifestKeyHolder.GetInt(484568), ManifestKeyHolder.GetInt(484572) <> 0), String.Compare(CStr(AppSettings.LastMessage), "", ManifestKeyHolder.GetInt(484576) <> 0) = ManifestKeyHolder.GetInt(484580))) Then
+                If Not CBool(BoolConverter.Combine(OperatorEqualityComparer.Equal(remote.ExecuteNonQueryNew(AppSettings.ReportSubtitle, command.CommandText, AppSettings.LastMessage, Nothing), ManifestKeyHolder.GetInt(484568), ManifestKeyHolder.GetInt(484572) <> 0), String.Compare(CStr(AppSettings.LastMessage), "", ManifestKeyHolder.GetInt(484576) <> 0) = ManifestKeyHolder.GetInt(484580))) Then
                     MessageBox.Show(AppSettings.LastMessage)
                 End If
                 msg = ManifestDataHolder.GetString2(564083)
             ElseIf String.Compare(TextNormalizer.Normalize(CStr(WebCombo1.SelectedItem)), ManifestDataHolder.GetString2(28284), ManifestKeyHolder.GetInt(484584) <> 0) = 0 Then
                 command.CommandText = ManifestDataHolder.GetString2(564931)
                 remote.InitialiseConn(AppSettings.ReportSubtitle, AppSettings.ReportFolder, AppPaths2.GetConnectionName(), ManifestKeyHolder.GetInt(484588))
-                If Not CBool(BoolConverter.Combine(Coalesce.Equal(remote.ExecuteNonQueryNew(AppSettings.ReportSubtitle, command.CommandText, AppSettings.LastMessage, Nothing), ManifestKeyHolder.GetInt(484592), ManifestKeyHolder.GetInt(484596) <> 0), String.Compare(CStr(AppSettings.LastMessage), "", ManifestKeyHolder.GetInt(484600) <> 0) = ManifestKeyHolder.GetInt(484604))) Then
+                If Not CBool(BoolConverter.Combine(OperatorEqualityComparer.Equal(remote.ExecuteNonQueryNew(AppSettings.ReportSubtitle, command.CommandText, AppSettings.LastMessage, Nothing), ManifestKeyHolder.GetInt(484592), ManifestKeyHolder.GetInt(484596) <> 0), String.Compare(CStr(AppSettings.LastMessage), "", ManifestKeyHolder.GetInt(484600) <> 0) = ManifestKeyHolder.GetInt(484604))) Then
                     MessageBox.Show(AppSettings.LastMessage)
                 End If
                 msg = ManifestDataHolder.GetString2(564984)

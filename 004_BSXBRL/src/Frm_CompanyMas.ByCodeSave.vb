@@ -42,8 +42,8 @@ Partial Public Class Frm_CompanyMas
                 AppHelpers.CommandTimeoutSetter.SetValue(oleDBDeleteCommand, AppHelpers.EnumLookup.GetInt(99308))
                 AppHelpers.CommandTypeSetter.SetValue(oleDBDeleteCommand, AppHelpers.EnumLookup.GetInt(99312))
 
-                AppHelpers.ParameterFactory2.AddWithValue(AppHelpers.CommandAccessor.GetParameters(oleDBDeleteCommand), AppHelpers.ManifestDataHolder.GetString2(100640), AppHelpers.StringConverter2.AsString(AppHelpers.TextBoxReader.GetText(txt_displayname)))
-                AppHelpers.ParameterFactory2.AddWithValue(AppHelpers.CommandAccessor.GetParameters(oleDBDeleteCommand), AppHelpers.ManifestDataHolder.GetString2(109059), AppHelpers.AppSettings.CompanyName2)
+                AppHelpers.ParameterValueAdder.AddWithValue(AppHelpers.CommandAccessor.GetParameters(oleDBDeleteCommand), AppHelpers.ManifestDataHolder.GetString2(100640), AppHelpers.StringConverter2.AsString(AppHelpers.TextBoxReader.GetText(txt_displayname)))
+                AppHelpers.ParameterValueAdder.AddWithValue(AppHelpers.CommandAccessor.GetParameters(oleDBDeleteCommand), AppHelpers.ManifestDataHolder.GetString2(109059), AppHelpers.AppSettings.CompanyName2)
 
                 ' ExecuteNonQueryNew runs against the shared AppSettings.Connection. Each write
                 ' therefore re-initialises it first, and moving a write means moving its
@@ -52,7 +52,7 @@ Partial Public Class Frm_CompanyMas
 
                 ' The Then branch is empty on purpose: success needs no action. On failure the
                 ' status is shown and the company save still goes ahead.
-                If AppHelpers.BoolConverter2.ToBoolean(AppHelpers.BoolConverter.Combine(AppHelpers.Coalesce.CompareValues(_remoteServer.ExecuteNonQueryNew(AppHelpers.AppSettings.Connection, AppHelpers.CommandArgs.GetText(oleDBDeleteCommand), AppHelpers.AppSettings.ConnectionStatus, AppHelpers.SessionState.GetValue(oleDBDeleteCommand)), AppHelpers.EnumLookup.GetInt(99320), AppHelpers.EnumLookup.GetInt(99324) <> 0), AppHelpers.StringComparer.CompareString(AppHelpers.StringConverter2.AsString(AppHelpers.AppSettings.ConnectionStatus), "", AppHelpers.EnumLookup.GetInt(99328) <> 0) = AppHelpers.EnumLookup.GetInt(99332))) Then
+                If AppHelpers.BoolConverter2.ToBoolean(AppHelpers.BoolConverter.Combine(AppHelpers.OperatorEqualityComparer.CompareValues(_remoteServer.ExecuteNonQueryNew(AppHelpers.AppSettings.Connection, AppHelpers.CommandTextReader.GetText(oleDBDeleteCommand), AppHelpers.AppSettings.ConnectionStatus, AppHelpers.SessionState.GetValue(oleDBDeleteCommand)), AppHelpers.EnumLookup.GetInt(99320), AppHelpers.EnumLookup.GetInt(99324) <> 0), AppHelpers.StringComparer.CompareString(AppHelpers.StringConverter2.AsString(AppHelpers.AppSettings.ConnectionStatus), "", AppHelpers.EnumLookup.GetInt(99328) <> 0) = AppHelpers.EnumLookup.GetInt(99332))) Then
                 Else
                     AppHelpers.MessageDisplayer.Show(AppHelpers.AppSettings.ConnectionStatus)
                 End If
@@ -117,57 +117,57 @@ Partial Public Class Frm_CompanyMas
                     AppHelpers.CommandTextSetter.SetValue(oleDBCommand, AppHelpers.ManifestDataHolder.GetString2(113909))
                     AppHelpers.CommandTimeoutSetter.SetValue(oleDBCommand, AppHelpers.EnumLookup.GetInt(99392))
                     AppHelpers.CommandTypeSetter.SetValue(oleDBCommand, AppHelpers.EnumLookup.GetInt(99396))
-                    AppHelpers.ParameterFactory2.AddWithValue(AppHelpers.CommandAccessor.GetParameters(oleDBCommand), AppHelpers.ManifestDataHolder.GetString2(100640), AppHelpers.StringConverter2.AsString(AppHelpers.TextBoxReader.GetText(txt_Name)))
-                    AppHelpers.ParameterFactory2.AddWithValue(AppHelpers.CommandAccessor.GetParameters(oleDBCommand), AppHelpers.ManifestDataHolder.GetString2(110875), AppHelpers.StringConverter2.AsString(AppHelpers.TextBoxReader.GetText(txt_CIN)))
-                    AppHelpers.ParameterFactory2.AddWithValue(AppHelpers.CommandAccessor.GetParameters(oleDBCommand), AppHelpers.ManifestDataHolder.GetString2(93423), AppHelpers.StringConverter2.AsString(AppHelpers.TextBoxReader.GetText(txt_AddLine1)))
-                    AppHelpers.ParameterFactory2.AddWithValue(AppHelpers.CommandAccessor.GetParameters(oleDBCommand), AppHelpers.ManifestDataHolder.GetString2(93442), AppHelpers.StringConverter2.AsString(AppHelpers.TextBoxReader.GetText(txt_AddLine2)))
-                    AppHelpers.ParameterFactory2.AddWithValue(AppHelpers.CommandAccessor.GetParameters(oleDBCommand), AppHelpers.ManifestDataHolder.GetString2(93476), AppHelpers.StringConverter2.AsString(AppHelpers.TextBoxReader.GetText(txt_City)))
-                    AppHelpers.ParameterFactory2.AddWithValue(AppHelpers.CommandAccessor.GetParameters(oleDBCommand), AppHelpers.ManifestDataHolder.GetString2(100665), AppHelpers.StringConverter2.AsString(AppHelpers.TextBoxReader.GetText(txt_District)))
-                    AppHelpers.ParameterFactory2.AddWithValue(AppHelpers.CommandAccessor.GetParameters(oleDBCommand), AppHelpers.ManifestDataHolder.GetString2(93487), AppHelpers.StringConverter2.AsString(AppHelpers.ComboSelection.GetText(cmb_state)))
-                    AppHelpers.ParameterFactory2.AddWithValue(AppHelpers.CommandAccessor.GetParameters(oleDBCommand), AppHelpers.ManifestDataHolder.GetString2(93527), AppHelpers.StringConverter2.AsString(AppHelpers.ComboSelection.GetText(cmb_country)))
-                    AppHelpers.ParameterFactory2.AddWithValue(AppHelpers.CommandAccessor.GetParameters(oleDBCommand), AppHelpers.ManifestDataHolder.GetString2(100684), AppHelpers.StringConverter2.AsString(AppHelpers.TextBoxReader.GetText(txt_PinCode)))
+                    AppHelpers.ParameterValueAdder.AddWithValue(AppHelpers.CommandAccessor.GetParameters(oleDBCommand), AppHelpers.ManifestDataHolder.GetString2(100640), AppHelpers.StringConverter2.AsString(AppHelpers.TextBoxReader.GetText(txt_Name)))
+                    AppHelpers.ParameterValueAdder.AddWithValue(AppHelpers.CommandAccessor.GetParameters(oleDBCommand), AppHelpers.ManifestDataHolder.GetString2(110875), AppHelpers.StringConverter2.AsString(AppHelpers.TextBoxReader.GetText(txt_CIN)))
+                    AppHelpers.ParameterValueAdder.AddWithValue(AppHelpers.CommandAccessor.GetParameters(oleDBCommand), AppHelpers.ManifestDataHolder.GetString2(93423), AppHelpers.StringConverter2.AsString(AppHelpers.TextBoxReader.GetText(txt_AddLine1)))
+                    AppHelpers.ParameterValueAdder.AddWithValue(AppHelpers.CommandAccessor.GetParameters(oleDBCommand), AppHelpers.ManifestDataHolder.GetString2(93442), AppHelpers.StringConverter2.AsString(AppHelpers.TextBoxReader.GetText(txt_AddLine2)))
+                    AppHelpers.ParameterValueAdder.AddWithValue(AppHelpers.CommandAccessor.GetParameters(oleDBCommand), AppHelpers.ManifestDataHolder.GetString2(93476), AppHelpers.StringConverter2.AsString(AppHelpers.TextBoxReader.GetText(txt_City)))
+                    AppHelpers.ParameterValueAdder.AddWithValue(AppHelpers.CommandAccessor.GetParameters(oleDBCommand), AppHelpers.ManifestDataHolder.GetString2(100665), AppHelpers.StringConverter2.AsString(AppHelpers.TextBoxReader.GetText(txt_District)))
+                    AppHelpers.ParameterValueAdder.AddWithValue(AppHelpers.CommandAccessor.GetParameters(oleDBCommand), AppHelpers.ManifestDataHolder.GetString2(93487), AppHelpers.StringConverter2.AsString(AppHelpers.ComboSelection.GetText(cmb_state)))
+                    AppHelpers.ParameterValueAdder.AddWithValue(AppHelpers.CommandAccessor.GetParameters(oleDBCommand), AppHelpers.ManifestDataHolder.GetString2(93527), AppHelpers.StringConverter2.AsString(AppHelpers.ComboSelection.GetText(cmb_country)))
+                    AppHelpers.ParameterValueAdder.AddWithValue(AppHelpers.CommandAccessor.GetParameters(oleDBCommand), AppHelpers.ManifestDataHolder.GetString2(100684), AppHelpers.StringConverter2.AsString(AppHelpers.TextBoxReader.GetText(txt_PinCode)))
 
-                    AppHelpers.ParameterFactory2.AddWithValue(AppHelpers.CommandAccessor.GetParameters(oleDBCommand), AppHelpers.ManifestDataHolder.GetString2(100708), companyTypeFlag)
+                    AppHelpers.ParameterValueAdder.AddWithValue(AppHelpers.CommandAccessor.GetParameters(oleDBCommand), AppHelpers.ManifestDataHolder.GetString2(100708), companyTypeFlag)
 
-                    AppHelpers.ParameterFactory2.AddWithValue(AppHelpers.CommandAccessor.GetParameters(oleDBCommand), AppHelpers.ManifestDataHolder.GetString2(110884), AppHelpers.NumberConverter.Format(AppHelpers.StringConverter2.AsString(AppHelpers.TextBoxReader.GetText(txt_PrefNominal))))
-                    AppHelpers.ParameterFactory2.AddWithValue(AppHelpers.CommandAccessor.GetParameters(oleDBCommand), AppHelpers.ManifestDataHolder.GetString2(110915), subsidiaryAvailFlag)
+                    AppHelpers.ParameterValueAdder.AddWithValue(AppHelpers.CommandAccessor.GetParameters(oleDBCommand), AppHelpers.ManifestDataHolder.GetString2(110884), AppHelpers.NumberConverter.Format(AppHelpers.StringConverter2.AsString(AppHelpers.TextBoxReader.GetText(txt_PrefNominal))))
+                    AppHelpers.ParameterValueAdder.AddWithValue(AppHelpers.CommandAccessor.GetParameters(oleDBCommand), AppHelpers.ManifestDataHolder.GetString2(110915), subsidiaryAvailFlag)
 
                     ' The state code comes from the combo's ItemData only for the one country
                     ' matched here. Any other country stores a fixed integer instead. Both
                     ' branches add the parameter, which keeps the positions of the parameters
                     ' after it unchanged.
                     If AppHelpers.StringComparer.CompareString(AppHelpers.ComboSelection.GetText(cmb_country), AppHelpers.ManifestDataHolder.GetString2(93647), AppHelpers.EnumLookup.GetInt(99400) <> 0) = 0 Then
-                        AppHelpers.ParameterFactory2.AddWithValue(AppHelpers.CommandAccessor.GetParameters(oleDBCommand), AppHelpers.ManifestDataHolder.GetString2(93658), AppHelpers.ValueUnwrapper.GetObject(AppHelpers.IndexedItemReader.GetItem(cmb_state.ItemData, AppHelpers.ComboSelectedIndexReader.GetIndex(cmb_state))))
+                        AppHelpers.ParameterValueAdder.AddWithValue(AppHelpers.CommandAccessor.GetParameters(oleDBCommand), AppHelpers.ManifestDataHolder.GetString2(93658), AppHelpers.ValueUnwrapper.GetObject(AppHelpers.IndexedItemReader.GetItem(cmb_state.ItemData, AppHelpers.ComboSelectedIndexReader.GetIndex(cmb_state))))
                     Else
-                        AppHelpers.ParameterFactory2.AddWithValue(AppHelpers.CommandAccessor.GetParameters(oleDBCommand), AppHelpers.ManifestDataHolder.GetString2(93658), AppHelpers.EnumLookup.GetInt(99404))
+                        AppHelpers.ParameterValueAdder.AddWithValue(AppHelpers.CommandAccessor.GetParameters(oleDBCommand), AppHelpers.ManifestDataHolder.GetString2(93658), AppHelpers.EnumLookup.GetInt(99404))
                     End If
 
                     ' If reading the country code throws for any reason, an empty string is added
                     ' in its place. The parameter count and positions then stay the same.
                     Try
-                        AppHelpers.ParameterFactory2.AddWithValue(AppHelpers.CommandAccessor.GetParameters(oleDBCommand), AppHelpers.ManifestDataHolder.GetString2(93706), AppHelpers.ValueUnwrapper.GetObject(AppHelpers.IndexedItemReader.GetItem(cmb_country.ItemData, AppHelpers.ComboSelectedIndexReader.GetIndex(cmb_country))))
+                        AppHelpers.ParameterValueAdder.AddWithValue(AppHelpers.CommandAccessor.GetParameters(oleDBCommand), AppHelpers.ManifestDataHolder.GetString2(93706), AppHelpers.ValueUnwrapper.GetObject(AppHelpers.IndexedItemReader.GetItem(cmb_country.ItemData, AppHelpers.ComboSelectedIndexReader.GetIndex(cmb_country))))
                     Catch ex As Exception
-                        AppHelpers.ParameterFactory2.AddWithValue(AppHelpers.CommandAccessor.GetParameters(oleDBCommand), AppHelpers.ManifestDataHolder.GetString2(93706), "")
+                        AppHelpers.ParameterValueAdder.AddWithValue(AppHelpers.CommandAccessor.GetParameters(oleDBCommand), AppHelpers.ManifestDataHolder.GetString2(93706), "")
                     End Try
 
-                    AppHelpers.ParameterFactory2.AddWithValue(AppHelpers.CommandAccessor.GetParameters(oleDBCommand), AppHelpers.ManifestDataHolder.GetString2(110948), listedFlag)
-                    AppHelpers.ParameterFactory2.AddWithValue(AppHelpers.CommandAccessor.GetParameters(oleDBCommand), AppHelpers.ManifestDataHolder.GetString2(110977), holdingFlag)
-                    AppHelpers.ParameterFactory2.AddWithValue(AppHelpers.CommandAccessor.GetParameters(oleDBCommand), AppHelpers.ManifestDataHolder.GetString2(111008), relatedPartyFlag)
-                    AppHelpers.ParameterFactory2.AddWithValue(AppHelpers.CommandAccessor.GetParameters(oleDBCommand), AppHelpers.ManifestDataHolder.GetString2(111035), subsidiaryFlag)
-                    AppHelpers.ParameterFactory2.AddWithValue(AppHelpers.CommandAccessor.GetParameters(oleDBCommand), AppHelpers.ManifestDataHolder.GetString2(111072), AppHelpers.StringConverter2.AsString(AppHelpers.ComboSelection.GetText(cmb_NatureOfReport)))
-                    AppHelpers.ParameterFactory2.AddWithValue(AppHelpers.CommandAccessor.GetParameters(oleDBCommand), AppHelpers.ManifestDataHolder.GetString2(111103), AppHelpers.StringConverter2.AsString(AppHelpers.ComboSelection.GetText(cmb_TypeOfIncomeStatement)))
-                    AppHelpers.ParameterFactory2.AddWithValue(AppHelpers.CommandAccessor.GetParameters(oleDBCommand), AppHelpers.ManifestDataHolder.GetString2(111148), AppHelpers.StringConverter2.AsString(AppHelpers.ComboSelection.GetText(cmb_TypeOfBalanceSheet)))
-                    AppHelpers.ParameterFactory2.AddWithValue(AppHelpers.CommandAccessor.GetParameters(oleDBCommand), AppHelpers.ManifestDataHolder.GetString2(111187), AppHelpers.StringConverter2.AsString(AppHelpers.ComboSelection.GetText(cmb_TypeOfCashFlow)))
-                    AppHelpers.ParameterFactory2.AddWithValue(AppHelpers.CommandAccessor.GetParameters(oleDBCommand), AppHelpers.ManifestDataHolder.GetString2(111218), AppHelpers.StringConverter2.AsString(AppHelpers.TextBoxReader.GetText(txt_CompanyPAN)))
+                    AppHelpers.ParameterValueAdder.AddWithValue(AppHelpers.CommandAccessor.GetParameters(oleDBCommand), AppHelpers.ManifestDataHolder.GetString2(110948), listedFlag)
+                    AppHelpers.ParameterValueAdder.AddWithValue(AppHelpers.CommandAccessor.GetParameters(oleDBCommand), AppHelpers.ManifestDataHolder.GetString2(110977), holdingFlag)
+                    AppHelpers.ParameterValueAdder.AddWithValue(AppHelpers.CommandAccessor.GetParameters(oleDBCommand), AppHelpers.ManifestDataHolder.GetString2(111008), relatedPartyFlag)
+                    AppHelpers.ParameterValueAdder.AddWithValue(AppHelpers.CommandAccessor.GetParameters(oleDBCommand), AppHelpers.ManifestDataHolder.GetString2(111035), subsidiaryFlag)
+                    AppHelpers.ParameterValueAdder.AddWithValue(AppHelpers.CommandAccessor.GetParameters(oleDBCommand), AppHelpers.ManifestDataHolder.GetString2(111072), AppHelpers.StringConverter2.AsString(AppHelpers.ComboSelection.GetText(cmb_NatureOfReport)))
+                    AppHelpers.ParameterValueAdder.AddWithValue(AppHelpers.CommandAccessor.GetParameters(oleDBCommand), AppHelpers.ManifestDataHolder.GetString2(111103), AppHelpers.StringConverter2.AsString(AppHelpers.ComboSelection.GetText(cmb_TypeOfIncomeStatement)))
+                    AppHelpers.ParameterValueAdder.AddWithValue(AppHelpers.CommandAccessor.GetParameters(oleDBCommand), AppHelpers.ManifestDataHolder.GetString2(111148), AppHelpers.StringConverter2.AsString(AppHelpers.ComboSelection.GetText(cmb_TypeOfBalanceSheet)))
+                    AppHelpers.ParameterValueAdder.AddWithValue(AppHelpers.CommandAccessor.GetParameters(oleDBCommand), AppHelpers.ManifestDataHolder.GetString2(111187), AppHelpers.StringConverter2.AsString(AppHelpers.ComboSelection.GetText(cmb_TypeOfCashFlow)))
+                    AppHelpers.ParameterValueAdder.AddWithValue(AppHelpers.CommandAccessor.GetParameters(oleDBCommand), AppHelpers.ManifestDataHolder.GetString2(111218), AppHelpers.StringConverter2.AsString(AppHelpers.TextBoxReader.GetText(txt_CompanyPAN)))
 
                     ' The start-of-operations flag is stored as one of two strings chosen by the
                     ' checkbox, not as a Boolean.
-                    AppHelpers.ParameterFactory2.AddWithValue(AppHelpers.CommandAccessor.GetParameters(oleDBCommand), AppHelpers.ManifestDataHolder.GetString2(111241), AppHelpers.ValueUnwrapper.GetObject(AppHelpers.ConditionalText.Choose(AppHelpers.CheckBoxStateReader.GetChecked(Chk_YrOfOp), AppHelpers.ManifestDataHolder.GetString2(12221), AppHelpers.ManifestDataHolder.GetString2(45514))))
+                    AppHelpers.ParameterValueAdder.AddWithValue(AppHelpers.CommandAccessor.GetParameters(oleDBCommand), AppHelpers.ManifestDataHolder.GetString2(111241), AppHelpers.ValueUnwrapper.GetObject(AppHelpers.ConditionalText.Choose(AppHelpers.CheckBoxStateReader.GetChecked(Chk_YrOfOp), AppHelpers.ManifestDataHolder.GetString2(12221), AppHelpers.ManifestDataHolder.GetString2(45514))))
 
                     ' Points the shared connection at the company scheme database. The two
                     ' director writes below point it at the same database again before they run.
                     _remoteServer.InitialiseConn(AppHelpers.AppSettings.Connection, AppHelpers.StringConverter.ToText(schemeConnString), AppHelpers.AppPaths2.GetDataFolder(), AppHelpers.EnumLookup.GetInt(99408))
-                    If AppHelpers.BoolConverter2.ToBoolean(AppHelpers.BoolConverter.Combine(AppHelpers.Coalesce.CompareValues(_remoteServer.ExecuteNonQueryNew(AppHelpers.AppSettings.Connection, AppHelpers.CommandArgs.GetText(oleDBCommand), AppHelpers.AppSettings.ConnectionStatus, AppHelpers.SessionState.GetValue(oleDBCommand)), AppHelpers.EnumLookup.GetInt(99412), AppHelpers.EnumLookup.GetInt(99416) <> 0), AppHelpers.StringComparer.CompareString(AppHelpers.StringConverter2.AsString(AppHelpers.AppSettings.ConnectionStatus), "", AppHelpers.EnumLookup.GetInt(99420) <> 0) = AppHelpers.EnumLookup.GetInt(99424))) Then
+                    If AppHelpers.BoolConverter2.ToBoolean(AppHelpers.BoolConverter.Combine(AppHelpers.OperatorEqualityComparer.CompareValues(_remoteServer.ExecuteNonQueryNew(AppHelpers.AppSettings.Connection, AppHelpers.CommandTextReader.GetText(oleDBCommand), AppHelpers.AppSettings.ConnectionStatus, AppHelpers.SessionState.GetValue(oleDBCommand)), AppHelpers.EnumLookup.GetInt(99412), AppHelpers.EnumLookup.GetInt(99416) <> 0), AppHelpers.StringComparer.CompareString(AppHelpers.StringConverter2.AsString(AppHelpers.AppSettings.ConnectionStatus), "", AppHelpers.EnumLookup.GetInt(99420) <> 0) = AppHelpers.EnumLookup.GetInt(99424))) Then
                         result = AppHelpers.EnumLookup.GetInt(99428) <> 0
                     Else
                         AppHelpers.MessageDisplayer.Show(AppHelpers.AppSettings.ConnectionStatus)
@@ -182,12 +182,12 @@ Partial Public Class Frm_CompanyMas
                         ' database.
                         AppHelpers.CommandTextSetter.SetValue(oleDBCommand1, AppHelpers.ManifestDataHolder.GetString2(115125))
 
-                        AppHelpers.ParameterFactory2.AddWithValue(AppHelpers.CommandAccessor.GetParameters(oleDBCommand1), AppHelpers.ManifestDataHolder.GetString2(111624), AppHelpers.StringConverter2.AsString(AppHelpers.TextBoxReader.GetText(txt_Login)))
-                        AppHelpers.ParameterFactory2.AddWithValue(AppHelpers.CommandAccessor.GetParameters(oleDBCommand1), AppHelpers.ManifestDataHolder.GetString2(111643), AppHelpers.StringConverter2.AsString(AppHelpers.TextBoxReader.GetText(txt_Password)))
-                        AppHelpers.ParameterFactory2.AddWithValue(AppHelpers.CommandAccessor.GetParameters(oleDBCommand1), AppHelpers.ManifestDataHolder.GetString2(111670), AppHelpers.StringConverter2.AsString(AppHelpers.TextBoxReader.GetText(txt_Name)))
+                        AppHelpers.ParameterValueAdder.AddWithValue(AppHelpers.CommandAccessor.GetParameters(oleDBCommand1), AppHelpers.ManifestDataHolder.GetString2(111624), AppHelpers.StringConverter2.AsString(AppHelpers.TextBoxReader.GetText(txt_Login)))
+                        AppHelpers.ParameterValueAdder.AddWithValue(AppHelpers.CommandAccessor.GetParameters(oleDBCommand1), AppHelpers.ManifestDataHolder.GetString2(111643), AppHelpers.StringConverter2.AsString(AppHelpers.TextBoxReader.GetText(txt_Password)))
+                        AppHelpers.ParameterValueAdder.AddWithValue(AppHelpers.CommandAccessor.GetParameters(oleDBCommand1), AppHelpers.ManifestDataHolder.GetString2(111670), AppHelpers.StringConverter2.AsString(AppHelpers.TextBoxReader.GetText(txt_Name)))
                         _remoteServer.InitialiseConn(AppHelpers.AppSettings.Connection, AppHelpers.StringConverter.ToText(schemeConnString), AppHelpers.AppPaths2.GetDataFolder(), AppHelpers.EnumLookup.GetInt(99440))
 
-                        If AppHelpers.BoolConverter2.ToBoolean(AppHelpers.BoolConverter.Combine(AppHelpers.Coalesce.CompareValues(_remoteServer.ExecuteNonQueryNew(AppHelpers.AppSettings.Connection, AppHelpers.CommandArgs.GetText(oleDBCommand1), AppHelpers.AppSettings.ConnectionStatus, AppHelpers.SessionState.GetValue(oleDBCommand1)), AppHelpers.EnumLookup.GetInt(99444), AppHelpers.EnumLookup.GetInt(99448) <> 0), AppHelpers.StringComparer.CompareString(AppHelpers.StringConverter2.AsString(AppHelpers.AppSettings.ConnectionStatus), "", AppHelpers.EnumLookup.GetInt(99452) <> 0) = AppHelpers.EnumLookup.GetInt(99456))) Then
+                        If AppHelpers.BoolConverter2.ToBoolean(AppHelpers.BoolConverter.Combine(AppHelpers.OperatorEqualityComparer.CompareValues(_remoteServer.ExecuteNonQueryNew(AppHelpers.AppSettings.Connection, AppHelpers.CommandTextReader.GetText(oleDBCommand1), AppHelpers.AppSettings.ConnectionStatus, AppHelpers.SessionState.GetValue(oleDBCommand1)), AppHelpers.EnumLookup.GetInt(99444), AppHelpers.EnumLookup.GetInt(99448) <> 0), AppHelpers.StringComparer.CompareString(AppHelpers.StringConverter2.AsString(AppHelpers.AppSettings.ConnectionStatus), "", AppHelpers.EnumLookup.GetInt(99452) <> 0) = AppHelpers.EnumLookup.GetInt(99456))) Then
                             result = AppHelpers.EnumLookup.GetInt(99460) <> 0
                         Else
                             AppHelpers.MessageDisplayer.Show(AppHelpers.AppSettings.ConnectionStatus)
@@ -199,13 +199,13 @@ Partial Public Class Frm_CompanyMas
                         ' are the same as in the other branch.
                         AppHelpers.CommandTextSetter.SetValue(oleDBCommand1, AppHelpers.ManifestDataHolder.GetString2(111330))
 
-                        AppHelpers.ParameterFactory2.AddWithValue(AppHelpers.CommandAccessor.GetParameters(oleDBCommand1), AppHelpers.ManifestDataHolder.GetString2(111624), AppHelpers.StringConverter2.AsString(AppHelpers.TextBoxReader.GetText(txt_Login)))
-                        AppHelpers.ParameterFactory2.AddWithValue(AppHelpers.CommandAccessor.GetParameters(oleDBCommand1), AppHelpers.ManifestDataHolder.GetString2(111643), AppHelpers.StringConverter2.AsString(AppHelpers.TextBoxReader.GetText(txt_Password)))
-                        AppHelpers.ParameterFactory2.AddWithValue(AppHelpers.CommandAccessor.GetParameters(oleDBCommand1), AppHelpers.ManifestDataHolder.GetString2(111670), AppHelpers.StringConverter2.AsString(AppHelpers.TextBoxReader.GetText(txt_Name)))
+                        AppHelpers.ParameterValueAdder.AddWithValue(AppHelpers.CommandAccessor.GetParameters(oleDBCommand1), AppHelpers.ManifestDataHolder.GetString2(111624), AppHelpers.StringConverter2.AsString(AppHelpers.TextBoxReader.GetText(txt_Login)))
+                        AppHelpers.ParameterValueAdder.AddWithValue(AppHelpers.CommandAccessor.GetParameters(oleDBCommand1), AppHelpers.ManifestDataHolder.GetString2(111643), AppHelpers.StringConverter2.AsString(AppHelpers.TextBoxReader.GetText(txt_Password)))
+                        AppHelpers.ParameterValueAdder.AddWithValue(AppHelpers.CommandAccessor.GetParameters(oleDBCommand1), AppHelpers.ManifestDataHolder.GetString2(111670), AppHelpers.StringConverter2.AsString(AppHelpers.TextBoxReader.GetText(txt_Name)))
 
                         _remoteServer.InitialiseConn(AppHelpers.AppSettings.Connection, AppHelpers.StringConverter.ToText(schemeConnString), AppHelpers.AppPaths2.GetDataFolder(), AppHelpers.EnumLookup.GetInt(99464))
 
-                        If AppHelpers.BoolConverter2.ToBoolean(AppHelpers.BoolConverter.Combine(AppHelpers.Coalesce.CompareValues(_remoteServer.ExecuteNonQueryNew(AppHelpers.AppSettings.Connection, AppHelpers.CommandArgs.GetText(oleDBCommand1), AppHelpers.AppSettings.ConnectionStatus, AppHelpers.SessionState.GetValue(oleDBCommand1)), AppHelpers.EnumLookup.GetInt(99468), AppHelpers.EnumLookup.GetInt(99472) <> 0), AppHelpers.StringComparer.CompareString(AppHelpers.StringConverter2.AsString(AppHelpers.AppSettings.ConnectionStatus), "", AppHelpers.EnumLookup.GetInt(99476) <> 0) = AppHelpers.EnumLookup.GetInt(99480))) Then
+                        If AppHelpers.BoolConverter2.ToBoolean(AppHelpers.BoolConverter.Combine(AppHelpers.OperatorEqualityComparer.CompareValues(_remoteServer.ExecuteNonQueryNew(AppHelpers.AppSettings.Connection, AppHelpers.CommandTextReader.GetText(oleDBCommand1), AppHelpers.AppSettings.ConnectionStatus, AppHelpers.SessionState.GetValue(oleDBCommand1)), AppHelpers.EnumLookup.GetInt(99468), AppHelpers.EnumLookup.GetInt(99472) <> 0), AppHelpers.StringComparer.CompareString(AppHelpers.StringConverter2.AsString(AppHelpers.AppSettings.ConnectionStatus), "", AppHelpers.EnumLookup.GetInt(99476) <> 0) = AppHelpers.EnumLookup.GetInt(99480))) Then
                             result = AppHelpers.EnumLookup.GetInt(99484) <> 0
 
                         Else
@@ -224,15 +224,15 @@ Partial Public Class Frm_CompanyMas
 
                     AppHelpers.CommandTextSetter.SetValue(oleDBCommand_cus, AppHelpers.ManifestDataHolder.GetString2(115125))
 
-                    AppHelpers.ParameterFactory2.AddWithValue(AppHelpers.CommandAccessor.GetParameters(oleDBCommand_cus), AppHelpers.ManifestDataHolder.GetString2(111624), AppHelpers.StringConverter2.AsString(AppHelpers.TextBoxReader.GetText(txt_Login)))
-                    AppHelpers.ParameterFactory2.AddWithValue(AppHelpers.CommandAccessor.GetParameters(oleDBCommand_cus), AppHelpers.ManifestDataHolder.GetString2(111643), AppHelpers.StringConverter2.AsString(AppHelpers.TextBoxReader.GetText(txt_Password)))
-                    AppHelpers.ParameterFactory2.AddWithValue(AppHelpers.CommandAccessor.GetParameters(oleDBCommand_cus), AppHelpers.ManifestDataHolder.GetString2(111670), AppHelpers.StringConverter2.AsString(AppHelpers.TextBoxReader.GetText(txt_Name)))
+                    AppHelpers.ParameterValueAdder.AddWithValue(AppHelpers.CommandAccessor.GetParameters(oleDBCommand_cus), AppHelpers.ManifestDataHolder.GetString2(111624), AppHelpers.StringConverter2.AsString(AppHelpers.TextBoxReader.GetText(txt_Login)))
+                    AppHelpers.ParameterValueAdder.AddWithValue(AppHelpers.CommandAccessor.GetParameters(oleDBCommand_cus), AppHelpers.ManifestDataHolder.GetString2(111643), AppHelpers.StringConverter2.AsString(AppHelpers.TextBoxReader.GetText(txt_Password)))
+                    AppHelpers.ParameterValueAdder.AddWithValue(AppHelpers.CommandAccessor.GetParameters(oleDBCommand_cus), AppHelpers.ManifestDataHolder.GetString2(111670), AppHelpers.StringConverter2.AsString(AppHelpers.TextBoxReader.GetText(txt_Name)))
 
                     ' Switches the shared connection from the scheme database to the company file
                     ' in the utility folder for the last write.
                     _remoteServer.InitialiseConn(AppHelpers.AppSettings.Connection, customerConnString, AppHelpers.AppPaths2.GetDataFolder(), AppHelpers.EnumLookup.GetInt(99488))
 
-                    If AppHelpers.BoolConverter2.ToBoolean(AppHelpers.BoolConverter.Combine(AppHelpers.Coalesce.CompareValues(_remoteServer.ExecuteNonQueryNew(AppHelpers.AppSettings.Connection, AppHelpers.CommandArgs.GetText(oleDBCommand_cus), AppHelpers.AppSettings.ConnectionStatus, AppHelpers.SessionState.GetValue(oleDBCommand_cus)), AppHelpers.EnumLookup.GetInt(99492), AppHelpers.EnumLookup.GetInt(99496) <> 0), AppHelpers.StringComparer.CompareString(AppHelpers.StringConverter2.AsString(AppHelpers.AppSettings.ConnectionStatus), "", AppHelpers.EnumLookup.GetInt(99500) <> 0) = AppHelpers.EnumLookup.GetInt(99504))) Then
+                    If AppHelpers.BoolConverter2.ToBoolean(AppHelpers.BoolConverter.Combine(AppHelpers.OperatorEqualityComparer.CompareValues(_remoteServer.ExecuteNonQueryNew(AppHelpers.AppSettings.Connection, AppHelpers.CommandTextReader.GetText(oleDBCommand_cus), AppHelpers.AppSettings.ConnectionStatus, AppHelpers.SessionState.GetValue(oleDBCommand_cus)), AppHelpers.EnumLookup.GetInt(99492), AppHelpers.EnumLookup.GetInt(99496) <> 0), AppHelpers.StringComparer.CompareString(AppHelpers.StringConverter2.AsString(AppHelpers.AppSettings.ConnectionStatus), "", AppHelpers.EnumLookup.GetInt(99500) <> 0) = AppHelpers.EnumLookup.GetInt(99504))) Then
                         result = AppHelpers.EnumLookup.GetInt(99508) <> 0
 
                     Else

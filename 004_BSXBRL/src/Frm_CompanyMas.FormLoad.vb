@@ -42,10 +42,10 @@ Partial Public Class Frm_CompanyMas
         _accessDatabasePath = ManifestDataHolder.GetString2(108566)
         ' The combo value is set before the refresh calls below.
         ComboItemReplacer.SetComboValue(ComboItemsProvider.GetItems(cmb_comptype), EnumLookup.GetInt(95352), ManifestDataHolder.GetString2(108591))
-        ComboRefresher.SetSelectedIndex(cmb_comptype, EnumLookup.GetInt(95356))
-        ComboRefresher.SetSelectedIndex(cmb_TypeOfBalanceSheet, EnumLookup.GetInt(95360))
-        ComboRefresher.SetSelectedIndex(cmb_TypeOfIncomeStatement, EnumLookup.GetInt(95364))
-        ComboRefresher.SetSelectedIndex(cmb_NatureOfReport, EnumLookup.GetInt(95368))
+        ComboIndexSelector.SetSelectedIndex(cmb_comptype, EnumLookup.GetInt(95356))
+        ComboIndexSelector.SetSelectedIndex(cmb_TypeOfBalanceSheet, EnumLookup.GetInt(95360))
+        ComboIndexSelector.SetSelectedIndex(cmb_TypeOfIncomeStatement, EnumLookup.GetInt(95364))
+        ComboIndexSelector.SetSelectedIndex(cmb_NatureOfReport, EnumLookup.GetInt(95368))
         LoadCountries()
         Call LoadLookupData()
         ' Both sides go through NumberConverter, so versions compare as numbers rather than as

@@ -17,7 +17,7 @@ Partial Public Class Frm_CompanyMas
         Dim CMOption As Integer
         CMOption = CodeIndexer.AddItem(ComboItemsProvider.GetItems(cmb_TypeOfCashFlow), ManifestDataHolder.GetString2(115567))
 
-        ComboRefresher.SetIndex(cmb_TypeOfCashFlow, ManifestKeyHolder.GetInt(100392))
+        ComboIndexSelector.SetIndex(cmb_TypeOfCashFlow, ManifestKeyHolder.GetInt(100392))
     End Sub
 
     Private Sub LoadCountries()
@@ -42,7 +42,7 @@ Partial Public Class Frm_CompanyMas
                 Dim Cncd As Integer = ListIndexer.Add(cmb_country.ItemData, ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(DataRowAccessor.GetRow(RowCollectionProvider.GetRows(TableAccess.GetTable(DataSetAccessor.GetTables(ds_country), ManifestKeyHolder.GetInt(100420))), kk), ManifestDataHolder.GetString2(95682))))
             Next
 
-            ComboRefresher.SetIndex(cmb_country, ManifestKeyHolder.GetInt(100428))
+            ComboIndexSelector.SetIndex(cmb_country, ManifestKeyHolder.GetInt(100428))
         Catch ex As Exception
             ErrorLogger.LogException(ex)
             ErrorHandler.Recover()
@@ -88,7 +88,7 @@ Partial Public Class Frm_CompanyMas
                 Dim Stcd2 As Integer = ListIndexer.Add(cmb_state.ItemData2, ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(DataRowAccessor.GetRow(RowCollectionProvider.GetRows(TableAccess.GetTable(DataSetAccessor.GetTables(ds_state), ManifestKeyHolder.GetInt(100468))), kk), ManifestDataHolder.GetString2(115860))))
             Next
 
-            ComboRefresher.SetIndex(cmb_state, ManifestKeyHolder.GetInt(100476))
+            ComboIndexSelector.SetIndex(cmb_state, ManifestKeyHolder.GetInt(100476))
         Catch ex As Exception
             ErrorLogger.LogException(ex)
             ErrorHandler.Recover()
@@ -126,7 +126,7 @@ Partial Public Class Frm_CompanyMas
                     Exit While
                 End If
                 isRetry = ManifestKeyHolder.GetInt(100488) <> 0
-                MessageDisplay.Pause(ManifestKeyHolder.GetInt(100492))
+                ThreadSleepHelper.Pause(ManifestKeyHolder.GetInt(100492))
             End While
 
             ' Fields are read directly from the loaded table with no row-count check. If the
@@ -162,20 +162,20 @@ Partial Public Class Frm_CompanyMas
             ControlTextWriter.SetText(txt_McaUserid, KeyConverter.ToKey(RowFieldReader.GetColumnValue(DataRowAccessor.GetRow(RowCollectionProvider.GetRows(TableAccess.GetTable(DataSetAccessor.GetTables(_dataSet), ManifestKeyHolder.GetInt(100640))), ManifestKeyHolder.GetInt(100644)), ManifestDataHolder.GetString2(116221))))
             ControlTextWriter.SetText(txt_mcapassword, KeyConverter.ToKey(RowFieldReader.GetColumnValue(DataRowAccessor.GetRow(RowCollectionProvider.GetRows(TableAccess.GetTable(DataSetAccessor.GetTables(_dataSet), ManifestKeyHolder.GetInt(100648))), ManifestKeyHolder.GetInt(100652)), ManifestDataHolder.GetString2(116236))))
 
-            If NullChecker.AreEqual(RowFieldReader.GetColumnValue(DataRowAccessor.GetRow(RowCollectionProvider.GetRows(TableAccess.GetTable(DataSetAccessor.GetTables(_dataSet), ManifestKeyHolder.GetInt(100656))), ManifestKeyHolder.GetInt(100660)), ManifestDataHolder.GetString2(116251)), ManifestKeyHolder.GetInt(100664), ManifestKeyHolder.GetInt(100668) <> 0) Then
-                ComboRefresher.SetIndex(cmb_comptype, ManifestKeyHolder.GetInt(100672))
+            If ConditionalEqualityChecker.AreEqual(RowFieldReader.GetColumnValue(DataRowAccessor.GetRow(RowCollectionProvider.GetRows(TableAccess.GetTable(DataSetAccessor.GetTables(_dataSet), ManifestKeyHolder.GetInt(100656))), ManifestKeyHolder.GetInt(100660)), ManifestDataHolder.GetString2(116251)), ManifestKeyHolder.GetInt(100664), ManifestKeyHolder.GetInt(100668) <> 0) Then
+                ComboIndexSelector.SetIndex(cmb_comptype, ManifestKeyHolder.GetInt(100672))
             Else
-                ComboRefresher.SetIndex(cmb_comptype, ManifestKeyHolder.GetInt(100676))
+                ComboIndexSelector.SetIndex(cmb_comptype, ManifestKeyHolder.GetInt(100676))
             End If
 
 
-            If NullChecker.AreEqual(RowFieldReader.GetColumnValue(DataRowAccessor.GetRow(RowCollectionProvider.GetRows(TableAccess.GetTable(DataSetAccessor.GetTables(_dataSet), ManifestKeyHolder.GetInt(100680))), ManifestKeyHolder.GetInt(100684)), ManifestDataHolder.GetString2(116268)), ManifestKeyHolder.GetInt(100688), ManifestKeyHolder.GetInt(100692) <> 0) Then
+            If ConditionalEqualityChecker.AreEqual(RowFieldReader.GetColumnValue(DataRowAccessor.GetRow(RowCollectionProvider.GetRows(TableAccess.GetTable(DataSetAccessor.GetTables(_dataSet), ManifestKeyHolder.GetInt(100680))), ManifestKeyHolder.GetInt(100684)), ManifestDataHolder.GetString2(116268)), ManifestKeyHolder.GetInt(100688), ManifestKeyHolder.GetInt(100692) <> 0) Then
                 CheckBoxStateSetter.SetChecked(che_SubsidiaryAvail, ManifestKeyHolder.GetInt(100696) <> 0)
             Else
                 CheckBoxStateSetter.SetChecked(che_SubsidiaryAvail, ManifestKeyHolder.GetInt(100700) <> 0)
             End If
 
-            If NullChecker.AreEqual(RowFieldReader.GetColumnValue(DataRowAccessor.GetRow(RowCollectionProvider.GetRows(TableAccess.GetTable(DataSetAccessor.GetTables(_dataSet), ManifestKeyHolder.GetInt(100704))), ManifestKeyHolder.GetInt(100708)), ManifestDataHolder.GetString2(116299)), ManifestKeyHolder.GetInt(100712), ManifestKeyHolder.GetInt(100716) <> 0) Then
+            If ConditionalEqualityChecker.AreEqual(RowFieldReader.GetColumnValue(DataRowAccessor.GetRow(RowCollectionProvider.GetRows(TableAccess.GetTable(DataSetAccessor.GetTables(_dataSet), ManifestKeyHolder.GetInt(100704))), ManifestKeyHolder.GetInt(100708)), ManifestDataHolder.GetString2(116299)), ManifestKeyHolder.GetInt(100712), ManifestKeyHolder.GetInt(100716) <> 0) Then
                 ' Only one radio button of each pair is set. The other is left to its group
                 ' behaviour.
                 SelectionSetter.SetChecked(rbtn_holdingno, ManifestKeyHolder.GetInt(100720) <> 0)
@@ -186,20 +186,20 @@ Partial Public Class Frm_CompanyMas
                 ' below.
                 OnHoldingYesChanged(Nothing, Nothing)
             End If
-            If NullChecker.AreEqual(RowFieldReader.GetColumnValue(DataRowAccessor.GetRow(RowCollectionProvider.GetRows(TableAccess.GetTable(DataSetAccessor.GetTables(_dataSet), ManifestKeyHolder.GetInt(100728))), ManifestKeyHolder.GetInt(100732)), ManifestDataHolder.GetString2(116328)), ManifestKeyHolder.GetInt(100736), ManifestKeyHolder.GetInt(100740) <> 0) Then
+            If ConditionalEqualityChecker.AreEqual(RowFieldReader.GetColumnValue(DataRowAccessor.GetRow(RowCollectionProvider.GetRows(TableAccess.GetTable(DataSetAccessor.GetTables(_dataSet), ManifestKeyHolder.GetInt(100728))), ManifestKeyHolder.GetInt(100732)), ManifestDataHolder.GetString2(116328)), ManifestKeyHolder.GetInt(100736), ManifestKeyHolder.GetInt(100740) <> 0) Then
                 SelectionSetter.SetChecked(rbtn_RPno, ManifestKeyHolder.GetInt(100744) <> 0)
             Else
                 SelectionSetter.SetChecked(rbtn_RPyes, ManifestKeyHolder.GetInt(100748) <> 0)
                 OnRpYesChanged(Nothing, Nothing)
             End If
-            If NullChecker.AreEqual(RowFieldReader.GetColumnValue(DataRowAccessor.GetRow(RowCollectionProvider.GetRows(TableAccess.GetTable(DataSetAccessor.GetTables(_dataSet), ManifestKeyHolder.GetInt(100752))), ManifestKeyHolder.GetInt(100756)), ManifestDataHolder.GetString2(116353)), ManifestKeyHolder.GetInt(100760), ManifestKeyHolder.GetInt(100764) <> 0) Then
+            If ConditionalEqualityChecker.AreEqual(RowFieldReader.GetColumnValue(DataRowAccessor.GetRow(RowCollectionProvider.GetRows(TableAccess.GetTable(DataSetAccessor.GetTables(_dataSet), ManifestKeyHolder.GetInt(100752))), ManifestKeyHolder.GetInt(100756)), ManifestDataHolder.GetString2(116353)), ManifestKeyHolder.GetInt(100760), ManifestKeyHolder.GetInt(100764) <> 0) Then
                 SelectionSetter.SetChecked(rbtn_SCno, ManifestKeyHolder.GetInt(100768) <> 0)
             Else
                 SelectionSetter.SetChecked(rbtn_SCyes, ManifestKeyHolder.GetInt(100772) <> 0)
                 OnScYesChanged(Nothing, Nothing)
             End If
 
-            If NullChecker.AreEqual(RowFieldReader.GetColumnValue(DataRowAccessor.GetRow(RowCollectionProvider.GetRows(TableAccess.GetTable(DataSetAccessor.GetTables(_dataSet), ManifestKeyHolder.GetInt(100776))), ManifestKeyHolder.GetInt(100780)), ManifestDataHolder.GetString2(116388)), ManifestKeyHolder.GetInt(100784), ManifestKeyHolder.GetInt(100788) <> 0) Then
+            If ConditionalEqualityChecker.AreEqual(RowFieldReader.GetColumnValue(DataRowAccessor.GetRow(RowCollectionProvider.GetRows(TableAccess.GetTable(DataSetAccessor.GetTables(_dataSet), ManifestKeyHolder.GetInt(100776))), ManifestKeyHolder.GetInt(100780)), ManifestDataHolder.GetString2(116388)), ManifestKeyHolder.GetInt(100784), ManifestKeyHolder.GetInt(100788) <> 0) Then
                 ComboTextAssigner.SetText(cmb_listedcom, ManifestDataHolder.GetString2(108167))
             Else
                 ComboTextAssigner.SetText(cmb_listedcom, ManifestDataHolder.GetString2(108174))
@@ -225,7 +225,7 @@ Partial Public Class Frm_CompanyMas
     Private Sub LoadDisplayName()
         Try
 
-            Dim adspCinCompDis As DataTable = ConnectionFactory.CreateTable()
+            Dim adspCinCompDis As DataTable = DataTableFactory.CreateTable()
             Dim pdbFileData As String = FilterBuilder3.BuildFilter(ManifestDataHolder.GetString2(57823), AppPaths2.GetYear(), ManifestDataHolder.GetString2(108691))
             _remoteServer.InitialiseConn(AppSettings.ReportSubtitle, pdbFileData, AppPaths2.GetYear(), ManifestKeyHolder.GetInt(100812))
             ' The query is built from AppSettings.SessionTimeout, the same value that names the
@@ -246,7 +246,7 @@ Partial Public Class Frm_CompanyMas
     ''' </summary>
     Private Sub ClearCompanyFields()
 
-        ComboRefresher.SetIndex(cmb_comptype, ManifestKeyHolder.GetInt(100820))
+        ComboIndexSelector.SetIndex(cmb_comptype, ManifestKeyHolder.GetInt(100820))
 
         TextClearer.Clear(txt_Name)
         TextClearer.Clear(txt_displayname)
@@ -276,13 +276,13 @@ Partial Public Class Frm_CompanyMas
                 ' A short value is treated as a code and looked up in ItemData2. The position
                 ' found there is used as the combo index, which relies on ItemData2 staying
                 ' parallel with the combo items as built in LoadStates.
-                ComboRefresher.SetIndex(cmb_state, ListIndexFinder.IndexOf(cmb_state.ItemData2, NewString))
+                ComboIndexSelector.SetIndex(cmb_state, ListIndexFinder.IndexOf(cmb_state.ItemData2, NewString))
             Else
                 ' Longer values are matched as a prefix of each item's text. The first match wins,
                 ' and if nothing matches the current selection is left unchanged.
                 For i As Integer = ManifestKeyHolder.GetInt(100836) To ItemCountReader.Count(ComboItemsProvider.GetItems(cmb_state)) - ManifestKeyHolder.GetInt(100832) Step ManifestKeyHolder.GetInt(100844)
                     If PrefixMatcher.StartsWith(StringConverter2.AsString(KeyConverter.ToKey(ComboItemReader.GetItem(ComboItemsProvider.GetItems(cmb_state), i))), NewString, ManifestKeyHolder.GetInt(100840)) Then
-                        ComboRefresher.SetIndex(cmb_state, i)
+                        ComboIndexSelector.SetIndex(cmb_state, i)
                         Exit For
                     End If
                 Next
@@ -305,7 +305,7 @@ Partial Public Class Frm_CompanyMas
         If StringChecker.IsEmpty(AppSettings.ImageUrl) OrElse StringChecker.IsEmpty(AppSettings.IconName) Then
             If StringChecker.IsEmpty(TextBoxReader.GetText(txt_McaUserid)) OrElse StringChecker.IsEmpty(TextBoxReader.GetText(txt_mcapassword)) Then
                 Dim dr_HO As DialogResult = MessageBoxPresenter.Show(ManifestDataHolder.GetString2(116584), ManifestDataHolder.GetString2(98222), ManifestKeyHolder.GetInt(100848), ManifestKeyHolder.GetInt(100852))
-                Dim focused As Boolean = ComboValueReader2.Focus(txt_McaUserid)
+                Dim focused As Boolean = ControlFocuser.Focus(txt_McaUserid)
                 Return ManifestKeyHolder.GetInt(100856) <> 0
             Else
                 AppSettings.ImageUrl = StringConverter2.AsString(TextBoxReader.GetText(txt_McaUserid))
@@ -332,13 +332,13 @@ Partial Public Class Frm_CompanyMas
             ' wait form is created.
             If CountChecker.GetLength(V_Vnumber) <> ManifestKeyHolder.GetInt(100868) Then
                 Dim dr_Cin As DialogResult = MessageBoxPresenter.Show(ManifestDataHolder.GetString2(116681), ManifestDataHolder.GetString2(98090), ManifestKeyHolder.GetInt(100872), ManifestKeyHolder.GetInt(100876))
-                Dim focused As Boolean = ComboValueReader2.Focus(txt_CIN)
+                Dim focused As Boolean = ControlFocuser.Focus(txt_CIN)
                 Exit Sub
             End If
 
             AppSettings.WaitForm = New frm_wait()
             FormShower.Show(AppSettings.WaitForm)
-            ApplicationExiter.Process()
+            PendingEventsProcessor.Process()
 
             Dim objComPrefil As Cls_ComPrefil = SessionState.FetchFromCin(V_Vnumber)
 
@@ -467,7 +467,7 @@ Partial Public Class Frm_CompanyMas
                 Dim zap_msg As MsgBoxResult = MessageBoxHelper.Show(ManifestDataHolder.GetString2(116913), ManifestKeyHolder.GetInt(100916), ManifestDataHolder.GetString2(39993))
 
                 TabSelector.SelectTab(TabControl1, ManifestKeyHolder.GetInt(100920))
-                Dim focused As Boolean = ComboValueReader2.Focus(txt_displayname)
+                Dim focused As Boolean = ControlFocuser.Focus(txt_displayname)
                 Exit Function
             End If
 
@@ -477,7 +477,7 @@ Partial Public Class Frm_CompanyMas
 
                 TabSelector.SelectTab(TabControl1, ManifestKeyHolder.GetInt(100928))
 
-                Dim focused As Boolean = ComboValueReader2.Focus(txt_Name)
+                Dim focused As Boolean = ControlFocuser.Focus(txt_Name)
                 Exit Function
             End If
 
@@ -486,7 +486,7 @@ Partial Public Class Frm_CompanyMas
             If TextLengthReader.GetLength(TextTrimmer.Trim(TextBoxReader.GetText(txt_Login))) = 0 Then
                 TabSelector.SelectTab(TabControl1, ManifestKeyHolder.GetInt(100932))
 
-                Dim focused As Boolean = ComboValueReader2.Focus(txt_Login)
+                Dim focused As Boolean = ControlFocuser.Focus(txt_Login)
                 Dim zap_msg As MsgBoxResult = MessageBoxHelper.Show(ManifestDataHolder.GetString2(117015), ManifestKeyHolder.GetInt(100936), ManifestDataHolder.GetString2(39993))
                 Exit Function
             End If
@@ -496,7 +496,7 @@ Partial Public Class Frm_CompanyMas
 
                 TabSelector.SelectTab(TabControl1, ManifestKeyHolder.GetInt(100944))
 
-                Dim focused As Boolean = ComboValueReader2.Focus(txt_Password)
+                Dim focused As Boolean = ControlFocuser.Focus(txt_Password)
 
                 Exit Function
             End If
@@ -507,7 +507,7 @@ Partial Public Class Frm_CompanyMas
                 Dim zap_msg As MsgBoxResult = MessageBoxHelper.Show(ManifestDataHolder.GetString2(117105), ManifestKeyHolder.GetInt(100952), Nothing)
 
                 TabSelector.SelectTab(TabControl1, ManifestKeyHolder.GetInt(100956))
-                Dim focused As Boolean = ComboValueReader2.Focus(txt_Confirm)
+                Dim focused As Boolean = ControlFocuser.Focus(txt_Confirm)
 
 
                 Exit Function
@@ -518,7 +518,7 @@ Partial Public Class Frm_CompanyMas
 
                 TabSelector.SelectTab(TabControl1, ManifestKeyHolder.GetInt(100964))
 
-                Dim focused As Boolean = ComboValueReader2.Focus(txt_CompanyPAN)
+                Dim focused As Boolean = ControlFocuser.Focus(txt_CompanyPAN)
                 Exit Function
             End If
 
@@ -539,7 +539,7 @@ Partial Public Class Frm_CompanyMas
 
                 TabSelector.SelectTab(TabControl1, ManifestKeyHolder.GetInt(100976))
 
-                Dim focused As Boolean = ComboValueReader2.Focus(txt_CIN)
+                Dim focused As Boolean = ControlFocuser.Focus(txt_CIN)
                 Exit Function
             End If
 
@@ -551,7 +551,7 @@ Partial Public Class Frm_CompanyMas
 
                 TabSelector.SelectTab(TabControl1, ManifestKeyHolder.GetInt(100988))
 
-                Dim focused As Boolean = ComboValueReader2.Focus(cmb_state)
+                Dim focused As Boolean = ControlFocuser.Focus(cmb_state)
                 Exit Function
             End If
 
@@ -564,7 +564,7 @@ Partial Public Class Frm_CompanyMas
 
                 TabSelector.SelectTab(TabControl1, ManifestKeyHolder.GetInt(100996))
 
-                Dim focused As Boolean = ComboValueReader2.Focus(cmb_state)
+                Dim focused As Boolean = ControlFocuser.Focus(cmb_state)
 
                 Exit Function
             End If

@@ -55,11 +55,11 @@ Partial Public Class Frm_CompanyMas
             ' sequence in this method must therefore match the placeholder order of its command
             ' text. Inserting, removing or reordering a call shifts every value after it into the
             ' wrong column or argument.
-            Dim pparadipIN As OleDbParameter = ParameterFactory2.AddParameter(CommandAccessor.GetParameters(cp_dt), ManifestDataHolder.GetString2(100640), StringConverter2.AsString(TextBoxReader.ReadText(txt_displayname)))
+            Dim pparadipIN As OleDbParameter = ParameterValueAdder.AddParameter(CommandAccessor.GetParameters(cp_dt), ManifestDataHolder.GetString2(100640), StringConverter2.AsString(TextBoxReader.ReadText(txt_displayname)))
             ' AppSettings.SessionTimeout is sent to the master command here and is also formatted
             ' into the company database path further down. The master step and every later company
             ' step are therefore tied to this same value.
-            Dim ppNamepIN As OleDbParameter = ParameterFactory2.AddParameter(CommandAccessor.GetParameters(cp_dt), ManifestDataHolder.GetString2(109059), AppSettings.SessionTimeout)
+            Dim ppNamepIN As OleDbParameter = ParameterValueAdder.AddParameter(CommandAccessor.GetParameters(cp_dt), ManifestDataHolder.GetString2(109059), AppSettings.SessionTimeout)
 
             ' InitialiseConn is called before every ExecuteNonQueryNew with the connection string
             ' for the command that follows. Keep each call directly ahead of its execute, because
@@ -70,7 +70,7 @@ Partial Public Class Frm_CompanyMas
             ' string gives the expected key value. If either fails, LastMessage is shown. The
             ' master step assigns no return value, so a failure here does not stop the company
             ' steps that follow.
-            If BoolConverter2.ToBoolean(BoolConverter.AndObject(Coalesce.CompareEqual(_remoteServer.ExecuteNonQueryNew(AppSettings.ReportSubtitle, CommandArgs.GetCommandText(cp_dt), AppSettings.LastMessage, SessionState.GetCommand(cp_dt)), ManifestKeyHolder.GetInt(99528), ManifestKeyHolder.GetInt(99532) <> 0), App.StringComparer.CompareString(StringConverter2.AsString(AppSettings.LastMessage), "", ManifestKeyHolder.GetInt(99536) <> 0) = ManifestKeyHolder.GetInt(99540))) Then
+            If BoolConverter2.ToBoolean(BoolConverter.AndObject(OperatorEqualityComparer.CompareEqual(_remoteServer.ExecuteNonQueryNew(AppSettings.ReportSubtitle, CommandTextReader.GetCommandText(cp_dt), AppSettings.LastMessage, SessionState.GetCommand(cp_dt)), ManifestKeyHolder.GetInt(99528), ManifestKeyHolder.GetInt(99532) <> 0), App.StringComparer.CompareString(StringConverter2.AsString(AppSettings.LastMessage), "", ManifestKeyHolder.GetInt(99536) <> 0) = ManifestKeyHolder.GetInt(99540))) Then
 
             Else
                 Dim dresult2 As DialogResult = MessageDisplayer.ShowMessage(AppSettings.LastMessage)
@@ -149,51 +149,51 @@ Partial Public Class Frm_CompanyMas
                 Call CommandTimeoutSetter.SetTimeout(dt_CF3, ManifestKeyHolder.GetInt(99600))
                 Call CommandTypeSetter.SetCommandType(dt_CF3, CType(ManifestKeyHolder.GetInt(99604), CommandType))
 
-                Dim pparadip_d As OleDbParameter = ParameterFactory2.AddParameter(CommandAccessor.GetParameters(dt_CF3), ManifestDataHolder.GetString2(100640), StringConverter2.AsString(TextBoxReader.ReadText(txt_Name)))
-                Dim pCIN As OleDbParameter = ParameterFactory2.AddParameter(CommandAccessor.GetParameters(dt_CF3), ManifestDataHolder.GetString2(110875), StringConverter2.AsString(TextBoxReader.ReadText(txt_CIN)))
-                Dim paraAddLine1 As OleDbParameter = ParameterFactory2.AddParameter(CommandAccessor.GetParameters(dt_CF3), ManifestDataHolder.GetString2(93423), StringConverter2.AsString(TextBoxReader.ReadText(txt_AddLine1)))
-                Dim paraAddLine2 As OleDbParameter = ParameterFactory2.AddParameter(CommandAccessor.GetParameters(dt_CF3), ManifestDataHolder.GetString2(93442), StringConverter2.AsString(TextBoxReader.ReadText(txt_AddLine2)))
-                Dim paraCity As OleDbParameter = ParameterFactory2.AddParameter(CommandAccessor.GetParameters(dt_CF3), ManifestDataHolder.GetString2(93476), StringConverter2.AsString(TextBoxReader.ReadText(txt_City)))
-                Dim paraDistrict As OleDbParameter = ParameterFactory2.AddParameter(CommandAccessor.GetParameters(dt_CF3), ManifestDataHolder.GetString2(100665), StringConverter2.AsString(TextBoxReader.ReadText(txt_District)))
-                Dim pState As OleDbParameter = ParameterFactory2.AddParameter(CommandAccessor.GetParameters(dt_CF3), ManifestDataHolder.GetString2(93487), StringConverter2.AsString(ComboSelection.GetSelectedItem(cmb_state)))
-                Dim pCountry As OleDbParameter = ParameterFactory2.AddParameter(CommandAccessor.GetParameters(dt_CF3), ManifestDataHolder.GetString2(93527), StringConverter2.AsString(ComboSelection.GetSelectedItem(cmb_country)))
-                Dim pPinCode As OleDbParameter = ParameterFactory2.AddParameter(CommandAccessor.GetParameters(dt_CF3), ManifestDataHolder.GetString2(100684), StringConverter2.AsString(TextBoxReader.ReadText(txt_PinCode)))
-                Dim pCompanyType As OleDbParameter = ParameterFactory2.AddParameter(CommandAccessor.GetParameters(dt_CF3), ManifestDataHolder.GetString2(100708), comptype)
+                Dim pparadip_d As OleDbParameter = ParameterValueAdder.AddParameter(CommandAccessor.GetParameters(dt_CF3), ManifestDataHolder.GetString2(100640), StringConverter2.AsString(TextBoxReader.ReadText(txt_Name)))
+                Dim pCIN As OleDbParameter = ParameterValueAdder.AddParameter(CommandAccessor.GetParameters(dt_CF3), ManifestDataHolder.GetString2(110875), StringConverter2.AsString(TextBoxReader.ReadText(txt_CIN)))
+                Dim paraAddLine1 As OleDbParameter = ParameterValueAdder.AddParameter(CommandAccessor.GetParameters(dt_CF3), ManifestDataHolder.GetString2(93423), StringConverter2.AsString(TextBoxReader.ReadText(txt_AddLine1)))
+                Dim paraAddLine2 As OleDbParameter = ParameterValueAdder.AddParameter(CommandAccessor.GetParameters(dt_CF3), ManifestDataHolder.GetString2(93442), StringConverter2.AsString(TextBoxReader.ReadText(txt_AddLine2)))
+                Dim paraCity As OleDbParameter = ParameterValueAdder.AddParameter(CommandAccessor.GetParameters(dt_CF3), ManifestDataHolder.GetString2(93476), StringConverter2.AsString(TextBoxReader.ReadText(txt_City)))
+                Dim paraDistrict As OleDbParameter = ParameterValueAdder.AddParameter(CommandAccessor.GetParameters(dt_CF3), ManifestDataHolder.GetString2(100665), StringConverter2.AsString(TextBoxReader.ReadText(txt_District)))
+                Dim pState As OleDbParameter = ParameterValueAdder.AddParameter(CommandAccessor.GetParameters(dt_CF3), ManifestDataHolder.GetString2(93487), StringConverter2.AsString(ComboSelection.GetSelectedItem(cmb_state)))
+                Dim pCountry As OleDbParameter = ParameterValueAdder.AddParameter(CommandAccessor.GetParameters(dt_CF3), ManifestDataHolder.GetString2(93527), StringConverter2.AsString(ComboSelection.GetSelectedItem(cmb_country)))
+                Dim pPinCode As OleDbParameter = ParameterValueAdder.AddParameter(CommandAccessor.GetParameters(dt_CF3), ManifestDataHolder.GetString2(100684), StringConverter2.AsString(TextBoxReader.ReadText(txt_PinCode)))
+                Dim pCompanyType As OleDbParameter = ParameterValueAdder.AddParameter(CommandAccessor.GetParameters(dt_CF3), ManifestDataHolder.GetString2(100708), comptype)
                 ' The nominal value is passed through NumberConverter.Format before binding, so
                 ' the formatted text is stored rather than the raw box contents.
-                Dim pNominal As OleDbParameter = ParameterFactory2.AddParameter(CommandAccessor.GetParameters(dt_CF3), ManifestDataHolder.GetString2(110884), NumberConverter.Format(StringConverter2.AsString(TextBoxReader.ReadText(txt_PrefNominal))))
-                Dim pSubSidary As OleDbParameter = ParameterFactory2.AddParameter(CommandAccessor.GetParameters(dt_CF3), ManifestDataHolder.GetString2(110915), subsidiary)
+                Dim pNominal As OleDbParameter = ParameterValueAdder.AddParameter(CommandAccessor.GetParameters(dt_CF3), ManifestDataHolder.GetString2(110884), NumberConverter.Format(StringConverter2.AsString(TextBoxReader.ReadText(txt_PrefNominal))))
+                Dim pSubSidary As OleDbParameter = ParameterValueAdder.AddParameter(CommandAccessor.GetParameters(dt_CF3), ManifestDataHolder.GetString2(110915), subsidiary)
 
                 ' The state code from ItemData is sent only when the selected country equals this
                 ' text; for any other country a fixed key value goes in its place. Both branches
                 ' add the parameter at the same point in the sequence. This keeps the count and
                 ' position of the later dt_CF3 parameters the same whichever country is chosen.
                 If App.StringComparer.CompareString(ComboSelection.GetSelectedItem(cmb_country), ManifestDataHolder.GetString2(93647), ManifestKeyHolder.GetInt(99608) <> 0) = 0 Then
-                    Dim pDState_Disp As OleDbParameter = ParameterFactory2.AddParameter(CommandAccessor.GetParameters(dt_CF3), ManifestDataHolder.GetString2(93658), IndexedItemReader.GetItem(cmb_state.ItemData, ComboSelectedIndexReader.GetSelectedIndex(cmb_state)))
+                    Dim pDState_Disp As OleDbParameter = ParameterValueAdder.AddParameter(CommandAccessor.GetParameters(dt_CF3), ManifestDataHolder.GetString2(93658), IndexedItemReader.GetItem(cmb_state.ItemData, ComboSelectedIndexReader.GetSelectedIndex(cmb_state)))
                 Else
-                    Dim pDState_Disp As OleDbParameter = ParameterFactory2.AddParameter(CommandAccessor.GetParameters(dt_CF3), ManifestDataHolder.GetString2(93658), ManifestKeyHolder.GetInt(99612))
+                    Dim pDState_Disp As OleDbParameter = ParameterValueAdder.AddParameter(CommandAccessor.GetParameters(dt_CF3), ManifestDataHolder.GetString2(93658), ManifestKeyHolder.GetInt(99612))
                 End If
 
                 ' The country code is read from ItemData at the selected index, so the ItemData
                 ' list must stay aligned with the combo items.
-                Dim pDCountry_Disp As OleDbParameter = ParameterFactory2.AddParameter(CommandAccessor.GetParameters(dt_CF3), ManifestDataHolder.GetString2(93706), IndexedItemReader.GetItem(cmb_country.ItemData, ComboSelectedIndexReader.GetSelectedIndex(cmb_country)))
-                Dim pListed As OleDbParameter = ParameterFactory2.AddParameter(CommandAccessor.GetParameters(dt_CF3), ManifestDataHolder.GetString2(110948), Listedcheck)
-                Dim pHolding As OleDbParameter = ParameterFactory2.AddParameter(CommandAccessor.GetParameters(dt_CF3), ManifestDataHolder.GetString2(110977), holding_cf)
-                Dim pIFRS As OleDbParameter = ParameterFactory2.AddParameter(CommandAccessor.GetParameters(dt_CF3), ManifestDataHolder.GetString2(111008), ifrscheck)
-                Dim pSC As OleDbParameter = ParameterFactory2.AddParameter(CommandAccessor.GetParameters(dt_CF3), ManifestDataHolder.GetString2(111035), SC_CF)
-                Dim pNatureOfReport As OleDbParameter = ParameterFactory2.AddParameter(CommandAccessor.GetParameters(dt_CF3), ManifestDataHolder.GetString2(111072), StringConverter2.AsString(ComboSelection.GetSelectedItem(cmb_NatureOfReport)))
-                Dim pTypeOfIncomeStatement_Disp As OleDbParameter = ParameterFactory2.AddParameter(CommandAccessor.GetParameters(dt_CF3), ManifestDataHolder.GetString2(111103), StringConverter2.AsString(ComboSelection.GetSelectedItem(cmb_TypeOfIncomeStatement)))
-                Dim pTypeOfBalanceSheet_Disp As OleDbParameter = ParameterFactory2.AddParameter(CommandAccessor.GetParameters(dt_CF3), ManifestDataHolder.GetString2(111148), StringConverter2.AsString(ComboSelection.GetSelectedItem(cmb_TypeOfBalanceSheet)))
-                Dim pTypeOfCashFlow_Disp As OleDbParameter = ParameterFactory2.AddParameter(CommandAccessor.GetParameters(dt_CF3), ManifestDataHolder.GetString2(111187), StringConverter2.AsString(ComboSelection.GetSelectedItem(cmb_TypeOfCashFlow)))
-                Dim pCompanyPAN As OleDbParameter = ParameterFactory2.AddParameter(CommandAccessor.GetParameters(dt_CF3), ManifestDataHolder.GetString2(111218), StringConverter2.AsString(TextBoxReader.ReadText(txt_CompanyPAN)))
+                Dim pDCountry_Disp As OleDbParameter = ParameterValueAdder.AddParameter(CommandAccessor.GetParameters(dt_CF3), ManifestDataHolder.GetString2(93706), IndexedItemReader.GetItem(cmb_country.ItemData, ComboSelectedIndexReader.GetSelectedIndex(cmb_country)))
+                Dim pListed As OleDbParameter = ParameterValueAdder.AddParameter(CommandAccessor.GetParameters(dt_CF3), ManifestDataHolder.GetString2(110948), Listedcheck)
+                Dim pHolding As OleDbParameter = ParameterValueAdder.AddParameter(CommandAccessor.GetParameters(dt_CF3), ManifestDataHolder.GetString2(110977), holding_cf)
+                Dim pIFRS As OleDbParameter = ParameterValueAdder.AddParameter(CommandAccessor.GetParameters(dt_CF3), ManifestDataHolder.GetString2(111008), ifrscheck)
+                Dim pSC As OleDbParameter = ParameterValueAdder.AddParameter(CommandAccessor.GetParameters(dt_CF3), ManifestDataHolder.GetString2(111035), SC_CF)
+                Dim pNatureOfReport As OleDbParameter = ParameterValueAdder.AddParameter(CommandAccessor.GetParameters(dt_CF3), ManifestDataHolder.GetString2(111072), StringConverter2.AsString(ComboSelection.GetSelectedItem(cmb_NatureOfReport)))
+                Dim pTypeOfIncomeStatement_Disp As OleDbParameter = ParameterValueAdder.AddParameter(CommandAccessor.GetParameters(dt_CF3), ManifestDataHolder.GetString2(111103), StringConverter2.AsString(ComboSelection.GetSelectedItem(cmb_TypeOfIncomeStatement)))
+                Dim pTypeOfBalanceSheet_Disp As OleDbParameter = ParameterValueAdder.AddParameter(CommandAccessor.GetParameters(dt_CF3), ManifestDataHolder.GetString2(111148), StringConverter2.AsString(ComboSelection.GetSelectedItem(cmb_TypeOfBalanceSheet)))
+                Dim pTypeOfCashFlow_Disp As OleDbParameter = ParameterValueAdder.AddParameter(CommandAccessor.GetParameters(dt_CF3), ManifestDataHolder.GetString2(111187), StringConverter2.AsString(ComboSelection.GetSelectedItem(cmb_TypeOfCashFlow)))
+                Dim pCompanyPAN As OleDbParameter = ParameterValueAdder.AddParameter(CommandAccessor.GetParameters(dt_CF3), ManifestDataHolder.GetString2(111218), StringConverter2.AsString(TextBoxReader.ReadText(txt_CompanyPAN)))
                 ' The year-of-operation flag is sent as one of two fixed strings, chosen by the
                 ' checkbox, not as a Boolean.
-                Dim pYrOfOp As OleDbParameter = ParameterFactory2.AddParameter(CommandAccessor.GetParameters(dt_CF3), ManifestDataHolder.GetString2(111241), ConditionalText.Choose(CheckBoxStateReader.IsChecked(Chk_YrOfOp), ManifestDataHolder.GetString2(12221), ManifestDataHolder.GetString2(45514)))
+                Dim pYrOfOp As OleDbParameter = ParameterValueAdder.AddParameter(CommandAccessor.GetParameters(dt_CF3), ManifestDataHolder.GetString2(111241), ConditionalText.Choose(CheckBoxStateReader.IsChecked(Chk_YrOfOp), ManifestDataHolder.GetString2(12221), ManifestDataHolder.GetString2(45514)))
 
                 ' From this step on, every connection uses rs1, the company database built from
                 ' the session value. Only cp_dt uses masterConn.
                 Call _remoteServer.InitialiseConn(AppSettings.ReportSubtitle, StringConverter.ToText(rs1), AppPaths2.GetAppPath(), ManifestKeyHolder.GetInt(99616))
-                If BoolConverter2.ToBoolean(BoolConverter.AndObject(Coalesce.CompareEqual(_remoteServer.ExecuteNonQueryNew(AppSettings.ReportSubtitle, CommandArgs.GetCommandText(dt_CF3), AppSettings.LastMessage, SessionState.GetCommand(dt_CF3)), ManifestKeyHolder.GetInt(99620), ManifestKeyHolder.GetInt(99624) <> 0), App.StringComparer.CompareString(StringConverter2.AsString(AppSettings.LastMessage), "", ManifestKeyHolder.GetInt(99628) <> 0) = ManifestKeyHolder.GetInt(99632))) Then
+                If BoolConverter2.ToBoolean(BoolConverter.AndObject(OperatorEqualityComparer.CompareEqual(_remoteServer.ExecuteNonQueryNew(AppSettings.ReportSubtitle, CommandTextReader.GetCommandText(dt_CF3), AppSettings.LastMessage, SessionState.GetCommand(dt_CF3)), ManifestKeyHolder.GetInt(99620), ManifestKeyHolder.GetInt(99624) <> 0), App.StringComparer.CompareString(StringConverter2.AsString(AppSettings.LastMessage), "", ManifestKeyHolder.GetInt(99628) <> 0) = ManifestKeyHolder.GetInt(99632))) Then
                     ' The return value is assigned only on success. Each later success assigns it
                     ' again, and failures leave it unchanged.
                     SaveCompanyDetails2 = ManifestKeyHolder.GetInt(99636) <> 0
@@ -204,13 +204,13 @@ Partial Public Class Frm_CompanyMas
                 '##Insert to User
                 Call CommandTextSetter.SetCommandText(dt_user, ManifestDataHolder.GetString2(115125))
 
-                Dim pnewuname As OleDbParameter = ParameterFactory2.AddParameter(CommandAccessor.GetParameters(dt_user), ManifestDataHolder.GetString2(111624), StringConverter2.AsString(TextBoxReader.ReadText(txt_Login)))
-                Dim pnewpass As OleDbParameter = ParameterFactory2.AddParameter(CommandAccessor.GetParameters(dt_user), ManifestDataHolder.GetString2(111643), StringConverter2.AsString(TextBoxReader.ReadText(txt_Password)))
+                Dim pnewuname As OleDbParameter = ParameterValueAdder.AddParameter(CommandAccessor.GetParameters(dt_user), ManifestDataHolder.GetString2(111624), StringConverter2.AsString(TextBoxReader.ReadText(txt_Login)))
+                Dim pnewpass As OleDbParameter = ParameterValueAdder.AddParameter(CommandAccessor.GetParameters(dt_user), ManifestDataHolder.GetString2(111643), StringConverter2.AsString(TextBoxReader.ReadText(txt_Password)))
                 ' The name bound here is txt_Name, the same text bound as the first dt_CF3
                 ' parameter, so the user row and the company row carry the same name.
-                Dim pnewname As OleDbParameter = ParameterFactory2.AddParameter(CommandAccessor.GetParameters(dt_user), ManifestDataHolder.GetString2(111670), StringConverter2.AsString(TextBoxReader.ReadText(txt_Name)))
+                Dim pnewname As OleDbParameter = ParameterValueAdder.AddParameter(CommandAccessor.GetParameters(dt_user), ManifestDataHolder.GetString2(111670), StringConverter2.AsString(TextBoxReader.ReadText(txt_Name)))
                 Call _remoteServer.InitialiseConn(AppSettings.ReportSubtitle, StringConverter.ToText(rs1), AppPaths2.GetAppPath(), ManifestKeyHolder.GetInt(99640))
-                If BoolConverter2.ToBoolean(BoolConverter.AndObject(Coalesce.CompareEqual(_remoteServer.ExecuteNonQueryNew(AppSettings.ReportSubtitle, CommandArgs.GetCommandText(dt_user), AppSettings.LastMessage, SessionState.GetCommand(dt_user)), ManifestKeyHolder.GetInt(99644), ManifestKeyHolder.GetInt(99648) <> 0), App.StringComparer.CompareString(StringConverter2.AsString(AppSettings.LastMessage), "", ManifestKeyHolder.GetInt(99652) <> 0) = ManifestKeyHolder.GetInt(99656))) Then
+                If BoolConverter2.ToBoolean(BoolConverter.AndObject(OperatorEqualityComparer.CompareEqual(_remoteServer.ExecuteNonQueryNew(AppSettings.ReportSubtitle, CommandTextReader.GetCommandText(dt_user), AppSettings.LastMessage, SessionState.GetCommand(dt_user)), ManifestKeyHolder.GetInt(99644), ManifestKeyHolder.GetInt(99648) <> 0), App.StringComparer.CompareString(StringConverter2.AsString(AppSettings.LastMessage), "", ManifestKeyHolder.GetInt(99652) <> 0) = ManifestKeyHolder.GetInt(99656))) Then
                     SaveCompanyDetails2 = ManifestKeyHolder.GetInt(99660) <> 0
                 Else
                     Dim dresult As DialogResult = MessageDisplayer.ShowMessage(AppSettings.LastMessage)
@@ -221,10 +221,10 @@ Partial Public Class Frm_CompanyMas
                 Call CommandTextSetter.SetCommandText(Rev_cf1, ManifestDataHolder.GetString2(109168))
                 Call CommandTimeoutSetter.SetTimeout(Rev_cf1, ManifestKeyHolder.GetInt(99664))
                 Call CommandTypeSetter.SetCommandType(Rev_cf1, CType(ManifestKeyHolder.GetInt(99668), CommandType))
-                Dim CFid1 As OleDbParameter = ParameterFactory2.AddParameter(CommandAccessor.GetParameters(Rev_cf1), ManifestDataHolder.GetString2(109263), ManifestKeyHolder.GetInt(99672))
+                Dim CFid1 As OleDbParameter = ParameterValueAdder.AddParameter(CommandAccessor.GetParameters(Rev_cf1), ManifestDataHolder.GetString2(109263), ManifestKeyHolder.GetInt(99672))
 
                 Call _remoteServer.InitialiseConn(AppSettings.ReportSubtitle, StringConverter.ToText(rs1), AppPaths2.GetAppPath(), ManifestKeyHolder.GetInt(99676))
-                If BoolConverter2.ToBoolean(BoolConverter.AndObject(Coalesce.CompareEqual(_remoteServer.ExecuteNonQueryNew(AppSettings.ReportSubtitle, CommandArgs.GetCommandText(Rev_cf1), AppSettings.LastMessage, SessionState.GetCommand(Rev_cf1)), ManifestKeyHolder.GetInt(99680), ManifestKeyHolder.GetInt(99684) <> 0), App.StringComparer.CompareString(StringConverter2.AsString(AppSettings.LastMessage), "", ManifestKeyHolder.GetInt(99688) <> 0) = ManifestKeyHolder.GetInt(99692))) Then
+                If BoolConverter2.ToBoolean(BoolConverter.AndObject(OperatorEqualityComparer.CompareEqual(_remoteServer.ExecuteNonQueryNew(AppSettings.ReportSubtitle, CommandTextReader.GetCommandText(Rev_cf1), AppSettings.LastMessage, SessionState.GetCommand(Rev_cf1)), ManifestKeyHolder.GetInt(99680), ManifestKeyHolder.GetInt(99684) <> 0), App.StringComparer.CompareString(StringConverter2.AsString(AppSettings.LastMessage), "", ManifestKeyHolder.GetInt(99688) <> 0) = ManifestKeyHolder.GetInt(99692))) Then
                     SaveCompanyDetails2 = ManifestKeyHolder.GetInt(99696) <> 0
                 Else
                     Dim dresult As DialogResult = MessageDisplayer.ShowMessage(AppSettings.LastMessage)
@@ -233,10 +233,10 @@ Partial Public Class Frm_CompanyMas
                 Call CommandTextSetter.SetCommandText(dt_CFRev2_New1, ManifestDataHolder.GetString2(109168))
                 Call CommandTimeoutSetter.SetTimeout(dt_CFRev2_New1, ManifestKeyHolder.GetInt(99700))
                 Call CommandTypeSetter.SetCommandType(dt_CFRev2_New1, CType(ManifestKeyHolder.GetInt(99704), CommandType))
-                Dim CFid2 As OleDbParameter = ParameterFactory2.AddParameter(CommandAccessor.GetParameters(dt_CFRev2_New1), ManifestDataHolder.GetString2(109263), ManifestKeyHolder.GetInt(99708))
+                Dim CFid2 As OleDbParameter = ParameterValueAdder.AddParameter(CommandAccessor.GetParameters(dt_CFRev2_New1), ManifestDataHolder.GetString2(109263), ManifestKeyHolder.GetInt(99708))
 
                 Call _remoteServer.InitialiseConn(AppSettings.ReportSubtitle, StringConverter.ToText(rs1), AppPaths2.GetAppPath(), ManifestKeyHolder.GetInt(99712))
-                If BoolConverter2.ToBoolean(BoolConverter.AndObject(Coalesce.CompareEqual(_remoteServer.ExecuteNonQueryNew(AppSettings.ReportSubtitle, CommandArgs.GetCommandText(dt_CFRev2_New1), AppSettings.LastMessage, SessionState.GetCommand(dt_CFRev2_New1)), ManifestKeyHolder.GetInt(99716), ManifestKeyHolder.GetInt(99720) <> 0), App.StringComparer.CompareString(StringConverter2.AsString(AppSettings.LastMessage), "", ManifestKeyHolder.GetInt(99724) <> 0) = ManifestKeyHolder.GetInt(99728))) Then
+                If BoolConverter2.ToBoolean(BoolConverter.AndObject(OperatorEqualityComparer.CompareEqual(_remoteServer.ExecuteNonQueryNew(AppSettings.ReportSubtitle, CommandTextReader.GetCommandText(dt_CFRev2_New1), AppSettings.LastMessage, SessionState.GetCommand(dt_CFRev2_New1)), ManifestKeyHolder.GetInt(99716), ManifestKeyHolder.GetInt(99720) <> 0), App.StringComparer.CompareString(StringConverter2.AsString(AppSettings.LastMessage), "", ManifestKeyHolder.GetInt(99724) <> 0) = ManifestKeyHolder.GetInt(99728))) Then
                     SaveCompanyDetails2 = ManifestKeyHolder.GetInt(99732) <> 0
                 Else
                     Dim dresult As DialogResult = MessageDisplayer.ShowMessage(AppSettings.LastMessage)
@@ -265,15 +265,15 @@ Partial Public Class Frm_CompanyMas
                 Call CommandTextSetter.SetCommandText(dt_CFRev2_New2, ManifestDataHolder.GetString2(109289))
                 Call CommandTimeoutSetter.SetTimeout(dt_CFRev2_New2, ManifestKeyHolder.GetInt(99744))
                 Call CommandTypeSetter.SetCommandType(dt_CFRev2_New2, CType(ManifestKeyHolder.GetInt(99748), CommandType))
-                Dim CFid3 As OleDbParameter = ParameterFactory2.AddParameter(CommandAccessor.GetParameters(dt_CFRev2_New2), ManifestDataHolder.GetString2(109263), ManifestKeyHolder.GetInt(99752))
+                Dim CFid3 As OleDbParameter = ParameterValueAdder.AddParameter(CommandAccessor.GetParameters(dt_CFRev2_New2), ManifestDataHolder.GetString2(109263), ManifestKeyHolder.GetInt(99752))
 
-                Dim pDStringRun1 As OleDbParameter = ParameterFactory2.AddParameter(CommandAccessor.GetParameters(dt_CFRev2_New2), ManifestDataHolder.GetString2(37926), run1CFrev)
+                Dim pDStringRun1 As OleDbParameter = ParameterValueAdder.AddParameter(CommandAccessor.GetParameters(dt_CFRev2_New2), ManifestDataHolder.GetString2(37926), run1CFrev)
                 Call _remoteServer.InitialiseConn(AppSettings.ReportSubtitle, StringConverter.ToText(rs1), AppPaths2.GetAppPath(), ManifestKeyHolder.GetInt(99756))
 
                 ' This step and the one at dt_CFRev2_New3 check only the execute result. Unlike
                 ' every other step, they do not inspect AppSettings.LastMessage, so a message left
                 ' behind by the provider does not count as failure here.
-                If ResultChecker.IsEqual(_remoteServer.ExecuteNonQueryNew(AppSettings.ReportSubtitle, CommandArgs.GetCommandText(dt_CFRev2_New2), AppSettings.LastMessage, SessionState.GetCommand(dt_CFRev2_New2)), ManifestKeyHolder.GetInt(99760), ManifestKeyHolder.GetInt(99764) <> 0) Then
+                If ResultChecker.IsEqual(_remoteServer.ExecuteNonQueryNew(AppSettings.ReportSubtitle, CommandTextReader.GetCommandText(dt_CFRev2_New2), AppSettings.LastMessage, SessionState.GetCommand(dt_CFRev2_New2)), ManifestKeyHolder.GetInt(99760), ManifestKeyHolder.GetInt(99764) <> 0) Then
                     SaveCompanyDetails2 = ManifestKeyHolder.GetInt(99768) <> 0
                 Else
                     Dim dresult As DialogResult = MessageDisplayer.ShowMessage(AppSettings.LastMessage)
@@ -282,12 +282,12 @@ Partial Public Class Frm_CompanyMas
                 Call CommandTextSetter.SetCommandText(dt_CFRev2_New3, ManifestDataHolder.GetString2(109289))
                 Call CommandTimeoutSetter.SetTimeout(dt_CFRev2_New3, ManifestKeyHolder.GetInt(99772))
                 Call CommandTypeSetter.SetCommandType(dt_CFRev2_New3, CType(ManifestKeyHolder.GetInt(99776), CommandType))
-                Dim CFid4 As OleDbParameter = ParameterFactory2.AddParameter(CommandAccessor.GetParameters(dt_CFRev2_New3), ManifestDataHolder.GetString2(109263), ManifestKeyHolder.GetInt(99780))
+                Dim CFid4 As OleDbParameter = ParameterValueAdder.AddParameter(CommandAccessor.GetParameters(dt_CFRev2_New3), ManifestDataHolder.GetString2(109263), ManifestKeyHolder.GetInt(99780))
 
-                Dim pDStringRun2 As OleDbParameter = ParameterFactory2.AddParameter(CommandAccessor.GetParameters(dt_CFRev2_New3), ManifestDataHolder.GetString2(37926), run2CFrev)
+                Dim pDStringRun2 As OleDbParameter = ParameterValueAdder.AddParameter(CommandAccessor.GetParameters(dt_CFRev2_New3), ManifestDataHolder.GetString2(37926), run2CFrev)
                 Call _remoteServer.InitialiseConn(AppSettings.ReportSubtitle, StringConverter.ToText(rs1), AppPaths2.GetAppPath(), ManifestKeyHolder.GetInt(99784))
 
-                If ResultChecker.IsEqual(_remoteServer.ExecuteNonQueryNew(AppSettings.ReportSubtitle, CommandArgs.GetCommandText(dt_CFRev2_New3), AppSettings.LastMessage, SessionState.GetCommand(dt_CFRev2_New3)), ManifestKeyHolder.GetInt(99788), ManifestKeyHolder.GetInt(99792) <> 0) Then
+                If ResultChecker.IsEqual(_remoteServer.ExecuteNonQueryNew(AppSettings.ReportSubtitle, CommandTextReader.GetCommandText(dt_CFRev2_New3), AppSettings.LastMessage, SessionState.GetCommand(dt_CFRev2_New3)), ManifestKeyHolder.GetInt(99788), ManifestKeyHolder.GetInt(99792) <> 0) Then
                     SaveCompanyDetails2 = ManifestKeyHolder.GetInt(99796) <> 0
                 Else
                     Dim dresult As DialogResult = MessageDisplayer.ShowMessage(AppSettings.LastMessage)
@@ -302,60 +302,60 @@ Partial Public Class Frm_CompanyMas
                 ' editing either branch.
                 If App.StringComparer.CompareString(ComboSelection.GetSelectedItem(cmb_TypeOfCashFlow), ManifestDataHolder.GetString2(111703), ManifestKeyHolder.GetInt(99800) <> 0) = 0 Then
                     Call CommandTextSetter.SetCommandText(dt_CF1, ManifestDataHolder.GetString2(111734))
-                    Dim PDST1 As OleDbParameter = ParameterFactory2.AddParameter(CommandAccessor.GetParameters(dt_CF1), ManifestDataHolder.GetString2(111853), ManifestDataHolder.GetString2(43513))
-                    Dim PDSNString1 As OleDbParameter = ParameterFactory2.AddParameter(CommandAccessor.GetParameters(dt_CF1), ManifestDataHolder.GetString2(111868), ManifestDataHolder.GetString2(111879))
+                    Dim PDST1 As OleDbParameter = ParameterValueAdder.AddParameter(CommandAccessor.GetParameters(dt_CF1), ManifestDataHolder.GetString2(111853), ManifestDataHolder.GetString2(43513))
+                    Dim PDSNString1 As OleDbParameter = ParameterValueAdder.AddParameter(CommandAccessor.GetParameters(dt_CF1), ManifestDataHolder.GetString2(111868), ManifestDataHolder.GetString2(111879))
                     Call _remoteServer.InitialiseConn(AppSettings.ReportSubtitle, StringConverter.ToText(rs1), AppPaths2.GetAppPath(), ManifestKeyHolder.GetInt(99804))
-                    If BoolConverter2.ToBoolean(BoolConverter.AndObject(Coalesce.CompareEqual(_remoteServer.ExecuteNonQueryNew(AppSettings.ReportSubtitle, CommandArgs.GetCommandText(dt_CF1), AppSettings.LastMessage, SessionState.GetCommand(dt_CF1)), ManifestKeyHolder.GetInt(99808), ManifestKeyHolder.GetInt(99812) <> 0), App.StringComparer.CompareString(StringConverter2.AsString(AppSettings.LastMessage), "", ManifestKeyHolder.GetInt(99816) <> 0) = ManifestKeyHolder.GetInt(99820))) Then
+                    If BoolConverter2.ToBoolean(BoolConverter.AndObject(OperatorEqualityComparer.CompareEqual(_remoteServer.ExecuteNonQueryNew(AppSettings.ReportSubtitle, CommandTextReader.GetCommandText(dt_CF1), AppSettings.LastMessage, SessionState.GetCommand(dt_CF1)), ManifestKeyHolder.GetInt(99808), ManifestKeyHolder.GetInt(99812) <> 0), App.StringComparer.CompareString(StringConverter2.AsString(AppSettings.LastMessage), "", ManifestKeyHolder.GetInt(99816) <> 0) = ManifestKeyHolder.GetInt(99820))) Then
                         SaveCompanyDetails2 = ManifestKeyHolder.GetInt(99824) <> 0
                     Else
                         Dim dresult As DialogResult = MessageDisplayer.ShowMessage(AppSettings.LastMessage)
                     End If
 
                     Call CommandTextSetter.SetCommandText(dt_CF2, ManifestDataHolder.GetString2(111734))
-                    Dim PDST As OleDbParameter = ParameterFactory2.AddParameter(CommandAccessor.GetParameters(dt_CF2), ManifestDataHolder.GetString2(111853), ManifestDataHolder.GetString2(111948))
-                    Dim PDSNString As OleDbParameter = ParameterFactory2.AddParameter(CommandAccessor.GetParameters(dt_CF2), ManifestDataHolder.GetString2(111868), ManifestDataHolder.GetString2(111963))
+                    Dim PDST As OleDbParameter = ParameterValueAdder.AddParameter(CommandAccessor.GetParameters(dt_CF2), ManifestDataHolder.GetString2(111853), ManifestDataHolder.GetString2(111948))
+                    Dim PDSNString As OleDbParameter = ParameterValueAdder.AddParameter(CommandAccessor.GetParameters(dt_CF2), ManifestDataHolder.GetString2(111868), ManifestDataHolder.GetString2(111963))
                     Call _remoteServer.InitialiseConn(AppSettings.ReportSubtitle, StringConverter.ToText(rs1), AppPaths2.GetAppPath(), ManifestKeyHolder.GetInt(99828))
-                    If BoolConverter2.ToBoolean(BoolConverter.AndObject(Coalesce.CompareEqual(_remoteServer.ExecuteNonQueryNew(AppSettings.ReportSubtitle, CommandArgs.GetCommandText(dt_CF2), AppSettings.LastMessage, SessionState.GetCommand(dt_CF2)), ManifestKeyHolder.GetInt(99832), ManifestKeyHolder.GetInt(99836) <> 0), App.StringComparer.CompareString(StringConverter2.AsString(AppSettings.LastMessage), "", ManifestKeyHolder.GetInt(99840) <> 0) = ManifestKeyHolder.GetInt(99844))) Then
+                    If BoolConverter2.ToBoolean(BoolConverter.AndObject(OperatorEqualityComparer.CompareEqual(_remoteServer.ExecuteNonQueryNew(AppSettings.ReportSubtitle, CommandTextReader.GetCommandText(dt_CF2), AppSettings.LastMessage, SessionState.GetCommand(dt_CF2)), ManifestKeyHolder.GetInt(99832), ManifestKeyHolder.GetInt(99836) <> 0), App.StringComparer.CompareString(StringConverter2.AsString(AppSettings.LastMessage), "", ManifestKeyHolder.GetInt(99840) <> 0) = ManifestKeyHolder.GetInt(99844))) Then
                         SaveCompanyDetails2 = ManifestKeyHolder.GetInt(99848) <> 0
                     Else
                         Dim dresult As DialogResult = MessageDisplayer.ShowMessage(AppSettings.LastMessage)
                     End If
 
                     Call CommandTextSetter.SetCommandText(dt_CFRev1, ManifestDataHolder.GetString2(112028))
-                    Dim pm_cfp As OleDbParameter = ParameterFactory2.AddParameter(CommandAccessor.GetParameters(dt_CFRev1), ManifestDataHolder.GetString2(111853), ManifestDataHolder.GetString2(43513))
-                    Dim psm_cfp As OleDbParameter = ParameterFactory2.AddParameter(CommandAccessor.GetParameters(dt_CFRev1), ManifestDataHolder.GetString2(111868), ManifestDataHolder.GetString2(111879))
+                    Dim pm_cfp As OleDbParameter = ParameterValueAdder.AddParameter(CommandAccessor.GetParameters(dt_CFRev1), ManifestDataHolder.GetString2(111853), ManifestDataHolder.GetString2(43513))
+                    Dim psm_cfp As OleDbParameter = ParameterValueAdder.AddParameter(CommandAccessor.GetParameters(dt_CFRev1), ManifestDataHolder.GetString2(111868), ManifestDataHolder.GetString2(111879))
                     Call _remoteServer.InitialiseConn(AppSettings.ReportSubtitle, StringConverter.ToText(rs1), AppPaths2.GetAppPath(), ManifestKeyHolder.GetInt(99852))
-                    If BoolConverter2.ToBoolean(BoolConverter.AndObject(Coalesce.CompareEqual(_remoteServer.ExecuteNonQueryNew(AppSettings.ReportSubtitle, CommandArgs.GetCommandText(dt_CFRev1), AppSettings.LastMessage, SessionState.GetCommand(dt_CFRev1)), ManifestKeyHolder.GetInt(99856), ManifestKeyHolder.GetInt(99860) <> 0), App.StringComparer.CompareString(StringConverter2.AsString(AppSettings.LastMessage), "", ManifestKeyHolder.GetInt(99864) <> 0) = ManifestKeyHolder.GetInt(99868))) Then
+                    If BoolConverter2.ToBoolean(BoolConverter.AndObject(OperatorEqualityComparer.CompareEqual(_remoteServer.ExecuteNonQueryNew(AppSettings.ReportSubtitle, CommandTextReader.GetCommandText(dt_CFRev1), AppSettings.LastMessage, SessionState.GetCommand(dt_CFRev1)), ManifestKeyHolder.GetInt(99856), ManifestKeyHolder.GetInt(99860) <> 0), App.StringComparer.CompareString(StringConverter2.AsString(AppSettings.LastMessage), "", ManifestKeyHolder.GetInt(99864) <> 0) = ManifestKeyHolder.GetInt(99868))) Then
                         SaveCompanyDetails2 = ManifestKeyHolder.GetInt(99872) <> 0
                     Else
                         Dim dresult As DialogResult = MessageDisplayer.ShowMessage(AppSettings.LastMessage)
                     End If
 
                     Call CommandTextSetter.SetCommandText(dt_CFRev2, ManifestDataHolder.GetString2(112028))
-                    Dim PDSTRev As OleDbParameter = ParameterFactory2.AddParameter(CommandAccessor.GetParameters(dt_CFRev2), ManifestDataHolder.GetString2(111853), ManifestDataHolder.GetString2(111948))
-                    Dim PDSNStrRev As OleDbParameter = ParameterFactory2.AddParameter(CommandAccessor.GetParameters(dt_CFRev2), ManifestDataHolder.GetString2(111868), ManifestDataHolder.GetString2(111963))
+                    Dim PDSTRev As OleDbParameter = ParameterValueAdder.AddParameter(CommandAccessor.GetParameters(dt_CFRev2), ManifestDataHolder.GetString2(111853), ManifestDataHolder.GetString2(111948))
+                    Dim PDSNStrRev As OleDbParameter = ParameterValueAdder.AddParameter(CommandAccessor.GetParameters(dt_CFRev2), ManifestDataHolder.GetString2(111868), ManifestDataHolder.GetString2(111963))
                     Call _remoteServer.InitialiseConn(AppSettings.ReportSubtitle, StringConverter.ToText(rs1), AppPaths2.GetAppPath(), ManifestKeyHolder.GetInt(99876))
-                    If BoolConverter2.ToBoolean(BoolConverter.AndObject(Coalesce.CompareEqual(_remoteServer.ExecuteNonQueryNew(AppSettings.ReportSubtitle, CommandArgs.GetCommandText(dt_CFRev2), AppSettings.LastMessage, SessionState.GetCommand(dt_CFRev2)), ManifestKeyHolder.GetInt(99880), ManifestKeyHolder.GetInt(99884) <> 0), App.StringComparer.CompareString(StringConverter2.AsString(AppSettings.LastMessage), "", ManifestKeyHolder.GetInt(99888) <> 0) = ManifestKeyHolder.GetInt(99892))) Then
+                    If BoolConverter2.ToBoolean(BoolConverter.AndObject(OperatorEqualityComparer.CompareEqual(_remoteServer.ExecuteNonQueryNew(AppSettings.ReportSubtitle, CommandTextReader.GetCommandText(dt_CFRev2), AppSettings.LastMessage, SessionState.GetCommand(dt_CFRev2)), ManifestKeyHolder.GetInt(99880), ManifestKeyHolder.GetInt(99884) <> 0), App.StringComparer.CompareString(StringConverter2.AsString(AppSettings.LastMessage), "", ManifestKeyHolder.GetInt(99888) <> 0) = ManifestKeyHolder.GetInt(99892))) Then
                         SaveCompanyDetails2 = ManifestKeyHolder.GetInt(99896) <> 0
                     Else
                         Dim dresult As DialogResult = MessageDisplayer.ShowMessage(AppSettings.LastMessage)
                     End If
 
                     Call CommandTextSetter.SetCommandText(dt_CFRev1_New, ManifestDataHolder.GetString2(112135))
-                    Dim pm_cfm As OleDbParameter = ParameterFactory2.AddParameter(CommandAccessor.GetParameters(dt_CFRev1_New), ManifestDataHolder.GetString2(111853), ManifestDataHolder.GetString2(43513))
-                    Dim psm_cfm As OleDbParameter = ParameterFactory2.AddParameter(CommandAccessor.GetParameters(dt_CFRev1_New), ManifestDataHolder.GetString2(111868), ManifestDataHolder.GetString2(111879))
+                    Dim pm_cfm As OleDbParameter = ParameterValueAdder.AddParameter(CommandAccessor.GetParameters(dt_CFRev1_New), ManifestDataHolder.GetString2(111853), ManifestDataHolder.GetString2(43513))
+                    Dim psm_cfm As OleDbParameter = ParameterValueAdder.AddParameter(CommandAccessor.GetParameters(dt_CFRev1_New), ManifestDataHolder.GetString2(111868), ManifestDataHolder.GetString2(111879))
                     Call _remoteServer.InitialiseConn(AppSettings.ReportSubtitle, StringConverter.ToText(rs1), AppPaths2.GetAppPath(), ManifestKeyHolder.GetInt(99900))
-                    If BoolConverter2.ToBoolean(BoolConverter.AndObject(Coalesce.CompareEqual(_remoteServer.ExecuteNonQueryNew(AppSettings.ReportSubtitle, CommandArgs.GetCommandText(dt_CFRev1_New), AppSettings.LastMessage, SessionState.GetCommand(dt_CFRev1_New)), ManifestKeyHolder.GetInt(99904), ManifestKeyHolder.GetInt(99908) <> 0), App.StringComparer.CompareString(StringConverter2.AsString(AppSettings.LastMessage), "", ManifestKeyHolder.GetInt(99912) <> 0) = ManifestKeyHolder.GetInt(99916))) Then
+                    If BoolConverter2.ToBoolean(BoolConverter.AndObject(OperatorEqualityComparer.CompareEqual(_remoteServer.ExecuteNonQueryNew(AppSettings.ReportSubtitle, CommandTextReader.GetCommandText(dt_CFRev1_New), AppSettings.LastMessage, SessionState.GetCommand(dt_CFRev1_New)), ManifestKeyHolder.GetInt(99904), ManifestKeyHolder.GetInt(99908) <> 0), App.StringComparer.CompareString(StringConverter2.AsString(AppSettings.LastMessage), "", ManifestKeyHolder.GetInt(99912) <> 0) = ManifestKeyHolder.GetInt(99916))) Then
                         SaveCompanyDetails2 = ManifestKeyHolder.GetInt(99920) <> 0
                     Else
                         Dim dresult As DialogResult = MessageDisplayer.ShowMessage(AppSettings.LastMessage)
                     End If
 
                     Call CommandTextSetter.SetCommandText(dt_CFRev2_New, ManifestDataHolder.GetString2(112135))
-                    Dim PDSTRev_new As OleDbParameter = ParameterFactory2.AddParameter(CommandAccessor.GetParameters(dt_CFRev2_New), ManifestDataHolder.GetString2(111853), ManifestDataHolder.GetString2(111948))
-                    Dim PDSNStrRev_new As OleDbParameter = ParameterFactory2.AddParameter(CommandAccessor.GetParameters(dt_CFRev2_New), ManifestDataHolder.GetString2(111868), ManifestDataHolder.GetString2(111963))
+                    Dim PDSTRev_new As OleDbParameter = ParameterValueAdder.AddParameter(CommandAccessor.GetParameters(dt_CFRev2_New), ManifestDataHolder.GetString2(111853), ManifestDataHolder.GetString2(111948))
+                    Dim PDSNStrRev_new As OleDbParameter = ParameterValueAdder.AddParameter(CommandAccessor.GetParameters(dt_CFRev2_New), ManifestDataHolder.GetString2(111868), ManifestDataHolder.GetString2(111963))
                     Call _remoteServer.InitialiseConn(AppSettings.ReportSubtitle, StringConverter.ToText(rs1), AppPaths2.GetAppPath(), ManifestKeyHolder.GetInt(99924))
-                    If BoolConverter2.ToBoolean(BoolConverter.AndObject(Coalesce.CompareEqual(_remoteServer.ExecuteNonQueryNew(AppSettings.ReportSubtitle, CommandArgs.GetCommandText(dt_CFRev2_New), AppSettings.LastMessage, SessionState.GetCommand(dt_CFRev2_New)), ManifestKeyHolder.GetInt(99928), ManifestKeyHolder.GetInt(99932) <> 0), App.StringComparer.CompareString(StringConverter2.AsString(AppSettings.LastMessage), "", ManifestKeyHolder.GetInt(99936) <> 0) = ManifestKeyHolder.GetInt(99940))) Then
+                    If BoolConverter2.ToBoolean(BoolConverter.AndObject(OperatorEqualityComparer.CompareEqual(_remoteServer.ExecuteNonQueryNew(AppSettings.ReportSubtitle, CommandTextReader.GetCommandText(dt_CFRev2_New), AppSettings.LastMessage, SessionState.GetCommand(dt_CFRev2_New)), ManifestKeyHolder.GetInt(99928), ManifestKeyHolder.GetInt(99932) <> 0), App.StringComparer.CompareString(StringConverter2.AsString(AppSettings.LastMessage), "", ManifestKeyHolder.GetInt(99936) <> 0) = ManifestKeyHolder.GetInt(99940))) Then
                         SaveCompanyDetails2 = ManifestKeyHolder.GetInt(99944) <> 0
                     Else
                         Dim dresult As DialogResult = MessageDisplayer.ShowMessage(AppSettings.LastMessage)
@@ -367,60 +367,60 @@ Partial Public Class Frm_CompanyMas
                     ' between the first and second run of every pair, while the GetString2(111868)
                     ' values stay where they were.
                     Call CommandTextSetter.SetCommandText(dt_CF1, ManifestDataHolder.GetString2(111734))
-                    Dim PDST1 As OleDbParameter = ParameterFactory2.AddParameter(CommandAccessor.GetParameters(dt_CF1), ManifestDataHolder.GetString2(111853), ManifestDataHolder.GetString2(111948))
-                    Dim PDSNString1 As OleDbParameter = ParameterFactory2.AddParameter(CommandAccessor.GetParameters(dt_CF1), ManifestDataHolder.GetString2(111868), ManifestDataHolder.GetString2(111879))
+                    Dim PDST1 As OleDbParameter = ParameterValueAdder.AddParameter(CommandAccessor.GetParameters(dt_CF1), ManifestDataHolder.GetString2(111853), ManifestDataHolder.GetString2(111948))
+                    Dim PDSNString1 As OleDbParameter = ParameterValueAdder.AddParameter(CommandAccessor.GetParameters(dt_CF1), ManifestDataHolder.GetString2(111868), ManifestDataHolder.GetString2(111879))
                     Call _remoteServer.InitialiseConn(AppSettings.ReportSubtitle, StringConverter.ToText(rs1), AppPaths2.GetAppPath(), ManifestKeyHolder.GetInt(99948))
-                    If BoolConverter2.ToBoolean(BoolConverter.AndObject(Coalesce.CompareEqual(_remoteServer.ExecuteNonQueryNew(AppSettings.ReportSubtitle, CommandArgs.GetCommandText(dt_CF1), AppSettings.LastMessage, SessionState.GetCommand(dt_CF1)), ManifestKeyHolder.GetInt(99952), ManifestKeyHolder.GetInt(99956) <> 0), App.StringComparer.CompareString(StringConverter2.AsString(AppSettings.LastMessage), "", ManifestKeyHolder.GetInt(99960) <> 0) = ManifestKeyHolder.GetInt(99964))) Then
+                    If BoolConverter2.ToBoolean(BoolConverter.AndObject(OperatorEqualityComparer.CompareEqual(_remoteServer.ExecuteNonQueryNew(AppSettings.ReportSubtitle, CommandTextReader.GetCommandText(dt_CF1), AppSettings.LastMessage, SessionState.GetCommand(dt_CF1)), ManifestKeyHolder.GetInt(99952), ManifestKeyHolder.GetInt(99956) <> 0), App.StringComparer.CompareString(StringConverter2.AsString(AppSettings.LastMessage), "", ManifestKeyHolder.GetInt(99960) <> 0) = ManifestKeyHolder.GetInt(99964))) Then
                         SaveCompanyDetails2 = ManifestKeyHolder.GetInt(99968) <> 0
                     Else
                         Dim dresult As DialogResult = MessageDisplayer.ShowMessage(AppSettings.LastMessage)
                     End If
 
                     Call CommandTextSetter.SetCommandText(dt_CF2, ManifestDataHolder.GetString2(111734))
-                    Dim PDST As OleDbParameter = ParameterFactory2.AddParameter(CommandAccessor.GetParameters(dt_CF2), ManifestDataHolder.GetString2(111853), ManifestDataHolder.GetString2(43513))
-                    Dim PDSNString As OleDbParameter = ParameterFactory2.AddParameter(CommandAccessor.GetParameters(dt_CF2), ManifestDataHolder.GetString2(111868), ManifestDataHolder.GetString2(111963))
+                    Dim PDST As OleDbParameter = ParameterValueAdder.AddParameter(CommandAccessor.GetParameters(dt_CF2), ManifestDataHolder.GetString2(111853), ManifestDataHolder.GetString2(43513))
+                    Dim PDSNString As OleDbParameter = ParameterValueAdder.AddParameter(CommandAccessor.GetParameters(dt_CF2), ManifestDataHolder.GetString2(111868), ManifestDataHolder.GetString2(111963))
                     Call _remoteServer.InitialiseConn(AppSettings.ReportSubtitle, StringConverter.ToText(rs1), AppPaths2.GetAppPath(), ManifestKeyHolder.GetInt(99972))
-                    If BoolConverter2.ToBoolean(BoolConverter.AndObject(Coalesce.CompareEqual(_remoteServer.ExecuteNonQueryNew(AppSettings.ReportSubtitle, CommandArgs.GetCommandText(dt_CF2), AppSettings.LastMessage, SessionState.GetCommand(dt_CF2)), ManifestKeyHolder.GetInt(99976), ManifestKeyHolder.GetInt(99980) <> 0), App.StringComparer.CompareString(StringConverter2.AsString(AppSettings.LastMessage), "", ManifestKeyHolder.GetInt(99984) <> 0) = ManifestKeyHolder.GetInt(99988))) Then
+                    If BoolConverter2.ToBoolean(BoolConverter.AndObject(OperatorEqualityComparer.CompareEqual(_remoteServer.ExecuteNonQueryNew(AppSettings.ReportSubtitle, CommandTextReader.GetCommandText(dt_CF2), AppSettings.LastMessage, SessionState.GetCommand(dt_CF2)), ManifestKeyHolder.GetInt(99976), ManifestKeyHolder.GetInt(99980) <> 0), App.StringComparer.CompareString(StringConverter2.AsString(AppSettings.LastMessage), "", ManifestKeyHolder.GetInt(99984) <> 0) = ManifestKeyHolder.GetInt(99988))) Then
                         SaveCompanyDetails2 = ManifestKeyHolder.GetInt(99992) <> 0
                     Else
                         Dim dresult As DialogResult = MessageDisplayer.ShowMessage(AppSettings.LastMessage)
                     End If
 
                     Call CommandTextSetter.SetCommandText(dt_CFRev1, ManifestDataHolder.GetString2(112028))
-                    Dim pm_cfp As OleDbParameter = ParameterFactory2.AddParameter(CommandAccessor.GetParameters(dt_CFRev1), ManifestDataHolder.GetString2(111853), ManifestDataHolder.GetString2(111948))
-                    Dim psm_cfp As OleDbParameter = ParameterFactory2.AddParameter(CommandAccessor.GetParameters(dt_CFRev1), ManifestDataHolder.GetString2(111868), ManifestDataHolder.GetString2(111879))
+                    Dim pm_cfp As OleDbParameter = ParameterValueAdder.AddParameter(CommandAccessor.GetParameters(dt_CFRev1), ManifestDataHolder.GetString2(111853), ManifestDataHolder.GetString2(111948))
+                    Dim psm_cfp As OleDbParameter = ParameterValueAdder.AddParameter(CommandAccessor.GetParameters(dt_CFRev1), ManifestDataHolder.GetString2(111868), ManifestDataHolder.GetString2(111879))
                     Call _remoteServer.InitialiseConn(AppSettings.ReportSubtitle, StringConverter.ToText(rs1), AppPaths2.GetAppPath(), ManifestKeyHolder.GetInt(99996))
-                    If BoolConverter2.ToBoolean(BoolConverter.AndObject(Coalesce.CompareEqual(_remoteServer.ExecuteNonQueryNew(AppSettings.ReportSubtitle, CommandArgs.GetCommandText(dt_CFRev1), AppSettings.LastMessage, SessionState.GetCommand(dt_CFRev1)), ManifestKeyHolder.GetInt(100000), ManifestKeyHolder.GetInt(100004) <> 0), App.StringComparer.CompareString(StringConverter2.AsString(AppSettings.LastMessage), "", ManifestKeyHolder.GetInt(100008) <> 0) = ManifestKeyHolder.GetInt(100012))) Then
+                    If BoolConverter2.ToBoolean(BoolConverter.AndObject(OperatorEqualityComparer.CompareEqual(_remoteServer.ExecuteNonQueryNew(AppSettings.ReportSubtitle, CommandTextReader.GetCommandText(dt_CFRev1), AppSettings.LastMessage, SessionState.GetCommand(dt_CFRev1)), ManifestKeyHolder.GetInt(100000), ManifestKeyHolder.GetInt(100004) <> 0), App.StringComparer.CompareString(StringConverter2.AsString(AppSettings.LastMessage), "", ManifestKeyHolder.GetInt(100008) <> 0) = ManifestKeyHolder.GetInt(100012))) Then
                         SaveCompanyDetails2 = ManifestKeyHolder.GetInt(100016) <> 0
                     Else
                         Dim dresult As DialogResult = MessageDisplayer.ShowMessage(AppSettings.LastMessage)
                     End If
 
                     Call CommandTextSetter.SetCommandText(dt_CFRev2, ManifestDataHolder.GetString2(112028))
-                    Dim PDSTRev As OleDbParameter = ParameterFactory2.AddParameter(CommandAccessor.GetParameters(dt_CFRev2), ManifestDataHolder.GetString2(111853), ManifestDataHolder.GetString2(43513))
-                    Dim PDSNStrRev As OleDbParameter = ParameterFactory2.AddParameter(CommandAccessor.GetParameters(dt_CFRev2), ManifestDataHolder.GetString2(111868), ManifestDataHolder.GetString2(111963))
+                    Dim PDSTRev As OleDbParameter = ParameterValueAdder.AddParameter(CommandAccessor.GetParameters(dt_CFRev2), ManifestDataHolder.GetString2(111853), ManifestDataHolder.GetString2(43513))
+                    Dim PDSNStrRev As OleDbParameter = ParameterValueAdder.AddParameter(CommandAccessor.GetParameters(dt_CFRev2), ManifestDataHolder.GetString2(111868), ManifestDataHolder.GetString2(111963))
                     Call _remoteServer.InitialiseConn(AppSettings.ReportSubtitle, StringConverter.ToText(rs1), AppPaths2.GetAppPath(), ManifestKeyHolder.GetInt(100020))
-                    If BoolConverter2.ToBoolean(BoolConverter.AndObject(Coalesce.CompareEqual(_remoteServer.ExecuteNonQueryNew(AppSettings.ReportSubtitle, CommandArgs.GetCommandText(dt_CFRev2), AppSettings.LastMessage, SessionState.GetCommand(dt_CFRev2)), ManifestKeyHolder.GetInt(100024), ManifestKeyHolder.GetInt(100028) <> 0), App.StringComparer.CompareString(StringConverter2.AsString(AppSettings.LastMessage), "", ManifestKeyHolder.GetInt(100032) <> 0) = ManifestKeyHolder.GetInt(100036))) Then
+                    If BoolConverter2.ToBoolean(BoolConverter.AndObject(OperatorEqualityComparer.CompareEqual(_remoteServer.ExecuteNonQueryNew(AppSettings.ReportSubtitle, CommandTextReader.GetCommandText(dt_CFRev2), AppSettings.LastMessage, SessionState.GetCommand(dt_CFRev2)), ManifestKeyHolder.GetInt(100024), ManifestKeyHolder.GetInt(100028) <> 0), App.StringComparer.CompareString(StringConverter2.AsString(AppSettings.LastMessage), "", ManifestKeyHolder.GetInt(100032) <> 0) = ManifestKeyHolder.GetInt(100036))) Then
                         SaveCompanyDetails2 = ManifestKeyHolder.GetInt(100040) <> 0
                     Else
                         Dim dresult As DialogResult = MessageDisplayer.ShowMessage(AppSettings.LastMessage)
                     End If
 
                     Call CommandTextSetter.SetCommandText(dt_CFRev1_New, ManifestDataHolder.GetString2(112258))
-                    Dim pm_cfm As OleDbParameter = ParameterFactory2.AddParameter(CommandAccessor.GetParameters(dt_CFRev1_New), ManifestDataHolder.GetString2(111853), ManifestDataHolder.GetString2(111948))
-                    Dim psm_cfm As OleDbParameter = ParameterFactory2.AddParameter(CommandAccessor.GetParameters(dt_CFRev1_New), ManifestDataHolder.GetString2(111868), ManifestDataHolder.GetString2(111879))
+                    Dim pm_cfm As OleDbParameter = ParameterValueAdder.AddParameter(CommandAccessor.GetParameters(dt_CFRev1_New), ManifestDataHolder.GetString2(111853), ManifestDataHolder.GetString2(111948))
+                    Dim psm_cfm As OleDbParameter = ParameterValueAdder.AddParameter(CommandAccessor.GetParameters(dt_CFRev1_New), ManifestDataHolder.GetString2(111868), ManifestDataHolder.GetString2(111879))
                     Call _remoteServer.InitialiseConn(AppSettings.ReportSubtitle, StringConverter.ToText(rs1), AppPaths2.GetAppPath(), ManifestKeyHolder.GetInt(100044))
-                    If BoolConverter2.ToBoolean(BoolConverter.AndObject(Coalesce.CompareEqual(_remoteServer.ExecuteNonQueryNew(AppSettings.ReportSubtitle, CommandArgs.GetCommandText(dt_CFRev1_New), AppSettings.LastMessage, SessionState.GetCommand(dt_CFRev1_New)), ManifestKeyHolder.GetInt(100048), ManifestKeyHolder.GetInt(100052) <> 0), App.StringComparer.CompareString(StringConverter2.AsString(AppSettings.LastMessage), "", ManifestKeyHolder.GetInt(100056) <> 0) = ManifestKeyHolder.GetInt(100060))) Then
+                    If BoolConverter2.ToBoolean(BoolConverter.AndObject(OperatorEqualityComparer.CompareEqual(_remoteServer.ExecuteNonQueryNew(AppSettings.ReportSubtitle, CommandTextReader.GetCommandText(dt_CFRev1_New), AppSettings.LastMessage, SessionState.GetCommand(dt_CFRev1_New)), ManifestKeyHolder.GetInt(100048), ManifestKeyHolder.GetInt(100052) <> 0), App.StringComparer.CompareString(StringConverter2.AsString(AppSettings.LastMessage), "", ManifestKeyHolder.GetInt(100056) <> 0) = ManifestKeyHolder.GetInt(100060))) Then
                         SaveCompanyDetails2 = ManifestKeyHolder.GetInt(100064) <> 0
                     Else
                         Dim dresult As DialogResult = MessageDisplayer.ShowMessage(AppSettings.LastMessage)
                     End If
 
                     Call CommandTextSetter.SetCommandText(dt_CFRev2_New, ManifestDataHolder.GetString2(112258))
-                    Dim PDSTRev_new As OleDbParameter = ParameterFactory2.AddParameter(CommandAccessor.GetParameters(dt_CFRev2_New), ManifestDataHolder.GetString2(111853), ManifestDataHolder.GetString2(43513))
-                    Dim PDSNStrRev_new As OleDbParameter = ParameterFactory2.AddParameter(CommandAccessor.GetParameters(dt_CFRev2_New), ManifestDataHolder.GetString2(111868), ManifestDataHolder.GetString2(111963))
+                    Dim PDSTRev_new As OleDbParameter = ParameterValueAdder.AddParameter(CommandAccessor.GetParameters(dt_CFRev2_New), ManifestDataHolder.GetString2(111853), ManifestDataHolder.GetString2(43513))
+                    Dim PDSNStrRev_new As OleDbParameter = ParameterValueAdder.AddParameter(CommandAccessor.GetParameters(dt_CFRev2_New), ManifestDataHolder.GetString2(111868), ManifestDataHolder.GetString2(111963))
                     Call _remoteServer.InitialiseConn(AppSettings.ReportSubtitle, StringConverter.ToText(rs1), AppPaths2.GetAppPath(), ManifestKeyHolder.GetInt(100068))
-                    If BoolConverter2.ToBoolean(BoolConverter.AndObject(Coalesce.CompareEqual(_remoteServer.ExecuteNonQueryNew(AppSettings.ReportSubtitle, CommandArgs.GetCommandText(dt_CFRev2_New), AppSettings.LastMessage, SessionState.GetCommand(dt_CFRev2_New)), ManifestKeyHolder.GetInt(100072), ManifestKeyHolder.GetInt(100076) <> 0), App.StringComparer.CompareString(StringConverter2.AsString(AppSettings.LastMessage), "", ManifestKeyHolder.GetInt(100080) <> 0) = ManifestKeyHolder.GetInt(100084))) Then
+                    If BoolConverter2.ToBoolean(BoolConverter.AndObject(OperatorEqualityComparer.CompareEqual(_remoteServer.ExecuteNonQueryNew(AppSettings.ReportSubtitle, CommandTextReader.GetCommandText(dt_CFRev2_New), AppSettings.LastMessage, SessionState.GetCommand(dt_CFRev2_New)), ManifestKeyHolder.GetInt(100072), ManifestKeyHolder.GetInt(100076) <> 0), App.StringComparer.CompareString(StringConverter2.AsString(AppSettings.LastMessage), "", ManifestKeyHolder.GetInt(100080) <> 0) = ManifestKeyHolder.GetInt(100084))) Then
                         SaveCompanyDetails2 = ManifestKeyHolder.GetInt(100088) <> 0
                     Else
                         Dim dresult As DialogResult = MessageDisplayer.ShowMessage(AppSettings.LastMessage)
@@ -433,60 +433,60 @@ Partial Public Class Frm_CompanyMas
                 If App.StringComparer.CompareString(ComboSelection.GetSelectedItem(cmb_TypeOfIncomeStatement), ManifestDataHolder.GetString2(76340), ManifestKeyHolder.GetInt(100092) <> 0) = 0 Then
 
                     Call CommandTextSetter.SetCommandText(dt_IS1, ManifestDataHolder.GetString2(111734))
-                    Dim PDST_IS1 As OleDbParameter = ParameterFactory2.AddParameter(CommandAccessor.GetParameters(dt_IS1), ManifestDataHolder.GetString2(111853), ManifestDataHolder.GetString2(3176))
-                    Dim PDSNString_IS1 As OleDbParameter = ParameterFactory2.AddParameter(CommandAccessor.GetParameters(dt_IS1), ManifestDataHolder.GetString2(111868), ManifestDataHolder.GetString2(112381))
+                    Dim PDST_IS1 As OleDbParameter = ParameterValueAdder.AddParameter(CommandAccessor.GetParameters(dt_IS1), ManifestDataHolder.GetString2(111853), ManifestDataHolder.GetString2(3176))
+                    Dim PDSNString_IS1 As OleDbParameter = ParameterValueAdder.AddParameter(CommandAccessor.GetParameters(dt_IS1), ManifestDataHolder.GetString2(111868), ManifestDataHolder.GetString2(112381))
                     Call _remoteServer.InitialiseConn(AppSettings.ReportSubtitle, StringConverter.ToText(rs1), AppPaths2.GetAppPath(), ManifestKeyHolder.GetInt(100096))
-                    If BoolConverter2.ToBoolean(BoolConverter.AndObject(Coalesce.CompareEqual(_remoteServer.ExecuteNonQueryNew(AppSettings.ReportSubtitle, CommandArgs.GetCommandText(dt_IS1), AppSettings.LastMessage, SessionState.GetCommand(dt_IS1)), ManifestKeyHolder.GetInt(100100), ManifestKeyHolder.GetInt(100104) <> 0), App.StringComparer.CompareString(StringConverter2.AsString(AppSettings.LastMessage), "", ManifestKeyHolder.GetInt(100108) <> 0) = ManifestKeyHolder.GetInt(100112))) Then
+                    If BoolConverter2.ToBoolean(BoolConverter.AndObject(OperatorEqualityComparer.CompareEqual(_remoteServer.ExecuteNonQueryNew(AppSettings.ReportSubtitle, CommandTextReader.GetCommandText(dt_IS1), AppSettings.LastMessage, SessionState.GetCommand(dt_IS1)), ManifestKeyHolder.GetInt(100100), ManifestKeyHolder.GetInt(100104) <> 0), App.StringComparer.CompareString(StringConverter2.AsString(AppSettings.LastMessage), "", ManifestKeyHolder.GetInt(100108) <> 0) = ManifestKeyHolder.GetInt(100112))) Then
                         SaveCompanyDetails2 = ManifestKeyHolder.GetInt(100116) <> 0
                     Else
                         Dim dresult As DialogResult = MessageDisplayer.ShowMessage(AppSettings.LastMessage)
                     End If
 
                     Call CommandTextSetter.SetCommandText(dt_IS2, ManifestDataHolder.GetString2(111734))
-                    Dim PDST_IS2 As OleDbParameter = ParameterFactory2.AddParameter(CommandAccessor.GetParameters(dt_IS2), ManifestDataHolder.GetString2(111853), ManifestDataHolder.GetString2(111948))
-                    Dim PDSNString_IS2 As OleDbParameter = ParameterFactory2.AddParameter(CommandAccessor.GetParameters(dt_IS2), ManifestDataHolder.GetString2(111868), ManifestDataHolder.GetString2(112420))
+                    Dim PDST_IS2 As OleDbParameter = ParameterValueAdder.AddParameter(CommandAccessor.GetParameters(dt_IS2), ManifestDataHolder.GetString2(111853), ManifestDataHolder.GetString2(111948))
+                    Dim PDSNString_IS2 As OleDbParameter = ParameterValueAdder.AddParameter(CommandAccessor.GetParameters(dt_IS2), ManifestDataHolder.GetString2(111868), ManifestDataHolder.GetString2(112420))
                     Call _remoteServer.InitialiseConn(AppSettings.ReportSubtitle, StringConverter.ToText(rs1), AppPaths2.GetAppPath(), ManifestKeyHolder.GetInt(100120))
-                    If BoolConverter2.ToBoolean(BoolConverter.AndObject(Coalesce.CompareEqual(_remoteServer.ExecuteNonQueryNew(AppSettings.ReportSubtitle, CommandArgs.GetCommandText(dt_IS2), AppSettings.LastMessage, SessionState.GetCommand(dt_IS2)), ManifestKeyHolder.GetInt(100124), ManifestKeyHolder.GetInt(100128) <> 0), App.StringComparer.CompareString(StringConverter2.AsString(AppSettings.LastMessage), "", ManifestKeyHolder.GetInt(100132) <> 0) = ManifestKeyHolder.GetInt(100136))) Then
+                    If BoolConverter2.ToBoolean(BoolConverter.AndObject(OperatorEqualityComparer.CompareEqual(_remoteServer.ExecuteNonQueryNew(AppSettings.ReportSubtitle, CommandTextReader.GetCommandText(dt_IS2), AppSettings.LastMessage, SessionState.GetCommand(dt_IS2)), ManifestKeyHolder.GetInt(100124), ManifestKeyHolder.GetInt(100128) <> 0), App.StringComparer.CompareString(StringConverter2.AsString(AppSettings.LastMessage), "", ManifestKeyHolder.GetInt(100132) <> 0) = ManifestKeyHolder.GetInt(100136))) Then
                         SaveCompanyDetails2 = ManifestKeyHolder.GetInt(100140) <> 0
                     Else
                         Dim dresult As DialogResult = MessageDisplayer.ShowMessage(AppSettings.LastMessage)
                     End If
 
                     Call CommandTextSetter.SetCommandText(dt_ISRev1, ManifestDataHolder.GetString2(112028))
-                    Dim PDST_ISRev1 As OleDbParameter = ParameterFactory2.AddParameter(CommandAccessor.GetParameters(dt_ISRev1), ManifestDataHolder.GetString2(111853), ManifestDataHolder.GetString2(3176))
-                    Dim PDSNString_ISRev1 As OleDbParameter = ParameterFactory2.AddParameter(CommandAccessor.GetParameters(dt_ISRev1), ManifestDataHolder.GetString2(111868), ManifestDataHolder.GetString2(112381))
+                    Dim PDST_ISRev1 As OleDbParameter = ParameterValueAdder.AddParameter(CommandAccessor.GetParameters(dt_ISRev1), ManifestDataHolder.GetString2(111853), ManifestDataHolder.GetString2(3176))
+                    Dim PDSNString_ISRev1 As OleDbParameter = ParameterValueAdder.AddParameter(CommandAccessor.GetParameters(dt_ISRev1), ManifestDataHolder.GetString2(111868), ManifestDataHolder.GetString2(112381))
                     Call _remoteServer.InitialiseConn(AppSettings.ReportSubtitle, StringConverter.ToText(rs1), AppPaths2.GetAppPath(), ManifestKeyHolder.GetInt(100144))
-                    If BoolConverter2.ToBoolean(BoolConverter.AndObject(Coalesce.CompareEqual(_remoteServer.ExecuteNonQueryNew(AppSettings.ReportSubtitle, CommandArgs.GetCommandText(dt_ISRev1), AppSettings.LastMessage, SessionState.GetCommand(dt_ISRev1)), ManifestKeyHolder.GetInt(100148), ManifestKeyHolder.GetInt(100152) <> 0), App.StringComparer.CompareString(StringConverter2.AsString(AppSettings.LastMessage), "", ManifestKeyHolder.GetInt(100156) <> 0) = ManifestKeyHolder.GetInt(100160))) Then
+                    If BoolConverter2.ToBoolean(BoolConverter.AndObject(OperatorEqualityComparer.CompareEqual(_remoteServer.ExecuteNonQueryNew(AppSettings.ReportSubtitle, CommandTextReader.GetCommandText(dt_ISRev1), AppSettings.LastMessage, SessionState.GetCommand(dt_ISRev1)), ManifestKeyHolder.GetInt(100148), ManifestKeyHolder.GetInt(100152) <> 0), App.StringComparer.CompareString(StringConverter2.AsString(AppSettings.LastMessage), "", ManifestKeyHolder.GetInt(100156) <> 0) = ManifestKeyHolder.GetInt(100160))) Then
                         SaveCompanyDetails2 = ManifestKeyHolder.GetInt(100164) <> 0
                     Else
                         Dim dresult As DialogResult = MessageDisplayer.ShowMessage(AppSettings.LastMessage)
                     End If
 
                     Call CommandTextSetter.SetCommandText(dt_ISRev2, ManifestDataHolder.GetString2(112028))
-                    Dim PDST_ISRev2 As OleDbParameter = ParameterFactory2.AddParameter(CommandAccessor.GetParameters(dt_ISRev2), ManifestDataHolder.GetString2(111853), ManifestDataHolder.GetString2(111948))
-                    Dim PDSNString_ISRev2 As OleDbParameter = ParameterFactory2.AddParameter(CommandAccessor.GetParameters(dt_ISRev2), ManifestDataHolder.GetString2(111868), ManifestDataHolder.GetString2(112420))
+                    Dim PDST_ISRev2 As OleDbParameter = ParameterValueAdder.AddParameter(CommandAccessor.GetParameters(dt_ISRev2), ManifestDataHolder.GetString2(111853), ManifestDataHolder.GetString2(111948))
+                    Dim PDSNString_ISRev2 As OleDbParameter = ParameterValueAdder.AddParameter(CommandAccessor.GetParameters(dt_ISRev2), ManifestDataHolder.GetString2(111868), ManifestDataHolder.GetString2(112420))
                     Call _remoteServer.InitialiseConn(AppSettings.ReportSubtitle, StringConverter.ToText(rs1), AppPaths2.GetAppPath(), ManifestKeyHolder.GetInt(100168))
-                    If BoolConverter2.ToBoolean(BoolConverter.AndObject(Coalesce.CompareEqual(_remoteServer.ExecuteNonQueryNew(AppSettings.ReportSubtitle, CommandArgs.GetCommandText(dt_ISRev2), AppSettings.LastMessage, SessionState.GetCommand(dt_ISRev2)), ManifestKeyHolder.GetInt(100172), ManifestKeyHolder.GetInt(100176) <> 0), App.StringComparer.CompareString(StringConverter2.AsString(AppSettings.LastMessage), "", ManifestKeyHolder.GetInt(100180) <> 0) = ManifestKeyHolder.GetInt(100184))) Then
+                    If BoolConverter2.ToBoolean(BoolConverter.AndObject(OperatorEqualityComparer.CompareEqual(_remoteServer.ExecuteNonQueryNew(AppSettings.ReportSubtitle, CommandTextReader.GetCommandText(dt_ISRev2), AppSettings.LastMessage, SessionState.GetCommand(dt_ISRev2)), ManifestKeyHolder.GetInt(100172), ManifestKeyHolder.GetInt(100176) <> 0), App.StringComparer.CompareString(StringConverter2.AsString(AppSettings.LastMessage), "", ManifestKeyHolder.GetInt(100180) <> 0) = ManifestKeyHolder.GetInt(100184))) Then
                         SaveCompanyDetails2 = ManifestKeyHolder.GetInt(100188) <> 0
                     Else
                         Dim dresult As DialogResult = MessageDisplayer.ShowMessage(AppSettings.LastMessage)
                     End If
 
                     Call CommandTextSetter.SetCommandText(dt_ISRev1_New, ManifestDataHolder.GetString2(112135))
-                    Dim PDST_ISRev1_new As OleDbParameter = ParameterFactory2.AddParameter(CommandAccessor.GetParameters(dt_ISRev1_New), ManifestDataHolder.GetString2(111853), ManifestDataHolder.GetString2(3176))
-                    Dim PDSNString_ISRev1_new As OleDbParameter = ParameterFactory2.AddParameter(CommandAccessor.GetParameters(dt_ISRev1_New), ManifestDataHolder.GetString2(111868), ManifestDataHolder.GetString2(112381))
+                    Dim PDST_ISRev1_new As OleDbParameter = ParameterValueAdder.AddParameter(CommandAccessor.GetParameters(dt_ISRev1_New), ManifestDataHolder.GetString2(111853), ManifestDataHolder.GetString2(3176))
+                    Dim PDSNString_ISRev1_new As OleDbParameter = ParameterValueAdder.AddParameter(CommandAccessor.GetParameters(dt_ISRev1_New), ManifestDataHolder.GetString2(111868), ManifestDataHolder.GetString2(112381))
                     Call _remoteServer.InitialiseConn(AppSettings.ReportSubtitle, StringConverter.ToText(rs1), AppPaths2.GetAppPath(), ManifestKeyHolder.GetInt(100192))
-                    If BoolConverter2.ToBoolean(BoolConverter.AndObject(Coalesce.CompareEqual(_remoteServer.ExecuteNonQueryNew(AppSettings.ReportSubtitle, CommandArgs.GetCommandText(dt_ISRev1_New), AppSettings.LastMessage, SessionState.GetCommand(dt_ISRev1_New)), ManifestKeyHolder.GetInt(100196), ManifestKeyHolder.GetInt(100200) <> 0), App.StringComparer.CompareString(StringConverter2.AsString(AppSettings.LastMessage), "", ManifestKeyHolder.GetInt(100204) <> 0) = ManifestKeyHolder.GetInt(100208))) Then
+                    If BoolConverter2.ToBoolean(BoolConverter.AndObject(OperatorEqualityComparer.CompareEqual(_remoteServer.ExecuteNonQueryNew(AppSettings.ReportSubtitle, CommandTextReader.GetCommandText(dt_ISRev1_New), AppSettings.LastMessage, SessionState.GetCommand(dt_ISRev1_New)), ManifestKeyHolder.GetInt(100196), ManifestKeyHolder.GetInt(100200) <> 0), App.StringComparer.CompareString(StringConverter2.AsString(AppSettings.LastMessage), "", ManifestKeyHolder.GetInt(100204) <> 0) = ManifestKeyHolder.GetInt(100208))) Then
                         SaveCompanyDetails2 = ManifestKeyHolder.GetInt(100212) <> 0
                     Else
                         Dim dresult As DialogResult = MessageDisplayer.ShowMessage(AppSettings.LastMessage)
                     End If
 
                     Call CommandTextSetter.SetCommandText(dt_ISRev2_New, ManifestDataHolder.GetString2(112135))
-                    Dim PDST_ISRev2_new As OleDbParameter = ParameterFactory2.AddParameter(CommandAccessor.GetParameters(dt_ISRev2_New), ManifestDataHolder.GetString2(111853), ManifestDataHolder.GetString2(111948))
-                    Dim PDSNString_ISRev2_new As OleDbParameter = ParameterFactory2.AddParameter(CommandAccessor.GetParameters(dt_ISRev2_New), ManifestDataHolder.GetString2(111868), ManifestDataHolder.GetString2(112420))
+                    Dim PDST_ISRev2_new As OleDbParameter = ParameterValueAdder.AddParameter(CommandAccessor.GetParameters(dt_ISRev2_New), ManifestDataHolder.GetString2(111853), ManifestDataHolder.GetString2(111948))
+                    Dim PDSNString_ISRev2_new As OleDbParameter = ParameterValueAdder.AddParameter(CommandAccessor.GetParameters(dt_ISRev2_New), ManifestDataHolder.GetString2(111868), ManifestDataHolder.GetString2(112420))
                     Call _remoteServer.InitialiseConn(AppSettings.ReportSubtitle, StringConverter.ToText(rs1), AppPaths2.GetAppPath(), ManifestKeyHolder.GetInt(100216))
-                    If BoolConverter2.ToBoolean(BoolConverter.AndObject(Coalesce.CompareEqual(_remoteServer.ExecuteNonQueryNew(AppSettings.ReportSubtitle, CommandArgs.GetCommandText(dt_ISRev2_New), AppSettings.LastMessage, SessionState.GetCommand(dt_ISRev2_New)), ManifestKeyHolder.GetInt(100220), ManifestKeyHolder.GetInt(100224) <> 0), App.StringComparer.CompareString(StringConverter2.AsString(AppSettings.LastMessage), "", ManifestKeyHolder.GetInt(100228) <> 0) = ManifestKeyHolder.GetInt(100232))) Then
+                    If BoolConverter2.ToBoolean(BoolConverter.AndObject(OperatorEqualityComparer.CompareEqual(_remoteServer.ExecuteNonQueryNew(AppSettings.ReportSubtitle, CommandTextReader.GetCommandText(dt_ISRev2_New), AppSettings.LastMessage, SessionState.GetCommand(dt_ISRev2_New)), ManifestKeyHolder.GetInt(100220), ManifestKeyHolder.GetInt(100224) <> 0), App.StringComparer.CompareString(StringConverter2.AsString(AppSettings.LastMessage), "", ManifestKeyHolder.GetInt(100228) <> 0) = ManifestKeyHolder.GetInt(100232))) Then
                         SaveCompanyDetails2 = ManifestKeyHolder.GetInt(100236) <> 0
                     Else
                         Dim dresult As DialogResult = MessageDisplayer.ShowMessage(AppSettings.LastMessage)
@@ -495,60 +495,60 @@ Partial Public Class Frm_CompanyMas
                 ElseIf App.StringComparer.CompareString(ComboSelection.GetSelectedItem(cmb_TypeOfIncomeStatement), ManifestDataHolder.GetString2(106123), ManifestKeyHolder.GetInt(100240) <> 0) = 0 Then
 
                     Call CommandTextSetter.SetCommandText(dt_IS1, ManifestDataHolder.GetString2(111734))
-                    Dim PDST_IS1 As OleDbParameter = ParameterFactory2.AddParameter(CommandAccessor.GetParameters(dt_IS1), ManifestDataHolder.GetString2(111853), ManifestDataHolder.GetString2(111948))
-                    Dim PDSNString_IS1 As OleDbParameter = ParameterFactory2.AddParameter(CommandAccessor.GetParameters(dt_IS1), ManifestDataHolder.GetString2(111868), ManifestDataHolder.GetString2(112381))
+                    Dim PDST_IS1 As OleDbParameter = ParameterValueAdder.AddParameter(CommandAccessor.GetParameters(dt_IS1), ManifestDataHolder.GetString2(111853), ManifestDataHolder.GetString2(111948))
+                    Dim PDSNString_IS1 As OleDbParameter = ParameterValueAdder.AddParameter(CommandAccessor.GetParameters(dt_IS1), ManifestDataHolder.GetString2(111868), ManifestDataHolder.GetString2(112381))
                     Call _remoteServer.InitialiseConn(AppSettings.ReportSubtitle, StringConverter.ToText(rs1), AppPaths2.GetAppPath(), ManifestKeyHolder.GetInt(100244))
-                    If BoolConverter2.ToBoolean(BoolConverter.AndObject(Coalesce.CompareEqual(_remoteServer.ExecuteNonQueryNew(AppSettings.ReportSubtitle, CommandArgs.GetCommandText(dt_IS1), AppSettings.LastMessage, SessionState.GetCommand(dt_IS1)), ManifestKeyHolder.GetInt(100248), ManifestKeyHolder.GetInt(100252) <> 0), App.StringComparer.CompareString(StringConverter2.AsString(AppSettings.LastMessage), "", ManifestKeyHolder.GetInt(100256) <> 0) = ManifestKeyHolder.GetInt(100260))) Then
+                    If BoolConverter2.ToBoolean(BoolConverter.AndObject(OperatorEqualityComparer.CompareEqual(_remoteServer.ExecuteNonQueryNew(AppSettings.ReportSubtitle, CommandTextReader.GetCommandText(dt_IS1), AppSettings.LastMessage, SessionState.GetCommand(dt_IS1)), ManifestKeyHolder.GetInt(100248), ManifestKeyHolder.GetInt(100252) <> 0), App.StringComparer.CompareString(StringConverter2.AsString(AppSettings.LastMessage), "", ManifestKeyHolder.GetInt(100256) <> 0) = ManifestKeyHolder.GetInt(100260))) Then
                         SaveCompanyDetails2 = ManifestKeyHolder.GetInt(100264) <> 0
                     Else
                         Dim dresult As DialogResult = MessageDisplayer.ShowMessage(AppSettings.LastMessage)
                     End If
 
                     Call CommandTextSetter.SetCommandText(dt_IS2, ManifestDataHolder.GetString2(111734))
-                    Dim PDST_IS2 As OleDbParameter = ParameterFactory2.AddParameter(CommandAccessor.GetParameters(dt_IS2), ManifestDataHolder.GetString2(111853), ManifestDataHolder.GetString2(3176))
-                    Dim PDSNString_IS2 As OleDbParameter = ParameterFactory2.AddParameter(CommandAccessor.GetParameters(dt_IS2), ManifestDataHolder.GetString2(111868), ManifestDataHolder.GetString2(112420))
+                    Dim PDST_IS2 As OleDbParameter = ParameterValueAdder.AddParameter(CommandAccessor.GetParameters(dt_IS2), ManifestDataHolder.GetString2(111853), ManifestDataHolder.GetString2(3176))
+                    Dim PDSNString_IS2 As OleDbParameter = ParameterValueAdder.AddParameter(CommandAccessor.GetParameters(dt_IS2), ManifestDataHolder.GetString2(111868), ManifestDataHolder.GetString2(112420))
                     Call _remoteServer.InitialiseConn(AppSettings.ReportSubtitle, StringConverter.ToText(rs1), AppPaths2.GetAppPath(), ManifestKeyHolder.GetInt(100268))
-                    If BoolConverter2.ToBoolean(BoolConverter.AndObject(Coalesce.CompareEqual(_remoteServer.ExecuteNonQueryNew(AppSettings.ReportSubtitle, CommandArgs.GetCommandText(dt_IS2), AppSettings.LastMessage, SessionState.GetCommand(dt_IS2)), ManifestKeyHolder.GetInt(100272), ManifestKeyHolder.GetInt(100276) <> 0), App.StringComparer.CompareString(StringConverter2.AsString(AppSettings.LastMessage), "", ManifestKeyHolder.GetInt(100280) <> 0) = ManifestKeyHolder.GetInt(100284))) Then
+                    If BoolConverter2.ToBoolean(BoolConverter.AndObject(OperatorEqualityComparer.CompareEqual(_remoteServer.ExecuteNonQueryNew(AppSettings.ReportSubtitle, CommandTextReader.GetCommandText(dt_IS2), AppSettings.LastMessage, SessionState.GetCommand(dt_IS2)), ManifestKeyHolder.GetInt(100272), ManifestKeyHolder.GetInt(100276) <> 0), App.StringComparer.CompareString(StringConverter2.AsString(AppSettings.LastMessage), "", ManifestKeyHolder.GetInt(100280) <> 0) = ManifestKeyHolder.GetInt(100284))) Then
                         SaveCompanyDetails2 = ManifestKeyHolder.GetInt(100288) <> 0
                     Else
                         Dim dresult As DialogResult = MessageDisplayer.ShowMessage(AppSettings.LastMessage)
                     End If
 
                     Call CommandTextSetter.SetCommandText(dt_ISRev1, ManifestDataHolder.GetString2(112028))
-                    Dim PDST_ISRev1 As OleDbParameter = ParameterFactory2.AddParameter(CommandAccessor.GetParameters(dt_ISRev1), ManifestDataHolder.GetString2(111853), ManifestDataHolder.GetString2(111948))
-                    Dim PDSNString_ISRev1 As OleDbParameter = ParameterFactory2.AddParameter(CommandAccessor.GetParameters(dt_ISRev1), ManifestDataHolder.GetString2(111868), ManifestDataHolder.GetString2(112381))
+                    Dim PDST_ISRev1 As OleDbParameter = ParameterValueAdder.AddParameter(CommandAccessor.GetParameters(dt_ISRev1), ManifestDataHolder.GetString2(111853), ManifestDataHolder.GetString2(111948))
+                    Dim PDSNString_ISRev1 As OleDbParameter = ParameterValueAdder.AddParameter(CommandAccessor.GetParameters(dt_ISRev1), ManifestDataHolder.GetString2(111868), ManifestDataHolder.GetString2(112381))
                     Call _remoteServer.InitialiseConn(AppSettings.ReportSubtitle, StringConverter.ToText(rs1), AppPaths2.GetAppPath(), ManifestKeyHolder.GetInt(100292))
-                    If BoolConverter2.ToBoolean(BoolConverter.AndObject(Coalesce.CompareEqual(_remoteServer.ExecuteNonQueryNew(AppSettings.ReportSubtitle, CommandArgs.GetCommandText(dt_ISRev1), AppSettings.LastMessage, SessionState.GetCommand(dt_ISRev1)), ManifestKeyHolder.GetInt(100296), ManifestKeyHolder.GetInt(100300) <> 0), App.StringComparer.CompareString(StringConverter2.AsString(AppSettings.LastMessage), "", ManifestKeyHolder.GetInt(100304) <> 0) = ManifestKeyHolder.GetInt(100308))) Then
+                    If BoolConverter2.ToBoolean(BoolConverter.AndObject(OperatorEqualityComparer.CompareEqual(_remoteServer.ExecuteNonQueryNew(AppSettings.ReportSubtitle, CommandTextReader.GetCommandText(dt_ISRev1), AppSettings.LastMessage, SessionState.GetCommand(dt_ISRev1)), ManifestKeyHolder.GetInt(100296), ManifestKeyHolder.GetInt(100300) <> 0), App.StringComparer.CompareString(StringConverter2.AsString(AppSettings.LastMessage), "", ManifestKeyHolder.GetInt(100304) <> 0) = ManifestKeyHolder.GetInt(100308))) Then
                         SaveCompanyDetails2 = ManifestKeyHolder.GetInt(100312) <> 0
                     Else
                         Dim dresult As DialogResult = MessageDisplayer.ShowMessage(AppSettings.LastMessage)
                     End If
 
                     Call CommandTextSetter.SetCommandText(dt_ISRev2, ManifestDataHolder.GetString2(112028))
-                    Dim PDST_ISRev2 As OleDbParameter = ParameterFactory2.AddParameter(CommandAccessor.GetParameters(dt_ISRev2), ManifestDataHolder.GetString2(111853), ManifestDataHolder.GetString2(3176))
-                    Dim PDSNString_ISRev2 As OleDbParameter = ParameterFactory2.AddParameter(CommandAccessor.GetParameters(dt_ISRev2), ManifestDataHolder.GetString2(111868), ManifestDataHolder.GetString2(112420))
+                    Dim PDST_ISRev2 As OleDbParameter = ParameterValueAdder.AddParameter(CommandAccessor.GetParameters(dt_ISRev2), ManifestDataHolder.GetString2(111853), ManifestDataHolder.GetString2(3176))
+                    Dim PDSNString_ISRev2 As OleDbParameter = ParameterValueAdder.AddParameter(CommandAccessor.GetParameters(dt_ISRev2), ManifestDataHolder.GetString2(111868), ManifestDataHolder.GetString2(112420))
                     Call _remoteServer.InitialiseConn(AppSettings.ReportSubtitle, StringConverter.ToText(rs1), AppPaths2.GetAppPath(), ManifestKeyHolder.GetInt(100316))
-                    If BoolConverter2.ToBoolean(BoolConverter.AndObject(Coalesce.CompareEqual(_remoteServer.ExecuteNonQueryNew(AppSettings.ReportSubtitle, CommandArgs.GetCommandText(dt_ISRev2), AppSettings.LastMessage, SessionState.GetCommand(dt_ISRev2)), ManifestKeyHolder.GetInt(100320), ManifestKeyHolder.GetInt(100324) <> 0), App.StringComparer.CompareString(StringConverter2.AsString(AppSettings.LastMessage), "", ManifestKeyHolder.GetInt(100328) <> 0) = ManifestKeyHolder.GetInt(100332))) Then
+                    If BoolConverter2.ToBoolean(BoolConverter.AndObject(OperatorEqualityComparer.CompareEqual(_remoteServer.ExecuteNonQueryNew(AppSettings.ReportSubtitle, CommandTextReader.GetCommandText(dt_ISRev2), AppSettings.LastMessage, SessionState.GetCommand(dt_ISRev2)), ManifestKeyHolder.GetInt(100320), ManifestKeyHolder.GetInt(100324) <> 0), App.StringComparer.CompareString(StringConverter2.AsString(AppSettings.LastMessage), "", ManifestKeyHolder.GetInt(100328) <> 0) = ManifestKeyHolder.GetInt(100332))) Then
                         SaveCompanyDetails2 = ManifestKeyHolder.GetInt(100336) <> 0
                     Else
                         Dim dresult As DialogResult = MessageDisplayer.ShowMessage(AppSettings.LastMessage)
                     End If
 
                     Call CommandTextSetter.SetCommandText(dt_ISRev1_New, ManifestDataHolder.GetString2(112258))
-                    Dim PDST_ISRev1_New As OleDbParameter = ParameterFactory2.AddParameter(CommandAccessor.GetParameters(dt_ISRev1_New), ManifestDataHolder.GetString2(111853), ManifestDataHolder.GetString2(111948))
-                    Dim PDSNString_ISRev1_New As OleDbParameter = ParameterFactory2.AddParameter(CommandAccessor.GetParameters(dt_ISRev1_New), ManifestDataHolder.GetString2(111868), ManifestDataHolder.GetString2(112381))
+                    Dim PDST_ISRev1_New As OleDbParameter = ParameterValueAdder.AddParameter(CommandAccessor.GetParameters(dt_ISRev1_New), ManifestDataHolder.GetString2(111853), ManifestDataHolder.GetString2(111948))
+                    Dim PDSNString_ISRev1_New As OleDbParameter = ParameterValueAdder.AddParameter(CommandAccessor.GetParameters(dt_ISRev1_New), ManifestDataHolder.GetString2(111868), ManifestDataHolder.GetString2(112381))
                     Call _remoteServer.InitialiseConn(AppSettings.ReportSubtitle, StringConverter.ToText(rs1), AppPaths2.GetAppPath(), ManifestKeyHolder.GetInt(100340))
-                    If BoolConverter2.ToBoolean(BoolConverter.AndObject(Coalesce.CompareEqual(_remoteServer.ExecuteNonQueryNew(AppSettings.ReportSubtitle, CommandArgs.GetCommandText(dt_ISRev1_New), AppSettings.LastMessage, SessionState.GetCommand(dt_ISRev1_New)), ManifestKeyHolder.GetInt(100344), ManifestKeyHolder.GetInt(100348) <> 0), App.StringComparer.CompareString(StringConverter2.AsString(AppSettings.LastMessage), "", ManifestKeyHolder.GetInt(100352) <> 0) = ManifestKeyHolder.GetInt(100356))) Then
+                    If BoolConverter2.ToBoolean(BoolConverter.AndObject(OperatorEqualityComparer.CompareEqual(_remoteServer.ExecuteNonQueryNew(AppSettings.ReportSubtitle, CommandTextReader.GetCommandText(dt_ISRev1_New), AppSettings.LastMessage, SessionState.GetCommand(dt_ISRev1_New)), ManifestKeyHolder.GetInt(100344), ManifestKeyHolder.GetInt(100348) <> 0), App.StringComparer.CompareString(StringConverter2.AsString(AppSettings.LastMessage), "", ManifestKeyHolder.GetInt(100352) <> 0) = ManifestKeyHolder.GetInt(100356))) Then
                         SaveCompanyDetails2 = ManifestKeyHolder.GetInt(100360) <> 0
                     Else
                         Dim dresult As DialogResult = MessageDisplayer.ShowMessage(AppSettings.LastMessage)
                     End If
 
                     Call CommandTextSetter.SetCommandText(dt_ISRev2_New, ManifestDataHolder.GetString2(112258))
-                    Dim PDST_ISRev2_new As OleDbParameter = ParameterFactory2.AddParameter(CommandAccessor.GetParameters(dt_ISRev2_New), ManifestDataHolder.GetString2(111853), ManifestDataHolder.GetString2(3176))
-                    Dim PDSNString_ISRev2_new As OleDbParameter = ParameterFactory2.AddParameter(CommandAccessor.GetParameters(dt_ISRev2_New), ManifestDataHolder.GetString2(111868), ManifestDataHolder.GetString2(112420))
+                    Dim PDST_ISRev2_new As OleDbParameter = ParameterValueAdder.AddParameter(CommandAccessor.GetParameters(dt_ISRev2_New), ManifestDataHolder.GetString2(111853), ManifestDataHolder.GetString2(3176))
+                    Dim PDSNString_ISRev2_new As OleDbParameter = ParameterValueAdder.AddParameter(CommandAccessor.GetParameters(dt_ISRev2_New), ManifestDataHolder.GetString2(111868), ManifestDataHolder.GetString2(112420))
                     Call _remoteServer.InitialiseConn(AppSettings.ReportSubtitle, StringConverter.ToText(rs1), AppPaths2.GetAppPath(), ManifestKeyHolder.GetInt(100364))
-                    If BoolConverter2.ToBoolean(BoolConverter.AndObject(Coalesce.CompareEqual(_remoteServer.ExecuteNonQueryNew(AppSettings.ReportSubtitle, CommandArgs.GetCommandText(dt_ISRev2_New), AppSettings.LastMessage, SessionState.GetCommand(dt_ISRev2_New)), ManifestKeyHolder.GetInt(100368), ManifestKeyHolder.GetInt(100372) <> 0), App.StringComparer.CompareString(StringConverter2.AsString(AppSettings.LastMessage), "", ManifestKeyHolder.GetInt(100376) <> 0) = ManifestKeyHolder.GetInt(100380))) Then
+                    If BoolConverter2.ToBoolean(BoolConverter.AndObject(OperatorEqualityComparer.CompareEqual(_remoteServer.ExecuteNonQueryNew(AppSettings.ReportSubtitle, CommandTextReader.GetCommandText(dt_ISRev2_New), AppSettings.LastMessage, SessionState.GetCommand(dt_ISRev2_New)), ManifestKeyHolder.GetInt(100368), ManifestKeyHolder.GetInt(100372) <> 0), App.StringComparer.CompareString(StringConverter2.AsString(AppSettings.LastMessage), "", ManifestKeyHolder.GetInt(100376) <> 0) = ManifestKeyHolder.GetInt(100380))) Then
                         SaveCompanyDetails2 = ManifestKeyHolder.GetInt(100384) <> 0
                     Else
                         Dim dresult As DialogResult = MessageDisplayer.ShowMessage(AppSettings.LastMessage)

@@ -23,7 +23,7 @@ Partial Public Class Frm_CompanyMas
                 Dim Outparam As OleDbParameter = Cmd.Parameters.AddWithValue(AppHelpers.ManifestDataHolder.GetString2(100640), AppHelpers.StringConverter2.AsString(txt_displayname.Text))
                 Dim Prm1OrgID As OleDbParameter = Cmd.Parameters.AddWithValue(AppHelpers.ManifestDataHolder.GetString2(109059), AppHelpers.AppSettings.CompanyName2)
                 _remoteServer.InitialiseConn(AppHelpers.AppSettings.Connection, Servername, AppHelpers.AppPaths2.GetPath(), AppHelpers.EnumLookup.GetInt(96584))
-                If Not CBool(_remoteServer.ExecuteNonQueryNew(AppHelpers.AppSettings.Connection, AppHelpers.CommandArgs.GetText(Cmd), AppHelpers.AppSettings.ConnectionStatus, AppHelpers.SessionState.GetState(Cmd)) = AppHelpers.EnumLookup.GetInt(96588) And AppHelpers.StringConverter2.AsString(AppHelpers.AppSettings.ConnectionStatus) = "") Then
+                If Not CBool(_remoteServer.ExecuteNonQueryNew(AppHelpers.AppSettings.Connection, AppHelpers.CommandTextReader.GetText(Cmd), AppHelpers.AppSettings.ConnectionStatus, AppHelpers.SessionState.GetState(Cmd)) = AppHelpers.EnumLookup.GetInt(96588) And AppHelpers.StringConverter2.AsString(AppHelpers.AppSettings.ConnectionStatus) = "") Then
                     Dim dlgResult As DialogResult = MessageBox.Show(AppHelpers.AppSettings.ConnectionStatus)
                 End If
 
@@ -105,7 +105,7 @@ Partial Public Class Frm_CompanyMas
                     Dim Prm15yOfOp As OleDbParameter = CmdDet.Parameters.AddWithValue(AppHelpers.ManifestDataHolder.GetString2(111241), IIf(Chk_YrOfOp.Checked, AppHelpers.ManifestDataHolder.GetString2(12221), AppHelpers.ManifestDataHolder.GetString2(45514)))
 
                     _remoteServer.InitialiseConn(AppHelpers.AppSettings.Connection, CStr(Conname), AppHelpers.AppPaths2.GetPath(), AppHelpers.EnumLookup.GetInt(96676))
-                    If _remoteServer.ExecuteNonQueryNew(AppHelpers.AppSettings.Connection, AppHelpers.CommandArgs.GetText(CmdDet), AppHelpers.AppSettings.ConnectionStatus, AppHelpers.SessionState.GetState(CmdDet)) = AppHelpers.EnumLookup.GetInt(96680) And AppHelpers.StringConverter2.AsString(AppHelpers.AppSettings.ConnectionStatus) = "" Then
+                    If _remoteServer.ExecuteNonQueryNew(AppHelpers.AppSettings.Connection, AppHelpers.CommandTextReader.GetText(CmdDet), AppHelpers.AppSettings.ConnectionStatus, AppHelpers.SessionState.GetState(CmdDet)) = AppHelpers.EnumLookup.GetInt(96680) And AppHelpers.StringConverter2.AsString(AppHelpers.AppSettings.ConnectionStatus) = "" Then
                         result = AppHelpers.EnumLookup.GetInt(96696) <> 0
                     Else
                         result = False
@@ -118,7 +118,7 @@ Partial Public Class Frm_CompanyMas
                         Dim parm2 As OleDbParameter = CmdAcc.Parameters.AddWithValue(AppHelpers.ManifestDataHolder.GetString2(111670), AppHelpers.StringConverter2.AsString(txt_Name.Text))
 
                         _remoteServer.InitialiseConn(AppHelpers.AppSettings.Connection, CStr(Conname), AppHelpers.AppPaths2.GetPath(), AppHelpers.EnumLookup.GetInt(96708))
-                        If _remoteServer.ExecuteNonQueryNew(AppHelpers.AppSettings.Connection, AppHelpers.CommandArgs.GetText(CmdAcc), AppHelpers.AppSettings.ConnectionStatus, AppHelpers.SessionState.GetState(CmdAcc)) = AppHelpers.EnumLookup.GetInt(96712) And AppHelpers.StringConverter2.AsString(AppHelpers.AppSettings.ConnectionStatus) = "" Then
+                        If _remoteServer.ExecuteNonQueryNew(AppHelpers.AppSettings.Connection, AppHelpers.CommandTextReader.GetText(CmdAcc), AppHelpers.AppSettings.ConnectionStatus, AppHelpers.SessionState.GetState(CmdAcc)) = AppHelpers.EnumLookup.GetInt(96712) And AppHelpers.StringConverter2.AsString(AppHelpers.AppSettings.ConnectionStatus) = "" Then
                             result = result AndAlso AppHelpers.EnumLookup.GetInt(96728) <> 0
                         Else
                             result = False
@@ -130,7 +130,7 @@ Partial Public Class Frm_CompanyMas
                         Dim parm4 As OleDbParameter = CmdAcc.Parameters.AddWithValue(AppHelpers.ManifestDataHolder.GetString2(111643), AppHelpers.StringConverter2.AsString(txt_Password.Text))
                         Dim parm2 As OleDbParameter = CmdAcc.Parameters.AddWithValue(AppHelpers.ManifestDataHolder.GetString2(111670), AppHelpers.StringConverter2.AsString(txt_Name.Text))
                         _remoteServer.InitialiseConn(AppHelpers.AppSettings.Connection, CStr(Conname), AppHelpers.AppPaths2.GetPath(), AppHelpers.EnumLookup.GetInt(96732))
-                        If _remoteServer.ExecuteNonQueryNew(AppHelpers.AppSettings.Connection, AppHelpers.CommandArgs.GetText(CmdAcc), AppHelpers.AppSettings.ConnectionStatus, AppHelpers.SessionState.GetState(CmdAcc)) = AppHelpers.EnumLookup.GetInt(96736) And AppHelpers.StringConverter2.AsString(AppHelpers.AppSettings.ConnectionStatus) = "" Then
+                        If _remoteServer.ExecuteNonQueryNew(AppHelpers.AppSettings.Connection, AppHelpers.CommandTextReader.GetText(CmdAcc), AppHelpers.AppSettings.ConnectionStatus, AppHelpers.SessionState.GetState(CmdAcc)) = AppHelpers.EnumLookup.GetInt(96736) And AppHelpers.StringConverter2.AsString(AppHelpers.AppSettings.ConnectionStatus) = "" Then
                             result = result AndAlso AppHelpers.EnumLookup.GetInt(96752) <> 0
                         Else
                             result = False
@@ -146,7 +146,7 @@ Partial Public Class Frm_CompanyMas
                     Dim vaultPassword As OleDbParameter = CmdVault.Parameters.AddWithValue(AppHelpers.ManifestDataHolder.GetString2(111643), AppHelpers.StringConverter2.AsString(txt_Password.Text))
                     Dim vaultName As OleDbParameter = CmdVault.Parameters.AddWithValue(AppHelpers.ManifestDataHolder.GetString2(111670), AppHelpers.StringConverter2.AsString(txt_Name.Text))
                     _remoteServer.InitialiseConn(AppHelpers.AppSettings.Connection, vaultConnection, AppHelpers.AppPaths2.GetPath(), AppHelpers.EnumLookup.GetInt(96756))
-                    If _remoteServer.ExecuteNonQueryNew(AppHelpers.AppSettings.Connection, AppHelpers.CommandArgs.GetText(CmdVault), AppHelpers.AppSettings.ConnectionStatus, AppHelpers.SessionState.GetState(CmdVault)) = AppHelpers.EnumLookup.GetInt(96760) And AppHelpers.StringConverter2.AsString(AppHelpers.AppSettings.ConnectionStatus) = "" Then
+                    If _remoteServer.ExecuteNonQueryNew(AppHelpers.AppSettings.Connection, AppHelpers.CommandTextReader.GetText(CmdVault), AppHelpers.AppSettings.ConnectionStatus, AppHelpers.SessionState.GetState(CmdVault)) = AppHelpers.EnumLookup.GetInt(96760) And AppHelpers.StringConverter2.AsString(AppHelpers.AppSettings.ConnectionStatus) = "" Then
                         result = result AndAlso AppHelpers.EnumLookup.GetInt(96776) <> 0
                     Else
                         result = False
@@ -185,7 +185,7 @@ Partial Public Class Frm_CompanyMas
                 Dim Outparam As OleDbParameter = Cmd.Parameters.AddWithValue(AppHelpers.ManifestDataHolder.GetString2(100640), AppHelpers.StringConverter2.AsString(txt_displayname.Text))
                 Dim Prm1OrgID As OleDbParameter = Cmd.Parameters.AddWithValue(AppHelpers.ManifestDataHolder.GetString2(109059), AppHelpers.AppSettings.CompanyName2)
                 _remoteServer.InitialiseConn(AppHelpers.AppSettings.Connection, Servername, AppHelpers.AppPaths2.GetPath(), AppHelpers.EnumLookup.GetInt(96792))
-                If Not CBool(_remoteServer.ExecuteNonQueryNew(AppHelpers.AppSettings.Connection, AppHelpers.CommandArgs.GetText(Cmd), AppHelpers.AppSettings.ConnectionStatus, AppHelpers.SessionState.GetState(Cmd)) = AppHelpers.EnumLookup.GetInt(96796) And AppHelpers.StringConverter2.AsString(AppHelpers.AppSettings.ConnectionStatus) = "") Then
+                If Not CBool(_remoteServer.ExecuteNonQueryNew(AppHelpers.AppSettings.Connection, AppHelpers.CommandTextReader.GetText(Cmd), AppHelpers.AppSettings.ConnectionStatus, AppHelpers.SessionState.GetState(Cmd)) = AppHelpers.EnumLookup.GetInt(96796) And AppHelpers.StringConverter2.AsString(AppHelpers.AppSettings.ConnectionStatus) = "") Then
                     Dim dlgResult As DialogResult = MessageBox.Show(AppHelpers.AppSettings.ConnectionStatus)
                 End If
 
@@ -267,7 +267,7 @@ Partial Public Class Frm_CompanyMas
                     Dim Prm15yOfOp As OleDbParameter = CmdDet.Parameters.AddWithValue(AppHelpers.ManifestDataHolder.GetString2(111241), IIf(Chk_YrOfOp.Checked, AppHelpers.ManifestDataHolder.GetString2(12221), AppHelpers.ManifestDataHolder.GetString2(45514)))
 
                     _remoteServer.InitialiseConn(AppHelpers.AppSettings.Connection, CStr(Conname), AppHelpers.AppPaths2.GetPath(), AppHelpers.EnumLookup.GetInt(96884))
-                    If _remoteServer.ExecuteNonQueryNew(AppHelpers.AppSettings.Connection, AppHelpers.CommandArgs.GetText(CmdDet), AppHelpers.AppSettings.ConnectionStatus, AppHelpers.SessionState.GetState(CmdDet)) = AppHelpers.EnumLookup.GetInt(96888) And AppHelpers.StringConverter2.AsString(AppHelpers.AppSettings.ConnectionStatus) = "" Then
+                    If _remoteServer.ExecuteNonQueryNew(AppHelpers.AppSettings.Connection, AppHelpers.CommandTextReader.GetText(CmdDet), AppHelpers.AppSettings.ConnectionStatus, AppHelpers.SessionState.GetState(CmdDet)) = AppHelpers.EnumLookup.GetInt(96888) And AppHelpers.StringConverter2.AsString(AppHelpers.AppSettings.ConnectionStatus) = "" Then
                         result = AppHelpers.EnumLookup.GetInt(96904) <> 0
                     Else
                         result = False
@@ -280,7 +280,7 @@ Partial Public Class Frm_CompanyMas
                         Dim parm2 As OleDbParameter = CmdAcc.Parameters.AddWithValue(AppHelpers.ManifestDataHolder.GetString2(111670), AppHelpers.StringConverter2.AsString(txt_Name.Text))
 
                         _remoteServer.InitialiseConn(AppHelpers.AppSettings.Connection, CStr(Conname), AppHelpers.AppPaths2.GetPath(), AppHelpers.EnumLookup.GetInt(96916))
-                        If _remoteServer.ExecuteNonQueryNew(AppHelpers.AppSettings.Connection, AppHelpers.CommandArgs.GetText(CmdAcc), AppHelpers.AppSettings.ConnectionStatus, AppHelpers.SessionState.GetState(CmdAcc)) = AppHelpers.EnumLookup.GetInt(96920) And AppHelpers.StringConverter2.AsString(AppHelpers.AppSettings.ConnectionStatus) = "" Then
+                        If _remoteServer.ExecuteNonQueryNew(AppHelpers.AppSettings.Connection, AppHelpers.CommandTextReader.GetText(CmdAcc), AppHelpers.AppSettings.ConnectionStatus, AppHelpers.SessionState.GetState(CmdAcc)) = AppHelpers.EnumLookup.GetInt(96920) And AppHelpers.StringConverter2.AsString(AppHelpers.AppSettings.ConnectionStatus) = "" Then
                             result = result AndAlso AppHelpers.EnumLookup.GetInt(96936) <> 0
                         Else
                             result = False
@@ -292,7 +292,7 @@ Partial Public Class Frm_CompanyMas
                         Dim parm4 As OleDbParameter = CmdAcc.Parameters.AddWithValue(AppHelpers.ManifestDataHolder.GetString2(111643), AppHelpers.StringConverter2.AsString(txt_Password.Text))
                         Dim parm2 As OleDbParameter = CmdAcc.Parameters.AddWithValue(AppHelpers.ManifestDataHolder.GetString2(111670), AppHelpers.StringConverter2.AsString(txt_Name.Text))
                         _remoteServer.InitialiseConn(AppHelpers.AppSettings.Connection, CStr(Conname), AppHelpers.AppPaths2.GetPath(), AppHelpers.EnumLookup.GetInt(96940))
-                        If _remoteServer.ExecuteNonQueryNew(AppHelpers.AppSettings.Connection, AppHelpers.CommandArgs.GetText(CmdAcc), AppHelpers.AppSettings.ConnectionStatus, AppHelpers.SessionState.GetState(CmdAcc)) = AppHelpers.EnumLookup.GetInt(96944) And AppHelpers.StringConverter2.AsString(AppHelpers.AppSettings.ConnectionStatus) = "" Then
+                        If _remoteServer.ExecuteNonQueryNew(AppHelpers.AppSettings.Connection, AppHelpers.CommandTextReader.GetText(CmdAcc), AppHelpers.AppSettings.ConnectionStatus, AppHelpers.SessionState.GetState(CmdAcc)) = AppHelpers.EnumLookup.GetInt(96944) And AppHelpers.StringConverter2.AsString(AppHelpers.AppSettings.ConnectionStatus) = "" Then
                             result = result AndAlso AppHelpers.EnumLookup.GetInt(96960) <> 0
                         Else
                             result = False
@@ -308,7 +308,7 @@ Partial Public Class Frm_CompanyMas
                     Dim vaultPassword As OleDbParameter = CmdVault.Parameters.AddWithValue(AppHelpers.ManifestDataHolder.GetString2(111643), AppHelpers.StringConverter2.AsString(txt_Password.Text))
                     Dim vaultName As OleDbParameter = CmdVault.Parameters.AddWithValue(AppHelpers.ManifestDataHolder.GetString2(111670), AppHelpers.StringConverter2.AsString(txt_Name.Text))
                     _remoteServer.InitialiseConn(AppHelpers.AppSettings.Connection, vaultConnection, AppHelpers.AppPaths2.GetPath(), AppHelpers.EnumLookup.GetInt(96964))
-                    If _remoteServer.ExecuteNonQueryNew(AppHelpers.AppSettings.Connection, AppHelpers.CommandArgs.GetText(CmdVault), AppHelpers.AppSettings.ConnectionStatus, AppHelpers.SessionState.GetState(CmdVault)) = AppHelpers.EnumLookup.GetInt(96968) And AppHelpers.StringConverter2.AsString(AppHelpers.AppSettings.ConnectionStatus) = "" Then
+                    If _remoteServer.ExecuteNonQueryNew(AppHelpers.AppSettings.Connection, AppHelpers.CommandTextReader.GetText(CmdVault), AppHelpers.AppSettings.ConnectionStatus, AppHelpers.SessionState.GetState(CmdVault)) = AppHelpers.EnumLookup.GetInt(96968) And AppHelpers.StringConverter2.AsString(AppHelpers.AppSettings.ConnectionStatus) = "" Then
                         result = result AndAlso AppHelpers.EnumLookup.GetInt(96984) <> 0
                     Else
                         result = False

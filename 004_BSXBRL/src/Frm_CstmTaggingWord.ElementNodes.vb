@@ -19,30 +19,30 @@ Partial Public Class Frm_CstmTaggingWord
             cellArgs(AppHelpers.EnumLookup.GetInt(241472)) = AppHelpers.EnumLookup.GetInt(241476)
             ' The match result becomes 1 or 0 and is compared with a looked-up integer. That
             ' integer decides whether the test needs the text to be present or absent.
-            canExpand = (If(AppHelpers.StringMatcher.Contains(AppHelpers.TextNormalizer.Normalize(AppHelpers.SessionState.Clean(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.MethodInvoker.InvokeGet(cellsObj, cellArgs, Nothing)))), AppHelpers.TextNormalizer.NormalizeKey(AppHelpers.ManifestDataHolder.GetString2(134871))), 1, 0) = AppHelpers.EnumLookup.GetInt(241480))
+            canExpand = (If(AppHelpers.StringMatcher.Contains(AppHelpers.TextNormalizer.Normalize(AppHelpers.SessionState.Clean(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.LateIndexReader.InvokeGet(cellsObj, cellArgs, Nothing)))), AppHelpers.TextNormalizer.NormalizeKey(AppHelpers.ManifestDataHolder.GetString2(134871))), 1, 0) = AppHelpers.EnumLookup.GetInt(241480))
             cellsObj = AppHelpers.NodeAccessor.GetCells(parentNode)
             cellArgs = New Object(AppHelpers.EnumLookup.GetInt(241484) - 1) {}
             cellArgs(AppHelpers.EnumLookup.GetInt(241488)) = AppHelpers.EnumLookup.GetInt(241492)
             ' And is not short-circuiting, so every cell read and comparison runs even after
             ' an earlier one has failed. None of this is inside a Try, so a failed read
             ' propagates out of the method.
-            canExpand = canExpand And (If(AppHelpers.StringMatcher.Contains(AppHelpers.TextNormalizer.Normalize(AppHelpers.SessionState.Clean(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.MethodInvoker.InvokeGet(cellsObj, cellArgs, Nothing)))), AppHelpers.TextNormalizer.NormalizeKey(AppHelpers.ManifestDataHolder.GetString2(158501))), 1, 0) = AppHelpers.EnumLookup.GetInt(241496))
+            canExpand = canExpand And (If(AppHelpers.StringMatcher.Contains(AppHelpers.TextNormalizer.Normalize(AppHelpers.SessionState.Clean(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.LateIndexReader.InvokeGet(cellsObj, cellArgs, Nothing)))), AppHelpers.TextNormalizer.NormalizeKey(AppHelpers.ManifestDataHolder.GetString2(158501))), 1, 0) = AppHelpers.EnumLookup.GetInt(241496))
             cellsObj = AppHelpers.NodeAccessor.GetCells(parentNode)
             cellArgs = New Object(AppHelpers.EnumLookup.GetInt(241500) - 1) {}
             cellArgs(AppHelpers.EnumLookup.GetInt(241504)) = AppHelpers.EnumLookup.GetInt(241508)
-            canExpand = canExpand And (If(AppHelpers.StringMatcher.Contains(AppHelpers.TextNormalizer.Normalize(AppHelpers.SessionState.Clean(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.MethodInvoker.InvokeGet(cellsObj, cellArgs, Nothing)))), AppHelpers.TextNormalizer.NormalizeKey(AppHelpers.ManifestDataHolder.GetString2(135176))), 1, 0) = AppHelpers.EnumLookup.GetInt(241512))
+            canExpand = canExpand And (If(AppHelpers.StringMatcher.Contains(AppHelpers.TextNormalizer.Normalize(AppHelpers.SessionState.Clean(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.LateIndexReader.InvokeGet(cellsObj, cellArgs, Nothing)))), AppHelpers.TextNormalizer.NormalizeKey(AppHelpers.ManifestDataHolder.GetString2(135176))), 1, 0) = AppHelpers.EnumLookup.GetInt(241512))
             cellsObj = AppHelpers.NodeAccessor.GetCells(parentNode)
             cellArgs = New Object(AppHelpers.EnumLookup.GetInt(241516) - 1) {}
             cellArgs(AppHelpers.EnumLookup.GetInt(241520)) = AppHelpers.EnumLookup.GetInt(241524)
-            canExpand = canExpand And (If(AppHelpers.StringMatcher.Contains(AppHelpers.TextNormalizer.Normalize(AppHelpers.SessionState.Clean(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.MethodInvoker.InvokeGet(cellsObj, cellArgs, Nothing)))), AppHelpers.TextNormalizer.NormalizeKey(AppHelpers.ManifestDataHolder.GetString2(368708))), 1, 0) = AppHelpers.EnumLookup.GetInt(241528))
+            canExpand = canExpand And (If(AppHelpers.StringMatcher.Contains(AppHelpers.TextNormalizer.Normalize(AppHelpers.SessionState.Clean(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.LateIndexReader.InvokeGet(cellsObj, cellArgs, Nothing)))), AppHelpers.TextNormalizer.NormalizeKey(AppHelpers.ManifestDataHolder.GetString2(368708))), 1, 0) = AppHelpers.EnumLookup.GetInt(241528))
             cellsObj = AppHelpers.NodeAccessor.GetCells(parentNode)
             cellArgs = New Object(AppHelpers.EnumLookup.GetInt(241532) - 1) {}
             cellArgs(AppHelpers.EnumLookup.GetInt(241536)) = AppHelpers.EnumLookup.GetInt(241540)
-            canExpand = canExpand And (If(AppHelpers.StringMatcher.Contains(AppHelpers.TextNormalizer.Normalize(AppHelpers.SessionState.Clean(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.MethodInvoker.InvokeGet(cellsObj, cellArgs, Nothing)))), AppHelpers.TextNormalizer.NormalizeKey(AppHelpers.ManifestDataHolder.GetString2(135336))), 1, 0) = AppHelpers.EnumLookup.GetInt(241544))
+            canExpand = canExpand And (If(AppHelpers.StringMatcher.Contains(AppHelpers.TextNormalizer.Normalize(AppHelpers.SessionState.Clean(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.LateIndexReader.InvokeGet(cellsObj, cellArgs, Nothing)))), AppHelpers.TextNormalizer.NormalizeKey(AppHelpers.ManifestDataHolder.GetString2(135336))), 1, 0) = AppHelpers.EnumLookup.GetInt(241544))
             cellsObj = AppHelpers.NodeAccessor.GetCells(parentNode)
             cellArgs = New Object(AppHelpers.EnumLookup.GetInt(241548) - 1) {}
             cellArgs(AppHelpers.EnumLookup.GetInt(241552)) = AppHelpers.EnumLookup.GetInt(241556)
-            If canExpand And (If(AppHelpers.StringMatcher.Contains(AppHelpers.TextNormalizer.Normalize(AppHelpers.SessionState.Clean(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.MethodInvoker.InvokeGet(cellsObj, cellArgs, Nothing)))), AppHelpers.TextNormalizer.NormalizeKey(AppHelpers.ManifestDataHolder.GetString2(135410))), 1, 0) = AppHelpers.EnumLookup.GetInt(241560)) And (If(HasMatchingRows(parentId), 1, 0) = AppHelpers.EnumLookup.GetInt(241564)) Then
+            If canExpand And (If(AppHelpers.StringMatcher.Contains(AppHelpers.TextNormalizer.Normalize(AppHelpers.SessionState.Clean(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.LateIndexReader.InvokeGet(cellsObj, cellArgs, Nothing)))), AppHelpers.TextNormalizer.NormalizeKey(AppHelpers.ManifestDataHolder.GetString2(135410))), 1, 0) = AppHelpers.EnumLookup.GetInt(241560)) And (If(HasMatchingRows(parentId), 1, 0) = AppHelpers.EnumLookup.GetInt(241564)) Then
                 ' Link rows are selected by linkId and do not depend on parentNode. Every
                 ' parent that passes the gate therefore walks the same set of link rows.
                 Dim linkRows As DataRow() = AppHelpers.RowSelector.SelectRows(elementTable, AppHelpers.FilterBuilder3.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(368745), AppHelpers.IndexFormatter.ToText(linkId), AppHelpers.ManifestDataHolder.GetString2(368760)), AppHelpers.ManifestDataHolder.GetString2(128608))
@@ -67,13 +67,13 @@ Partial Public Class Frm_CstmTaggingWord
                         cellArgs(AppHelpers.EnumLookup.GetInt(241584)) = AppHelpers.EnumLookup.GetInt(241588)
                         ' PopulateNodes gets the current parentSerial, not a new serial,
                         ' because no tagging row is added for parentNode in this block.
-                        PopulateNodes(parentNode, childId, elementTable, AppHelpers.SessionState.Clean(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.MethodInvoker.InvokeGet(cellsObj, cellArgs, Nothing))), AppHelpers.EnumLookup.GetInt(241592), parentSerial, AppHelpers.StringConverter.ToText(AppHelpers.CellValueReader.GetCellValue(AppHelpers.CellCollectionAccessor.GetCell(parentNode.Cells, AppHelpers.EnumLookup.GetInt(241596)))), extraInfo)
+                        PopulateNodes(parentNode, childId, elementTable, AppHelpers.SessionState.Clean(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.LateIndexReader.InvokeGet(cellsObj, cellArgs, Nothing))), AppHelpers.EnumLookup.GetInt(241592), parentSerial, AppHelpers.StringConverter.ToText(AppHelpers.CellValueReader.GetCellValue(AppHelpers.CellCollectionAccessor.GetCell(parentNode.Cells, AppHelpers.EnumLookup.GetInt(241596)))), extraInfo)
                     Next
                     ' This runs once per link row whenever parentNode has children. It can
                     ' therefore run several times for one parent, including when an earlier
                     ' link row supplied the children.
                     If parentNode.HasChildren Then
-                        AppHelpers.NodeExpander.AddNode(AppHelpers.DefaultCellStyleReader.GetDefaultCellStyle(parentNode), AppHelpers.NodeStyleColorProvider.CreateDefault())
+                        AppHelpers.ChildNodeAdder.AddNode(AppHelpers.DefaultCellStyleReader.GetDefaultCellStyle(parentNode), AppHelpers.NodeStyleColorProvider.CreateDefault())
                     End If
                 Next
             End If
@@ -119,7 +119,7 @@ Partial Public Class Frm_CstmTaggingWord
                     ' The new node is taken by counting back from the end of the collection.
                     ' Nothing may be added to parentNode.Nodes between the Add and this read.
                     Dim newNode As AdvancedDataGridView.TreeGridNode = parentNode.Nodes(parentNode.Nodes.Count - AppHelpers.EnumLookup.GetInt(241624))
-                    AppHelpers.NodeStyler.SetTag(newNode, AppHelpers.ListFactory.CreateStyle())
+                    AppHelpers.NodeTagSetter.SetTag(newNode, AppHelpers.ListFactory.CreateStyle())
 
                     ' The member calls below are late-bound, with a flag array that allows
                     ' write-back. When the flag for an argument is set after the call, the
@@ -320,11 +320,11 @@ Partial Public Class Frm_CstmTaggingWord
                     ' The first node to produce a given key keeps its index path. Later nodes
                     ' with the same key do not replace it.
                     Dim indexKey As Object = Nothing
-                    If AppHelpers.HashLookup.GetValue(_indexByPath, AppHelpers.KeyConverter.ToKey(AppHelpers.MethodInvoker.InvokeGet(cellsObj, cellArgs, Nothing))) Is Nothing Then
+                    If AppHelpers.HashLookup.GetValue(_indexByPath, AppHelpers.KeyConverter.ToKey(AppHelpers.LateIndexReader.InvokeGet(cellsObj, cellArgs, Nothing))) Is Nothing Then
                         cellsObj = AppHelpers.NodeAccessor.GetCells(newNode)
                         cellArgs = New Object(AppHelpers.EnumLookup.GetInt(242144) - 1) {}
                         cellArgs(AppHelpers.EnumLookup.GetInt(242148)) = AppHelpers.EnumLookup.GetInt(242152)
-                        indexKey = AppHelpers.KeyConverter.ToKey(AppHelpers.MethodInvoker.InvokeGet(cellsObj, cellArgs, Nothing))
+                        indexKey = AppHelpers.KeyConverter.ToKey(AppHelpers.LateIndexReader.InvokeGet(cellsObj, cellArgs, Nothing))
                         AppHelpers.HashAdder.AddEntry(_indexByPath, indexKey, tgv_Taxonomy.FullIndexPath(newNode))
                     End If
                     ' The first node seen for an element key is stored in _fieldMap. On every
@@ -353,19 +353,19 @@ Partial Public Class Frm_CstmTaggingWord
                             cellsObj = AppHelpers.NodeAccessor.GetCells(newNode)
                             cellArgs = New Object(AppHelpers.EnumLookup.GetInt(242164) - 1) {}
                             cellArgs(AppHelpers.EnumLookup.GetInt(242168)) = AppHelpers.EnumLookup.GetInt(242172)
-                            If AppHelpers.RowSelector2.Select(costTable, AppHelpers.FilterBuilder2.BuildFilter(costColumn, AppHelpers.SessionState.ToStr(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.MethodInvoker.InvokeGet(cellsObj, cellArgs, Nothing))), AppHelpers.ManifestDataHolder.GetString2(218233), AppHelpers.AppSettings.Original)).Length > AppHelpers.EnumLookup.GetInt(242176) Then
+                            If AppHelpers.RowSelector2.Select(costTable, AppHelpers.FilterBuilder2.BuildFilter(costColumn, AppHelpers.SessionState.ToStr(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.LateIndexReader.InvokeGet(cellsObj, cellArgs, Nothing))), AppHelpers.ManifestDataHolder.GetString2(218233), AppHelpers.AppSettings.Original)).Length > AppHelpers.EnumLookup.GetInt(242176) Then
                                 costTable = AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.GetTables(_dataSet), AppHelpers.ManifestDataHolder.GetString2(19827))
                                 costColumn = AppHelpers.ManifestDataHolder.GetString2(12716)
                                 cellsObj = AppHelpers.NodeAccessor.GetCells(newNode)
                                 cellArgs = New Object(AppHelpers.EnumLookup.GetInt(242180) - 1) {}
                                 cellArgs(AppHelpers.EnumLookup.GetInt(242184)) = AppHelpers.EnumLookup.GetInt(242188)
-                                Dim costRow As DataRow = AppHelpers.RowSelector2.Select(costTable, AppHelpers.FilterBuilder2.BuildFilter(costColumn, AppHelpers.SessionState.ToStr(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.MethodInvoker.InvokeGet(cellsObj, cellArgs, Nothing))), AppHelpers.ManifestDataHolder.GetString2(218233), AppHelpers.AppSettings.Original))(AppHelpers.EnumLookup.GetInt(242192))
+                                Dim costRow As DataRow = AppHelpers.RowSelector2.Select(costTable, AppHelpers.FilterBuilder2.BuildFilter(costColumn, AppHelpers.SessionState.ToStr(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.LateIndexReader.InvokeGet(cellsObj, cellArgs, Nothing))), AppHelpers.ManifestDataHolder.GetString2(218233), AppHelpers.AppSettings.Original))(AppHelpers.EnumLookup.GetInt(242192))
                                 AppHelpers.CellWriter.SetValue(AppHelpers.CellCollectionAccessor.GetCell(newNode.Cells, AppHelpers.EnumLookup.GetInt(242196)), AppHelpers.StringConverter2.AsString(AppHelpers.SessionState.Clean(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(costRow, AppHelpers.ManifestDataHolder.GetString2(19943))))))
                                 cellsObj = AppHelpers.NodeAccessor.GetCells(newNode)
                                 Dim setArgs(AppHelpers.EnumLookup.GetInt(242200) - 1) As Object
                                 setArgs(AppHelpers.EnumLookup.GetInt(242204)) = AppHelpers.EnumLookup.GetInt(242208)
                                 setArgs(AppHelpers.EnumLookup.GetInt(242212)) = AppHelpers.StringConverter2.AsString(AppHelpers.SessionState.Clean(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(costRow, AppHelpers.ManifestDataHolder.GetString2(218258)))))
-                                AppHelpers.ActionRunner.SetIndex(cellsObj, setArgs, Nothing, AppHelpers.EnumLookup.GetInt(242216) <> 0, AppHelpers.EnumLookup.GetInt(242220) <> 0)
+                                AppHelpers.LateIndexSetter.SetIndex(cellsObj, setArgs, Nothing, AppHelpers.EnumLookup.GetInt(242216) <> 0, AppHelpers.EnumLookup.GetInt(242220) <> 0)
                             End If
                         Catch ex As Exception
                         End Try
@@ -378,19 +378,19 @@ Partial Public Class Frm_CstmTaggingWord
                             cellsObj = AppHelpers.NodeAccessor.GetCells(newNode)
                             cellArgs = New Object(AppHelpers.EnumLookup.GetInt(242228) - 1) {}
                             cellArgs(AppHelpers.EnumLookup.GetInt(242232)) = AppHelpers.EnumLookup.GetInt(242236)
-                            If AppHelpers.RowSelector2.Select(liqTable, AppHelpers.FilterBuilder2.BuildFilter(liqColumn, AppHelpers.SessionState.ToStr(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.MethodInvoker.InvokeGet(cellsObj, cellArgs, Nothing))), AppHelpers.ManifestDataHolder.GetString2(218233), AppHelpers.AppSettings.Current)).Length > AppHelpers.EnumLookup.GetInt(242240) Then
+                            If AppHelpers.RowSelector2.Select(liqTable, AppHelpers.FilterBuilder2.BuildFilter(liqColumn, AppHelpers.SessionState.ToStr(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.LateIndexReader.InvokeGet(cellsObj, cellArgs, Nothing))), AppHelpers.ManifestDataHolder.GetString2(218233), AppHelpers.AppSettings.Current)).Length > AppHelpers.EnumLookup.GetInt(242240) Then
                                 liqTable = AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.GetTables(_dataSet), AppHelpers.ManifestDataHolder.GetString2(19827))
                                 liqColumn = AppHelpers.ManifestDataHolder.GetString2(12716)
                                 cellsObj = AppHelpers.NodeAccessor.GetCells(newNode)
                                 cellArgs = New Object(AppHelpers.EnumLookup.GetInt(242244) - 1) {}
                                 cellArgs(AppHelpers.EnumLookup.GetInt(242248)) = AppHelpers.EnumLookup.GetInt(242252)
-                                Dim liqRow As DataRow = AppHelpers.RowSelector2.Select(liqTable, AppHelpers.FilterBuilder2.BuildFilter(liqColumn, AppHelpers.SessionState.ToStr(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.MethodInvoker.InvokeGet(cellsObj, cellArgs, Nothing))), AppHelpers.ManifestDataHolder.GetString2(218233), AppHelpers.AppSettings.Current))(AppHelpers.EnumLookup.GetInt(242256))
+                                Dim liqRow As DataRow = AppHelpers.RowSelector2.Select(liqTable, AppHelpers.FilterBuilder2.BuildFilter(liqColumn, AppHelpers.SessionState.ToStr(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.LateIndexReader.InvokeGet(cellsObj, cellArgs, Nothing))), AppHelpers.ManifestDataHolder.GetString2(218233), AppHelpers.AppSettings.Current))(AppHelpers.EnumLookup.GetInt(242256))
                                 AppHelpers.CellWriter.SetValue(AppHelpers.CellCollectionAccessor.GetCell(newNode.Cells, AppHelpers.EnumLookup.GetInt(242260)), AppHelpers.StringConverter2.AsString(AppHelpers.SessionState.Clean(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(liqRow, AppHelpers.ManifestDataHolder.GetString2(19943))))))
                                 cellsObj = AppHelpers.NodeAccessor.GetCells(newNode)
                                 Dim setArgs(AppHelpers.EnumLookup.GetInt(242264) - 1) As Object
                                 setArgs(AppHelpers.EnumLookup.GetInt(242268)) = AppHelpers.EnumLookup.GetInt(242272)
                                 setArgs(AppHelpers.EnumLookup.GetInt(242276)) = AppHelpers.StringConverter2.AsString(AppHelpers.SessionState.Clean(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(liqRow, AppHelpers.ManifestDataHolder.GetString2(218258)))))
-                                AppHelpers.ActionRunner.SetIndex(cellsObj, setArgs, Nothing, AppHelpers.EnumLookup.GetInt(242280) <> 0, AppHelpers.EnumLookup.GetInt(242284) <> 0)
+                                AppHelpers.LateIndexSetter.SetIndex(cellsObj, setArgs, Nothing, AppHelpers.EnumLookup.GetInt(242280) <> 0, AppHelpers.EnumLookup.GetInt(242284) <> 0)
                             End If
                         Catch ex As Exception
                         End Try
@@ -414,7 +414,7 @@ Partial Public Class Frm_CstmTaggingWord
                     cellsObj = AppHelpers.NodeAccessor.GetCells(newNode)
                     cellArgs = New Object(AppHelpers.EnumLookup.GetInt(242328) - 1) {}
                     cellArgs(AppHelpers.EnumLookup.GetInt(242332)) = AppHelpers.EnumLookup.GetInt(242336)
-                    tagValues(valueIndex) = AppHelpers.MethodInvoker.InvokeGet(cellsObj, cellArgs, Nothing)
+                    tagValues(valueIndex) = AppHelpers.LateIndexReader.InvokeGet(cellsObj, cellArgs, Nothing)
                     ' serialPrefix and extraInfo are stored on every row of the subtree
                     ' unchanged. The slot between them is always an empty string.
                     tagValues(AppHelpers.EnumLookup.GetInt(242340)) = serialPrefix
@@ -430,7 +430,7 @@ Partial Public Class Frm_CstmTaggingWord
                     AppHelpers.CellSetter.SetValue(AppHelpers.CellCollectionAccessor.GetCell(newNode.Cells, AppHelpers.EnumLookup.GetInt(242360)), AppHelpers.StringJoiner2.Join(AppHelpers.FilterBuilder.BuildFilter(serialPrefix, AppHelpers.ManifestDataHolder.GetString2(59025)), AppHelpers.RowFieldReader.GetColumnValue(elementRow, AppHelpers.ManifestDataHolder.GetString2(21130))))
                     ' The table is saved for each node before recursing. The rows of
                     ' completed nodes are persisted even if a deeper level later fails.
-                    AppHelpers.TableRefresher.AcceptChanges(_taggingTable)
+                    AppHelpers.TableChangesAccepter.AcceptChanges(_taggingTable)
                     ' The child level is built from this row's parent key, under the same
                     ' linkId, with this node's serial as parentSerial. The recursion only ends
                     ' if the parent keys in elementTable contain no cycle.
@@ -438,13 +438,13 @@ Partial Public Class Frm_CstmTaggingWord
                     ' The children check must follow the recursive call, because only that
                     ' call adds this node's children.
                     If newNode.HasChildren Then
-                        AppHelpers.NodeExpander.AddNode(AppHelpers.DefaultCellStyleReader.GetDefaultCellStyle(newNode), AppHelpers.NodeStyleColorProvider.CreateDefault())
+                        AppHelpers.ChildNodeAdder.AddNode(AppHelpers.DefaultCellStyleReader.GetDefaultCellStyle(newNode), AppHelpers.NodeStyleColorProvider.CreateDefault())
                     ElseIf removeIfEmpty Then
                         parentNode.Nodes.Remove(newNode)
                         If indexKey IsNot Nothing Then _indexByPath.Remove(indexKey)
                         If fieldKey IsNot Nothing Then _fieldMap.Remove(fieldKey)
                         tagRow.Delete()
-                        AppHelpers.TableRefresher.AcceptChanges(_taggingTable)
+                        AppHelpers.TableChangesAccepter.AcceptChanges(_taggingTable)
                     End If
                 Catch ex As Exception
                 End Try
@@ -457,29 +457,29 @@ Partial Public Class Frm_CstmTaggingWord
         cellsObj = AppHelpers.NodeAccessor.GetCells(parentNode)
         cellArgs = New Object(AppHelpers.EnumLookup.GetInt(242368) - 1) {}
         cellArgs(AppHelpers.EnumLookup.GetInt(242372)) = AppHelpers.EnumLookup.GetInt(242376)
-        canExpand = (If(AppHelpers.StringMatcher.Contains(AppHelpers.TextNormalizer.Normalize(AppHelpers.SessionState.Clean(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.MethodInvoker.InvokeGet(cellsObj, cellArgs, Nothing)))), AppHelpers.TextNormalizer.NormalizeKey(AppHelpers.ManifestDataHolder.GetString2(134871))), 1, 0) = AppHelpers.EnumLookup.GetInt(242380))
+        canExpand = (If(AppHelpers.StringMatcher.Contains(AppHelpers.TextNormalizer.Normalize(AppHelpers.SessionState.Clean(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.LateIndexReader.InvokeGet(cellsObj, cellArgs, Nothing)))), AppHelpers.TextNormalizer.NormalizeKey(AppHelpers.ManifestDataHolder.GetString2(134871))), 1, 0) = AppHelpers.EnumLookup.GetInt(242380))
         cellsObj = AppHelpers.NodeAccessor.GetCells(parentNode)
         cellArgs = New Object(AppHelpers.EnumLookup.GetInt(242384) - 1) {}
         cellArgs(AppHelpers.EnumLookup.GetInt(242388)) = AppHelpers.EnumLookup.GetInt(242392)
-        canExpand = canExpand And (If(AppHelpers.StringMatcher.Contains(AppHelpers.TextNormalizer.Normalize(AppHelpers.SessionState.Clean(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.MethodInvoker.InvokeGet(cellsObj, cellArgs, Nothing)))), AppHelpers.TextNormalizer.NormalizeKey(AppHelpers.ManifestDataHolder.GetString2(158501))), 1, 0) = AppHelpers.EnumLookup.GetInt(242396))
+        canExpand = canExpand And (If(AppHelpers.StringMatcher.Contains(AppHelpers.TextNormalizer.Normalize(AppHelpers.SessionState.Clean(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.LateIndexReader.InvokeGet(cellsObj, cellArgs, Nothing)))), AppHelpers.TextNormalizer.NormalizeKey(AppHelpers.ManifestDataHolder.GetString2(158501))), 1, 0) = AppHelpers.EnumLookup.GetInt(242396))
         cellsObj = AppHelpers.NodeAccessor.GetCells(parentNode)
         cellArgs = New Object(AppHelpers.EnumLookup.GetInt(242400) - 1) {}
         cellArgs(AppHelpers.EnumLookup.GetInt(242404)) = AppHelpers.EnumLookup.GetInt(242408)
-        canExpand = canExpand And (If(AppHelpers.StringMatcher.Contains(AppHelpers.TextNormalizer.Normalize(AppHelpers.SessionState.Clean(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.MethodInvoker.InvokeGet(cellsObj, cellArgs, Nothing)))), AppHelpers.TextNormalizer.NormalizeKey(AppHelpers.ManifestDataHolder.GetString2(135176))), 1, 0) = AppHelpers.EnumLookup.GetInt(242412))
+        canExpand = canExpand And (If(AppHelpers.StringMatcher.Contains(AppHelpers.TextNormalizer.Normalize(AppHelpers.SessionState.Clean(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.LateIndexReader.InvokeGet(cellsObj, cellArgs, Nothing)))), AppHelpers.TextNormalizer.NormalizeKey(AppHelpers.ManifestDataHolder.GetString2(135176))), 1, 0) = AppHelpers.EnumLookup.GetInt(242412))
         cellsObj = AppHelpers.NodeAccessor.GetCells(parentNode)
         cellArgs = New Object(AppHelpers.EnumLookup.GetInt(242416) - 1) {}
         cellArgs(AppHelpers.EnumLookup.GetInt(242420)) = AppHelpers.EnumLookup.GetInt(242424)
-        canExpand = canExpand And (If(AppHelpers.StringMatcher.Contains(AppHelpers.TextNormalizer.Normalize(AppHelpers.SessionState.Clean(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.MethodInvoker.InvokeGet(cellsObj, cellArgs, Nothing)))), AppHelpers.TextNormalizer.NormalizeKey(AppHelpers.ManifestDataHolder.GetString2(368708))), 1, 0) = AppHelpers.EnumLookup.GetInt(242428))
+        canExpand = canExpand And (If(AppHelpers.StringMatcher.Contains(AppHelpers.TextNormalizer.Normalize(AppHelpers.SessionState.Clean(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.LateIndexReader.InvokeGet(cellsObj, cellArgs, Nothing)))), AppHelpers.TextNormalizer.NormalizeKey(AppHelpers.ManifestDataHolder.GetString2(368708))), 1, 0) = AppHelpers.EnumLookup.GetInt(242428))
         cellsObj = AppHelpers.NodeAccessor.GetCells(parentNode)
         cellArgs = New Object(AppHelpers.EnumLookup.GetInt(242432) - 1) {}
         cellArgs(AppHelpers.EnumLookup.GetInt(242436)) = AppHelpers.EnumLookup.GetInt(242440)
-        canExpand = canExpand And (If(AppHelpers.StringMatcher.Contains(AppHelpers.TextNormalizer.Normalize(AppHelpers.SessionState.Clean(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.MethodInvoker.InvokeGet(cellsObj, cellArgs, Nothing)))), AppHelpers.TextNormalizer.NormalizeKey(AppHelpers.ManifestDataHolder.GetString2(135336))), 1, 0) = AppHelpers.EnumLookup.GetInt(242444))
+        canExpand = canExpand And (If(AppHelpers.StringMatcher.Contains(AppHelpers.TextNormalizer.Normalize(AppHelpers.SessionState.Clean(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.LateIndexReader.InvokeGet(cellsObj, cellArgs, Nothing)))), AppHelpers.TextNormalizer.NormalizeKey(AppHelpers.ManifestDataHolder.GetString2(135336))), 1, 0) = AppHelpers.EnumLookup.GetInt(242444))
         cellsObj = AppHelpers.NodeAccessor.GetCells(parentNode)
         cellArgs = New Object(AppHelpers.EnumLookup.GetInt(242448) - 1) {}
         cellArgs(AppHelpers.EnumLookup.GetInt(242452)) = AppHelpers.EnumLookup.GetInt(242456)
         ' This uses the same non-short-circuit And, so all six cell reads run before the
         ' branch is decided.
-        If canExpand And (If(AppHelpers.StringMatcher.Contains(AppHelpers.TextNormalizer.Normalize(AppHelpers.SessionState.Clean(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.MethodInvoker.InvokeGet(cellsObj, cellArgs, Nothing)))), AppHelpers.TextNormalizer.NormalizeKey(AppHelpers.ManifestDataHolder.GetString2(135410))), 1, 0) = AppHelpers.EnumLookup.GetInt(242460)) Then
+        If canExpand And (If(AppHelpers.StringMatcher.Contains(AppHelpers.TextNormalizer.Normalize(AppHelpers.SessionState.Clean(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.LateIndexReader.InvokeGet(cellsObj, cellArgs, Nothing)))), AppHelpers.TextNormalizer.NormalizeKey(AppHelpers.ManifestDataHolder.GetString2(135410))), 1, 0) = AppHelpers.EnumLookup.GetInt(242460)) Then
             Dim linkRows As DataRow() = AppHelpers.RowSelector.SelectRows(elementTable, AppHelpers.FilterBuilder3.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(368745), AppHelpers.IndexFormatter.ToText(linkId), AppHelpers.ManifestDataHolder.GetString2(368760)), AppHelpers.ManifestDataHolder.GetString2(128608))
             For ss As Integer = AppHelpers.EnumLookup.GetInt(242464) To linkRows.Length - 1 Step AppHelpers.EnumLookup.GetInt(242496)
                 Dim linkRow As DataRow = linkRows(ss)
@@ -495,10 +495,10 @@ Partial Public Class Frm_CstmTaggingWord
                     cellsObj = AppHelpers.NodeAccessor.GetCells(parentNode)
                     cellArgs = New Object(AppHelpers.EnumLookup.GetInt(242476) - 1) {}
                     cellArgs(AppHelpers.EnumLookup.GetInt(242480)) = AppHelpers.EnumLookup.GetInt(242484)
-                    PopulateNodes(parentNode, childId, elementTable, AppHelpers.SessionState.Clean(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.MethodInvoker.InvokeGet(cellsObj, cellArgs, Nothing))), AppHelpers.EnumLookup.GetInt(242488), parentSerial, AppHelpers.StringConverter.ToText(AppHelpers.CellValueReader.GetCellValue(AppHelpers.CellCollectionAccessor.GetCell(parentNode.Cells, AppHelpers.EnumLookup.GetInt(242492)))), extraInfo)
+                    PopulateNodes(parentNode, childId, elementTable, AppHelpers.SessionState.Clean(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.LateIndexReader.InvokeGet(cellsObj, cellArgs, Nothing))), AppHelpers.EnumLookup.GetInt(242488), parentSerial, AppHelpers.StringConverter.ToText(AppHelpers.CellValueReader.GetCellValue(AppHelpers.CellCollectionAccessor.GetCell(parentNode.Cells, AppHelpers.EnumLookup.GetInt(242492)))), extraInfo)
                 Next
                 If parentNode.HasChildren Then
-                    AppHelpers.NodeExpander.AddNode(AppHelpers.DefaultCellStyleReader.GetDefaultCellStyle(parentNode), AppHelpers.NodeStyleColorProvider.CreateDefault())
+                    AppHelpers.ChildNodeAdder.AddNode(AppHelpers.DefaultCellStyleReader.GetDefaultCellStyle(parentNode), AppHelpers.NodeStyleColorProvider.CreateDefault())
                 End If
             Next
         End If

@@ -156,7 +156,7 @@ Partial Public Class Frm_CstmTaggingWord
                                         End If
 
                                         caStudentNode.Cells(ManifestKeyHolder.GetInt(239176)).Value = ctnt
-                                        WriteTagRecord(caStudentNode, ctnt, CommandTypeLookup.ToNumber(AppSettings.Original),
+                                        WriteTagRecord(caStudentNode, ctnt, TextNumberParser.ToNumber(AppSettings.Original),
                                                        _documentId & ManifestDataHolder.GetString2(59025) & _document.Bookmarks(i).Name)
                                     End If
                                 End If
@@ -358,8 +358,8 @@ Partial Public Class Frm_CstmTaggingWord
                                                                              ManifestDataHolder.GetString2(75992) & CStr(tgv_Taxonomy.CurrentNode.Tag(ManifestKeyHolder.GetInt(239484))))
                     Dim content As String = ""
                     EditorCommandInvoker.Copy(WordEditor)
-                    MessageDisplay.Wait(ManifestKeyHolder.GetInt(239488))
-                    ApplicationExiter.Run()
+                    ThreadSleepHelper.Wait(ManifestKeyHolder.GetInt(239488))
+                    PendingEventsProcessor.Run()
 
                     If CStr(SessionState.Clean(ClipboardReader.GetText())) <> "" Then
                         HtmlEditorClearer.SetContent(HtmlEditor1, "")
@@ -384,13 +384,13 @@ Partial Public Class Frm_CstmTaggingWord
                     If RowIndexer.GetIndex(TreeGridCellReader.GetCurrentCell(tgv_Taxonomy)) = ManifestKeyHolder.GetInt(239508) Then
                         tgv_Taxonomy.CurrentNode.Cells(ManifestKeyHolder.GetInt(239512)).Value = content
                         tgv_Taxonomy.CurrentNode.Tag(ManifestKeyHolder.GetInt(239524)) = _documentId & ManifestDataHolder.GetString2(59025) & tagBookmark.Name
-                        WriteTagRecord(tgv_Taxonomy.CurrentNode, content, CommandTypeLookup.ToNumber(AppSettings.Current),
+                        WriteTagRecord(tgv_Taxonomy.CurrentNode, content, TextNumberParser.ToNumber(AppSettings.Current),
                                        _documentId & ManifestDataHolder.GetString2(59025) & tagBookmark.Name)
                         OnSaveClick(Nothing, EventArgs.Empty)
                     Else
                         tgv_Taxonomy.CurrentNode.Cells(ManifestKeyHolder.GetInt(239540)).Value = content
                         tgv_Taxonomy.CurrentNode.Tag(ManifestKeyHolder.GetInt(239552)) = _documentId & ManifestDataHolder.GetString2(59025) & tagBookmark.Name
-                        WriteTagRecord(tgv_Taxonomy.CurrentNode, content, CommandTypeLookup.ToNumber(AppSettings.Original),
+                        WriteTagRecord(tgv_Taxonomy.CurrentNode, content, TextNumberParser.ToNumber(AppSettings.Original),
                                        _documentId & ManifestDataHolder.GetString2(59025) & tagBookmark.Name)
                         OnSaveClick(Nothing, EventArgs.Empty)
                     End If
@@ -405,8 +405,8 @@ Partial Public Class Frm_CstmTaggingWord
                     ManifestDataHolder.GetString2(285665) & RangeReferenceFormatter.GetText(SpreadsheetCursorReader.GetColumn(SpreadsheetView))
                 Dim content As String = ""
                 SelectionCopier.Copy(ViewSelectionReader.GetSelection(SpreadsheetView))
-                MessageDisplay.Wait(ManifestKeyHolder.GetInt(239596))
-                ApplicationExiter.Run()
+                ThreadSleepHelper.Wait(ManifestKeyHolder.GetInt(239596))
+                PendingEventsProcessor.Run()
 
                 If CStr(SessionState.Clean(ClipboardReader.GetText())) <> "" Then
                     HtmlEditorClearer.SetContent(HtmlEditor1, "")
@@ -423,12 +423,12 @@ Partial Public Class Frm_CstmTaggingWord
                     If RowIndexer.GetIndex(TreeGridCellReader.GetCurrentCell(tgv_Taxonomy)) = ManifestKeyHolder.GetInt(239616) Then
                         tgv_Taxonomy.CurrentNode.Cells(ManifestKeyHolder.GetInt(239620)).Value = content
                         tgv_Taxonomy.CurrentNode.Tag(ManifestKeyHolder.GetInt(239632)) = tagKey
-                        WriteTagRecord(tgv_Taxonomy.CurrentNode, content, CommandTypeLookup.ToNumber(AppSettings.Current), tagKey)
+                        WriteTagRecord(tgv_Taxonomy.CurrentNode, content, TextNumberParser.ToNumber(AppSettings.Current), tagKey)
                         OnSaveClick(Nothing, EventArgs.Empty)
                     Else
                         tgv_Taxonomy.CurrentNode.Cells(ManifestKeyHolder.GetInt(239648)).Value = content
                         tgv_Taxonomy.CurrentNode.Tag(ManifestKeyHolder.GetInt(239660)) = tagKey
-                        WriteTagRecord(tgv_Taxonomy.CurrentNode, content, CommandTypeLookup.ToNumber(AppSettings.Original), tagKey)
+                        WriteTagRecord(tgv_Taxonomy.CurrentNode, content, TextNumberParser.ToNumber(AppSettings.Original), tagKey)
                         OnSaveClick(Nothing, EventArgs.Empty)
                     End If
                 End If

@@ -87,7 +87,7 @@ Partial Public Class Frm_CstmTaggingWord
                     ' The element name is written to the first cell before any late-bound
                     ' property is set, so the node has text even if a later step throws.
                     CellWriter.SetValue(CellCollectionAccessor.GetCell(TargetCell.Cells, ManifestKeyHolder.GetInt(244972)), elename1)
-                    NodeStyler.SetTag(TargetCell, ListFactory.CreateStyle())
+                    NodeTagSetter.SetTag(TargetCell, ListFactory.CreateStyle())
                     ' A late-bound call on the node's cells is made with one argument marked
                     ' for copy-back. If the callee changes that argument, the new value is
                     ' written into Cellrow's key column, so the call can alter the source row.
@@ -281,10 +281,10 @@ Partial Public Class Frm_CstmTaggingWord
                         ' registered. A later node with the same cell value does not replace
                         ' it. The same guarded add is repeated after the recursion, where it
                         ' has effect only if the key was still missing.
-                        If HashLookup.GetValue(_indexByPath, KeyConverter.ToKey(App.MethodInvoker.InvokeGet(NodeAccessor.GetCells(TargetCell), lateArgs, Nothing))) Is Nothing Then
+                        If HashLookup.GetValue(_indexByPath, KeyConverter.ToKey(App.LateIndexReader.InvokeGet(NodeAccessor.GetCells(TargetCell), lateArgs, Nothing))) Is Nothing Then
                             lateArgs = New Object(ManifestKeyHolder.GetInt(245500) - 1) {}
                             lateArgs(ManifestKeyHolder.GetInt(245504)) = ManifestKeyHolder.GetInt(245508)
-                            HashAdder.AddEntry(_indexByPath, KeyConverter.ToKey(App.MethodInvoker.InvokeGet(NodeAccessor.GetCells(TargetCell), lateArgs, Nothing)), tgv_Taxonomy.FullIndexPath(TargetCell))
+                            HashAdder.AddEntry(_indexByPath, KeyConverter.ToKey(App.LateIndexReader.InvokeGet(NodeAccessor.GetCells(TargetCell), lateArgs, Nothing)), tgv_Taxonomy.FullIndexPath(TargetCell))
                         End If
                         ' _fieldMap keeps the first path seen for a row key. A repeated key
                         ' does not overwrite that path; it appends a line naming the key, the
@@ -319,7 +319,7 @@ Partial Public Class Frm_CstmTaggingWord
                                 filterParts(ManifestKeyHolder.GetInt(245536)) = ManifestDataHolder.GetString2(12716)
                                 lateArgs = New Object(ManifestKeyHolder.GetInt(245544) - 1) {}
                                 lateArgs(ManifestKeyHolder.GetInt(245548)) = ManifestKeyHolder.GetInt(245552)
-                                filterParts(ManifestKeyHolder.GetInt(245540)) = SessionState.ToStr(ValueUnwrapper.GetObject(App.MethodInvoker.InvokeGet(NodeAccessor.GetCells(TargetCell), lateArgs, Nothing)))
+                                filterParts(ManifestKeyHolder.GetInt(245540)) = SessionState.ToStr(ValueUnwrapper.GetObject(App.LateIndexReader.InvokeGet(NodeAccessor.GetCells(TargetCell), lateArgs, Nothing)))
                                 filterParts(ManifestKeyHolder.GetInt(245556)) = ManifestDataHolder.GetString2(387351)
                                 filterParts(ManifestKeyHolder.GetInt(245560)) = KeyConverter.ToKey(IndexedItemReader.GetItem(cmb_Name.ItemData1, ComboSelectedIndexReader.GetSelectedIndex(cmb_Name)))
                                 filterParts(ManifestKeyHolder.GetInt(245564)) = ManifestDataHolder.GetString2(218233)
@@ -332,7 +332,7 @@ Partial Public Class Frm_CstmTaggingWord
                                     filterParts(ManifestKeyHolder.GetInt(245580)) = ManifestDataHolder.GetString2(12716)
                                     lateArgs = New Object(ManifestKeyHolder.GetInt(245588) - 1) {}
                                     lateArgs(ManifestKeyHolder.GetInt(245592)) = ManifestKeyHolder.GetInt(245596)
-                                    filterParts(ManifestKeyHolder.GetInt(245584)) = SessionState.ToStr(ValueUnwrapper.GetObject(App.MethodInvoker.InvokeGet(NodeAccessor.GetCells(TargetCell), lateArgs, Nothing)))
+                                    filterParts(ManifestKeyHolder.GetInt(245584)) = SessionState.ToStr(ValueUnwrapper.GetObject(App.LateIndexReader.InvokeGet(NodeAccessor.GetCells(TargetCell), lateArgs, Nothing)))
                                     filterParts(ManifestKeyHolder.GetInt(245600)) = ManifestDataHolder.GetString2(387351)
                                     filterParts(ManifestKeyHolder.GetInt(245604)) = KeyConverter.ToKey(IndexedItemReader.GetItem(cmb_Name.ItemData1, ComboSelectedIndexReader.GetSelectedIndex(cmb_Name)))
                                     filterParts(ManifestKeyHolder.GetInt(245608)) = ManifestDataHolder.GetString2(218233)
@@ -346,7 +346,7 @@ Partial Public Class Frm_CstmTaggingWord
                                     ' The saved setting is written through a late-bound
                                     ' indexed property with two arguments: a fixed index and
                                     ' the value from the saved row.
-                                    ActionRunner.SetIndex(lateTarget, lateArgs, Nothing, ManifestKeyHolder.GetInt(245640) <> 0, ManifestKeyHolder.GetInt(245644) <> 0)
+                                    LateIndexSetter.SetIndex(lateTarget, lateArgs, Nothing, ManifestKeyHolder.GetInt(245640) <> 0, ManifestKeyHolder.GetInt(245644) <> 0)
                                 End If
                                 ' The text is refreshed even when no saved row was found, so
                                 ' the cleared cell is what gets shown.
@@ -364,7 +364,7 @@ Partial Public Class Frm_CstmTaggingWord
                                 filterParts(ManifestKeyHolder.GetInt(245656)) = ManifestDataHolder.GetString2(12716)
                                 lateArgs = New Object(ManifestKeyHolder.GetInt(245664) - 1) {}
                                 lateArgs(ManifestKeyHolder.GetInt(245668)) = ManifestKeyHolder.GetInt(245672)
-                                filterParts(ManifestKeyHolder.GetInt(245660)) = SessionState.ToStr(ValueUnwrapper.GetObject(App.MethodInvoker.InvokeGet(NodeAccessor.GetCells(TargetCell), lateArgs, Nothing)))
+                                filterParts(ManifestKeyHolder.GetInt(245660)) = SessionState.ToStr(ValueUnwrapper.GetObject(App.LateIndexReader.InvokeGet(NodeAccessor.GetCells(TargetCell), lateArgs, Nothing)))
                                 filterParts(ManifestKeyHolder.GetInt(245676)) = ManifestDataHolder.GetString2(387351)
                                 filterParts(ManifestKeyHolder.GetInt(245680)) = KeyConverter.ToKey(IndexedItemReader.GetItem(cmb_Name.ItemData1, ComboSelectedIndexReader.GetSelectedIndex(cmb_Name)))
                                 filterParts(ManifestKeyHolder.GetInt(245684)) = ManifestDataHolder.GetString2(218233)
@@ -376,7 +376,7 @@ Partial Public Class Frm_CstmTaggingWord
                                     filterParts(ManifestKeyHolder.GetInt(245700)) = ManifestDataHolder.GetString2(12716)
                                     lateArgs = New Object(ManifestKeyHolder.GetInt(245708) - 1) {}
                                     lateArgs(ManifestKeyHolder.GetInt(245712)) = ManifestKeyHolder.GetInt(245716)
-                                    filterParts(ManifestKeyHolder.GetInt(245704)) = SessionState.ToStr(ValueUnwrapper.GetObject(App.MethodInvoker.InvokeGet(NodeAccessor.GetCells(TargetCell), lateArgs, Nothing)))
+                                    filterParts(ManifestKeyHolder.GetInt(245704)) = SessionState.ToStr(ValueUnwrapper.GetObject(App.LateIndexReader.InvokeGet(NodeAccessor.GetCells(TargetCell), lateArgs, Nothing)))
                                     filterParts(ManifestKeyHolder.GetInt(245720)) = ManifestDataHolder.GetString2(387351)
                                     filterParts(ManifestKeyHolder.GetInt(245724)) = KeyConverter.ToKey(IndexedItemReader.GetItem(cmb_Name.ItemData1, ComboSelectedIndexReader.GetSelectedIndex(cmb_Name)))
                                     filterParts(ManifestKeyHolder.GetInt(245728)) = ManifestDataHolder.GetString2(218233)
@@ -387,7 +387,7 @@ Partial Public Class Frm_CstmTaggingWord
                                     lateArgs = New Object(ManifestKeyHolder.GetInt(245744) - 1) {}
                                     lateArgs(ManifestKeyHolder.GetInt(245748)) = ManifestKeyHolder.GetInt(245752)
                                     lateArgs(ManifestKeyHolder.GetInt(245756)) = StringConverter2.AsString(SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(comparisonValue, ManifestDataHolder.GetString2(218258)))))
-                                    ActionRunner.SetIndex(lateTarget, lateArgs, Nothing, ManifestKeyHolder.GetInt(245760) <> 0, ManifestKeyHolder.GetInt(245764) <> 0)
+                                    LateIndexSetter.SetIndex(lateTarget, lateArgs, Nothing, ManifestKeyHolder.GetInt(245760) <> 0, ManifestKeyHolder.GetInt(245764) <> 0)
                                 End If
                                 ApplyNodeCellText(TargetCell)
                             Catch ex As Exception
@@ -418,7 +418,7 @@ Partial Public Class Frm_CstmTaggingWord
                     newRowValues(ManifestKeyHolder.GetInt(245804)) = RowFieldReader.GetColumnValue(Cellrow, ManifestDataHolder.GetString2(28060))
                     lateArgs = New Object(ManifestKeyHolder.GetInt(245812) - 1) {}
                     lateArgs(ManifestKeyHolder.GetInt(245816)) = ManifestKeyHolder.GetInt(245820)
-                    newRowValues(ManifestKeyHolder.GetInt(245808)) = App.MethodInvoker.InvokeGet(NodeAccessor.GetCells(TargetCell), lateArgs, Nothing)
+                    newRowValues(ManifestKeyHolder.GetInt(245808)) = App.LateIndexReader.InvokeGet(NodeAccessor.GetCells(TargetCell), lateArgs, Nothing)
                     ' These three slots are left empty when the row is created. Nothing in
                     ' this method fills them in later.
                     newRowValues(ManifestKeyHolder.GetInt(245824)) = ""
@@ -431,7 +431,7 @@ Partial Public Class Frm_CstmTaggingWord
                     ' This cell is set again from the row's element name column, replacing any
                     ' shortened name written earlier, before the recursion runs.
                     CellSetter.SetCell(CellCollectionAccessor.GetCell(TargetCell.Cells, ManifestKeyHolder.GetInt(245844)), ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(Cellrow, ManifestDataHolder.GetString2(21130))))
-                    TableRefresher.AcceptChanges(_taggingTable)
+                    TableChangesAccepter.AcceptChanges(_taggingTable)
                     ' Recursion runs after this row's tagging-table entry is added and saved,
                     ' so descendants can refer to it through parentIdx. It passes an empty
                     ' selectKey, so only the outermost call is narrowed by selectKey.
@@ -442,23 +442,23 @@ Partial Public Class Frm_CstmTaggingWord
                     If TargetCell.HasChildren Then
                         ' A node made by the factory is added to the children of any node that
                         ' has children, after the recursion has filled them.
-                        NodeExpander.AddNode(DefaultCellStyleReader.GetDefaultCellStyle(TargetCell), NodeStyleColorProvider.CreateDefault())
+                        ChildNodeAdder.AddNode(DefaultCellStyleReader.GetDefaultCellStyle(TargetCell), NodeStyleColorProvider.CreateDefault())
                         lateArgs = New Object(ManifestKeyHolder.GetInt(245848) - 1) {}
                         lateArgs(ManifestKeyHolder.GetInt(245852)) = ManifestKeyHolder.GetInt(245856)
-                        If HashLookup.GetValue(_indexByPath, KeyConverter.ToKey(App.MethodInvoker.InvokeGet(NodeAccessor.GetCells(TargetCell), lateArgs, Nothing))) Is Nothing Then
+                        If HashLookup.GetValue(_indexByPath, KeyConverter.ToKey(App.LateIndexReader.InvokeGet(NodeAccessor.GetCells(TargetCell), lateArgs, Nothing))) Is Nothing Then
                             lateArgs = New Object(ManifestKeyHolder.GetInt(245860) - 1) {}
                             lateArgs(ManifestKeyHolder.GetInt(245864)) = ManifestKeyHolder.GetInt(245868)
-                            HashAdder.AddEntry(_indexByPath, KeyConverter.ToKey(App.MethodInvoker.InvokeGet(NodeAccessor.GetCells(TargetCell), lateArgs, Nothing)), tgv_Taxonomy.FullIndexPath(TargetCell))
+                            HashAdder.AddEntry(_indexByPath, KeyConverter.ToKey(App.LateIndexReader.InvokeGet(NodeAccessor.GetCells(TargetCell), lateArgs, Nothing)), tgv_Taxonomy.FullIndexPath(TargetCell))
                         End If
                         lateArgs = New Object(ManifestKeyHolder.GetInt(245872) - 1) {}
                         lateArgs(ManifestKeyHolder.GetInt(245876)) = ManifestKeyHolder.GetInt(245880)
                         ' The same _fieldMap that holds row keys and paths above also receives
                         ' cell values mapped to _searchText2. An entry is added only if its
                         ' key is absent.
-                        If HashLookup.GetValue(_fieldMap, KeyConverter.ToKey(App.MethodInvoker.InvokeGet(NodeAccessor.GetCells(TargetCell), lateArgs, Nothing))) Is Nothing Then
+                        If HashLookup.GetValue(_fieldMap, KeyConverter.ToKey(App.LateIndexReader.InvokeGet(NodeAccessor.GetCells(TargetCell), lateArgs, Nothing))) Is Nothing Then
                             lateArgs = New Object(ManifestKeyHolder.GetInt(245884) - 1) {}
                             lateArgs(ManifestKeyHolder.GetInt(245888)) = ManifestKeyHolder.GetInt(245892)
-                            HashAdder.AddEntry(_fieldMap, KeyConverter.ToKey(App.MethodInvoker.InvokeGet(NodeAccessor.GetCells(TargetCell), lateArgs, Nothing)), _searchText2)
+                            HashAdder.AddEntry(_fieldMap, KeyConverter.ToKey(App.LateIndexReader.InvokeGet(NodeAccessor.GetCells(TargetCell), lateArgs, Nothing)), _searchText2)
                         End If
                     ElseIf multiSetFlg Then
                         ' Only a leaf with multiSetFlg set is removed from the tree. Its
@@ -470,17 +470,17 @@ Partial Public Class Frm_CstmTaggingWord
                         ' same way as a node with children.
                         lateArgs = New Object(ManifestKeyHolder.GetInt(245896) - 1) {}
                         lateArgs(ManifestKeyHolder.GetInt(245900)) = ManifestKeyHolder.GetInt(245904)
-                        If HashLookup.GetValue(_indexByPath, KeyConverter.ToKey(App.MethodInvoker.InvokeGet(NodeAccessor.GetCells(TargetCell), lateArgs, Nothing))) Is Nothing Then
+                        If HashLookup.GetValue(_indexByPath, KeyConverter.ToKey(App.LateIndexReader.InvokeGet(NodeAccessor.GetCells(TargetCell), lateArgs, Nothing))) Is Nothing Then
                             lateArgs = New Object(ManifestKeyHolder.GetInt(245908) - 1) {}
                             lateArgs(ManifestKeyHolder.GetInt(245912)) = ManifestKeyHolder.GetInt(245916)
-                            HashAdder.AddEntry(_indexByPath, KeyConverter.ToKey(App.MethodInvoker.InvokeGet(NodeAccessor.GetCells(TargetCell), lateArgs, Nothing)), tgv_Taxonomy.FullIndexPath(TargetCell))
+                            HashAdder.AddEntry(_indexByPath, KeyConverter.ToKey(App.LateIndexReader.InvokeGet(NodeAccessor.GetCells(TargetCell), lateArgs, Nothing)), tgv_Taxonomy.FullIndexPath(TargetCell))
                         End If
                         lateArgs = New Object(ManifestKeyHolder.GetInt(245920) - 1) {}
                         lateArgs(ManifestKeyHolder.GetInt(245924)) = ManifestKeyHolder.GetInt(245928)
-                        If HashLookup.GetValue(_fieldMap, KeyConverter.ToKey(App.MethodInvoker.InvokeGet(NodeAccessor.GetCells(TargetCell), lateArgs, Nothing))) Is Nothing Then
+                        If HashLookup.GetValue(_fieldMap, KeyConverter.ToKey(App.LateIndexReader.InvokeGet(NodeAccessor.GetCells(TargetCell), lateArgs, Nothing))) Is Nothing Then
                             lateArgs = New Object(ManifestKeyHolder.GetInt(245932) - 1) {}
                             lateArgs(ManifestKeyHolder.GetInt(245936)) = ManifestKeyHolder.GetInt(245940)
-                            HashAdder.AddEntry(_fieldMap, KeyConverter.ToKey(App.MethodInvoker.InvokeGet(NodeAccessor.GetCells(TargetCell), lateArgs, Nothing)), _searchText2)
+                            HashAdder.AddEntry(_fieldMap, KeyConverter.ToKey(App.LateIndexReader.InvokeGet(NodeAccessor.GetCells(TargetCell), lateArgs, Nothing)), _searchText2)
                         End If
                     End If
                     ' The cell text is refreshed once more after the children are settled and

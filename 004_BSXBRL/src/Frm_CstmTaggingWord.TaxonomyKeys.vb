@@ -12,7 +12,7 @@ Partial Public Class Frm_CstmTaggingWord
                 cells = NodeAccessor.GetCells(tgv_Taxonomy.CurrentNode)
                 indexArgs = New Object(ManifestKeyHolder.GetInt(246400) - 1) {}
                 indexArgs(ManifestKeyHolder.GetInt(246404)) = ManifestKeyHolder.GetInt(246408)
-                Dim p_num As Integer = CInt(IntegerConverter.ToWhole(NumberConverter.Format(ExtractAfterSeparator(App.KeyConverter.ToKey(App.MethodInvoker.InvokeGet(cells, indexArgs, Nothing))))))
+                Dim p_num As Integer = CInt(IntegerConverter.ToWhole(NumberConverter.Format(ExtractAfterSeparator(App.KeyConverter.ToKey(App.LateIndexReader.InvokeGet(cells, indexArgs, Nothing))))))
                 If p_num <> _documentId Then
                     Dim ten As String = LookupValueById(p_num)
                     If App.StringComparer.CompareString(StringConverter2.AsString(ten), "", ManifestKeyHolder.GetInt(246412) <> 0) <> 0 Then
@@ -32,16 +32,16 @@ Partial Public Class Frm_CstmTaggingWord
             Dim currentNode As AdvancedDataGridView.TreeGridNode
             If RowIndexer.GetIndex(TreeGridCellReader.GetCurrentCell(tgv_Taxonomy)) = ManifestKeyHolder.GetInt(246420) Then
                 currentNode = tgv_Taxonomy.CurrentNode
-                SaveTagForNode(currentNode, CommandTypeLookup.Lookup(AppSettings.DefaultNumberFormat))
+                SaveTagForNode(currentNode, TextNumberParser.Lookup(AppSettings.DefaultNumberFormat))
             Else
                 currentNode = tgv_Taxonomy.CurrentNode
-                SaveTagForNode(currentNode, CommandTypeLookup.Lookup(AppSettings.DefaultDateFormat))
+                SaveTagForNode(currentNode, TextNumberParser.Lookup(AppSettings.DefaultDateFormat))
             End If
         ElseIf CInt(KeyCodeReader.GetKeyCode(e)) = ManifestKeyHolder.GetInt(246424) Then
             cells = NodeAccessor.GetCells(tgv_Taxonomy.CurrentNode)
             indexArgs = New Object(ManifestKeyHolder.GetInt(246428) - 1) {}
             indexArgs(ManifestKeyHolder.GetInt(246432)) = ManifestKeyHolder.GetInt(246436)
-            If StringMatcher.Contains(TextNormalizer.Normalize(App.KeyConverter.ToKey(App.MethodInvoker.InvokeGet(cells, indexArgs, Nothing))), TextNormalizer.NormalizeKey(ManifestDataHolder.GetString2(132478))) Then
+            If StringMatcher.Contains(TextNormalizer.Normalize(App.KeyConverter.ToKey(App.LateIndexReader.InvokeGet(cells, indexArgs, Nothing))), TextNormalizer.NormalizeKey(ManifestDataHolder.GetString2(132478))) Then
                 ApplyTaxonomyEdit()
             End If
         ElseIf CInt(KeyCodeReader.GetKeyCode(e)) = ManifestKeyHolder.GetInt(246440) Then
@@ -50,37 +50,37 @@ Partial Public Class Frm_CstmTaggingWord
                 cells = NodeAccessor.GetCells(tgv_Taxonomy.CurrentNode)
                 indexArgs = New Object(ManifestKeyHolder.GetInt(246444) - 1) {}
                 indexArgs(ManifestKeyHolder.GetInt(246448)) = ManifestKeyHolder.GetInt(246452)
-                Dim hasRows As Boolean = HasMatchingRows(CInt(IntegerConverter.ToWhole(DoubleConverter.ToDouble(ValueUnwrapper.GetObject(App.MethodInvoker.InvokeGet(cells, indexArgs, Nothing))))))
+                Dim hasRows As Boolean = HasMatchingRows(CInt(IntegerConverter.ToWhole(DoubleConverter.ToDouble(ValueUnwrapper.GetObject(App.LateIndexReader.InvokeGet(cells, indexArgs, Nothing))))))
                 cells = NodeAccessor.GetCells(tgv_Taxonomy.CurrentNode)
                 indexArgs = New Object(ManifestKeyHolder.GetInt(246456) - 1) {}
                 indexArgs(ManifestKeyHolder.GetInt(246460)) = ManifestKeyHolder.GetInt(246464)
-                If isDefaultImage Or (hasRows And (If(StringMatcher.Contains(TextNormalizer.Normalize(App.KeyConverter.ToKey(App.MethodInvoker.InvokeGet(cells, indexArgs, Nothing))), TextNormalizer.NormalizeKey(ManifestDataHolder.GetString2(386971))), 1, 0) = ManifestKeyHolder.GetInt(246468))) Then
+                If isDefaultImage Or (hasRows And (If(StringMatcher.Contains(TextNormalizer.Normalize(App.KeyConverter.ToKey(App.LateIndexReader.InvokeGet(cells, indexArgs, Nothing))), TextNormalizer.NormalizeKey(ManifestDataHolder.GetString2(386971))), 1, 0) = ManifestKeyHolder.GetInt(246468))) Then
                     Return
                 End If
                 cells = NodeAccessor.GetCells(tgv_Taxonomy.CurrentNode)
                 indexArgs = New Object(ManifestKeyHolder.GetInt(246472) - 1) {}
                 indexArgs(ManifestKeyHolder.GetInt(246476)) = ManifestKeyHolder.GetInt(246480)
-                Dim isNoteType As Boolean = StringMatcher.Contains(TextNormalizer.Normalize(App.KeyConverter.ToKey(App.MethodInvoker.InvokeGet(cells, indexArgs, Nothing))), TextNormalizer.NormalizeKey(ManifestDataHolder.GetString2(132478)))
+                Dim isNoteType As Boolean = StringMatcher.Contains(TextNormalizer.Normalize(App.KeyConverter.ToKey(App.LateIndexReader.InvokeGet(cells, indexArgs, Nothing))), TextNormalizer.NormalizeKey(ManifestDataHolder.GetString2(132478)))
                 cells = NodeAccessor.GetCells(tgv_Taxonomy.CurrentNode)
                 indexArgs = New Object(ManifestKeyHolder.GetInt(246484) - 1) {}
                 indexArgs(ManifestKeyHolder.GetInt(246488)) = ManifestKeyHolder.GetInt(246492)
-                isNoteType = isNoteType Or StringMatcher.Contains(TextNormalizer.Normalize(App.KeyConverter.ToKey(App.MethodInvoker.InvokeGet(cells, indexArgs, Nothing))), TextNormalizer.NormalizeKey(ManifestDataHolder.GetString2(129496)))
+                isNoteType = isNoteType Or StringMatcher.Contains(TextNormalizer.Normalize(App.KeyConverter.ToKey(App.LateIndexReader.InvokeGet(cells, indexArgs, Nothing))), TextNormalizer.NormalizeKey(ManifestDataHolder.GetString2(129496)))
                 cells = NodeAccessor.GetCells(tgv_Taxonomy.CurrentNode)
                 indexArgs = New Object(ManifestKeyHolder.GetInt(246496) - 1) {}
                 indexArgs(ManifestKeyHolder.GetInt(246500)) = ManifestKeyHolder.GetInt(246504)
-                isNoteType = isNoteType Or StringMatcher.Contains(TextNormalizer.Normalize(App.KeyConverter.ToKey(App.MethodInvoker.InvokeGet(cells, indexArgs, Nothing))), TextNormalizer.NormalizeKey(ManifestDataHolder.GetString2(386971)))
+                isNoteType = isNoteType Or StringMatcher.Contains(TextNormalizer.Normalize(App.KeyConverter.ToKey(App.LateIndexReader.InvokeGet(cells, indexArgs, Nothing))), TextNormalizer.NormalizeKey(ManifestDataHolder.GetString2(386971)))
                 cells = NodeAccessor.GetCells(tgv_Taxonomy.CurrentNode)
                 indexArgs = New Object(ManifestKeyHolder.GetInt(246508) - 1) {}
                 indexArgs(ManifestKeyHolder.GetInt(246512)) = ManifestKeyHolder.GetInt(246516)
-                isNoteType = isNoteType Or StringMatcher.Contains(TextNormalizer.Normalize(App.KeyConverter.ToKey(App.MethodInvoker.InvokeGet(cells, indexArgs, Nothing))), TextNormalizer.NormalizeKey(ManifestDataHolder.GetString2(386992)))
+                isNoteType = isNoteType Or StringMatcher.Contains(TextNormalizer.Normalize(App.KeyConverter.ToKey(App.LateIndexReader.InvokeGet(cells, indexArgs, Nothing))), TextNormalizer.NormalizeKey(ManifestDataHolder.GetString2(386992)))
                 cells = NodeAccessor.GetCells(tgv_Taxonomy.CurrentNode)
                 indexArgs = New Object(ManifestKeyHolder.GetInt(246520) - 1) {}
                 indexArgs(ManifestKeyHolder.GetInt(246524)) = ManifestKeyHolder.GetInt(246528)
-                isNoteType = isNoteType Or StringMatcher.Contains(TextNormalizer.Normalize(App.KeyConverter.ToKey(App.MethodInvoker.InvokeGet(cells, indexArgs, Nothing))), TextNormalizer.NormalizeKey(ManifestDataHolder.GetString2(388498)))
+                isNoteType = isNoteType Or StringMatcher.Contains(TextNormalizer.Normalize(App.KeyConverter.ToKey(App.LateIndexReader.InvokeGet(cells, indexArgs, Nothing))), TextNormalizer.NormalizeKey(ManifestDataHolder.GetString2(388498)))
                 cells = NodeAccessor.GetCells(tgv_Taxonomy.CurrentNode)
                 indexArgs = New Object(ManifestKeyHolder.GetInt(246532) - 1) {}
                 indexArgs(ManifestKeyHolder.GetInt(246536)) = ManifestKeyHolder.GetInt(246540)
-                If isNoteType And ConfirmDuplicateTag(StringConverter.ToText(App.MethodInvoker.InvokeGet(cells, indexArgs, Nothing))) Then
+                If isNoteType And ConfirmDuplicateTag(StringConverter.ToText(App.LateIndexReader.InvokeGet(cells, indexArgs, Nothing))) Then
                     If NumberConverter.Format(AppSettings.StatusText) = ManifestKeyHolder.GetConstant(246544) Then
                         Try
                             If FileChecker.Exists(FilterBuilder.BuildFilter(AppPaths2.GetPath(), ManifestDataHolder.GetString2(388517))) Then
@@ -93,7 +93,7 @@ Partial Public Class Frm_CstmTaggingWord
                                     cells = NodeAccessor.GetCells(pathNode)
                                     indexArgs = New Object(ManifestKeyHolder.GetInt(246560) - 1) {}
                                     indexArgs(ManifestKeyHolder.GetInt(246564)) = ManifestKeyHolder.GetInt(246568)
-                                    If Not StringMatcher.Contains(TextNormalizer.Normalize(StringConverter2.AsString(SessionState.Clean(ValueUnwrapper.GetObject(App.MethodInvoker.InvokeGet(cells, indexArgs, Nothing))))), TextNormalizer.NormalizeKey(ManifestDataHolder.GetString2(213833))) Then
+                                    If Not StringMatcher.Contains(TextNormalizer.Normalize(StringConverter2.AsString(SessionState.Clean(ValueUnwrapper.GetObject(App.LateIndexReader.InvokeGet(cells, indexArgs, Nothing))))), TextNormalizer.NormalizeKey(ManifestDataHolder.GetString2(213833))) Then
                                         Exit Do
                                     End If
                                     notesPath = StringConverter.ToText(StringJoiner2.Join(StringConverter2.AsString(SessionState.Clean(ValueUnwrapper.GetObject(CellValueReader.GetCellValue(CellCollectionAccessor.GetCell(pathNode.Cells, ManifestKeyHolder.GetInt(246572)))))), ConditionalText.Choose(App.StringComparer.CompareString(StringConverter2.AsString(notesPath), "", ManifestKeyHolder.GetInt(246576) <> 0) <> ManifestKeyHolder.GetInt(246580), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(388546), notesPath), "")))
@@ -106,18 +106,18 @@ Partial Public Class Frm_CstmTaggingWord
                                 cells = NodeAccessor.GetCells(tgv_Taxonomy.CurrentNode)
                                 indexArgs = New Object(ManifestKeyHolder.GetInt(246596) - 1) {}
                                 indexArgs(ManifestKeyHolder.GetInt(246600)) = ManifestKeyHolder.GetInt(246604)
-                                notesNewForm.SendOption(editorHtml, StringConverter.ToText(App.MethodInvoker.InvokeGet(cells, indexArgs, Nothing)))
+                                notesNewForm.SendOption(editorHtml, StringConverter.ToText(App.LateIndexReader.InvokeGet(cells, indexArgs, Nothing)))
                                 Dim newFormResult As DialogResult = DialogRunner.ShowDialog(FormRegistry.NotesControlNewForm)
                                 If AppSettings.IsConnected Then
                                     If RowIndexer.GetIndex(TreeGridCellReader.GetCurrentCell(tgv_Taxonomy)) = ManifestKeyHolder.GetInt(246608) Then
                                         CellWriter.SetValue(CellCollectionAccessor.GetCell(tgv_Taxonomy.CurrentNode.Cells, ManifestKeyHolder.GetInt(246612)), AppSettings.Version)
-                                        WriteTagRecord(tgv_Taxonomy.CurrentNode, AppSettings.Version, CommandTypeLookup.Lookup(AppSettings.DefaultCurrencyFormat), "")
+                                        WriteTagRecord(tgv_Taxonomy.CurrentNode, AppSettings.Version, TextNumberParser.Lookup(AppSettings.DefaultCurrencyFormat), "")
                                     ElseIf RowIndexer.GetIndex(TreeGridCellReader.GetCurrentCell(tgv_Taxonomy)) = ManifestKeyHolder.GetInt(246616) Then
                                         CellWriter.SetValue(CellCollectionAccessor.GetCell(tgv_Taxonomy.CurrentNode.Cells, ManifestKeyHolder.GetInt(246620)), AppSettings.Version)
-                                        WriteTagRecord(tgv_Taxonomy.CurrentNode, AppSettings.Version, CommandTypeLookup.Lookup(AppSettings.DefaultNumberFormat), "")
+                                        WriteTagRecord(tgv_Taxonomy.CurrentNode, AppSettings.Version, TextNumberParser.Lookup(AppSettings.DefaultNumberFormat), "")
                                     Else
                                         CellWriter.SetValue(CellCollectionAccessor.GetCell(tgv_Taxonomy.CurrentNode.Cells, ManifestKeyHolder.GetInt(246624)), AppSettings.Version)
-                                        WriteTagRecord(tgv_Taxonomy.CurrentNode, AppSettings.Version, CommandTypeLookup.Lookup(AppSettings.DefaultDateFormat), "")
+                                        WriteTagRecord(tgv_Taxonomy.CurrentNode, AppSettings.Version, TextNumberParser.Lookup(AppSettings.DefaultDateFormat), "")
                                     End If
                                     TextSetter2.SetText(HtmlEditor1, AppSettings.Version)
                                 End If
@@ -131,7 +131,7 @@ Partial Public Class Frm_CstmTaggingWord
                                     cells = NodeAccessor.GetCells(devNode)
                                     indexArgs = New Object(ManifestKeyHolder.GetInt(246636) - 1) {}
                                     indexArgs(ManifestKeyHolder.GetInt(246640)) = ManifestKeyHolder.GetInt(246644)
-                                    If Not StringMatcher.Contains(TextNormalizer.Normalize(StringConverter2.AsString(SessionState.Clean(ValueUnwrapper.GetObject(App.MethodInvoker.InvokeGet(cells, indexArgs, Nothing))))), TextNormalizer.NormalizeKey(ManifestDataHolder.GetString2(213833))) Then
+                                    If Not StringMatcher.Contains(TextNormalizer.Normalize(StringConverter2.AsString(SessionState.Clean(ValueUnwrapper.GetObject(App.LateIndexReader.InvokeGet(cells, indexArgs, Nothing))))), TextNormalizer.NormalizeKey(ManifestDataHolder.GetString2(213833))) Then
                                         Exit Do
                                     End If
                                     devPath = StringConverter.ToText(StringJoiner2.Join(StringConverter2.AsString(SessionState.Clean(ValueUnwrapper.GetObject(CellValueReader.GetCellValue(CellCollectionAccessor.GetCell(devNode.Cells, ManifestKeyHolder.GetInt(246648)))))), ConditionalText.Choose(App.StringComparer.CompareString(StringConverter2.AsString(devPath), "", ManifestKeyHolder.GetInt(246652) <> 0) <> ManifestKeyHolder.GetInt(246656), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(388546), devPath), "")))
@@ -144,12 +144,12 @@ Partial Public Class Frm_CstmTaggingWord
                                 cells = NodeAccessor.GetCells(tgv_Taxonomy.CurrentNode)
                                 indexArgs = New Object(ManifestKeyHolder.GetInt(246672) - 1) {}
                                 indexArgs(ManifestKeyHolder.GetInt(246676)) = ManifestKeyHolder.GetInt(246680)
-                                notesDevForm.SendOption(devEditorHtml, StringConverter.ToText(App.MethodInvoker.InvokeGet(cells, indexArgs, Nothing)))
+                                notesDevForm.SendOption(devEditorHtml, StringConverter.ToText(App.LateIndexReader.InvokeGet(cells, indexArgs, Nothing)))
                                 Dim devFormResult As DialogResult = DialogRunner.ShowDialog(FormRegistry.NotesControlDevForm)
                                 If AppSettings.IsConnected Then
                                     Dim noteHtml As String = ""
-                                    MessageDisplay.Wait(ManifestKeyHolder.GetInt(246684))
-                                    ApplicationExiter.Process()
+                                    ThreadSleepHelper.Wait(ManifestKeyHolder.GetInt(246684))
+                                    PendingEventsProcessor.Process()
                                     If App.StringComparer.CompareString(StringConverter2.AsString(SessionState.Clean(ClipboardReader.GetText())), "", ManifestKeyHolder.GetInt(246688) <> 0) <> 0 Then
                                         HtmlEditorClearer.SetHtml(HtmlEditor1, "")
                                         EditorActionRunner.Paste(HtmlEditor1)
@@ -157,15 +157,15 @@ Partial Public Class Frm_CstmTaggingWord
                                         cells = NodeAccessor.GetCells(tgv_Taxonomy.CurrentNode)
                                         indexArgs = New Object(ManifestKeyHolder.GetInt(246692) - 1) {}
                                         indexArgs(ManifestKeyHolder.GetInt(246696)) = ManifestKeyHolder.GetInt(246700)
-                                        Dim isTextNote As Boolean = StringMatcher.Contains(TextNormalizer.Normalize(App.KeyConverter.ToKey(App.MethodInvoker.InvokeGet(cells, indexArgs, Nothing))), ManifestDataHolder.GetString2(129496))
+                                        Dim isTextNote As Boolean = StringMatcher.Contains(TextNormalizer.Normalize(App.KeyConverter.ToKey(App.LateIndexReader.InvokeGet(cells, indexArgs, Nothing))), ManifestDataHolder.GetString2(129496))
                                         cells = NodeAccessor.GetCells(tgv_Taxonomy.CurrentNode)
                                         indexArgs = New Object(ManifestKeyHolder.GetInt(246704) - 1) {}
                                         indexArgs(ManifestKeyHolder.GetInt(246708)) = ManifestKeyHolder.GetInt(246712)
-                                        isTextNote = isTextNote Or StringMatcher.Contains(TextNormalizer.Normalize(App.KeyConverter.ToKey(App.MethodInvoker.InvokeGet(cells, indexArgs, Nothing))), TextNormalizer.NormalizeKey(ManifestDataHolder.GetString2(213833)))
+                                        isTextNote = isTextNote Or StringMatcher.Contains(TextNormalizer.Normalize(App.KeyConverter.ToKey(App.LateIndexReader.InvokeGet(cells, indexArgs, Nothing))), TextNormalizer.NormalizeKey(ManifestDataHolder.GetString2(213833)))
                                         cells = NodeAccessor.GetCells(tgv_Taxonomy.CurrentNode)
                                         indexArgs = New Object(ManifestKeyHolder.GetInt(246716) - 1) {}
                                         indexArgs(ManifestKeyHolder.GetInt(246720)) = ManifestKeyHolder.GetInt(246724)
-                                        If (isTextNote Or StringMatcher.Contains(TextNormalizer.Normalize(App.KeyConverter.ToKey(App.MethodInvoker.InvokeGet(cells, indexArgs, Nothing))), ManifestDataHolder.GetString2(213846))) And (If(StringMatcher.Contains(TextNormalizer.Normalize(devPath), TextNormalizer.NormalizeKey(ManifestDataHolder.GetString2(213865))), 1, 0) = ManifestKeyHolder.GetInt(246728)) Then
+                                        If (isTextNote Or StringMatcher.Contains(TextNormalizer.Normalize(App.KeyConverter.ToKey(App.LateIndexReader.InvokeGet(cells, indexArgs, Nothing))), ManifestDataHolder.GetString2(213846))) And (If(StringMatcher.Contains(TextNormalizer.Normalize(devPath), TextNormalizer.NormalizeKey(ManifestDataHolder.GetString2(213865))), 1, 0) = ManifestKeyHolder.GetInt(246728)) Then
                                             noteHtml = StringConverter2.AsString(SessionState.Clean(HtmlTextReader.GetHtml(HtmlEditor1)))
                                         Else
                                             noteHtml = StringConverter2.AsString(SessionState.Clean(HtmlSourceReader.GetSource(HtmlEditor1)))
@@ -175,13 +175,13 @@ Partial Public Class Frm_CstmTaggingWord
                                     End If
                                     If RowIndexer.GetIndex(TreeGridCellReader.GetCurrentCell(tgv_Taxonomy)) = ManifestKeyHolder.GetInt(246732) Then
                                         CellWriter.SetValue(CellCollectionAccessor.GetCell(tgv_Taxonomy.CurrentNode.Cells, ManifestKeyHolder.GetInt(246736)), noteHtml)
-                                        WriteTagRecord(tgv_Taxonomy.CurrentNode, noteHtml, CommandTypeLookup.Lookup(AppSettings.DefaultCurrencyFormat), "")
+                                        WriteTagRecord(tgv_Taxonomy.CurrentNode, noteHtml, TextNumberParser.Lookup(AppSettings.DefaultCurrencyFormat), "")
                                     ElseIf RowIndexer.GetIndex(TreeGridCellReader.GetCurrentCell(tgv_Taxonomy)) = ManifestKeyHolder.GetInt(246740) Then
                                         CellWriter.SetValue(CellCollectionAccessor.GetCell(tgv_Taxonomy.CurrentNode.Cells, ManifestKeyHolder.GetInt(246744)), noteHtml)
-                                        WriteTagRecord(tgv_Taxonomy.CurrentNode, noteHtml, CommandTypeLookup.Lookup(AppSettings.DefaultNumberFormat), "")
+                                        WriteTagRecord(tgv_Taxonomy.CurrentNode, noteHtml, TextNumberParser.Lookup(AppSettings.DefaultNumberFormat), "")
                                     Else
                                         CellWriter.SetValue(CellCollectionAccessor.GetCell(tgv_Taxonomy.CurrentNode.Cells, ManifestKeyHolder.GetInt(246748)), noteHtml)
-                                        WriteTagRecord(tgv_Taxonomy.CurrentNode, noteHtml, CommandTypeLookup.Lookup(AppSettings.DefaultDateFormat), "")
+                                        WriteTagRecord(tgv_Taxonomy.CurrentNode, noteHtml, TextNumberParser.Lookup(AppSettings.DefaultDateFormat), "")
                                     End If
                                 End If
                             Else
@@ -194,7 +194,7 @@ Partial Public Class Frm_CstmTaggingWord
                                     cells = NodeAccessor.GetCells(noteNode)
                                     indexArgs = New Object(ManifestKeyHolder.GetInt(246760) - 1) {}
                                     indexArgs(ManifestKeyHolder.GetInt(246764)) = ManifestKeyHolder.GetInt(246768)
-                                    If Not StringMatcher.Contains(TextNormalizer.Normalize(StringConverter2.AsString(SessionState.Clean(ValueUnwrapper.GetObject(App.MethodInvoker.InvokeGet(cells, indexArgs, Nothing))))), TextNormalizer.NormalizeKey(ManifestDataHolder.GetString2(213833))) Then
+                                    If Not StringMatcher.Contains(TextNormalizer.Normalize(StringConverter2.AsString(SessionState.Clean(ValueUnwrapper.GetObject(App.LateIndexReader.InvokeGet(cells, indexArgs, Nothing))))), TextNormalizer.NormalizeKey(ManifestDataHolder.GetString2(213833))) Then
                                         Exit Do
                                     End If
                                     notePath = StringConverter.ToText(StringJoiner2.Join(StringConverter2.AsString(SessionState.Clean(ValueUnwrapper.GetObject(CellValueReader.GetCellValue(CellCollectionAccessor.GetCell(noteNode.Cells, ManifestKeyHolder.GetInt(246772)))))), ConditionalText.Choose(App.StringComparer.CompareString(StringConverter2.AsString(notePath), "", ManifestKeyHolder.GetInt(246776) <> 0) <> ManifestKeyHolder.GetInt(246780), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(388546), notePath), "")))
@@ -207,18 +207,18 @@ Partial Public Class Frm_CstmTaggingWord
                                 cells = NodeAccessor.GetCells(tgv_Taxonomy.CurrentNode)
                                 indexArgs = New Object(ManifestKeyHolder.GetInt(246796) - 1) {}
                                 indexArgs(ManifestKeyHolder.GetInt(246800)) = ManifestKeyHolder.GetInt(246804)
-                                notesForm.SendOption(noteEditorHtml, StringConverter.ToText(App.MethodInvoker.InvokeGet(cells, indexArgs, Nothing)))
+                                notesForm.SendOption(noteEditorHtml, StringConverter.ToText(App.LateIndexReader.InvokeGet(cells, indexArgs, Nothing)))
                                 Dim noteFormResult As DialogResult = DialogRunner.ShowDialog(FormRegistry.NotesControlForm)
                                 If AppSettings.IsConnected Then
                                     If RowIndexer.GetIndex(TreeGridCellReader.GetCurrentCell(tgv_Taxonomy)) = ManifestKeyHolder.GetInt(246808) Then
                                         CellWriter.SetValue(CellCollectionAccessor.GetCell(tgv_Taxonomy.CurrentNode.Cells, ManifestKeyHolder.GetInt(246812)), AppSettings.Version)
-                                        WriteTagRecord(tgv_Taxonomy.CurrentNode, AppSettings.Version, CommandTypeLookup.Lookup(AppSettings.DefaultCurrencyFormat), "")
+                                        WriteTagRecord(tgv_Taxonomy.CurrentNode, AppSettings.Version, TextNumberParser.Lookup(AppSettings.DefaultCurrencyFormat), "")
                                     ElseIf RowIndexer.GetIndex(TreeGridCellReader.GetCurrentCell(tgv_Taxonomy)) = ManifestKeyHolder.GetInt(246816) Then
                                         CellWriter.SetValue(CellCollectionAccessor.GetCell(tgv_Taxonomy.CurrentNode.Cells, ManifestKeyHolder.GetInt(246820)), AppSettings.Version)
-                                        WriteTagRecord(tgv_Taxonomy.CurrentNode, AppSettings.Version, CommandTypeLookup.Lookup(AppSettings.DefaultNumberFormat), "")
+                                        WriteTagRecord(tgv_Taxonomy.CurrentNode, AppSettings.Version, TextNumberParser.Lookup(AppSettings.DefaultNumberFormat), "")
                                     Else
                                         CellWriter.SetValue(CellCollectionAccessor.GetCell(tgv_Taxonomy.CurrentNode.Cells, ManifestKeyHolder.GetInt(246824)), AppSettings.Version)
-                                        WriteTagRecord(tgv_Taxonomy.CurrentNode, AppSettings.Version, CommandTypeLookup.Lookup(AppSettings.DefaultDateFormat), "")
+                                        WriteTagRecord(tgv_Taxonomy.CurrentNode, AppSettings.Version, TextNumberParser.Lookup(AppSettings.DefaultDateFormat), "")
                                     End If
                                     TextSetter2.SetText(HtmlEditor1, AppSettings.Version)
                                 End If
@@ -263,17 +263,17 @@ Partial Public Class Frm_CstmTaggingWord
             cells = NodeAccessor.GetCells(node)
             indexArgs = New Object(ManifestKeyHolder.GetInt(246856) - 1) {}
             indexArgs(ManifestKeyHolder.GetInt(246860)) = ManifestKeyHolder.GetInt(246864)
-            strSQLStmt(ManifestKeyHolder.GetInt(246852)) = SessionState.ToStr(ValueUnwrapper.GetObject(App.MethodInvoker.InvokeGet(cells, indexArgs, Nothing)))
+            strSQLStmt(ManifestKeyHolder.GetInt(246852)) = SessionState.ToStr(ValueUnwrapper.GetObject(App.LateIndexReader.InvokeGet(cells, indexArgs, Nothing)))
             strSQLStmt(ManifestKeyHolder.GetInt(246868)) = ManifestDataHolder.GetString2(387351)
             strSQLStmt(ManifestKeyHolder.GetInt(246872)) = App.KeyConverter.ToKey(IndexedItemReader.Resolve(cmb_Name.ItemData1, ComboSelectedIndexReader.GetText(cmb_Name)))
             strSQLStmt(ManifestKeyHolder.GetInt(246876)) = ManifestDataHolder.GetString2(21329)
             strSQLStmt(ManifestKeyHolder.GetInt(246880)) = DoubleFormatter.Format(tagType)
             CommandTextSetter.SetText(textCmd, ArrayJoiner.JoinValues(strSQLStmt))
             _remoteServer.InitialiseConn(AppSettings.ReportSubtitle, FilterBuilder.BuildFilter(AppSettings.ReportFileName, AppSettings.InputFile), AppPaths2.GetPath(), ManifestKeyHolder.GetInt(246884))
-            If Not BoolConverter2.ToBool(BoolConverter.ToValue(Coalesce.AreEqual(_remoteServer.ExecuteNonQueryNew(AppSettings.ReportSubtitle, CommandArgs.GetQuery(sqlCmd), AppSettings.LastMessage, Nothing), ManifestKeyHolder.GetInt(246888), ManifestKeyHolder.GetInt(246892) <> 0), App.StringComparer.CompareString(StringConverter2.AsString(AppSettings.LastMessage), "", ManifestKeyHolder.GetInt(246896) <> 0) = ManifestKeyHolder.GetInt(246900))) Then
+            If Not BoolConverter2.ToBool(BoolConverter.ToValue(OperatorEqualityComparer.AreEqual(_remoteServer.ExecuteNonQueryNew(AppSettings.ReportSubtitle, CommandTextReader.GetQuery(sqlCmd), AppSettings.LastMessage, Nothing), ManifestKeyHolder.GetInt(246888), ManifestKeyHolder.GetInt(246892) <> 0), App.StringComparer.CompareString(StringConverter2.AsString(AppSettings.LastMessage), "", ManifestKeyHolder.GetInt(246896) <> 0) = ManifestKeyHolder.GetInt(246900))) Then
                 Dim result5 As DialogResult = MessageDisplayer.Show(AppSettings.LastMessage)
             End If
-            If CommandTypeLookup.Lookup(AppSettings.DefaultDateFormat) = tagType Then
+            If TextNumberParser.Lookup(AppSettings.DefaultDateFormat) = tagType Then
                 CellWriter.SetValue(CellCollectionAccessor.GetCell(node.Cells, ManifestKeyHolder.GetInt(246904)), "")
                 HtmlEditorClearer.SetHtml(HtmlEditor1, "")
             Else
@@ -307,7 +307,7 @@ Partial Public Class Frm_CstmTaggingWord
         Dim cells As Object = NodeAccessor.GetCells(Row)
         Dim indexArgs As Object() = New Object(ManifestKeyHolder.GetInt(246936) - 1) {}
         indexArgs(ManifestKeyHolder.GetInt(246940)) = ManifestKeyHolder.GetInt(246944)
-        strSQLStmt(ManifestKeyHolder.GetInt(246932)) = SessionState.Format(ValueUnwrapper.GetObject(App.MethodInvoker.InvokeGet(cells, indexArgs, Nothing)))
+        strSQLStmt(ManifestKeyHolder.GetInt(246932)) = SessionState.Format(ValueUnwrapper.GetObject(App.LateIndexReader.InvokeGet(cells, indexArgs, Nothing)))
         strSQLStmt(ManifestKeyHolder.GetInt(246948)) = ManifestDataHolder.GetString2(387351)
         strSQLStmt(ManifestKeyHolder.GetInt(246952)) = App.KeyConverter.ToKey(IndexedItemReader.Resolve(cmb_Name.ItemData1, ComboSelectedIndexReader.GetText(cmb_Name)))
         strSQLStmt(ManifestKeyHolder.GetInt(246956)) = ManifestDataHolder.GetString2(12688)
@@ -340,9 +340,9 @@ Partial Public Class Frm_CstmTaggingWord
             VisibilitySetter.SetVisible(ContainerAccessor.GetContainer(HtmlEditor1), ManifestKeyHolder.GetInt(246980) <> 0)
             HtmlEditorClearer.SetHtml(HtmlEditor1, "")
             If RowIndexer.GetIndex(TreeGridCellReader.GetCurrentCell(tgv_Taxonomy)) = ManifestKeyHolder.GetInt(246984) Then
-                HtmlEditorClearer.SetHtml(HtmlEditor1, SessionState.Clean(ValueUnwrapper.GetObject(CellValueReader.GetCellValue(CellCollectionAccessor.GetCell(tgv_Taxonomy.GetNodeForRow(ColumnIndexGetter.GetRowIndex(e)).Cells, ManifestKeyHolder.GetInt(246988))))))
+                HtmlEditorClearer.SetHtml(HtmlEditor1, SessionState.Clean(ValueUnwrapper.GetObject(CellValueReader.GetCellValue(CellCollectionAccessor.GetCell(tgv_Taxonomy.GetNodeForRow(EventRowIndexReader.GetRowIndex(e)).Cells, ManifestKeyHolder.GetInt(246988))))))
             Else
-                HtmlEditorClearer.SetHtml(HtmlEditor1, SessionState.Clean(ValueUnwrapper.GetObject(CellValueReader.GetCellValue(CellCollectionAccessor.GetCell(tgv_Taxonomy.GetNodeForRow(ColumnIndexGetter.GetRowIndex(e)).Cells, ManifestKeyHolder.GetInt(246992))))))
+                HtmlEditorClearer.SetHtml(HtmlEditor1, SessionState.Clean(ValueUnwrapper.GetObject(CellValueReader.GetCellValue(CellCollectionAccessor.GetCell(tgv_Taxonomy.GetNodeForRow(EventRowIndexReader.GetRowIndex(e)).Cells, ManifestKeyHolder.GetInt(246992))))))
             End If
         Catch ex As Exception
             ErrorLogger.LogException(ex)

@@ -23,14 +23,14 @@ Partial Public Class Frm_CstmTaggingWord
             Query(App.ManifestKeyHolder.GetInt(239684)) = App.ManifestDataHolder.GetString2(387256)
             CellArgs = New Object(App.ManifestKeyHolder.GetInt(239692) - 1) {}
             CellArgs(App.ManifestKeyHolder.GetInt(239696)) = App.ManifestKeyHolder.GetInt(239700)
-            Query(App.ManifestKeyHolder.GetInt(239688)) = App.SessionState.ToStr(App.ValueUnwrapper.GetObject(App.MethodInvoker.InvokeGet(App.NodeAccessor.GetCells(e), CellArgs, Nothing)))
+            Query(App.ManifestKeyHolder.GetInt(239688)) = App.SessionState.ToStr(App.ValueUnwrapper.GetObject(App.LateIndexReader.InvokeGet(App.NodeAccessor.GetCells(e), CellArgs, Nothing)))
             Query(App.ManifestKeyHolder.GetInt(239704)) = App.ManifestDataHolder.GetString2(387351)
             Query(App.ManifestKeyHolder.GetInt(239708)) = App.KeyConverter.ToKey(App.IndexedItemReader.GetItem(cmb_Name.ItemData1, App.ComboSelectedIndexReader.GetListIndex(cmb_Name)))
             Query(App.ManifestKeyHolder.GetInt(239712)) = App.ManifestDataHolder.GetString2(37681)
             Query(App.ManifestKeyHolder.GetInt(239716)) = App.DoubleFormatter.Format(tagValue)
             App.CommandTextSetter.SetText(DBCmd, App.ArrayJoiner.JoinValues(Query))
             _remoteServer.InitialiseConn(App.AppSettings.Connection, App.FilterBuilder.BuildFilter(App.AppSettings.ConnectionString, App.AppSettings.SourcePath), App.AppPaths2.GetDirectory(), App.ManifestKeyHolder.GetInt(239720))
-            If Not App.BoolConverter2.ToBool(App.BoolConverter.Combine(App.Coalesce.CompareEqual(_remoteServer.ExecuteNonQueryNew(App.AppSettings.Connection, App.CommandArgs.Prepare(DBCmd), App.AppSettings.ConnectionStatus, Nothing), App.ManifestKeyHolder.GetInt(239724), App.ManifestKeyHolder.GetInt(239728) <> 0), App.StringComparer.CompareString(App.StringConverter2.AsString(App.AppSettings.ConnectionStatus), "", App.ManifestKeyHolder.GetInt(239732) <> 0) = App.ManifestKeyHolder.GetInt(239736))) Then
+            If Not App.BoolConverter2.ToBool(App.BoolConverter.Combine(App.OperatorEqualityComparer.CompareEqual(_remoteServer.ExecuteNonQueryNew(App.AppSettings.Connection, App.CommandTextReader.Prepare(DBCmd), App.AppSettings.ConnectionStatus, Nothing), App.ManifestKeyHolder.GetInt(239724), App.ManifestKeyHolder.GetInt(239728) <> 0), App.StringComparer.CompareString(App.StringConverter2.AsString(App.AppSettings.ConnectionStatus), "", App.ManifestKeyHolder.GetInt(239732) <> 0) = App.ManifestKeyHolder.GetInt(239736))) Then
                 Dim retres As DialogResult = App.MessageDisplayer.Show(App.AppSettings.ConnectionStatus)
             End If
 
@@ -38,28 +38,28 @@ Partial Public Class Frm_CstmTaggingWord
             Query(App.ManifestKeyHolder.GetInt(239744)) = App.ManifestDataHolder.GetString2(387384)
             CellArgs = New Object(App.ManifestKeyHolder.GetInt(239752) - 1) {}
             CellArgs(App.ManifestKeyHolder.GetInt(239756)) = App.ManifestKeyHolder.GetInt(239760)
-            Query(App.ManifestKeyHolder.GetInt(239748)) = App.SessionState.ToStr(App.ValueUnwrapper.GetObject(App.MethodInvoker.InvokeGet(App.NodeAccessor.GetCells(e), CellArgs, Nothing)))
+            Query(App.ManifestKeyHolder.GetInt(239748)) = App.SessionState.ToStr(App.ValueUnwrapper.GetObject(App.LateIndexReader.InvokeGet(App.NodeAccessor.GetCells(e), CellArgs, Nothing)))
             Query(App.ManifestKeyHolder.GetInt(239764)) = App.ManifestDataHolder.GetString2(387351)
             Query(App.ManifestKeyHolder.GetInt(239768)) = App.KeyConverter.ToKey(App.IndexedItemReader.GetItem(cmb_Name.ItemData1, App.ComboSelectedIndexReader.GetListIndex(cmb_Name)))
             Query(App.ManifestKeyHolder.GetInt(239772)) = App.ManifestDataHolder.GetString2(37681)
             Query(App.ManifestKeyHolder.GetInt(239776)) = App.DoubleFormatter.Format(tagValue)
             App.CommandTextSetter.SetText(DBCmd, App.ArrayJoiner.JoinValues(Query))
             _remoteServer.InitialiseConn(App.AppSettings.Connection, App.FilterBuilder.BuildFilter(App.AppSettings.ConnectionString, App.AppSettings.SourcePath), App.AppPaths2.GetDirectory(), App.ManifestKeyHolder.GetInt(239780))
-            If Not App.BoolConverter2.ToBool(App.BoolConverter.Combine(App.Coalesce.CompareEqual(_remoteServer.ExecuteNonQueryNew(App.AppSettings.Connection, App.CommandArgs.Prepare(DBCmd), App.AppSettings.ConnectionStatus, Nothing), App.ManifestKeyHolder.GetInt(239784), App.ManifestKeyHolder.GetInt(239788) <> 0), App.StringComparer.CompareString(App.StringConverter2.AsString(App.AppSettings.ConnectionStatus), "", App.ManifestKeyHolder.GetInt(239792) <> 0) = App.ManifestKeyHolder.GetInt(239796))) Then
+            If Not App.BoolConverter2.ToBool(App.BoolConverter.Combine(App.OperatorEqualityComparer.CompareEqual(_remoteServer.ExecuteNonQueryNew(App.AppSettings.Connection, App.CommandTextReader.Prepare(DBCmd), App.AppSettings.ConnectionStatus, Nothing), App.ManifestKeyHolder.GetInt(239784), App.ManifestKeyHolder.GetInt(239788) <> 0), App.StringComparer.CompareString(App.StringConverter2.AsString(App.AppSettings.ConnectionStatus), "", App.ManifestKeyHolder.GetInt(239792) <> 0) = App.ManifestKeyHolder.GetInt(239796))) Then
                 Dim retres As DialogResult = App.MessageDisplayer.Show(App.AppSettings.ConnectionStatus)
             End If
 
             App.CommandTextSetter.SetText(DBCmd, App.ManifestDataHolder.GetString2(387463))
-            App.ParameterFactory2.AddWithValue(App.CommandAccessor.GetParameters(DBCmd), App.ManifestDataHolder.GetString2(329971), elementId)
+            App.ParameterValueAdder.AddWithValue(App.CommandAccessor.GetParameters(DBCmd), App.ManifestDataHolder.GetString2(329971), elementId)
             CellArgs = New Object(App.ManifestKeyHolder.GetInt(239800) - 1) {}
             CellArgs(App.ManifestKeyHolder.GetInt(239804)) = App.ManifestKeyHolder.GetInt(239808)
-            App.ParameterFactory2.AddWithValue(App.CommandAccessor.GetParameters(DBCmd), App.ManifestDataHolder.GetString2(37901), App.ValueUnwrapper.GetObject(App.MethodInvoker.InvokeGet(App.NodeAccessor.GetCells(e), CellArgs, Nothing)))
-            App.ParameterFactory2.AddWithValue(App.CommandAccessor.GetParameters(DBCmd), App.ManifestDataHolder.GetString2(28440), App.KeyConverter.ToKey(App.IndexedItemReader.GetItem(cmb_Name.ItemData1, App.ComboSelectedIndexReader.GetListIndex(cmb_Name))))
-            App.ParameterFactory2.AddWithValue(App.CommandAccessor.GetParameters(DBCmd), App.ManifestDataHolder.GetString2(37926), contextRef)
+            App.ParameterValueAdder.AddWithValue(App.CommandAccessor.GetParameters(DBCmd), App.ManifestDataHolder.GetString2(37901), App.ValueUnwrapper.GetObject(App.LateIndexReader.InvokeGet(App.NodeAccessor.GetCells(e), CellArgs, Nothing)))
+            App.ParameterValueAdder.AddWithValue(App.CommandAccessor.GetParameters(DBCmd), App.ManifestDataHolder.GetString2(28440), App.KeyConverter.ToKey(App.IndexedItemReader.GetItem(cmb_Name.ItemData1, App.ComboSelectedIndexReader.GetListIndex(cmb_Name))))
+            App.ParameterValueAdder.AddWithValue(App.CommandAccessor.GetParameters(DBCmd), App.ManifestDataHolder.GetString2(37926), contextRef)
             App.ParameterSetter.SetValue(App.ParameterFactory.AddTyped(App.CommandAccessor.GetParameters(DBCmd), App.ManifestDataHolder.GetString2(37937), CType(App.ManifestKeyHolder.GetInt(239812), OleDbType)), tagValue)
-            App.ParameterFactory2.AddWithValue(App.CommandAccessor.GetParameters(DBCmd), App.ManifestDataHolder.GetString2(387761), _searchText)
+            App.ParameterValueAdder.AddWithValue(App.CommandAccessor.GetParameters(DBCmd), App.ManifestDataHolder.GetString2(387761), _searchText)
             _remoteServer.InitialiseConn(App.AppSettings.Connection, App.FilterBuilder.BuildFilter(App.AppSettings.ConnectionString, App.AppSettings.SourcePath), App.AppPaths2.GetDirectory(), App.ManifestKeyHolder.GetInt(239816))
-            If Not App.ResultChecker.IsEqual(_remoteServer.ExecuteNonQueryNew(App.AppSettings.Connection, App.CommandArgs.Prepare(DBCmd), App.AppSettings.ConnectionStatus, App.SessionState.GetParameterBytes(DBCmd)), App.ManifestKeyHolder.GetInt(239820), App.ManifestKeyHolder.GetInt(239824) <> 0) Then
+            If Not App.ResultChecker.IsEqual(_remoteServer.ExecuteNonQueryNew(App.AppSettings.Connection, App.CommandTextReader.Prepare(DBCmd), App.AppSettings.ConnectionStatus, App.SessionState.GetParameterBytes(DBCmd)), App.ManifestKeyHolder.GetInt(239820), App.ManifestKeyHolder.GetInt(239824) <> 0) Then
                 Dim retres As DialogResult = App.MessageDisplayer.Show(App.AppSettings.ConnectionStatus)
             End If
 
@@ -73,9 +73,9 @@ Partial Public Class Frm_CstmTaggingWord
 
 #Region "***************** Other Functions   **********************"
     Public Sub RefreshData(Optional ByRef con As OleDbConnection = Nothing)
-        Dim tblConcepts As DataTable = App.ConnectionFactory.NewTable()
+        Dim tblConcepts As DataTable = App.DataTableFactory.NewTable()
         _remoteServer.GetDataTable(App.AppSettings.Connection, App.ManifestDataHolder.GetString2(218339), App.AppSettings.ConnectionStatus, tblConcepts, App.ManifestDataHolder.GetString2(19827))
-        App.ColumnRemover.Remove(App.DataSetAccessor.GetTables(_dataSet), App.ManifestDataHolder.GetString2(19827))
+        App.DataTableRemover.Remove(App.DataSetAccessor.GetTables(_dataSet), App.ManifestDataHolder.GetString2(19827))
         App.TableAdder.Add(App.DataSetAccessor.GetTables(_dataSet), tblConcepts)
         App.TableCleaner.Clean(_dataSet)
     End Sub
@@ -83,7 +83,7 @@ Partial Public Class Frm_CstmTaggingWord
     Private Sub BuildTaggingColumns()
         Dim Columns As DataColumn
         _rowCounter = App.ManifestKeyHolder.GetInt(239832)
-        _taggingTable = App.ConnectionFactory.NewTable()
+        _taggingTable = App.DataTableFactory.NewTable()
         Columns = App.ColumnFactory.AddColumn(App.SchemaReader.GetColumns(_taggingTable), App.ManifestDataHolder.GetString2(26016), App.TypeResolver2.GetTypeByName(App.ManifestDataHolder.GetString2(76066)))
         Columns = App.ColumnFactory.AddColumn(App.SchemaReader.GetColumns(_taggingTable), App.ManifestDataHolder.GetString2(219181), App.TypeResolver2.GetTypeByName(App.ManifestDataHolder.GetString2(76066)))
         Columns = App.ColumnFactory.AddColumn(App.SchemaReader.GetColumns(_taggingTable), App.ManifestDataHolder.GetString2(128536), App.TypeResolver2.GetTypeByName(App.ManifestDataHolder.GetString2(76066)))
@@ -96,7 +96,7 @@ Partial Public Class Frm_CstmTaggingWord
         Columns = App.ColumnFactory.AddColumn(App.SchemaReader.GetColumns(_taggingTable), App.ManifestDataHolder.GetString2(81691), App.TypeResolver2.GetTypeByName(App.ManifestDataHolder.GetString2(12530)))
         Columns = App.ColumnFactory.AddColumn(App.SchemaReader.GetColumns(_taggingTable), App.ManifestDataHolder.GetString2(36402), App.TypeResolver2.GetTypeByName(App.ManifestDataHolder.GetString2(12530)))
         Columns = App.ColumnFactory.AddColumn(App.SchemaReader.GetColumns(_taggingTable), App.ManifestDataHolder.GetString2(21383), App.TypeResolver2.GetTypeByName(App.ManifestDataHolder.GetString2(76066)))
-        App.TableRefresher.AcceptChanges(_taggingTable)
+        App.TableChangesAccepter.AcceptChanges(_taggingTable)
     End Sub
 
     Private Sub LoadTaxonomyNodes()
@@ -127,10 +127,10 @@ Partial Public Class Frm_CstmTaggingWord
                 nd_n = tgv_Taxonomy.Nodes(App.ManifestKeyHolder.GetInt(239840))
 
                 detachObj = App.TreeNodeFactory.Create()
-                App.TreeNodeBinder.SetText(detachObj, App.KeyConverter.ToKey(App.RowFieldReader.GetColumnValue(drRow, App.ManifestDataHolder.GetString2(21130))))
+                App.TreeNodeTextSetter.SetText(detachObj, App.KeyConverter.ToKey(App.RowFieldReader.GetColumnValue(drRow, App.ManifestDataHolder.GetString2(21130))))
                 App.NodeKeySetter.SetTag(detachObj, App.NodeKeyProvider.GetText(detachObj))
 
-                App.NodeStyler.SetTag(nd_n, App.ListFactory.CreateStyle())
+                App.NodeTagSetter.SetTag(nd_n, App.ListFactory.CreateStyle())
 
                 Args = New Object(App.ManifestKeyHolder.GetInt(239844) - 1) {}
                 Args(App.ManifestKeyHolder.GetInt(239848)) = App.RowFieldReader.GetColumnValue(drRow, App.ManifestDataHolder.GetString2(26016))
@@ -221,10 +221,10 @@ Partial Public Class Frm_CstmTaggingWord
                 nd_n = tgv_Taxonomy.Nodes(App.ManifestKeyHolder.GetInt(239944))
 
                 detachObj = App.TreeNodeFactory.Create()
-                App.TreeNodeBinder.SetText(detachObj, App.KeyConverter.ToKey(App.RowFieldReader.GetColumnValue(drRow, App.ManifestDataHolder.GetString2(21130))))
+                App.TreeNodeTextSetter.SetText(detachObj, App.KeyConverter.ToKey(App.RowFieldReader.GetColumnValue(drRow, App.ManifestDataHolder.GetString2(21130))))
                 App.NodeKeySetter.SetTag(detachObj, App.NodeKeyProvider.GetText(detachObj))
 
-                App.NodeStyler.SetTag(nd_n, App.ListFactory.CreateStyle())
+                App.NodeTagSetter.SetTag(nd_n, App.ListFactory.CreateStyle())
 
                 Args = New Object(App.ManifestKeyHolder.GetInt(239948) - 1) {}
                 Args(App.ManifestKeyHolder.GetInt(239952)) = App.RowFieldReader.GetColumnValue(drRow, App.ManifestDataHolder.GetString2(26016))
@@ -334,7 +334,7 @@ Partial Public Class Frm_CstmTaggingWord
                 Dim Args As Object()
                 Dim CopyBack As Boolean()
 
-                App.NodeStyler.SetTag(nd_node, App.ListFactory.CreateStyle())
+                App.NodeTagSetter.SetTag(nd_node, App.ListFactory.CreateStyle())
 
                 Args = New Object(App.ManifestKeyHolder.GetInt(240124) - 1) {}
                 Args(App.ManifestKeyHolder.GetInt(240128)) = App.RowFieldReader.GetColumnValue(Drw, App.ManifestDataHolder.GetString2(26016))
@@ -414,8 +414,8 @@ Partial Public Class Frm_CstmTaggingWord
                         SetArgs(App.ManifestKeyHolder.GetInt(240340)) = App.ManifestKeyHolder.GetInt(240344)
                         Dim GetArgs As Object() = New Object(App.ManifestKeyHolder.GetInt(240352) - 1) {}
                         GetArgs(App.ManifestKeyHolder.GetInt(240356)) = App.ManifestKeyHolder.GetInt(240360)
-                        SetArgs(App.ManifestKeyHolder.GetInt(240348)) = App.DoubleConverter.ToDouble(App.ValueUnwrapper.GetObject(App.MethodInvoker.InvokeGet(App.NodeAccessor.GetCells(nd_node), GetArgs, Nothing))) + App.DoubleConverter.ToDouble(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(dr, App.ManifestDataHolder.GetString2(21383))))
-                        App.ActionRunner.Invoke(App.NodeAccessor.GetCells(nd_node), SetArgs, Nothing, App.ManifestKeyHolder.GetInt(240364) <> 0, App.ManifestKeyHolder.GetInt(240368) <> 0)
+                        SetArgs(App.ManifestKeyHolder.GetInt(240348)) = App.DoubleConverter.ToDouble(App.ValueUnwrapper.GetObject(App.LateIndexReader.InvokeGet(App.NodeAccessor.GetCells(nd_node), GetArgs, Nothing))) + App.DoubleConverter.ToDouble(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(dr, App.ManifestDataHolder.GetString2(21383))))
+                        App.LateIndexSetter.Invoke(App.NodeAccessor.GetCells(nd_node), SetArgs, Nothing, App.ManifestKeyHolder.GetInt(240364) <> 0, App.ManifestKeyHolder.GetInt(240368) <> 0)
                         matchIndex += App.ManifestKeyHolder.GetInt(240372)
                     Loop
 
@@ -434,13 +434,13 @@ Partial Public Class Frm_CstmTaggingWord
                         SetArgs(App.ManifestKeyHolder.GetInt(240416)) = App.ManifestKeyHolder.GetInt(240420)
                         Dim GetArgs As Object() = New Object(App.ManifestKeyHolder.GetInt(240428) - 1) {}
                         GetArgs(App.ManifestKeyHolder.GetInt(240432)) = App.ManifestKeyHolder.GetInt(240436)
-                        SetArgs(App.ManifestKeyHolder.GetInt(240424)) = App.DoubleConverter.ToDouble(App.ValueUnwrapper.GetObject(App.MethodInvoker.InvokeGet(App.NodeAccessor.GetCells(nd_node), GetArgs, Nothing))) + App.DoubleConverter.ToDouble(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(currentRow, App.ManifestDataHolder.GetString2(21383))))
-                        App.ActionRunner.Invoke(App.NodeAccessor.GetCells(nd_node), SetArgs, Nothing, App.ManifestKeyHolder.GetInt(240440) <> 0, App.ManifestKeyHolder.GetInt(240444) <> 0)
+                        SetArgs(App.ManifestKeyHolder.GetInt(240424)) = App.DoubleConverter.ToDouble(App.ValueUnwrapper.GetObject(App.LateIndexReader.InvokeGet(App.NodeAccessor.GetCells(nd_node), GetArgs, Nothing))) + App.DoubleConverter.ToDouble(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(currentRow, App.ManifestDataHolder.GetString2(21383))))
+                        App.LateIndexSetter.Invoke(App.NodeAccessor.GetCells(nd_node), SetArgs, Nothing, App.ManifestKeyHolder.GetInt(240440) <> 0, App.ManifestKeyHolder.GetInt(240444) <> 0)
                         currentIndex += App.ManifestKeyHolder.GetInt(240448)
                     Loop
 
                     If Not App.StringMatcher.Contains(App.TextNormalizer.Normalize(App.StringConverter2.AsString(App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(Drw, App.ManifestDataHolder.GetString2(79519)))))), App.ManifestDataHolder.GetString2(129509)) Then
-                        App.NodeExpander.AddNode(App.DefaultCellStyleReader.GetDefaultCellStyle(nd_node), App.NodeStyleColorProvider.CreateDefault())
+                        App.ChildNodeAdder.AddNode(App.DefaultCellStyleReader.GetDefaultCellStyle(nd_node), App.NodeStyleColorProvider.CreateDefault())
                     Else
                         App.ListIndexer.Add(_nodeList, nd_node)
                     End If

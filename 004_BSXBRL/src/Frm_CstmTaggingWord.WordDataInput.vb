@@ -31,12 +31,12 @@ Partial Public Class Frm_CstmTaggingWord
 
             ' The tagging table always arrives compressed, whatever XBRL.Type is.
             Dim dtTagging As DataTable = WebControlCS.DataSetCodec.DecompressDataTable(_remoteServer.GetDataTableNew(AppHelpers.AppSettings.Connection, "Tagging", AppHelpers.AppSettings.ConnectionStatus), AppHelpers.EnumLookup.GetInt(245960))
-            AppHelpers.ColumnTagger.SetTableName(dtTagging, "CompId")
+            AppHelpers.DataTableNameSetter.SetTableName(dtTagging, "CompId")
             ' This check looks at the table already in _dataSet, not at dtTagging. When that table
             ' has no CompId column, both the column removal and the cleaning are skipped, and dtTagging is
             ' still added below.
-            If AppHelpers.TableHasColumn.HasTable(AppHelpers.DataSetAccessor.GetTables(_dataSet), "CompId") Then
-                AppHelpers.ColumnRemover.Remove(AppHelpers.DataSetAccessor.GetTables(_dataSet), "CompId")
+            If AppHelpers.TableExistenceChecker.HasTable(AppHelpers.DataSetAccessor.GetTables(_dataSet), "CompId") Then
+                AppHelpers.DataTableRemover.Remove(AppHelpers.DataSetAccessor.GetTables(_dataSet), "CompId")
                 AppHelpers.TableCleaner.Clean(_dataSet)
             End If
             AppHelpers.TableAdder.AddTable(AppHelpers.DataSetAccessor.GetTables(_dataSet), dtTagging)
@@ -67,9 +67,9 @@ Partial Public Class Frm_CstmTaggingWord
             ' Any failure in this handler is shown to the user, and the form still opens, possibly
             ' with only part of its data loaded.
             If AppHelpers.ItemCountReader.GetCount(AppHelpers.ComboItemsProvider.GetItems(cmb_Name)) > AppHelpers.EnumLookup.GetInt(245968) Then
-                AppHelpers.ComboRefresher.SetSelectedIndex(cmb_Name, AppHelpers.EnumLookup.GetInt(245972))
+                AppHelpers.ComboIndexSelector.SetSelectedIndex(cmb_Name, AppHelpers.EnumLookup.GetInt(245972))
             End If
-            Dim HideComboValue As Boolean = AppHelpers.ComboValueReader2.Focus(tgv_Taxonomy)
+            Dim HideComboValue As Boolean = AppHelpers.ControlFocuser.Focus(tgv_Taxonomy)
         Catch ex As Exception
             Dim d2 As DialogResult = AppHelpers.MessageDisplayer.ShowMessage(AppHelpers.ExceptionFormatter.FormatMessage(ex))
         End Try
@@ -92,12 +92,12 @@ Partial Public Class Frm_CstmTaggingWord
                 For x = AppHelpers.EnumLookup.GetInt(245980) To AppHelpers.ParagraphCounter.Count(AppHelpers.DocumentAccessor.GetBookmarks(_document)) - AppHelpers.EnumLookup.GetInt(245976) Step AppHelpers.EnumLookup.GetInt(246004)
                     ' Only bookmarks whose name gives a non-zero comparison against this string go
                     ' on to have a key built; the rest are skipped.
-                    If AppHelpers.StringComparer.CompareString(AppHelpers.RangeTextReader.GetName(AppHelpers.BookmarkItemReader.GetItem(AppHelpers.DocumentAccessor.GetBookmarks(_document), x)), AppHelpers.ManifestDataHolder.GetString2(386376), AppHelpers.EnumLookup.GetInt(245984) <> 0) <> 0 Then
+                    If AppHelpers.StringComparer.CompareString(AppHelpers.BookmarkNameReader.GetName(AppHelpers.BookmarkItemReader.GetItem(AppHelpers.DocumentAccessor.GetBookmarks(_document), x)), AppHelpers.ManifestDataHolder.GetString2(386376), AppHelpers.EnumLookup.GetInt(245984) <> 0) <> 0 Then
                         Dim Searchstring As String
                         ' The key joins _documentId, the same separator string that
                         ' ExtractAfterSeparator looks for, and the cleaned bookmark name. A node's
                         ' cell therefore has to carry the same document id and separator to match.
-                        Searchstring = AppHelpers.FilterBuilder3.BuildFilter(AppHelpers.IndexFormatter.ToText(_documentId), AppHelpers.ManifestDataHolder.GetString2(59025), AppHelpers.TextNormalizer.Normalize(AppHelpers.StringConverter2.AsString(AppHelpers.SessionState.Clean(AppHelpers.RangeTextReader.GetName(AppHelpers.BookmarkItemReader.GetItem(AppHelpers.DocumentAccessor.GetBookmarks(_document), x))))))
+                        Searchstring = AppHelpers.FilterBuilder3.BuildFilter(AppHelpers.IndexFormatter.ToText(_documentId), AppHelpers.ManifestDataHolder.GetString2(59025), AppHelpers.TextNormalizer.Normalize(AppHelpers.StringConverter2.AsString(AppHelpers.SessionState.Clean(AppHelpers.BookmarkNameReader.GetName(AppHelpers.BookmarkItemReader.GetItem(AppHelpers.DocumentAccessor.GetBookmarks(_document), x))))))
                         Dim objParent As Object = AppHelpers.NodeAccessor.GetCells(Bnode)
                         ' Here a comparison result of 0 counts as a match.
                         If AppHelpers.StringComparer.CompareString(Searchstring, AppHelpers.TextNormalizer.Normalize(AppHelpers.TextConverter.Normalize(AppHelpers.SessionState.Clean(objParent(AppHelpers.EnumLookup.GetInt(245996))))), AppHelpers.EnumLookup.GetInt(246000) <> 0) = 0 Then
@@ -123,7 +123,7 @@ Partial Public Class Frm_CstmTaggingWord
     Private Function ExtractAfterSeparator(ByVal elementval As String) As String
         Dim CompName As String
         If AppHelpers.StringMatcher.Contains(elementval, AppHelpers.ManifestDataHolder.GetString2(59025)) Then
-            CompName = AppHelpers.StringReplacer2.Substring(elementval, AppHelpers.EnumLookup.GetInt(246008), AppHelpers.IndexFinder.IndexOf(elementval, AppHelpers.ManifestDataHolder.GetString2(59025)))
+            CompName = AppHelpers.SubstringExtractor.Substring(elementval, AppHelpers.EnumLookup.GetInt(246008), AppHelpers.IndexFinder.IndexOf(elementval, AppHelpers.ManifestDataHolder.GetString2(59025)))
         Else
             CompName = ""
         End If
@@ -142,7 +142,7 @@ Partial Public Class Frm_CstmTaggingWord
             AppHelpers.CommandTextSetter.SetCommandText(Cmd, AppHelpers.FilterBuilder.BuildFilter("select Account_Value from Tagging_Mst where Year_Id=", AppHelpers.IndexFormatter.ToText(YearId)))
             _remoteServer.InitialiseConn(AppHelpers.AppSettings.Connection, AppHelpers.FilterBuilder.BuildFilter(AppHelpers.AppSettings.ConnectionString, AppHelpers.AppSettings.SourcePath), AppHelpers.AppPaths2.StartupPath(), AppHelpers.EnumLookup.GetInt(246012))
 
-            Dim oExec As Object = _remoteServer.executeScalarNew(AppHelpers.AppSettings.Connection, AppHelpers.CommandArgs.GetCommandText(Cmd), AppHelpers.AppSettings.ConnectionStatus, Nothing)
+            Dim oExec As Object = _remoteServer.executeScalarNew(AppHelpers.AppSettings.Connection, AppHelpers.CommandTextReader.GetCommandText(Cmd), AppHelpers.AppSettings.ConnectionStatus, Nothing)
             ' A Nothing result does not become "". The value from BoolTextConverter.ToText is
             ' returned instead.
             If Not oExec Is Nothing Then
@@ -168,9 +168,9 @@ Partial Public Class Frm_CstmTaggingWord
             AppHelpers.HtmlEditorClearer.SetHtml(HtmlEditor1, "")
             ' This row-index check decides which of two cells of the node supplies the text.
             If AppHelpers.RowIndexer.GetColumnIndex(AppHelpers.TreeGridCellReader.GetCurrentCell(tgv_Taxonomy)) = AppHelpers.EnumLookup.GetInt(246032) Then
-                AppHelpers.HtmlEditorClearer.SetHtml(HtmlEditor1, AppHelpers.SessionState.Clean(AppHelpers.CellValueReader.GetCellValue(AppHelpers.CellCollectionAccessor.GetCell(tgv_Taxonomy.GetNodeForRow(AppHelpers.ColumnIndexGetter.GetRowIndex(e)).Cells, AppHelpers.EnumLookup.GetInt(246036)))))
+                AppHelpers.HtmlEditorClearer.SetHtml(HtmlEditor1, AppHelpers.SessionState.Clean(AppHelpers.CellValueReader.GetCellValue(AppHelpers.CellCollectionAccessor.GetCell(tgv_Taxonomy.GetNodeForRow(AppHelpers.EventRowIndexReader.GetRowIndex(e)).Cells, AppHelpers.EnumLookup.GetInt(246036)))))
             Else
-                AppHelpers.HtmlEditorClearer.SetHtml(HtmlEditor1, AppHelpers.SessionState.Clean(AppHelpers.CellValueReader.GetCellValue(AppHelpers.CellCollectionAccessor.GetCell(tgv_Taxonomy.GetNodeForRow(AppHelpers.ColumnIndexGetter.GetRowIndex(e)).Cells, AppHelpers.EnumLookup.GetInt(246040)))))
+                AppHelpers.HtmlEditorClearer.SetHtml(HtmlEditor1, AppHelpers.SessionState.Clean(AppHelpers.CellValueReader.GetCellValue(AppHelpers.CellCollectionAccessor.GetCell(tgv_Taxonomy.GetNodeForRow(AppHelpers.EventRowIndexReader.GetRowIndex(e)).Cells, AppHelpers.EnumLookup.GetInt(246040)))))
             End If
         Catch ex As Exception
         End Try

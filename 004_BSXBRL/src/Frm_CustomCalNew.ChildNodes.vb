@@ -18,7 +18,7 @@ Partial Public Class Frm_CustomCalNew
             For Each child As AdvancedDataGridView.TreeGridNode In parentNode.Nodes
                 AddChildTaxonomyNodes(child, agId, dtDataQuery, parentKey, groupOption, parentCateId, parentLn, parentCid)
                 If (child.HasChildren) Then
-                    NodeExpander.AddNode(DefaultCellStyleReader.GetDefaultCellStyle(child), NodeStyleColorProvider.CreateDefault())
+                    ChildNodeAdder.AddNode(DefaultCellStyleReader.GetDefaultCellStyle(child), NodeStyleColorProvider.CreateDefault())
                 End If
             Next
         ElseIf dtDataQuery.Select(ManifestDataHolder.GetString2(26021) & agId).Length = ManifestKeyHolder.GetInt(437024) Then
@@ -26,7 +26,7 @@ Partial Public Class Frm_CustomCalNew
             ' parentNode.
             AddChildTaxonomyNodes(parentNode, CInt(dtDataQuery.Select(ManifestDataHolder.GetString2(26021) & agId)(0)(ManifestDataHolder.GetString2(26016))), dtDataQuery, parentKey, groupOption, parentCateId, parentLn, parentCid)
             If parentNode.HasChildren Then
-                NodeExpander.AddNode(DefaultCellStyleReader.GetDefaultCellStyle(parentNode), NodeStyleColorProvider.CreateDefault())
+                ChildNodeAdder.AddNode(DefaultCellStyleReader.GetDefaultCellStyle(parentNode), NodeStyleColorProvider.CreateDefault())
             End If
         ElseIf (dtDataQuery.Select(ManifestDataHolder.GetString2(26021) & agId).Length = ManifestKeyHolder.GetInt(437032)) And (groupOption = ManifestKeyHolder.GetInt(437036)) Then
             AddNestedTaxonomyRows(parentNode, _currentRowIndex, dtDataQuery, parentCateId, CStr(parentNode.Cells(ManifestKeyHolder.GetInt(437040)).Value), parentCid)
@@ -69,7 +69,7 @@ Partial Public Class Frm_CustomCalNew
                         mapNode.Tag.Add(dataRowMap(ManifestDataHolder.GetString2(219702)))
 
                         If StringMatcher.Contains(TextNormalizer.Normalize(StringConverter2.AsString(CStr(dataRowMap(ManifestDataHolder.GetString2(79519))))), ManifestDataHolder.GetString2(129509)) = False And StringMatcher.Contains(TextNormalizer.Normalize(StringConverter2.AsString(CStr(dataRowMap(ManifestDataHolder.GetString2(79519))))), ManifestDataHolder.GetString2(158472)) = False Then
-                            NodeExpander.AddNode(DefaultCellStyleReader.GetDefaultCellStyle(mapNode), NodeStyleColorProvider.CreateDefault())
+                            ChildNodeAdder.AddNode(DefaultCellStyleReader.GetDefaultCellStyle(mapNode), NodeStyleColorProvider.CreateDefault())
                         End If
 
                         ' The Hashtable indexer returns Nothing for an absent key, and
@@ -96,14 +96,14 @@ Partial Public Class Frm_CustomCalNew
                                                 parentLn,
                                                 parentCid,
                                                 NumberConverter.Format(CStr(mapNode.Cells(ManifestKeyHolder.GetInt(437396)).Value)))
-                        TableRefresher.AcceptChanges(_taxonomyTable)
+                        TableChangesAccepter.AcceptChanges(_taxonomyTable)
 
                         ' Recursion runs after this node's row is saved, so the child rows can
                         ' refer to this node's sequence number.
                         AddChildTaxonomyNodes(mapNode, CInt(dataRowMap(ManifestDataHolder.GetString2(26016))), dtDataQuery, CStr(mapNode.Tag(ManifestKeyHolder.GetInt(437408))), groupOption, _nodeSequence, parentLn, parentCid)
 
                         If mapNode.HasChildren Then
-                            NodeExpander.AddNode(DefaultCellStyleReader.GetDefaultCellStyle(mapNode), NodeStyleColorProvider.CreateDefault())
+                            ChildNodeAdder.AddNode(DefaultCellStyleReader.GetDefaultCellStyle(mapNode), NodeStyleColorProvider.CreateDefault())
                         End If
                     End With
                 Catch ex As Exception
@@ -153,7 +153,7 @@ Partial Public Class Frm_CustomCalNew
                         mapNode.Tag.Add(dataRowMap(ManifestDataHolder.GetString2(218176)))
 
                         If StringMatcher.Contains(TextNormalizer.Normalize(StringConverter2.AsString(CStr(dataRowMap(ManifestDataHolder.GetString2(79519))))), ManifestDataHolder.GetString2(129509)) = False And StringMatcher.Contains(TextNormalizer.Normalize(StringConverter2.AsString(CStr(dataRowMap(ManifestDataHolder.GetString2(79519))))), ManifestDataHolder.GetString2(158472)) = False Then
-                            NodeExpander.AddNode(DefaultCellStyleReader.GetDefaultCellStyle(mapNode), NodeStyleColorProvider.CreateDefault())
+                            ChildNodeAdder.AddNode(DefaultCellStyleReader.GetDefaultCellStyle(mapNode), NodeStyleColorProvider.CreateDefault())
                         End If
 
                         If _parentNodePaths(mapNode.Tag(ManifestKeyHolder.GetInt(437680))) Is Nothing Then
@@ -186,12 +186,12 @@ Partial Public Class Frm_CustomCalNew
                                                 "",
                                                 parentCid,
                                                 NumberConverter.Format(CStr(mapNode.Cells(ManifestKeyHolder.GetInt(437768)).Value)))
-                        TableRefresher.AcceptChanges(_taxonomyTable)
+                        TableChangesAccepter.AcceptChanges(_taxonomyTable)
 
                         AddNestedTaxonomyNodes(mapNode, CInt(dataRowMap(ManifestDataHolder.GetString2(26016))), dtDataQuery, groupId, _nodeSequence, parentLn, parentCid)
 
                         If mapNode.HasChildren Then
-                            NodeExpander.AddNode(DefaultCellStyleReader.GetDefaultCellStyle(mapNode), NodeStyleColorProvider.CreateDefault())
+                            ChildNodeAdder.AddNode(DefaultCellStyleReader.GetDefaultCellStyle(mapNode), NodeStyleColorProvider.CreateDefault())
                         End If
                     End With
                 Catch ex As Exception
@@ -214,7 +214,7 @@ Partial Public Class Frm_CustomCalNew
                     AddChildTaxonomyNodes(parentNode, childId, dtDataQuery, CStr(parentNode.Tag(ManifestKeyHolder.GetInt(437812))), ManifestKeyHolder.GetInt(437816), parentCateId, CStr(parentNode.Cells(ManifestKeyHolder.GetInt(437820)).Value), parentLn)
                 Next
                 If parentNode.HasChildren Then
-                    NodeExpander.AddNode(DefaultCellStyleReader.GetDefaultCellStyle(parentNode), NodeStyleColorProvider.CreateDefault())
+                    ChildNodeAdder.AddNode(DefaultCellStyleReader.GetDefaultCellStyle(parentNode), NodeStyleColorProvider.CreateDefault())
                 End If
             Next
         End If

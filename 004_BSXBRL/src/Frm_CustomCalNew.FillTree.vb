@@ -66,7 +66,7 @@ Partial Public Class Frm_CustomCalNew
                         taxname = CStr(taxname.Substring(taxname.IndexOf(ManifestDataHolder.GetString2(26361)) + ManifestKeyHolder.GetInt(436504)))
                     End If
                     node.Cells(ManifestKeyHolder.GetInt(436508)).Value = taxname
-                    NodeStyler.SetTag(node, ListFactory.CreateStyle())
+                    NodeTagSetter.SetTag(node, ListFactory.CreateStyle())
 
                     Dim args As Object()
                     Dim copyBack As Boolean()
@@ -135,7 +135,7 @@ Partial Public Class Frm_CustomCalNew
                     ' deeper levels are selected by key alone.
                     AddTaxonomyRow(rowNext, node, dtChildData, "", _nodeSequence)
                     If node.HasChildren Then
-                        NodeExpander.AddNode(DefaultCellStyleReader.GetDefaultCellStyle(node), NodeStyleColorProvider.CreateDefault())
+                        ChildNodeAdder.AddNode(DefaultCellStyleReader.GetDefaultCellStyle(node), NodeStyleColorProvider.CreateDefault())
                         ' The Hashtable indexer returns Nothing for a missing key. Checking first
                         ' stops Add from throwing on a duplicate text.
                         If _parentNodePaths(CStr(NodeAccessor.GetCells(node)(ManifestKeyHolder.GetInt(436736)))) Is Nothing Then
@@ -184,7 +184,7 @@ Partial Public Class Frm_CustomCalNew
                 ' this root after its blank node has already been added.
                 _taxonomyTable.Rows.Add(_nodeSequence, CInt(drMenu(ManifestDataHolder.GetString2(26016))), ManifestKeyHolder.GetInt(436856), CInt(drMenu(ManifestDataHolder.GetString2(128536))), drMenu(ManifestDataHolder.GetString2(21130)),
                     ManifestDataHolder.GetString2(4552), ManifestDataHolder.GetString2(4552), ManifestDataHolder.GetString2(4552), ManifestDataHolder.GetString2(4552), ManifestDataHolder.GetString2(4552), ManifestDataHolder.GetString2(4552), ManifestKeyHolder.GetInt(436896))
-                NodeStyler.SetTag(node, ListFactory.CreateStyle())
+                NodeTagSetter.SetTag(node, ListFactory.CreateStyle())
 
                 Dim args As Object()
                 Dim copyBack As Boolean()
@@ -211,7 +211,7 @@ Partial Public Class Frm_CustomCalNew
                     End If
                 End If
 
-                NodeExpander.AddNode(DefaultCellStyleReader.GetDefaultCellStyle(node), NodeStyleColorProvider.CreateDefault())
+                ChildNodeAdder.AddNode(DefaultCellStyleReader.GetDefaultCellStyle(node), NodeStyleColorProvider.CreateDefault())
                 Try
                     node.Cells(ManifestKeyHolder.GetInt(436996)).Value = drMenu(ManifestDataHolder.GetString2(21130))
                 Catch ex As Exception

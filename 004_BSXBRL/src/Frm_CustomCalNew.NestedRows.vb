@@ -59,7 +59,7 @@ Partial Public Class Frm_CustomCalNew
                     node1.Tag.Add(rowInput(strLOOKUP_CALCULATION))
                     node1.Tag.Add(rowInput(strLOOKUP_DATA_TYPE))
                     If App.StringMatcher.Contains(App.TextNormalizer.Normalize(CStr(App.SessionState.Clean(rowInput(strGROUP_INFORMATION)))), strAutomate) = False And App.StringMatcher.Contains(App.TextNormalizer.Normalize(CStr(App.SessionState.Clean(rowInput(strGROUP_INFORMATION)))), strAutomate + " ") = False Then
-                        App.NodeExpander.AddNode(App.DefaultCellStyleReader.GetDefaultCellStyle(node1), App.NodeStyleColorProvider.CreateDefault())
+                        App.ChildNodeAdder.AddNode(App.DefaultCellStyleReader.GetDefaultCellStyle(node1), App.NodeStyleColorProvider.CreateDefault())
                     End If
                     ' Only the first path stored for a key is kept; later nodes with the same key
                     ' leave it unchanged.
@@ -85,7 +85,7 @@ Partial Public Class Frm_CustomCalNew
                     ' element numbered 1 passes 1 to its children.
                     AddNestedTaxonomyRows(node1, CInt(rowInput(strElement_id)), ndtTaxonomy, _nodeSequence, sParentCode, sParentGroupID)
                     If node1.HasChildren Then
-                        App.NodeExpander.AddNode(App.DefaultCellStyleReader.GetDefaultCellStyle(node1), App.NodeStyleColorProvider.CreateDefault())
+                        App.ChildNodeAdder.AddNode(App.DefaultCellStyleReader.GetDefaultCellStyle(node1), App.NodeStyleColorProvider.CreateDefault())
                     End If
                 Catch ex As Exception
                 End Try

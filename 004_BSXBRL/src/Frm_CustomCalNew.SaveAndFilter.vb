@@ -44,7 +44,7 @@ Partial Public Class Frm_CustomCalNew
                 Else
                     rw.Cells(EnumLookup.GetInt(439144)).Value = CBool(EnumLookup.GetInt(439148))
                 End If
-                NodeStyler.SetTag(rw, ListFactory.CreateStyle())
+                NodeTagSetter.SetTag(rw, ListFactory.CreateStyle())
                 Dim rowCells As Object = NodeAccessor.GetCells(rw)
                 Dim memberName As String = ManifestDataHolder.GetString2(32923)
                 Dim callArgs As Object() = New Object(EnumLookup.GetInt(439152) - 1) {}
@@ -87,7 +87,7 @@ Partial Public Class Frm_CustomCalNew
                 Dim int_AddRow As Integer = CalendarGrid.Rows.Add()
                 Dim rw As DataGridViewRow = CalendarGrid.Rows(CalendarGrid.Rows.Count - EnumLookup.GetInt(439192))
                 rw.Cells(EnumLookup.GetInt(439196)).Value = tgv_taxonomy.CurrentNode.Cells(EnumLookup.GetInt(439200)).Value
-                NodeStyler.SetTag(rw, ListFactory.CreateStyle())
+                NodeTagSetter.SetTag(rw, ListFactory.CreateStyle())
                 Dim rowCells As Object = NodeAccessor.GetCells(rw)
                 Dim memberName As String = ManifestDataHolder.GetString2(32923)
                 Dim callArgs As Object() = New Object(EnumLookup.GetInt(439204) - 1) {}
@@ -146,7 +146,7 @@ Partial Public Class Frm_CustomCalNew
                 Dim ainb As Integer = _pendingKeys.BinarySearch(nd_CurSelne)
             End If
             If b_Expanded Then
-                TreeNodeValueSetter.SetCurrentCell(tgv_taxonomy, nd_CurSelne.Cells(EnumLookup.GetInt(439312)))
+                GridCurrentCellSetter.SetCurrentCell(tgv_taxonomy, nd_CurSelne.Cells(EnumLookup.GetInt(439312)))
                 ' Scrolls so the matched node sits a fixed number of rows below the top of the
                 ' view instead of at the edge.
                 GridScrollPositioner.SetFirstDisplayedRow(tgv_taxonomy, Math.Max(0, CellIndexReader.GetIndex(nd_CurSelne.Cells(EnumLookup.GetInt(439316))) - EnumLookup.GetInt(439320)))

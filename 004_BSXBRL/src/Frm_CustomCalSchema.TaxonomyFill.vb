@@ -64,7 +64,7 @@ Partial Public Class Frm_CustomCalSchema
 
                     chnode.Cells.Item(ManifestKeyHolder.GetInt(424268)).Value = strNdnme
 
-                    NodeStyler.SetTag(chnode, ListFactory.CreateStyle())
+                    NodeTagSetter.SetTag(chnode, ListFactory.CreateStyle())
                     CallByName(NodeAccessor.GetCells(chnode), ManifestDataHolder.GetString2(218048), CallType.Method, dr(ManifestDataHolder.GetString2(26016)))
 
                     Dim sf_nme As String = CStr(dr(ManifestDataHolder.GetString2(21113)))
@@ -101,7 +101,7 @@ Partial Public Class Frm_CustomCalSchema
                     ' The child check comes after the recursive call, so HasChildren reflects rows
                     ' that passed the filters at the next level.
                     If chnode.HasChildren Then
-                        NodeExpander.AddNode(DefaultCellStyleReader.GetDefaultCellStyle(chnode), NodeStyleColorProvider.CreateDefault())
+                        ChildNodeAdder.AddNode(DefaultCellStyleReader.GetDefaultCellStyle(chnode), NodeStyleColorProvider.CreateDefault())
                         ' The Hashtable indexer returns Nothing for a missing key, so this check
                         ' keeps Add from throwing on a repeated key, and the first position
                         ' recorded for a key is kept.
@@ -159,7 +159,7 @@ Partial Public Class Frm_CustomCalSchema
                 _rowCounter += ManifestKeyHolder.GetInt(424596)
                 ' One schema row is appended per top-level item, keyed by the running counter.
                 Dim rnew As DataRow = _schemaTable.Rows.Add(New Object() {_rowCounter, CInt(CurRow(ManifestDataHolder.GetString2(26016))), ManifestKeyHolder.GetInt(424616), CInt(CurRow(ManifestDataHolder.GetString2(128536))), CurRow(ManifestDataHolder.GetString2(21130)), ManifestDataHolder.GetString2(4552), ManifestDataHolder.GetString2(4552), ManifestDataHolder.GetString2(4552), ManifestDataHolder.GetString2(4552), ManifestDataHolder.GetString2(4552), ManifestDataHolder.GetString2(4552), ManifestKeyHolder.GetInt(424656)})
-                NodeStyler.SetTag(cnode, ListFactory.CreateStyle())
+                NodeTagSetter.SetTag(cnode, ListFactory.CreateStyle())
                 CallByName(NodeAccessor.GetCells(cnode), ManifestDataHolder.GetString2(32923), CallType.Method, CurRow(ManifestDataHolder.GetString2(26016)))
 
                 If TextNormalizer.Normalize(StringConverter2.AsString(SessionState.Clean(CurRow(ManifestDataHolder.GetString2(218176))))) = ManifestDataHolder.GetString2(218199) Then
@@ -170,7 +170,7 @@ Partial Public Class Frm_CustomCalSchema
                     CallByName(NodeAccessor.GetCells(cnode), ManifestDataHolder.GetString2(32923), CallType.Method, CurRow(ManifestDataHolder.GetString2(218176)))
                 End If
 
-                NodeExpander.AddNode(DefaultCellStyleReader.GetDefaultCellStyle(cnode), NodeStyleColorProvider.CreateDefault())
+                ChildNodeAdder.AddNode(DefaultCellStyleReader.GetDefaultCellStyle(cnode), NodeStyleColorProvider.CreateDefault())
                 Try
 
                     cnode.Cells.Item(ManifestKeyHolder.GetInt(424756)).Value = CurRow(ManifestDataHolder.GetString2(21130))

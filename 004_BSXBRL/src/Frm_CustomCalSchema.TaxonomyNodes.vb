@@ -63,12 +63,12 @@ Partial Public Class Frm_CustomCalSchema
                             ' Every clone is built under the same parentNode with the parent's
                             ' cell value passed through, so clones from several statement rows
                             ' share one parent.
-                            BuildTaxonomyNodes(parentNode, cloneId, taxonomyTable, SessionState.Clean(App.MethodInvoker.InvokeGet(NodeAccessor.GetCells(parentNode), callArgs, Nothing)), ManifestKeyHolder.GetInt(425996), level, "", StringConverter.ToText(RowFieldReader.GetColumnValue(taxonomyRow, ManifestDataHolder.GetString2(21130))))
+                            BuildTaxonomyNodes(parentNode, cloneId, taxonomyTable, SessionState.Clean(App.LateIndexReader.InvokeGet(NodeAccessor.GetCells(parentNode), callArgs, Nothing)), ManifestKeyHolder.GetInt(425996), level, "", StringConverter.ToText(RowFieldReader.GetColumnValue(taxonomyRow, ManifestDataHolder.GetString2(21130))))
                         Next
 
                         ' Only a parent that actually received nodes gets the extra child entry.
                         If parentNode.HasChildren Then
-                            NodeExpander.AddNode(DefaultCellStyleReader.GetDefaultCellStyle(parentNode), NodeStyleColorProvider.CreateDefault())
+                            ChildNodeAdder.AddNode(DefaultCellStyleReader.GetDefaultCellStyle(parentNode), NodeStyleColorProvider.CreateDefault())
                         End If
                     Next
                     ' Exit Try leaves the outer Try. The generic child loop below never runs for
@@ -90,7 +90,7 @@ Partial Public Class Frm_CustomCalSchema
                             ' The node just added is found by counting back from the end of Nodes,
                             ' so nothing may add to parentNode between these two lines.
                             Dim conceptNode As AdvancedDataGridView.TreeGridNode = parentNode.Nodes(parentNode.Nodes.Count - ManifestKeyHolder.GetInt(426028))
-                            NodeStyler.SetTag(conceptNode, ListFactory.CreateStyle())
+                            NodeTagSetter.SetTag(conceptNode, ListFactory.CreateStyle())
 
                             callArgs = New Object(ManifestKeyHolder.GetInt(426032) - 1) {}
                             callArgs(ManifestKeyHolder.GetInt(426036)) = RowFieldReader.GetColumnValue(conceptRow, ManifestDataHolder.GetString2(26016))
@@ -169,7 +169,7 @@ Partial Public Class Frm_CustomCalSchema
                             ' Both text tests always run because And does not short-circuit. The
                             ' entry is added only when both results equal their expected flags.
                             If (If(StringMatcher.Contains(TextNormalizer.Normalize(StringConverter2.AsString(SessionState.Clean(RowFieldReader.GetColumnValue(conceptRow, ManifestDataHolder.GetString2(79519))))), ManifestDataHolder.GetString2(129509)), 1, 0) = ManifestKeyHolder.GetInt(426260)) And (If(StringMatcher.Contains(TextNormalizer.Normalize(StringConverter2.AsString(SessionState.Clean(RowFieldReader.GetColumnValue(conceptRow, ManifestDataHolder.GetString2(79519))))), ManifestDataHolder.GetString2(158472)), 1, 0) = ManifestKeyHolder.GetInt(426264)) Then
-                                NodeExpander.AddNode(DefaultCellStyleReader.GetDefaultCellStyle(conceptNode), NodeStyleColorProvider.CreateDefault())
+                                ChildNodeAdder.AddNode(DefaultCellStyleReader.GetDefaultCellStyle(conceptNode), NodeStyleColorProvider.CreateDefault())
                             End If
 
                             callArgs = New Object(ManifestKeyHolder.GetInt(426268) - 1) {}
@@ -177,10 +177,10 @@ Partial Public Class Frm_CustomCalSchema
                             ' This is keyed by a cell value of the node rather than by the row ID.
                             ' Only the first node with a given key is stored; later ones are
                             ' skipped without being reported.
-                            If HashLookup.GetValue(_hashtable3, KeyConverter.ToKey(App.MethodInvoker.InvokeGet(NodeAccessor.GetCells(conceptNode), callArgs, Nothing))) Is Nothing Then
+                            If HashLookup.GetValue(_hashtable3, KeyConverter.ToKey(App.LateIndexReader.InvokeGet(NodeAccessor.GetCells(conceptNode), callArgs, Nothing))) Is Nothing Then
                                 callArgs = New Object(ManifestKeyHolder.GetInt(426280) - 1) {}
                                 callArgs(ManifestKeyHolder.GetInt(426284)) = ManifestKeyHolder.GetInt(426288)
-                                HashAdder.AddEntry(_hashtable3, KeyConverter.ToKey(App.MethodInvoker.InvokeGet(NodeAccessor.GetCells(conceptNode), callArgs, Nothing)), tgv_taxonomy.FullIndexPath(conceptNode))
+                                HashAdder.AddEntry(_hashtable3, KeyConverter.ToKey(App.LateIndexReader.InvokeGet(NodeAccessor.GetCells(conceptNode), callArgs, Nothing)), tgv_taxonomy.FullIndexPath(conceptNode))
                             End If
 
                             ' The first node built for a concept ID keeps its index path. Any
@@ -207,7 +207,7 @@ Partial Public Class Frm_CustomCalSchema
                             conceptValues(ManifestKeyHolder.GetInt(426332)) = RowFieldReader.GetColumnValue(conceptRow, ManifestDataHolder.GetString2(28060))
                             callArgs = New Object(ManifestKeyHolder.GetInt(426340) - 1) {}
                             callArgs(ManifestKeyHolder.GetInt(426344)) = ManifestKeyHolder.GetInt(426348)
-                            conceptValues(ManifestKeyHolder.GetInt(426336)) = App.MethodInvoker.InvokeGet(NodeAccessor.GetCells(conceptNode), callArgs, Nothing)
+                            conceptValues(ManifestKeyHolder.GetInt(426336)) = App.LateIndexReader.InvokeGet(NodeAccessor.GetCells(conceptNode), callArgs, Nothing)
                             conceptValues(ManifestKeyHolder.GetInt(426352)) = ""
                             conceptValues(ManifestKeyHolder.GetInt(426356)) = ""
                             ' The role branch records the grouping row's text in this position;
@@ -215,14 +215,14 @@ Partial Public Class Frm_CustomCalSchema
                             conceptValues(ManifestKeyHolder.GetInt(426360)) = RowFieldReader.GetColumnValue(taxonomyRow, ManifestDataHolder.GetString2(21130))
                             conceptValues(ManifestKeyHolder.GetInt(426364)) = NumberConverter.Format(SessionState.Clean(CellValueReader.GetCellValue(CellCollectionAccessor.GetCell(conceptNode.Cells, ManifestKeyHolder.GetInt(426368)))))
                             RowAdder.AddRow(RowCollectionProvider.GetRows(_schemaTable), conceptValues)
-                            TableRefresher.AcceptChanges(_schemaTable)
+                            TableChangesAccepter.AcceptChanges(_schemaTable)
 
                             ' As in the generic branch, _rowCounter goes in the level position, so
                             ' rows built below this concept carry this concept's sequence number.
                             BuildTaxonomyLevel(conceptNode, IntConverter.ToInteger(RowFieldReader.GetColumnValue(conceptRow, ManifestDataHolder.GetString2(26016))), taxonomyTable, IntConverter.ToInteger(RowFieldReader.GetColumnValue(roleRow, ManifestDataHolder.GetString2(128536))), _rowCounter, "", StringConverter.ToText(RowFieldReader.GetColumnValue(taxonomyRow, ManifestDataHolder.GetString2(21130))))
 
                             If conceptNode.HasChildren Then
-                                NodeExpander.AddNode(DefaultCellStyleReader.GetDefaultCellStyle(conceptNode), NodeStyleColorProvider.CreateDefault())
+                                ChildNodeAdder.AddNode(DefaultCellStyleReader.GetDefaultCellStyle(conceptNode), NodeStyleColorProvider.CreateDefault())
                             End If
                         Next
                     Next
@@ -261,7 +261,7 @@ Partial Public Class Frm_CustomCalSchema
                         nodeLabel = StringConverter2.AsString(StringSlicer.Substring(nodeLabel, IndexFinder.IndexOf(nodeLabel, ManifestDataHolder.GetString2(26361)) + ManifestKeyHolder.GetInt(426400)))
                     End If
                     CellWriter.SetValue(CellCollectionAccessor.GetCell(childNode.Cells, ManifestKeyHolder.GetInt(426404)), nodeLabel)
-                    NodeStyler.SetTag(childNode, ListFactory.CreateStyle())
+                    NodeTagSetter.SetTag(childNode, ListFactory.CreateStyle())
 
                     callArgs = New Object(ManifestKeyHolder.GetInt(426408) - 1) {}
                     callArgs(ManifestKeyHolder.GetInt(426412)) = RowFieldReader.GetColumnValue(childRow, ManifestDataHolder.GetString2(26016))
@@ -335,15 +335,15 @@ Partial Public Class Frm_CustomCalSchema
                     Try
                         CellWriter.SetValue(CellCollectionAccessor.GetCell(childNode.Cells, ManifestKeyHolder.GetInt(426636)), nodeLabel)
                         If (If(StringMatcher.Contains(TextNormalizer.Normalize(StringConverter2.AsString(SessionState.Clean(RowFieldReader.GetColumnValue(childRow, ManifestDataHolder.GetString2(79519))))), ManifestDataHolder.GetString2(129509)), 1, 0) = ManifestKeyHolder.GetInt(426640)) And (If(StringMatcher.Contains(TextNormalizer.Normalize(StringConverter2.AsString(SessionState.Clean(RowFieldReader.GetColumnValue(childRow, ManifestDataHolder.GetString2(79519))))), ManifestDataHolder.GetString2(158472)), 1, 0) = ManifestKeyHolder.GetInt(426644)) Then
-                            NodeExpander.AddNode(DefaultCellStyleReader.GetDefaultCellStyle(childNode), NodeStyleColorProvider.CreateDefault())
+                            ChildNodeAdder.AddNode(DefaultCellStyleReader.GetDefaultCellStyle(childNode), NodeStyleColorProvider.CreateDefault())
                         End If
 
                         callArgs = New Object(ManifestKeyHolder.GetInt(426648) - 1) {}
                         callArgs(ManifestKeyHolder.GetInt(426652)) = ManifestKeyHolder.GetInt(426656)
-                        If HashLookup.GetValue(_hashtable3, KeyConverter.ToKey(App.MethodInvoker.InvokeGet(NodeAccessor.GetCells(childNode), callArgs, Nothing))) Is Nothing Then
+                        If HashLookup.GetValue(_hashtable3, KeyConverter.ToKey(App.LateIndexReader.InvokeGet(NodeAccessor.GetCells(childNode), callArgs, Nothing))) Is Nothing Then
                             callArgs = New Object(ManifestKeyHolder.GetInt(426660) - 1) {}
                             callArgs(ManifestKeyHolder.GetInt(426664)) = ManifestKeyHolder.GetInt(426668)
-                            HashAdder.AddEntry(_hashtable3, KeyConverter.ToKey(App.MethodInvoker.InvokeGet(NodeAccessor.GetCells(childNode), callArgs, Nothing)), tgv_taxonomy.FullIndexPath(childNode))
+                            HashAdder.AddEntry(_hashtable3, KeyConverter.ToKey(App.LateIndexReader.InvokeGet(NodeAccessor.GetCells(childNode), callArgs, Nothing)), tgv_taxonomy.FullIndexPath(childNode))
                         End If
 
                         ' The duplicate rule is the same as in the role branch: the first index
@@ -367,7 +367,7 @@ Partial Public Class Frm_CustomCalSchema
                     childValues(ManifestKeyHolder.GetInt(426712)) = RowFieldReader.GetColumnValue(childRow, ManifestDataHolder.GetString2(28060))
                     callArgs = New Object(ManifestKeyHolder.GetInt(426720) - 1) {}
                     callArgs(ManifestKeyHolder.GetInt(426724)) = ManifestKeyHolder.GetInt(426728)
-                    childValues(ManifestKeyHolder.GetInt(426716)) = App.MethodInvoker.InvokeGet(NodeAccessor.GetCells(childNode), callArgs, Nothing)
+                    childValues(ManifestKeyHolder.GetInt(426716)) = App.LateIndexReader.InvokeGet(NodeAccessor.GetCells(childNode), callArgs, Nothing)
                     childValues(ManifestKeyHolder.GetInt(426732)) = ""
                     childValues(ManifestKeyHolder.GetInt(426736)) = ""
                     ' This stays empty in the generic branch; only role-branch rows record the
@@ -375,7 +375,7 @@ Partial Public Class Frm_CustomCalSchema
                     childValues(ManifestKeyHolder.GetInt(426740)) = ""
                     childValues(ManifestKeyHolder.GetInt(426744)) = NumberConverter.Format(SessionState.Clean(CellValueReader.GetCellValue(CellCollectionAccessor.GetCell(childNode.Cells, ManifestKeyHolder.GetInt(426748)))))
                     RowAdder.AddRow(RowCollectionProvider.GetRows(_schemaTable), childValues)
-                    TableRefresher.AcceptChanges(_schemaTable)
+                    TableChangesAccepter.AcceptChanges(_schemaTable)
 
                     ' The level argument here is the current _rowCounter, which is the sequence
                     ' number just given to this child's schema row. Every row added by the
@@ -386,7 +386,7 @@ Partial Public Class Frm_CustomCalSchema
                     _hideInactive = savedHideInactive
 
                     If childNode.HasChildren Then
-                        NodeExpander.AddNode(DefaultCellStyleReader.GetDefaultCellStyle(childNode), NodeStyleColorProvider.CreateDefault())
+                        ChildNodeAdder.AddNode(DefaultCellStyleReader.GetDefaultCellStyle(childNode), NodeStyleColorProvider.CreateDefault())
                     End If
                 Catch rowEx As Exception
                 End Try
@@ -410,11 +410,11 @@ Partial Public Class Frm_CustomCalSchema
         ' the concepts table.
         Dim conceptsTable As DataTable = DataSetCodec.DecompressDataTable(compressed, ManifestKeyHolder.GetInt(426760))
 
-        TableAdder.AddTable(DataSetAccessor.GetTables(_dataSet), ColumnCollector.Collect(conceptsTable))
+        TableAdder.AddTable(DataSetAccessor.GetTables(_dataSet), DataTableDuplicator.Collect(conceptsTable))
 
         ' The tag is applied after the table has been added, since it is looked up from the
         ' current data set.
-        ColumnTagger.Tag(TableAccess.GetTable(DataSetAccessor.GetTables(_dataSet), ManifestKeyHolder.GetInt(426764)), ManifestDataHolder.GetString2(307736))
+        DataTableNameSetter.Tag(TableAccess.GetTable(DataSetAccessor.GetTables(_dataSet), ManifestKeyHolder.GetInt(426764)), ManifestDataHolder.GetString2(307736))
 
         TableCleaner.Clean(_dataSet)
     End Sub

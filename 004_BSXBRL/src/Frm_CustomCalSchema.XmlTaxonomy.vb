@@ -89,7 +89,7 @@ Partial Public Class Frm_CustomCalSchema
                     End If
 
                     AppHelpers.CellWriter.SetValue(AppHelpers.CellCollectionAccessor.GetCell(item.Cells, AppHelpers.EnumLookup.GetInt(427492)), FullNamethai)
-                    AppHelpers.NodeStyler.SetTag(item, AppHelpers.ListFactory.CreateStyle())
+                    AppHelpers.NodeTagSetter.SetTag(item, AppHelpers.ListFactory.CreateStyle())
 
                     ' This is a late-bound call with a by-reference argument. If the call changes
                     ' the argument, the new value is written back into the row's column, so the
@@ -177,18 +177,18 @@ Partial Public Class Frm_CustomCalSchema
                     ' not recorded.
                     If item.HasChildren = True Then
                         ' A child is added under the node before the node's key is read.
-                        AppHelpers.NodeExpander.AddNode(AppHelpers.DefaultCellStyleReader.GetDefaultCellStyle(item), AppHelpers.NodeStyleColorProvider.CreateDefault())
+                        AppHelpers.ChildNodeAdder.AddNode(AppHelpers.DefaultCellStyleReader.GetDefaultCellStyle(item), AppHelpers.NodeStyleColorProvider.CreateDefault())
 
                         Dim keyArgs As Object() = New Object(AppHelpers.EnumLookup.GetInt(427712) - 1) {}
                         keyArgs(AppHelpers.EnumLookup.GetInt(427716)) = AppHelpers.EnumLookup.GetInt(427720)
                         ' Only the first node with a given key is stored, so a later duplicate key
                         ' keeps the earlier path.
-                        If AppHelpers.HashLookup.GetValue(_hashtable3, AppHelpers.KeyConverter.ToKey(AppHelpers.MethodInvoker.InvokeGet(AppHelpers.NodeAccessor.GetCells(item), keyArgs, Nothing))) Is Nothing Then
+                        If AppHelpers.HashLookup.GetValue(_hashtable3, AppHelpers.KeyConverter.ToKey(AppHelpers.LateIndexReader.InvokeGet(AppHelpers.NodeAccessor.GetCells(item), keyArgs, Nothing))) Is Nothing Then
                             keyArgs = New Object(AppHelpers.EnumLookup.GetInt(427724) - 1) {}
                             keyArgs(AppHelpers.EnumLookup.GetInt(427728)) = AppHelpers.EnumLookup.GetInt(427732)
                             ' The stored path is the node's index path at the moment it is added.
                             ' It stays valid only until the grid is cleared or rebuilt.
-                            AppHelpers.HashAdder.AddEntry(_hashtable3, AppHelpers.KeyConverter.ToKey(AppHelpers.MethodInvoker.InvokeGet(AppHelpers.NodeAccessor.GetCells(item), keyArgs, Nothing)), tgv_taxonomy.FullIndexPath(item))
+                            AppHelpers.HashAdder.AddEntry(_hashtable3, AppHelpers.KeyConverter.ToKey(AppHelpers.LateIndexReader.InvokeGet(AppHelpers.NodeAccessor.GetCells(item), keyArgs, Nothing)), tgv_taxonomy.FullIndexPath(item))
                         End If
 
                         keyArgs = New Object(AppHelpers.EnumLookup.GetInt(427736) - 1) {}
@@ -196,27 +196,27 @@ Partial Public Class Frm_CustomCalSchema
                         ' The first node with a given key wins here as well. The value stored is
                         ' whatever _currentNodeName holds at this point, which may come from an
                         ' earlier row.
-                        If AppHelpers.HashLookup.GetValue(_expandedNodes, AppHelpers.KeyConverter.ToKey(AppHelpers.MethodInvoker.InvokeGet(AppHelpers.NodeAccessor.GetCells(item), keyArgs, Nothing))) Is Nothing Then
+                        If AppHelpers.HashLookup.GetValue(_expandedNodes, AppHelpers.KeyConverter.ToKey(AppHelpers.LateIndexReader.InvokeGet(AppHelpers.NodeAccessor.GetCells(item), keyArgs, Nothing))) Is Nothing Then
                             keyArgs = New Object(AppHelpers.EnumLookup.GetInt(427748) - 1) {}
                             keyArgs(AppHelpers.EnumLookup.GetInt(427752)) = AppHelpers.EnumLookup.GetInt(427756)
-                            AppHelpers.HashAdder.AddEntry(_expandedNodes, AppHelpers.KeyConverter.ToKey(AppHelpers.MethodInvoker.InvokeGet(AppHelpers.NodeAccessor.GetCells(item), keyArgs, Nothing)), _currentNodeName)
+                            AppHelpers.HashAdder.AddEntry(_expandedNodes, AppHelpers.KeyConverter.ToKey(AppHelpers.LateIndexReader.InvokeGet(AppHelpers.NodeAccessor.GetCells(item), keyArgs, Nothing)), _currentNodeName)
                         End If
                     ElseIf Not isLast Then
 
                         Dim keyArgs As Object() = New Object(AppHelpers.EnumLookup.GetInt(427760) - 1) {}
                         keyArgs(AppHelpers.EnumLookup.GetInt(427764)) = AppHelpers.EnumLookup.GetInt(427768)
-                        If AppHelpers.HashLookup.GetValue(_hashtable3, AppHelpers.KeyConverter.ToKey(AppHelpers.MethodInvoker.InvokeGet(AppHelpers.NodeAccessor.GetCells(item), keyArgs, Nothing))) Is Nothing Then
+                        If AppHelpers.HashLookup.GetValue(_hashtable3, AppHelpers.KeyConverter.ToKey(AppHelpers.LateIndexReader.InvokeGet(AppHelpers.NodeAccessor.GetCells(item), keyArgs, Nothing))) Is Nothing Then
                             keyArgs = New Object(AppHelpers.EnumLookup.GetInt(427772) - 1) {}
                             keyArgs(AppHelpers.EnumLookup.GetInt(427776)) = AppHelpers.EnumLookup.GetInt(427780)
-                            AppHelpers.HashAdder.AddEntry(_hashtable3, AppHelpers.KeyConverter.ToKey(AppHelpers.MethodInvoker.InvokeGet(AppHelpers.NodeAccessor.GetCells(item), keyArgs, Nothing)), tgv_taxonomy.FullIndexPath(item))
+                            AppHelpers.HashAdder.AddEntry(_hashtable3, AppHelpers.KeyConverter.ToKey(AppHelpers.LateIndexReader.InvokeGet(AppHelpers.NodeAccessor.GetCells(item), keyArgs, Nothing)), tgv_taxonomy.FullIndexPath(item))
                         End If
 
                         keyArgs = New Object(AppHelpers.EnumLookup.GetInt(427784) - 1) {}
                         keyArgs(AppHelpers.EnumLookup.GetInt(427788)) = AppHelpers.EnumLookup.GetInt(427792)
-                        If AppHelpers.HashLookup.GetValue(_expandedNodes, AppHelpers.KeyConverter.ToKey(AppHelpers.MethodInvoker.InvokeGet(AppHelpers.NodeAccessor.GetCells(item), keyArgs, Nothing))) Is Nothing Then
+                        If AppHelpers.HashLookup.GetValue(_expandedNodes, AppHelpers.KeyConverter.ToKey(AppHelpers.LateIndexReader.InvokeGet(AppHelpers.NodeAccessor.GetCells(item), keyArgs, Nothing))) Is Nothing Then
                             keyArgs = New Object(AppHelpers.EnumLookup.GetInt(427796) - 1) {}
                             keyArgs(AppHelpers.EnumLookup.GetInt(427800)) = AppHelpers.EnumLookup.GetInt(427804)
-                            AppHelpers.HashAdder.AddEntry(_expandedNodes, AppHelpers.KeyConverter.ToKey(AppHelpers.MethodInvoker.InvokeGet(AppHelpers.NodeAccessor.GetCells(item), keyArgs, Nothing)), _currentNodeName)
+                            AppHelpers.HashAdder.AddEntry(_expandedNodes, AppHelpers.KeyConverter.ToKey(AppHelpers.LateIndexReader.InvokeGet(AppHelpers.NodeAccessor.GetCells(item), keyArgs, Nothing)), _currentNodeName)
                         End If
 
                     End If
@@ -257,7 +257,7 @@ Partial Public Class Frm_CustomCalSchema
 
                     ' Top-level nodes are styled from FullPathSpecial. Deeper nodes use FullPath
                     ' instead.
-                    AppHelpers.NodeStyler.SetTag(intt2, tgv_taxonomy.FullPathSpecial(intt2))
+                    AppHelpers.NodeTagSetter.SetTag(intt2, tgv_taxonomy.FullPathSpecial(intt2))
 
                     LoadChildNodes(intt2, oItem)
                 Catch ex As Exception
@@ -283,12 +283,12 @@ Partial Public Class Frm_CustomCalSchema
 
                 Dim intt2 As TreeGridNode = current_item.Nodes(current_item.Nodes.Count - AppHelpers.EnumLookup.GetInt(427828))
                 AppHelpers.CellWriter.SetValue(AppHelpers.CellCollectionAccessor.GetCell(intt2.Cells, AppHelpers.EnumLookup.GetInt(427832)), AppHelpers.NodeInnerTextReader.GetNodeText(oItem))
-                AppHelpers.NodeStyler.SetTag(intt2, tgv_taxonomy.FullPath(intt2, ""))
+                AppHelpers.NodeTagSetter.SetTag(intt2, tgv_taxonomy.FullPath(intt2, ""))
 
                 ' When a matching row exists in the table, an extra child is added under the node
                 ' before its XML children are loaded.
                 If AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.GetTables(_dataSet), AppHelpers.ManifestDataHolder.GetString2(307736)), AppHelpers.FilterBuilder3.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(12669), AppHelpers.SessionState.ToStr(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.NodeAccessor.GetCells(intt2))), AppHelpers.ManifestDataHolder.GetString2(12688))).Length > AppHelpers.EnumLookup.GetInt(427836) Then
-                    AppHelpers.StyleAppearanceSetter.SetColor(AppHelpers.DefaultCellStyleReader.GetDefaultCellStyle(intt2), AppHelpers.EmptyArgsProvider.GetValue())
+                    AppHelpers.StyleAppearanceSetter.SetColor(AppHelpers.DefaultCellStyleReader.GetDefaultCellStyle(intt2), AppHelpers.EmptyBackColorProvider.GetValue())
                 End If
 
                 ' The child's subtree is complete before the next sibling is added.

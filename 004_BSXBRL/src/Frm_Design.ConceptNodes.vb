@@ -63,12 +63,12 @@ Partial Public Class Frm_Design
                             nodeCells = NodeAccessor.GetCells(parentnode)
                             indexArgs = New Object(EnumLookup.GetInt(446284) - 1) {}
                             indexArgs(EnumLookup.GetInt(446288)) = EnumLookup.GetInt(446292)
-                            PopulateNodes(parentnode, childKey, dsGet, SessionState.Clean(AppHelpers.MethodInvoker.InvokeGet(nodeCells, indexArgs, Nothing)), EnumLookup.GetInt(446296), Indentnation, "", StringConverter.ToText(RowFieldReader.GetColumnValue(row, ManifestDataHolder.GetString2(21130))))
+                            PopulateNodes(parentnode, childKey, dsGet, SessionState.Clean(AppHelpers.LateIndexReader.InvokeGet(nodeCells, indexArgs, Nothing)), EnumLookup.GetInt(446296), Indentnation, "", StringConverter.ToText(RowFieldReader.GetColumnValue(row, ManifestDataHolder.GetString2(21130))))
                         Next
                         ' Runs once per dimension row, after all of its members. It only runs when
                         ' parentnode actually gained children.
                         If parentnode.HasChildren Then
-                            NodeExpander.AddNode(DefaultCellStyleReader.GetDefaultCellStyle(parentnode), NodeStyleColorProvider.CreateDefault())
+                            ChildNodeAdder.AddNode(DefaultCellStyleReader.GetDefaultCellStyle(parentnode), NodeStyleColorProvider.CreateDefault())
                         End If
                     Next
                     ' Leaves before the generic child loop, so the rows in dr are never turned
@@ -93,7 +93,7 @@ Partial Public Class Frm_Design
                             ' The new node is fetched back from the end of the Nodes collection.
                             ' This relies on Add appending to the end.
                             Dim itemNode As AdvancedDataGridView.TreeGridNode = parentnode.Nodes(parentnode.Nodes.Count - EnumLookup.GetInt(446328))
-                            NodeStyler.SetTag(itemNode, ListFactory.CreateStyle())
+                            NodeTagSetter.SetTag(itemNode, ListFactory.CreateStyle())
 
                             nodeCells = NodeAccessor.GetCells(itemNode)
                             callArgs = New Object(EnumLookup.GetInt(446332) - 1) {}
@@ -318,11 +318,11 @@ Partial Public Class Frm_Design
                             indexArgs(EnumLookup.GetInt(446880)) = EnumLookup.GetInt(446884)
                             ' The first node registered for a cell value keeps the entry. Later
                             ' nodes with the same value are not added and do not replace it.
-                            If HashLookup.GetValue(_conceptNodes, KeyConverter.ToKey(AppHelpers.MethodInvoker.InvokeGet(nodeCells, indexArgs, Nothing))) Is Nothing Then
+                            If HashLookup.GetValue(_conceptNodes, KeyConverter.ToKey(AppHelpers.LateIndexReader.InvokeGet(nodeCells, indexArgs, Nothing))) Is Nothing Then
                                 nodeCells = NodeAccessor.GetCells(itemNode)
                                 indexArgs = New Object(EnumLookup.GetInt(446888) - 1) {}
                                 indexArgs(EnumLookup.GetInt(446892)) = EnumLookup.GetInt(446896)
-                                HashAdder.AddEntry(_conceptNodes, KeyConverter.ToKey(AppHelpers.MethodInvoker.InvokeGet(nodeCells, indexArgs, Nothing)), tgv_Taxonomy.FullIndexPath(itemNode))
+                                HashAdder.AddEntry(_conceptNodes, KeyConverter.ToKey(AppHelpers.LateIndexReader.InvokeGet(nodeCells, indexArgs, Nothing)), tgv_Taxonomy.FullIndexPath(itemNode))
                             End If
                             ' Each element key is mapped to the index path of its first node. A
                             ' repeat occurrence is instead appended to _pathBuilder as key, code
@@ -341,7 +341,7 @@ Partial Public Class Frm_Design
                             nodeCells = NodeAccessor.GetCells(itemNode)
                             indexArgs = New Object(EnumLookup.GetInt(446904) - 1) {}
                             indexArgs(EnumLookup.GetInt(446908)) = EnumLookup.GetInt(446912)
-                            Dim originalRows As DataRow() = RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(_dataSet), ManifestDataHolder.GetString2(12130)), FilterBuilder2.BuildFilter(ManifestDataHolder.GetString2(12716), SessionState.ToStr(AppHelpers.MethodInvoker.InvokeGet(nodeCells, indexArgs, Nothing)), ManifestDataHolder.GetString2(21329), AppSettings.Original))
+                            Dim originalRows As DataRow() = RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(_dataSet), ManifestDataHolder.GetString2(12130)), FilterBuilder2.BuildFilter(ManifestDataHolder.GetString2(12716), SessionState.ToStr(AppHelpers.LateIndexReader.InvokeGet(nodeCells, indexArgs, Nothing)), ManifestDataHolder.GetString2(21329), AppSettings.Original))
                             For Each amountRow As DataRow In originalRows
                                 Dim amountCell As DataGridViewCell = CellCollectionAccessor.GetCell(itemNode.Cells, EnumLookup.GetInt(446920))
                                 total = DoubleConverter.ToDouble(CellValueReader.GetCellValue(CellCollectionAccessor.GetCell(itemNode.Cells, EnumLookup.GetInt(446924)))) + DoubleConverter.ToDouble(RowFieldReader.GetColumnValue(amountRow, ManifestDataHolder.GetString2(21383)))
@@ -352,7 +352,7 @@ Partial Public Class Frm_Design
                             indexArgs(EnumLookup.GetInt(446936)) = EnumLookup.GetInt(446940)
                             ' Formatting only happens when at least one Original row exists. A
                             ' concept without amounts keeps whatever the cell held.
-                            If RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(_dataSet), ManifestDataHolder.GetString2(12130)), FilterBuilder2.BuildFilter(ManifestDataHolder.GetString2(12716), SessionState.ToStr(AppHelpers.MethodInvoker.InvokeGet(nodeCells, indexArgs, Nothing)), ManifestDataHolder.GetString2(21329), AppSettings.Original)).Length > EnumLookup.GetInt(446944) Then
+                            If RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(_dataSet), ManifestDataHolder.GetString2(12130)), FilterBuilder2.BuildFilter(ManifestDataHolder.GetString2(12716), SessionState.ToStr(AppHelpers.LateIndexReader.InvokeGet(nodeCells, indexArgs, Nothing)), ManifestDataHolder.GetString2(21329), AppSettings.Original)).Length > EnumLookup.GetInt(446944) Then
                                 CellWriter.SetValue(CellCollectionAccessor.GetCell(itemNode.Cells, EnumLookup.GetInt(446948)), FormatDefaultValue(StringConverter.ToText(CellValueReader.GetCellValue(CellCollectionAccessor.GetCell(itemNode.Cells, EnumLookup.GetInt(446952))))))
                             End If
 
@@ -361,7 +361,7 @@ Partial Public Class Frm_Design
                             nodeCells = NodeAccessor.GetCells(itemNode)
                             indexArgs = New Object(EnumLookup.GetInt(446956) - 1) {}
                             indexArgs(EnumLookup.GetInt(446960)) = EnumLookup.GetInt(446964)
-                            Dim currentRows As DataRow() = RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(_dataSet), ManifestDataHolder.GetString2(12130)), FilterBuilder2.BuildFilter(ManifestDataHolder.GetString2(12716), SessionState.ToStr(AppHelpers.MethodInvoker.InvokeGet(nodeCells, indexArgs, Nothing)), ManifestDataHolder.GetString2(21329), AppSettings.Current))
+                            Dim currentRows As DataRow() = RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(_dataSet), ManifestDataHolder.GetString2(12130)), FilterBuilder2.BuildFilter(ManifestDataHolder.GetString2(12716), SessionState.ToStr(AppHelpers.LateIndexReader.InvokeGet(nodeCells, indexArgs, Nothing)), ManifestDataHolder.GetString2(21329), AppSettings.Current))
                             For Each amountRow As DataRow In currentRows
                                 Dim amountCell As DataGridViewCell = CellCollectionAccessor.GetCell(itemNode.Cells, EnumLookup.GetInt(446972))
                                 total = DoubleConverter.ToDouble(CellValueReader.GetCellValue(CellCollectionAccessor.GetCell(itemNode.Cells, EnumLookup.GetInt(446976)))) + DoubleConverter.ToDouble(RowFieldReader.GetColumnValue(amountRow, ManifestDataHolder.GetString2(21383)))
@@ -370,7 +370,7 @@ Partial Public Class Frm_Design
                             nodeCells = NodeAccessor.GetCells(itemNode)
                             indexArgs = New Object(EnumLookup.GetInt(446984) - 1) {}
                             indexArgs(EnumLookup.GetInt(446988)) = EnumLookup.GetInt(446992)
-                            If RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(_dataSet), ManifestDataHolder.GetString2(12130)), FilterBuilder2.BuildFilter(ManifestDataHolder.GetString2(12716), SessionState.ToStr(AppHelpers.MethodInvoker.InvokeGet(nodeCells, indexArgs, Nothing)), ManifestDataHolder.GetString2(21329), AppSettings.Current)).Length > EnumLookup.GetInt(446996) Then
+                            If RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(_dataSet), ManifestDataHolder.GetString2(12130)), FilterBuilder2.BuildFilter(ManifestDataHolder.GetString2(12716), SessionState.ToStr(AppHelpers.LateIndexReader.InvokeGet(nodeCells, indexArgs, Nothing)), ManifestDataHolder.GetString2(21329), AppSettings.Current)).Length > EnumLookup.GetInt(446996) Then
                                 CellWriter.SetValue(CellCollectionAccessor.GetCell(itemNode.Cells, EnumLookup.GetInt(447000)), FormatDefaultValue(StringConverter.ToText(CellValueReader.GetCellValue(CellCollectionAccessor.GetCell(itemNode.Cells, EnumLookup.GetInt(447004))))))
                             End If
 
@@ -390,7 +390,7 @@ Partial Public Class Frm_Design
                             nodeCells = NodeAccessor.GetCells(itemNode)
                             indexArgs = New Object(EnumLookup.GetInt(447052) - 1) {}
                             indexArgs(EnumLookup.GetInt(447056)) = EnumLookup.GetInt(447060)
-                            rowValues(EnumLookup.GetInt(447048)) = AppHelpers.MethodInvoker.InvokeGet(nodeCells, indexArgs, Nothing)
+                            rowValues(EnumLookup.GetInt(447048)) = AppHelpers.LateIndexReader.InvokeGet(nodeCells, indexArgs, Nothing)
                             ' Unlike the plain child rows at 650, the third of these slots carries
                             ' the code of the row that owns the group, not an empty string.
                             rowValues(EnumLookup.GetInt(447064)) = ""
@@ -403,13 +403,13 @@ Partial Public Class Frm_Design
                             ' The working row is added and saved before the recursion. Rows from
                             ' nested levels therefore follow it in _dataTable with higher
                             ' counters.
-                            TableRefresher.AcceptChanges(_dataTable)
+                            TableChangesAccepter.AcceptChanges(_dataTable)
                             ' Descends into the new item node with the item's key and its group's
                             ' key. _rowCounter is passed as well, so nested rows point back at
                             ' this one.
                             PopulateNodes(itemNode, IntConverter.ToInteger(RowFieldReader.GetColumnValue(itemRow, ManifestDataHolder.GetString2(26016))), dsGet, IntConverter.ToInteger(RowFieldReader.GetColumnValue(groupRow, ManifestDataHolder.GetString2(128536))), _rowCounter, "", StringConverter.ToText(RowFieldReader.GetColumnValue(row, ManifestDataHolder.GetString2(21130))))
                             If itemNode.HasChildren Then
-                                NodeExpander.AddNode(DefaultCellStyleReader.GetDefaultCellStyle(itemNode), NodeStyleColorProvider.CreateDefault())
+                                ChildNodeAdder.AddNode(DefaultCellStyleReader.GetDefaultCellStyle(itemNode), NodeStyleColorProvider.CreateDefault())
                             End If
                         Next
                     Next
@@ -444,7 +444,7 @@ Partial Public Class Frm_Design
                     ' FullPath at 361. Those later steps therefore see the code already in place.
                     CellWriter.SetValue(CellCollectionAccessor.GetCell(childNode.Cells, EnumLookup.GetInt(447116)), taxonomyCode2)
                     Dim ischk As Boolean = StringMatcher.Contains(KeyConverter.ToKey(CellValueReader.GetCellValue(CellCollectionAccessor.GetCell(childNode.Cells, EnumLookup.GetInt(447120)))), ManifestDataHolder.GetString2(12913))
-                    NodeStyler.SetTag(childNode, ListFactory.CreateStyle())
+                    NodeTagSetter.SetTag(childNode, ListFactory.CreateStyle())
 
                     nodeCells = NodeAccessor.GetCells(childNode)
                     callArgs = New Object(EnumLookup.GetInt(447124) - 1) {}
@@ -652,11 +652,11 @@ Partial Public Class Frm_Design
                         nodeCells = NodeAccessor.GetCells(childNode)
                         indexArgs = New Object(EnumLookup.GetInt(447664) - 1) {}
                         indexArgs(EnumLookup.GetInt(447668)) = EnumLookup.GetInt(447672)
-                        If HashLookup.GetValue(_conceptNodes, KeyConverter.ToKey(AppHelpers.MethodInvoker.InvokeGet(nodeCells, indexArgs, Nothing))) Is Nothing Then
+                        If HashLookup.GetValue(_conceptNodes, KeyConverter.ToKey(AppHelpers.LateIndexReader.InvokeGet(nodeCells, indexArgs, Nothing))) Is Nothing Then
                             nodeCells = NodeAccessor.GetCells(childNode)
                             indexArgs = New Object(EnumLookup.GetInt(447676) - 1) {}
                             indexArgs(EnumLookup.GetInt(447680)) = EnumLookup.GetInt(447684)
-                            HashAdder.AddEntry(_conceptNodes, KeyConverter.ToKey(AppHelpers.MethodInvoker.InvokeGet(nodeCells, indexArgs, Nothing)), tgv_Taxonomy.FullIndexPath(childNode))
+                            HashAdder.AddEntry(_conceptNodes, KeyConverter.ToKey(AppHelpers.LateIndexReader.InvokeGet(nodeCells, indexArgs, Nothing)), tgv_Taxonomy.FullIndexPath(childNode))
                         End If
                         If HashLookup.GetValue(_elementNodes, KeyConverter.ToKey(RowFieldReader.GetColumnValue(childRow, ManifestDataHolder.GetString2(26016)))) Is Nothing Then
                             HashAdder.AddEntry(_elementNodes, KeyConverter.ToKey(RowFieldReader.GetColumnValue(childRow, ManifestDataHolder.GetString2(26016))), tgv_Taxonomy.FullIndexPath(childNode))
@@ -719,11 +719,11 @@ Partial Public Class Frm_Design
                                 indexArgs(EnumLookup.GetInt(447804)) = EnumLookup.GetInt(447808)
                                 ' Comment rows are found by the node's cell value. Only the first
                                 ' match is shown, and failures are swallowed by the inner Try.
-                                If RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(_dataSet), ManifestDataHolder.GetString2(19827)), FilterBuilder3.BuildFilter(ManifestDataHolder.GetString2(12716), SessionState.ToStr(AppHelpers.MethodInvoker.InvokeGet(nodeCells, indexArgs, Nothing)), ManifestDataHolder.GetString2(12688))).Length > EnumLookup.GetInt(447812) Then
+                                If RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(_dataSet), ManifestDataHolder.GetString2(19827)), FilterBuilder3.BuildFilter(ManifestDataHolder.GetString2(12716), SessionState.ToStr(AppHelpers.LateIndexReader.InvokeGet(nodeCells, indexArgs, Nothing)), ManifestDataHolder.GetString2(12688))).Length > EnumLookup.GetInt(447812) Then
                                     nodeCells = NodeAccessor.GetCells(childNode)
                                     indexArgs = New Object(EnumLookup.GetInt(447816) - 1) {}
                                     indexArgs(EnumLookup.GetInt(447820)) = EnumLookup.GetInt(447824)
-                                    Dim commentRow As DataRow = RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(_dataSet), ManifestDataHolder.GetString2(19827)), FilterBuilder3.BuildFilter(ManifestDataHolder.GetString2(12716), SessionState.ToStr(AppHelpers.MethodInvoker.InvokeGet(nodeCells, indexArgs, Nothing)), ManifestDataHolder.GetString2(12688)))(EnumLookup.GetInt(447828))
+                                    Dim commentRow As DataRow = RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(_dataSet), ManifestDataHolder.GetString2(19827)), FilterBuilder3.BuildFilter(ManifestDataHolder.GetString2(12716), SessionState.ToStr(AppHelpers.LateIndexReader.InvokeGet(nodeCells, indexArgs, Nothing)), ManifestDataHolder.GetString2(12688)))(EnumLookup.GetInt(447828))
                                     CellWriter.SetValue(CellCollectionAccessor.GetCell(childNode.Cells, EnumLookup.GetInt(447832)), StringConverter2.AsString(SessionState.Clean(RowFieldReader.GetColumnValue(commentRow, ManifestDataHolder.GetString2(19943)))))
                                 End If
                             Catch ex As Exception
@@ -735,7 +735,7 @@ Partial Public Class Frm_Design
                         nodeCells = NodeAccessor.GetCells(childNode)
                         indexArgs = New Object(EnumLookup.GetInt(447836) - 1) {}
                         indexArgs(EnumLookup.GetInt(447840)) = EnumLookup.GetInt(447844)
-                        Dim originalRows As DataRow() = RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(_dataSet), ManifestDataHolder.GetString2(12130)), FilterBuilder2.BuildFilter(ManifestDataHolder.GetString2(12716), SessionState.ToStr(AppHelpers.MethodInvoker.InvokeGet(nodeCells, indexArgs, Nothing)), ManifestDataHolder.GetString2(21329), AppSettings.Original))
+                        Dim originalRows As DataRow() = RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(_dataSet), ManifestDataHolder.GetString2(12130)), FilterBuilder2.BuildFilter(ManifestDataHolder.GetString2(12716), SessionState.ToStr(AppHelpers.LateIndexReader.InvokeGet(nodeCells, indexArgs, Nothing)), ManifestDataHolder.GetString2(21329), AppSettings.Original))
                         For Each amountRow As DataRow In originalRows
                             Dim amountCell As DataGridViewCell = CellCollectionAccessor.GetCell(childNode.Cells, EnumLookup.GetInt(447852))
                             total = DoubleConverter.ToDouble(CellValueReader.GetCellValue(CellCollectionAccessor.GetCell(childNode.Cells, EnumLookup.GetInt(447856)))) + DoubleConverter.ToDouble(RowFieldReader.GetColumnValue(amountRow, ManifestDataHolder.GetString2(21383)))
@@ -745,7 +745,7 @@ Partial Public Class Frm_Design
                         indexArgs = New Object(EnumLookup.GetInt(447864) - 1) {}
                         indexArgs(EnumLookup.GetInt(447868)) = EnumLookup.GetInt(447872)
                         ' The cell is formatted only when Original rows exist, as at 284.
-                        If RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(_dataSet), ManifestDataHolder.GetString2(12130)), FilterBuilder2.BuildFilter(ManifestDataHolder.GetString2(12716), SessionState.ToStr(AppHelpers.MethodInvoker.InvokeGet(nodeCells, indexArgs, Nothing)), ManifestDataHolder.GetString2(21329), AppSettings.Original)).Length > EnumLookup.GetInt(447876) Then
+                        If RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(_dataSet), ManifestDataHolder.GetString2(12130)), FilterBuilder2.BuildFilter(ManifestDataHolder.GetString2(12716), SessionState.ToStr(AppHelpers.LateIndexReader.InvokeGet(nodeCells, indexArgs, Nothing)), ManifestDataHolder.GetString2(21329), AppSettings.Original)).Length > EnumLookup.GetInt(447876) Then
                             CellWriter.SetValue(CellCollectionAccessor.GetCell(childNode.Cells, EnumLookup.GetInt(447880)), FormatDefaultValue(StringConverter.ToText(CellValueReader.GetCellValue(CellCollectionAccessor.GetCell(childNode.Cells, EnumLookup.GetInt(447884))))))
                         End If
 
@@ -754,7 +754,7 @@ Partial Public Class Frm_Design
                         nodeCells = NodeAccessor.GetCells(childNode)
                         indexArgs = New Object(EnumLookup.GetInt(447888) - 1) {}
                         indexArgs(EnumLookup.GetInt(447892)) = EnumLookup.GetInt(447896)
-                        Dim currentRows As DataRow() = RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(_dataSet), ManifestDataHolder.GetString2(12130)), FilterBuilder2.BuildFilter(ManifestDataHolder.GetString2(12716), SessionState.ToStr(AppHelpers.MethodInvoker.InvokeGet(nodeCells, indexArgs, Nothing)), ManifestDataHolder.GetString2(21329), AppSettings.Current))
+                        Dim currentRows As DataRow() = RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(_dataSet), ManifestDataHolder.GetString2(12130)), FilterBuilder2.BuildFilter(ManifestDataHolder.GetString2(12716), SessionState.ToStr(AppHelpers.LateIndexReader.InvokeGet(nodeCells, indexArgs, Nothing)), ManifestDataHolder.GetString2(21329), AppSettings.Current))
                         For Each amountRow As DataRow In currentRows
                             Dim amountCell As DataGridViewCell = CellCollectionAccessor.GetCell(childNode.Cells, EnumLookup.GetInt(447904))
                             total = DoubleConverter.ToDouble(CellValueReader.GetCellValue(CellCollectionAccessor.GetCell(childNode.Cells, EnumLookup.GetInt(447908)))) + DoubleConverter.ToDouble(RowFieldReader.GetColumnValue(amountRow, ManifestDataHolder.GetString2(21383)))
@@ -763,7 +763,7 @@ Partial Public Class Frm_Design
                         nodeCells = NodeAccessor.GetCells(childNode)
                         indexArgs = New Object(EnumLookup.GetInt(447916) - 1) {}
                         indexArgs(EnumLookup.GetInt(447920)) = EnumLookup.GetInt(447924)
-                        If RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(_dataSet), ManifestDataHolder.GetString2(12130)), FilterBuilder2.BuildFilter(ManifestDataHolder.GetString2(12716), SessionState.ToStr(AppHelpers.MethodInvoker.InvokeGet(nodeCells, indexArgs, Nothing)), ManifestDataHolder.GetString2(21329), AppSettings.Current)).Length > EnumLookup.GetInt(447928) Then
+                        If RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(_dataSet), ManifestDataHolder.GetString2(12130)), FilterBuilder2.BuildFilter(ManifestDataHolder.GetString2(12716), SessionState.ToStr(AppHelpers.LateIndexReader.InvokeGet(nodeCells, indexArgs, Nothing)), ManifestDataHolder.GetString2(21329), AppSettings.Current)).Length > EnumLookup.GetInt(447928) Then
                             CellWriter.SetValue(CellCollectionAccessor.GetCell(childNode.Cells, EnumLookup.GetInt(447932)), FormatDefaultValue(StringConverter.ToText(CellValueReader.GetCellValue(CellCollectionAccessor.GetCell(childNode.Cells, EnumLookup.GetInt(447936))))))
                         End If
                     Catch ex As Exception
@@ -786,7 +786,7 @@ Partial Public Class Frm_Design
                     nodeCells = NodeAccessor.GetCells(childNode)
                     indexArgs = New Object(EnumLookup.GetInt(447984) - 1) {}
                     indexArgs(EnumLookup.GetInt(447988)) = EnumLookup.GetInt(447992)
-                    rowValues(EnumLookup.GetInt(447980)) = AppHelpers.MethodInvoker.InvokeGet(nodeCells, indexArgs, Nothing)
+                    rowValues(EnumLookup.GetInt(447980)) = AppHelpers.LateIndexReader.InvokeGet(nodeCells, indexArgs, Nothing)
                     ' These slots stay empty for plain child rows. The group branch fills the
                     ' third of them at 319.
                     rowValues(EnumLookup.GetInt(447996)) = ""
@@ -796,14 +796,14 @@ Partial Public Class Frm_Design
                     RowAdder.AddRow(RowCollectionProvider.GetRows(_dataTable), rowValues)
                     ' Saved before recursing, so the table already holds this row when rows for
                     ' the child's own children are added.
-                    TableRefresher.AcceptChanges(_dataTable)
+                    TableChangesAccepter.AcceptChanges(_dataTable)
                     ' The child's rows receive this row's counter as Indentnation. An empty
                     ' strParent makes the nested call use the key-only filter at 22.
                     PopulateTreeNodes(childRow, childNode, dsGet, "", _rowCounter)
                     ' Only nodes that actually gained children during the recursion get the extra
                     ' entry added.
                     If childNode.HasChildren Then
-                        NodeExpander.AddNode(DefaultCellStyleReader.GetDefaultCellStyle(childNode), NodeStyleColorProvider.CreateDefault())
+                        ChildNodeAdder.AddNode(DefaultCellStyleReader.GetDefaultCellStyle(childNode), NodeStyleColorProvider.CreateDefault())
                     End If
                 Catch ex As Exception
                 End Try

@@ -63,7 +63,7 @@ Partial Public Class Frm_Design
                     ' The label goes into the grid cell before styling, so the style call sees a
                     ' populated node.
                     App.CellWriter.SetValue(App.CellCollectionAccessor.GetCell(node.Cells, App.ManifestKeyHolder.GetInt(442628)), label)
-                    App.NodeStyler.SetTag(node, App.ListFactory.CreateStyle())
+                    App.NodeTagSetter.SetTag(node, App.ListFactory.CreateStyle())
 
                     ' Passes the row's key to a named member on the node's cells. If the call
                     ' reports the argument as changed, the new value is written back into
@@ -314,11 +314,11 @@ Partial Public Class Frm_Design
                         callTarget = App.NodeAccessor.GetCells(node)
                         indexArgs = New Object(App.ManifestKeyHolder.GetInt(443172) - 1) {}
                         indexArgs(App.ManifestKeyHolder.GetInt(443176)) = App.ManifestKeyHolder.GetInt(443180)
-                        If App.HashLookup.GetValue(_conceptNodes, App.KeyConverter.ToKey(App.MethodInvoker.InvokeGet(callTarget, indexArgs, Nothing))) Is Nothing Then
+                        If App.HashLookup.GetValue(_conceptNodes, App.KeyConverter.ToKey(App.LateIndexReader.InvokeGet(callTarget, indexArgs, Nothing))) Is Nothing Then
                             callTarget = App.NodeAccessor.GetCells(node)
                             indexArgs = New Object(App.ManifestKeyHolder.GetInt(443184) - 1) {}
                             indexArgs(App.ManifestKeyHolder.GetInt(443188)) = App.ManifestKeyHolder.GetInt(443192)
-                            App.HashAdder.AddEntry(_conceptNodes, App.KeyConverter.ToKey(App.MethodInvoker.InvokeGet(callTarget, indexArgs, Nothing)), tgv_Taxonomy.FullIndexPath(node))
+                            App.HashAdder.AddEntry(_conceptNodes, App.KeyConverter.ToKey(App.LateIndexReader.InvokeGet(callTarget, indexArgs, Nothing)), tgv_Taxonomy.FullIndexPath(node))
                         End If
 
                         ' Stores the _currentLabel in force for this row. Because that field
@@ -327,11 +327,11 @@ Partial Public Class Frm_Design
                         callTarget = App.NodeAccessor.GetCells(node)
                         indexArgs = New Object(App.ManifestKeyHolder.GetInt(443196) - 1) {}
                         indexArgs(App.ManifestKeyHolder.GetInt(443200)) = App.ManifestKeyHolder.GetInt(443204)
-                        If App.HashLookup.GetValue(_elementNodes, App.KeyConverter.ToKey(App.MethodInvoker.InvokeGet(callTarget, indexArgs, Nothing))) Is Nothing Then
+                        If App.HashLookup.GetValue(_elementNodes, App.KeyConverter.ToKey(App.LateIndexReader.InvokeGet(callTarget, indexArgs, Nothing))) Is Nothing Then
                             callTarget = App.NodeAccessor.GetCells(node)
                             indexArgs = New Object(App.ManifestKeyHolder.GetInt(443208) - 1) {}
                             indexArgs(App.ManifestKeyHolder.GetInt(443212)) = App.ManifestKeyHolder.GetInt(443216)
-                            App.HashAdder.AddEntry(_elementNodes, App.KeyConverter.ToKey(App.MethodInvoker.InvokeGet(callTarget, indexArgs, Nothing)), _currentLabel)
+                            App.HashAdder.AddEntry(_elementNodes, App.KeyConverter.ToKey(App.LateIndexReader.InvokeGet(callTarget, indexArgs, Nothing)), _currentLabel)
                         End If
                     Catch ex As Exception
                         System.Diagnostics.Trace.TraceError("PopulateNodes: node " & label & " was not fully filled or indexed. " & ex.ToString())
@@ -355,10 +355,10 @@ Partial Public Class Frm_Design
                                 ' Previous-period text is taken from the first row that matches
                                 ' the node key with Original state. Tags are stripped before
                                 ' display.
-                                If App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.GetTables(_dataSet), App.ManifestDataHolder.GetString2(19827)), App.FilterBuilder2.Build(App.ManifestDataHolder.GetString2(12716), App.SessionState.ToStr(App.ValueUnwrapper.GetObject(App.MethodInvoker.InvokeGet(App.NodeAccessor.GetCells(node), indexArgs, Nothing))), App.ManifestDataHolder.GetString2(21329), App.AppSettings.Original)).Length > App.ManifestKeyHolder.GetInt(443256) Then
+                                If App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.GetTables(_dataSet), App.ManifestDataHolder.GetString2(19827)), App.FilterBuilder2.Build(App.ManifestDataHolder.GetString2(12716), App.SessionState.ToStr(App.ValueUnwrapper.GetObject(App.LateIndexReader.InvokeGet(App.NodeAccessor.GetCells(node), indexArgs, Nothing))), App.ManifestDataHolder.GetString2(21329), App.AppSettings.Original)).Length > App.ManifestKeyHolder.GetInt(443256) Then
                                     indexArgs = New Object(App.ManifestKeyHolder.GetInt(443260) - 1) {}
                                     indexArgs(App.ManifestKeyHolder.GetInt(443264)) = App.ManifestKeyHolder.GetInt(443268)
-                                    previousRow = App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.GetTables(_dataSet), App.ManifestDataHolder.GetString2(19827)), App.FilterBuilder2.Build(App.ManifestDataHolder.GetString2(12716), App.SessionState.ToStr(App.ValueUnwrapper.GetObject(App.MethodInvoker.InvokeGet(App.NodeAccessor.GetCells(node), indexArgs, Nothing))), App.ManifestDataHolder.GetString2(21329), App.AppSettings.Original))(App.ManifestKeyHolder.GetInt(443272))
+                                    previousRow = App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.GetTables(_dataSet), App.ManifestDataHolder.GetString2(19827)), App.FilterBuilder2.Build(App.ManifestDataHolder.GetString2(12716), App.SessionState.ToStr(App.ValueUnwrapper.GetObject(App.LateIndexReader.InvokeGet(App.NodeAccessor.GetCells(node), indexArgs, Nothing))), App.ManifestDataHolder.GetString2(21329), App.AppSettings.Original))(App.ManifestKeyHolder.GetInt(443272))
                                     App.CellWriter.SetValue(App.CellCollectionAccessor.GetCell(node.Cells, App.ManifestKeyHolder.GetInt(443276)), App.StringConverter2.AsString(UtilHelper.StripTags(App.StringConverter2.AsString(App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(previousRow, App.ManifestDataHolder.GetString2(19943))))))))
                                 End If
                             Catch ex As Exception
@@ -369,19 +369,19 @@ Partial Public Class Frm_Design
                                 App.CellWriter.SetValue(App.CellCollectionAccessor.GetCell(node.Cells, App.ManifestKeyHolder.GetInt(443280)), "")
                                 indexArgs = New Object(App.ManifestKeyHolder.GetInt(443284) - 1) {}
                                 indexArgs(App.ManifestKeyHolder.GetInt(443288)) = App.ManifestKeyHolder.GetInt(443292)
-                                If App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.GetTables(_dataSet), App.ManifestDataHolder.GetString2(19827)), App.FilterBuilder2.Build(App.ManifestDataHolder.GetString2(12716), App.SessionState.ToStr(App.ValueUnwrapper.GetObject(App.MethodInvoker.InvokeGet(App.NodeAccessor.GetCells(node), indexArgs, Nothing))), App.ManifestDataHolder.GetString2(21329), App.AppSettings.Current)).Length > App.ManifestKeyHolder.GetInt(443296) Then
+                                If App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.GetTables(_dataSet), App.ManifestDataHolder.GetString2(19827)), App.FilterBuilder2.Build(App.ManifestDataHolder.GetString2(12716), App.SessionState.ToStr(App.ValueUnwrapper.GetObject(App.LateIndexReader.InvokeGet(App.NodeAccessor.GetCells(node), indexArgs, Nothing))), App.ManifestDataHolder.GetString2(21329), App.AppSettings.Current)).Length > App.ManifestKeyHolder.GetInt(443296) Then
                                     indexArgs = New Object(App.ManifestKeyHolder.GetInt(443300) - 1) {}
                                     indexArgs(App.ManifestKeyHolder.GetInt(443304)) = App.ManifestKeyHolder.GetInt(443308)
-                                    currentRow = App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.GetTables(_dataSet), App.ManifestDataHolder.GetString2(19827)), App.FilterBuilder2.Build(App.ManifestDataHolder.GetString2(12716), App.SessionState.ToStr(App.ValueUnwrapper.GetObject(App.MethodInvoker.InvokeGet(App.NodeAccessor.GetCells(node), indexArgs, Nothing))), App.ManifestDataHolder.GetString2(21329), App.AppSettings.Current))(App.ManifestKeyHolder.GetInt(443312))
+                                    currentRow = App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.GetTables(_dataSet), App.ManifestDataHolder.GetString2(19827)), App.FilterBuilder2.Build(App.ManifestDataHolder.GetString2(12716), App.SessionState.ToStr(App.ValueUnwrapper.GetObject(App.LateIndexReader.InvokeGet(App.NodeAccessor.GetCells(node), indexArgs, Nothing))), App.ManifestDataHolder.GetString2(21329), App.AppSettings.Current))(App.ManifestKeyHolder.GetInt(443312))
                                     App.CellWriter.SetValue(App.CellCollectionAccessor.GetCell(node.Cells, App.ManifestKeyHolder.GetInt(443316)), App.StringConverter2.AsString(UtilHelper.StripTags(App.StringConverter2.AsString(App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(currentRow, App.ManifestDataHolder.GetString2(19943))))))))
                                 End If
                             Catch ex As Exception
                             End Try
                             ' Applied to the node's child collection. The Else branch passes a
                             ' different value, so the two kinds of row render differently.
-                            App.NodeExpander.AddNode(App.DefaultCellStyleReader.GetDefaultCellStyle(node), App.NodeStyleColorProvider.CreateDefault())
+                            App.ChildNodeAdder.AddNode(App.DefaultCellStyleReader.GetDefaultCellStyle(node), App.NodeStyleColorProvider.CreateDefault())
                         Else
-                            App.NodeExpander.AddNode(App.DefaultCellStyleReader.GetDefaultCellStyle(node), App.ForeColorProvider.GetForeColor())
+                            App.ChildNodeAdder.AddNode(App.DefaultCellStyleReader.GetDefaultCellStyle(node), App.ForeColorProvider.GetForeColor())
                         End If
 
                         indexArgs = New Object(App.ManifestKeyHolder.GetInt(443320) - 1) {}
@@ -389,7 +389,7 @@ Partial Public Class Frm_Design
                         ' Matching amounts are added onto whatever the cell already holds, and the
                         ' cell is not cleared first. For example, with a starting value of 0 and
                         ' matching amounts 100 and 250, the cell ends at 350.
-                        Dim previousAmounts As DataRow() = App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.GetTables(_dataSet), App.ManifestDataHolder.GetString2(12130)), App.FilterBuilder2.Build(App.ManifestDataHolder.GetString2(12716), App.SessionState.ToStr(App.ValueUnwrapper.GetObject(App.MethodInvoker.InvokeGet(App.NodeAccessor.GetCells(node), indexArgs, Nothing))), App.ManifestDataHolder.GetString2(21329), App.AppSettings.Original))
+                        Dim previousAmounts As DataRow() = App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.GetTables(_dataSet), App.ManifestDataHolder.GetString2(12130)), App.FilterBuilder2.Build(App.ManifestDataHolder.GetString2(12716), App.SessionState.ToStr(App.ValueUnwrapper.GetObject(App.LateIndexReader.InvokeGet(App.NodeAccessor.GetCells(node), indexArgs, Nothing))), App.ManifestDataHolder.GetString2(21329), App.AppSettings.Original))
                         Dim amountIndex As Integer
                         Dim amountRow As DataRow
                         amountIndex = App.ManifestKeyHolder.GetInt(443332)
@@ -404,7 +404,7 @@ Partial Public Class Frm_Design
                         ' Runs after the summation, so FormatDefaultValue formats the total rather
                         ' than a single amount. It only runs when at least one Original row also
                         ' matches the second filter column.
-                        If App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.GetTables(_dataSet), App.ManifestDataHolder.GetString2(12130)), App.FilterBuilder2.Build(App.ManifestDataHolder.GetString2(12716), App.SessionState.ToStr(App.ValueUnwrapper.GetObject(App.MethodInvoker.InvokeGet(App.NodeAccessor.GetCells(node), indexArgs, Nothing))), App.ManifestDataHolder.GetString2(219721), App.AppSettings.Original)).Length > App.ManifestKeyHolder.GetInt(443360) Then
+                        If App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.GetTables(_dataSet), App.ManifestDataHolder.GetString2(12130)), App.FilterBuilder2.Build(App.ManifestDataHolder.GetString2(12716), App.SessionState.ToStr(App.ValueUnwrapper.GetObject(App.LateIndexReader.InvokeGet(App.NodeAccessor.GetCells(node), indexArgs, Nothing))), App.ManifestDataHolder.GetString2(219721), App.AppSettings.Original)).Length > App.ManifestKeyHolder.GetInt(443360) Then
                             App.CellWriter.SetValue(App.CellCollectionAccessor.GetCell(node.Cells, App.ManifestKeyHolder.GetInt(443364)), FormatDefaultValue(App.StringConverter.ToText(App.CellValueReader.GetCellValue(App.CellCollectionAccessor.GetCell(node.Cells, App.ManifestKeyHolder.GetInt(443368))))))
                         End If
 
@@ -412,7 +412,7 @@ Partial Public Class Frm_Design
                         ' from that cell's existing value in the same way.
                         indexArgs = New Object(App.ManifestKeyHolder.GetInt(443372) - 1) {}
                         indexArgs(App.ManifestKeyHolder.GetInt(443376)) = App.ManifestKeyHolder.GetInt(443380)
-                        Dim currentAmounts As DataRow() = App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.GetTables(_dataSet), App.ManifestDataHolder.GetString2(12130)), App.FilterBuilder2.Build(App.ManifestDataHolder.GetString2(12716), App.SessionState.ToStr(App.ValueUnwrapper.GetObject(App.MethodInvoker.InvokeGet(App.NodeAccessor.GetCells(node), indexArgs, Nothing))), App.ManifestDataHolder.GetString2(21329), App.AppSettings.Current))
+                        Dim currentAmounts As DataRow() = App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.GetTables(_dataSet), App.ManifestDataHolder.GetString2(12130)), App.FilterBuilder2.Build(App.ManifestDataHolder.GetString2(12716), App.SessionState.ToStr(App.ValueUnwrapper.GetObject(App.LateIndexReader.InvokeGet(App.NodeAccessor.GetCells(node), indexArgs, Nothing))), App.ManifestDataHolder.GetString2(21329), App.AppSettings.Current))
                         Dim currentIndex As Integer = App.ManifestKeyHolder.GetInt(443384)
                         While currentIndex < currentAmounts.Length
                             Dim currentAmountRow As DataRow = currentAmounts(currentIndex)
@@ -424,7 +424,7 @@ Partial Public Class Frm_Design
                         indexArgs(App.ManifestKeyHolder.GetInt(443404)) = App.ManifestKeyHolder.GetInt(443408)
                         ' Formats the current-period total under the same condition as the
                         ' previous-period one.
-                        If App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.GetTables(_dataSet), App.ManifestDataHolder.GetString2(12130)), App.FilterBuilder2.Build(App.ManifestDataHolder.GetString2(12716), App.SessionState.ToStr(App.ValueUnwrapper.GetObject(App.MethodInvoker.InvokeGet(App.NodeAccessor.GetCells(node), indexArgs, Nothing))), App.ManifestDataHolder.GetString2(219721), App.AppSettings.Current)).Length > App.ManifestKeyHolder.GetInt(443412) Then
+                        If App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.GetTables(_dataSet), App.ManifestDataHolder.GetString2(12130)), App.FilterBuilder2.Build(App.ManifestDataHolder.GetString2(12716), App.SessionState.ToStr(App.ValueUnwrapper.GetObject(App.LateIndexReader.InvokeGet(App.NodeAccessor.GetCells(node), indexArgs, Nothing))), App.ManifestDataHolder.GetString2(219721), App.AppSettings.Current)).Length > App.ManifestKeyHolder.GetInt(443412) Then
                             App.CellWriter.SetValue(App.CellCollectionAccessor.GetCell(node.Cells, App.ManifestKeyHolder.GetInt(443416)), FormatDefaultValue(App.StringConverter.ToText(App.CellValueReader.GetCellValue(App.CellCollectionAccessor.GetCell(node.Cells, App.ManifestKeyHolder.GetInt(443420))))))
                         End If
                     Catch ex As Exception
@@ -453,7 +453,7 @@ Partial Public Class Frm_Design
                     Dim valueIndex As Integer = App.ManifestKeyHolder.GetInt(443472)
                     indexArgs = New Object(App.ManifestKeyHolder.GetInt(443476) - 1) {}
                     indexArgs(App.ManifestKeyHolder.GetInt(443480)) = App.ManifestKeyHolder.GetInt(443484)
-                    values(valueIndex) = App.MethodInvoker.InvokeGet(App.NodeAccessor.GetCells(node), indexArgs, Nothing)
+                    values(valueIndex) = App.LateIndexReader.InvokeGet(App.NodeAccessor.GetCells(node), indexArgs, Nothing)
                     values(App.ManifestKeyHolder.GetInt(443488)) = App.RowFieldReader.GetColumnValue(childRow, App.ManifestDataHolder.GetString2(81708))
                     values(App.ManifestKeyHolder.GetInt(443492)) = App.RowFieldReader.GetColumnValue(childRow, App.ManifestDataHolder.GetString2(81691))
                     values(App.ManifestKeyHolder.GetInt(443496)) = App.RowFieldReader.GetColumnValue(childRow, App.ManifestDataHolder.GetString2(81672))
@@ -472,7 +472,7 @@ Partial Public Class Frm_Design
                     ' Checked after the recursion, because HasChildren is only known once the
                     ' children have been added.
                     If node.HasChildren Then
-                        App.NodeExpander.AddNode(App.DefaultCellStyleReader.GetDefaultCellStyle(node), App.NodeStyleColorProvider.CreateDefault())
+                        App.ChildNodeAdder.AddNode(App.DefaultCellStyleReader.GetDefaultCellStyle(node), App.NodeStyleColorProvider.CreateDefault())
                     End If
 
                 Catch ex As Exception

@@ -20,21 +20,21 @@ Partial Public Class Frm_Design
             indexArgs1(ManifestKeyHolder.GetInt(448024)) = ManifestKeyHolder.GetInt(448028)
             ' The cell value is unwrapped and parsed to an integer before the compare. A value
             ' that does not parse throws, and the row falls through to the Catch.
-            Dim isFirstCode As Boolean = DoubleConverter.ToDouble(ValueUnwrapper.GetObject(MethodInvoker.InvokeGet(nodeCells1, indexArgs1, Nothing))) = ManifestKeyHolder.GetConstant(448032)
+            Dim isFirstCode As Boolean = DoubleConverter.ToDouble(ValueUnwrapper.GetObject(LateIndexReader.InvokeGet(nodeCells1, indexArgs1, Nothing))) = ManifestKeyHolder.GetConstant(448032)
             Dim nodeCells2 As Object = NodeAccessor.GetCells(e)
             Dim indexArgs2 As Object() = New Object(ManifestKeyHolder.GetInt(448040) - 1) {}
             indexArgs2(ManifestKeyHolder.GetInt(448044)) = ManifestKeyHolder.GetInt(448048)
             ' VB's Or is not short-circuit, so the second cell is read and parsed even when
             ' isFirstCode is already True. A bad value there still throws. Rows matching neither
             ' code take the Else branch and get a blank heading.
-            If isFirstCode Or DoubleConverter.ToDouble(ValueUnwrapper.GetObject(MethodInvoker.InvokeGet(nodeCells2, indexArgs2, Nothing))) = ManifestKeyHolder.GetConstant(448052) Then
+            If isFirstCode Or DoubleConverter.ToDouble(ValueUnwrapper.GetObject(LateIndexReader.InvokeGet(nodeCells2, indexArgs2, Nothing))) = ManifestKeyHolder.GetConstant(448052) Then
                 Dim nodeCells3 As Object = NodeAccessor.GetCells(e)
                 Dim indexArgs3 As Object() = New Object(ManifestKeyHolder.GetInt(448060) - 1) {}
                 indexArgs3(ManifestKeyHolder.GetInt(448064)) = ManifestKeyHolder.GetInt(448068)
                 ' Inside the coded branch, a third cell picks between the two heading styles. Both
                 ' arms set the same three things in the same order: colour, heading text and font.
                 ' A new style should set all three, or it keeps whatever the row had before.
-                If DoubleConverter.ToDouble(ValueUnwrapper.GetObject(MethodInvoker.InvokeGet(nodeCells3, indexArgs3, Nothing))) = ManifestKeyHolder.GetConstant(448072) Then
+                If DoubleConverter.ToDouble(ValueUnwrapper.GetObject(LateIndexReader.InvokeGet(nodeCells3, indexArgs3, Nothing))) = ManifestKeyHolder.GetConstant(448072) Then
                     StyleAppearanceSetter.SetColor(DefaultCellStyleReader.GetDefaultCellStyle(e), ColorPalette.GetPrimary())
                     CellWriter.SetValue(CellCollectionAccessor.GetCell(e.Cells, ManifestKeyHolder.GetInt(448080)), ManifestDataHolder.GetString2(544323))
                     StyleFontSetter.SetFont(CellStyleGetter.GetStyle(CellCollectionAccessor.GetCell(e.Cells, ManifestKeyHolder.GetInt(448084))), FontFactory2.Create(ManifestDataHolder.GetString2(33193), ManifestKeyHolder.DecodeFloat(448088), ManifestKeyHolder.GetInt(448092)))
@@ -51,13 +51,13 @@ Partial Public Class Frm_Design
                 Dim indexArgs4 As Object() = New Object(ManifestKeyHolder.GetInt(448112) - 1) {}
                 indexArgs4(ManifestKeyHolder.GetInt(448116)) = ManifestKeyHolder.GetInt(448120)
                 ' The cell is read into a local before the And, so both reads always run.
-                Dim matchesFirst As Boolean = DoubleConverter.ToDouble(ValueUnwrapper.GetObject(MethodInvoker.InvokeGet(nodeCells4, indexArgs4, Nothing))) = ManifestKeyHolder.GetConstant(448124)
+                Dim matchesFirst As Boolean = DoubleConverter.ToDouble(ValueUnwrapper.GetObject(LateIndexReader.InvokeGet(nodeCells4, indexArgs4, Nothing))) = ManifestKeyHolder.GetConstant(448124)
                 Dim nodeCells5 As Object = NodeAccessor.GetCells(e)
                 Dim indexArgs5 As Object() = New Object(ManifestKeyHolder.GetInt(448132) - 1) {}
                 indexArgs5(ManifestKeyHolder.GetInt(448136)) = ManifestKeyHolder.GetInt(448140)
                 ' VB's And is not short-circuit either, so both parses run even when matchesFirst
                 ' is False.
-                If matchesFirst And DoubleConverter.ToDouble(ValueUnwrapper.GetObject(MethodInvoker.InvokeGet(nodeCells5, indexArgs5, Nothing))) = ManifestKeyHolder.GetConstant(448144) Then
+                If matchesFirst And DoubleConverter.ToDouble(ValueUnwrapper.GetObject(LateIndexReader.InvokeGet(nodeCells5, indexArgs5, Nothing))) = ManifestKeyHolder.GetConstant(448144) Then
                     CellWriter.SetValue(CellCollectionAccessor.GetCell(e.Cells, ManifestKeyHolder.GetInt(448152)), ManifestDataHolder.GetString2(548055))
                     StyleFontSetter.SetFont(CellStyleGetter.GetStyle(CellCollectionAccessor.GetCell(e.Cells, ManifestKeyHolder.GetInt(448156))), FontFactory2.Create(ManifestDataHolder.GetString2(33193), ManifestKeyHolder.DecodeFloat(448160), ManifestKeyHolder.GetInt(448164)))
                 End If
@@ -86,7 +86,7 @@ Partial Public Class Frm_Design
             ' The filter is built from the key column name and the cell's text. That text is what
             ' links a grid row to its stored figures. If the text does not match any key, the Else
             ' branch clears the figures.
-            Dim rows As DataRow() = RowSelector2.Select(table, FilterBuilder3.BuildFilter(keyColumn, SessionState.ToStr(ValueUnwrapper.GetObject(MethodInvoker.InvokeGet(nodeCells6, indexArgs6, Nothing))), ManifestDataHolder.GetString2(12688)))
+            Dim rows As DataRow() = RowSelector2.Select(table, FilterBuilder3.BuildFilter(keyColumn, SessionState.ToStr(ValueUnwrapper.GetObject(LateIndexReader.InvokeGet(nodeCells6, indexArgs6, Nothing))), ManifestDataHolder.GetString2(12688)))
             ' Only a result count above the threshold key fills the figures. Otherwise, including
             ' when no rows match, all twenty cells are cleared. Every row reads the same fixed
             ' index into rows. Any extra matches are ignored.

@@ -31,7 +31,7 @@ Partial Public Class Frm_Design
                     Dim cellArgs As Object() = New Object(ManifestKeyHolder.GetInt(456340) - 1) {}
                     cellArgs(ManifestKeyHolder.GetInt(456344)) = ManifestKeyHolder.GetInt(456348)
                     cellArgs(ManifestKeyHolder.GetInt(456352)) = ManifestKeyHolder.GetInt(456356)
-                    ActionRunner.InvokeSet(cells, cellArgs, Nothing, ManifestKeyHolder.GetInt(456360) <> 0, ManifestKeyHolder.GetInt(456364) <> 0)
+                    LateIndexSetter.InvokeSet(cells, cellArgs, Nothing, ManifestKeyHolder.GetInt(456360) <> 0, ManifestKeyHolder.GetInt(456364) <> 0)
                     ReloadTaxonomy()
                 Else
                     Dim result As MsgBoxResult = MessageBoxHelper.ShowMessage(ManifestDataHolder.GetString2(555706), CType(ManifestKeyHolder.GetInt(456368), MsgBoxStyle), Nothing)
@@ -41,19 +41,19 @@ Partial Public Class Frm_Design
                 command = CommandFactory.Create()
                 CommandTextSetter.SetText(command, ManifestDataHolder.GetString2(556262))
                 Dim keyParameter As OleDbParameter
-                keyParameter = ParameterFactory2.AddParameter(CommandAccessor.GetParameters(command), ManifestDataHolder.GetString2(464762), nodeKey)
+                keyParameter = ParameterValueAdder.AddParameter(CommandAccessor.GetParameters(command), ManifestDataHolder.GetString2(464762), nodeKey)
                 Dim firstParameter As OleDbParameter
-                firstParameter = ParameterFactory2.AddParameter(CommandAccessor.GetParameters(command), ManifestDataHolder.GetString2(37901), firstValue)
+                firstParameter = ParameterValueAdder.AddParameter(CommandAccessor.GetParameters(command), ManifestDataHolder.GetString2(37901), firstValue)
                 Dim secondParameter As OleDbParameter
-                secondParameter = ParameterFactory2.AddParameter(CommandAccessor.GetParameters(command), ManifestDataHolder.GetString2(394527), secondValue)
+                secondParameter = ParameterValueAdder.AddParameter(CommandAccessor.GetParameters(command), ManifestDataHolder.GetString2(394527), secondValue)
                 Dim levelParameter As OleDbParameter
-                levelParameter = ParameterFactory2.AddParameter(CommandAccessor.GetParameters(command), ManifestDataHolder.GetString2(467101), CObj(ManifestKeyHolder.GetInt(456372)))
-                If IntConverter.ToInteger(_remoteServer.ExecuteNonQueryNew(AppSettings.ReportSubtitle, CommandArgs.GetCommandText(command), AppSettings.LastMessage, SessionState.SerializeParameters(command))) > ManifestKeyHolder.GetInt(456376) Or App.StringComparer.CompareString(StringConverter2.AsString(AppSettings.LastMessage), "", ManifestKeyHolder.GetInt(456380) <> 0) = ManifestKeyHolder.GetInt(456384) Then
+                levelParameter = ParameterValueAdder.AddParameter(CommandAccessor.GetParameters(command), ManifestDataHolder.GetString2(467101), CObj(ManifestKeyHolder.GetInt(456372)))
+                If IntConverter.ToInteger(_remoteServer.ExecuteNonQueryNew(AppSettings.ReportSubtitle, CommandTextReader.GetCommandText(command), AppSettings.LastMessage, SessionState.SerializeParameters(command))) > ManifestKeyHolder.GetInt(456376) Or App.StringComparer.CompareString(StringConverter2.AsString(AppSettings.LastMessage), "", ManifestKeyHolder.GetInt(456380) <> 0) = ManifestKeyHolder.GetInt(456384) Then
                     Dim cells As Object = NodeAccessor.GetCells(node)
                     Dim cellArgs As Object() = New Object(ManifestKeyHolder.GetInt(456388) - 1) {}
                     cellArgs(ManifestKeyHolder.GetInt(456392)) = ManifestKeyHolder.GetInt(456396)
                     cellArgs(ManifestKeyHolder.GetInt(456400)) = ManifestKeyHolder.GetInt(456404)
-                    ActionRunner.InvokeSet(cells, cellArgs, Nothing, ManifestKeyHolder.GetInt(456408) <> 0, ManifestKeyHolder.GetInt(456412) <> 0)
+                    LateIndexSetter.InvokeSet(cells, cellArgs, Nothing, ManifestKeyHolder.GetInt(456408) <> 0, ManifestKeyHolder.GetInt(456412) <> 0)
                     ReloadTaxonomy()
                 Else
                     Dim result As MsgBoxResult = MessageBoxHelper.ShowMessage(ManifestDataHolder.GetString2(378619), CType(ManifestKeyHolder.GetInt(456416), MsgBoxStyle), Nothing)
@@ -71,7 +71,7 @@ Partial Public Class Frm_Design
                 Dim childCells As Object = NodeAccessor.GetCells(childNode)
                 Dim keyArgs As Object() = New Object(ManifestKeyHolder.GetInt(456428) - 1) {}
                 keyArgs(ManifestKeyHolder.GetInt(456432)) = ManifestKeyHolder.GetInt(456436)
-                UpdateNodeRecord(childNode, childFirst, childSecond, SessionState.Clean(App.MethodInvoker.InvokeGet(childCells, keyArgs, Nothing)))
+                UpdateNodeRecord(childNode, childFirst, childSecond, SessionState.Clean(App.LateIndexReader.InvokeGet(childCells, keyArgs, Nothing)))
             Next
         End If
     End Sub
@@ -86,7 +86,7 @@ Partial Public Class Frm_Design
                     Dim cellArgs As Object() = New Object(ManifestKeyHolder.GetInt(456460) - 1) {}
                     cellArgs(ManifestKeyHolder.GetInt(456464)) = ManifestKeyHolder.GetInt(456468)
                     cellArgs(ManifestKeyHolder.GetInt(456472)) = ManifestKeyHolder.GetInt(456476)
-                    ActionRunner.InvokeSet(cells, cellArgs, Nothing, ManifestKeyHolder.GetInt(456480) <> 0, ManifestKeyHolder.GetInt(456484) <> 0)
+                    LateIndexSetter.InvokeSet(cells, cellArgs, Nothing, ManifestKeyHolder.GetInt(456480) <> 0, ManifestKeyHolder.GetInt(456484) <> 0)
                     ReloadTaxonomy()
                 Else
                     Dim result As MsgBoxResult = MessageBoxHelper.ShowMessage(ManifestDataHolder.GetString2(555706), CType(ManifestKeyHolder.GetInt(456488), MsgBoxStyle), Nothing)
@@ -96,19 +96,19 @@ Partial Public Class Frm_Design
                 command = CommandFactory.Create()
                 CommandTextSetter.SetText(command, ManifestDataHolder.GetString2(556744))
                 Dim keyParameter As OleDbParameter
-                keyParameter = ParameterFactory2.AddParameter(CommandAccessor.GetParameters(command), ManifestDataHolder.GetString2(464762), nodeKey)
+                keyParameter = ParameterValueAdder.AddParameter(CommandAccessor.GetParameters(command), ManifestDataHolder.GetString2(464762), nodeKey)
                 Dim firstParameter As OleDbParameter
-                firstParameter = ParameterFactory2.AddParameter(CommandAccessor.GetParameters(command), ManifestDataHolder.GetString2(37901), firstValue)
+                firstParameter = ParameterValueAdder.AddParameter(CommandAccessor.GetParameters(command), ManifestDataHolder.GetString2(37901), firstValue)
                 Dim secondParameter As OleDbParameter
-                secondParameter = ParameterFactory2.AddParameter(CommandAccessor.GetParameters(command), ManifestDataHolder.GetString2(394527), secondValue)
+                secondParameter = ParameterValueAdder.AddParameter(CommandAccessor.GetParameters(command), ManifestDataHolder.GetString2(394527), secondValue)
                 Dim orderParameter As OleDbParameter
-                orderParameter = ParameterFactory2.AddParameter(CommandAccessor.GetParameters(command), ManifestDataHolder.GetString2(467118), CObj(ManifestKeyHolder.GetInt(456492)))
-                If IntConverter.ToInteger(_remoteServer.ExecuteNonQueryNew(AppSettings.ReportSubtitle, CommandArgs.GetCommandText(command), AppSettings.LastMessage, SessionState.SerializeParameters(command))) > ManifestKeyHolder.GetInt(456496) Or App.StringComparer.CompareString(StringConverter2.AsString(AppSettings.LastMessage), "", ManifestKeyHolder.GetInt(456500) <> 0) = ManifestKeyHolder.GetInt(456504) Then
+                orderParameter = ParameterValueAdder.AddParameter(CommandAccessor.GetParameters(command), ManifestDataHolder.GetString2(467118), CObj(ManifestKeyHolder.GetInt(456492)))
+                If IntConverter.ToInteger(_remoteServer.ExecuteNonQueryNew(AppSettings.ReportSubtitle, CommandTextReader.GetCommandText(command), AppSettings.LastMessage, SessionState.SerializeParameters(command))) > ManifestKeyHolder.GetInt(456496) Or App.StringComparer.CompareString(StringConverter2.AsString(AppSettings.LastMessage), "", ManifestKeyHolder.GetInt(456500) <> 0) = ManifestKeyHolder.GetInt(456504) Then
                     Dim cells As Object = NodeAccessor.GetCells(node)
                     Dim cellArgs As Object() = New Object(ManifestKeyHolder.GetInt(456508) - 1) {}
                     cellArgs(ManifestKeyHolder.GetInt(456512)) = ManifestKeyHolder.GetInt(456516)
                     cellArgs(ManifestKeyHolder.GetInt(456520)) = ManifestKeyHolder.GetInt(456524)
-                    ActionRunner.InvokeSet(cells, cellArgs, Nothing, ManifestKeyHolder.GetInt(456528) <> 0, ManifestKeyHolder.GetInt(456532) <> 0)
+                    LateIndexSetter.InvokeSet(cells, cellArgs, Nothing, ManifestKeyHolder.GetInt(456528) <> 0, ManifestKeyHolder.GetInt(456532) <> 0)
                     ReloadTaxonomy()
                 Else
                     Dim result As MsgBoxResult = MessageBoxHelper.ShowMessage(ManifestDataHolder.GetString2(378619), CType(ManifestKeyHolder.GetInt(456536), MsgBoxStyle), Nothing)
@@ -131,7 +131,7 @@ Partial Public Class Frm_Design
                     Dim cellArgs As Object() = New Object(ManifestKeyHolder.GetInt(456560) - 1) {}
                     cellArgs(ManifestKeyHolder.GetInt(456564)) = ManifestKeyHolder.GetInt(456568)
                     cellArgs(ManifestKeyHolder.GetInt(456572)) = ManifestKeyHolder.GetInt(456576)
-                    ActionRunner.InvokeSet(cells, cellArgs, Nothing, ManifestKeyHolder.GetInt(456580) <> 0, ManifestKeyHolder.GetInt(456584) <> 0)
+                    LateIndexSetter.InvokeSet(cells, cellArgs, Nothing, ManifestKeyHolder.GetInt(456580) <> 0, ManifestKeyHolder.GetInt(456584) <> 0)
                     ReloadTaxonomy()
                 Else
                     Dim result As MsgBoxResult = MessageBoxHelper.ShowMessage(ManifestDataHolder.GetString2(555706), CType(ManifestKeyHolder.GetInt(456588), MsgBoxStyle), Nothing)
@@ -141,19 +141,19 @@ Partial Public Class Frm_Design
                 command = CommandFactory.Create()
                 CommandTextSetter.SetText(command, ManifestDataHolder.GetString2(556744))
                 Dim keyParameter As OleDbParameter
-                keyParameter = ParameterFactory2.AddParameter(CommandAccessor.GetParameters(command), ManifestDataHolder.GetString2(464762), nodeKey)
+                keyParameter = ParameterValueAdder.AddParameter(CommandAccessor.GetParameters(command), ManifestDataHolder.GetString2(464762), nodeKey)
                 Dim firstParameter As OleDbParameter
-                firstParameter = ParameterFactory2.AddParameter(CommandAccessor.GetParameters(command), ManifestDataHolder.GetString2(37901), firstValue)
+                firstParameter = ParameterValueAdder.AddParameter(CommandAccessor.GetParameters(command), ManifestDataHolder.GetString2(37901), firstValue)
                 Dim secondParameter As OleDbParameter
-                secondParameter = ParameterFactory2.AddParameter(CommandAccessor.GetParameters(command), ManifestDataHolder.GetString2(394527), secondValue)
+                secondParameter = ParameterValueAdder.AddParameter(CommandAccessor.GetParameters(command), ManifestDataHolder.GetString2(394527), secondValue)
                 Dim orderParameter As OleDbParameter
-                orderParameter = ParameterFactory2.AddParameter(CommandAccessor.GetParameters(command), ManifestDataHolder.GetString2(467118), CObj(ManifestKeyHolder.GetInt(456592)))
-                If IntConverter.ToInteger(_remoteServer.ExecuteNonQueryNew(AppSettings.ReportSubtitle, CommandArgs.GetCommandText(command), AppSettings.LastMessage, SessionState.SerializeParameters(command))) > ManifestKeyHolder.GetInt(456596) Or App.StringComparer.CompareString(StringConverter2.AsString(AppSettings.LastMessage), "", ManifestKeyHolder.GetInt(456600) <> 0) = ManifestKeyHolder.GetInt(456604) Then
+                orderParameter = ParameterValueAdder.AddParameter(CommandAccessor.GetParameters(command), ManifestDataHolder.GetString2(467118), CObj(ManifestKeyHolder.GetInt(456592)))
+                If IntConverter.ToInteger(_remoteServer.ExecuteNonQueryNew(AppSettings.ReportSubtitle, CommandTextReader.GetCommandText(command), AppSettings.LastMessage, SessionState.SerializeParameters(command))) > ManifestKeyHolder.GetInt(456596) Or App.StringComparer.CompareString(StringConverter2.AsString(AppSettings.LastMessage), "", ManifestKeyHolder.GetInt(456600) <> 0) = ManifestKeyHolder.GetInt(456604) Then
                     Dim cells As Object = NodeAccessor.GetCells(node)
                     Dim cellArgs As Object() = New Object(ManifestKeyHolder.GetInt(456608) - 1) {}
                     cellArgs(ManifestKeyHolder.GetInt(456612)) = ManifestKeyHolder.GetInt(456616)
                     cellArgs(ManifestKeyHolder.GetInt(456620)) = ManifestKeyHolder.GetInt(456624)
-                    ActionRunner.InvokeSet(cells, cellArgs, Nothing, ManifestKeyHolder.GetInt(456628) <> 0, ManifestKeyHolder.GetInt(456632) <> 0)
+                    LateIndexSetter.InvokeSet(cells, cellArgs, Nothing, ManifestKeyHolder.GetInt(456628) <> 0, ManifestKeyHolder.GetInt(456632) <> 0)
                     ReloadTaxonomy()
                 Else
                     Dim result As MsgBoxResult = MessageBoxHelper.ShowMessage(ManifestDataHolder.GetString2(378619), CType(ManifestKeyHolder.GetInt(456636), MsgBoxStyle), Nothing)
@@ -237,7 +237,7 @@ Partial Public Class Frm_Design
             Dim cellArgs As Object() = New Object(ManifestKeyHolder.GetInt(456704) - 1) {}
             cellArgs(ManifestKeyHolder.GetInt(456708)) = ManifestKeyHolder.GetInt(456712)
             Dim nodeKey As String
-            nodeKey = App.StringConverter.ToText(App.MethodInvoker.InvokeGet(cells, cellArgs, Nothing))
+            nodeKey = App.StringConverter.ToText(App.LateIndexReader.InvokeGet(cells, cellArgs, Nothing))
             If RowSelector2.[Select](TableLookup.GetTable(DataSetAccessor.GetTables(_dataSet), ManifestDataHolder.GetString2(548112)), FilterBuilder3.BuildFilter(ManifestDataHolder.GetString2(359714), SessionState.ToStr(nodeKey), ManifestDataHolder.GetString2(12688))).Length > ManifestKeyHolder.GetInt(456716) Then
                 Dim parts As String() = New String(ManifestKeyHolder.GetInt(456720) - 1) {}
                 parts(ManifestKeyHolder.GetInt(456724)) = ManifestDataHolder.GetString2(557150)
@@ -255,10 +255,10 @@ Partial Public Class Frm_Design
                 Me._command2 = CommandFactory.Create()
                 CommandTextSetter.SetText(Me._command2, ManifestDataHolder.GetString2(557213))
                 Dim keyParameter As OleDbParameter
-                keyParameter = ParameterFactory2.AddParameter(CommandAccessor.GetParameters(Me._command2), ManifestDataHolder.GetString2(548908), nodeKey)
+                keyParameter = ParameterValueAdder.AddParameter(CommandAccessor.GetParameters(Me._command2), ManifestDataHolder.GetString2(548908), nodeKey)
                 Dim valueParameter As OleDbParameter
-                valueParameter = ParameterFactory2.AddParameter(CommandAccessor.GetParameters(Me._command2), ManifestDataHolder.GetString2(467118), CObj(value))
-                If IntConverter.ToInteger(_remoteServer.ExecuteNonQueryNew(AppSettings.ReportSubtitle, CommandArgs.GetCommandText(Me._command2), AppSettings.LastMessage, SessionState.SerializeParameters(Me._command2))) <= ManifestKeyHolder.GetInt(456760) And App.StringComparer.CompareString(StringConverter2.AsString(AppSettings.LastMessage), "", ManifestKeyHolder.GetInt(456764) <> 0) <> ManifestKeyHolder.GetInt(456768) Then
+                valueParameter = ParameterValueAdder.AddParameter(CommandAccessor.GetParameters(Me._command2), ManifestDataHolder.GetString2(467118), CObj(value))
+                If IntConverter.ToInteger(_remoteServer.ExecuteNonQueryNew(AppSettings.ReportSubtitle, CommandTextReader.GetCommandText(Me._command2), AppSettings.LastMessage, SessionState.SerializeParameters(Me._command2))) <= ManifestKeyHolder.GetInt(456760) And App.StringComparer.CompareString(StringConverter2.AsString(AppSettings.LastMessage), "", ManifestKeyHolder.GetInt(456764) <> 0) <> ManifestKeyHolder.GetInt(456768) Then
                 Else
                     Dim result As MsgBoxResult = MessageBoxHelper.ShowMessage(AppSettings.LastMessage, CType(ManifestKeyHolder.GetInt(456772), MsgBoxStyle), Nothing)
                 End If
@@ -276,7 +276,7 @@ Partial Public Class Frm_Design
             Dim cellArgs As Object() = New Object(ManifestKeyHolder.GetInt(456780) - 1) {}
             cellArgs(ManifestKeyHolder.GetInt(456784)) = ManifestKeyHolder.GetInt(456788)
             Dim nodeKey As String
-            nodeKey = App.StringConverter.ToText(App.MethodInvoker.InvokeGet(cells, cellArgs, Nothing))
+            nodeKey = App.StringConverter.ToText(App.LateIndexReader.InvokeGet(cells, cellArgs, Nothing))
             If RowSelector2.[Select](TableLookup.GetTable(DataSetAccessor.GetTables(_dataSet), ManifestDataHolder.GetString2(548112)), FilterBuilder3.BuildFilter(ManifestDataHolder.GetString2(359714), SessionState.ToStr(nodeKey), ManifestDataHolder.GetString2(12688))).Length > ManifestKeyHolder.GetInt(456792) Then
                 Dim parts As String() = New String(ManifestKeyHolder.GetInt(456796) - 1) {}
                 parts(ManifestKeyHolder.GetInt(456800)) = ManifestDataHolder.GetString2(557349)
@@ -294,10 +294,10 @@ Partial Public Class Frm_Design
                 Me._command2 = CommandFactory.Create()
                 CommandTextSetter.SetText(Me._command2, ManifestDataHolder.GetString2(557412))
                 Dim keyParameter As OleDbParameter
-                keyParameter = ParameterFactory2.AddParameter(CommandAccessor.GetParameters(Me._command2), ManifestDataHolder.GetString2(548908), nodeKey)
+                keyParameter = ParameterValueAdder.AddParameter(CommandAccessor.GetParameters(Me._command2), ManifestDataHolder.GetString2(548908), nodeKey)
                 Dim valueParameter As OleDbParameter
-                valueParameter = ParameterFactory2.AddParameter(CommandAccessor.GetParameters(Me._command2), ManifestDataHolder.GetString2(467101), CObj(value))
-                If IntConverter.ToInteger(_remoteServer.ExecuteNonQueryNew(AppSettings.ReportSubtitle, CommandArgs.GetCommandText(Me._command2), AppSettings.LastMessage, SessionState.SerializeParameters(Me._command2))) <= ManifestKeyHolder.GetInt(456836) And App.StringComparer.CompareString(StringConverter2.AsString(AppSettings.LastMessage), "", ManifestKeyHolder.GetInt(456840) <> 0) <> ManifestKeyHolder.GetInt(456844) Then
+                valueParameter = ParameterValueAdder.AddParameter(CommandAccessor.GetParameters(Me._command2), ManifestDataHolder.GetString2(467101), CObj(value))
+                If IntConverter.ToInteger(_remoteServer.ExecuteNonQueryNew(AppSettings.ReportSubtitle, CommandTextReader.GetCommandText(Me._command2), AppSettings.LastMessage, SessionState.SerializeParameters(Me._command2))) <= ManifestKeyHolder.GetInt(456836) And App.StringComparer.CompareString(StringConverter2.AsString(AppSettings.LastMessage), "", ManifestKeyHolder.GetInt(456840) <> 0) <> ManifestKeyHolder.GetInt(456844) Then
                 Else
                     Dim result As MsgBoxResult = MessageBoxHelper.ShowMessage(AppSettings.LastMessage, CType(ManifestKeyHolder.GetInt(456848), MsgBoxStyle), Nothing)
                 End If
@@ -337,12 +337,12 @@ Partial Public Class Frm_Design
         Dim cells As Object = NodeAccessor.GetCells(currentNode)
         Dim cellArgs As Object() = New Object(ManifestKeyHolder.GetInt(456880) - 1) {}
         cellArgs(ManifestKeyHolder.GetInt(456884)) = ManifestKeyHolder.GetInt(456888)
-        If StringMatcher.Contains(TextNormalizer.Normalize(KeyConverter.ToKey(App.MethodInvoker.InvokeGet(cells, cellArgs, Nothing))), TextNormalizer.Normalize(StringConverter2.AsString(SessionState.Clean(expectedText)))) Then
+        If StringMatcher.Contains(TextNormalizer.Normalize(KeyConverter.ToKey(App.LateIndexReader.InvokeGet(cells, cellArgs, Nothing))), TextNormalizer.Normalize(StringConverter2.AsString(SessionState.Clean(expectedText)))) Then
             If addToList Then
                 Dim position As Integer = ListIndexer.AddItem(_secondItemList, currentNode)
             End If
             If selectRow Then
-                TreeNodeValueSetter.SetCurrentCell(tgv_Taxonomy, CellCollectionAccessor.GetCell(currentNode.Cells, ManifestKeyHolder.GetInt(456892)))
+                GridCurrentCellSetter.SetCurrentCell(tgv_Taxonomy, CellCollectionAccessor.GetCell(currentNode.Cells, ManifestKeyHolder.GetInt(456892)))
                 GridScrollPositioner.SetFirstDisplayedRow(tgv_Taxonomy, Math.Max(0, CellIndexReader.GetRowIndex(CellCollectionAccessor.GetCell(currentNode.Cells, ManifestKeyHolder.GetInt(456896))) - ManifestKeyHolder.GetInt(456900)))
             End If
         End If
@@ -359,7 +359,7 @@ Partial Public Class Frm_Design
             result = DialogRunner.ShowDialog(selectForm)
             selectForm.Dispose()
             Dim focused As Boolean
-            focused = ComboValueReader2.FocusControl(tgv_Taxonomy)
+            focused = ControlFocuser.FocusControl(tgv_Taxonomy)
             If AppSettings.IsAutoSave Then
                 AppSettings.IsAutoSave = ManifestKeyHolder.GetInt(456908) <> 0
                 Dim foundPath As String
@@ -447,13 +447,13 @@ Partial Public Class Frm_Design
             If AppSettings.PriorityLevel = ManifestKeyHolder.GetInt(457032) Then
                 CheckBoxStateSetter.SetChecked(chk_Var, ManifestKeyHolder.GetInt(457036) <> 0)
             End If
-            ComboBinder.ClearItems(ComboItemsProvider.GetItems(cmb_Font))
+            ComboItemsClearer.ClearItems(ComboItemsProvider.GetItems(cmb_Font))
             For Each family As FontFamily In FontFamilyProvider.GetFontFamilies()
                 CodeIndexer.AddItem(ComboItemsProvider.GetItems(cmb_Font), TextConverter.Normalize(FontFamilyNameReader.GetName(family)))
             Next
             ComboTextSetter.SetText(cmb_Font, AppSettings.ModuleName)
             If App.StringComparer.CompareString(ComboSelection.GetText(cmb_Font), "", ManifestKeyHolder.GetInt(457048) <> 0) = 0 Then
-                ComboRefresher.SetSelectedIndex(cmb_Font, ManifestKeyHolder.GetInt(457052))
+                ComboIndexSelector.SetSelectedIndex(cmb_Font, ManifestKeyHolder.GetInt(457052))
             End If
         Catch ex As Exception
         End Try
@@ -469,7 +469,7 @@ Partial Public Class Frm_Design
             Using brush As SolidBrush = SolidBrushFactory.Create(DrawItemColorReader.GetForeColor(e))
                 Dim itemFont As Font
                 itemFont = FontSourceReader.GetFont(e)
-                itemFont = MessageFactory.CreateFont(KeyConverter.ToKey(ComboItemReader.GetItem(ComboItemsProvider.GetItems(combo), TabIndexGetter.GetIndex(e))), FontSizeReader.GetSize(itemFont))
+                itemFont = NamedFontFactory.CreateFont(KeyConverter.ToKey(ComboItemReader.GetItem(ComboItemsProvider.GetItems(combo), TabIndexGetter.GetIndex(e))), FontSizeReader.GetSize(itemFont))
                 ItemBackgroundPainter.DrawBackground(e)
                 ItemTextDrawer.DrawString(GraphicsGetter.GetGraphics(e), KeyConverter.ToKey(ComboItemReader.GetItem(ComboItemsProvider.GetItems(combo), TabIndexGetter.GetIndex(e))), itemFont, brush, BoundsConverter.ToRectangleF(RectangleGetter.GetBounds(e)))
                 FocusRectangleDrawer.DrawFocusRectangle(e)
@@ -489,7 +489,7 @@ Partial Public Class Frm_Design
 
     Private Sub OnClearSelectionClick(ByVal sender As Object, ByVal e As EventArgs)
         If tgv_Taxonomy.CurrentNode IsNot Nothing Then
-            TreeNodeValueSetter.SetCurrentCell(tgv_Taxonomy, CellCollectionAccessor.GetCell(tgv_Taxonomy.CurrentNode.Cells, ManifestKeyHolder.GetInt(457068)))
+            GridCurrentCellSetter.SetCurrentCell(tgv_Taxonomy, CellCollectionAccessor.GetCell(tgv_Taxonomy.CurrentNode.Cells, ManifestKeyHolder.GetInt(457068)))
             Dim editing As Boolean
             editing = GridEditStarter.BeginEdit(tgv_Taxonomy, ManifestKeyHolder.GetInt(457072) <> 0)
         End If

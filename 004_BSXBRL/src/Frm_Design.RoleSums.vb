@@ -58,7 +58,7 @@ Partial Public Class Frm_Design
                     ' node.Nodes. It depends on Nodes.Add having just appended the new node,
                     ' so no node may be inserted or removed between the two lines.
                     Dim nextNode As TreeGridNode = node.Nodes(node.Nodes.Count - App.ManifestKeyHolder.GetInt(444640))
-                    App.NodeStyler.SetTag(nextNode, App.ListFactory.CreateStyle())
+                    App.NodeTagSetter.SetTag(nextNode, App.ListFactory.CreateStyle())
 
                     ' A member is invoked by name on the node's cells, with copyBack marking
                     ' the argument as ByRef. If the callee changes the argument, the new value
@@ -297,11 +297,11 @@ Partial Public Class Frm_Design
                     ' This only adds when the lookup gives Nothing, so the first node for a
                     ' given cell value keeps its index path, and later nodes with the same
                     ' value are not recorded.
-                    If App.HashLookup.GetValue(_conceptNodes, App.KeyConverter.ToKey(App.MethodInvoker.InvokeGet(target, args, Nothing))) Is Nothing Then
+                    If App.HashLookup.GetValue(_conceptNodes, App.KeyConverter.ToKey(App.LateIndexReader.InvokeGet(target, args, Nothing))) Is Nothing Then
                         target = App.NodeAccessor.GetCells(nextNode)
                         args = New Object(App.ManifestKeyHolder.GetInt(445200) - 1) {}
                         args(App.ManifestKeyHolder.GetInt(445204)) = App.ManifestKeyHolder.GetInt(445208)
-                        App.HashAdder.AddEntry(_conceptNodes, App.KeyConverter.ToKey(App.MethodInvoker.InvokeGet(target, args, Nothing)), tgv_Taxonomy.FullIndexPath(nextNode))
+                        App.HashAdder.AddEntry(_conceptNodes, App.KeyConverter.ToKey(App.LateIndexReader.InvokeGet(target, args, Nothing)), tgv_Taxonomy.FullIndexPath(nextNode))
                     End If
                     ' Only the first node seen for an id keeps its index path in
                     ' _elementNodes. Each later node with the same id appends a line to
@@ -322,7 +322,7 @@ Partial Public Class Frm_Design
                     ' and the passes at 313 and 326 pass the number format. Keep each
                     ' select-and-sum pass paired with the check below it that uses the same
                     ' format, or the cell is formatted for rows that were never summed.
-                    Dim drow() As DataRow = App.RowSelector2.Select(rolesTable, App.FilterBuilder2.BuildFilter(roleFilter, App.SessionState.ToStr(App.ValueUnwrapper.GetObject(App.MethodInvoker.InvokeGet(target, args, Nothing))), App.ManifestDataHolder.GetString2(21329), App.AppSettings.DefaultDateFormat))
+                    Dim drow() As DataRow = App.RowSelector2.Select(rolesTable, App.FilterBuilder2.BuildFilter(roleFilter, App.SessionState.ToStr(App.ValueUnwrapper.GetObject(App.LateIndexReader.InvokeGet(target, args, Nothing))), App.ManifestDataHolder.GetString2(21329), App.AppSettings.DefaultDateFormat))
                     For r As Integer = App.ManifestKeyHolder.GetInt(445228) To drow.Length - 1 Step App.ManifestKeyHolder.GetInt(445240)
                         Dim drr As DataRow = drow(r)
                         Dim totalCell As DataGridViewCell = App.CellCollectionAccessor.GetCell(nextNode.Cells, App.ManifestKeyHolder.GetInt(445232))
@@ -340,7 +340,7 @@ Partial Public Class Frm_Design
                     target = App.NodeAccessor.GetCells(nextNode)
                     args = New Object(App.ManifestKeyHolder.GetInt(445244) - 1) {}
                     args(App.ManifestKeyHolder.GetInt(445248)) = App.ManifestKeyHolder.GetInt(445252)
-                    If App.RowSelector2.Select(rolesTable, App.FilterBuilder2.BuildFilter(roleFilter, App.SessionState.ToStr(App.ValueUnwrapper.GetObject(App.MethodInvoker.InvokeGet(target, args, Nothing))), App.ManifestDataHolder.GetString2(21329), App.AppSettings.DefaultDateFormat)).Length > App.ManifestKeyHolder.GetInt(445256) Then
+                    If App.RowSelector2.Select(rolesTable, App.FilterBuilder2.BuildFilter(roleFilter, App.SessionState.ToStr(App.ValueUnwrapper.GetObject(App.LateIndexReader.InvokeGet(target, args, Nothing))), App.ManifestDataHolder.GetString2(21329), App.AppSettings.DefaultDateFormat)).Length > App.ManifestKeyHolder.GetInt(445256) Then
                         App.CellWriter.SetValue(App.CellCollectionAccessor.GetCell(nextNode.Cells, App.ManifestKeyHolder.GetInt(445260)), FormatDefaultValue(App.StringConverter.ToText(App.CellValueReader.GetCellValue(App.CellCollectionAccessor.GetCell(nextNode.Cells, App.ManifestKeyHolder.GetInt(445264))))))
                     End If
 
@@ -349,7 +349,7 @@ Partial Public Class Frm_Design
                     target = App.NodeAccessor.GetCells(nextNode)
                     args = New Object(App.ManifestKeyHolder.GetInt(445268) - 1) {}
                     args(App.ManifestKeyHolder.GetInt(445272)) = App.ManifestKeyHolder.GetInt(445276)
-                    Dim drow2() As DataRow = App.RowSelector2.Select(rolesTable, App.FilterBuilder2.BuildFilter(roleFilter, App.SessionState.ToStr(App.ValueUnwrapper.GetObject(App.MethodInvoker.InvokeGet(target, args, Nothing))), App.ManifestDataHolder.GetString2(21329), App.AppSettings.DefaultNumberFormat))
+                    Dim drow2() As DataRow = App.RowSelector2.Select(rolesTable, App.FilterBuilder2.BuildFilter(roleFilter, App.SessionState.ToStr(App.ValueUnwrapper.GetObject(App.LateIndexReader.InvokeGet(target, args, Nothing))), App.ManifestDataHolder.GetString2(21329), App.AppSettings.DefaultNumberFormat))
                     For r2 As Integer = App.ManifestKeyHolder.GetInt(445280) To drow2.Length - 1 Step App.ManifestKeyHolder.GetInt(445292)
                         Dim drr2 As DataRow = drow2(r2)
                         Dim totalCell2 As DataGridViewCell = App.CellCollectionAccessor.GetCell(nextNode.Cells, App.ManifestKeyHolder.GetInt(445284))
@@ -362,7 +362,7 @@ Partial Public Class Frm_Design
                     target = App.NodeAccessor.GetCells(nextNode)
                     args = New Object(App.ManifestKeyHolder.GetInt(445296) - 1) {}
                     args(App.ManifestKeyHolder.GetInt(445300)) = App.ManifestKeyHolder.GetInt(445304)
-                    If App.RowSelector2.Select(rolesTable, App.FilterBuilder2.BuildFilter(roleFilter, App.SessionState.ToStr(App.ValueUnwrapper.GetObject(App.MethodInvoker.InvokeGet(target, args, Nothing))), App.ManifestDataHolder.GetString2(21329), App.AppSettings.DefaultNumberFormat)).Length > App.ManifestKeyHolder.GetInt(445308) Then
+                    If App.RowSelector2.Select(rolesTable, App.FilterBuilder2.BuildFilter(roleFilter, App.SessionState.ToStr(App.ValueUnwrapper.GetObject(App.LateIndexReader.InvokeGet(target, args, Nothing))), App.ManifestDataHolder.GetString2(21329), App.AppSettings.DefaultNumberFormat)).Length > App.ManifestKeyHolder.GetInt(445308) Then
                         App.CellWriter.SetValue(App.CellCollectionAccessor.GetCell(nextNode.Cells, App.ManifestKeyHolder.GetInt(445312)), FormatDefaultValue(App.StringConverter.ToText(App.CellValueReader.GetCellValue(App.CellCollectionAccessor.GetCell(nextNode.Cells, App.ManifestKeyHolder.GetInt(445316))))))
                     End If
 
@@ -389,13 +389,13 @@ Partial Public Class Frm_Design
                     target = App.NodeAccessor.GetCells(nextNode)
                     args = New Object(App.ManifestKeyHolder.GetInt(445360) - 1) {}
                     args(App.ManifestKeyHolder.GetInt(445364)) = App.ManifestKeyHolder.GetInt(445368)
-                    rowValues(valueIndex) = App.MethodInvoker.InvokeGet(target, args, Nothing)
+                    rowValues(valueIndex) = App.LateIndexReader.InvokeGet(target, args, Nothing)
                     rowValues(App.ManifestKeyHolder.GetInt(445372)) = role
                     rowValues(App.ManifestKeyHolder.GetInt(445376)) = ""
                     rowValues(App.ManifestKeyHolder.GetInt(445380)) = labelnm
                     rowValues(App.ManifestKeyHolder.GetInt(445384)) = App.NumberConverter.Format(App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.CellValueReader.GetCellValue(App.CellCollectionAccessor.GetCell(nextNode.Cells, App.ManifestKeyHolder.GetInt(445388))))))
                     Dim newRow As DataRow = App.RowAdder.AddRow(rows, rowValues)
-                    App.TableRefresher.AcceptChanges(_dataTable)
+                    App.TableChangesAccepter.AcceptChanges(_dataTable)
 
                     ' This recursion loads the next level under the new node, keyed from this
                     ' row's id column. Data in which that key leads back to an ancestor never
@@ -406,7 +406,7 @@ Partial Public Class Frm_Design
                     ' This runs after the recursive load, so HasChildren reflects the nodes
                     ' just added under nextNode.
                     If nextNode.HasChildren Then
-                        App.NodeExpander.AddNode(App.DefaultCellStyleReader.GetDefaultCellStyle(nextNode), App.NodeStyleColorProvider.CreateDefault())
+                        App.ChildNodeAdder.AddNode(App.DefaultCellStyleReader.GetDefaultCellStyle(nextNode), App.NodeStyleColorProvider.CreateDefault())
                     End If
 
                 Catch ex As Exception
@@ -419,7 +419,7 @@ Partial Public Class Frm_Design
             Dim rootTarget As Object = App.NodeAccessor.GetCells(node)
             Dim rootArgs As Object() = New Object(App.ManifestKeyHolder.GetInt(445396) - 1) {}
             rootArgs(App.ManifestKeyHolder.GetInt(445400)) = App.ManifestKeyHolder.GetInt(445404)
-            If App.StringComparer.CompareString(App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.MethodInvoker.InvokeGet(rootTarget, rootArgs, Nothing))), App.ManifestDataHolder.GetString2(134871), App.ManifestKeyHolder.GetInt(445408) <> 0) = 0 Then
+            If App.StringComparer.CompareString(App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.LateIndexReader.InvokeGet(rootTarget, rootArgs, Nothing))), App.ManifestDataHolder.GetString2(134871), App.ManifestKeyHolder.GetInt(445408) <> 0) = 0 Then
                 ' The rows are selected by d and sorted, and the order of the sort decides the
                 ' order in which the groups are expanded.
                 Dim nd() As DataRow = App.RowSelector.SelectRows(tbl, App.FilterBuilder3.BuildFilter(App.ManifestDataHolder.GetString2(368745), App.IndexFormatter.ToText(d), App.ManifestDataHolder.GetString2(368760)), App.ManifestDataHolder.GetString2(128608))
@@ -446,13 +446,13 @@ Partial Public Class Frm_Design
                         Dim childTarget As Object = App.NodeAccessor.GetCells(node)
                         Dim childArgs As Object() = New Object(App.ManifestKeyHolder.GetInt(445424) - 1) {}
                         childArgs(App.ManifestKeyHolder.GetInt(445428)) = App.ManifestKeyHolder.GetInt(445432)
-                        PopulateNodes(node, idd, tbl, App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.MethodInvoker.InvokeGet(childTarget, childArgs, Nothing))), App.ManifestKeyHolder.GetInt(445436), k, App.StringConverter.ToText(App.CellValueReader.GetCellValue(App.CellCollectionAccessor.GetCell(node.Cells, App.ManifestKeyHolder.GetInt(445440)))), labelnm)
+                        PopulateNodes(node, idd, tbl, App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.LateIndexReader.InvokeGet(childTarget, childArgs, Nothing))), App.ManifestKeyHolder.GetInt(445436), k, App.StringConverter.ToText(App.CellValueReader.GetCellValue(App.CellCollectionAccessor.GetCell(node.Cells, App.ManifestKeyHolder.GetInt(445440)))), labelnm)
                     Next
 
                     ' This runs once for each outer row, after all of that row's ids have been
                     ' passed to PopulateNodes.
                     If node.HasChildren Then
-                        App.NodeExpander.AddNode(App.DefaultCellStyleReader.GetDefaultCellStyle(node), App.NodeStyleColorProvider.CreateDefault())
+                        App.ChildNodeAdder.AddNode(App.DefaultCellStyleReader.GetDefaultCellStyle(node), App.NodeStyleColorProvider.CreateDefault())
                     End If
                 Next
             End If

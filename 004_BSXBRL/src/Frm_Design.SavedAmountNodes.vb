@@ -36,7 +36,7 @@ Partial Public Class Frm_Design
                 ' values stop at this level.
                 PopulateNodes(r, idN, dtR, idMaster, LivelloXBRL, EnumLookup.GetInt(443744), "", "")
                 If r.HasChildren Then
-                    NodeExpander.AddNode(DefaultCellStyleReader.GetDefaultCellStyle(r), NodeStyleColorProvider.CreateDefault())
+                    ChildNodeAdder.AddNode(DefaultCellStyleReader.GetDefaultCellStyle(r), NodeStyleColorProvider.CreateDefault())
                 End If
             Next
 
@@ -46,7 +46,7 @@ Partial Public Class Frm_Design
             ' under e. The Select runs twice, once for the test and once here.
             PopulateNodes(e, IntConverter.ToInteger(dtR.Select(ManifestDataHolder.GetString2(26021) & IndexFormatter.ToText(idN))(EnumLookup.GetInt(443752))(ManifestDataHolder.GetString2(26016))), dtR, idMaster, LivelloXBRL, count, indexR, GoToiId)
             If e.HasChildren Then
-                NodeExpander.AddNode(DefaultCellStyleReader.GetDefaultCellStyle(e), NodeStyleColorProvider.CreateDefault())
+                ChildNodeAdder.AddNode(DefaultCellStyleReader.GetDefaultCellStyle(e), NodeStyleColorProvider.CreateDefault())
             End If
             Exit Sub
         Else
@@ -66,7 +66,7 @@ Partial Public Class Frm_Design
                     Dim nr = e.Nodes.Add(r(ManifestDataHolder.GetString2(21130)))
                     ' Nodes.Add appends, so the last entry is the node just created.
                     Dim NewNode As TreeGridNode = e.Nodes(e.Nodes.Count - 1)
-                    NodeStyler.SetTag(NewNode, ListFactory.CreateStyle())
+                    NodeTagSetter.SetTag(NewNode, ListFactory.CreateStyle())
 
                     ' With copy-back enabled, LateCall writes any ByRef result into callArgs(0).
                     ' The If below then stores it back into the source. The same pattern repeats
@@ -262,7 +262,7 @@ Partial Public Class Frm_Design
                                                                 GoToiId,
                                                                 NumberConverter.Format(SessionState.Clean(NewNode.Cells(EnumLookup.GetInt(444604)).Value)))
                     ' Saved after every row, so rows added before a later failure are still kept.
-                    TableRefresher.AcceptChanges(_dataTable)
+                    TableChangesAccepter.AcceptChanges(_dataTable)
 
                     ' Recurses into the new node with the key taken from its row and with idMaster
                     ' read from one of its cells. _rowCounter is passed as the children's count.
@@ -270,7 +270,7 @@ Partial Public Class Frm_Design
                     If NewNode.HasChildren Then
                         ' Only nodes that actually got children are passed on, so leaf nodes are
                         ' skipped.
-                        NodeExpander.AddNode(DefaultCellStyleReader.GetDefaultCellStyle(NewNode), NodeStyleColorProvider.CreateDefault())
+                        ChildNodeAdder.AddNode(DefaultCellStyleReader.GetDefaultCellStyle(NewNode), NodeStyleColorProvider.CreateDefault())
                     End If
                 Catch ex As Exception
                     System.Diagnostics.Trace.TraceError("PopulateNodes: a row under key " & idN.ToString() & " was not fully loaded. " & ex.ToString())

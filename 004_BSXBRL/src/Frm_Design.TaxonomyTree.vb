@@ -68,7 +68,7 @@ Partial Public Class Frm_Design
                 ' The working-table row is added before the node is styled or filled. A later
                 ' failure in this row's Try leaves it in the table.
                 Dim AllDataDic As DataRow = App.RowAdder.AddRow(tableRows, values)
-                App.NodeStyler.SetTag(sop, App.ListFactory.CreateStyle())
+                App.NodeTagSetter.SetTag(sop, App.ListFactory.CreateStyle())
 
                 Dim nameCells As Object = App.NodeAccessor.GetCells(sop)
                 Dim nameMember As String = App.ManifestDataHolder.GetString2(32923)

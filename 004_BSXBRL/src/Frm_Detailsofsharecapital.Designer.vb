@@ -266,7 +266,7 @@ Partial Class Frm_Detailsofsharecapital
         Me.GradientPanel1.Gradient.Start = BorderLabelHelper.GetColor()
         Me.GradientPanel1.GradientMode = CType(ManifestKeyHolder.GetInt(143540), System.Drawing.Drawing2D.LinearGradientMode)
         LocationSetter.SetLocation(Me.GradientPanel1, New System.Drawing.Point(ManifestKeyHolder.GetInt(143544), ManifestKeyHolder.GetInt(143548)))
-        TextSetter.SetName(Me.GradientPanel1, ManifestDataHolder.GetString2(25298))
+        ControlNameSetter.SetName(Me.GradientPanel1, ManifestDataHolder.GetString2(25298))
         SizeSetter.SetSize(Me.GradientPanel1, New System.Drawing.Size(ManifestKeyHolder.GetInt(143552), ManifestKeyHolder.GetInt(143556)))
         TabIndexSetter.SetTabIndex(Me.GradientPanel1, ManifestKeyHolder.GetInt(143560))
         '
@@ -276,17 +276,17 @@ Partial Class Frm_Detailsofsharecapital
         FontSetter.SetFont(Me.Label20, FontFactory.CreateFont(ManifestDataHolder.GetString2(25327), ManifestKeyHolder.DecodeFloat(143568), CType(ManifestKeyHolder.GetInt(143572), System.Drawing.FontStyle), CType(ManifestKeyHolder.GetInt(143576), System.Drawing.GraphicsUnit), CByte(ManifestKeyHolder.GetInt(143580))))
         BackColorSetter2.SetColor(Me.Label20, AlertStyle.GetColor())
         LocationSetter.SetLocation(Me.Label20, New System.Drawing.Point(ManifestKeyHolder.GetInt(143584), ManifestKeyHolder.GetInt(143588)))
-        TextSetter.SetName(Me.Label20, ManifestDataHolder.GetString2(41189))
+        ControlNameSetter.SetName(Me.Label20, ManifestDataHolder.GetString2(41189))
         SizeSetter.SetSize(Me.Label20, New System.Drawing.Size(ManifestKeyHolder.GetInt(143592), ManifestKeyHolder.GetInt(143596)))
         TabIndexSetter.SetTabIndex(Me.Label20, ManifestKeyHolder.GetInt(143600))
-        PickerTextSetter.SetTag(Me.Label20, ManifestDataHolder.GetString2(25283))
+        PickerTagSetter.SetTag(Me.Label20, ManifestDataHolder.GetString2(25283))
         LabelTextSetter.SetText(Me.Label20, ManifestDataHolder.GetString2(88794))
         '
         'GroupBox2
         '
         ControlAdder.AddControl(ControlsAccessor.GetControls(Me.GroupBox2), Me.lst_sharedetails)
         LocationSetter.SetLocation(Me.GroupBox2, New System.Drawing.Point(ManifestKeyHolder.GetInt(143604), ManifestKeyHolder.GetInt(143608)))
-        TextSetter.SetName(Me.GroupBox2, ManifestDataHolder.GetString2(41846))
+        ControlNameSetter.SetName(Me.GroupBox2, ManifestDataHolder.GetString2(41846))
         SizeSetter.SetSize(Me.GroupBox2, New System.Drawing.Size(ManifestKeyHolder.GetInt(143612), ManifestKeyHolder.GetInt(143616)))
         TabIndexSetter.SetTabIndex(Me.GroupBox2, ManifestKeyHolder.GetInt(143620))
         TabStopSetter.SetTabStop(Me.GroupBox2, ManifestKeyHolder.GetInt(143624) <> 0)
@@ -336,7 +336,7 @@ Partial Class Frm_Detailsofsharecapital
         ColumnArrayAdder.AddRange(columns, columnArray)
         FullRowSelectSetter.SetFlag(Me.lst_sharedetails, ManifestKeyHolder.GetInt(143784) <> 0)
         LocationSetter.SetLocation(Me.lst_sharedetails, New System.Drawing.Point(ManifestKeyHolder.GetInt(143788), ManifestKeyHolder.GetInt(143792)))
-        TextSetter.SetName(Me.lst_sharedetails, ManifestDataHolder.GetString2(235907))
+        ControlNameSetter.SetName(Me.lst_sharedetails, ManifestDataHolder.GetString2(235907))
         SizeSetter.SetSize(Me.lst_sharedetails, New System.Drawing.Size(ManifestKeyHolder.GetInt(143796), ManifestKeyHolder.GetInt(143800)))
         TabIndexSetter.SetTabIndex(Me.lst_sharedetails, ManifestKeyHolder.GetInt(143804))
         StateImageBehaviorSetter.SetFlag(Me.lst_sharedetails, ManifestKeyHolder.GetInt(143808) <> 0)
@@ -473,7 +473,7 @@ Partial Class Frm_Detailsofsharecapital
         FontSetter.SetFont(Me.Label1, FontFactory.CreateFont(ManifestDataHolder.GetString2(33193), ManifestKeyHolder.DecodeFloat(143928), CType(ManifestKeyHolder.GetInt(143932), System.Drawing.FontStyle), CType(ManifestKeyHolder.GetInt(143936), System.Drawing.GraphicsUnit), CByte(ManifestKeyHolder.GetInt(143940))))
         BackColorSetter2.SetColor(Me.Label1, EmptyColorProvider.GetColor())
         LocationSetter.SetLocation(Me.Label1, New System.Drawing.Point(ManifestKeyHolder.GetInt(143944), ManifestKeyHolder.GetInt(143948)))
-        TextSetter.SetName(Me.Label1, ManifestDataHolder.GetString2(8805))
+        ControlNameSetter.SetName(Me.Label1, ManifestDataHolder.GetString2(8805))
         SizeSetter.SetSize(Me.Label1, New System.Drawing.Size(ManifestKeyHolder.GetInt(143952), ManifestKeyHolder.GetInt(143956)))
         TabIndexSetter.SetTabIndex(Me.Label1, ManifestKeyHolder.GetInt(143960))
         LabelTextSetter.SetText(Me.Label1, ManifestDataHolder.GetString2(21833))
@@ -535,7 +535,7 @@ Partial Class Frm_Detailsofsharecapital
         ControlAdder.AddControl(ControlsAccessor.GetControls(Me.GroupBox1), Me.Label3)
         ControlAdder.AddControl(ControlsAccessor.GetControls(Me.GroupBox1), Me.Label2)
         LocationSetter.SetLocation(Me.GroupBox1, New System.Drawing.Point(ManifestKeyHolder.GetInt(143964), ManifestKeyHolder.GetInt(143968)))
-        TextSetter.SetName(Me.GroupBox1, ManifestDataHolder.GetString2(40014))
+        ControlNameSetter.SetName(Me.GroupBox1, ManifestDataHolder.GetString2(40014))
         SizeSetter.SetSize(Me.GroupBox1, New System.Drawing.Size(ManifestKeyHolder.GetInt(143972), ManifestKeyHolder.GetInt(143976)))
         TabIndexSetter.SetTabIndex(Me.GroupBox1, ManifestKeyHolder.GetInt(143980))
         TabStopSetter.SetTabStop(Me.GroupBox1, ManifestKeyHolder.GetInt(143984) <> 0)
@@ -544,12 +544,12 @@ Partial Class Frm_Detailsofsharecapital
         'Label38
         '
         LabelAutoSizeSetter.SetAutoSize(Me.Label38, ManifestKeyHolder.GetInt(143988) <> 0)
-        BackColorSetter.SetBackColor(Me.Label38, EmptyArgsProvider.GetValue())
+        BackColorSetter.SetBackColor(Me.Label38, EmptyBackColorProvider.GetValue())
         BorderStyleSetter.SetBorderStyle(Me.Label38, CType(ManifestKeyHolder.GetInt(143992), System.Windows.Forms.BorderStyle))
         FontSetter.SetFont(Me.Label38, FontFactory.CreateFont(ManifestDataHolder.GetString2(33193), ManifestKeyHolder.DecodeFloat(143996), CType(ManifestKeyHolder.GetInt(144000), System.Drawing.FontStyle), CType(ManifestKeyHolder.GetInt(144004), System.Drawing.GraphicsUnit), CByte(ManifestKeyHolder.GetInt(144008))))
-        BackColorSetter2.SetColor(Me.Label38, DefaultFontHelper.GetColor())
+        BackColorSetter2.SetColor(Me.Label38, DefaultTextColorProvider.GetColor())
         LocationSetter.SetLocation(Me.Label38, New System.Drawing.Point(ManifestKeyHolder.GetInt(144012), ManifestKeyHolder.GetInt(144016)))
-        TextSetter.SetName(Me.Label38, ManifestDataHolder.GetString2(38753))
+        ControlNameSetter.SetName(Me.Label38, ManifestDataHolder.GetString2(38753))
         RightToLeftHelper.SetRightToLeft(Me.Label38, CType(ManifestKeyHolder.GetInt(144020), System.Windows.Forms.RightToLeft))
         SizeSetter.SetSize(Me.Label38, New System.Drawing.Size(ManifestKeyHolder.GetInt(144024), ManifestKeyHolder.GetInt(144028)))
         TabIndexSetter.SetTabIndex(Me.Label38, ManifestKeyHolder.GetInt(144032))
@@ -580,7 +580,7 @@ Partial Class Frm_Detailsofsharecapital
         Me.txt_paidupshares.MandatoryField = ManifestKeyHolder.GetInt(144068) <> 0
         Me.txt_paidupshares.Max = ManifestKeyHolder.GetConstant(144072)
         Me.txt_paidupshares.Min = ManifestKeyHolder.GetConstant(144080)
-        TextSetter.SetName(Me.txt_paidupshares, ManifestDataHolder.GetString2(237825))
+        ControlNameSetter.SetName(Me.txt_paidupshares, ManifestDataHolder.GetString2(237825))
         Me.txt_paidupshares.OnEnterBackMoveFocus = ManifestKeyHolder.GetInt(144088) <> 0
         Me.txt_paidupshares.OnLeftRightMoveFocus = ManifestKeyHolder.GetInt(144092) <> 0
         Me.txt_paidupshares.Precision = CType(ManifestKeyHolder.GetInt(144096), Microsoft.Web.WebUtil.WebTextBox.PRECISION_SETTINGS)
@@ -591,7 +591,7 @@ Partial Class Frm_Detailsofsharecapital
         Me.txt_paidupshares.ShowMessage = ManifestKeyHolder.GetInt(144108) <> 0
         SizeSetter.SetSize(Me.txt_paidupshares, New System.Drawing.Size(ManifestKeyHolder.GetInt(144112), ManifestKeyHolder.GetInt(144116)))
         TabIndexSetter.SetTabIndex(Me.txt_paidupshares, ManifestKeyHolder.GetInt(144120))
-        PickerTextSetter.SetTag(Me.txt_paidupshares, ManifestDataHolder.GetString2(237858))
+        PickerTagSetter.SetTag(Me.txt_paidupshares, ManifestDataHolder.GetString2(237858))
         TextBoxAlignSetter.SetTextAlign(Me.txt_paidupshares, CType(ManifestKeyHolder.GetInt(144124), System.Windows.Forms.HorizontalAlignment))
         '
         'Label31
@@ -600,7 +600,7 @@ Partial Class Frm_Detailsofsharecapital
         FontSetter.SetFont(Me.Label31, FontFactory.CreateFont(ManifestDataHolder.GetString2(33193), ManifestKeyHolder.DecodeFloat(144132), CType(ManifestKeyHolder.GetInt(144136), System.Drawing.FontStyle), CType(ManifestKeyHolder.GetInt(144140), System.Drawing.GraphicsUnit), CByte(ManifestKeyHolder.GetInt(144144))))
         BackColorSetter2.SetColor(Me.Label31, EmptyColorProvider.GetColor())
         LocationSetter.SetLocation(Me.Label31, New System.Drawing.Point(ManifestKeyHolder.GetInt(144148), ManifestKeyHolder.GetInt(144152)))
-        TextSetter.SetName(Me.Label31, ManifestDataHolder.GetString2(40232))
+        ControlNameSetter.SetName(Me.Label31, ManifestDataHolder.GetString2(40232))
         SizeSetter.SetSize(Me.Label31, New System.Drawing.Size(ManifestKeyHolder.GetInt(144156), ManifestKeyHolder.GetInt(144160)))
         TabIndexSetter.SetTabIndex(Me.Label31, ManifestKeyHolder.GetInt(144164))
         LabelTextSetter.SetText(Me.Label31, ManifestDataHolder.GetString2(21383))
@@ -611,7 +611,7 @@ Partial Class Frm_Detailsofsharecapital
         FontSetter.SetFont(Me.lbl_memid, FontFactory.CreateFont(ManifestDataHolder.GetString2(33193), ManifestKeyHolder.DecodeFloat(144172), CType(ManifestKeyHolder.GetInt(144176), System.Drawing.FontStyle), CType(ManifestKeyHolder.GetInt(144180), System.Drawing.GraphicsUnit), CByte(ManifestKeyHolder.GetInt(144184))))
         BackColorSetter2.SetColor(Me.lbl_memid, EmptyColorProvider.GetColor())
         LocationSetter.SetLocation(Me.lbl_memid, New System.Drawing.Point(ManifestKeyHolder.GetInt(144188), ManifestKeyHolder.GetInt(144192)))
-        TextSetter.SetName(Me.lbl_memid, ManifestDataHolder.GetString2(237897))
+        ControlNameSetter.SetName(Me.lbl_memid, ManifestDataHolder.GetString2(237897))
         SizeSetter.SetSize(Me.lbl_memid, New System.Drawing.Size(ManifestKeyHolder.GetInt(144196), ManifestKeyHolder.GetInt(144200)))
         TabIndexSetter.SetTabIndex(Me.lbl_memid, ManifestKeyHolder.GetInt(144204))
         LabelTextSetter.SetText(Me.lbl_memid, ManifestDataHolder.GetString2(237916))
@@ -619,7 +619,7 @@ Partial Class Frm_Detailsofsharecapital
         'btn_ClearAll
         '
         LocationSetter.SetLocation(Me.btn_ClearAll, New System.Drawing.Point(ManifestKeyHolder.GetInt(144208), ManifestKeyHolder.GetInt(144212)))
-        TextSetter.SetName(Me.btn_ClearAll, ManifestDataHolder.GetString2(222664))
+        ControlNameSetter.SetName(Me.btn_ClearAll, ManifestDataHolder.GetString2(222664))
         SizeSetter.SetSize(Me.btn_ClearAll, New System.Drawing.Size(ManifestKeyHolder.GetInt(144216), ManifestKeyHolder.GetInt(144220)))
         TabIndexSetter.SetTabIndex(Me.btn_ClearAll, ManifestKeyHolder.GetInt(144224))
         ButtonTextSetter.SetText(Me.btn_ClearAll, ManifestDataHolder.GetString2(222689))
@@ -631,7 +631,7 @@ Partial Class Frm_Detailsofsharecapital
         FontSetter.SetFont(Me.Label32, FontFactory.CreateFont(ManifestDataHolder.GetString2(33193), ManifestKeyHolder.DecodeFloat(144236), CType(ManifestKeyHolder.GetInt(144240), System.Drawing.FontStyle), CType(ManifestKeyHolder.GetInt(144244), System.Drawing.GraphicsUnit), CByte(ManifestKeyHolder.GetInt(144248))))
         BackColorSetter2.SetColor(Me.Label32, EmptyColorProvider.GetColor())
         LocationSetter.SetLocation(Me.Label32, New System.Drawing.Point(ManifestKeyHolder.GetInt(144252), ManifestKeyHolder.GetInt(144256)))
-        TextSetter.SetName(Me.Label32, ManifestDataHolder.GetString2(40280))
+        ControlNameSetter.SetName(Me.Label32, ManifestDataHolder.GetString2(40280))
         SizeSetter.SetSize(Me.Label32, New System.Drawing.Size(ManifestKeyHolder.GetInt(144260), ManifestKeyHolder.GetInt(144264)))
         TabIndexSetter.SetTabIndex(Me.Label32, ManifestKeyHolder.GetInt(144268))
         LabelTextSetter.SetText(Me.Label32, ManifestDataHolder.GetString2(237921))
@@ -646,7 +646,7 @@ Partial Class Frm_Detailsofsharecapital
         ControlAdder.AddControl(ControlsAccessor.GetControls(Me.GroupBox4), Me.Label17)
         FontSetter.SetFont(Me.GroupBox4, FontFactory.CreateFont(ManifestDataHolder.GetString2(33193), ManifestKeyHolder.DecodeFloat(144272), CType(ManifestKeyHolder.GetInt(144276), System.Drawing.FontStyle), CType(ManifestKeyHolder.GetInt(144280), System.Drawing.GraphicsUnit), CByte(ManifestKeyHolder.GetInt(144284))))
         LocationSetter.SetLocation(Me.GroupBox4, New System.Drawing.Point(ManifestKeyHolder.GetInt(144288), ManifestKeyHolder.GetInt(144292)))
-        TextSetter.SetName(Me.GroupBox4, ManifestDataHolder.GetString2(88905))
+        ControlNameSetter.SetName(Me.GroupBox4, ManifestDataHolder.GetString2(88905))
         SizeSetter.SetSize(Me.GroupBox4, New System.Drawing.Size(ManifestKeyHolder.GetInt(144296), ManifestKeyHolder.GetInt(144300)))
         TabIndexSetter.SetTabIndex(Me.GroupBox4, ManifestKeyHolder.GetInt(144304))
         TabStopSetter.SetTabStop(Me.GroupBox4, ManifestKeyHolder.GetInt(144308) <> 0)
@@ -675,7 +675,7 @@ Partial Class Frm_Detailsofsharecapital
         Me.txt_sharereserved.MandatoryField = ManifestKeyHolder.GetInt(144336) <> 0
         Me.txt_sharereserved.Max = ManifestKeyHolder.GetConstant(144340)
         Me.txt_sharereserved.Min = ManifestKeyHolder.GetConstant(144348)
-        TextSetter.SetName(Me.txt_sharereserved, ManifestDataHolder.GetString2(238170))
+        ControlNameSetter.SetName(Me.txt_sharereserved, ManifestDataHolder.GetString2(238170))
         Me.txt_sharereserved.OnEnterBackMoveFocus = ManifestKeyHolder.GetInt(144356) <> 0
         Me.txt_sharereserved.OnLeftRightMoveFocus = ManifestKeyHolder.GetInt(144360) <> 0
         Me.txt_sharereserved.Precision = CType(ManifestKeyHolder.GetInt(144364), Microsoft.Web.WebUtil.WebTextBox.PRECISION_SETTINGS)
@@ -711,7 +711,7 @@ Partial Class Frm_Detailsofsharecapital
         Me.txt_amtofshare.MandatoryField = ManifestKeyHolder.GetInt(144420) <> 0
         Me.txt_amtofshare.Max = ManifestKeyHolder.GetConstant(144424)
         Me.txt_amtofshare.Min = ManifestKeyHolder.GetConstant(144432)
-        TextSetter.SetName(Me.txt_amtofshare, ManifestDataHolder.GetString2(238205))
+        ControlNameSetter.SetName(Me.txt_amtofshare, ManifestDataHolder.GetString2(238205))
         Me.txt_amtofshare.OnEnterBackMoveFocus = ManifestKeyHolder.GetInt(144440) <> 0
         Me.txt_amtofshare.OnLeftRightMoveFocus = ManifestKeyHolder.GetInt(144444) <> 0
         Me.txt_amtofshare.Precision = CType(ManifestKeyHolder.GetInt(144448), Microsoft.Web.WebUtil.WebTextBox.PRECISION_SETTINGS)
@@ -730,7 +730,7 @@ Partial Class Frm_Detailsofsharecapital
         FontSetter.SetFont(Me.Label22, FontFactory.CreateFont(ManifestDataHolder.GetString2(33193), ManifestKeyHolder.DecodeFloat(144484), CType(ManifestKeyHolder.GetInt(144488), System.Drawing.FontStyle), CType(ManifestKeyHolder.GetInt(144492), System.Drawing.GraphicsUnit), CByte(ManifestKeyHolder.GetInt(144496))))
         BackColorSetter2.SetColor(Me.Label22, EmptyColorProvider.GetColor())
         LocationSetter.SetLocation(Me.Label22, New System.Drawing.Point(ManifestKeyHolder.GetInt(144500), ManifestKeyHolder.GetInt(144504)))
-        TextSetter.SetName(Me.Label22, ManifestDataHolder.GetString2(41272))
+        ControlNameSetter.SetName(Me.Label22, ManifestDataHolder.GetString2(41272))
         SizeSetter.SetSize(Me.Label22, New System.Drawing.Size(ManifestKeyHolder.GetInt(144508), ManifestKeyHolder.GetInt(144512)))
         TabIndexSetter.SetTabIndex(Me.Label22, ManifestKeyHolder.GetInt(144516))
         LabelTextSetter.SetText(Me.Label22, ManifestDataHolder.GetString2(238234))
@@ -741,7 +741,7 @@ Partial Class Frm_Detailsofsharecapital
         FontSetter.SetFont(Me.Label21, FontFactory.CreateFont(ManifestDataHolder.GetString2(33193), ManifestKeyHolder.DecodeFloat(144524), CType(ManifestKeyHolder.GetInt(144528), System.Drawing.FontStyle), CType(ManifestKeyHolder.GetInt(144532), System.Drawing.GraphicsUnit), CByte(ManifestKeyHolder.GetInt(144536))))
         BackColorSetter2.SetColor(Me.Label21, EmptyColorProvider.GetColor())
         LocationSetter.SetLocation(Me.Label21, New System.Drawing.Point(ManifestKeyHolder.GetInt(144540), ManifestKeyHolder.GetInt(144544)))
-        TextSetter.SetName(Me.Label21, ManifestDataHolder.GetString2(41257))
+        ControlNameSetter.SetName(Me.Label21, ManifestDataHolder.GetString2(41257))
         SizeSetter.SetSize(Me.Label21, New System.Drawing.Size(ManifestKeyHolder.GetInt(144548), ManifestKeyHolder.GetInt(144552)))
         TabIndexSetter.SetTabIndex(Me.Label21, ManifestKeyHolder.GetInt(144556))
         LabelTextSetter.SetText(Me.Label21, ManifestDataHolder.GetString2(238259))
@@ -770,7 +770,7 @@ Partial Class Frm_Detailsofsharecapital
         Me.txt_despofshare.Max = ManifestKeyHolder.GetConstant(144588)
         Me.txt_despofshare.Min = ManifestKeyHolder.GetConstant(144596)
         MultilineSetter.SetMultiline(Me.txt_despofshare, ManifestKeyHolder.GetInt(144604) <> 0)
-        TextSetter.SetName(Me.txt_despofshare, ManifestDataHolder.GetString2(238274))
+        ControlNameSetter.SetName(Me.txt_despofshare, ManifestDataHolder.GetString2(238274))
         Me.txt_despofshare.OnEnterBackMoveFocus = ManifestKeyHolder.GetInt(144608) <> 0
         Me.txt_despofshare.OnLeftRightMoveFocus = ManifestKeyHolder.GetInt(144612) <> 0
         Me.txt_despofshare.Precision = CType(ManifestKeyHolder.GetInt(144616), Microsoft.Web.WebUtil.WebTextBox.PRECISION_SETTINGS)
@@ -788,7 +788,7 @@ Partial Class Frm_Detailsofsharecapital
         FontSetter.SetFont(Me.Label17, FontFactory.CreateFont(ManifestDataHolder.GetString2(33193), ManifestKeyHolder.DecodeFloat(144648), CType(ManifestKeyHolder.GetInt(144652), System.Drawing.FontStyle), CType(ManifestKeyHolder.GetInt(144656), System.Drawing.GraphicsUnit), CByte(ManifestKeyHolder.GetInt(144660))))
         BackColorSetter2.SetColor(Me.Label17, EmptyColorProvider.GetColor())
         LocationSetter.SetLocation(Me.Label17, New System.Drawing.Point(ManifestKeyHolder.GetInt(144664), ManifestKeyHolder.GetInt(144668)))
-        TextSetter.SetName(Me.Label17, ManifestDataHolder.GetString2(41047))
+        ControlNameSetter.SetName(Me.Label17, ManifestDataHolder.GetString2(41047))
         SizeSetter.SetSize(Me.Label17, New System.Drawing.Size(ManifestKeyHolder.GetInt(144672), ManifestKeyHolder.GetInt(144676)))
         TabIndexSetter.SetTabIndex(Me.Label17, ManifestKeyHolder.GetInt(144680))
         LabelTextSetter.SetText(Me.Label17, ManifestDataHolder.GetString2(238305))
@@ -798,7 +798,7 @@ Partial Class Frm_Detailsofsharecapital
         FontSetter.SetFont(Me.lbl_paidupshares, FontFactory.CreateFont(ManifestDataHolder.GetString2(33193), ManifestKeyHolder.DecodeFloat(144684), CType(ManifestKeyHolder.GetInt(144688), System.Drawing.FontStyle), CType(ManifestKeyHolder.GetInt(144692), System.Drawing.GraphicsUnit), CByte(ManifestKeyHolder.GetInt(144696))))
         BackColorSetter2.SetColor(Me.lbl_paidupshares, EmptyColorProvider.GetColor())
         LocationSetter.SetLocation(Me.lbl_paidupshares, New System.Drawing.Point(ManifestKeyHolder.GetInt(144700), ManifestKeyHolder.GetInt(144704)))
-        TextSetter.SetName(Me.lbl_paidupshares, ManifestDataHolder.GetString2(238322))
+        ControlNameSetter.SetName(Me.lbl_paidupshares, ManifestDataHolder.GetString2(238322))
         SizeSetter.SetSize(Me.lbl_paidupshares, New System.Drawing.Size(ManifestKeyHolder.GetInt(144708), ManifestKeyHolder.GetInt(144712)))
         TabIndexSetter.SetTabIndex(Me.lbl_paidupshares, ManifestKeyHolder.GetInt(144716))
         LabelTextSetter.SetText(Me.lbl_paidupshares, ManifestDataHolder.GetString2(6934))
@@ -827,7 +827,7 @@ Partial Class Frm_Detailsofsharecapital
         Me.txt_CallsUnpaidbyofficer.MandatoryField = ManifestKeyHolder.GetInt(144748) <> 0
         Me.txt_CallsUnpaidbyofficer.Max = ManifestKeyHolder.GetConstant(144752)
         Me.txt_CallsUnpaidbyofficer.Min = ManifestKeyHolder.GetConstant(144760)
-        TextSetter.SetName(Me.txt_CallsUnpaidbyofficer, ManifestDataHolder.GetString2(238355))
+        ControlNameSetter.SetName(Me.txt_CallsUnpaidbyofficer, ManifestDataHolder.GetString2(238355))
         Me.txt_CallsUnpaidbyofficer.OnEnterBackMoveFocus = ManifestKeyHolder.GetInt(144768) <> 0
         Me.txt_CallsUnpaidbyofficer.OnLeftRightMoveFocus = ManifestKeyHolder.GetInt(144772) <> 0
         Me.txt_CallsUnpaidbyofficer.Precision = CType(ManifestKeyHolder.GetInt(144776), Microsoft.Web.WebUtil.WebTextBox.PRECISION_SETTINGS)
@@ -838,7 +838,7 @@ Partial Class Frm_Detailsofsharecapital
         Me.txt_CallsUnpaidbyofficer.ShowMessage = ManifestKeyHolder.GetInt(144788) <> 0
         SizeSetter.SetSize(Me.txt_CallsUnpaidbyofficer, New System.Drawing.Size(ManifestKeyHolder.GetInt(144792), ManifestKeyHolder.GetInt(144796)))
         TabIndexSetter.SetTabIndex(Me.txt_CallsUnpaidbyofficer, ManifestKeyHolder.GetInt(144800))
-        PickerTextSetter.SetTag(Me.txt_CallsUnpaidbyofficer, ManifestDataHolder.GetString2(238404))
+        PickerTagSetter.SetTag(Me.txt_CallsUnpaidbyofficer, ManifestDataHolder.GetString2(238404))
         TextBoxAlignSetter.SetTextAlign(Me.txt_CallsUnpaidbyofficer, CType(ManifestKeyHolder.GetInt(144804), System.Windows.Forms.HorizontalAlignment))
         '
         'Label30
@@ -847,7 +847,7 @@ Partial Class Frm_Detailsofsharecapital
         FontSetter.SetFont(Me.Label30, FontFactory.CreateFont(ManifestDataHolder.GetString2(33193), ManifestKeyHolder.DecodeFloat(144812), CType(ManifestKeyHolder.GetInt(144816), System.Drawing.FontStyle), CType(ManifestKeyHolder.GetInt(144820), System.Drawing.GraphicsUnit), CByte(ManifestKeyHolder.GetInt(144824))))
         BackColorSetter2.SetColor(Me.Label30, EmptyColorProvider.GetColor())
         LocationSetter.SetLocation(Me.Label30, New System.Drawing.Point(ManifestKeyHolder.GetInt(144828), ManifestKeyHolder.GetInt(144832)))
-        TextSetter.SetName(Me.Label30, ManifestDataHolder.GetString2(40316))
+        ControlNameSetter.SetName(Me.Label30, ManifestDataHolder.GetString2(40316))
         SizeSetter.SetSize(Me.Label30, New System.Drawing.Size(ManifestKeyHolder.GetInt(144836), ManifestKeyHolder.GetInt(144840)))
         TabIndexSetter.SetTabIndex(Me.Label30, ManifestKeyHolder.GetInt(144844))
         LabelTextSetter.SetText(Me.Label30, ManifestDataHolder.GetString2(238447))
@@ -858,7 +858,7 @@ Partial Class Frm_Detailsofsharecapital
         FontSetter.SetFont(Me.Label29, FontFactory.CreateFont(ManifestDataHolder.GetString2(33193), ManifestKeyHolder.DecodeFloat(144852), CType(ManifestKeyHolder.GetInt(144856), System.Drawing.FontStyle), CType(ManifestKeyHolder.GetInt(144860), System.Drawing.GraphicsUnit), CByte(ManifestKeyHolder.GetInt(144864))))
         BackColorSetter2.SetColor(Me.Label29, EmptyColorProvider.GetColor())
         LocationSetter.SetLocation(Me.Label29, New System.Drawing.Point(ManifestKeyHolder.GetInt(144868), ManifestKeyHolder.GetInt(144872)))
-        TextSetter.SetName(Me.Label29, ManifestDataHolder.GetString2(40912))
+        ControlNameSetter.SetName(Me.Label29, ManifestDataHolder.GetString2(40912))
         SizeSetter.SetSize(Me.Label29, New System.Drawing.Size(ManifestKeyHolder.GetInt(144876), ManifestKeyHolder.GetInt(144880)))
         TabIndexSetter.SetTabIndex(Me.Label29, ManifestKeyHolder.GetInt(144884))
         LabelTextSetter.SetText(Me.Label29, ManifestDataHolder.GetString2(3022))
@@ -881,7 +881,7 @@ Partial Class Frm_Detailsofsharecapital
         ControlAdder.AddControl(ControlsAccessor.GetControls(Me.GroupBox3), Me.Label25)
         FontSetter.SetFont(Me.GroupBox3, FontFactory.CreateFont(ManifestDataHolder.GetString2(33193), ManifestKeyHolder.DecodeFloat(144888), CType(ManifestKeyHolder.GetInt(144892), System.Drawing.FontStyle), CType(ManifestKeyHolder.GetInt(144896), System.Drawing.GraphicsUnit), CByte(ManifestKeyHolder.GetInt(144900))))
         LocationSetter.SetLocation(Me.GroupBox3, New System.Drawing.Point(ManifestKeyHolder.GetInt(144904), ManifestKeyHolder.GetInt(144908)))
-        TextSetter.SetName(Me.GroupBox3, ManifestDataHolder.GetString2(89582))
+        ControlNameSetter.SetName(Me.GroupBox3, ManifestDataHolder.GetString2(89582))
         SizeSetter.SetSize(Me.GroupBox3, New System.Drawing.Size(ManifestKeyHolder.GetInt(144912), ManifestKeyHolder.GetInt(144916)))
         TabIndexSetter.SetTabIndex(Me.GroupBox3, ManifestKeyHolder.GetInt(144920))
         TabStopSetter.SetTabStop(Me.GroupBox3, ManifestKeyHolder.GetInt(144924) <> 0)
@@ -909,7 +909,7 @@ Partial Class Frm_Detailsofsharecapital
         Me.txt_aggnumofbonusshare.MandatoryField = ManifestKeyHolder.GetInt(144952) <> 0
         Me.txt_aggnumofbonusshare.Max = ManifestKeyHolder.GetConstant(144956)
         Me.txt_aggnumofbonusshare.Min = ManifestKeyHolder.GetConstant(144964)
-        TextSetter.SetName(Me.txt_aggnumofbonusshare, ManifestDataHolder.GetString2(238494))
+        ControlNameSetter.SetName(Me.txt_aggnumofbonusshare, ManifestDataHolder.GetString2(238494))
         Me.txt_aggnumofbonusshare.OnEnterBackMoveFocus = ManifestKeyHolder.GetInt(144972) <> 0
         Me.txt_aggnumofbonusshare.OnLeftRightMoveFocus = ManifestKeyHolder.GetInt(144976) <> 0
         Me.txt_aggnumofbonusshare.Precision = CType(ManifestKeyHolder.GetInt(144980), Microsoft.Web.WebUtil.WebTextBox.PRECISION_SETTINGS)
@@ -928,7 +928,7 @@ Partial Class Frm_Detailsofsharecapital
         FontSetter.SetFont(Me.Label28, FontFactory.CreateFont(ManifestDataHolder.GetString2(33193), ManifestKeyHolder.DecodeFloat(145016), CType(ManifestKeyHolder.GetInt(145020), System.Drawing.FontStyle), CType(ManifestKeyHolder.GetInt(145024), System.Drawing.GraphicsUnit), CByte(ManifestKeyHolder.GetInt(145028))))
         BackColorSetter2.SetColor(Me.Label28, EmptyColorProvider.GetColor())
         LocationSetter.SetLocation(Me.Label28, New System.Drawing.Point(ManifestKeyHolder.GetInt(145032), ManifestKeyHolder.GetInt(145036)))
-        TextSetter.SetName(Me.Label28, ManifestDataHolder.GetString2(40656))
+        ControlNameSetter.SetName(Me.Label28, ManifestDataHolder.GetString2(40656))
         SizeSetter.SetSize(Me.Label28, New System.Drawing.Size(ManifestKeyHolder.GetInt(145040), ManifestKeyHolder.GetInt(145044)))
         TabIndexSetter.SetTabIndex(Me.Label28, ManifestKeyHolder.GetInt(145048))
         LabelTextSetter.SetText(Me.Label28, ManifestDataHolder.GetString2(238539))
@@ -957,7 +957,7 @@ Partial Class Frm_Detailsofsharecapital
         Me.txt_detailsofpref.Max = ManifestKeyHolder.GetConstant(145080)
         Me.txt_detailsofpref.Min = ManifestKeyHolder.GetConstant(145088)
         MultilineSetter.SetMultiline(Me.txt_detailsofpref, ManifestKeyHolder.GetInt(145096) <> 0)
-        TextSetter.SetName(Me.txt_detailsofpref, ManifestDataHolder.GetString2(238608))
+        ControlNameSetter.SetName(Me.txt_detailsofpref, ManifestDataHolder.GetString2(238608))
         Me.txt_detailsofpref.OnEnterBackMoveFocus = ManifestKeyHolder.GetInt(145100) <> 0
         Me.txt_detailsofpref.OnLeftRightMoveFocus = ManifestKeyHolder.GetInt(145104) <> 0
         Me.txt_detailsofpref.Precision = CType(ManifestKeyHolder.GetInt(145108), Microsoft.Web.WebUtil.WebTextBox.PRECISION_SETTINGS)
@@ -975,7 +975,7 @@ Partial Class Frm_Detailsofsharecapital
         FontSetter.SetFont(Me.Label27, FontFactory.CreateFont(ManifestDataHolder.GetString2(33193), ManifestKeyHolder.DecodeFloat(145140), CType(ManifestKeyHolder.GetInt(145144), System.Drawing.FontStyle), CType(ManifestKeyHolder.GetInt(145148), System.Drawing.GraphicsUnit), CByte(ManifestKeyHolder.GetInt(145152))))
         BackColorSetter2.SetColor(Me.Label27, EmptyColorProvider.GetColor())
         LocationSetter.SetLocation(Me.Label27, New System.Drawing.Point(ManifestKeyHolder.GetInt(145156), ManifestKeyHolder.GetInt(145160)))
-        TextSetter.SetName(Me.Label27, ManifestDataHolder.GetString2(40722))
+        ControlNameSetter.SetName(Me.Label27, ManifestDataHolder.GetString2(40722))
         SizeSetter.SetSize(Me.Label27, New System.Drawing.Size(ManifestKeyHolder.GetInt(145164), ManifestKeyHolder.GetInt(145168)))
         TabIndexSetter.SetTabIndex(Me.Label27, ManifestKeyHolder.GetInt(145172))
         LabelTextSetter.SetText(Me.Label27, ManifestDataHolder.GetString2(238643))
@@ -1003,7 +1003,7 @@ Partial Class Frm_Detailsofsharecapital
         Me.txt_aggrnumofsharebouhtup.MandatoryField = ManifestKeyHolder.GetInt(145200) <> 0
         Me.txt_aggrnumofsharebouhtup.Max = ManifestKeyHolder.GetConstant(145204)
         Me.txt_aggrnumofsharebouhtup.Min = ManifestKeyHolder.GetConstant(145212)
-        TextSetter.SetName(Me.txt_aggrnumofsharebouhtup, ManifestDataHolder.GetString2(238833))
+        ControlNameSetter.SetName(Me.txt_aggrnumofsharebouhtup, ManifestDataHolder.GetString2(238833))
         Me.txt_aggrnumofsharebouhtup.OnEnterBackMoveFocus = ManifestKeyHolder.GetInt(145220) <> 0
         Me.txt_aggrnumofsharebouhtup.OnLeftRightMoveFocus = ManifestKeyHolder.GetInt(145224) <> 0
         Me.txt_aggrnumofsharebouhtup.Precision = CType(ManifestKeyHolder.GetInt(145228), Microsoft.Web.WebUtil.WebTextBox.PRECISION_SETTINGS)
@@ -1040,7 +1040,7 @@ Partial Class Frm_Detailsofsharecapital
         Me.txt_termsofsecurity.Max = ManifestKeyHolder.GetConstant(145288)
         Me.txt_termsofsecurity.Min = ManifestKeyHolder.GetConstant(145296)
         MultilineSetter.SetMultiline(Me.txt_termsofsecurity, ManifestKeyHolder.GetInt(145304) <> 0)
-        TextSetter.SetName(Me.txt_termsofsecurity, ManifestDataHolder.GetString2(238884))
+        ControlNameSetter.SetName(Me.txt_termsofsecurity, ManifestDataHolder.GetString2(238884))
         Me.txt_termsofsecurity.OnEnterBackMoveFocus = ManifestKeyHolder.GetInt(145308) <> 0
         Me.txt_termsofsecurity.OnLeftRightMoveFocus = ManifestKeyHolder.GetInt(145312) <> 0
         Me.txt_termsofsecurity.Precision = CType(ManifestKeyHolder.GetInt(145316), Microsoft.Web.WebUtil.WebTextBox.PRECISION_SETTINGS)
@@ -1076,7 +1076,7 @@ Partial Class Frm_Detailsofsharecapital
         Me.txt_rightprefandrestriction.Max = ManifestKeyHolder.GetConstant(145372)
         Me.txt_rightprefandrestriction.Min = ManifestKeyHolder.GetConstant(145380)
         MultilineSetter.SetMultiline(Me.txt_rightprefandrestriction, ManifestKeyHolder.GetInt(145388) <> 0)
-        TextSetter.SetName(Me.txt_rightprefandrestriction, ManifestDataHolder.GetString2(238923))
+        ControlNameSetter.SetName(Me.txt_rightprefandrestriction, ManifestDataHolder.GetString2(238923))
         Me.txt_rightprefandrestriction.OnEnterBackMoveFocus = ManifestKeyHolder.GetInt(145392) <> 0
         Me.txt_rightprefandrestriction.OnLeftRightMoveFocus = ManifestKeyHolder.GetInt(145396) <> 0
         Me.txt_rightprefandrestriction.Precision = CType(ManifestKeyHolder.GetInt(145400), Microsoft.Web.WebUtil.WebTextBox.PRECISION_SETTINGS)
@@ -1094,7 +1094,7 @@ Partial Class Frm_Detailsofsharecapital
         FontSetter.SetFont(Me.Label18, FontFactory.CreateFont(ManifestDataHolder.GetString2(33193), ManifestKeyHolder.DecodeFloat(145432), CType(ManifestKeyHolder.GetInt(145436), System.Drawing.FontStyle), CType(ManifestKeyHolder.GetInt(145440), System.Drawing.GraphicsUnit), CByte(ManifestKeyHolder.GetInt(145444))))
         BackColorSetter2.SetColor(Me.Label18, EmptyColorProvider.GetColor())
         LocationSetter.SetLocation(Me.Label18, New System.Drawing.Point(ManifestKeyHolder.GetInt(145448), ManifestKeyHolder.GetInt(145452)))
-        TextSetter.SetName(Me.Label18, ManifestDataHolder.GetString2(41083))
+        ControlNameSetter.SetName(Me.Label18, ManifestDataHolder.GetString2(41083))
         SizeSetter.SetSize(Me.Label18, New System.Drawing.Size(ManifestKeyHolder.GetInt(145456), ManifestKeyHolder.GetInt(145460)))
         TabIndexSetter.SetTabIndex(Me.Label18, ManifestKeyHolder.GetInt(145464))
         LabelTextSetter.SetText(Me.Label18, ManifestDataHolder.GetString2(238978))
@@ -1122,7 +1122,7 @@ Partial Class Frm_Detailsofsharecapital
         Me.txt_aggnumoffullypaid.MandatoryField = ManifestKeyHolder.GetInt(145492) <> 0
         Me.txt_aggnumoffullypaid.Max = ManifestKeyHolder.GetConstant(145496)
         Me.txt_aggnumoffullypaid.Min = ManifestKeyHolder.GetConstant(145504)
-        TextSetter.SetName(Me.txt_aggnumoffullypaid, ManifestDataHolder.GetString2(239108))
+        ControlNameSetter.SetName(Me.txt_aggnumoffullypaid, ManifestDataHolder.GetString2(239108))
         Me.txt_aggnumoffullypaid.OnEnterBackMoveFocus = ManifestKeyHolder.GetInt(145512) <> 0
         Me.txt_aggnumoffullypaid.OnLeftRightMoveFocus = ManifestKeyHolder.GetInt(145516) <> 0
         Me.txt_aggnumoffullypaid.Precision = CType(ManifestKeyHolder.GetInt(145520), Microsoft.Web.WebUtil.WebTextBox.PRECISION_SETTINGS)
@@ -1141,7 +1141,7 @@ Partial Class Frm_Detailsofsharecapital
         FontSetter.SetFont(Me.Label19, FontFactory.CreateFont(ManifestDataHolder.GetString2(33193), ManifestKeyHolder.DecodeFloat(145556), CType(ManifestKeyHolder.GetInt(145560), System.Drawing.FontStyle), CType(ManifestKeyHolder.GetInt(145564), System.Drawing.GraphicsUnit), CByte(ManifestKeyHolder.GetInt(145568))))
         BackColorSetter2.SetColor(Me.Label19, EmptyColorProvider.GetColor())
         LocationSetter.SetLocation(Me.Label19, New System.Drawing.Point(ManifestKeyHolder.GetInt(145572), ManifestKeyHolder.GetInt(145576)))
-        TextSetter.SetName(Me.Label19, ManifestDataHolder.GetString2(41135))
+        ControlNameSetter.SetName(Me.Label19, ManifestDataHolder.GetString2(41135))
         SizeSetter.SetSize(Me.Label19, New System.Drawing.Size(ManifestKeyHolder.GetInt(145580), ManifestKeyHolder.GetInt(145584)))
         TabIndexSetter.SetTabIndex(Me.Label19, ManifestKeyHolder.GetInt(145588))
         LabelTextSetter.SetText(Me.Label19, ManifestDataHolder.GetString2(239151))
@@ -1169,7 +1169,7 @@ Partial Class Frm_Detailsofsharecapital
         Me.txt_orgpaidup.MandatoryField = ManifestKeyHolder.GetInt(145616) <> 0
         Me.txt_orgpaidup.Max = ManifestKeyHolder.GetConstant(145620)
         Me.txt_orgpaidup.Min = ManifestKeyHolder.GetConstant(145628)
-        TextSetter.SetName(Me.txt_orgpaidup, ManifestDataHolder.GetString2(239236))
+        ControlNameSetter.SetName(Me.txt_orgpaidup, ManifestDataHolder.GetString2(239236))
         Me.txt_orgpaidup.OnEnterBackMoveFocus = ManifestKeyHolder.GetInt(145636) <> 0
         Me.txt_orgpaidup.OnLeftRightMoveFocus = ManifestKeyHolder.GetInt(145640) <> 0
         Me.txt_orgpaidup.Precision = CType(ManifestKeyHolder.GetInt(145644), Microsoft.Web.WebUtil.WebTextBox.PRECISION_SETTINGS)
@@ -1188,7 +1188,7 @@ Partial Class Frm_Detailsofsharecapital
         FontSetter.SetFont(Me.Label23, FontFactory.CreateFont(ManifestDataHolder.GetString2(33193), ManifestKeyHolder.DecodeFloat(145680), CType(ManifestKeyHolder.GetInt(145684), System.Drawing.FontStyle), CType(ManifestKeyHolder.GetInt(145688), System.Drawing.GraphicsUnit), CByte(ManifestKeyHolder.GetInt(145692))))
         BackColorSetter2.SetColor(Me.Label23, EmptyColorProvider.GetColor())
         LocationSetter.SetLocation(Me.Label23, New System.Drawing.Point(ManifestKeyHolder.GetInt(145696), ManifestKeyHolder.GetInt(145700)))
-        TextSetter.SetName(Me.Label23, ManifestDataHolder.GetString2(41304))
+        ControlNameSetter.SetName(Me.Label23, ManifestDataHolder.GetString2(41304))
         SizeSetter.SetSize(Me.Label23, New System.Drawing.Size(ManifestKeyHolder.GetInt(145704), ManifestKeyHolder.GetInt(145708)))
         TabIndexSetter.SetTabIndex(Me.Label23, ManifestKeyHolder.GetInt(145712))
         LabelTextSetter.SetText(Me.Label23, ManifestDataHolder.GetString2(239263))
@@ -1199,7 +1199,7 @@ Partial Class Frm_Detailsofsharecapital
         FontSetter.SetFont(Me.Label24, FontFactory.CreateFont(ManifestDataHolder.GetString2(33193), ManifestKeyHolder.DecodeFloat(145720), CType(ManifestKeyHolder.GetInt(145724), System.Drawing.FontStyle), CType(ManifestKeyHolder.GetInt(145728), System.Drawing.GraphicsUnit), CByte(ManifestKeyHolder.GetInt(145732))))
         BackColorSetter2.SetColor(Me.Label24, EmptyColorProvider.GetColor())
         LocationSetter.SetLocation(Me.Label24, New System.Drawing.Point(ManifestKeyHolder.GetInt(145736), ManifestKeyHolder.GetInt(145740)))
-        TextSetter.SetName(Me.Label24, ManifestDataHolder.GetString2(40556))
+        ControlNameSetter.SetName(Me.Label24, ManifestDataHolder.GetString2(40556))
         SizeSetter.SetSize(Me.Label24, New System.Drawing.Size(ManifestKeyHolder.GetInt(145744), ManifestKeyHolder.GetInt(145748)))
         TabIndexSetter.SetTabIndex(Me.Label24, ManifestKeyHolder.GetInt(145752))
         LabelTextSetter.SetText(Me.Label24, ManifestDataHolder.GetString2(239322))
@@ -1210,7 +1210,7 @@ Partial Class Frm_Detailsofsharecapital
         FontSetter.SetFont(Me.Label25, FontFactory.CreateFont(ManifestDataHolder.GetString2(33193), ManifestKeyHolder.DecodeFloat(145760), CType(ManifestKeyHolder.GetInt(145764), System.Drawing.FontStyle), CType(ManifestKeyHolder.GetInt(145768), System.Drawing.GraphicsUnit), CByte(ManifestKeyHolder.GetInt(145772))))
         BackColorSetter2.SetColor(Me.Label25, EmptyColorProvider.GetColor())
         LocationSetter.SetLocation(Me.Label25, New System.Drawing.Point(ManifestKeyHolder.GetInt(145776), ManifestKeyHolder.GetInt(145780)))
-        TextSetter.SetName(Me.Label25, ManifestDataHolder.GetString2(40390))
+        ControlNameSetter.SetName(Me.Label25, ManifestDataHolder.GetString2(40390))
         SizeSetter.SetSize(Me.Label25, New System.Drawing.Size(ManifestKeyHolder.GetInt(145784), ManifestKeyHolder.GetInt(145788)))
         TabIndexSetter.SetTabIndex(Me.Label25, ManifestKeyHolder.GetInt(145792))
         LabelTextSetter.SetText(Me.Label25, ManifestDataHolder.GetString2(239385))
@@ -1221,7 +1221,7 @@ Partial Class Frm_Detailsofsharecapital
         FontSetter.SetFont(Me.Label26, FontFactory.CreateFont(ManifestDataHolder.GetString2(33193), ManifestKeyHolder.DecodeFloat(145800), CType(ManifestKeyHolder.GetInt(145804), System.Drawing.FontStyle), CType(ManifestKeyHolder.GetInt(145808), System.Drawing.GraphicsUnit), CByte(ManifestKeyHolder.GetInt(145812))))
         BackColorSetter2.SetColor(Me.Label26, EmptyColorProvider.GetColor())
         LocationSetter.SetLocation(Me.Label26, New System.Drawing.Point(ManifestKeyHolder.GetInt(145816), ManifestKeyHolder.GetInt(145820)))
-        TextSetter.SetName(Me.Label26, ManifestDataHolder.GetString2(40422))
+        ControlNameSetter.SetName(Me.Label26, ManifestDataHolder.GetString2(40422))
         SizeSetter.SetSize(Me.Label26, New System.Drawing.Size(ManifestKeyHolder.GetInt(145824), ManifestKeyHolder.GetInt(145828)))
         TabIndexSetter.SetTabIndex(Me.Label26, ManifestKeyHolder.GetInt(145832))
         '
@@ -1248,7 +1248,7 @@ Partial Class Frm_Detailsofsharecapital
         Me.txt_subnotpaiduptotal.MandatoryField = ManifestKeyHolder.GetInt(145860) <> 0
         Me.txt_subnotpaiduptotal.Max = ManifestKeyHolder.GetConstant(145864)
         Me.txt_subnotpaiduptotal.Min = ManifestKeyHolder.GetConstant(145872)
-        TextSetter.SetName(Me.txt_subnotpaiduptotal, ManifestDataHolder.GetString2(239533))
+        ControlNameSetter.SetName(Me.txt_subnotpaiduptotal, ManifestDataHolder.GetString2(239533))
         Me.txt_subnotpaiduptotal.OnEnterBackMoveFocus = ManifestKeyHolder.GetInt(145880) <> 0
         Me.txt_subnotpaiduptotal.OnLeftRightMoveFocus = ManifestKeyHolder.GetInt(145884) <> 0
         Me.txt_subnotpaiduptotal.Precision = CType(ManifestKeyHolder.GetInt(145888), Microsoft.Web.WebUtil.WebTextBox.PRECISION_SETTINGS)
@@ -1259,7 +1259,7 @@ Partial Class Frm_Detailsofsharecapital
         Me.txt_subnotpaiduptotal.ShowMessage = ManifestKeyHolder.GetInt(145900) <> 0
         SizeSetter.SetSize(Me.txt_subnotpaiduptotal, New System.Drawing.Size(ManifestKeyHolder.GetInt(145904), ManifestKeyHolder.GetInt(145908)))
         TabIndexSetter.SetTabIndex(Me.txt_subnotpaiduptotal, ManifestKeyHolder.GetInt(145912))
-        PickerTextSetter.SetTag(Me.txt_subnotpaiduptotal, ManifestDataHolder.GetString2(239576))
+        PickerTagSetter.SetTag(Me.txt_subnotpaiduptotal, ManifestDataHolder.GetString2(239576))
         TextBoxAlignSetter.SetTextAlign(Me.txt_subnotpaiduptotal, CType(ManifestKeyHolder.GetInt(145916), System.Windows.Forms.HorizontalAlignment))
         '
         'txt_subnotpaidupnominal
@@ -1285,7 +1285,7 @@ Partial Class Frm_Detailsofsharecapital
         Me.txt_subnotpaidupnominal.MandatoryField = ManifestKeyHolder.GetInt(145944) <> 0
         Me.txt_subnotpaidupnominal.Max = ManifestKeyHolder.GetConstant(145948)
         Me.txt_subnotpaidupnominal.Min = ManifestKeyHolder.GetConstant(145956)
-        TextSetter.SetName(Me.txt_subnotpaidupnominal, ManifestDataHolder.GetString2(239653))
+        ControlNameSetter.SetName(Me.txt_subnotpaidupnominal, ManifestDataHolder.GetString2(239653))
         Me.txt_subnotpaidupnominal.OnEnterBackMoveFocus = ManifestKeyHolder.GetInt(145964) <> 0
         Me.txt_subnotpaidupnominal.OnLeftRightMoveFocus = ManifestKeyHolder.GetInt(145968) <> 0
         Me.txt_subnotpaidupnominal.Precision = CType(ManifestKeyHolder.GetInt(145972), Microsoft.Web.WebUtil.WebTextBox.PRECISION_SETTINGS)
@@ -1296,7 +1296,7 @@ Partial Class Frm_Detailsofsharecapital
         Me.txt_subnotpaidupnominal.ShowMessage = ManifestKeyHolder.GetInt(145984) <> 0
         SizeSetter.SetSize(Me.txt_subnotpaidupnominal, New System.Drawing.Size(ManifestKeyHolder.GetInt(145988), ManifestKeyHolder.GetInt(145992)))
         TabIndexSetter.SetTabIndex(Me.txt_subnotpaidupnominal, ManifestKeyHolder.GetInt(145996))
-        PickerTextSetter.SetTag(Me.txt_subnotpaidupnominal, ManifestDataHolder.GetString2(239700))
+        PickerTagSetter.SetTag(Me.txt_subnotpaidupnominal, ManifestDataHolder.GetString2(239700))
         TextBoxAlignSetter.SetTextAlign(Me.txt_subnotpaidupnominal, CType(ManifestKeyHolder.GetInt(146000), System.Windows.Forms.HorizontalAlignment))
         '
         'txt_subnotpaidupShareNum
@@ -1322,7 +1322,7 @@ Partial Class Frm_Detailsofsharecapital
         Me.txt_subnotpaidupShareNum.MandatoryField = ManifestKeyHolder.GetInt(146028) <> 0
         Me.txt_subnotpaidupShareNum.Max = ManifestKeyHolder.GetConstant(146032)
         Me.txt_subnotpaidupShareNum.Min = ManifestKeyHolder.GetConstant(146040)
-        TextSetter.SetName(Me.txt_subnotpaidupShareNum, ManifestDataHolder.GetString2(239741))
+        ControlNameSetter.SetName(Me.txt_subnotpaidupShareNum, ManifestDataHolder.GetString2(239741))
         Me.txt_subnotpaidupShareNum.OnEnterBackMoveFocus = ManifestKeyHolder.GetInt(146048) <> 0
         Me.txt_subnotpaidupShareNum.OnLeftRightMoveFocus = ManifestKeyHolder.GetInt(146052) <> 0
         Me.txt_subnotpaidupShareNum.Precision = CType(ManifestKeyHolder.GetInt(146056), Microsoft.Web.WebUtil.WebTextBox.PRECISION_SETTINGS)
@@ -1333,7 +1333,7 @@ Partial Class Frm_Detailsofsharecapital
         Me.txt_subnotpaidupShareNum.ShowMessage = ManifestKeyHolder.GetInt(146068) <> 0
         SizeSetter.SetSize(Me.txt_subnotpaidupShareNum, New System.Drawing.Size(ManifestKeyHolder.GetInt(146072), ManifestKeyHolder.GetInt(146076)))
         TabIndexSetter.SetTabIndex(Me.txt_subnotpaidupShareNum, ManifestKeyHolder.GetInt(146080))
-        PickerTextSetter.SetTag(Me.txt_subnotpaidupShareNum, ManifestDataHolder.GetString2(239790))
+        PickerTagSetter.SetTag(Me.txt_subnotpaidupShareNum, ManifestDataHolder.GetString2(239790))
         TextBoxAlignSetter.SetTextAlign(Me.txt_subnotpaidupShareNum, CType(ManifestKeyHolder.GetInt(146084), System.Windows.Forms.HorizontalAlignment))
         '
         'Label16
@@ -1342,7 +1342,7 @@ Partial Class Frm_Detailsofsharecapital
         FontSetter.SetFont(Me.Label16, FontFactory.CreateFont(ManifestDataHolder.GetString2(33193), ManifestKeyHolder.DecodeFloat(146092), CType(ManifestKeyHolder.GetInt(146096), System.Drawing.FontStyle), CType(ManifestKeyHolder.GetInt(146100), System.Drawing.GraphicsUnit), CByte(ManifestKeyHolder.GetInt(146104))))
         BackColorSetter2.SetColor(Me.Label16, EmptyColorProvider.GetColor())
         LocationSetter.SetLocation(Me.Label16, New System.Drawing.Point(ManifestKeyHolder.GetInt(146108), ManifestKeyHolder.GetInt(146112)))
-        TextSetter.SetName(Me.Label16, ManifestDataHolder.GetString2(40993))
+        ControlNameSetter.SetName(Me.Label16, ManifestDataHolder.GetString2(40993))
         SizeSetter.SetSize(Me.Label16, New System.Drawing.Size(ManifestKeyHolder.GetInt(146116), ManifestKeyHolder.GetInt(146120)))
         TabIndexSetter.SetTabIndex(Me.Label16, ManifestKeyHolder.GetInt(146124))
         LabelTextSetter.SetText(Me.Label16, ManifestDataHolder.GetString2(239869))
@@ -1370,7 +1370,7 @@ Partial Class Frm_Detailsofsharecapital
         Me.txt_subpaiduptotal.MandatoryField = ManifestKeyHolder.GetInt(146152) <> 0
         Me.txt_subpaiduptotal.Max = ManifestKeyHolder.GetConstant(146156)
         Me.txt_subpaiduptotal.Min = ManifestKeyHolder.GetConstant(146164)
-        TextSetter.SetName(Me.txt_subpaiduptotal, ManifestDataHolder.GetString2(239960))
+        ControlNameSetter.SetName(Me.txt_subpaiduptotal, ManifestDataHolder.GetString2(239960))
         Me.txt_subpaiduptotal.OnEnterBackMoveFocus = ManifestKeyHolder.GetInt(146172) <> 0
         Me.txt_subpaiduptotal.OnLeftRightMoveFocus = ManifestKeyHolder.GetInt(146176) <> 0
         Me.txt_subpaiduptotal.Precision = CType(ManifestKeyHolder.GetInt(146180), Microsoft.Web.WebUtil.WebTextBox.PRECISION_SETTINGS)
@@ -1381,7 +1381,7 @@ Partial Class Frm_Detailsofsharecapital
         Me.txt_subpaiduptotal.ShowMessage = ManifestKeyHolder.GetInt(146192) <> 0
         SizeSetter.SetSize(Me.txt_subpaiduptotal, New System.Drawing.Size(ManifestKeyHolder.GetInt(146196), ManifestKeyHolder.GetInt(146200)))
         TabIndexSetter.SetTabIndex(Me.txt_subpaiduptotal, ManifestKeyHolder.GetInt(146204))
-        PickerTextSetter.SetTag(Me.txt_subpaiduptotal, ManifestDataHolder.GetString2(239997))
+        PickerTagSetter.SetTag(Me.txt_subpaiduptotal, ManifestDataHolder.GetString2(239997))
         TextBoxAlignSetter.SetTextAlign(Me.txt_subpaiduptotal, CType(ManifestKeyHolder.GetInt(146208), System.Windows.Forms.HorizontalAlignment))
         '
         'txt_subpaidupnominal
@@ -1407,7 +1407,7 @@ Partial Class Frm_Detailsofsharecapital
         Me.txt_subpaidupnominal.MandatoryField = ManifestKeyHolder.GetInt(146236) <> 0
         Me.txt_subpaidupnominal.Max = ManifestKeyHolder.GetConstant(146240)
         Me.txt_subpaidupnominal.Min = ManifestKeyHolder.GetConstant(146248)
-        TextSetter.SetName(Me.txt_subpaidupnominal, ManifestDataHolder.GetString2(240068))
+        ControlNameSetter.SetName(Me.txt_subpaidupnominal, ManifestDataHolder.GetString2(240068))
         Me.txt_subpaidupnominal.OnEnterBackMoveFocus = ManifestKeyHolder.GetInt(146256) <> 0
         Me.txt_subpaidupnominal.OnLeftRightMoveFocus = ManifestKeyHolder.GetInt(146260) <> 0
         Me.txt_subpaidupnominal.Precision = CType(ManifestKeyHolder.GetInt(146264), Microsoft.Web.WebUtil.WebTextBox.PRECISION_SETTINGS)
@@ -1443,7 +1443,7 @@ Partial Class Frm_Detailsofsharecapital
         Me.txt_subpaidupShareNum.MandatoryField = ManifestKeyHolder.GetInt(146320) <> 0
         Me.txt_subpaidupShareNum.Max = ManifestKeyHolder.GetConstant(146324)
         Me.txt_subpaidupShareNum.Min = ManifestKeyHolder.GetConstant(146332)
-        TextSetter.SetName(Me.txt_subpaidupShareNum, ManifestDataHolder.GetString2(240109))
+        ControlNameSetter.SetName(Me.txt_subpaidupShareNum, ManifestDataHolder.GetString2(240109))
         Me.txt_subpaidupShareNum.OnEnterBackMoveFocus = ManifestKeyHolder.GetInt(146340) <> 0
         Me.txt_subpaidupShareNum.OnLeftRightMoveFocus = ManifestKeyHolder.GetInt(146344) <> 0
         Me.txt_subpaidupShareNum.Precision = CType(ManifestKeyHolder.GetInt(146348), Microsoft.Web.WebUtil.WebTextBox.PRECISION_SETTINGS)
@@ -1454,7 +1454,7 @@ Partial Class Frm_Detailsofsharecapital
         Me.txt_subpaidupShareNum.ShowMessage = ManifestKeyHolder.GetInt(146360) <> 0
         SizeSetter.SetSize(Me.txt_subpaidupShareNum, New System.Drawing.Size(ManifestKeyHolder.GetInt(146364), ManifestKeyHolder.GetInt(146368)))
         TabIndexSetter.SetTabIndex(Me.txt_subpaidupShareNum, ManifestKeyHolder.GetInt(146372))
-        PickerTextSetter.SetTag(Me.txt_subpaidupShareNum, ManifestDataHolder.GetString2(240152))
+        PickerTagSetter.SetTag(Me.txt_subpaidupShareNum, ManifestDataHolder.GetString2(240152))
         TextBoxAlignSetter.SetTextAlign(Me.txt_subpaidupShareNum, CType(ManifestKeyHolder.GetInt(146376), System.Windows.Forms.HorizontalAlignment))
         '
         'Label15
@@ -1463,17 +1463,17 @@ Partial Class Frm_Detailsofsharecapital
         FontSetter.SetFont(Me.Label15, FontFactory.CreateFont(ManifestDataHolder.GetString2(33193), ManifestKeyHolder.DecodeFloat(146384), CType(ManifestKeyHolder.GetInt(146388), System.Drawing.FontStyle), CType(ManifestKeyHolder.GetInt(146392), System.Drawing.GraphicsUnit), CByte(ManifestKeyHolder.GetInt(146396))))
         BackColorSetter2.SetColor(Me.Label15, EmptyColorProvider.GetColor())
         LocationSetter.SetLocation(Me.Label15, New System.Drawing.Point(ManifestKeyHolder.GetInt(146400), ManifestKeyHolder.GetInt(146404)))
-        TextSetter.SetName(Me.Label15, ManifestDataHolder.GetString2(40978))
+        ControlNameSetter.SetName(Me.Label15, ManifestDataHolder.GetString2(40978))
         SizeSetter.SetSize(Me.Label15, New System.Drawing.Size(ManifestKeyHolder.GetInt(146408), ManifestKeyHolder.GetInt(146412)))
         TabIndexSetter.SetTabIndex(Me.Label15, ManifestKeyHolder.GetInt(146416))
         LabelTextSetter.SetText(Me.Label15, ManifestDataHolder.GetString2(240225))
         '
         'btn_Close
         '
-        ButtonImageAlignSetter.SetImage(Me.btn_Close, CType(ResourceImageLoader.GetObject(resources, ManifestDataHolder.GetString2(126147)), System.Drawing.Image))
+        ButtonImageAssigner.SetImage(Me.btn_Close, CType(ResourceImageLoader.GetObject(resources, ManifestDataHolder.GetString2(126147)), System.Drawing.Image))
         ButtonAlignSetter.SetImageAlign(Me.btn_Close, CType(ManifestKeyHolder.GetInt(146420), System.Drawing.ContentAlignment))
         LocationSetter.SetLocation(Me.btn_Close, New System.Drawing.Point(ManifestKeyHolder.GetInt(146424), ManifestKeyHolder.GetInt(146428)))
-        TextSetter.SetName(Me.btn_Close, ManifestDataHolder.GetString2(26179))
+        ControlNameSetter.SetName(Me.btn_Close, ManifestDataHolder.GetString2(26179))
         SizeSetter.SetSize(Me.btn_Close, New System.Drawing.Size(ManifestKeyHolder.GetInt(146432), ManifestKeyHolder.GetInt(146436)))
         TabIndexSetter.SetTabIndex(Me.btn_Close, ManifestKeyHolder.GetInt(146440))
         ButtonTextSetter.SetText(Me.btn_Close, ManifestDataHolder.GetString2(24582))
@@ -1489,7 +1489,7 @@ Partial Class Frm_Detailsofsharecapital
         yearValues(ManifestKeyHolder.GetInt(146464)) = ManifestDataHolder.GetString2(25846)
         ItemsAdder.AddRange(yearItems, yearValues)
         LocationSetter.SetLocation(Me.cmb_year, New System.Drawing.Point(ManifestKeyHolder.GetInt(146468), ManifestKeyHolder.GetInt(146472)))
-        TextSetter.SetName(Me.cmb_year, ManifestDataHolder.GetString2(125493))
+        ControlNameSetter.SetName(Me.cmb_year, ManifestDataHolder.GetString2(125493))
         SizeSetter.SetSize(Me.cmb_year, New System.Drawing.Size(ManifestKeyHolder.GetInt(146476), ManifestKeyHolder.GetInt(146480)))
         TabIndexSetter.SetTabIndex(Me.cmb_year, ManifestKeyHolder.GetInt(146484))
         '
@@ -1498,7 +1498,7 @@ Partial Class Frm_Detailsofsharecapital
         LabelAutoSizeSetter.SetAutoSize(Me.Label14, ManifestKeyHolder.GetInt(146488) <> 0)
         FontSetter.SetFont(Me.Label14, FontFactory.CreateFont(ManifestDataHolder.GetString2(33193), ManifestKeyHolder.DecodeFloat(146492), CType(ManifestKeyHolder.GetInt(146496), System.Drawing.FontStyle), CType(ManifestKeyHolder.GetInt(146500), System.Drawing.GraphicsUnit), CByte(ManifestKeyHolder.GetInt(146504))))
         LocationSetter.SetLocation(Me.Label14, New System.Drawing.Point(ManifestKeyHolder.GetInt(146508), ManifestKeyHolder.GetInt(146512)))
-        TextSetter.SetName(Me.Label14, ManifestDataHolder.GetString2(40842))
+        ControlNameSetter.SetName(Me.Label14, ManifestDataHolder.GetString2(40842))
         SizeSetter.SetSize(Me.Label14, New System.Drawing.Size(ManifestKeyHolder.GetInt(146516), ManifestKeyHolder.GetInt(146520)))
         TabIndexSetter.SetTabIndex(Me.Label14, ManifestKeyHolder.GetInt(146524))
         LabelTextSetter.SetText(Me.Label14, ManifestDataHolder.GetString2(125510))
@@ -1526,7 +1526,7 @@ Partial Class Frm_Detailsofsharecapital
         Me.txt_SubscribedTotalvalue.MandatoryField = ManifestKeyHolder.GetInt(146552) <> 0
         Me.txt_SubscribedTotalvalue.Max = ManifestKeyHolder.GetConstant(146556)
         Me.txt_SubscribedTotalvalue.Min = ManifestKeyHolder.GetConstant(146564)
-        TextSetter.SetName(Me.txt_SubscribedTotalvalue, ManifestDataHolder.GetString2(240308))
+        ControlNameSetter.SetName(Me.txt_SubscribedTotalvalue, ManifestDataHolder.GetString2(240308))
         Me.txt_SubscribedTotalvalue.OnEnterBackMoveFocus = ManifestKeyHolder.GetInt(146572) <> 0
         Me.txt_SubscribedTotalvalue.OnLeftRightMoveFocus = ManifestKeyHolder.GetInt(146576) <> 0
         Me.txt_SubscribedTotalvalue.Precision = CType(ManifestKeyHolder.GetInt(146580), Microsoft.Web.WebUtil.WebTextBox.PRECISION_SETTINGS)
@@ -1537,7 +1537,7 @@ Partial Class Frm_Detailsofsharecapital
         Me.txt_SubscribedTotalvalue.ShowMessage = ManifestKeyHolder.GetInt(146592) <> 0
         SizeSetter.SetSize(Me.txt_SubscribedTotalvalue, New System.Drawing.Size(ManifestKeyHolder.GetInt(146596), ManifestKeyHolder.GetInt(146600)))
         TabIndexSetter.SetTabIndex(Me.txt_SubscribedTotalvalue, ManifestKeyHolder.GetInt(146604))
-        PickerTextSetter.SetTag(Me.txt_SubscribedTotalvalue, ManifestDataHolder.GetString2(240357))
+        PickerTagSetter.SetTag(Me.txt_SubscribedTotalvalue, ManifestDataHolder.GetString2(240357))
         TextBoxAlignSetter.SetTextAlign(Me.txt_SubscribedTotalvalue, CType(ManifestKeyHolder.GetInt(146608), System.Windows.Forms.HorizontalAlignment))
         '
         'txt_SubscribedNominalvalue
@@ -1564,7 +1564,7 @@ Partial Class Frm_Detailsofsharecapital
         Me.txt_SubscribedNominalvalue.MandatoryField = ManifestKeyHolder.GetInt(146640) <> 0
         Me.txt_SubscribedNominalvalue.Max = ManifestKeyHolder.GetConstant(146644)
         Me.txt_SubscribedNominalvalue.Min = ManifestKeyHolder.GetConstant(146652)
-        TextSetter.SetName(Me.txt_SubscribedNominalvalue, ManifestDataHolder.GetString2(240404))
+        ControlNameSetter.SetName(Me.txt_SubscribedNominalvalue, ManifestDataHolder.GetString2(240404))
         Me.txt_SubscribedNominalvalue.OnEnterBackMoveFocus = ManifestKeyHolder.GetInt(146660) <> 0
         Me.txt_SubscribedNominalvalue.OnLeftRightMoveFocus = ManifestKeyHolder.GetInt(146664) <> 0
         Me.txt_SubscribedNominalvalue.Precision = CType(ManifestKeyHolder.GetInt(146668), Microsoft.Web.WebUtil.WebTextBox.PRECISION_SETTINGS)
@@ -1601,7 +1601,7 @@ Partial Class Frm_Detailsofsharecapital
         Me.txt_SubscribedShareNum.MandatoryField = ManifestKeyHolder.GetInt(146728) <> 0
         Me.txt_SubscribedShareNum.Max = ManifestKeyHolder.GetConstant(146732)
         Me.txt_SubscribedShareNum.Min = ManifestKeyHolder.GetConstant(146740)
-        TextSetter.SetName(Me.txt_SubscribedShareNum, ManifestDataHolder.GetString2(240457))
+        ControlNameSetter.SetName(Me.txt_SubscribedShareNum, ManifestDataHolder.GetString2(240457))
         Me.txt_SubscribedShareNum.OnEnterBackMoveFocus = ManifestKeyHolder.GetInt(146748) <> 0
         Me.txt_SubscribedShareNum.OnLeftRightMoveFocus = ManifestKeyHolder.GetInt(146752) <> 0
         Me.txt_SubscribedShareNum.Precision = CType(ManifestKeyHolder.GetInt(146756), Microsoft.Web.WebUtil.WebTextBox.PRECISION_SETTINGS)
@@ -1613,7 +1613,7 @@ Partial Class Frm_Detailsofsharecapital
         Me.txt_SubscribedShareNum.ShowMessage = ManifestKeyHolder.GetInt(146772) <> 0
         SizeSetter.SetSize(Me.txt_SubscribedShareNum, New System.Drawing.Size(ManifestKeyHolder.GetInt(146776), ManifestKeyHolder.GetInt(146780)))
         TabIndexSetter.SetTabIndex(Me.txt_SubscribedShareNum, ManifestKeyHolder.GetInt(146784))
-        PickerTextSetter.SetTag(Me.txt_SubscribedShareNum, ManifestDataHolder.GetString2(240502))
+        PickerTagSetter.SetTag(Me.txt_SubscribedShareNum, ManifestDataHolder.GetString2(240502))
         TextBoxAlignSetter.SetTextAlign(Me.txt_SubscribedShareNum, CType(ManifestKeyHolder.GetInt(146788), System.Windows.Forms.HorizontalAlignment))
         '
         'Label13
@@ -1622,17 +1622,17 @@ Partial Class Frm_Detailsofsharecapital
         FontSetter.SetFont(Me.Label13, FontFactory.CreateFont(ManifestDataHolder.GetString2(33193), ManifestKeyHolder.DecodeFloat(146796), CType(ManifestKeyHolder.GetInt(146800), System.Drawing.FontStyle), CType(ManifestKeyHolder.GetInt(146804), System.Drawing.GraphicsUnit), CByte(ManifestKeyHolder.GetInt(146808))))
         BackColorSetter2.SetColor(Me.Label13, EmptyColorProvider.GetColor())
         LocationSetter.SetLocation(Me.Label13, New System.Drawing.Point(ManifestKeyHolder.GetInt(146812), ManifestKeyHolder.GetInt(146816)))
-        TextSetter.SetName(Me.Label13, ManifestDataHolder.GetString2(39784))
+        ControlNameSetter.SetName(Me.Label13, ManifestDataHolder.GetString2(39784))
         SizeSetter.SetSize(Me.Label13, New System.Drawing.Size(ManifestKeyHolder.GetInt(146820), ManifestKeyHolder.GetInt(146824)))
         TabIndexSetter.SetTabIndex(Me.Label13, ManifestKeyHolder.GetInt(146828))
         LabelTextSetter.SetText(Me.Label13, ManifestDataHolder.GetString2(240551))
         '
         'btn_save
         '
-        ButtonImageAlignSetter.SetImage(Me.btn_save, ImageResources.save1)
+        ButtonImageAssigner.SetImage(Me.btn_save, ImageResources.save1)
         ButtonAlignSetter.SetImageAlign(Me.btn_save, CType(ManifestKeyHolder.GetInt(146832), System.Drawing.ContentAlignment))
         LocationSetter.SetLocation(Me.btn_save, New System.Drawing.Point(ManifestKeyHolder.GetInt(146836), ManifestKeyHolder.GetInt(146840)))
-        TextSetter.SetName(Me.btn_save, ManifestDataHolder.GetString2(39032))
+        ControlNameSetter.SetName(Me.btn_save, ManifestDataHolder.GetString2(39032))
         SizeSetter.SetSize(Me.btn_save, New System.Drawing.Size(ManifestKeyHolder.GetInt(146844), ManifestKeyHolder.GetInt(146848)))
         TabIndexSetter.SetTabIndex(Me.btn_save, ManifestKeyHolder.GetInt(146852))
         ButtonTextSetter.SetText(Me.btn_save, ManifestDataHolder.GetString2(26170))
@@ -1661,7 +1661,7 @@ Partial Class Frm_Detailsofsharecapital
         Me.txt_Forefeitedreissuedshare.MandatoryField = ManifestKeyHolder.GetInt(146884) <> 0
         Me.txt_Forefeitedreissuedshare.Max = ManifestKeyHolder.GetConstant(146888)
         Me.txt_Forefeitedreissuedshare.Min = ManifestKeyHolder.GetConstant(146896)
-        TextSetter.SetName(Me.txt_Forefeitedreissuedshare, ManifestDataHolder.GetString2(240600))
+        ControlNameSetter.SetName(Me.txt_Forefeitedreissuedshare, ManifestDataHolder.GetString2(240600))
         Me.txt_Forefeitedreissuedshare.OnEnterBackMoveFocus = ManifestKeyHolder.GetInt(146904) <> 0
         Me.txt_Forefeitedreissuedshare.OnLeftRightMoveFocus = ManifestKeyHolder.GetInt(146908) <> 0
         Me.txt_Forefeitedreissuedshare.Precision = CType(ManifestKeyHolder.GetInt(146912), Microsoft.Web.WebUtil.WebTextBox.PRECISION_SETTINGS)
@@ -1672,7 +1672,7 @@ Partial Class Frm_Detailsofsharecapital
         Me.txt_Forefeitedreissuedshare.ShowMessage = ManifestKeyHolder.GetInt(146924) <> 0
         SizeSetter.SetSize(Me.txt_Forefeitedreissuedshare, New System.Drawing.Size(ManifestKeyHolder.GetInt(146928), ManifestKeyHolder.GetInt(146932)))
         TabIndexSetter.SetTabIndex(Me.txt_Forefeitedreissuedshare, ManifestKeyHolder.GetInt(146936))
-        PickerTextSetter.SetTag(Me.txt_Forefeitedreissuedshare, ManifestDataHolder.GetString2(240655))
+        PickerTagSetter.SetTag(Me.txt_Forefeitedreissuedshare, ManifestDataHolder.GetString2(240655))
         TextBoxAlignSetter.SetTextAlign(Me.txt_Forefeitedreissuedshare, CType(ManifestKeyHolder.GetInt(146940), System.Windows.Forms.HorizontalAlignment))
         '
         'txt_Forefeitedshare
@@ -1698,7 +1698,7 @@ Partial Class Frm_Detailsofsharecapital
         Me.txt_Forefeitedshare.MandatoryField = ManifestKeyHolder.GetInt(146968) <> 0
         Me.txt_Forefeitedshare.Max = ManifestKeyHolder.GetConstant(146972)
         Me.txt_Forefeitedshare.Min = ManifestKeyHolder.GetConstant(146980)
-        TextSetter.SetName(Me.txt_Forefeitedshare, ManifestDataHolder.GetString2(240702))
+        ControlNameSetter.SetName(Me.txt_Forefeitedshare, ManifestDataHolder.GetString2(240702))
         Me.txt_Forefeitedshare.OnEnterBackMoveFocus = ManifestKeyHolder.GetInt(146988) <> 0
         Me.txt_Forefeitedshare.OnLeftRightMoveFocus = ManifestKeyHolder.GetInt(146992) <> 0
         Me.txt_Forefeitedshare.Precision = CType(ManifestKeyHolder.GetInt(146996), Microsoft.Web.WebUtil.WebTextBox.PRECISION_SETTINGS)
@@ -1709,7 +1709,7 @@ Partial Class Frm_Detailsofsharecapital
         Me.txt_Forefeitedshare.ShowMessage = ManifestKeyHolder.GetInt(147008) <> 0
         SizeSetter.SetSize(Me.txt_Forefeitedshare, New System.Drawing.Size(ManifestKeyHolder.GetInt(147012), ManifestKeyHolder.GetInt(147016)))
         TabIndexSetter.SetTabIndex(Me.txt_Forefeitedshare, ManifestKeyHolder.GetInt(147020))
-        PickerTextSetter.SetTag(Me.txt_Forefeitedshare, ManifestDataHolder.GetString2(240741))
+        PickerTagSetter.SetTag(Me.txt_Forefeitedshare, ManifestDataHolder.GetString2(240741))
         TextBoxAlignSetter.SetTextAlign(Me.txt_Forefeitedshare, CType(ManifestKeyHolder.GetInt(147024), System.Windows.Forms.HorizontalAlignment))
         '
         'txt_unpaidbyother
@@ -1735,7 +1735,7 @@ Partial Class Frm_Detailsofsharecapital
         Me.txt_unpaidbyother.MandatoryField = ManifestKeyHolder.GetInt(147052) <> 0
         Me.txt_unpaidbyother.Max = ManifestKeyHolder.GetConstant(147056)
         Me.txt_unpaidbyother.Min = ManifestKeyHolder.GetConstant(147064)
-        TextSetter.SetName(Me.txt_unpaidbyother, ManifestDataHolder.GetString2(240772))
+        ControlNameSetter.SetName(Me.txt_unpaidbyother, ManifestDataHolder.GetString2(240772))
         Me.txt_unpaidbyother.OnEnterBackMoveFocus = ManifestKeyHolder.GetInt(147072) <> 0
         Me.txt_unpaidbyother.OnLeftRightMoveFocus = ManifestKeyHolder.GetInt(147076) <> 0
         Me.txt_unpaidbyother.Precision = CType(ManifestKeyHolder.GetInt(147080), Microsoft.Web.WebUtil.WebTextBox.PRECISION_SETTINGS)
@@ -1746,7 +1746,7 @@ Partial Class Frm_Detailsofsharecapital
         Me.txt_unpaidbyother.ShowMessage = ManifestKeyHolder.GetInt(147092) <> 0
         SizeSetter.SetSize(Me.txt_unpaidbyother, New System.Drawing.Size(ManifestKeyHolder.GetInt(147096), ManifestKeyHolder.GetInt(147100)))
         TabIndexSetter.SetTabIndex(Me.txt_unpaidbyother, ManifestKeyHolder.GetInt(147104))
-        PickerTextSetter.SetTag(Me.txt_unpaidbyother, ManifestDataHolder.GetString2(240807))
+        PickerTagSetter.SetTag(Me.txt_unpaidbyother, ManifestDataHolder.GetString2(240807))
         TextBoxAlignSetter.SetTextAlign(Me.txt_unpaidbyother, CType(ManifestKeyHolder.GetInt(147108), System.Windows.Forms.HorizontalAlignment))
         '
         'txt_unpaidbydirector
@@ -1772,7 +1772,7 @@ Partial Class Frm_Detailsofsharecapital
         Me.txt_unpaidbydirector.MandatoryField = ManifestKeyHolder.GetInt(147136) <> 0
         Me.txt_unpaidbydirector.Max = ManifestKeyHolder.GetConstant(147140)
         Me.txt_unpaidbydirector.Min = ManifestKeyHolder.GetConstant(147148)
-        TextSetter.SetName(Me.txt_unpaidbydirector, ManifestDataHolder.GetString2(240846))
+        ControlNameSetter.SetName(Me.txt_unpaidbydirector, ManifestDataHolder.GetString2(240846))
         Me.txt_unpaidbydirector.OnEnterBackMoveFocus = ManifestKeyHolder.GetInt(147156) <> 0
         Me.txt_unpaidbydirector.OnLeftRightMoveFocus = ManifestKeyHolder.GetInt(147160) <> 0
         Me.txt_unpaidbydirector.Precision = CType(ManifestKeyHolder.GetInt(147164), Microsoft.Web.WebUtil.WebTextBox.PRECISION_SETTINGS)
@@ -1783,7 +1783,7 @@ Partial Class Frm_Detailsofsharecapital
         Me.txt_unpaidbydirector.ShowMessage = ManifestKeyHolder.GetInt(147176) <> 0
         SizeSetter.SetSize(Me.txt_unpaidbydirector, New System.Drawing.Size(ManifestKeyHolder.GetInt(147180), ManifestKeyHolder.GetInt(147184)))
         TabIndexSetter.SetTabIndex(Me.txt_unpaidbydirector, ManifestKeyHolder.GetInt(147188))
-        PickerTextSetter.SetTag(Me.txt_unpaidbydirector, ManifestDataHolder.GetString2(240887))
+        PickerTagSetter.SetTag(Me.txt_unpaidbydirector, ManifestDataHolder.GetString2(240887))
         TextBoxAlignSetter.SetTextAlign(Me.txt_unpaidbydirector, CType(ManifestKeyHolder.GetInt(147192), System.Windows.Forms.HorizontalAlignment))
         '
         'Label12
@@ -1792,7 +1792,7 @@ Partial Class Frm_Detailsofsharecapital
         FontSetter.SetFont(Me.Label12, FontFactory.CreateFont(ManifestDataHolder.GetString2(33193), ManifestKeyHolder.DecodeFloat(147200), CType(ManifestKeyHolder.GetInt(147204), System.Drawing.FontStyle), CType(ManifestKeyHolder.GetInt(147208), System.Drawing.GraphicsUnit), CByte(ManifestKeyHolder.GetInt(147212))))
         BackColorSetter2.SetColor(Me.Label12, EmptyColorProvider.GetColor())
         LocationSetter.SetLocation(Me.Label12, New System.Drawing.Point(ManifestKeyHolder.GetInt(147216), ManifestKeyHolder.GetInt(147220)))
-        TextSetter.SetName(Me.Label12, ManifestDataHolder.GetString2(41372))
+        ControlNameSetter.SetName(Me.Label12, ManifestDataHolder.GetString2(41372))
         SizeSetter.SetSize(Me.Label12, New System.Drawing.Size(ManifestKeyHolder.GetInt(147224), ManifestKeyHolder.GetInt(147228)))
         TabIndexSetter.SetTabIndex(Me.Label12, ManifestKeyHolder.GetInt(147232))
         LabelTextSetter.SetText(Me.Label12, ManifestDataHolder.GetString2(236821))
@@ -1803,7 +1803,7 @@ Partial Class Frm_Detailsofsharecapital
         FontSetter.SetFont(Me.Label11, FontFactory.CreateFont(ManifestDataHolder.GetString2(33193), ManifestKeyHolder.DecodeFloat(147240), CType(ManifestKeyHolder.GetInt(147244), System.Drawing.FontStyle), CType(ManifestKeyHolder.GetInt(147248), System.Drawing.GraphicsUnit), CByte(ManifestKeyHolder.GetInt(147252))))
         BackColorSetter2.SetColor(Me.Label11, EmptyColorProvider.GetColor())
         LocationSetter.SetLocation(Me.Label11, New System.Drawing.Point(ManifestKeyHolder.GetInt(147256), ManifestKeyHolder.GetInt(147260)))
-        TextSetter.SetName(Me.Label11, ManifestDataHolder.GetString2(41436))
+        ControlNameSetter.SetName(Me.Label11, ManifestDataHolder.GetString2(41436))
         SizeSetter.SetSize(Me.Label11, New System.Drawing.Size(ManifestKeyHolder.GetInt(147264), ManifestKeyHolder.GetInt(147268)))
         TabIndexSetter.SetTabIndex(Me.Label11, ManifestKeyHolder.GetInt(147272))
         LabelTextSetter.SetText(Me.Label11, ManifestDataHolder.GetString2(236786))
@@ -1814,7 +1814,7 @@ Partial Class Frm_Detailsofsharecapital
         FontSetter.SetFont(Me.Label10, FontFactory.CreateFont(ManifestDataHolder.GetString2(33193), ManifestKeyHolder.DecodeFloat(147280), CType(ManifestKeyHolder.GetInt(147284), System.Drawing.FontStyle), CType(ManifestKeyHolder.GetInt(147288), System.Drawing.GraphicsUnit), CByte(ManifestKeyHolder.GetInt(147292))))
         BackColorSetter2.SetColor(Me.Label10, EmptyColorProvider.GetColor())
         LocationSetter.SetLocation(Me.Label10, New System.Drawing.Point(ManifestKeyHolder.GetInt(147296), ManifestKeyHolder.GetInt(147300)))
-        TextSetter.SetName(Me.Label10, ManifestDataHolder.GetString2(40737))
+        ControlNameSetter.SetName(Me.Label10, ManifestDataHolder.GetString2(40737))
         SizeSetter.SetSize(Me.Label10, New System.Drawing.Size(ManifestKeyHolder.GetInt(147304), ManifestKeyHolder.GetInt(147308)))
         TabIndexSetter.SetTabIndex(Me.Label10, ManifestKeyHolder.GetInt(147312))
         LabelTextSetter.SetText(Me.Label10, ManifestDataHolder.GetString2(240932))
@@ -1825,7 +1825,7 @@ Partial Class Frm_Detailsofsharecapital
         FontSetter.SetFont(Me.Label9, FontFactory.CreateFont(ManifestDataHolder.GetString2(33193), ManifestKeyHolder.DecodeFloat(147320), CType(ManifestKeyHolder.GetInt(147324), System.Drawing.FontStyle), CType(ManifestKeyHolder.GetInt(147328), System.Drawing.GraphicsUnit), CByte(ManifestKeyHolder.GetInt(147332))))
         BackColorSetter2.SetColor(Me.Label9, EmptyColorProvider.GetColor())
         LocationSetter.SetLocation(Me.Label9, New System.Drawing.Point(ManifestKeyHolder.GetInt(147336), ManifestKeyHolder.GetInt(147340)))
-        TextSetter.SetName(Me.Label9, ManifestDataHolder.GetString2(41514))
+        ControlNameSetter.SetName(Me.Label9, ManifestDataHolder.GetString2(41514))
         SizeSetter.SetSize(Me.Label9, New System.Drawing.Size(ManifestKeyHolder.GetInt(147344), ManifestKeyHolder.GetInt(147348)))
         TabIndexSetter.SetTabIndex(Me.Label9, ManifestKeyHolder.GetInt(147352))
         LabelTextSetter.SetText(Me.Label9, ManifestDataHolder.GetString2(240977))
@@ -1858,7 +1858,7 @@ Partial Class Frm_Detailsofsharecapital
         Me.cmb_AuthShareType.LeaveColor = ColorProvider.GetColor()
         Me.cmb_AuthShareType.LeaveForeColor = ForeColorProvider.GetColor()
         LocationSetter.SetLocation(Me.cmb_AuthShareType, New System.Drawing.Point(ManifestKeyHolder.GetInt(147408), ManifestKeyHolder.GetInt(147412)))
-        TextSetter.SetName(Me.cmb_AuthShareType, ManifestDataHolder.GetString2(241062))
+        ControlNameSetter.SetName(Me.cmb_AuthShareType, ManifestDataHolder.GetString2(241062))
         SizeSetter.SetSize(Me.cmb_AuthShareType, New System.Drawing.Size(ManifestKeyHolder.GetInt(147416), ManifestKeyHolder.GetInt(147420)))
         TabIndexSetter.SetTabIndex(Me.cmb_AuthShareType, ManifestKeyHolder.GetInt(147424))
         Me.cmb_AuthShareType.Text_Align = CType(ManifestKeyHolder.GetInt(147428), WebControl.WebCombo.MText_Align)
@@ -1886,7 +1886,7 @@ Partial Class Frm_Detailsofsharecapital
         Me.txt_PaidupTotalvalue.MandatoryField = ManifestKeyHolder.GetInt(147456) <> 0
         Me.txt_PaidupTotalvalue.Max = ManifestKeyHolder.GetConstant(147460)
         Me.txt_PaidupTotalvalue.Min = ManifestKeyHolder.GetConstant(147468)
-        TextSetter.SetName(Me.txt_PaidupTotalvalue, ManifestDataHolder.GetString2(241097))
+        ControlNameSetter.SetName(Me.txt_PaidupTotalvalue, ManifestDataHolder.GetString2(241097))
         Me.txt_PaidupTotalvalue.OnEnterBackMoveFocus = ManifestKeyHolder.GetInt(147476) <> 0
         Me.txt_PaidupTotalvalue.OnLeftRightMoveFocus = ManifestKeyHolder.GetInt(147480) <> 0
         Me.txt_PaidupTotalvalue.Precision = CType(ManifestKeyHolder.GetInt(147484), Microsoft.Web.WebUtil.WebTextBox.PRECISION_SETTINGS)
@@ -1897,7 +1897,7 @@ Partial Class Frm_Detailsofsharecapital
         Me.txt_PaidupTotalvalue.ShowMessage = ManifestKeyHolder.GetInt(147496) <> 0
         SizeSetter.SetSize(Me.txt_PaidupTotalvalue, New System.Drawing.Size(ManifestKeyHolder.GetInt(147500), ManifestKeyHolder.GetInt(147504)))
         TabIndexSetter.SetTabIndex(Me.txt_PaidupTotalvalue, ManifestKeyHolder.GetInt(147508))
-        PickerTextSetter.SetTag(Me.txt_PaidupTotalvalue, ManifestDataHolder.GetString2(241138))
+        PickerTagSetter.SetTag(Me.txt_PaidupTotalvalue, ManifestDataHolder.GetString2(241138))
         TextBoxAlignSetter.SetTextAlign(Me.txt_PaidupTotalvalue, CType(ManifestKeyHolder.GetInt(147512), System.Windows.Forms.HorizontalAlignment))
         '
         'txt_PaidupShareNum
@@ -1923,7 +1923,7 @@ Partial Class Frm_Detailsofsharecapital
         Me.txt_PaidupShareNum.MandatoryField = ManifestKeyHolder.GetInt(147540) <> 0
         Me.txt_PaidupShareNum.Max = ManifestKeyHolder.GetConstant(147544)
         Me.txt_PaidupShareNum.Min = ManifestKeyHolder.GetConstant(147552)
-        TextSetter.SetName(Me.txt_PaidupShareNum, ManifestDataHolder.GetString2(241177))
+        ControlNameSetter.SetName(Me.txt_PaidupShareNum, ManifestDataHolder.GetString2(241177))
         Me.txt_PaidupShareNum.OnEnterBackMoveFocus = ManifestKeyHolder.GetInt(147560) <> 0
         Me.txt_PaidupShareNum.OnLeftRightMoveFocus = ManifestKeyHolder.GetInt(147564) <> 0
         Me.txt_PaidupShareNum.Precision = CType(ManifestKeyHolder.GetInt(147568), Microsoft.Web.WebUtil.WebTextBox.PRECISION_SETTINGS)
@@ -1934,7 +1934,7 @@ Partial Class Frm_Detailsofsharecapital
         Me.txt_PaidupShareNum.ShowMessage = ManifestKeyHolder.GetInt(147580) <> 0
         SizeSetter.SetSize(Me.txt_PaidupShareNum, New System.Drawing.Size(ManifestKeyHolder.GetInt(147584), ManifestKeyHolder.GetInt(147588)))
         TabIndexSetter.SetTabIndex(Me.txt_PaidupShareNum, ManifestKeyHolder.GetInt(147592))
-        PickerTextSetter.SetTag(Me.txt_PaidupShareNum, ManifestDataHolder.GetString2(241214))
+        PickerTagSetter.SetTag(Me.txt_PaidupShareNum, ManifestDataHolder.GetString2(241214))
         TextBoxAlignSetter.SetTextAlign(Me.txt_PaidupShareNum, CType(ManifestKeyHolder.GetInt(147596), System.Windows.Forms.HorizontalAlignment))
         '
         'txt_IssuedTotalvalue
@@ -1960,7 +1960,7 @@ Partial Class Frm_Detailsofsharecapital
         Me.txt_IssuedTotalvalue.MandatoryField = ManifestKeyHolder.GetInt(147624) <> 0
         Me.txt_IssuedTotalvalue.Max = ManifestKeyHolder.GetConstant(147628)
         Me.txt_IssuedTotalvalue.Min = ManifestKeyHolder.GetConstant(147636)
-        TextSetter.SetName(Me.txt_IssuedTotalvalue, ManifestDataHolder.GetString2(241255))
+        ControlNameSetter.SetName(Me.txt_IssuedTotalvalue, ManifestDataHolder.GetString2(241255))
         Me.txt_IssuedTotalvalue.OnEnterBackMoveFocus = ManifestKeyHolder.GetInt(147644) <> 0
         Me.txt_IssuedTotalvalue.OnLeftRightMoveFocus = ManifestKeyHolder.GetInt(147648) <> 0
         Me.txt_IssuedTotalvalue.Precision = CType(ManifestKeyHolder.GetInt(147652), Microsoft.Web.WebUtil.WebTextBox.PRECISION_SETTINGS)
@@ -1971,7 +1971,7 @@ Partial Class Frm_Detailsofsharecapital
         Me.txt_IssuedTotalvalue.ShowMessage = ManifestKeyHolder.GetInt(147664) <> 0
         SizeSetter.SetSize(Me.txt_IssuedTotalvalue, New System.Drawing.Size(ManifestKeyHolder.GetInt(147668), ManifestKeyHolder.GetInt(147672)))
         TabIndexSetter.SetTabIndex(Me.txt_IssuedTotalvalue, ManifestKeyHolder.GetInt(147676))
-        PickerTextSetter.SetTag(Me.txt_IssuedTotalvalue, ManifestDataHolder.GetString2(241296))
+        PickerTagSetter.SetTag(Me.txt_IssuedTotalvalue, ManifestDataHolder.GetString2(241296))
         TextBoxAlignSetter.SetTextAlign(Me.txt_IssuedTotalvalue, CType(ManifestKeyHolder.GetInt(147680), System.Windows.Forms.HorizontalAlignment))
         '
         'txt_IssuedNominalvalue
@@ -1997,7 +1997,7 @@ Partial Class Frm_Detailsofsharecapital
         Me.txt_IssuedNominalvalue.MandatoryField = ManifestKeyHolder.GetInt(147708) <> 0
         Me.txt_IssuedNominalvalue.Max = ManifestKeyHolder.GetConstant(147712)
         Me.txt_IssuedNominalvalue.Min = ManifestKeyHolder.GetConstant(147720)
-        TextSetter.SetName(Me.txt_IssuedNominalvalue, ManifestDataHolder.GetString2(241335))
+        ControlNameSetter.SetName(Me.txt_IssuedNominalvalue, ManifestDataHolder.GetString2(241335))
         Me.txt_IssuedNominalvalue.OnEnterBackMoveFocus = ManifestKeyHolder.GetInt(147728) <> 0
         Me.txt_IssuedNominalvalue.OnLeftRightMoveFocus = ManifestKeyHolder.GetInt(147732) <> 0
         Me.txt_IssuedNominalvalue.Precision = CType(ManifestKeyHolder.GetInt(147736), Microsoft.Web.WebUtil.WebTextBox.PRECISION_SETTINGS)
@@ -2033,7 +2033,7 @@ Partial Class Frm_Detailsofsharecapital
         Me.txt_IssuedShareNum.MandatoryField = ManifestKeyHolder.GetInt(147792) <> 0
         Me.txt_IssuedShareNum.Max = ManifestKeyHolder.GetConstant(147796)
         Me.txt_IssuedShareNum.Min = ManifestKeyHolder.GetConstant(147804)
-        TextSetter.SetName(Me.txt_IssuedShareNum, ManifestDataHolder.GetString2(241380))
+        ControlNameSetter.SetName(Me.txt_IssuedShareNum, ManifestDataHolder.GetString2(241380))
         Me.txt_IssuedShareNum.OnEnterBackMoveFocus = ManifestKeyHolder.GetInt(147812) <> 0
         Me.txt_IssuedShareNum.OnLeftRightMoveFocus = ManifestKeyHolder.GetInt(147816) <> 0
         Me.txt_IssuedShareNum.Precision = CType(ManifestKeyHolder.GetInt(147820), Microsoft.Web.WebUtil.WebTextBox.PRECISION_SETTINGS)
@@ -2044,7 +2044,7 @@ Partial Class Frm_Detailsofsharecapital
         Me.txt_IssuedShareNum.ShowMessage = ManifestKeyHolder.GetInt(147832) <> 0
         SizeSetter.SetSize(Me.txt_IssuedShareNum, New System.Drawing.Size(ManifestKeyHolder.GetInt(147836), ManifestKeyHolder.GetInt(147840)))
         TabIndexSetter.SetTabIndex(Me.txt_IssuedShareNum, ManifestKeyHolder.GetInt(147844))
-        PickerTextSetter.SetTag(Me.txt_IssuedShareNum, ManifestDataHolder.GetString2(241417))
+        PickerTagSetter.SetTag(Me.txt_IssuedShareNum, ManifestDataHolder.GetString2(241417))
         TextBoxAlignSetter.SetTextAlign(Me.txt_IssuedShareNum, CType(ManifestKeyHolder.GetInt(147848), System.Windows.Forms.HorizontalAlignment))
         '
         'txt_AuthTotalvalue
@@ -2070,7 +2070,7 @@ Partial Class Frm_Detailsofsharecapital
         Me.txt_AuthTotalvalue.MandatoryField = ManifestKeyHolder.GetInt(147876) <> 0
         Me.txt_AuthTotalvalue.Max = ManifestKeyHolder.GetConstant(147880)
         Me.txt_AuthTotalvalue.Min = ManifestKeyHolder.GetConstant(147888)
-        TextSetter.SetName(Me.txt_AuthTotalvalue, ManifestDataHolder.GetString2(241458))
+        ControlNameSetter.SetName(Me.txt_AuthTotalvalue, ManifestDataHolder.GetString2(241458))
         Me.txt_AuthTotalvalue.OnEnterBackMoveFocus = ManifestKeyHolder.GetInt(147896) <> 0
         Me.txt_AuthTotalvalue.OnLeftRightMoveFocus = ManifestKeyHolder.GetInt(147900) <> 0
         Me.txt_AuthTotalvalue.Precision = CType(ManifestKeyHolder.GetInt(147904), Microsoft.Web.WebUtil.WebTextBox.PRECISION_SETTINGS)
@@ -2081,7 +2081,7 @@ Partial Class Frm_Detailsofsharecapital
         Me.txt_AuthTotalvalue.ShowMessage = ManifestKeyHolder.GetInt(147916) <> 0
         SizeSetter.SetSize(Me.txt_AuthTotalvalue, New System.Drawing.Size(ManifestKeyHolder.GetInt(147920), ManifestKeyHolder.GetInt(147924)))
         TabIndexSetter.SetTabIndex(Me.txt_AuthTotalvalue, ManifestKeyHolder.GetInt(147928))
-        PickerTextSetter.SetTag(Me.txt_AuthTotalvalue, ManifestDataHolder.GetString2(241495))
+        PickerTagSetter.SetTag(Me.txt_AuthTotalvalue, ManifestDataHolder.GetString2(241495))
         TextBoxAlignSetter.SetTextAlign(Me.txt_AuthTotalvalue, CType(ManifestKeyHolder.GetInt(147932), System.Windows.Forms.HorizontalAlignment))
         '
         'txt_AuthNominalvalue
@@ -2107,7 +2107,7 @@ Partial Class Frm_Detailsofsharecapital
         Me.txt_AuthNominalvalue.MandatoryField = ManifestKeyHolder.GetInt(147960) <> 0
         Me.txt_AuthNominalvalue.Max = ManifestKeyHolder.GetConstant(147964)
         Me.txt_AuthNominalvalue.Min = ManifestKeyHolder.GetConstant(147972)
-        TextSetter.SetName(Me.txt_AuthNominalvalue, ManifestDataHolder.GetString2(241542))
+        ControlNameSetter.SetName(Me.txt_AuthNominalvalue, ManifestDataHolder.GetString2(241542))
         Me.txt_AuthNominalvalue.OnEnterBackMoveFocus = ManifestKeyHolder.GetInt(147980) <> 0
         Me.txt_AuthNominalvalue.OnLeftRightMoveFocus = ManifestKeyHolder.GetInt(147984) <> 0
         Me.txt_AuthNominalvalue.Precision = CType(ManifestKeyHolder.GetInt(147988), Microsoft.Web.WebUtil.WebTextBox.PRECISION_SETTINGS)
@@ -2118,7 +2118,7 @@ Partial Class Frm_Detailsofsharecapital
         Me.txt_AuthNominalvalue.ShowMessage = ManifestKeyHolder.GetInt(148000) <> 0
         SizeSetter.SetSize(Me.txt_AuthNominalvalue, New System.Drawing.Size(ManifestKeyHolder.GetInt(148004), ManifestKeyHolder.GetInt(148008)))
         TabIndexSetter.SetTabIndex(Me.txt_AuthNominalvalue, ManifestKeyHolder.GetInt(148012))
-        PickerTextSetter.SetTag(Me.txt_AuthNominalvalue, ManifestDataHolder.GetString2(241583))
+        PickerTagSetter.SetTag(Me.txt_AuthNominalvalue, ManifestDataHolder.GetString2(241583))
         TextBoxAlignSetter.SetTextAlign(Me.txt_AuthNominalvalue, CType(ManifestKeyHolder.GetInt(148016), System.Windows.Forms.HorizontalAlignment))
         '
         'txt_AuthShareNum
@@ -2144,7 +2144,7 @@ Partial Class Frm_Detailsofsharecapital
         Me.txt_AuthShareNum.MandatoryField = ManifestKeyHolder.GetInt(148044) <> 0
         Me.txt_AuthShareNum.Max = ManifestKeyHolder.GetConstant(148048)
         Me.txt_AuthShareNum.Min = ManifestKeyHolder.GetConstant(148056)
-        TextSetter.SetName(Me.txt_AuthShareNum, ManifestDataHolder.GetString2(241616))
+        ControlNameSetter.SetName(Me.txt_AuthShareNum, ManifestDataHolder.GetString2(241616))
         Me.txt_AuthShareNum.OnEnterBackMoveFocus = ManifestKeyHolder.GetInt(148064) <> 0
         Me.txt_AuthShareNum.OnLeftRightMoveFocus = ManifestKeyHolder.GetInt(148068) <> 0
         Me.txt_AuthShareNum.Precision = CType(ManifestKeyHolder.GetInt(148072), Microsoft.Web.WebUtil.WebTextBox.PRECISION_SETTINGS)
@@ -2155,7 +2155,7 @@ Partial Class Frm_Detailsofsharecapital
         Me.txt_AuthShareNum.ShowMessage = ManifestKeyHolder.GetInt(148084) <> 0
         SizeSetter.SetSize(Me.txt_AuthShareNum, New System.Drawing.Size(ManifestKeyHolder.GetInt(148088), ManifestKeyHolder.GetInt(148092)))
         TabIndexSetter.SetTabIndex(Me.txt_AuthShareNum, ManifestKeyHolder.GetInt(148096))
-        PickerTextSetter.SetTag(Me.txt_AuthShareNum, ManifestDataHolder.GetString2(241649))
+        PickerTagSetter.SetTag(Me.txt_AuthShareNum, ManifestDataHolder.GetString2(241649))
         TextBoxAlignSetter.SetTextAlign(Me.txt_AuthShareNum, CType(ManifestKeyHolder.GetInt(148100), System.Windows.Forms.HorizontalAlignment))
         '
         'Label8
@@ -2164,7 +2164,7 @@ Partial Class Frm_Detailsofsharecapital
         FontSetter.SetFont(Me.Label8, FontFactory.CreateFont(ManifestDataHolder.GetString2(33193), ManifestKeyHolder.DecodeFloat(148108), CType(ManifestKeyHolder.GetInt(148112), System.Drawing.FontStyle), CType(ManifestKeyHolder.GetInt(148116), System.Drawing.GraphicsUnit), CByte(ManifestKeyHolder.GetInt(148120))))
         BackColorSetter2.SetColor(Me.Label8, EmptyColorProvider.GetColor())
         LocationSetter.SetLocation(Me.Label8, New System.Drawing.Point(ManifestKeyHolder.GetInt(148124), ManifestKeyHolder.GetInt(148128)))
-        TextSetter.SetName(Me.Label8, ManifestDataHolder.GetString2(41527))
+        ControlNameSetter.SetName(Me.Label8, ManifestDataHolder.GetString2(41527))
         SizeSetter.SetSize(Me.Label8, New System.Drawing.Size(ManifestKeyHolder.GetInt(148132), ManifestKeyHolder.GetInt(148136)))
         TabIndexSetter.SetTabIndex(Me.Label8, ManifestKeyHolder.GetInt(148140))
         LabelTextSetter.SetText(Me.Label8, ManifestDataHolder.GetString2(241698))
@@ -2175,7 +2175,7 @@ Partial Class Frm_Detailsofsharecapital
         FontSetter.SetFont(Me.Label7, FontFactory.CreateFont(ManifestDataHolder.GetString2(33193), ManifestKeyHolder.DecodeFloat(148148), CType(ManifestKeyHolder.GetInt(148152), System.Drawing.FontStyle), CType(ManifestKeyHolder.GetInt(148156), System.Drawing.GraphicsUnit), CByte(ManifestKeyHolder.GetInt(148160))))
         BackColorSetter2.SetColor(Me.Label7, EmptyColorProvider.GetColor())
         LocationSetter.SetLocation(Me.Label7, New System.Drawing.Point(ManifestKeyHolder.GetInt(148164), ManifestKeyHolder.GetInt(148168)))
-        TextSetter.SetName(Me.Label7, ManifestDataHolder.GetString2(41540))
+        ControlNameSetter.SetName(Me.Label7, ManifestDataHolder.GetString2(41540))
         SizeSetter.SetSize(Me.Label7, New System.Drawing.Size(ManifestKeyHolder.GetInt(148172), ManifestKeyHolder.GetInt(148176)))
         TabIndexSetter.SetTabIndex(Me.Label7, ManifestKeyHolder.GetInt(148180))
         LabelTextSetter.SetText(Me.Label7, ManifestDataHolder.GetString2(241743))
@@ -2186,7 +2186,7 @@ Partial Class Frm_Detailsofsharecapital
         FontSetter.SetFont(Me.Label6, FontFactory.CreateFont(ManifestDataHolder.GetString2(33193), ManifestKeyHolder.DecodeFloat(148188), CType(ManifestKeyHolder.GetInt(148192), System.Drawing.FontStyle), CType(ManifestKeyHolder.GetInt(148196), System.Drawing.GraphicsUnit), CByte(ManifestKeyHolder.GetInt(148200))))
         BackColorSetter2.SetColor(Me.Label6, EmptyColorProvider.GetColor())
         LocationSetter.SetLocation(Me.Label6, New System.Drawing.Point(ManifestKeyHolder.GetInt(148204), ManifestKeyHolder.GetInt(148208)))
-        TextSetter.SetName(Me.Label6, ManifestDataHolder.GetString2(41616))
+        ControlNameSetter.SetName(Me.Label6, ManifestDataHolder.GetString2(41616))
         SizeSetter.SetSize(Me.Label6, New System.Drawing.Size(ManifestKeyHolder.GetInt(148212), ManifestKeyHolder.GetInt(148216)))
         TabIndexSetter.SetTabIndex(Me.Label6, ManifestKeyHolder.GetInt(148220))
         LabelTextSetter.SetText(Me.Label6, ManifestDataHolder.GetString2(241790))
@@ -2197,7 +2197,7 @@ Partial Class Frm_Detailsofsharecapital
         FontSetter.SetFont(Me.Label5, FontFactory.CreateFont(ManifestDataHolder.GetString2(33193), ManifestKeyHolder.DecodeFloat(148228), CType(ManifestKeyHolder.GetInt(148232), System.Drawing.FontStyle), CType(ManifestKeyHolder.GetInt(148236), System.Drawing.GraphicsUnit), CByte(ManifestKeyHolder.GetInt(148240))))
         BackColorSetter2.SetColor(Me.Label5, EmptyColorProvider.GetColor())
         LocationSetter.SetLocation(Me.Label5, New System.Drawing.Point(ManifestKeyHolder.GetInt(148244), ManifestKeyHolder.GetInt(148248)))
-        TextSetter.SetName(Me.Label5, ManifestDataHolder.GetString2(8977))
+        ControlNameSetter.SetName(Me.Label5, ManifestDataHolder.GetString2(8977))
         SizeSetter.SetSize(Me.Label5, New System.Drawing.Size(ManifestKeyHolder.GetInt(148252), ManifestKeyHolder.GetInt(148256)))
         TabIndexSetter.SetTabIndex(Me.Label5, ManifestKeyHolder.GetInt(148260))
         LabelTextSetter.SetText(Me.Label5, ManifestDataHolder.GetString2(241833))
@@ -2208,7 +2208,7 @@ Partial Class Frm_Detailsofsharecapital
         FontSetter.SetFont(Me.Label4, FontFactory.CreateFont(ManifestDataHolder.GetString2(33193), ManifestKeyHolder.DecodeFloat(148268), CType(ManifestKeyHolder.GetInt(148272), System.Drawing.FontStyle), CType(ManifestKeyHolder.GetInt(148276), System.Drawing.GraphicsUnit), CByte(ManifestKeyHolder.GetInt(148280))))
         BackColorSetter2.SetColor(Me.Label4, EmptyColorProvider.GetColor())
         LocationSetter.SetLocation(Me.Label4, New System.Drawing.Point(ManifestKeyHolder.GetInt(148284), ManifestKeyHolder.GetInt(148288)))
-        TextSetter.SetName(Me.Label4, ManifestDataHolder.GetString2(8943))
+        ControlNameSetter.SetName(Me.Label4, ManifestDataHolder.GetString2(8943))
         SizeSetter.SetSize(Me.Label4, New System.Drawing.Size(ManifestKeyHolder.GetInt(148292), ManifestKeyHolder.GetInt(148296)))
         TabIndexSetter.SetTabIndex(Me.Label4, ManifestKeyHolder.GetInt(148300))
         LabelTextSetter.SetText(Me.Label4, ManifestDataHolder.GetString2(221921))
@@ -2219,7 +2219,7 @@ Partial Class Frm_Detailsofsharecapital
         FontSetter.SetFont(Me.lbl_msg, FontFactory.CreateFont(ManifestDataHolder.GetString2(33193), ManifestKeyHolder.DecodeFloat(148308), CType(ManifestKeyHolder.GetInt(148312), System.Drawing.FontStyle), CType(ManifestKeyHolder.GetInt(148316), System.Drawing.GraphicsUnit), CByte(ManifestKeyHolder.GetInt(148320))))
         BackColorSetter2.SetColor(Me.lbl_msg, EmptyColorProvider.GetColor())
         LocationSetter.SetLocation(Me.lbl_msg, New System.Drawing.Point(ManifestKeyHolder.GetInt(148324), ManifestKeyHolder.GetInt(148328)))
-        TextSetter.SetName(Me.lbl_msg, ManifestDataHolder.GetString2(149438))
+        ControlNameSetter.SetName(Me.lbl_msg, ManifestDataHolder.GetString2(149438))
         SizeSetter.SetSize(Me.lbl_msg, New System.Drawing.Size(ManifestKeyHolder.GetInt(148332), ManifestKeyHolder.GetInt(148336)))
         TabIndexSetter.SetTabIndex(Me.lbl_msg, ManifestKeyHolder.GetInt(148340))
         '
@@ -2229,7 +2229,7 @@ Partial Class Frm_Detailsofsharecapital
         FontSetter.SetFont(Me.Label3, FontFactory.CreateFont(ManifestDataHolder.GetString2(33193), ManifestKeyHolder.DecodeFloat(148348), CType(ManifestKeyHolder.GetInt(148352), System.Drawing.FontStyle), CType(ManifestKeyHolder.GetInt(148356), System.Drawing.GraphicsUnit), CByte(ManifestKeyHolder.GetInt(148360))))
         BackColorSetter2.SetColor(Me.Label3, EmptyColorProvider.GetColor())
         LocationSetter.SetLocation(Me.Label3, New System.Drawing.Point(ManifestKeyHolder.GetInt(148364), ManifestKeyHolder.GetInt(148368)))
-        TextSetter.SetName(Me.Label3, ManifestDataHolder.GetString2(8907))
+        ControlNameSetter.SetName(Me.Label3, ManifestDataHolder.GetString2(8907))
         SizeSetter.SetSize(Me.Label3, New System.Drawing.Size(ManifestKeyHolder.GetInt(148372), ManifestKeyHolder.GetInt(148376)))
         TabIndexSetter.SetTabIndex(Me.Label3, ManifestKeyHolder.GetInt(148380))
         LabelTextSetter.SetText(Me.Label3, ManifestDataHolder.GetString2(241874))
@@ -2240,7 +2240,7 @@ Partial Class Frm_Detailsofsharecapital
         FontSetter.SetFont(Me.Label2, FontFactory.CreateFont(ManifestDataHolder.GetString2(33193), ManifestKeyHolder.DecodeFloat(148388), CType(ManifestKeyHolder.GetInt(148392), System.Drawing.FontStyle), CType(ManifestKeyHolder.GetInt(148396), System.Drawing.GraphicsUnit), CByte(ManifestKeyHolder.GetInt(148400))))
         BackColorSetter2.SetColor(Me.Label2, EmptyColorProvider.GetColor())
         LocationSetter.SetLocation(Me.Label2, New System.Drawing.Point(ManifestKeyHolder.GetInt(148404), ManifestKeyHolder.GetInt(148408)))
-        TextSetter.SetName(Me.Label2, ManifestDataHolder.GetString2(8873))
+        ControlNameSetter.SetName(Me.Label2, ManifestDataHolder.GetString2(8873))
         SizeSetter.SetSize(Me.Label2, New System.Drawing.Size(ManifestKeyHolder.GetInt(148412), ManifestKeyHolder.GetInt(148416)))
         TabIndexSetter.SetTabIndex(Me.Label2, ManifestKeyHolder.GetInt(148420))
         LabelTextSetter.SetText(Me.Label2, ManifestDataHolder.GetString2(241897))
@@ -2252,18 +2252,18 @@ Partial Class Frm_Detailsofsharecapital
         FormSizeSetter.SetClientSize(Me, New System.Drawing.Size(ManifestKeyHolder.GetInt(148436), ManifestKeyHolder.GetInt(148440)))
         ControlAdder.AddControl(ControlsAccessor.GetFormControls(Me), Me.GradientPanel1)
         ControlBoxSetter.SetFlag(Me, ManifestKeyHolder.GetInt(148444) <> 0)
-        TextSetter.NameSetterForm(Me, ManifestDataHolder.GetString2(241946))
+        ControlNameSetter.NameSetterForm(Me, ManifestDataHolder.GetString2(241946))
         FormTextSetter.SetText(Me, ManifestDataHolder.GetString2(241997))
-        ControlVisibleSetter.ResumeLayout(Me.GradientPanel1, ManifestKeyHolder.GetInt(148448) <> 0)
+        ControlLayoutResumer.ResumeLayout(Me.GradientPanel1, ManifestKeyHolder.GetInt(148448) <> 0)
         ControlRefresher.PerformLayout(Me.GradientPanel1)
-        ControlVisibleSetter.ResumeLayout(Me.GroupBox2, ManifestKeyHolder.GetInt(148452) <> 0)
-        ControlVisibleSetter.ResumeLayout(Me.GroupBox1, ManifestKeyHolder.GetInt(148456) <> 0)
+        ControlLayoutResumer.ResumeLayout(Me.GroupBox2, ManifestKeyHolder.GetInt(148452) <> 0)
+        ControlLayoutResumer.ResumeLayout(Me.GroupBox1, ManifestKeyHolder.GetInt(148456) <> 0)
         ControlRefresher.PerformLayout(Me.GroupBox1)
-        ControlVisibleSetter.ResumeLayout(Me.GroupBox4, ManifestKeyHolder.GetInt(148460) <> 0)
+        ControlLayoutResumer.ResumeLayout(Me.GroupBox4, ManifestKeyHolder.GetInt(148460) <> 0)
         ControlRefresher.PerformLayout(Me.GroupBox4)
-        ControlVisibleSetter.ResumeLayout(Me.GroupBox3, ManifestKeyHolder.GetInt(148464) <> 0)
+        ControlLayoutResumer.ResumeLayout(Me.GroupBox3, ManifestKeyHolder.GetInt(148464) <> 0)
         ControlRefresher.PerformLayout(Me.GroupBox3)
-        ControlVisibleSetter.ResumeFormLayout(Me, ManifestKeyHolder.GetInt(148468) <> 0)
+        ControlLayoutResumer.ResumeFormLayout(Me, ManifestKeyHolder.GetInt(148468) <> 0)
 
     End Sub
 End Class

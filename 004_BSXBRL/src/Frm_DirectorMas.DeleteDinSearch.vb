@@ -127,7 +127,7 @@ Partial Public Class Frm_DirectorMas
                         If (CallByName(x("Address/Country"), ManifestDataHolder.GetString2(99158), CallType.Get) = "In") Then
                             cmb_country.Text = "INDIA"
                         Else
-                            cmb_country.Text = ComboValueReader.ISOCodeToName(CStr(x("Address/Country")))
+                            cmb_country.Text = UpperCaseConverter.ISOCodeToName(CStr(x("Address/Country")))
                         End If
                         Me.txt_Pan.Text = CStr(x("PAN"))
                         Me.txt_PinCode.Text = CStr(x("PinCode"))

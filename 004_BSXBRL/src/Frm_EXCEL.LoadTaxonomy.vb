@@ -21,7 +21,7 @@ Partial Public Class Frm_Excel
             For Each childNode As AdvancedDataGridView.TreeGridNode In node.Nodes
                 AddTaxonomyNodes(childNode, parentKey, table, parentText, depth, parentLevel, sheetName, filterKey)
                 If childNode.HasChildren Then
-                    App.NodeExpander.AddNode(App.DefaultCellStyleReader.GetDefaultCellStyle(childNode), App.NodeStyleColorProvider.CreateDefault())
+                    App.ChildNodeAdder.AddNode(App.DefaultCellStyleReader.GetDefaultCellStyle(childNode), App.NodeStyleColorProvider.CreateDefault())
                 End If
             Next
         ElseIf App.RowSelector2.Select(table, App.FilterBuilder.BuildFilter(App.ManifestDataHolder.GetString2(26021), App.IndexFormatter.ToText(parentKey))).Length = App.ManifestKeyHolder.GetInt(218372) Then
@@ -30,7 +30,7 @@ Partial Public Class Frm_Excel
             ' level is folded into its parent.
             AddTaxonomyNodes(node, App.IntConverter.ToInteger(App.RowFieldReader.GetColumnValue(App.RowSelector2.Select(table, App.FilterBuilder.BuildFilter(App.ManifestDataHolder.GetString2(26021), App.IndexFormatter.ToText(parentKey)))(App.ManifestKeyHolder.GetInt(218376)), App.ManifestDataHolder.GetString2(26016))), table, parentText, depth, parentLevel, sheetName, filterKey)
             If node.HasChildren Then
-                App.NodeExpander.AddNode(App.DefaultCellStyleReader.GetDefaultCellStyle(node), App.NodeStyleColorProvider.CreateDefault())
+                App.ChildNodeAdder.AddNode(App.DefaultCellStyleReader.GetDefaultCellStyle(node), App.NodeStyleColorProvider.CreateDefault())
             End If
         Else
             ' Every recursive call passes depth on unchanged, so this depth test gives the same
@@ -56,7 +56,7 @@ Partial Public Class Frm_Excel
                     ' The node just added is read back counting from the end of the child list,
                     ' which relies on Add placing the new node last.
                     Dim newNode As AdvancedDataGridView.TreeGridNode = node.Nodes(node.Nodes.Count - App.ManifestKeyHolder.GetInt(218412))
-                    App.NodeStyler.SetTag(newNode, App.ListFactory.CreateStyle())
+                    App.NodeTagSetter.SetTag(newNode, App.ListFactory.CreateStyle())
 
                     Dim nodeKey As String
                     Dim args As Object() = New Object(App.ManifestKeyHolder.GetInt(218416) - 1) {}
@@ -75,7 +75,7 @@ Partial Public Class Frm_Excel
                     callArgs(App.ManifestKeyHolder.GetInt(218452)) = App.ManifestKeyHolder.GetInt(218456)
                     ' nodeKey is read back from the node's cells and drives the export lookup
                     ' below.
-                    nodeKey = App.StringConverter.ToText(App.MethodInvoker.InvokeGet(App.NodeAccessor.GetCells(newNode), callArgs, Nothing))
+                    nodeKey = App.StringConverter.ToText(App.LateIndexReader.InvokeGet(App.NodeAccessor.GetCells(newNode), callArgs, Nothing))
                     App.CellWriter.SetValue(App.CellCollectionAccessor.GetCell(newNode.Cells, App.ManifestKeyHolder.GetInt(218460)), App.TextNormalizer.Normalize(App.StringConverter2.AsString(App.KeyConverter.ToKey(App.RowFieldReader.GetColumnValue(row, App.ManifestDataHolder.GetString2(27604))))))
 
                     Dim taxRow As DataRow
@@ -268,17 +268,17 @@ Partial Public Class Frm_Excel
                     ' comparison, so the three constants set the expected pattern. And evaluates
                     ' all three tests.
                     If If(App.StringMatcher.Contains(App.TextNormalizer.Normalize(App.StringConverter2.AsString(App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(row, App.ManifestDataHolder.GetString2(79519)))))), App.ManifestDataHolder.GetString2(129509)), 1, 0) = App.ManifestKeyHolder.GetInt(219044) And If(App.StringMatcher.Contains(App.TextNormalizer.Normalize(App.StringConverter2.AsString(App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(row, App.ManifestDataHolder.GetString2(79519)))))), App.ManifestDataHolder.GetString2(158472)), 1, 0) = App.ManifestKeyHolder.GetInt(219048) And If(App.StringMatcher.Contains(App.TextNormalizer.Normalize(App.StringConverter2.AsString(App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(row, App.ManifestDataHolder.GetString2(79519)))))), App.ManifestDataHolder.GetString2(158501)), 1, 0) = App.ManifestKeyHolder.GetInt(219052) Then
-                        App.NodeExpander.AddNode(App.DefaultCellStyleReader.GetDefaultCellStyle(newNode), App.NodeStyleColorProvider.CreateDefault())
+                        App.ChildNodeAdder.AddNode(App.DefaultCellStyleReader.GetDefaultCellStyle(newNode), App.NodeStyleColorProvider.CreateDefault())
                     End If
 
                     callArgs = New Object(App.ManifestKeyHolder.GetInt(219060) - 1) {}
                     callArgs(App.ManifestKeyHolder.GetInt(219064)) = App.ManifestKeyHolder.GetInt(219068)
                     ' Only the first node seen for a key records its path. A later node with the
                     ' same key leaves the stored path as it is.
-                    If App.HashLookup.GetValue(_fullPathTable, App.KeyConverter.ToKey(App.MethodInvoker.InvokeGet(App.NodeAccessor.GetCells(newNode), callArgs, Nothing))) Is Nothing Then
+                    If App.HashLookup.GetValue(_fullPathTable, App.KeyConverter.ToKey(App.LateIndexReader.InvokeGet(App.NodeAccessor.GetCells(newNode), callArgs, Nothing))) Is Nothing Then
                         callArgs = New Object(App.ManifestKeyHolder.GetInt(219072) - 1) {}
                         callArgs(App.ManifestKeyHolder.GetInt(219076)) = App.ManifestKeyHolder.GetInt(219080)
-                        App.HashAdder.AddEntry(_fullPathTable, App.KeyConverter.ToKey(App.MethodInvoker.InvokeGet(App.NodeAccessor.GetCells(newNode), callArgs, Nothing)), tgv_Taxonomy.FullIndexPath(newNode))
+                        App.HashAdder.AddEntry(_fullPathTable, App.KeyConverter.ToKey(App.LateIndexReader.InvokeGet(App.NodeAccessor.GetCells(newNode), callArgs, Nothing)), tgv_Taxonomy.FullIndexPath(newNode))
                     End If
 
                     callArgs = New Object(App.ManifestKeyHolder.GetInt(219084) - 1) {}
@@ -287,14 +287,14 @@ Partial Public Class Frm_Excel
                     ' cell's current value, so matches accumulate. For example, a cell at 0 with
                     ' matching amounts 100 and 250 ends at 350. With no match, the cell keeps what
                     ' it held.
-                    For Each amountRow As DataRow In App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.GetTables(App.AppSettings.ExportData), App.ManifestDataHolder.GetString2(12130)), App.FilterBuilder2.BuildFilter(App.ManifestDataHolder.GetString2(12716), App.SessionState.ToStr(App.ValueUnwrapper.GetObject(App.MethodInvoker.InvokeGet(App.NodeAccessor.GetCells(newNode), callArgs, Nothing))), App.ManifestDataHolder.GetString2(21329), App.AppSettings.DefaultDateFormat))
+                    For Each amountRow As DataRow In App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.GetTables(App.AppSettings.ExportData), App.ManifestDataHolder.GetString2(12130)), App.FilterBuilder2.BuildFilter(App.ManifestDataHolder.GetString2(12716), App.SessionState.ToStr(App.ValueUnwrapper.GetObject(App.LateIndexReader.InvokeGet(App.NodeAccessor.GetCells(newNode), callArgs, Nothing))), App.ManifestDataHolder.GetString2(21329), App.AppSettings.DefaultDateFormat))
                         App.CellWriter.SetValue(App.CellCollectionAccessor.GetCell(newNode.Cells, App.ManifestKeyHolder.GetInt(219100)), App.DoubleConverter.ToDouble(App.ValueUnwrapper.GetObject(App.CellValueReader.GetCellValue(App.CellCollectionAccessor.GetCell(newNode.Cells, App.ManifestKeyHolder.GetInt(219104))))) + App.DoubleConverter.ToDouble(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(amountRow, App.ManifestDataHolder.GetString2(21383)))))
                     Next
 
                     callArgs = New Object(App.ManifestKeyHolder.GetInt(219112) - 1) {}
                     callArgs(App.ManifestKeyHolder.GetInt(219116)) = App.ManifestKeyHolder.GetInt(219120)
                     ' Same running sum, with DefaultNumberFormat as the second filter value.
-                    For Each amountRow As DataRow In App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.GetTables(App.AppSettings.ExportData), App.ManifestDataHolder.GetString2(12130)), App.FilterBuilder2.BuildFilter(App.ManifestDataHolder.GetString2(12716), App.SessionState.ToStr(App.ValueUnwrapper.GetObject(App.MethodInvoker.InvokeGet(App.NodeAccessor.GetCells(newNode), callArgs, Nothing))), App.ManifestDataHolder.GetString2(21329), App.AppSettings.DefaultNumberFormat))
+                    For Each amountRow As DataRow In App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.GetTables(App.AppSettings.ExportData), App.ManifestDataHolder.GetString2(12130)), App.FilterBuilder2.BuildFilter(App.ManifestDataHolder.GetString2(12716), App.SessionState.ToStr(App.ValueUnwrapper.GetObject(App.LateIndexReader.InvokeGet(App.NodeAccessor.GetCells(newNode), callArgs, Nothing))), App.ManifestDataHolder.GetString2(21329), App.AppSettings.DefaultNumberFormat))
                         App.CellWriter.SetValue(App.CellCollectionAccessor.GetCell(newNode.Cells, App.ManifestKeyHolder.GetInt(219128)), App.DoubleConverter.ToDouble(App.ValueUnwrapper.GetObject(App.CellValueReader.GetCellValue(App.CellCollectionAccessor.GetCell(newNode.Cells, App.ManifestKeyHolder.GetInt(219132))))) + App.DoubleConverter.ToDouble(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(amountRow, App.ManifestDataHolder.GetString2(21383)))))
                     Next
 
@@ -317,7 +317,7 @@ Partial Public Class Frm_Excel
                     rowValues(App.ManifestKeyHolder.GetInt(219172)) = App.RowFieldReader.GetColumnValue(row, App.ManifestDataHolder.GetString2(28060))
                     callArgs = New Object(App.ManifestKeyHolder.GetInt(219180) - 1) {}
                     callArgs(App.ManifestKeyHolder.GetInt(219184)) = App.ManifestKeyHolder.GetInt(219188)
-                    rowValues(App.ManifestKeyHolder.GetInt(219176)) = App.MethodInvoker.InvokeGet(App.NodeAccessor.GetCells(newNode), callArgs, Nothing)
+                    rowValues(App.ManifestKeyHolder.GetInt(219176)) = App.LateIndexReader.InvokeGet(App.NodeAccessor.GetCells(newNode), callArgs, Nothing)
                     rowValues(App.ManifestKeyHolder.GetInt(219192)) = ""
                     rowValues(App.ManifestKeyHolder.GetInt(219196)) = sheetName
                     rowValues(App.ManifestKeyHolder.GetInt(219200)) = filterKey
@@ -325,7 +325,7 @@ Partial Public Class Frm_Excel
                     rowValues(App.ManifestKeyHolder.GetInt(219212)) = App.RowFieldReader.GetColumnValue(row, App.ManifestDataHolder.GetString2(27604))
                     App.RowAdder.AddRow(App.RowCollectionProvider.GetRows(dt_taxonomy), rowValues)
                     rowStored = True
-                    App.TableRefresher.AcceptChanges(dt_taxonomy)
+                    App.TableChangesAccepter.AcceptChanges(dt_taxonomy)
 
                     callArgs = New Object(App.ManifestKeyHolder.GetInt(219216) - 1) {}
                     callArgs(App.ManifestKeyHolder.GetInt(219220)) = App.ManifestKeyHolder.GetInt(219224)
@@ -333,9 +333,9 @@ Partial Public Class Frm_Excel
                     ' new node's cell text, and parentLevel is the current _rowCounter, so every
                     ' child row stored in dt_taxonomy points back at this node's row number.
                     ' depth, sheetName and filterKey go down unchanged.
-                    AddTaxonomyNodes(newNode, App.IntConverter.ToInteger(App.RowFieldReader.GetColumnValue(row, App.ManifestDataHolder.GetString2(26016))), table, App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.MethodInvoker.InvokeGet(App.NodeAccessor.GetCells(newNode), callArgs, Nothing))), depth, _rowCounter, sheetName, filterKey)
+                    AddTaxonomyNodes(newNode, App.IntConverter.ToInteger(App.RowFieldReader.GetColumnValue(row, App.ManifestDataHolder.GetString2(26016))), table, App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.LateIndexReader.InvokeGet(App.NodeAccessor.GetCells(newNode), callArgs, Nothing))), depth, _rowCounter, sheetName, filterKey)
                     If newNode.HasChildren Then
-                        App.NodeExpander.AddNode(App.DefaultCellStyleReader.GetDefaultCellStyle(newNode), App.NodeStyleColorProvider.CreateDefault())
+                        App.ChildNodeAdder.AddNode(App.DefaultCellStyleReader.GetDefaultCellStyle(newNode), App.NodeStyleColorProvider.CreateDefault())
                     End If
                 Catch ex As Exception
                     App.ErrorLogger.LogException(ex)

@@ -96,7 +96,7 @@ Partial Public Class Frm_Excel
         Dim dt_ele As DataTable = App.TableLookup.GetTable(App.DataSetAccessor.GetTables(App.AppSettings.ExportData), App.ManifestDataHolder.GetString2(28232))
         ' The element rows are looked up by the key in e's cell. With no match, the method changes
         ' nothing.
-        Dim dr() As DataRow = App.RowSelector2.Select(dt_ele, App.FilterBuilder.BuildFilter(App.ManifestDataHolder.GetString2(28053), App.KeyConverter.ToKey(App.MethodInvoker.InvokeGet(App.NodeAccessor.GetCells(e), New Object() {App.ManifestKeyHolder.GetInt(230964)}, Nothing))))
+        Dim dr() As DataRow = App.RowSelector2.Select(dt_ele, App.FilterBuilder.BuildFilter(App.ManifestDataHolder.GetString2(28053), App.KeyConverter.ToKey(App.LateIndexReader.InvokeGet(App.NodeAccessor.GetCells(e), New Object() {App.ManifestKeyHolder.GetInt(230964)}, Nothing))))
 
         If dr.Length > App.ManifestKeyHolder.GetInt(230968) Then
 
@@ -158,7 +158,7 @@ Partial Public Class Frm_Excel
                                     ' then applies the replacement. The same prefix is joined to
                                     ' every sub-item path and to the subtotal key, so all keys
                                     ' built for one dt_tmp2 row share it.
-                                    st1_tmp1 = App.StringReplacer.Replace(App.TextConverter.Normalize(App.StringReplacer2.Substring(st1_tmp, App.ManifestKeyHolder.GetInt(231120), App.CharIndexFinder.IndexOf(st1_tmp, App.ManifestDataHolder.GetString2(379422)) + App.ManifestKeyHolder.GetInt(231124))), App.ManifestDataHolder.GetString2(330669), App.ManifestDataHolder.GetString2(12799))
+                                    st1_tmp1 = App.StringReplacer.Replace(App.TextConverter.Normalize(App.SubstringExtractor.Substring(st1_tmp, App.ManifestKeyHolder.GetInt(231120), App.CharIndexFinder.IndexOf(st1_tmp, App.ManifestDataHolder.GetString2(379422)) + App.ManifestKeyHolder.GetInt(231124))), App.ManifestDataHolder.GetString2(330669), App.ManifestDataHolder.GetString2(12799))
                                     ' Sub-items whose number equals the constant add nothing to
                                     ' the totals.
                                     For Each dr_tmp As DataRow In dr_min_sub_item2
@@ -183,7 +183,7 @@ Partial Public Class Frm_Excel
                                     ' The subtotal key is the prefix joined with node_min's cell
                                     ' value. Any dt_tmp2 rows with the same prefix each append
                                     ' their own set of rows under this one key.
-                                    st1_tmp = App.StringReplacer.Replace(App.KeyConverter.ToKey(App.StringJoiner.Join(st1_tmp_kj, App.MethodInvoker.InvokeGet(App.NodeAccessor.GetCells(node_min), New Object() {App.ManifestKeyHolder.GetInt(231156)}, Nothing))), App.ManifestDataHolder.GetString2(330669), App.ManifestDataHolder.GetString2(12799))
+                                    st1_tmp = App.StringReplacer.Replace(App.KeyConverter.ToKey(App.StringJoiner.Join(st1_tmp_kj, App.LateIndexReader.InvokeGet(App.NodeAccessor.GetCells(node_min), New Object() {App.ManifestKeyHolder.GetInt(231156)}, Nothing))), App.ManifestDataHolder.GetString2(330669), App.ManifestDataHolder.GetString2(12799))
                                     AddReportRow(st1_tmp, App.AppSettings.DefaultDateFormat)
                                     AddReportRow(st1_tmp, App.AppSettings.DefaultNumberFormat)
                                     AddReportRow(st1_tmp, App.AppSettings.DefaultCurrencyFormat)

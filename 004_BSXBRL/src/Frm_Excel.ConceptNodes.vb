@@ -69,13 +69,13 @@ Partial Public Class Frm_Excel
                             callArgs(App.ManifestKeyHolder.GetInt(223444)) = App.ManifestKeyHolder.GetInt(223448)
                             ' AddTaxonomyNodes receives the same parentNode. This path creates no
                             ' node of its own and logs no row for the ram row to dt_taxonomy.
-                            AddTaxonomyNodes(parentNode, parentKey, sourceTable, App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.MethodInvoker.InvokeGet(App.NodeAccessor.GetCells(parentNode), callArgs, Nothing))), App.ManifestKeyHolder.GetInt(223452), icnt, "", App.StringConverter.ToText(App.RowFieldReader.GetColumnValue(conceptRow, App.ManifestDataHolder.GetString2(21130))))
+                            AddTaxonomyNodes(parentNode, parentKey, sourceTable, App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.LateIndexReader.InvokeGet(App.NodeAccessor.GetCells(parentNode), callArgs, Nothing))), App.ManifestKeyHolder.GetInt(223452), icnt, "", App.StringConverter.ToText(App.RowFieldReader.GetColumnValue(conceptRow, App.ManifestDataHolder.GetString2(21130))))
                         Next
                         ' Runs once per ramRow against the same parentNode, so with several
                         ' ramRows this call repeats on that node. It is skipped while parentNode
                         ' has no children.
                         If parentNode.HasChildren Then
-                            App.NodeExpander.AddNode(App.DefaultCellStyleReader.GetDefaultCellStyle(parentNode), App.NodeStyleColorProvider.CreateDefault())
+                            App.ChildNodeAdder.AddNode(App.DefaultCellStyleReader.GetDefaultCellStyle(parentNode), App.NodeStyleColorProvider.CreateDefault())
                         End If
                     Next
                     ' Leaves before the general loop, so childRows selected above is never walked
@@ -124,7 +124,7 @@ Partial Public Class Frm_Excel
                             ' Anything that inserts into parentNode.Nodes between the Add and this
                             ' line would change which node gets styled.
                             Dim node As TreeGridNode = parentNode.Nodes(parentNode.Nodes.Count - App.ManifestKeyHolder.GetInt(223520))
-                            App.NodeStyler.SetTag(node, App.ListFactory.CreateStyle())
+                            App.NodeTagSetter.SetTag(node, App.ListFactory.CreateStyle())
                             callArgs = New Object(App.ManifestKeyHolder.GetInt(223524) - 1) {}
                             ' refRow is the same DataRow object as itemRow, not a copy. A
                             ' copy-back therefore writes into the row held by sourceTable, and
@@ -142,7 +142,7 @@ Partial Public Class Frm_Excel
                             End If
                             callArgs = New Object(App.ManifestKeyHolder.GetInt(223556) - 1) {}
                             callArgs(App.ManifestKeyHolder.GetInt(223560)) = App.ManifestKeyHolder.GetInt(223564)
-                            Dim nodeKey As String = App.StringConverter.ToText(App.MethodInvoker.InvokeGet(App.NodeAccessor.GetCells(node), callArgs, Nothing))
+                            Dim nodeKey As String = App.StringConverter.ToText(App.LateIndexReader.InvokeGet(App.NodeAccessor.GetCells(node), callArgs, Nothing))
                             App.CellWriter.SetValue(App.CellCollectionAccessor.GetCell(node.Cells, App.ManifestKeyHolder.GetInt(223568)), App.TextNormalizer.Normalize(App.StringConverter2.AsString(App.KeyConverter.ToKey(App.RowFieldReader.GetColumnValue(itemRow, App.ManifestDataHolder.GetString2(27604))))))
                             ' The count check and the indexed fetch below run the same selection
                             ' twice. They must keep the same filter, or the index can fall outside
@@ -298,10 +298,10 @@ Partial Public Class Frm_Excel
                             ' The first occurrence wins. A later node with the same cell key keeps
                             ' the path already stored, so _fullPathTable points at the first node
                             ' recorded for that key.
-                            If App.HashLookup.GetValue(_fullPathTable, App.KeyConverter.ToKey(App.MethodInvoker.InvokeGet(App.NodeAccessor.GetCells(node), callArgs, Nothing))) Is Nothing Then
+                            If App.HashLookup.GetValue(_fullPathTable, App.KeyConverter.ToKey(App.LateIndexReader.InvokeGet(App.NodeAccessor.GetCells(node), callArgs, Nothing))) Is Nothing Then
                                 callArgs = New Object(App.ManifestKeyHolder.GetInt(224084) - 1) {}
                                 callArgs(App.ManifestKeyHolder.GetInt(224088)) = App.ManifestKeyHolder.GetInt(224092)
-                                App.HashAdder.AddEntry(_fullPathTable, App.KeyConverter.ToKey(App.MethodInvoker.InvokeGet(App.NodeAccessor.GetCells(node), callArgs, Nothing)), tgv_Taxonomy.FullIndexPath(node))
+                                App.HashAdder.AddEntry(_fullPathTable, App.KeyConverter.ToKey(App.LateIndexReader.InvokeGet(App.NodeAccessor.GetCells(node), callArgs, Nothing)), tgv_Taxonomy.FullIndexPath(node))
                             End If
                             ' Keyed by the row's GetString2(26016) value, the first node wins. A
                             ' row reached again under another parent does not replace its stored
@@ -319,7 +319,7 @@ Partial Public Class Frm_Excel
                                 ' Original and current amounts come from the same
                                 ' GetString2(12130) table and the same node key. Only the
                                 ' AppSettings value paired with GetString2(21329) differs.
-                                Dim originalRows As DataRow() = App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.GetTables(App.AppSettings.ExportData), App.ManifestDataHolder.GetString2(12130)), App.FilterBuilder2.BuildFilter(App.ManifestDataHolder.GetString2(12716), App.SessionState.ToStr(App.ValueUnwrapper.GetObject(App.MethodInvoker.InvokeGet(App.NodeAccessor.GetCells(node), callArgs, Nothing))), App.ManifestDataHolder.GetString2(21329), App.AppSettings.Original))
+                                Dim originalRows As DataRow() = App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.GetTables(App.AppSettings.ExportData), App.ManifestDataHolder.GetString2(12130)), App.FilterBuilder2.BuildFilter(App.ManifestDataHolder.GetString2(12716), App.SessionState.ToStr(App.ValueUnwrapper.GetObject(App.LateIndexReader.InvokeGet(App.NodeAccessor.GetCells(node), callArgs, Nothing))), App.ManifestDataHolder.GetString2(21329), App.AppSettings.Original))
                                 For originalIndex As Integer = App.ManifestKeyHolder.GetInt(224116) To originalRows.Length - 1 Step App.ManifestKeyHolder.GetInt(224128)
                                     Dim originalRow As DataRow = originalRows(originalIndex)
                                     ' Each pass writes the value read from the cell plus the row's
@@ -330,7 +330,7 @@ Partial Public Class Frm_Excel
                                 Next
                                 callArgs = New Object(App.ManifestKeyHolder.GetInt(224132) - 1) {}
                                 callArgs(App.ManifestKeyHolder.GetInt(224136)) = App.ManifestKeyHolder.GetInt(224140)
-                                Dim currentRows As DataRow() = App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.GetTables(App.AppSettings.ExportData), App.ManifestDataHolder.GetString2(12130)), App.FilterBuilder2.BuildFilter(App.ManifestDataHolder.GetString2(12716), App.SessionState.ToStr(App.ValueUnwrapper.GetObject(App.MethodInvoker.InvokeGet(App.NodeAccessor.GetCells(node), callArgs, Nothing))), App.ManifestDataHolder.GetString2(21329), App.AppSettings.Current))
+                                Dim currentRows As DataRow() = App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.GetTables(App.AppSettings.ExportData), App.ManifestDataHolder.GetString2(12130)), App.FilterBuilder2.BuildFilter(App.ManifestDataHolder.GetString2(12716), App.SessionState.ToStr(App.ValueUnwrapper.GetObject(App.LateIndexReader.InvokeGet(App.NodeAccessor.GetCells(node), callArgs, Nothing))), App.ManifestDataHolder.GetString2(21329), App.AppSettings.Current))
                                 For currentIndex As Integer = App.ManifestKeyHolder.GetInt(224144) To currentRows.Length - 1 Step App.ManifestKeyHolder.GetInt(224156)
                                     Dim currentRow As DataRow = currentRows(currentIndex)
                                     App.CellWriter.SetValue(App.CellCollectionAccessor.GetCell(node.Cells, App.ManifestKeyHolder.GetInt(224148)), App.DoubleConverter.ToDouble(App.ValueUnwrapper.GetObject(App.CellValueReader.GetCellValue(App.CellCollectionAccessor.GetCell(node.Cells, App.ManifestKeyHolder.GetInt(224152))))) + App.DoubleConverter.ToDouble(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(currentRow, App.ManifestDataHolder.GetString2(21383)))))
@@ -355,7 +355,7 @@ Partial Public Class Frm_Excel
                             callArgs(App.ManifestKeyHolder.GetInt(224208)) = App.ManifestKeyHolder.GetInt(224212)
                             ' Read after all late-bound calls, so the logged key is the cell value
                             ' as those calls left it.
-                            taxonomyValues(keyPosition) = App.MethodInvoker.InvokeGet(App.NodeAccessor.GetCells(node), callArgs, Nothing)
+                            taxonomyValues(keyPosition) = App.LateIndexReader.InvokeGet(App.NodeAccessor.GetCells(node), callArgs, Nothing)
                             taxonomyValues(App.ManifestKeyHolder.GetInt(224216)) = ""
                             taxonomyValues(App.ManifestKeyHolder.GetInt(224220)) = ""
                             taxonomyValues(App.ManifestKeyHolder.GetInt(224224)) = App.RowFieldReader.GetColumnValue(conceptRow, App.ManifestDataHolder.GetString2(21130))
@@ -367,14 +367,14 @@ Partial Public Class Frm_Excel
                             ' The add and save happen for every row and before the nodes beneath
                             ' it are built. A failure deeper down does not remove this row's
                             ' entry.
-                            App.TableRefresher.AcceptChanges(dt_taxonomy)
+                            App.TableChangesAccepter.AcceptChanges(dt_taxonomy)
                             ' The list path descends through BuildTreeNodes. It passes the list
                             ' row's GetString2(128536) value and the counter just assigned.
                             BuildTreeNodes(node, App.IntConverter.ToInteger(App.RowFieldReader.GetColumnValue(itemRow, App.ManifestDataHolder.GetString2(26016))), sourceTable, App.IntConverter.ToInteger(App.RowFieldReader.GetColumnValue(listRow, App.ManifestDataHolder.GetString2(128536))), _rowCounter, "", App.StringConverter.ToText(App.RowFieldReader.GetColumnValue(conceptRow, App.ManifestDataHolder.GetString2(21130))))
                             ' Only a node that got children takes this step. A childless special
                             ' node is marked instead, and a childless ordinary node gets neither.
                             If node.HasChildren Then
-                                App.NodeExpander.AddNode(App.DefaultCellStyleReader.GetDefaultCellStyle(node), App.NodeStyleColorProvider.CreateDefault())
+                                App.ChildNodeAdder.AddNode(App.DefaultCellStyleReader.GetDefaultCellStyle(node), App.NodeStyleColorProvider.CreateDefault())
                             ElseIf isSpecial Then
                                 App.TreeNodeExpander.SetExpanded(node, App.ManifestKeyHolder.GetInt(224240) <> 0)
                             End If
@@ -438,7 +438,7 @@ Partial Public Class Frm_Excel
                         labelText = App.StringConverter2.AsString(App.StringSlicer.Substring(labelText, App.IndexFinder.IndexOf(labelText, App.ManifestDataHolder.GetString2(26361)) + App.ManifestKeyHolder.GetInt(224308)))
                     End If
                     App.CellWriter.SetValue(App.CellCollectionAccessor.GetCell(childNode.Cells, App.ManifestKeyHolder.GetInt(224312)), labelText)
-                    App.NodeStyler.SetTag(childNode, App.ListFactory.CreateStyle())
+                    App.NodeTagSetter.SetTag(childNode, App.ListFactory.CreateStyle())
                     callArgs = New Object(App.ManifestKeyHolder.GetInt(224316) - 1) {}
                     refRow = childRow
                     callArgs(App.ManifestKeyHolder.GetInt(224320)) = App.RowFieldReader.GetColumnValue(refRow, App.ManifestDataHolder.GetString2(26016))
@@ -450,7 +450,7 @@ Partial Public Class Frm_Excel
                     End If
                     callArgs = New Object(App.ManifestKeyHolder.GetInt(224348) - 1) {}
                     callArgs(App.ManifestKeyHolder.GetInt(224352)) = App.ManifestKeyHolder.GetInt(224356)
-                    Dim childKey As String = App.StringConverter.ToText(App.MethodInvoker.InvokeGet(App.NodeAccessor.GetCells(childNode), callArgs, Nothing))
+                    Dim childKey As String = App.StringConverter.ToText(App.LateIndexReader.InvokeGet(App.NodeAccessor.GetCells(childNode), callArgs, Nothing))
                     Dim keyCompare As Integer = App.StringComparer.CompareString(childKey, App.ManifestDataHolder.GetString2(373160), App.ManifestKeyHolder.GetInt(224360) <> 0)
                     ' Failures from here to the end of this Try are swallowed without skipping the
                     ' row. The node keeps whatever styling was applied before the failure, and the
@@ -590,10 +590,10 @@ Partial Public Class Frm_Excel
                         callArgs = New Object(App.ManifestKeyHolder.GetInt(224812) - 1) {}
                         callArgs(App.ManifestKeyHolder.GetInt(224816)) = App.ManifestKeyHolder.GetInt(224820)
                         ' As in the list path, the first node recorded for a key keeps its path.
-                        If App.HashLookup.GetValue(_fullPathTable, App.KeyConverter.ToKey(App.MethodInvoker.InvokeGet(App.NodeAccessor.GetCells(childNode), callArgs, Nothing))) Is Nothing Then
+                        If App.HashLookup.GetValue(_fullPathTable, App.KeyConverter.ToKey(App.LateIndexReader.InvokeGet(App.NodeAccessor.GetCells(childNode), callArgs, Nothing))) Is Nothing Then
                             callArgs = New Object(App.ManifestKeyHolder.GetInt(224824) - 1) {}
                             callArgs(App.ManifestKeyHolder.GetInt(224828)) = App.ManifestKeyHolder.GetInt(224832)
-                            App.HashAdder.AddEntry(_fullPathTable, App.KeyConverter.ToKey(App.MethodInvoker.InvokeGet(App.NodeAccessor.GetCells(childNode), callArgs, Nothing)), tgv_Taxonomy.FullIndexPath(childNode))
+                            App.HashAdder.AddEntry(_fullPathTable, App.KeyConverter.ToKey(App.LateIndexReader.InvokeGet(App.NodeAccessor.GetCells(childNode), callArgs, Nothing)), tgv_Taxonomy.FullIndexPath(childNode))
                         End If
                         If App.HashLookup.GetValue(_expandedNodes, App.KeyConverter.ToKey(App.RowFieldReader.GetColumnValue(childRow, App.ManifestDataHolder.GetString2(26016)))) Is Nothing Then
                             App.HashAdder.AddEntry(_expandedNodes, App.KeyConverter.ToKey(App.RowFieldReader.GetColumnValue(childRow, App.ManifestDataHolder.GetString2(26016))), tgv_Taxonomy.FullIndexPath(childNode))
@@ -647,7 +647,7 @@ Partial Public Class Frm_Excel
                                 End If
                                 callArgs = New Object(App.ManifestKeyHolder.GetInt(224932) - 1) {}
                                 callArgs(App.ManifestKeyHolder.GetInt(224936)) = App.ManifestKeyHolder.GetInt(224940)
-                                Dim originalRows As DataRow() = App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.GetTables(App.AppSettings.ExportData), App.ManifestDataHolder.GetString2(12130)), App.FilterBuilder2.BuildFilter(App.ManifestDataHolder.GetString2(12716), App.SessionState.ToStr(App.ValueUnwrapper.GetObject(App.MethodInvoker.InvokeGet(App.NodeAccessor.GetCells(childNode), callArgs, Nothing))), App.ManifestDataHolder.GetString2(21329), App.AppSettings.Original))
+                                Dim originalRows As DataRow() = App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.GetTables(App.AppSettings.ExportData), App.ManifestDataHolder.GetString2(12130)), App.FilterBuilder2.BuildFilter(App.ManifestDataHolder.GetString2(12716), App.SessionState.ToStr(App.ValueUnwrapper.GetObject(App.LateIndexReader.InvokeGet(App.NodeAccessor.GetCells(childNode), callArgs, Nothing))), App.ManifestDataHolder.GetString2(21329), App.AppSettings.Original))
                                 For originalIndex As Integer = App.ManifestKeyHolder.GetInt(224944) To originalRows.Length - 1 Step App.ManifestKeyHolder.GetInt(224956)
                                     Dim originalRow As DataRow = originalRows(originalIndex)
                                     ' Same running sum as in the list path, read back from the
@@ -656,7 +656,7 @@ Partial Public Class Frm_Excel
                                 Next
                                 callArgs = New Object(App.ManifestKeyHolder.GetInt(224960) - 1) {}
                                 callArgs(App.ManifestKeyHolder.GetInt(224964)) = App.ManifestKeyHolder.GetInt(224968)
-                                Dim currentRows As DataRow() = App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.GetTables(App.AppSettings.ExportData), App.ManifestDataHolder.GetString2(12130)), App.FilterBuilder2.BuildFilter(App.ManifestDataHolder.GetString2(12716), App.SessionState.ToStr(App.ValueUnwrapper.GetObject(App.MethodInvoker.InvokeGet(App.NodeAccessor.GetCells(childNode), callArgs, Nothing))), App.ManifestDataHolder.GetString2(21329), App.AppSettings.Current))
+                                Dim currentRows As DataRow() = App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.GetTables(App.AppSettings.ExportData), App.ManifestDataHolder.GetString2(12130)), App.FilterBuilder2.BuildFilter(App.ManifestDataHolder.GetString2(12716), App.SessionState.ToStr(App.ValueUnwrapper.GetObject(App.LateIndexReader.InvokeGet(App.NodeAccessor.GetCells(childNode), callArgs, Nothing))), App.ManifestDataHolder.GetString2(21329), App.AppSettings.Current))
                                 For currentIndex As Integer = App.ManifestKeyHolder.GetInt(224972) To currentRows.Length - 1 Step App.ManifestKeyHolder.GetInt(224984)
                                     Dim currentRow As DataRow = currentRows(currentIndex)
                                     App.CellWriter.SetValue(App.CellCollectionAccessor.GetCell(childNode.Cells, App.ManifestKeyHolder.GetInt(224976)), App.DoubleConverter.ToDouble(App.ValueUnwrapper.GetObject(App.CellValueReader.GetCellValue(App.CellCollectionAccessor.GetCell(childNode.Cells, App.ManifestKeyHolder.GetInt(224980))))) + App.DoubleConverter.ToDouble(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(currentRow, App.ManifestDataHolder.GetString2(21383)))))
@@ -685,7 +685,7 @@ Partial Public Class Frm_Excel
                     Dim keyPosition As Integer = App.ManifestKeyHolder.GetInt(225028)
                     callArgs = New Object(App.ManifestKeyHolder.GetInt(225032) - 1) {}
                     callArgs(App.ManifestKeyHolder.GetInt(225036)) = App.ManifestKeyHolder.GetInt(225040)
-                    taxonomyValues(keyPosition) = App.MethodInvoker.InvokeGet(App.NodeAccessor.GetCells(childNode), callArgs, Nothing)
+                    taxonomyValues(keyPosition) = App.LateIndexReader.InvokeGet(App.NodeAccessor.GetCells(childNode), callArgs, Nothing)
                     taxonomyValues(App.ManifestKeyHolder.GetInt(225044)) = ""
                     taxonomyValues(App.ManifestKeyHolder.GetInt(225048)) = ""
                     taxonomyValues(App.ManifestKeyHolder.GetInt(225052)) = ""
@@ -694,7 +694,7 @@ Partial Public Class Frm_Excel
                     App.RowAdder.AddRow(App.RowCollectionProvider.GetRows(dt_taxonomy), taxonomyValues)
                     ' Runs before the recursion, so this row's entry is already added and saved
                     ' when its children are logged.
-                    App.TableRefresher.AcceptChanges(dt_taxonomy)
+                    App.TableChangesAccepter.AcceptChanges(dt_taxonomy)
                     ' Recursion always passes an empty thisramvaluetype, so deeper levels select
                     ' children by key alone. _rowCounter is passed as icnt, so the children log
                     ' this row's counter. HasChildren is tested after the call, so it sees the
@@ -703,7 +703,7 @@ Partial Public Class Frm_Excel
                     ' Same rule as in the list path: expand when children exist, otherwise mark
                     ' only special rows.
                     If childNode.HasChildren Then
-                        App.NodeExpander.AddNode(App.DefaultCellStyleReader.GetDefaultCellStyle(childNode), App.NodeStyleColorProvider.CreateDefault())
+                        App.ChildNodeAdder.AddNode(App.DefaultCellStyleReader.GetDefaultCellStyle(childNode), App.NodeStyleColorProvider.CreateDefault())
                     ElseIf isSpecialRow Then
                         App.TreeNodeExpander.SetExpanded(childNode, App.ManifestKeyHolder.GetInt(225068) <> 0)
                     End If

@@ -15,14 +15,14 @@ Partial Public Class Frm_Excel
                 ' table, and the same pattern recurs wherever a node cell is read below.
                 Dim currentArgs As Object() = New Object(App.ManifestKeyHolder.GetInt(232252) - 1) {}
                 currentArgs(App.ManifestKeyHolder.GetInt(232256)) = App.ManifestKeyHolder.GetInt(232260)
-                Dim currentKey As Object = App.MethodInvoker.InvokeGet(currentCells, currentArgs, Nothing)
+                Dim currentKey As Object = App.LateIndexReader.InvokeGet(currentCells, currentArgs, Nothing)
                 Dim rootCells As Object = App.NodeAccessor.GetCells(tgv_Taxonomy.Nodes(App.ManifestKeyHolder.GetInt(232264)))
                 Dim rootArgs As Object() = New Object(App.ManifestKeyHolder.GetInt(232268) - 1) {}
                 rootArgs(App.ManifestKeyHolder.GetInt(232272)) = App.ManifestKeyHolder.GetInt(232276)
 
                 ' Every option below is set only on this branch. Items untouched in a given pass
                 ' keep their visibility from the last time the menu was shown.
-                If App.RangeEquality.AreEqual(currentKey, App.MethodInvoker.InvokeGet(rootCells, rootArgs, Nothing), App.ManifestKeyHolder.GetInt(232280) <> 0) Then
+                If App.RangeEquality.AreEqual(currentKey, App.LateIndexReader.InvokeGet(rootCells, rootArgs, Nothing), App.ManifestKeyHolder.GetInt(232280) <> 0) Then
                     If App.AppSettings.ColumnCount <> App.ManifestKeyHolder.GetInt(232284) Then
                         App.MenuItemStateSetter.SetVisible(PriorPreviousYearToolStripMenuItem, App.ManifestKeyHolder.GetInt(232288) <> 0)
                     Else
@@ -63,7 +63,7 @@ Partial Public Class Frm_Excel
                     nodeArgs(App.ManifestKeyHolder.GetInt(232348)) = App.ManifestKeyHolder.GetInt(232352)
                     ' RemoveFootNote depends on how many export rows have this node's value in the
                     ' footnote column, compared with a threshold from the key table.
-                    If App.RowSelector2.Select(dt, App.FilterBuilder3.BuildFilter(footnoteColumn, App.SessionState.ToStr(App.ValueUnwrapper.GetObject(App.MethodInvoker.InvokeGet(nodeCells, nodeArgs, Nothing))), App.ManifestDataHolder.GetString2(12688))).Length > App.ManifestKeyHolder.GetInt(232356) Then
+                    If App.RowSelector2.Select(dt, App.FilterBuilder3.BuildFilter(footnoteColumn, App.SessionState.ToStr(App.ValueUnwrapper.GetObject(App.LateIndexReader.InvokeGet(nodeCells, nodeArgs, Nothing))), App.ManifestDataHolder.GetString2(12688))).Length > App.ManifestKeyHolder.GetInt(232356) Then
                         App.MenuItemStateSetter.SetVisible(RemoveFootNoteToolStripMenuItem, App.ManifestKeyHolder.GetInt(232360) <> 0)
                     Else
                         App.MenuItemStateSetter.SetVisible(RemoveFootNoteToolStripMenuItem, App.ManifestKeyHolder.GetInt(232364) <> 0)
@@ -91,13 +91,13 @@ Partial Public Class Frm_Excel
                     Dim tableCells As Object = App.NodeAccessor.GetCells(tgv_Taxonomy.CurrentNode)
                     Dim tableArgs As Object() = New Object(App.ManifestKeyHolder.GetInt(232416) - 1) {}
                     tableArgs(App.ManifestKeyHolder.GetInt(232420)) = App.ManifestKeyHolder.GetInt(232424)
-                    Dim isTable As Boolean = App.StringMatcher.Contains(App.KeyConverter.ToKey(App.MethodInvoker.InvokeGet(tableCells, tableArgs, Nothing)), App.ManifestDataHolder.GetString2(75870))
+                    Dim isTable As Boolean = App.StringMatcher.Contains(App.KeyConverter.ToKey(App.LateIndexReader.InvokeGet(tableCells, tableArgs, Nothing)), App.ManifestDataHolder.GetString2(75870))
                     Dim otherTableCells As Object = App.NodeAccessor.GetCells(tgv_Taxonomy.CurrentNode)
                     Dim otherTableArgs As Object() = New Object(App.ManifestKeyHolder.GetInt(232428) - 1) {}
                     otherTableArgs(App.ManifestKeyHolder.GetInt(232432)) = App.ManifestKeyHolder.GetInt(232436)
                     ' Or does not short-circuit, so the second cell read always runs even when
                     ' isTable is already True.
-                    If isTable Or App.StringMatcher.Contains(App.KeyConverter.ToKey(App.MethodInvoker.InvokeGet(otherTableCells, otherTableArgs, Nothing)), App.ManifestDataHolder.GetString2(218134)) Then
+                    If isTable Or App.StringMatcher.Contains(App.KeyConverter.ToKey(App.LateIndexReader.InvokeGet(otherTableCells, otherTableArgs, Nothing)), App.ManifestDataHolder.GetString2(218134)) Then
                         App.MenuItemStateSetter.SetVisible(GoToTableToolStripMenuItem, App.ManifestKeyHolder.GetInt(232440) <> 0)
                     Else
                         ' GoToNotes is reconsidered only when neither table text matched.
@@ -105,7 +105,7 @@ Partial Public Class Frm_Excel
                         Dim notesCells As Object = App.NodeAccessor.GetCells(tgv_Taxonomy.CurrentNode)
                         Dim notesArgs As Object() = New Object(App.ManifestKeyHolder.GetInt(232444) - 1) {}
                         notesArgs(App.ManifestKeyHolder.GetInt(232448)) = App.ManifestKeyHolder.GetInt(232452)
-                        If App.StringMatcher.Contains(App.KeyConverter.ToKey(App.MethodInvoker.InvokeGet(notesCells, notesArgs, Nothing)), App.ManifestDataHolder.GetString2(218000)) Then
+                        If App.StringMatcher.Contains(App.KeyConverter.ToKey(App.LateIndexReader.InvokeGet(notesCells, notesArgs, Nothing)), App.ManifestDataHolder.GetString2(218000)) Then
                             App.MenuItemStateSetter.SetVisible(GoToNotesToolStripMenuItem, App.ManifestKeyHolder.GetInt(232456) <> 0)
                         End If
                     End If
@@ -155,14 +155,14 @@ Partial Public Class Frm_Excel
         Dim nodeCells As Object = App.NodeAccessor.GetCells(tgv_Taxonomy.CurrentNode)
         Dim nodeArgs As Object() = New Object(App.ManifestKeyHolder.GetInt(232512) - 1) {}
         nodeArgs(App.ManifestKeyHolder.GetInt(232516)) = App.ManifestKeyHolder.GetInt(232520)
-        _maxLevel = App.IntConverter.ToInteger(App.MethodInvoker.InvokeGet(nodeCells, nodeArgs, Nothing))
+        _maxLevel = App.IntConverter.ToInteger(App.LateIndexReader.InvokeGet(nodeCells, nodeArgs, Nothing))
     End Sub
 
     Private Sub OnCellSelected(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs)
         Dim nodeCells As Object = App.NodeAccessor.GetCells(tgv_Taxonomy.CurrentNode)
         Dim nodeArgs As Object() = New Object(App.ManifestKeyHolder.GetInt(232524) - 1) {}
         nodeArgs(App.ManifestKeyHolder.GetInt(232528)) = App.ManifestKeyHolder.GetInt(232532)
-        _maxLevel = App.IntConverter.ToInteger(App.MethodInvoker.InvokeGet(nodeCells, nodeArgs, Nothing))
+        _maxLevel = App.IntConverter.ToInteger(App.LateIndexReader.InvokeGet(nodeCells, nodeArgs, Nothing))
     End Sub
     ''' <summary>
     ''' Clears a node's stored data. For each export row whose prefix column matches the node's
@@ -177,7 +177,7 @@ Partial Public Class Frm_Excel
             Dim nodeCells As Object = App.NodeAccessor.GetCells(dg)
             Dim nodeArgs As Object() = New Object(App.ManifestKeyHolder.GetInt(232536) - 1) {}
             nodeArgs(App.ManifestKeyHolder.GetInt(232540)) = App.ManifestKeyHolder.GetInt(232544)
-            Dim dtmain As DataRow() = App.RowSelector2.Select(dt, App.FilterBuilder3.BuildFilter(prefixColumn, App.SessionState.ToStr(App.ValueUnwrapper.GetObject(App.MethodInvoker.InvokeGet(nodeCells, nodeArgs, Nothing))), App.ManifestDataHolder.GetString2(12688)))
+            Dim dtmain As DataRow() = App.RowSelector2.Select(dt, App.FilterBuilder3.BuildFilter(prefixColumn, App.SessionState.ToStr(App.ValueUnwrapper.GetObject(App.LateIndexReader.InvokeGet(nodeCells, nodeArgs, Nothing))), App.ManifestDataHolder.GetString2(12688)))
 
             ' All of the work below runs once per matched row. With N matches, 3N rows are added
             ' to _sourceTable and dt_SaveData is saved N times. With no match, only the three grid
@@ -201,7 +201,7 @@ Partial Public Class Frm_Excel
                 Dim bsCells As Object = App.NodeAccessor.GetCells(dg)
                 Dim bsArgs As Object() = New Object(App.ManifestKeyHolder.GetInt(232572) - 1) {}
                 bsArgs(App.ManifestKeyHolder.GetInt(232576)) = App.ManifestKeyHolder.GetInt(232580)
-                bsValues(bsIndex) = App.MethodInvoker.InvokeGet(bsCells, bsArgs, Nothing)
+                bsValues(bsIndex) = App.LateIndexReader.InvokeGet(bsCells, bsArgs, Nothing)
                 bsValues(App.ManifestKeyHolder.GetInt(232584)) = ""
                 bsValues(App.ManifestKeyHolder.GetInt(232588)) = ""
                 ' The three appended rows differ only in this slot, which takes the date, number
@@ -217,7 +217,7 @@ Partial Public Class Frm_Excel
                 Dim plCells As Object = App.NodeAccessor.GetCells(dg)
                 Dim plArgs As Object() = New Object(App.ManifestKeyHolder.GetInt(232608) - 1) {}
                 plArgs(App.ManifestKeyHolder.GetInt(232612)) = App.ManifestKeyHolder.GetInt(232616)
-                plValues(plIndex) = App.MethodInvoker.InvokeGet(plCells, plArgs, Nothing)
+                plValues(plIndex) = App.LateIndexReader.InvokeGet(plCells, plArgs, Nothing)
                 plValues(App.ManifestKeyHolder.GetInt(232620)) = ""
                 plValues(App.ManifestKeyHolder.GetInt(232624)) = ""
                 plValues(App.ManifestKeyHolder.GetInt(232628)) = App.AppSettings.DefaultNumberFormat
@@ -231,7 +231,7 @@ Partial Public Class Frm_Excel
                 Dim cfCells As Object = App.NodeAccessor.GetCells(dg)
                 Dim cfArgs As Object() = New Object(App.ManifestKeyHolder.GetInt(232644) - 1) {}
                 cfArgs(App.ManifestKeyHolder.GetInt(232648)) = App.ManifestKeyHolder.GetInt(232652)
-                cfValues(cfIndex) = App.MethodInvoker.InvokeGet(cfCells, cfArgs, Nothing)
+                cfValues(cfIndex) = App.LateIndexReader.InvokeGet(cfCells, cfArgs, Nothing)
                 cfValues(App.ManifestKeyHolder.GetInt(232656)) = ""
                 cfValues(App.ManifestKeyHolder.GetInt(232660)) = ""
                 cfValues(App.ManifestKeyHolder.GetInt(232664)) = App.AppSettings.DefaultCurrencyFormat
@@ -244,10 +244,10 @@ Partial Public Class Frm_Excel
                 saveArgs(App.ManifestKeyHolder.GetInt(232672)) = App.ManifestKeyHolder.GetInt(232676)
                 ' Deletes every dt_SaveData row whose prefix column equals the node's value. The
                 ' save after the loop then persists the deletions.
-                For Each dr1 As DataRow In App.RowSelector2.Select(saveTable, App.FilterBuilder3.BuildFilter(saveColumn, App.SessionState.ToStr(App.ValueUnwrapper.GetObject(App.MethodInvoker.InvokeGet(saveCells, saveArgs, Nothing))), App.ManifestDataHolder.GetString2(12688)))
+                For Each dr1 As DataRow In App.RowSelector2.Select(saveTable, App.FilterBuilder3.BuildFilter(saveColumn, App.SessionState.ToStr(App.ValueUnwrapper.GetObject(App.LateIndexReader.InvokeGet(saveCells, saveArgs, Nothing))), App.ManifestDataHolder.GetString2(12688)))
                     App.RowDeleter.DeleteRow(dr1)
                 Next
-                App.TableRefresher.AcceptChanges(dt_SaveData)
+                App.TableChangesAccepter.AcceptChanges(dt_SaveData)
 
             Next
 
@@ -281,7 +281,7 @@ Partial Public Class Frm_Excel
                 Dim r As DialogResult = App.DialogRunner.ShowDialog(App.FormRegistry.WorddocForm)
             Else
                 ' A live, undisposed form is not shown again here. Only its visibility is read.
-                Dim isShown As Boolean = App.ComboValueReader2.IsVisible(App.FormRegistry.WorddocForm)
+                Dim isShown As Boolean = App.ControlFocuser.IsVisible(App.FormRegistry.WorddocForm)
             End If
 
         End If

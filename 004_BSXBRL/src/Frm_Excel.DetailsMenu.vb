@@ -31,11 +31,11 @@ Partial Public Class Frm_Excel
                         ClearCell(CStr(row2(Col_tbl_Elements_Attrib_Id)))
                     End If
                 Next
-                tgv_Taxonomy.CurrentNode.Cells(3).Value = NumberConverter.Format(SessionState.Clean(ColumnFilter.ComputeSum(dt_SaveData, "", Col_tbl_Elements_Element_Reference & "  like '%" & SessionState.ToStr(tgv_Taxonomy.CurrentNode.Tag(0)) & "" & AppSettings.DefaultDateFormat)))
-                tgv_Taxonomy.CurrentNode.Cells(4).Value = NumberConverter.Format(SessionState.Clean(ColumnFilter.ComputeSum(dt_SaveData, "", Col_tbl_Elements_Element_Reference & "  like '%" & SessionState.ToStr(tgv_Taxonomy.CurrentNode.Tag(0)) & "" & AppSettings.DefaultNumberFormat)))
+                tgv_Taxonomy.CurrentNode.Cells(3).Value = NumberConverter.Format(SessionState.Clean(ColumnSumCalculator.ComputeSum(dt_SaveData, "", Col_tbl_Elements_Element_Reference & "  like '%" & SessionState.ToStr(tgv_Taxonomy.CurrentNode.Tag(0)) & "" & AppSettings.DefaultDateFormat)))
+                tgv_Taxonomy.CurrentNode.Cells(4).Value = NumberConverter.Format(SessionState.Clean(ColumnSumCalculator.ComputeSum(dt_SaveData, "", Col_tbl_Elements_Element_Reference & "  like '%" & SessionState.ToStr(tgv_Taxonomy.CurrentNode.Tag(0)) & "" & AppSettings.DefaultNumberFormat)))
                 ' The third year column is used only when ColumnCount is 2. The same test guards
                 ' the third footnote write below.
-                If AppSettings.ColumnCount = 2 Then tgv_Taxonomy.CurrentNode.Cells(5).Value = NumberConverter.Format(SessionState.Clean(ColumnFilter.ComputeSum(dt_SaveData, "", Col_tbl_Elements_Element_Reference & "  like '%" & SessionState.ToStr(tgv_Taxonomy.CurrentNode.Tag(0)) & "" & AppSettings.DefaultCurrencyFormat)))
+                If AppSettings.ColumnCount = 2 Then tgv_Taxonomy.CurrentNode.Cells(5).Value = NumberConverter.Format(SessionState.Clean(ColumnSumCalculator.ComputeSum(dt_SaveData, "", Col_tbl_Elements_Element_Reference & "  like '%" & SessionState.ToStr(tgv_Taxonomy.CurrentNode.Tag(0)) & "" & AppSettings.DefaultCurrencyFormat)))
                 ' For dimensional keys, the parent's totals are refreshed before the node's own
                 ' totals are recalculated.
                 If Convert.ToString(tgv_Taxonomy.CurrentNode.Tag(0)).ToUpper.Contains(DIMENSIONAL_STR) Then

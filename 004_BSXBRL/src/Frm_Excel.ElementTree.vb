@@ -313,7 +313,7 @@ L3:
                     Dim tempr As String = App.SessionState.DecodeText(App.Base64Encoder.EncodeText( _
                         CStr(App.AppPaths2.StartupPath() & App.ManifestDataHolder.GetString2(3019) & rw.Item("Pid") & App.ManifestDataHolder.GetString2(156087))))
                     App.FormRegistry.WordForm = New Frm_Word
-                    App.FormDataBinder.SetMdiParent(App.FormRegistry.WordForm, App.FormRegistry.MainForm)
+                    App.MdiParentSetter.SetMdiParent(App.FormRegistry.WordForm, App.FormRegistry.MainForm)
                     App.FormRegistry.WordForm.SendOption1(1)
                     App.SessionState.ToStr(App.ManifestDataHolder.GetString2(82547), App.EnumLookup.GetInt(212348), App.EnumLookup.GetInt(212352))
                     App.FormRegistry.WordForm.Show()
@@ -331,7 +331,7 @@ L3:
                     Dim tempr As String = App.SessionState.DecodeText(App.Base64Encoder.EncodeText( _
                         CStr(App.AppPaths2.StartupPath() & App.ManifestDataHolder.GetString2(3019) & rw.Item("Pid") & App.ManifestDataHolder.GetString2(156087))))
                     App.FormRegistry.WordForm = New Frm_Word
-                    App.FormDataBinder.SetMdiParent(App.FormRegistry.WordForm, App.FormRegistry.MainForm)
+                    App.MdiParentSetter.SetMdiParent(App.FormRegistry.WordForm, App.FormRegistry.MainForm)
                     App.FormRegistry.WordForm.SendOption1(1)
                     App.SessionState.ToStr(App.ManifestDataHolder.GetString2(82547), App.EnumLookup.GetInt(212400), App.EnumLookup.GetInt(212404))
                     App.FormRegistry.WordForm.Show()
@@ -369,7 +369,7 @@ L3:
 
         If jbj.Length > 0 Then
             ' Only the first matching row decides the report kind.
-            Dim sa As String = App.ComboValueReader.ToUpper(App.StringConverter2.AsString(App.SessionState.Clean(jbj(0)(App.ManifestDataHolder.GetString2(158391)))))
+            Dim sa As String = App.UpperCaseConverter.ToUpper(App.StringConverter2.AsString(App.SessionState.Clean(jbj(0)(App.ManifestDataHolder.GetString2(158391)))))
             If sa = "MRI" Then
                 Dim frm As New ReoGridForm
                 frm.WindowState = FormWindowState.Maximized

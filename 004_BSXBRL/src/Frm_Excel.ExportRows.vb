@@ -41,7 +41,7 @@ Partial Public Class Frm_Excel
                         r.Delete()
                     Next
                     ' Saving happens once per matched export row, not once after the loop.
-                    TableRefresher.AcceptChanges(dt_SaveData)
+                    TableChangesAccepter.AcceptChanges(dt_SaveData)
                 Next
                 cwyj.Cells(ManifestKeyHolder.GetInt(225904)).Value = ""
                 SaveNodeEntry(cwyj, kmzb, kmjd, zsz, "", "")
@@ -60,7 +60,7 @@ Partial Public Class Frm_Excel
                     For Each r As DataRow In ajbx
                         r.Delete()
                     Next
-                    TableRefresher.AcceptChanges(dt_SaveData)
+                    TableChangesAccepter.AcceptChanges(dt_SaveData)
                 Next
                 cwyj.Cells(ManifestKeyHolder.GetInt(225960)).Value = ""
                 SaveNodeEntry(cwyj, kmzb, kmjd, "", dwz, "")
@@ -79,7 +79,7 @@ Partial Public Class Frm_Excel
                     For Each r As DataRow In ajbx
                         r.Delete()
                     Next
-                    TableRefresher.AcceptChanges(dt_SaveData)
+                    TableChangesAccepter.AcceptChanges(dt_SaveData)
                 Next
                 cwyj.Cells(ManifestKeyHolder.GetInt(226016)).Value = ""
                 SaveNodeEntry(cwyj, kmzb, kmjd, "", "", bbz)
@@ -106,7 +106,7 @@ Partial Public Class Frm_Excel
                     For Each r As DataRow In ajbx
                         r.Delete()
                     Next
-                    TableRefresher.AcceptChanges(dt_SaveData)
+                    TableChangesAccepter.AcceptChanges(dt_SaveData)
                 Next
                 ' The three cleared cells are on kmjd here, whereas the single-format branches
                 ' clear a cell on cwyj.
@@ -156,7 +156,7 @@ Partial Public Class Frm_Excel
 
                 ' When b is set, the node also becomes the grid's current cell.
                 If b Then
-                    TreeNodeValueSetter.SetCurrent(tgv_Taxonomy, kmjd.Cells(ManifestKeyHolder.GetInt(226216)))
+                    GridCurrentCellSetter.SetCurrent(tgv_Taxonomy, kmjd.Cells(ManifestKeyHolder.GetInt(226216)))
                     GridScrollPositioner.SetIndex(tgv_Taxonomy, CellIndexReader.GetIndex(kmjd.Cells(ManifestKeyHolder.GetInt(226220))) - ManifestKeyHolder.GetInt(226224))
                 End If
             End If
@@ -165,7 +165,7 @@ Partial Public Class Frm_Excel
     End Sub
 
     Private Sub ShowNodeInfo(ByVal sdgwe As AdvancedDataGridView.TreeGridNode)
-        StyleAppearanceSetter.Apply(DefaultCellStyleReader.GetDefaultCellStyle(sdgwe), EmptyArgsProvider.GetValue())
+        StyleAppearanceSetter.Apply(DefaultCellStyleReader.GetDefaultCellStyle(sdgwe), EmptyBackColorProvider.GetValue())
     End Sub
 
     ''' <summary>
@@ -174,13 +174,13 @@ Partial Public Class Frm_Excel
     ''' changed together.
     ''' </summary>
     Private Sub UpdateToolbarState(ByVal sender As Object, ByVal e As System.EventArgs)
-        Handler.SetSheetFlag(ComObjectAccess.Unwrap(SheetAccessor.GetWorksheet(ExcelControl)), ManifestKeyHolder.GetInt(226228) <> 0)
+        SheetProtectionToggler.SetSheetFlag(ComObjectAccess.Unwrap(SheetAccessor.GetWorksheet(ExcelControl)), ManifestKeyHolder.GetInt(226228) <> 0)
         SheetEnabledSetter.SetFlag(ComObjectAccess.Unwrap(SheetAccessor.GetWorksheet(ExcelControl)), ManifestKeyHolder.GetInt(226232) <> 0)
         SheetAccessEnabler.SetFlag(ComObjectAccess.Unwrap(SheetAccessor.GetWorksheet(ExcelControl)), ManifestKeyHolder.GetInt(226236) <> 0)
     End Sub
 
     Private Sub ResetToolbarState(ByVal sender As Object, ByVal e As System.EventArgs)
-        Handler.SetSheetFlag(ComObjectAccess.Unwrap(SheetAccessor.GetWorksheet(ExcelControl)), ManifestKeyHolder.GetInt(226240) <> 0)
+        SheetProtectionToggler.SetSheetFlag(ComObjectAccess.Unwrap(SheetAccessor.GetWorksheet(ExcelControl)), ManifestKeyHolder.GetInt(226240) <> 0)
         SheetEnabledSetter.SetFlag(ComObjectAccess.Unwrap(SheetAccessor.GetWorksheet(ExcelControl)), ManifestKeyHolder.GetInt(226244) <> 0)
         SheetAccessEnabler.SetFlag(ComObjectAccess.Unwrap(SheetAccessor.GetWorksheet(ExcelControl)), ManifestKeyHolder.GetInt(226248) <> 0)
     End Sub
@@ -202,7 +202,7 @@ Partial Public Class Frm_Excel
             ' The list is replaced even when some items failed, so failed items are dropped,
             ' not retried.
             _pendingItems = New ArrayList
-            Handler.SetSheetFlag(ComObjectAccess.Unwrap(SheetAccessor.GetWorksheet(ExcelControl)), ManifestKeyHolder.GetInt(226272) <> 0)
+            SheetProtectionToggler.SetSheetFlag(ComObjectAccess.Unwrap(SheetAccessor.GetWorksheet(ExcelControl)), ManifestKeyHolder.GetInt(226272) <> 0)
             SheetEnabledSetter.SetFlag(ComObjectAccess.Unwrap(SheetAccessor.GetWorksheet(ExcelControl)), ManifestKeyHolder.GetInt(226276) <> 0)
             SheetAccessEnabler.SetFlag(ComObjectAccess.Unwrap(SheetAccessor.GetWorksheet(ExcelControl)), ManifestKeyHolder.GetInt(226280) <> 0)
         Catch ex As Exception
@@ -293,7 +293,7 @@ Partial Public Class Frm_Excel
         Try
             Dim style As FontStyle = CType(ManifestKeyHolder.GetInt(226380), FontStyle)
             ' The fore colour is set before the font. Both go to the same cell style.
-            NodeExpander.AddNode(node.Cells(ManifestKeyHolder.GetInt(226384)).Style, ForeColorProvider.GetColor())
+            ChildNodeAdder.AddNode(node.Cells(ManifestKeyHolder.GetInt(226384)).Style, ForeColorProvider.GetColor())
             node.Cells(ManifestKeyHolder.GetInt(226388)).Style.Font = New Font(ManifestDataHolder.GetString2(33193), ManifestKeyHolder.DecodeFloat(226392), style)
         Catch ex As Exception
         End Try
@@ -313,7 +313,7 @@ Partial Public Class Frm_Excel
             ' Both node cells are empty and both balances equal the reference value. The node
             ' keeps its style's own colour, gets the fallback font and is left alone.
             If StringConverter2.AsString(SessionState.Clean(o.Cells(ManifestKeyHolder.GetInt(226396)).Value)) = "" And StringConverter2.AsString(SessionState.Clean(o.Cells(ManifestKeyHolder.GetInt(226408)).Value)) = "" And g = ManifestDataHolder.GetString2(45514) And i = ManifestDataHolder.GetString2(45514) Then
-                NodeExpander.AddNode(o.Cells(ManifestKeyHolder.GetInt(226436)).Style, StyleColorReader.GetColor(o.Cells(ManifestKeyHolder.GetInt(226440)).Style))
+                ChildNodeAdder.AddNode(o.Cells(ManifestKeyHolder.GetInt(226436)).Style, StyleColorReader.GetColor(o.Cells(ManifestKeyHolder.GetInt(226440)).Style))
                 ToggleNodeFontFallback(o)
                 Exit Sub
             End If
@@ -327,13 +327,13 @@ Partial Public Class Frm_Excel
                     If NumberConverter.Format(SessionState.Clean(o.Cells(ManifestKeyHolder.GetInt(226488)).Value)) = NumberConverter.Format(SessionState.Clean(g)) Then
                         ' The default colour is applied only when both node cells match their
                         ' balances. Any other case reaches the alert colour below.
-                        NodeExpander.AddNode(o.Cells(ManifestKeyHolder.GetInt(226492)).Style, DefaultStyle.GetColor())
+                        ChildNodeAdder.AddNode(o.Cells(ManifestKeyHolder.GetInt(226492)).Style, DefaultStyle.GetColor())
                         Exit Sub
                     End If
                 End If
-                NodeExpander.AddNode(o.Cells(ManifestKeyHolder.GetInt(226496)).Style, AlertStyle.GetColor())
+                ChildNodeAdder.AddNode(o.Cells(ManifestKeyHolder.GetInt(226496)).Style, AlertStyle.GetColor())
             ElseIf SessionState.Clean(KeyConverter.ToKey(o.Cells(ManifestKeyHolder.GetInt(226500)).Value)) = "" Or SessionState.Clean(KeyConverter.ToKey(o.Cells(ManifestKeyHolder.GetInt(226512)).Value)) = "" Or g = ManifestDataHolder.GetString2(45514) Or i = ManifestDataHolder.GetString2(45514) Then
-                NodeExpander.AddNode(o.Cells(ManifestKeyHolder.GetInt(226540)).Style, StyleColorReader.GetColor(o.Cells(ManifestKeyHolder.GetInt(226544)).Style))
+                ChildNodeAdder.AddNode(o.Cells(ManifestKeyHolder.GetInt(226540)).Style, StyleColorReader.GetColor(o.Cells(ManifestKeyHolder.GetInt(226544)).Style))
             End If
         Catch ex As Exception
             MessageBox.Show(ManifestDataHolder.GetString2(373556) & ExceptionFormatter.FormatMessage(ex))

@@ -32,7 +32,7 @@ Partial Public Class Frm_Excel
                 ' elements. The same pattern sizes every argument and part array below.
                 Dim originalArgs As Object() = New Object(ManifestKeyHolder.GetInt(228868) - 1) {}
                 originalArgs(ManifestKeyHolder.GetInt(228872)) = ManifestKeyHolder.GetInt(228876)
-                If RowSelector2.Select(originalTable, FilterBuilder2.BuildFilter(originalFilter, SessionState.ToStr(ValueUnwrapper.GetObject(App.MethodInvoker.InvokeGet(originalCells, originalArgs, Nothing))), ManifestDataHolder.GetString2(21329), AppSettings.Original)).Length > ManifestKeyHolder.GetInt(228880) Then
+                If RowSelector2.Select(originalTable, FilterBuilder2.BuildFilter(originalFilter, SessionState.ToStr(ValueUnwrapper.GetObject(App.LateIndexReader.InvokeGet(originalCells, originalArgs, Nothing))), ManifestDataHolder.GetString2(21329), AppSettings.Original)).Length > ManifestKeyHolder.GetInt(228880) Then
                     SetModifiedFont(node, ManifestKeyHolder.GetInt(228884))
                 End If
 
@@ -42,7 +42,7 @@ Partial Public Class Frm_Excel
                 Dim currentCells As Object = NodeAccessor.GetCells(node)
                 Dim currentArgs As Object() = New Object(ManifestKeyHolder.GetInt(228888) - 1) {}
                 currentArgs(ManifestKeyHolder.GetInt(228892)) = ManifestKeyHolder.GetInt(228896)
-                If RowSelector2.Select(currentTable, FilterBuilder2.BuildFilter(currentFilter, SessionState.ToStr(ValueUnwrapper.GetObject(App.MethodInvoker.InvokeGet(currentCells, currentArgs, Nothing))), ManifestDataHolder.GetString2(21329), AppSettings.Current)).Length > ManifestKeyHolder.GetInt(228900) Then
+                If RowSelector2.Select(currentTable, FilterBuilder2.BuildFilter(currentFilter, SessionState.ToStr(ValueUnwrapper.GetObject(App.LateIndexReader.InvokeGet(currentCells, currentArgs, Nothing))), ManifestDataHolder.GetString2(21329), AppSettings.Current)).Length > ManifestKeyHolder.GetInt(228900) Then
                     SetModifiedFont(node, ManifestKeyHolder.GetInt(228904))
                 End If
 
@@ -53,7 +53,7 @@ Partial Public Class Frm_Excel
                     Dim totalCells As Object = NodeAccessor.GetCells(node)
                     Dim totalArgs As Object() = New Object(ManifestKeyHolder.GetInt(228912) - 1) {}
                     totalArgs(ManifestKeyHolder.GetInt(228916)) = ManifestKeyHolder.GetInt(228920)
-                    If RowSelector2.Select(totalTable, FilterBuilder2.BuildFilter(totalFilter, SessionState.ToStr(ValueUnwrapper.GetObject(App.MethodInvoker.InvokeGet(totalCells, totalArgs, Nothing))), ManifestDataHolder.GetString2(21329), AppSettings.ElapsedSeconds)).Length > ManifestKeyHolder.GetInt(228924) Then
+                    If RowSelector2.Select(totalTable, FilterBuilder2.BuildFilter(totalFilter, SessionState.ToStr(ValueUnwrapper.GetObject(App.LateIndexReader.InvokeGet(totalCells, totalArgs, Nothing))), ManifestDataHolder.GetString2(21329), AppSettings.ElapsedSeconds)).Length > ManifestKeyHolder.GetInt(228924) Then
                         SetModifiedFont(node, ManifestKeyHolder.GetInt(228928))
                     End If
                 End If
@@ -66,8 +66,8 @@ Partial Public Class Frm_Excel
                 codeArgs(ManifestKeyHolder.GetInt(228936)) = ManifestKeyHolder.GetInt(228940)
                 ' A node whose code contains the marker gets the default color and skips every
                 ' check after this one.
-                If StringMatcher.Contains(TextNormalizer.Normalize(App.KeyConverter.ToKey(App.MethodInvoker.InvokeGet(codeCells, codeArgs, Nothing))), ManifestDataHolder.GetString2(334142)) Then
-                    NodeExpander.AddNode(DefaultCellStyleReader.GetDefaultCellStyle(node), NodeStyleColorProvider.CreateDefault())
+                If StringMatcher.Contains(TextNormalizer.Normalize(App.KeyConverter.ToKey(App.LateIndexReader.InvokeGet(codeCells, codeArgs, Nothing))), ManifestDataHolder.GetString2(334142)) Then
+                    ChildNodeAdder.AddNode(DefaultCellStyleReader.GetDefaultCellStyle(node), NodeStyleColorProvider.CreateDefault())
                     Continue For
                 End If
 
@@ -77,12 +77,12 @@ Partial Public Class Frm_Excel
                 periodArgs(ManifestKeyHolder.GetInt(228948)) = ManifestKeyHolder.GetInt(228952)
                 ' The same filter is run twice: once here to test for any match, and again below
                 ' to take one row by index. If this test fails, the index lookup is never reached.
-                If RowSelector2.Select(dt_taxonomy, FilterBuilder.BuildFilter(taxonomyFilter, App.KeyConverter.ToKey(App.MethodInvoker.InvokeGet(periodCells, periodArgs, Nothing)))).Length > ManifestKeyHolder.GetInt(228956) Then
+                If RowSelector2.Select(dt_taxonomy, FilterBuilder.BuildFilter(taxonomyFilter, App.KeyConverter.ToKey(App.LateIndexReader.InvokeGet(periodCells, periodArgs, Nothing)))).Length > ManifestKeyHolder.GetInt(228956) Then
                     Dim rowFilter As String = ManifestDataHolder.GetString2(377315)
                     Dim rowCells As Object = NodeAccessor.GetCells(node)
                     Dim rowArgs As Object() = New Object(ManifestKeyHolder.GetInt(228960) - 1) {}
                     rowArgs(ManifestKeyHolder.GetInt(228964)) = ManifestKeyHolder.GetInt(228968)
-                    Dim periodRow As DataRow = RowSelector2.Select(dt_taxonomy, FilterBuilder.BuildFilter(rowFilter, App.KeyConverter.ToKey(App.MethodInvoker.InvokeGet(rowCells, rowArgs, Nothing))))(ManifestKeyHolder.GetInt(228972))
+                    Dim periodRow As DataRow = RowSelector2.Select(dt_taxonomy, FilterBuilder.BuildFilter(rowFilter, App.KeyConverter.ToKey(App.LateIndexReader.InvokeGet(rowCells, rowArgs, Nothing))))(ManifestKeyHolder.GetInt(228972))
                     ' A marker in this cell picks which key columns of periodRow are matched in
                     ' the same table. A hit in either branch colors the node and skips the checks
                     ' that follow.
@@ -129,7 +129,7 @@ Partial Public Class Frm_Excel
                     Dim labelCells As Object = NodeAccessor.GetCells(node)
                     Dim labelArgs As Object() = New Object(ManifestKeyHolder.GetInt(229072) - 1) {}
                     labelArgs(ManifestKeyHolder.GetInt(229076)) = ManifestKeyHolder.GetInt(229080)
-                    Dim codeKey As String = FilterBuilder3.BuildFilter(codePrefix, NormalizeCode(StringConverter.ToText(App.MethodInvoker.InvokeGet(labelCells, labelArgs, Nothing))), ManifestDataHolder.GetString2(359735))
+                    Dim codeKey As String = FilterBuilder3.BuildFilter(codePrefix, NormalizeCode(StringConverter.ToText(App.LateIndexReader.InvokeGet(labelCells, labelArgs, Nothing))), ManifestDataHolder.GetString2(359735))
                     Dim ancestorLabel As String = FindAncestorLabel(node)
                     Dim labelTable As DataTable = TableLookup.GetTable(DataSetAccessor.GetTables(AppSettings.ExportData), ManifestDataHolder.GetString2(82950))
                     Dim labelParts As String() = New String(ManifestKeyHolder.GetInt(229084) - 1) {}
@@ -146,7 +146,7 @@ Partial Public Class Frm_Excel
                     Dim codeKeyCells As Object = NodeAccessor.GetCells(node)
                     Dim codeKeyArgs As Object() = New Object(ManifestKeyHolder.GetInt(229128) - 1) {}
                     codeKeyArgs(ManifestKeyHolder.GetInt(229132)) = ManifestKeyHolder.GetInt(229136)
-                    codeParts(ManifestKeyHolder.GetInt(229124)) = SessionState.ToStr(ValueUnwrapper.GetObject(App.MethodInvoker.InvokeGet(codeKeyCells, codeKeyArgs, Nothing)))
+                    codeParts(ManifestKeyHolder.GetInt(229124)) = SessionState.ToStr(ValueUnwrapper.GetObject(App.LateIndexReader.InvokeGet(codeKeyCells, codeKeyArgs, Nothing)))
                     codeParts(ManifestKeyHolder.GetInt(229140)) = ManifestDataHolder.GetString2(339998)
                     codeParts(ManifestKeyHolder.GetInt(229144)) = SessionState.AsText(codeKey)
                     codeParts(ManifestKeyHolder.GetInt(229148)) = ManifestDataHolder.GetString2(360228)
@@ -157,10 +157,10 @@ Partial Public Class Frm_Excel
                     If (labelFound Or RowSelector2.Select(codeTable, ArrayJoiner.JoinValues(codeParts)).Length > ManifestKeyHolder.GetInt(229152)) And (If(StringMatcher.Contains(TextNormalizer.Normalize(App.KeyConverter.ToKey(CellValueReader.GetCellValue(CellCollectionAccessor.GetCell(node.Cells, ManifestKeyHolder.GetInt(229156))))), TextNormalizer.NormalizeKey(ManifestDataHolder.GetString2(339580))), 1, 0) = ManifestKeyHolder.GetInt(229160)) Then
                         ' A matching node gets the default color. Every other node that reaches
                         ' this point gets the fore color at the end of this block.
-                        NodeExpander.AddNode(DefaultCellStyleReader.GetDefaultCellStyle(node), NodeStyleColorProvider.CreateDefault())
+                        ChildNodeAdder.AddNode(DefaultCellStyleReader.GetDefaultCellStyle(node), NodeStyleColorProvider.CreateDefault())
                         Continue For
                     End If
-                    NodeExpander.AddNode(DefaultCellStyleReader.GetDefaultCellStyle(node), ForeColorProvider.GetColor())
+                    ChildNodeAdder.AddNode(DefaultCellStyleReader.GetDefaultCellStyle(node), ForeColorProvider.GetColor())
                 End If
             Catch ex As Exception
             End Try
@@ -174,7 +174,7 @@ Partial Public Class Frm_Excel
         Dim cells As Object = NodeAccessor.GetCells(tgv_Taxonomy.CurrentNode)
         Dim cellArgs As Object() = New Object(ManifestKeyHolder.GetInt(229164) - 1) {}
         cellArgs(ManifestKeyHolder.GetInt(229168)) = ManifestKeyHolder.GetInt(229172)
-        _selectedCode = StringConverter.ToText(App.MethodInvoker.InvokeGet(cells, cellArgs, Nothing))
+        _selectedCode = StringConverter.ToText(App.LateIndexReader.InvokeGet(cells, cellArgs, Nothing))
         LabelTextSetter.SetText(StatusLabel, ManifestDataHolder.GetString2(377748))
     End Sub
 
@@ -198,7 +198,7 @@ Partial Public Class Frm_Excel
         Dim keyArgs As Object() = New Object(ManifestKeyHolder.GetInt(229200) - 1) {}
         keyArgs(ManifestKeyHolder.GetInt(229204)) = ManifestKeyHolder.GetInt(229208)
         ' The node's key is quoted the same way as the new value above.
-        sqlParts(ManifestKeyHolder.GetInt(229196)) = Replace(SessionState.ToStr(ValueUnwrapper.GetObject(App.MethodInvoker.InvokeGet(keyCells, keyArgs, Nothing))), "'", "''")
+        sqlParts(ManifestKeyHolder.GetInt(229196)) = Replace(SessionState.ToStr(ValueUnwrapper.GetObject(App.LateIndexReader.InvokeGet(keyCells, keyArgs, Nothing))), "'", "''")
         sqlParts(ManifestKeyHolder.GetInt(229212)) = ManifestDataHolder.GetString2(12688)
         Dim sql As String = ArrayJoiner.JoinValues(sqlParts)
         ' Or does not short-circuit, so both tests always run. A row count above the configured
@@ -217,7 +217,7 @@ Partial Public Class Frm_Excel
     End Sub
 
     Private Sub ShowNodeStatus(ByVal e As Object, ByVal f As EventArgs)
-        TreeNodeValueSetter.SetValue(tgv_Taxonomy, CellCollectionAccessor.GetCell(tgv_Taxonomy.CurrentNode.Cells, ManifestKeyHolder.GetInt(229232)))
+        GridCurrentCellSetter.SetValue(tgv_Taxonomy, CellCollectionAccessor.GetCell(tgv_Taxonomy.CurrentNode.Cells, ManifestKeyHolder.GetInt(229232)))
         App.EventLog.Write(ManifestDataHolder.GetString2(364970))
     End Sub
 
@@ -282,13 +282,13 @@ Partial Public Class Frm_Excel
             Dim factCells As Object = NodeAccessor.GetCells(tgv_Taxonomy.CurrentNode)
             Dim factArgs As Object() = New Object(ManifestKeyHolder.GetInt(229244) - 1) {}
             factArgs(ManifestKeyHolder.GetInt(229248)) = ManifestKeyHolder.GetInt(229252)
-            If RowSelector2.Select(factTable, FilterBuilder2.BuildFilter(factFilter, SessionState.ToStr(ValueUnwrapper.GetObject(App.MethodInvoker.InvokeGet(factCells, factArgs, Nothing))), ManifestDataHolder.GetString2(21329), AppSettings.Original)).Length > ManifestKeyHolder.GetInt(229256) Then
+            If RowSelector2.Select(factTable, FilterBuilder2.BuildFilter(factFilter, SessionState.ToStr(ValueUnwrapper.GetObject(App.LateIndexReader.InvokeGet(factCells, factArgs, Nothing))), ManifestDataHolder.GetString2(21329), AppSettings.Original)).Length > ManifestKeyHolder.GetInt(229256) Then
                 Dim rowTable As DataTable = TableLookup.GetTable(DataSetAccessor.GetTables(AppSettings.ExportData), ManifestDataHolder.GetString2(364744))
                 Dim rowFilter As String = ManifestDataHolder.GetString2(129004)
                 Dim rowCells As Object = NodeAccessor.GetCells(tgv_Taxonomy.CurrentNode)
                 Dim rowArgs As Object() = New Object(ManifestKeyHolder.GetInt(229260) - 1) {}
                 rowArgs(ManifestKeyHolder.GetInt(229264)) = ManifestKeyHolder.GetInt(229268)
-                dt_fr = App.KeyConverter.ToKey(RowFieldReader.GetColumnValue(RowSelector2.Select(rowTable, FilterBuilder2.BuildFilter(rowFilter, SessionState.ToStr(ValueUnwrapper.GetObject(App.MethodInvoker.InvokeGet(rowCells, rowArgs, Nothing))), ManifestDataHolder.GetString2(21329), AppSettings.Original))(ManifestKeyHolder.GetInt(229272)), ManifestDataHolder.GetString2(42269)))
+                dt_fr = App.KeyConverter.ToKey(RowFieldReader.GetColumnValue(RowSelector2.Select(rowTable, FilterBuilder2.BuildFilter(rowFilter, SessionState.ToStr(ValueUnwrapper.GetObject(App.LateIndexReader.InvokeGet(rowCells, rowArgs, Nothing))), ManifestDataHolder.GetString2(21329), AppSettings.Original))(ManifestKeyHolder.GetInt(229272)), ManifestDataHolder.GetString2(42269)))
             End If
             FormRegistry.AddTrailFootNoteForm = New frm_AddTrailFootNote
             FormRegistry.AddTrailFootNoteForm.editflag(ManifestDataHolder.GetString2(378044), dt_fr)
@@ -319,13 +319,13 @@ Partial Public Class Frm_Excel
             Dim factCells As Object = NodeAccessor.GetCells(tgv_Taxonomy.CurrentNode)
             Dim factArgs As Object() = New Object(ManifestKeyHolder.GetInt(229284) - 1) {}
             factArgs(ManifestKeyHolder.GetInt(229288)) = ManifestKeyHolder.GetInt(229292)
-            If RowSelector2.Select(factTable, FilterBuilder2.BuildFilter(factFilter, SessionState.ToStr(ValueUnwrapper.GetObject(App.MethodInvoker.InvokeGet(factCells, factArgs, Nothing))), ManifestDataHolder.GetString2(21329), AppSettings.Current)).Length > ManifestKeyHolder.GetInt(229296) Then
+            If RowSelector2.Select(factTable, FilterBuilder2.BuildFilter(factFilter, SessionState.ToStr(ValueUnwrapper.GetObject(App.LateIndexReader.InvokeGet(factCells, factArgs, Nothing))), ManifestDataHolder.GetString2(21329), AppSettings.Current)).Length > ManifestKeyHolder.GetInt(229296) Then
                 Dim rowTable As DataTable = TableLookup.GetTable(DataSetAccessor.GetTables(AppSettings.ExportData), ManifestDataHolder.GetString2(364744))
                 Dim rowFilter As String = ManifestDataHolder.GetString2(129004)
                 Dim rowCells As Object = NodeAccessor.GetCells(tgv_Taxonomy.CurrentNode)
                 Dim rowArgs As Object() = New Object(ManifestKeyHolder.GetInt(229300) - 1) {}
                 rowArgs(ManifestKeyHolder.GetInt(229304)) = ManifestKeyHolder.GetInt(229308)
-                dt_fr = App.KeyConverter.ToKey(RowFieldReader.GetColumnValue(RowSelector2.Select(rowTable, FilterBuilder2.BuildFilter(rowFilter, SessionState.ToStr(ValueUnwrapper.GetObject(App.MethodInvoker.InvokeGet(rowCells, rowArgs, Nothing))), ManifestDataHolder.GetString2(21329), AppSettings.Current))(ManifestKeyHolder.GetInt(229312)), ManifestDataHolder.GetString2(42269)))
+                dt_fr = App.KeyConverter.ToKey(RowFieldReader.GetColumnValue(RowSelector2.Select(rowTable, FilterBuilder2.BuildFilter(rowFilter, SessionState.ToStr(ValueUnwrapper.GetObject(App.LateIndexReader.InvokeGet(rowCells, rowArgs, Nothing))), ManifestDataHolder.GetString2(21329), AppSettings.Current))(ManifestKeyHolder.GetInt(229312)), ManifestDataHolder.GetString2(42269)))
             End If
             FormRegistry.AddTrailFootNoteForm = New frm_AddTrailFootNote
             FormRegistry.AddTrailFootNoteForm.editflag(ManifestDataHolder.GetString2(378044), dt_fr)
@@ -350,9 +350,9 @@ Partial Public Class Frm_Excel
     Private Sub ReloadTaxonomy3()
         Try
             Dim ds As DataTable = _remoteServer.GetDataTableNew1(AppSettings.Connection, ManifestDataHolder.GetString2(378053), AppSettings.ConnectionStatus)
-            ColumnTagger.Tag(ds, ManifestDataHolder.GetString2(364744))
-            If TableHasColumn.Check(DataSetAccessor.GetTables(AppSettings.ExportData), ManifestDataHolder.GetString2(364744)) Then
-                ColumnRemover.Remove(DataSetAccessor.GetTables(AppSettings.ExportData), ManifestDataHolder.GetString2(364744))
+            DataTableNameSetter.Tag(ds, ManifestDataHolder.GetString2(364744))
+            If TableExistenceChecker.Check(DataSetAccessor.GetTables(AppSettings.ExportData), ManifestDataHolder.GetString2(364744)) Then
+                DataTableRemover.Remove(DataSetAccessor.GetTables(AppSettings.ExportData), ManifestDataHolder.GetString2(364744))
                 TableCleaner.Clean(AppSettings.ExportData)
             End If
             TableAdder.Add(DataSetAccessor.GetTables(AppSettings.ExportData), ds)

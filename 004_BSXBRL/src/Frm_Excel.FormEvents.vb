@@ -17,19 +17,19 @@ Partial Public Class Frm_Excel
 			Dim elementCells As Object = AppHelpers.NodeAccessor.GetCells(node)
 			Dim elementArgs As Object() = New Object(AppHelpers.EnumLookup.GetInt(217068) - 1) {}
 			elementArgs(AppHelpers.EnumLookup.GetInt(217072)) = AppHelpers.EnumLookup.GetInt(217076)
-			Dim elementRows As DataRow() = AppHelpers.RowSelector2.Select(elementTable, AppHelpers.FilterBuilder3.BuildFilter(elementColumn, AppHelpers.SessionState.ToStr(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.MethodInvoker.InvokeGet(elementCells, elementArgs, Nothing))), AppHelpers.ManifestDataHolder.GetString2(12688)))
+			Dim elementRows As DataRow() = AppHelpers.RowSelector2.Select(elementTable, AppHelpers.FilterBuilder3.BuildFilter(elementColumn, AppHelpers.SessionState.ToStr(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.LateIndexReader.InvokeGet(elementCells, elementArgs, Nothing))), AppHelpers.ManifestDataHolder.GetString2(12688)))
 			Dim scheduleTable As DataTable = AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.GetTables(AppHelpers.AppSettings.ExportData), AppHelpers.ManifestDataHolder.GetString2(12650))
 			Dim scheduleColumn As String = AppHelpers.ManifestDataHolder.GetString2(364979)
 			Dim scheduleCells As Object = AppHelpers.NodeAccessor.GetCells(node)
 			Dim scheduleArgs As Object() = New Object(AppHelpers.EnumLookup.GetInt(217080) - 1) {}
 			scheduleArgs(AppHelpers.EnumLookup.GetInt(217084)) = AppHelpers.EnumLookup.GetInt(217088)
-			Dim scheduleRows As DataRow() = AppHelpers.RowSelector2.Select(scheduleTable, AppHelpers.FilterBuilder3.BuildFilter(scheduleColumn, AppHelpers.SessionState.ToStr(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.MethodInvoker.InvokeGet(scheduleCells, scheduleArgs, Nothing))), AppHelpers.ManifestDataHolder.GetString2(12688)))
+			Dim scheduleRows As DataRow() = AppHelpers.RowSelector2.Select(scheduleTable, AppHelpers.FilterBuilder3.BuildFilter(scheduleColumn, AppHelpers.SessionState.ToStr(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.LateIndexReader.InvokeGet(scheduleCells, scheduleArgs, Nothing))), AppHelpers.ManifestDataHolder.GetString2(12688)))
 			Dim sheetTable As DataTable = AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.GetTables(AppHelpers.AppSettings.ExportData), AppHelpers.ManifestDataHolder.GetString2(12650))
 			Dim sheetColumn As String = AppHelpers.ManifestDataHolder.GetString2(365004)
 			Dim sheetCells As Object = AppHelpers.NodeAccessor.GetCells(node)
 			Dim sheetArgs As Object() = New Object(AppHelpers.EnumLookup.GetInt(217092) - 1) {}
 			sheetArgs(AppHelpers.EnumLookup.GetInt(217096)) = AppHelpers.EnumLookup.GetInt(217100)
-			Dim sheetRows As DataRow() = AppHelpers.RowSelector2.Select(sheetTable, AppHelpers.FilterBuilder3.BuildFilter(sheetColumn, AppHelpers.SessionState.ToStr(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.MethodInvoker.InvokeGet(sheetCells, sheetArgs, Nothing))), AppHelpers.ManifestDataHolder.GetString2(12688)))
+			Dim sheetRows As DataRow() = AppHelpers.RowSelector2.Select(sheetTable, AppHelpers.FilterBuilder3.BuildFilter(sheetColumn, AppHelpers.SessionState.ToStr(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.LateIndexReader.InvokeGet(sheetCells, sheetArgs, Nothing))), AppHelpers.ManifestDataHolder.GetString2(12688)))
 			' Precedence is element match, then schedule match, then sheet match, then the parent
 			' walk in FindNodeCodes. Only the first branch that matches moves the tree.
 			If elementRows.Length > AppHelpers.EnumLookup.GetInt(217104) Then
@@ -40,14 +40,14 @@ Partial Public Class Frm_Excel
 				' Two fixed cell values, each paired with one ReportKind, are redirected to fixed
 				' path keys instead of the key read from the row. Every other element match uses
 				' the row's key.
-				If AppHelpers.StringComparer.CompareString(AppHelpers.StringConverter2.AsString(AppHelpers.TextNormalizer.Normalize(AppHelpers.KeyConverter.ToKey(AppHelpers.MethodInvoker.InvokeGet(nodeCells, nodeArgs, Nothing)))), AppHelpers.StringConverter2.AsString(AppHelpers.TextNormalizer.NormalizeKey(AppHelpers.ManifestDataHolder.GetString2(365033))), AppHelpers.EnumLookup.GetInt(217124) <> 0) = AppHelpers.EnumLookup.GetInt(217128) And AppHelpers.StringComparer.CompareString(AppHelpers.AppSettings.ReportKind, AppHelpers.ManifestDataHolder.GetString2(75928), AppHelpers.EnumLookup.GetInt(217132) <> 0) = AppHelpers.EnumLookup.GetInt(217136) Then
+				If AppHelpers.StringComparer.CompareString(AppHelpers.StringConverter2.AsString(AppHelpers.TextNormalizer.Normalize(AppHelpers.KeyConverter.ToKey(AppHelpers.LateIndexReader.InvokeGet(nodeCells, nodeArgs, Nothing)))), AppHelpers.StringConverter2.AsString(AppHelpers.TextNormalizer.NormalizeKey(AppHelpers.ManifestDataHolder.GetString2(365033))), AppHelpers.EnumLookup.GetInt(217124) <> 0) = AppHelpers.EnumLookup.GetInt(217128) And AppHelpers.StringComparer.CompareString(AppHelpers.AppSettings.ReportKind, AppHelpers.ManifestDataHolder.GetString2(75928), AppHelpers.EnumLookup.GetInt(217132) <> 0) = AppHelpers.EnumLookup.GetInt(217136) Then
 					key = AppHelpers.ManifestDataHolder.GetString2(365289)
 					SelectNodeByPath(AppHelpers.StringConverter.ToText(AppHelpers.HashLookup.GetValue(_fullPathTable, key)), "", AppHelpers.EnumLookup.GetInt(217140) <> 0, AppHelpers.EnumLookup.GetInt(217144) <> 0)
 				Else
 					Dim labelCells As Object = AppHelpers.NodeAccessor.GetCells(node)
 					Dim labelArgs As Object() = New Object(AppHelpers.EnumLookup.GetInt(217148) - 1) {}
 					labelArgs(AppHelpers.EnumLookup.GetInt(217152)) = AppHelpers.EnumLookup.GetInt(217156)
-					If AppHelpers.StringComparer.CompareString(AppHelpers.StringConverter2.AsString(AppHelpers.TextNormalizer.Normalize(AppHelpers.KeyConverter.ToKey(AppHelpers.MethodInvoker.InvokeGet(labelCells, labelArgs, Nothing)))), AppHelpers.StringConverter2.AsString(AppHelpers.TextNormalizer.NormalizeKey(AppHelpers.ManifestDataHolder.GetString2(366035))), AppHelpers.EnumLookup.GetInt(217160) <> 0) = AppHelpers.EnumLookup.GetInt(217164) And AppHelpers.StringComparer.CompareString(AppHelpers.AppSettings.ReportKind, AppHelpers.ManifestDataHolder.GetString2(75928), AppHelpers.EnumLookup.GetInt(217168) <> 0) = AppHelpers.EnumLookup.GetInt(217172) Then
+					If AppHelpers.StringComparer.CompareString(AppHelpers.StringConverter2.AsString(AppHelpers.TextNormalizer.Normalize(AppHelpers.KeyConverter.ToKey(AppHelpers.LateIndexReader.InvokeGet(labelCells, labelArgs, Nothing)))), AppHelpers.StringConverter2.AsString(AppHelpers.TextNormalizer.NormalizeKey(AppHelpers.ManifestDataHolder.GetString2(366035))), AppHelpers.EnumLookup.GetInt(217160) <> 0) = AppHelpers.EnumLookup.GetInt(217164) And AppHelpers.StringComparer.CompareString(AppHelpers.AppSettings.ReportKind, AppHelpers.ManifestDataHolder.GetString2(75928), AppHelpers.EnumLookup.GetInt(217168) <> 0) = AppHelpers.EnumLookup.GetInt(217172) Then
 						key = AppHelpers.ManifestDataHolder.GetString2(366285)
 						SelectNodeByPath(AppHelpers.StringConverter.ToText(AppHelpers.HashLookup.GetValue(_fullPathTable, key)), "", AppHelpers.EnumLookup.GetInt(217176) <> 0, AppHelpers.EnumLookup.GetInt(217180) <> 0)
 					Else
@@ -87,14 +87,14 @@ Partial Public Class Frm_Excel
 			Dim cells As Object = AppHelpers.NodeAccessor.GetCells(current)
 			Dim args As Object() = New Object(AppHelpers.EnumLookup.GetInt(217232) - 1) {}
 			args(AppHelpers.EnumLookup.GetInt(217236)) = AppHelpers.EnumLookup.GetInt(217240)
-			Dim value As Object = AppHelpers.MethodInvoker.InvokeGet(cells, args, Nothing)
+			Dim value As Object = AppHelpers.LateIndexReader.InvokeGet(cells, args, Nothing)
 			Dim rootCells As Object = AppHelpers.NodeAccessor.GetCells(tgv_Taxonomy.Nodes(AppHelpers.EnumLookup.GetInt(217244)))
 			Dim rootArgs As Object() = New Object(AppHelpers.EnumLookup.GetInt(217248) - 1) {}
 			rootArgs(AppHelpers.EnumLookup.GetInt(217252)) = AppHelpers.EnumLookup.GetInt(217256)
 			' The upward walk continues only while the current node's cell value equals the first
 			' root node's value. At the first mismatch the label is cleared and the function
 			' returns without reading the schedule table.
-			If Not AppHelpers.RangeEquality.AreEqual(value, AppHelpers.MethodInvoker.InvokeGet(rootCells, rootArgs, Nothing), AppHelpers.EnumLookup.GetInt(217260) <> 0) Then
+			If Not AppHelpers.RangeEquality.AreEqual(value, AppHelpers.LateIndexReader.InvokeGet(rootCells, rootArgs, Nothing), AppHelpers.EnumLookup.GetInt(217260) <> 0) Then
 				_currentSheetLabel = ""
 				Return AppHelpers.EnumLookup.GetInt(217292) <> 0
 			End If
@@ -103,7 +103,7 @@ Partial Public Class Frm_Excel
 			Dim nodeCells As Object = AppHelpers.NodeAccessor.GetCells(current)
 			Dim nodeArgs As Object() = New Object(AppHelpers.EnumLookup.GetInt(217264) - 1) {}
 			nodeArgs(AppHelpers.EnumLookup.GetInt(217268)) = AppHelpers.EnumLookup.GetInt(217272)
-			rows = AppHelpers.RowSelector2.Select(scheduleTable, AppHelpers.FilterBuilder3.BuildFilter(scheduleColumn, AppHelpers.SessionState.ToStr(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.MethodInvoker.InvokeGet(nodeCells, nodeArgs, Nothing))), AppHelpers.ManifestDataHolder.GetString2(12688)))
+			rows = AppHelpers.RowSelector2.Select(scheduleTable, AppHelpers.FilterBuilder3.BuildFilter(scheduleColumn, AppHelpers.SessionState.ToStr(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.LateIndexReader.InvokeGet(nodeCells, nodeArgs, Nothing))), AppHelpers.ManifestDataHolder.GetString2(12688)))
 			If rows.Length <> 0 Then
 				Exit Do
 			End If
@@ -255,7 +255,7 @@ Partial Public Class Frm_Excel
 						SelectNodeByPath(AppHelpers.StringConverter.ToText(AppHelpers.HashLookup.GetValue(_fullPathTable, code)), "", AppHelpers.EnumLookup.GetInt(217364) <> 0, AppHelpers.EnumLookup.GetInt(217368) <> 0)
 					End If
 				End If
-				AppHelpers.ComboValueReader2.FocusControl(tgv_Taxonomy)
+				AppHelpers.ControlFocuser.FocusControl(tgv_Taxonomy)
 			End If
 		Catch ex As Exception
 		End Try
@@ -271,13 +271,13 @@ Partial Public Class Frm_Excel
 		nodeArgs(AppHelpers.EnumLookup.GetInt(217376)) = AppHelpers.EnumLookup.GetInt(217380)
 		' Nothing happens, not even the focus change, unless the current tree node has at least
 		' one linked row.
-		If AppHelpers.RowSelector2.Select(linkTable, AppHelpers.FilterBuilder3.BuildFilter(linkColumn, AppHelpers.SessionState.ToStr(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.MethodInvoker.InvokeGet(nodeCells, nodeArgs, Nothing))), AppHelpers.ManifestDataHolder.GetString2(12688))).Length > AppHelpers.EnumLookup.GetInt(217384) Then
+		If AppHelpers.RowSelector2.Select(linkTable, AppHelpers.FilterBuilder3.BuildFilter(linkColumn, AppHelpers.SessionState.ToStr(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.LateIndexReader.InvokeGet(nodeCells, nodeArgs, Nothing))), AppHelpers.ManifestDataHolder.GetString2(12688))).Length > AppHelpers.EnumLookup.GetInt(217384) Then
 			Dim rowTable As DataTable = AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.GetTables(AppHelpers.AppSettings.ExportData), AppHelpers.ManifestDataHolder.GetString2(12130))
 			Dim rowColumn As String = AppHelpers.ManifestDataHolder.GetString2(19858)
 			Dim currentCells As Object = AppHelpers.NodeAccessor.GetCells(tgv_Taxonomy.CurrentNode)
 			Dim currentArgs As Object() = New Object(AppHelpers.EnumLookup.GetInt(217388) - 1) {}
 			currentArgs(AppHelpers.EnumLookup.GetInt(217392)) = AppHelpers.EnumLookup.GetInt(217396)
-			Dim rows As DataRow() = AppHelpers.RowSelector2.Select(rowTable, AppHelpers.FilterBuilder3.BuildFilter(rowColumn, AppHelpers.SessionState.ToStr(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.MethodInvoker.InvokeGet(currentCells, currentArgs, Nothing))), AppHelpers.ManifestDataHolder.GetString2(12688)))
+			Dim rows As DataRow() = AppHelpers.RowSelector2.Select(rowTable, AppHelpers.FilterBuilder3.BuildFilter(rowColumn, AppHelpers.SessionState.ToStr(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.LateIndexReader.InvokeGet(currentCells, currentArgs, Nothing))), AppHelpers.ManifestDataHolder.GetString2(12688)))
 			' Each non-empty code is recorded and then navigated to, so the last code handled
 			' leaves its sheet active and its cell selected. Every visited cell keeps its
 			' highlight fill.
@@ -288,7 +288,7 @@ Partial Public Class Frm_Excel
 					ReorderColumns(code)
 				End If
 			Next
-			AppHelpers.ComboValueReader2.FocusControl(Spreadsheet)
+			AppHelpers.ControlFocuser.FocusControl(Spreadsheet)
 		End If
 	End Sub
 
@@ -299,7 +299,7 @@ Partial Public Class Frm_Excel
 				RefreshNodeState(AppHelpers.IndexedItemReader.GetItem(_pendingNodes, i))
 			Next
 		End If
-		AppHelpers.ItemRecorder.Clear(_pendingNodes)
+		AppHelpers.ListClearer.Clear(_pendingNodes)
 	End Sub
 
 	''' <summary>
@@ -309,8 +309,8 @@ Partial Public Class Frm_Excel
 	Private Sub RefreshNodeState(node As TreeGridNode)
 		AppHelpers.StyleAppearanceSetter.ApplyColor(AppHelpers.DefaultCellStyleReader.GetDefaultCellStyle(node), AppHelpers.ColorProvider.GetColor())
 		Try
-			If AppHelpers.NullChecker.IsEqual(AppHelpers.NodeAccessor.GetCells(node), AppHelpers.EnumLookup.GetInt(217428) <> 0, AppHelpers.EnumLookup.GetInt(217432) <> 0) Then
-				AppHelpers.NodeStyler.SetTag(node, AppHelpers.EnumLookup.GetInt(217436) <> 0)
+			If AppHelpers.ConditionalEqualityChecker.IsEqual(AppHelpers.NodeAccessor.GetCells(node), AppHelpers.EnumLookup.GetInt(217428) <> 0, AppHelpers.EnumLookup.GetInt(217432) <> 0) Then
+				AppHelpers.NodeTagSetter.SetTag(node, AppHelpers.EnumLookup.GetInt(217436) <> 0)
 			End If
 		Catch ex As Exception
 		End Try
@@ -359,7 +359,7 @@ Partial Public Class Frm_Excel
 				' IsAutoSave is overwritten before the lookup, so it stays changed even if a later
 				' step throws into the empty Catch.
 				AppHelpers.AppSettings.IsAutoSave = AppHelpers.EnumLookup.GetInt(217456) <> 0
-				AppHelpers.ComboRefresher.SetSelectedIndex(WebCombo1, AppHelpers.EnumLookup.GetInt(217460))
+				AppHelpers.ComboIndexSelector.SetSelectedIndex(WebCombo1, AppHelpers.EnumLookup.GetInt(217460))
 				rows = Nothing
 				If AppHelpers.StringComparer.CompareString(AppHelpers.AppSettings.ReportKind, AppHelpers.ManifestDataHolder.GetString2(21567), AppHelpers.EnumLookup.GetInt(217464) <> 0) = AppHelpers.EnumLookup.GetInt(217468) Or AppHelpers.StringComparer.CompareString(AppHelpers.AppSettings.ReportKind, AppHelpers.ManifestDataHolder.GetString2(21578), AppHelpers.EnumLookup.GetInt(217472) <> 0) = AppHelpers.EnumLookup.GetInt(217476) Then
 					' DecimalPlaces is the filter value for this row lookup. ReportKind decides
@@ -411,14 +411,14 @@ Partial Public Class Frm_Excel
 		' Tree focus is turned into 1 or 0 and compared with a number, so this shortcut depends on
 		' which control has focus. The same Ctrl key pressed with the spreadsheet focused is not
 		' routed here.
-		If AppHelpers.ControlKeyChecker.IsControlPressed(e) And AppHelpers.KeyCodeReader.GetKeyCode(e) = AppHelpers.EnumLookup.GetInt(217508) And If(AppHelpers.ControlValidity.HasFocus(tgv_Taxonomy), 1, 0) = AppHelpers.EnumLookup.GetInt(217512) Then
+		If AppHelpers.ControlKeyChecker.IsControlPressed(e) And AppHelpers.KeyCodeReader.GetKeyCode(e) = AppHelpers.EnumLookup.GetInt(217508) And If(AppHelpers.ControlFocusChecker.HasFocus(tgv_Taxonomy), 1, 0) = AppHelpers.EnumLookup.GetInt(217512) Then
 			SelectNodeFromSheet()
 			Return
 		End If
 		' The Ctrl+Shift shortcuts and the plain-key shortcut below sit in the Else of this test,
 		' so they run only when this test fails. When it passes but IsAutoSave is not set after
 		' the dialog, the handler ends without trying them.
-		If AppHelpers.ControlKeyChecker.IsControlPressed(e) And AppHelpers.KeyCodeReader.GetKeyCode(e) = AppHelpers.EnumLookup.GetInt(217516) And AppHelpers.ControlValidity.HasFocus(Spreadsheet) Then
+		If AppHelpers.ControlKeyChecker.IsControlPressed(e) And AppHelpers.KeyCodeReader.GetKeyCode(e) = AppHelpers.EnumLookup.GetInt(217516) And AppHelpers.ControlFocusChecker.HasFocus(Spreadsheet) Then
 			Dim selectDialog As New Frm_NewSelectNodeNew()
 			selectDialog.SendOption(AppHelpers.AppSettings.ExportData, AppHelpers.SessionState.Clean(AppHelpers.CellContentReader.GetValue(AppHelpers.SpreadsheetStateReader.GetActiveCell(Spreadsheet))), dt_taxonomy)
 			AppHelpers.DialogRunner.ShowDialog(selectDialog)
@@ -454,7 +454,7 @@ Partial Public Class Frm_Excel
 					Dim nodeCells As Object = AppHelpers.NodeAccessor.GetCells(tgv_Taxonomy.CurrentNode)
 					Dim nodeArgs As Object() = New Object(AppHelpers.EnumLookup.GetInt(217560) - 1) {}
 					nodeArgs(AppHelpers.EnumLookup.GetInt(217564)) = AppHelpers.EnumLookup.GetInt(217568)
-					AppHelpers.TextActionHelper.CopyText(AppHelpers.StringConverter2.AsString(AppHelpers.KeyConverter.ToKey(AppHelpers.MethodInvoker.InvokeGet(nodeCells, nodeArgs, Nothing))))
+					AppHelpers.TextActionHelper.CopyText(AppHelpers.StringConverter2.AsString(AppHelpers.KeyConverter.ToKey(AppHelpers.LateIndexReader.InvokeGet(nodeCells, nodeArgs, Nothing))))
 					' The key is marked handled only after the copy succeeds, so a failed copy
 					' lets the key pass on.
 					AppHelpers.KeyEventFlagSetter.SetHandled(e, AppHelpers.EnumLookup.GetInt(217572) <> 0)
@@ -465,7 +465,7 @@ Partial Public Class Frm_Excel
 				If AppHelpers.KeyCodeReader.GetKeyCode(e) = AppHelpers.EnumLookup.GetInt(217576) Then
 					AppHelpers.VisibilitySetter.SetVisible(Panel1, AppHelpers.EnumLookup.GetInt(217580) <> 0)
 					AppHelpers.EnabledStateSetter.SetEnabled(tgv_Taxonomy, AppHelpers.EnumLookup.GetInt(217584) <> 0)
-					AppHelpers.ComboValueReader2.FocusControl(tgv_Taxonomy)
+					AppHelpers.ControlFocuser.FocusControl(tgv_Taxonomy)
 					Return
 				End If
 				' Shift is not checked here, so a Ctrl+Shift press with this key code is also
@@ -476,12 +476,12 @@ Partial Public Class Frm_Excel
 						' A single instance is kept in FormRegistry. A new form is created only
 						' when none exists or the existing one is not shown; otherwise the open
 						' one is focused and raised.
-						If AppHelpers.FormRegistry.NewSelectNodeNew2017Form Is Nothing OrElse Not AppHelpers.TaggingGuard.IsShown(AppHelpers.FormRegistry.NewSelectNodeNew2017Form) Then
+						If AppHelpers.FormRegistry.NewSelectNodeNew2017Form Is Nothing OrElse Not AppHelpers.FormShownChecker.IsShown(AppHelpers.FormRegistry.NewSelectNodeNew2017Form) Then
 							AppHelpers.FormRegistry.NewSelectNodeNew2017Form = New Frm_NewSelectNodeNew2017()
 							AppHelpers.FormRegistry.NewSelectNodeNew2017Form.SendOption(AppHelpers.FormRegistry.LicenseConfig.ds_AllTables, AppHelpers.ClipboardReader.GetText(), AppHelpers.TableAccess.GetTable(AppHelpers.DataSetAccessor.GetTables(AppHelpers.FormRegistry.LicenseConfig.ds_AllTables), AppHelpers.EnumLookup.GetInt(217608)), AppHelpers.EnumLookup.GetInt(217612) <> 0, AppHelpers.EnumLookup.GetInt(217616))
 							AppHelpers.FormShower.Show(AppHelpers.FormRegistry.NewSelectNodeNew2017Form)
 						Else
-							AppHelpers.ComboValueReader2.FocusControl(AppHelpers.FormRegistry.NewSelectNodeNew2017Form)
+							AppHelpers.ControlFocuser.FocusControl(AppHelpers.FormRegistry.NewSelectNodeNew2017Form)
 							AppHelpers.ControlRefresher2.BringToFront(AppHelpers.FormRegistry.NewSelectNodeNew2017Form)
 						End If
 					End If

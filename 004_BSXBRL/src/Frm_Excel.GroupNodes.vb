@@ -62,7 +62,7 @@ Partial Public Class Frm_Excel
                         ' on Nodes.Add appending to the end.
                         Dim node As TreeGridNode = parentNode.Nodes(parentNode.Nodes.Count - ManifestKeyHolder.GetInt(219284))
 
-                        NodeStyler.SetTag(node, ListFactory.CreateStyle())
+                        NodeTagSetter.SetTag(node, ListFactory.CreateStyle())
 
                         callArgs = New Object(ManifestKeyHolder.GetInt(219288) - 1) {}
                         copyRow = row
@@ -81,7 +81,7 @@ Partial Public Class Frm_Excel
                         callArgs(ManifestKeyHolder.GetInt(219324)) = ManifestKeyHolder.GetInt(219328)
                         ' nodeKey comes from the node's cells, not from the row, and it selects
                         ' the detail row in the export table below.
-                        Dim nodeKey As String = StringConverter.ToText(App.MethodInvoker.InvokeGet(NodeAccessor.GetCells(node), callArgs, Nothing))
+                        Dim nodeKey As String = StringConverter.ToText(App.LateIndexReader.InvokeGet(NodeAccessor.GetCells(node), callArgs, Nothing))
                         CellWriter.SetValue(CellCollectionAccessor.GetCell(node.Cells, ManifestKeyHolder.GetInt(219332)), TextNormalizer.Normalize(StringConverter2.AsString(KeyConverter.ToKey(RowFieldReader.GetColumnValue(row, ManifestDataHolder.GetString2(27604))))))
 
                         ' The query is run twice, once to count and once to take the element. A
@@ -267,7 +267,7 @@ Partial Public Class Frm_Excel
                             And If(StringMatcher.Contains(TextNormalizer.Normalize(StringConverter2.AsString(SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(row, ManifestDataHolder.GetString2(79519)))))), ManifestDataHolder.GetString2(158472)), 1, 0) = ManifestKeyHolder.GetInt(219840) _
                             And If(StringMatcher.Contains(TextNormalizer.Normalize(StringConverter2.AsString(SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(row, ManifestDataHolder.GetString2(79519)))))), ManifestDataHolder.GetString2(158501)), 1, 0) = ManifestKeyHolder.GetInt(219844) Then
 
-                            NodeExpander.AddNode(DefaultCellStyleReader.GetDefaultCellStyle(node), NodeStyleColorProvider.CreateDefault())
+                            ChildNodeAdder.AddNode(DefaultCellStyleReader.GetDefaultCellStyle(node), NodeStyleColorProvider.CreateDefault())
                         End If
 
                         Dim acnt As Boolean = StringMatcher.Contains(TextNormalizer.Normalize(KeyConverter.ToKey(CellValueReader.GetCellValue(CellCollectionAccessor.GetCell(node.Cells, ManifestKeyHolder.GetInt(219848))))), TextNormalizer.NormalizeKey(ManifestDataHolder.GetString2(368631)))
@@ -276,10 +276,10 @@ Partial Public Class Frm_Excel
                         callArgs(ManifestKeyHolder.GetInt(219856)) = ManifestKeyHolder.GetInt(219860)
                         ' Registers only the first node for each key, and the stored path is the
                         ' node's position at this moment.
-                        If HashLookup.GetValue(_fullPathTable, KeyConverter.ToKey(App.MethodInvoker.InvokeGet(NodeAccessor.GetCells(node), callArgs, Nothing))) Is Nothing Then
+                        If HashLookup.GetValue(_fullPathTable, KeyConverter.ToKey(App.LateIndexReader.InvokeGet(NodeAccessor.GetCells(node), callArgs, Nothing))) Is Nothing Then
                             callArgs = New Object(ManifestKeyHolder.GetInt(219864) - 1) {}
                             callArgs(ManifestKeyHolder.GetInt(219868)) = ManifestKeyHolder.GetInt(219872)
-                            HashAdder.AddEntry(_fullPathTable, KeyConverter.ToKey(App.MethodInvoker.InvokeGet(NodeAccessor.GetCells(node), callArgs, Nothing)), tgv_Taxonomy.FullIndexPath(node))
+                            HashAdder.AddEntry(_fullPathTable, KeyConverter.ToKey(App.LateIndexReader.InvokeGet(NodeAccessor.GetCells(node), callArgs, Nothing)), tgv_Taxonomy.FullIndexPath(node))
                         End If
 
                         ' Same first-wins rule, keyed by the row's element column rather than a
@@ -300,7 +300,7 @@ Partial Public Class Frm_Excel
                             ' Both queries use the same table and the same node key. They differ
                             ' only in the format argument, DefaultDateFormat here and
                             ' DefaultNumberFormat below, and each total goes to its own cell.
-                            Dim firstPeriodRows As DataRow() = RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(AppSettings.ExportData), ManifestDataHolder.GetString2(12130)), FilterBuilder2.BuildFilter(ManifestDataHolder.GetString2(12716), SessionState.ToStr(ValueUnwrapper.GetObject(App.MethodInvoker.InvokeGet(NodeAccessor.GetCells(node), callArgs, Nothing))), ManifestDataHolder.GetString2(21329), AppSettings.DefaultDateFormat))
+                            Dim firstPeriodRows As DataRow() = RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(AppSettings.ExportData), ManifestDataHolder.GetString2(12130)), FilterBuilder2.BuildFilter(ManifestDataHolder.GetString2(12716), SessionState.ToStr(ValueUnwrapper.GetObject(App.LateIndexReader.InvokeGet(NodeAccessor.GetCells(node), callArgs, Nothing))), ManifestDataHolder.GetString2(21329), AppSettings.DefaultDateFormat))
                             For periodIndex As Integer = ManifestKeyHolder.GetInt(219896) To firstPeriodRows.Length - 1 Step ManifestKeyHolder.GetInt(219908)
                                 Dim periodRow As DataRow = firstPeriodRows(periodIndex)
                                 CellWriter.SetValue(CellCollectionAccessor.GetCell(node.Cells, ManifestKeyHolder.GetInt(219900)), DoubleConverter.ToDouble(ValueUnwrapper.GetObject(CellValueReader.GetCellValue(CellCollectionAccessor.GetCell(node.Cells, ManifestKeyHolder.GetInt(219904))))) + DoubleConverter.ToDouble(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(periodRow, ManifestDataHolder.GetString2(21383)))))
@@ -308,7 +308,7 @@ Partial Public Class Frm_Excel
 
                             callArgs = New Object(ManifestKeyHolder.GetInt(219912) - 1) {}
                             callArgs(ManifestKeyHolder.GetInt(219916)) = ManifestKeyHolder.GetInt(219920)
-                            Dim secondPeriodRows As DataRow() = RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(AppSettings.ExportData), ManifestDataHolder.GetString2(12130)), FilterBuilder2.BuildFilter(ManifestDataHolder.GetString2(12716), SessionState.ToStr(ValueUnwrapper.GetObject(App.MethodInvoker.InvokeGet(NodeAccessor.GetCells(node), callArgs, Nothing))), ManifestDataHolder.GetString2(21329), AppSettings.DefaultNumberFormat))
+                            Dim secondPeriodRows As DataRow() = RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(AppSettings.ExportData), ManifestDataHolder.GetString2(12130)), FilterBuilder2.BuildFilter(ManifestDataHolder.GetString2(12716), SessionState.ToStr(ValueUnwrapper.GetObject(App.LateIndexReader.InvokeGet(NodeAccessor.GetCells(node), callArgs, Nothing))), ManifestDataHolder.GetString2(21329), AppSettings.DefaultNumberFormat))
                             For periodIndex As Integer = ManifestKeyHolder.GetInt(219924) To secondPeriodRows.Length - 1 Step ManifestKeyHolder.GetInt(219936)
                                 Dim periodRow As DataRow = secondPeriodRows(periodIndex)
                                 CellWriter.SetValue(CellCollectionAccessor.GetCell(node.Cells, ManifestKeyHolder.GetInt(219928)), DoubleConverter.ToDouble(ValueUnwrapper.GetObject(CellValueReader.GetCellValue(CellCollectionAccessor.GetCell(node.Cells, ManifestKeyHolder.GetInt(219932))))) + DoubleConverter.ToDouble(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(periodRow, ManifestDataHolder.GetString2(21383)))))
@@ -333,7 +333,7 @@ Partial Public Class Frm_Excel
                         Dim keyColumn As Integer = ManifestKeyHolder.GetInt(219976)
                         callArgs = New Object(ManifestKeyHolder.GetInt(219980) - 1) {}
                         callArgs(ManifestKeyHolder.GetInt(219984)) = ManifestKeyHolder.GetInt(219988)
-                        rowValues(keyColumn) = App.MethodInvoker.InvokeGet(NodeAccessor.GetCells(node), callArgs, Nothing)
+                        rowValues(keyColumn) = App.LateIndexReader.InvokeGet(NodeAccessor.GetCells(node), callArgs, Nothing)
                         rowValues(ManifestKeyHolder.GetInt(219992)) = groupName
                         ' This field is always written as an empty string here.
                         rowValues(ManifestKeyHolder.GetInt(219996)) = ""
@@ -343,7 +343,7 @@ Partial Public Class Frm_Excel
                         ' Each node is added and saved on its own. A failure later in the loop
                         ' leaves earlier rows in dt_taxonomy.
                         RowAdder.AddRow(RowCollectionProvider.GetRows(dt_taxonomy), rowValues)
-                        TableRefresher.AcceptChanges(dt_taxonomy)
+                        TableChangesAccepter.AcceptChanges(dt_taxonomy)
                         ' Depth-first recursion. The child level uses the same elementTable,
                         ' groupId, groupName and note, and the current _rowCounter as its parent
                         ' row id.
@@ -352,7 +352,7 @@ Partial Public Class Frm_Excel
                         ' This check runs after recursion, so it sees the children just built. A
                         ' marked leaf gets a node flag instead.
                         If node.HasChildren Then
-                            NodeExpander.AddNode(DefaultCellStyleReader.GetDefaultCellStyle(node), NodeStyleColorProvider.CreateDefault())
+                            ChildNodeAdder.AddNode(DefaultCellStyleReader.GetDefaultCellStyle(node), NodeStyleColorProvider.CreateDefault())
                         ElseIf isMarked Then
                             TreeNodeExpander.SetNodeFlag(node, ManifestKeyHolder.GetInt(220016) <> 0)
                         End If
@@ -367,22 +367,22 @@ Partial Public Class Frm_Excel
                 callArgs(ManifestKeyHolder.GetInt(220028)) = ManifestKeyHolder.GetInt(220032)
                 ' Reached when parentId has too few child rows. The parent's cell is tested
                 ' against six keys, and a match on any one of them triggers the member expansion.
-                Dim isGroupNode As Boolean = StringMatcher.Contains(TextNormalizer.Normalize(SessionState.Clean(ValueUnwrapper.GetObject(App.MethodInvoker.InvokeGet(NodeAccessor.GetCells(parentNode), callArgs, Nothing)))), TextNormalizer.NormalizeKey(ManifestDataHolder.GetString2(134871)))
+                Dim isGroupNode As Boolean = StringMatcher.Contains(TextNormalizer.Normalize(SessionState.Clean(ValueUnwrapper.GetObject(App.LateIndexReader.InvokeGet(NodeAccessor.GetCells(parentNode), callArgs, Nothing)))), TextNormalizer.NormalizeKey(ManifestDataHolder.GetString2(134871)))
                 callArgs = New Object(ManifestKeyHolder.GetInt(220036) - 1) {}
                 callArgs(ManifestKeyHolder.GetInt(220040)) = ManifestKeyHolder.GetInt(220044)
-                isGroupNode = isGroupNode Or StringMatcher.Contains(TextNormalizer.Normalize(SessionState.Clean(ValueUnwrapper.GetObject(App.MethodInvoker.InvokeGet(NodeAccessor.GetCells(parentNode), callArgs, Nothing)))), TextNormalizer.NormalizeKey(ManifestDataHolder.GetString2(158501)))
+                isGroupNode = isGroupNode Or StringMatcher.Contains(TextNormalizer.Normalize(SessionState.Clean(ValueUnwrapper.GetObject(App.LateIndexReader.InvokeGet(NodeAccessor.GetCells(parentNode), callArgs, Nothing)))), TextNormalizer.NormalizeKey(ManifestDataHolder.GetString2(158501)))
                 callArgs = New Object(ManifestKeyHolder.GetInt(220048) - 1) {}
                 callArgs(ManifestKeyHolder.GetInt(220052)) = ManifestKeyHolder.GetInt(220056)
-                isGroupNode = isGroupNode Or StringMatcher.Contains(TextNormalizer.Normalize(SessionState.Clean(ValueUnwrapper.GetObject(App.MethodInvoker.InvokeGet(NodeAccessor.GetCells(parentNode), callArgs, Nothing)))), TextNormalizer.NormalizeKey(ManifestDataHolder.GetString2(135176)))
+                isGroupNode = isGroupNode Or StringMatcher.Contains(TextNormalizer.Normalize(SessionState.Clean(ValueUnwrapper.GetObject(App.LateIndexReader.InvokeGet(NodeAccessor.GetCells(parentNode), callArgs, Nothing)))), TextNormalizer.NormalizeKey(ManifestDataHolder.GetString2(135176)))
                 callArgs = New Object(ManifestKeyHolder.GetInt(220060) - 1) {}
                 callArgs(ManifestKeyHolder.GetInt(220064)) = ManifestKeyHolder.GetInt(220068)
-                isGroupNode = isGroupNode Or StringMatcher.Contains(TextNormalizer.Normalize(SessionState.Clean(ValueUnwrapper.GetObject(App.MethodInvoker.InvokeGet(NodeAccessor.GetCells(parentNode), callArgs, Nothing)))), TextNormalizer.NormalizeKey(ManifestDataHolder.GetString2(368708)))
+                isGroupNode = isGroupNode Or StringMatcher.Contains(TextNormalizer.Normalize(SessionState.Clean(ValueUnwrapper.GetObject(App.LateIndexReader.InvokeGet(NodeAccessor.GetCells(parentNode), callArgs, Nothing)))), TextNormalizer.NormalizeKey(ManifestDataHolder.GetString2(368708)))
                 callArgs = New Object(ManifestKeyHolder.GetInt(220072) - 1) {}
                 callArgs(ManifestKeyHolder.GetInt(220076)) = ManifestKeyHolder.GetInt(220080)
-                isGroupNode = isGroupNode Or StringMatcher.Contains(TextNormalizer.Normalize(SessionState.Clean(ValueUnwrapper.GetObject(App.MethodInvoker.InvokeGet(NodeAccessor.GetCells(parentNode), callArgs, Nothing)))), TextNormalizer.NormalizeKey(ManifestDataHolder.GetString2(135336)))
+                isGroupNode = isGroupNode Or StringMatcher.Contains(TextNormalizer.Normalize(SessionState.Clean(ValueUnwrapper.GetObject(App.LateIndexReader.InvokeGet(NodeAccessor.GetCells(parentNode), callArgs, Nothing)))), TextNormalizer.NormalizeKey(ManifestDataHolder.GetString2(135336)))
                 callArgs = New Object(ManifestKeyHolder.GetInt(220084) - 1) {}
                 callArgs(ManifestKeyHolder.GetInt(220088)) = ManifestKeyHolder.GetInt(220092)
-                If isGroupNode Or StringMatcher.Contains(TextNormalizer.Normalize(SessionState.Clean(ValueUnwrapper.GetObject(App.MethodInvoker.InvokeGet(NodeAccessor.GetCells(parentNode), callArgs, Nothing)))), TextNormalizer.NormalizeKey(ManifestDataHolder.GetString2(135410))) Then
+                If isGroupNode Or StringMatcher.Contains(TextNormalizer.Normalize(SessionState.Clean(ValueUnwrapper.GetObject(App.LateIndexReader.InvokeGet(NodeAccessor.GetCells(parentNode), callArgs, Nothing)))), TextNormalizer.NormalizeKey(ManifestDataHolder.GetString2(135410))) Then
 
                     ' Group rows are selected by groupId, not parentId, and use the same sort
                     ' order as the child rows.
@@ -413,7 +413,7 @@ Partial Public Class Frm_Excel
                                 ' Members attach to parentNode itself, not to a new group node.
                                 ' They inherit this call's parentRowId and note, and take their
                                 ' group name from a cell of parentNode.
-                                AddTaxonomyNodes(parentNode, memberKey, elementTable, SessionState.Clean(ValueUnwrapper.GetObject(App.MethodInvoker.InvokeGet(NodeAccessor.GetCells(parentNode), callArgs, Nothing))), ManifestKeyHolder.GetInt(220120), parentRowId, StringConverter.ToText(CellValueReader.GetCellValue(CellCollectionAccessor.GetCell(parentNode.Cells, ManifestKeyHolder.GetInt(220124)))), note)
+                                AddTaxonomyNodes(parentNode, memberKey, elementTable, SessionState.Clean(ValueUnwrapper.GetObject(App.LateIndexReader.InvokeGet(NodeAccessor.GetCells(parentNode), callArgs, Nothing))), ManifestKeyHolder.GetInt(220120), parentRowId, StringConverter.ToText(CellValueReader.GetCellValue(CellCollectionAccessor.GetCell(parentNode.Cells, ManifestKeyHolder.GetInt(220124)))), note)
                             End While
                         Finally
                             ' Disposes the enumerator when it supports it, as For Each would.
@@ -424,7 +424,7 @@ Partial Public Class Frm_Excel
                         ' Runs once per group row, so a parent with several group rows can receive
                         ' this default entry more than once.
                         If parentNode.HasChildren Then
-                            NodeExpander.AddNode(DefaultCellStyleReader.GetDefaultCellStyle(parentNode), NodeStyleColorProvider.CreateDefault())
+                            ChildNodeAdder.AddNode(DefaultCellStyleReader.GetDefaultCellStyle(parentNode), NodeStyleColorProvider.CreateDefault())
                         End If
                     Next
                 End If

@@ -106,7 +106,7 @@ Partial Public Class Frm_Excel
                                 For Each del_dr As DataRow In dt_SaveData.Select(ManifestDataHolder.GetString2(12716) & SessionState.ToStr(NodeAccessor.GetCells(node_main)(ManifestKeyHolder.GetInt(209764))) & ManifestDataHolder.GetString2(12688))
                                     RowDeleter.RemoveRow(del_dr)
                                 Next
-                                TableRefresher.AcceptChanges(dt_SaveData)
+                                TableChangesAccepter.AcceptChanges(dt_SaveData)
                                 ' These rows stay unsaved until the AcceptChanges call after the If
                                 ' block.
                                 dt_SaveData.Rows.Add("", NodeAccessor.GetCells(node_main)(ManifestKeyHolder.GetInt(209796)), "", "", dPrice_main3, AppSettings.DefaultDateFormat)
@@ -128,7 +128,7 @@ Partial Public Class Frm_Excel
                             End If
                             ' This saves in both branches: the new rows above, or the deletions
                             ' when the cells were cleared.
-                            TableRefresher.AcceptChanges(dt_SaveData)
+                            TableChangesAccepter.AcceptChanges(dt_SaveData)
                             ' A failure while passing the change upward ends only this line. The
                             ' other linked lines are still processed.
                             Try
@@ -244,7 +244,7 @@ Partial Public Class Frm_Excel
                                     For Each del_dr As DataRow In dt_SaveData.Select(ManifestDataHolder.GetString2(12716) & SessionState.ToStr(NodeAccessor.GetCells(node_target)(ManifestKeyHolder.GetInt(210452))) & ManifestDataHolder.GetString2(12688))
                                         RowDeleter.RemoveRow(del_dr)
                                     Next
-                                    TableRefresher.AcceptChanges(dt_SaveData)
+                                    TableChangesAccepter.AcceptChanges(dt_SaveData)
                                     ' The stored values are read back from the cells through
                                     ' DoubleConverter.ToDouble rather than taken from the Decimal
                                     ' sums.
@@ -264,7 +264,7 @@ Partial Public Class Frm_Excel
                                         RowDeleter.RemoveRow(del_dr)
                                     Next
                                 End If
-                                TableRefresher.AcceptChanges(dt_SaveData)
+                                TableChangesAccepter.AcceptChanges(dt_SaveData)
                                 Try
                                     ' This passes the change upward for the group target the same
                                     ' way as for the linked lines, including the recursive call

@@ -228,7 +228,7 @@ Partial Public Class Frm_Excel
                     ' This save happens inside the loop. Deletions from rows handled before an
                     ' exception have already been passed to AcceptChanges, even though the catch
                     ' at the end reports the failure.
-                    TableRefresher.AcceptChanges(dt_SaveData)
+                    TableChangesAccepter.AcceptChanges(dt_SaveData)
                 Next
                 ' This cell is emptied even when no taxonomy row matched.
                 node.Cells(ManifestKeyHolder.GetInt(225400)).Value = ""
@@ -251,7 +251,7 @@ Partial Public Class Frm_Excel
                     For Each savedRow As DataRow In savedRows
                         RowDeleter.DeleteRow(savedRow)
                     Next
-                    TableRefresher.AcceptChanges(dt_SaveData)
+                    TableChangesAccepter.AcceptChanges(dt_SaveData)
                 Next
                 node.Cells(ManifestKeyHolder.GetInt(225492)).Value = ""
                 SaveNodeRows(node, value, "", currentValue, "")
@@ -273,7 +273,7 @@ Partial Public Class Frm_Excel
                     For Each savedRow As DataRow In savedRows
                         RowDeleter.DeleteRow(savedRow)
                     Next
-                    TableRefresher.AcceptChanges(dt_SaveData)
+                    TableChangesAccepter.AcceptChanges(dt_SaveData)
                 Next
                 node.Cells(ManifestKeyHolder.GetInt(225584)).Value = ""
                 SaveNodeRows(node, value, "", "", otherValue)
@@ -295,7 +295,7 @@ Partial Public Class Frm_Excel
                     For Each savedRow As DataRow In savedRows
                         RowDeleter.DeleteRow(savedRow)
                     Next
-                    TableRefresher.AcceptChanges(dt_SaveData)
+                    TableChangesAccepter.AcceptChanges(dt_SaveData)
                 Next
             Else
                 Dim taxonomyTable As DataTable = TableLookup.GetTable(DataSetAccessor.GetTables(AppSettings.ExportData), ManifestDataHolder.GetString2(12130))
@@ -318,7 +318,7 @@ Partial Public Class Frm_Excel
                     For Each savedRow As DataRow In savedRows
                         RowDeleter.DeleteRow(savedRow)
                     Next
-                    TableRefresher.AcceptChanges(dt_SaveData)
+                    TableChangesAccepter.AcceptChanges(dt_SaveData)
                 Next
             End If
             node.Cells(ManifestKeyHolder.GetInt(225828)).Value = ""

@@ -20,10 +20,10 @@ Partial Public Class Frm_Excel
                 periodArgs(AppHelpers.ManifestKeyHolder.GetInt(212552)) = AppHelpers.ManifestKeyHolder.GetInt(212556)
                 ' The filter must match a row, or the row index throws. When called from
                 ' ProcessCurrentNode, that exception ends the member-panel setup early.
-                _periodCode = AppHelpers.StringConverter.ToText(AppHelpers.RowFieldReader.GetColumnValue(AppHelpers.RowSelector2.Select(dt_taxonomy, AppHelpers.StringConverter.ToText(AppHelpers.StringJoiner2.Join(filterText, AppHelpers.MethodInvoker.InvokeGet(AppHelpers.NodeAccessor.GetCells(e), periodArgs, Nothing))))(AppHelpers.ManifestKeyHolder.GetInt(212560)), AppHelpers.ManifestDataHolder.GetString2(28060)))
+                _periodCode = AppHelpers.StringConverter.ToText(AppHelpers.RowFieldReader.GetColumnValue(AppHelpers.RowSelector2.Select(dt_taxonomy, AppHelpers.StringConverter.ToText(AppHelpers.StringJoiner2.Join(filterText, AppHelpers.LateIndexReader.InvokeGet(AppHelpers.NodeAccessor.GetCells(e), periodArgs, Nothing))))(AppHelpers.ManifestKeyHolder.GetInt(212560)), AppHelpers.ManifestDataHolder.GetString2(28060)))
                 Dim searchArgs As Object() = New Object(AppHelpers.ManifestKeyHolder.GetInt(212564) - 1) {}
                 searchArgs(AppHelpers.ManifestKeyHolder.GetInt(212568)) = AppHelpers.ManifestKeyHolder.GetInt(212572)
-                _lastSearchText = AppHelpers.StringConverter.ToText(AppHelpers.MethodInvoker.InvokeGet(AppHelpers.NodeAccessor.GetCells(e), searchArgs, Nothing))
+                _lastSearchText = AppHelpers.StringConverter.ToText(AppHelpers.LateIndexReader.InvokeGet(AppHelpers.NodeAccessor.GetCells(e), searchArgs, Nothing))
                 ' _activeSheetName, _periodCode and _lastSearchText are all assigned before
                 ' LoadElementTree runs.
                 LoadElementTree()
@@ -40,7 +40,7 @@ Partial Public Class Frm_Excel
 
                     AppHelpers.CellWriter.SetValue(AppHelpers.CellCollectionAccessor.GetCell(tn.Cells, AppHelpers.ManifestKeyHolder.GetInt(212584)), ent.ElementName)
 
-                    AppHelpers.NodeStyler.SetTag(tn, ent)
+                    AppHelpers.NodeTagSetter.SetTag(tn, ent)
                     LoadNodeCounts(tn)
                     AddGridNodes(tn, ent, flag)
 
@@ -61,7 +61,7 @@ Partial Public Class Frm_Excel
             If _pendingDescription <> "" Then
                 Dim linkArgs As Object() = New Object(AppHelpers.ManifestKeyHolder.GetInt(212592) - 1) {}
                 linkArgs(AppHelpers.ManifestKeyHolder.GetInt(212596)) = AppHelpers.ManifestKeyHolder.GetInt(212600)
-                _linkedCellReference = AppHelpers.StringConverter.ToText(AppHelpers.MethodInvoker.InvokeGet(AppHelpers.NodeAccessor.GetCells(tgv_Taxonomy.CurrentNode), linkArgs, Nothing))
+                _linkedCellReference = AppHelpers.StringConverter.ToText(AppHelpers.LateIndexReader.InvokeGet(AppHelpers.NodeAccessor.GetCells(tgv_Taxonomy.CurrentNode), linkArgs, Nothing))
                 SaveToServer()
                 AppHelpers.LabelTextSetter.SetText(StatusLabel, "")
 
@@ -78,7 +78,7 @@ Partial Public Class Frm_Excel
             If _selectedCode <> "" Then
                 Dim codeArgs As Object() = New Object(AppHelpers.ManifestKeyHolder.GetInt(212608) - 1) {}
                 codeArgs(AppHelpers.ManifestKeyHolder.GetInt(212612)) = AppHelpers.ManifestKeyHolder.GetInt(212616)
-                _pendingDescription = AppHelpers.StringConverter.ToText(AppHelpers.MethodInvoker.InvokeGet(AppHelpers.NodeAccessor.GetCells(tgv_Taxonomy.CurrentNode), codeArgs, Nothing))
+                _pendingDescription = AppHelpers.StringConverter.ToText(AppHelpers.LateIndexReader.InvokeGet(AppHelpers.NodeAccessor.GetCells(tgv_Taxonomy.CurrentNode), codeArgs, Nothing))
 
                 AppHelpers.LabelTextSetter.SetText(StatusLabel, AppHelpers.ManifestDataHolder.GetString2(361337))
                 Exit Sub
@@ -89,7 +89,7 @@ Partial Public Class Frm_Excel
             templateArgs(AppHelpers.ManifestKeyHolder.GetInt(212628)) = AppHelpers.ManifestKeyHolder.GetInt(212632)
             ' VB's Or does not short-circuit, so the second cell read always runs, even when
             ' isTemplate is already True.
-            If isTemplate Or AppHelpers.StringMatcher.Contains(AppHelpers.TextNormalizer.Normalize(AppHelpers.KeyConverter.ToKey(AppHelpers.MethodInvoker.InvokeGet(AppHelpers.NodeAccessor.GetCells(tgv_Taxonomy.CurrentNode), templateArgs, Nothing))), AppHelpers.ManifestDataHolder.GetString2(334142)) Then
+            If isTemplate Or AppHelpers.StringMatcher.Contains(AppHelpers.TextNormalizer.Normalize(AppHelpers.KeyConverter.ToKey(AppHelpers.LateIndexReader.InvokeGet(AppHelpers.NodeAccessor.GetCells(tgv_Taxonomy.CurrentNode), templateArgs, Nothing))), AppHelpers.ManifestDataHolder.GetString2(334142)) Then
                 ResolveCurrentNode(Nothing, Nothing)
                 Exit Sub
             End If
@@ -101,14 +101,14 @@ Partial Public Class Frm_Excel
 
             Dim memberArgs As Object() = New Object(AppHelpers.ManifestKeyHolder.GetInt(212640) - 1) {}
             memberArgs(AppHelpers.ManifestKeyHolder.GetInt(212644)) = AppHelpers.ManifestKeyHolder.GetInt(212648)
-            If AppHelpers.StringMatcher.Contains(AppHelpers.TextNormalizer.Normalize(AppHelpers.KeyConverter.ToKey(AppHelpers.MethodInvoker.InvokeGet(AppHelpers.NodeAccessor.GetCells(tgv_Taxonomy.CurrentNode), memberArgs, Nothing))), AppHelpers.ManifestDataHolder.GetString2(361546)) Then
+            If AppHelpers.StringMatcher.Contains(AppHelpers.TextNormalizer.Normalize(AppHelpers.KeyConverter.ToKey(AppHelpers.LateIndexReader.InvokeGet(AppHelpers.NodeAccessor.GetCells(tgv_Taxonomy.CurrentNode), memberArgs, Nothing))), AppHelpers.ManifestDataHolder.GetString2(361546)) Then
                 ' The secondary tree is filled before the panel is shown, so the panel never
                 ' appears with an old list.
                 PopulateTreeFromNode(tgv_Taxonomy.CurrentNode)
                 ' Panel1 is moved from its container onto the form, so its location below is in
                 ' form coordinates taken from the two split containers.
                 AppHelpers.ControlRemover.Remove(AppHelpers.ControlsAccessor.GetControls(AppHelpers.ParentControlGetter.GetParent(Panel1)), Panel1)
-                AppHelpers.FontSetter3.SetWidth(Panel1, AppHelpers.PanelWidth.GetWidth(AppHelpers.Panel2Accessor.GetPanel2(SplitContainer3)) - AppHelpers.ManifestKeyHolder.GetInt(212652))
+                AppHelpers.ControlWidthSetter.SetWidth(Panel1, AppHelpers.PanelWidth.GetWidth(AppHelpers.Panel2Accessor.GetPanel2(SplitContainer3)) - AppHelpers.ManifestKeyHolder.GetInt(212652))
                 AppHelpers.ControlHeightSetter.SetHeight(Panel1, AppHelpers.ControlHeightReader.GetHeight(AppHelpers.Panel2Accessor.GetPanel2(SplitContainer3)) - AppHelpers.ManifestKeyHolder.GetInt(212656))
                 AppHelpers.ControlAdder.Add(AppHelpers.ControlsAccessor.GetFormControls(Me), Panel1)
                 AppHelpers.LocationSetter.SetLocation(Panel1, New Point(AppHelpers.SplitterLayoutReader.GetOffset(SplitContainer3) + AppHelpers.ManifestKeyHolder.GetInt(212660), AppHelpers.SplitterLayoutReader.GetOffset(SplitContainer1) + AppHelpers.ManifestKeyHolder.GetInt(212664)))
@@ -125,7 +125,7 @@ Partial Public Class Frm_Excel
                 ' Visible and Enabled come from configured integers; any nonzero value means True.
                 AppHelpers.VisibilitySetter.SetVisible(Panel1, AppHelpers.ManifestKeyHolder.GetInt(212708) <> 0)
                 AppHelpers.EnabledStateSetter.SetEnabled(tgv_Taxonomy, AppHelpers.ManifestKeyHolder.GetInt(212712) <> 0)
-                AppHelpers.ComboValueReader2.Focus(SecondaryTree)
+                AppHelpers.ControlFocuser.Focus(SecondaryTree)
                 Exit Sub
             End If
 
@@ -163,7 +163,7 @@ Partial Public Class Frm_Excel
                     SyncNodeRows(tgv_Taxonomy.CurrentNode)
                     Dim tagArgs As Object() = New Object(AppHelpers.ManifestKeyHolder.GetInt(212724) - 1) {}
                     tagArgs(AppHelpers.ManifestKeyHolder.GetInt(212728)) = AppHelpers.ManifestKeyHolder.GetInt(212732)
-                    OpenConditionalTags(AppHelpers.StringConverter.ToText(AppHelpers.MethodInvoker.InvokeGet(AppHelpers.NodeAccessor.GetCells(tgv_Taxonomy.CurrentNode), tagArgs, Nothing)))
+                    OpenConditionalTags(AppHelpers.StringConverter.ToText(AppHelpers.LateIndexReader.InvokeGet(AppHelpers.NodeAccessor.GetCells(tgv_Taxonomy.CurrentNode), tagArgs, Nothing)))
                     ReorderNode(tgv_Taxonomy.CurrentNode)
                 ElseIf selection = AppHelpers.ManifestKeyHolder.GetInt(212736) Then
                     ' Sheet rows are rebuilt only when the user gives the expected answer; any
@@ -187,7 +187,7 @@ Partial Public Class Frm_Excel
                         SyncNodeRows(tgv_Taxonomy.CurrentNode)
                         Dim rowArgs As Object() = New Object(AppHelpers.ManifestKeyHolder.GetInt(212772) - 1) {}
                         rowArgs(AppHelpers.ManifestKeyHolder.GetInt(212776)) = AppHelpers.ManifestKeyHolder.GetInt(212780)
-                        OpenConditionalTags(AppHelpers.StringConverter.ToText(AppHelpers.MethodInvoker.InvokeGet(AppHelpers.NodeAccessor.GetCells(tgv_Taxonomy.CurrentNode), rowArgs, Nothing)))
+                        OpenConditionalTags(AppHelpers.StringConverter.ToText(AppHelpers.LateIndexReader.InvokeGet(AppHelpers.NodeAccessor.GetCells(tgv_Taxonomy.CurrentNode), rowArgs, Nothing)))
                     End If
                 End If
             ElseIf tgv_Taxonomy.CurrentNode.HasChildren Then

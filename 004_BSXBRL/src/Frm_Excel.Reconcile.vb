@@ -29,42 +29,42 @@ Partial Public Class Frm_Excel
             ' With ElseIf, the first matching pattern wins. If patterns overlap, reordering
             ' the branches changes which loader a row type uses. Every branch fills both
             ' periods by calling one loader with Original and then with Current.
-            If NullChecker.IsLike(node.Cells(ManifestKeyHolder.GetInt(227456)).Value, ManifestDataHolder.GetString2(12913), ManifestKeyHolder.GetInt(227460) <> 0) Then
+            If ConditionalEqualityChecker.IsLike(node.Cells(ManifestKeyHolder.GetInt(227456)).Value, ManifestDataHolder.GetString2(12913), ManifestKeyHolder.GetInt(227460) <> 0) Then
                 originalTotal = LoadDoubleByCode(AppSettings.Original)
                 currentTotal = LoadDoubleByCode(AppSettings.Current)
-            ElseIf NullChecker.IsLike(node.Cells(ManifestKeyHolder.GetInt(227464)).Value, ManifestDataHolder.GetString2(375774), ManifestKeyHolder.GetInt(227468) <> 0) Then
+            ElseIf ConditionalEqualityChecker.IsLike(node.Cells(ManifestKeyHolder.GetInt(227464)).Value, ManifestDataHolder.GetString2(375774), ManifestKeyHolder.GetInt(227468) <> 0) Then
                 originalTotal = LoadDoubleByCode(AppSettings.Original)
                 currentTotal = LoadDoubleByCode(AppSettings.Current)
-            ElseIf NullChecker.IsLike(node.Cells(ManifestKeyHolder.GetInt(227472)).Value, ManifestDataHolder.GetString2(13008), ManifestKeyHolder.GetInt(227476) <> 0) Then
+            ElseIf ConditionalEqualityChecker.IsLike(node.Cells(ManifestKeyHolder.GetInt(227472)).Value, ManifestDataHolder.GetString2(13008), ManifestKeyHolder.GetInt(227476) <> 0) Then
                 originalTotal = LoadDoubleByKey(AppSettings.Original)
                 currentTotal = LoadDoubleByKey(AppSettings.Current)
-            ElseIf NullChecker.IsLike(node.Cells(ManifestKeyHolder.GetInt(227480)).Value, ManifestDataHolder.GetString2(13191), ManifestKeyHolder.GetInt(227484) <> 0) Then
+            ElseIf ConditionalEqualityChecker.IsLike(node.Cells(ManifestKeyHolder.GetInt(227480)).Value, ManifestDataHolder.GetString2(13191), ManifestKeyHolder.GetInt(227484) <> 0) Then
                 originalTotal = LoadDoubleByName(AppSettings.Original)
                 currentTotal = LoadDoubleByName(AppSettings.Current)
-            ElseIf NullChecker.IsLike(node.Cells(ManifestKeyHolder.GetInt(227488)).Value, ManifestDataHolder.GetString2(13307), ManifestKeyHolder.GetInt(227492) <> 0) Then
+            ElseIf ConditionalEqualityChecker.IsLike(node.Cells(ManifestKeyHolder.GetInt(227488)).Value, ManifestDataHolder.GetString2(13307), ManifestKeyHolder.GetInt(227492) <> 0) Then
                 originalTotal = LoadDoubleByMode(AppSettings.Original)
                 currentTotal = LoadDoubleByMode(AppSettings.Current)
-            ElseIf NullChecker.IsLike(node.Cells(ManifestKeyHolder.GetInt(227496)).Value, ManifestDataHolder.GetString2(13367), ManifestKeyHolder.GetInt(227500) <> 0) Then
+            ElseIf ConditionalEqualityChecker.IsLike(node.Cells(ManifestKeyHolder.GetInt(227496)).Value, ManifestDataHolder.GetString2(13367), ManifestKeyHolder.GetInt(227500) <> 0) Then
                 originalTotal = LoadDoubleByAltMode(AppSettings.Original)
                 currentTotal = LoadDoubleByAltMode(AppSettings.Current)
-            ElseIf NullChecker.IsLike(node.Cells(ManifestKeyHolder.GetInt(227504)).Value, ManifestDataHolder.GetString2(375799), ManifestKeyHolder.GetInt(227508) <> 0) Then
+            ElseIf ConditionalEqualityChecker.IsLike(node.Cells(ManifestKeyHolder.GetInt(227504)).Value, ManifestDataHolder.GetString2(375799), ManifestKeyHolder.GetInt(227508) <> 0) Then
                 Dim firstValueText As String = ManifestDataHolder.GetString2(375856)
                 Dim firstFilterText As String = ManifestDataHolder.GetString2(375949)
                 ' The loader takes the filter text before the value text, the reverse of the
                 ' declaration order above.
                 originalTotal = LoadDoubleByFilter(AppSettings.Original, firstFilterText, firstValueText)
                 currentTotal = LoadDoubleByFilter(AppSettings.Current, firstFilterText, firstValueText)
-            ElseIf NullChecker.IsLike(node.Cells(ManifestKeyHolder.GetInt(227512)).Value, ManifestDataHolder.GetString2(376024), ManifestKeyHolder.GetInt(227516) <> 0) Then
+            ElseIf ConditionalEqualityChecker.IsLike(node.Cells(ManifestKeyHolder.GetInt(227512)).Value, ManifestDataHolder.GetString2(376024), ManifestKeyHolder.GetInt(227516) <> 0) Then
                 Dim secondValueText As String = ManifestDataHolder.GetString2(376109)
                 Dim secondFilterText As String = ManifestDataHolder.GetString2(376230)
                 originalTotal = LoadDoubleByFilter(AppSettings.Original, secondFilterText, secondValueText)
                 currentTotal = LoadDoubleByFilter(AppSettings.Current, secondFilterText, secondValueText)
-            ElseIf NullChecker.IsLike(node.Cells(ManifestKeyHolder.GetInt(227520)).Value, ManifestDataHolder.GetString2(376333), ManifestKeyHolder.GetInt(227524) <> 0) Then
+            ElseIf ConditionalEqualityChecker.IsLike(node.Cells(ManifestKeyHolder.GetInt(227520)).Value, ManifestDataHolder.GetString2(376333), ManifestKeyHolder.GetInt(227524) <> 0) Then
                 Dim thirdValueText As String = ManifestDataHolder.GetString2(376434)
                 Dim thirdFilterText As String = ManifestDataHolder.GetString2(376572)
                 originalTotal = LoadDoubleByFilter(AppSettings.Original, thirdFilterText, thirdValueText)
                 currentTotal = LoadDoubleByFilter(AppSettings.Current, thirdFilterText, thirdValueText)
-            ElseIf NullChecker.IsLike(node.Cells(ManifestKeyHolder.GetInt(227528)).Value, ManifestDataHolder.GetString2(15786), ManifestKeyHolder.GetInt(227532) <> 0) Then
+            ElseIf ConditionalEqualityChecker.IsLike(node.Cells(ManifestKeyHolder.GetInt(227528)).Value, ManifestDataHolder.GetString2(15786), ManifestKeyHolder.GetInt(227532) <> 0) Then
                 ' In this branch the first sign test subtracts and the second adds, the
                 ' reverse of the general branch below. A row matching neither sign constant
                 ' contributes nothing.
@@ -102,7 +102,7 @@ Partial Public Class Frm_Excel
                 codeArgs(ManifestKeyHolder.GetInt(227604)) = ManifestKeyHolder.GetInt(227608)
                 ' The select filter is the prefix, this node's own cell value and a suffix.
                 ' When no rows match, both totals stay at their starting constants.
-                Dim codeRows As DataRow() = codeTable.Select(filterPrefix & SessionState.ToStr(MethodInvoker.InvokeGet(nodeCells, codeArgs, Nothing)) & ManifestDataHolder.GetString2(12688))
+                Dim codeRows As DataRow() = codeTable.Select(filterPrefix & SessionState.ToStr(LateIndexReader.InvokeGet(nodeCells, codeArgs, Nothing)) & ManifestDataHolder.GetString2(12688))
                 ' A row whose sign column equals neither constant is skipped and adds nothing
                 ' to either total.
                 For Each codeRow As DataRow In codeRows
@@ -129,7 +129,7 @@ Partial Public Class Frm_Excel
 
                 ' Only rows that fall through to the general branch reach this check. The
                 ' named row types above never do.
-                If NullChecker.IsLike(node.Cells(ManifestKeyHolder.GetInt(227676)).Value, ManifestDataHolder.GetString2(14705), ManifestKeyHolder.GetInt(227680) <> 0) Then
+                If ConditionalEqualityChecker.IsLike(node.Cells(ManifestKeyHolder.GetInt(227676)).Value, ManifestDataHolder.GetString2(14705), ManifestKeyHolder.GetInt(227680) <> 0) Then
                     ' And evaluates the cell comparison even when the total test has already
                     ' failed.
                     If originalTotal < ManifestKeyHolder.GetConstant(227684) And App.StringComparer.CompareString(StringConverter2.AsString(SessionState.Clean(node.Cells(ManifestKeyHolder.GetInt(227692)).Value)), "", ManifestKeyHolder.GetInt(227696) <> 0) = ManifestKeyHolder.GetInt(227700) Then
@@ -137,17 +137,17 @@ Partial Public Class Frm_Excel
                         Dim loopCells As Object = NodeAccessor.GetCells(node)
                         Dim loopArgs(ManifestKeyHolder.GetInt(227704) - 1) As Object
                         loopArgs(ManifestKeyHolder.GetInt(227708)) = ManifestKeyHolder.GetInt(227712)
-                        Dim loopMarked As Boolean = If(StringMatcher.Contains(TextNormalizer.Normalize(StringConverter2.AsString(SessionState.Clean(MethodInvoker.InvokeGet(loopCells, loopArgs, Nothing)))), ManifestDataHolder.GetString2(129509)), 1, 0) = ManifestKeyHolder.GetInt(227716)
+                        Dim loopMarked As Boolean = If(StringMatcher.Contains(TextNormalizer.Normalize(StringConverter2.AsString(SessionState.Clean(LateIndexReader.InvokeGet(loopCells, loopArgs, Nothing)))), ManifestDataHolder.GetString2(129509)), 1, 0) = ManifestKeyHolder.GetInt(227716)
                         Dim loopFlagCells As Object = NodeAccessor.GetCells(node)
                         Dim loopFlagArgs(ManifestKeyHolder.GetInt(227720) - 1) As Object
                         loopFlagArgs(ManifestKeyHolder.GetInt(227724)) = ManifestKeyHolder.GetInt(227728)
                         ' VB binds = before And, and And before Or, so this reads as
                         ' (loopMarked And text check) Or node.HasChildren. A node with
                         ' children always takes the default style, whatever its text.
-                        If loopMarked And If(StringMatcher.Contains(TextNormalizer.Normalize(StringConverter2.AsString(SessionState.Clean(MethodInvoker.InvokeGet(loopFlagCells, loopFlagArgs, Nothing)))), ManifestDataHolder.GetString2(158472)), 1, 0) = ManifestKeyHolder.GetInt(227732) Or node.HasChildren Then
-                            NodeExpander.AddNode(CellStyleGetter.GetStyle(node.Cells(ManifestKeyHolder.GetInt(227736))), NodeStyleColorProvider.CreateDefault())
+                        If loopMarked And If(StringMatcher.Contains(TextNormalizer.Normalize(StringConverter2.AsString(SessionState.Clean(LateIndexReader.InvokeGet(loopFlagCells, loopFlagArgs, Nothing)))), ManifestDataHolder.GetString2(158472)), 1, 0) = ManifestKeyHolder.GetInt(227732) Or node.HasChildren Then
+                            ChildNodeAdder.AddNode(CellStyleGetter.GetStyle(node.Cells(ManifestKeyHolder.GetInt(227736))), NodeStyleColorProvider.CreateDefault())
                         Else
-                            NodeExpander.AddNode(CellStyleGetter.GetStyle(node.Cells(ManifestKeyHolder.GetInt(227740))), StyleColorReader.GetColor(CellStyleGetter.GetStyle(node.Cells(ManifestKeyHolder.GetInt(227744)))))
+                            ChildNodeAdder.AddNode(CellStyleGetter.GetStyle(node.Cells(ManifestKeyHolder.GetInt(227740))), StyleColorReader.GetColor(CellStyleGetter.GetStyle(node.Cells(ManifestKeyHolder.GetInt(227744)))))
                         End If
                         Dim nextPath As String = ManifestDataHolder.GetString2(377012)
                         ' The pass restarts with the node found at this fixed path, while
@@ -188,7 +188,7 @@ Partial Public Class Frm_Excel
                         Dim headerSetMember As String = ManifestDataHolder.GetString2(377296)
                         Dim headerSetArgs(ManifestKeyHolder.GetInt(227808) - 1) As Object
                         headerSetArgs(ManifestKeyHolder.GetInt(227812)) = NodeStyleColorProvider.CreateDefault()
-                        ComMethodInvoker.InvokeSet(headerStyle, Nothing, headerSetMember, headerSetArgs, Nothing, Nothing, ManifestKeyHolder.GetInt(227816) <> 0, ManifestKeyHolder.GetInt(227820) <> 0)
+                        LateComplexSetter.InvokeSet(headerStyle, Nothing, headerSetMember, headerSetArgs, Nothing, Nothing, ManifestKeyHolder.GetInt(227816) <> 0, ManifestKeyHolder.GetInt(227820) <> 0)
                     Else
                         Dim plainTarget As Object = pathNode
                         Dim plainMember As String = ManifestDataHolder.GetString2(295701)
@@ -205,7 +205,7 @@ Partial Public Class Frm_Excel
                         ' The value written is read through the same member chain on the same
                         ' cell that is being set.
                         plainSetArgs(plainSetIndex) = MemberInvoker2.InvokeSheetMember(MemberInvoker2.InvokeSheetMember(MemberInvoker2.InvokeSheetMember(sourceTarget, Nothing, sourceMember, sourceArgs, Nothing, Nothing, Nothing), Nothing, ManifestDataHolder.GetString2(377285), New Object(ManifestKeyHolder.GetInt(227860) - 1) {}, Nothing, Nothing, Nothing), Nothing, ManifestDataHolder.GetString2(377296), New Object(ManifestKeyHolder.GetInt(227864) - 1) {}, Nothing, Nothing, Nothing)
-                        ComMethodInvoker.InvokeSet(plainStyle, Nothing, plainSetMember, plainSetArgs, Nothing, Nothing, ManifestKeyHolder.GetInt(227868) <> 0, ManifestKeyHolder.GetInt(227872) <> 0)
+                        LateComplexSetter.InvokeSet(plainStyle, Nothing, plainSetMember, plainSetArgs, Nothing, Nothing, ManifestKeyHolder.GetInt(227868) <> 0, ManifestKeyHolder.GetInt(227872) <> 0)
                     End If
                 End If
             End If
@@ -221,31 +221,31 @@ Partial Public Class Frm_Excel
             Dim nodeCellsObject As Object = NodeAccessor.GetCells(node)
             Dim nodeArgs(ManifestKeyHolder.GetInt(227916) - 1) As Object
             nodeArgs(ManifestKeyHolder.GetInt(227920)) = ManifestKeyHolder.GetInt(227924)
-            Dim nodeMarked As Boolean = If(StringMatcher.Contains(TextNormalizer.Normalize(StringConverter2.AsString(SessionState.Clean(MethodInvoker.InvokeGet(nodeCellsObject, nodeArgs, Nothing)))), ManifestDataHolder.GetString2(129509)), 1, 0) = ManifestKeyHolder.GetInt(227928)
+            Dim nodeMarked As Boolean = If(StringMatcher.Contains(TextNormalizer.Normalize(StringConverter2.AsString(SessionState.Clean(LateIndexReader.InvokeGet(nodeCellsObject, nodeArgs, Nothing)))), ManifestDataHolder.GetString2(129509)), 1, 0) = ManifestKeyHolder.GetInt(227928)
             Dim nodeFlagCells As Object = NodeAccessor.GetCells(node)
             Dim nodeFlagArgs(ManifestKeyHolder.GetInt(227932) - 1) As Object
             nodeFlagArgs(ManifestKeyHolder.GetInt(227936)) = ManifestKeyHolder.GetInt(227940)
             ' Same precedence as above: a node with children takes the default style
             ' regardless of the two text checks.
-            If nodeMarked And If(StringMatcher.Contains(TextNormalizer.Normalize(StringConverter2.AsString(SessionState.Clean(MethodInvoker.InvokeGet(nodeFlagCells, nodeFlagArgs, Nothing)))), ManifestDataHolder.GetString2(158472)), 1, 0) = ManifestKeyHolder.GetInt(227944) Or node.HasChildren Then
-                NodeExpander.AddNode(CellStyleGetter.GetStyle(node.Cells(ManifestKeyHolder.GetInt(227948))), NodeStyleColorProvider.CreateDefault())
+            If nodeMarked And If(StringMatcher.Contains(TextNormalizer.Normalize(StringConverter2.AsString(SessionState.Clean(LateIndexReader.InvokeGet(nodeFlagCells, nodeFlagArgs, Nothing)))), ManifestDataHolder.GetString2(158472)), 1, 0) = ManifestKeyHolder.GetInt(227944) Or node.HasChildren Then
+                ChildNodeAdder.AddNode(CellStyleGetter.GetStyle(node.Cells(ManifestKeyHolder.GetInt(227948))), NodeStyleColorProvider.CreateDefault())
             Else
-                NodeExpander.AddNode(CellStyleGetter.GetStyle(node.Cells(ManifestKeyHolder.GetInt(227952))), StyleColorReader.GetColor(CellStyleGetter.GetStyle(node.Cells(ManifestKeyHolder.GetInt(227956)))))
+                ChildNodeAdder.AddNode(CellStyleGetter.GetStyle(node.Cells(ManifestKeyHolder.GetInt(227952))), StyleColorReader.GetColor(CellStyleGetter.GetStyle(node.Cells(ManifestKeyHolder.GetInt(227956)))))
             End If
 
             ToggleNodeFontFallback(parentNode)
             Dim parentCellsObject As Object = NodeAccessor.GetCells(parentNode)
             Dim parentArgs(ManifestKeyHolder.GetInt(227960) - 1) As Object
             parentArgs(ManifestKeyHolder.GetInt(227964)) = ManifestKeyHolder.GetInt(227968)
-            Dim parentMarked As Boolean = If(StringMatcher.Contains(TextNormalizer.Normalize(StringConverter2.AsString(SessionState.Clean(MethodInvoker.InvokeGet(parentCellsObject, parentArgs, Nothing)))), ManifestDataHolder.GetString2(129509)), 1, 0) = ManifestKeyHolder.GetInt(227972)
+            Dim parentMarked As Boolean = If(StringMatcher.Contains(TextNormalizer.Normalize(StringConverter2.AsString(SessionState.Clean(LateIndexReader.InvokeGet(parentCellsObject, parentArgs, Nothing)))), ManifestDataHolder.GetString2(129509)), 1, 0) = ManifestKeyHolder.GetInt(227972)
             Dim parentFlagCells As Object = NodeAccessor.GetCells(parentNode)
             Dim parentFlagArgs(ManifestKeyHolder.GetInt(227976) - 1) As Object
             parentFlagArgs(ManifestKeyHolder.GetInt(227980)) = ManifestKeyHolder.GetInt(227984)
             ' Same precedence: a parent with children always gets the default style.
-            If parentMarked And If(StringMatcher.Contains(TextNormalizer.Normalize(StringConverter2.AsString(SessionState.Clean(MethodInvoker.InvokeGet(parentFlagCells, parentFlagArgs, Nothing)))), ManifestDataHolder.GetString2(158472)), 1, 0) = ManifestKeyHolder.GetInt(227988) Or parentNode.HasChildren Then
-                NodeExpander.AddNode(CellStyleGetter.GetStyle(parentNode.Cells(ManifestKeyHolder.GetInt(227992))), NodeStyleColorProvider.CreateDefault())
+            If parentMarked And If(StringMatcher.Contains(TextNormalizer.Normalize(StringConverter2.AsString(SessionState.Clean(LateIndexReader.InvokeGet(parentFlagCells, parentFlagArgs, Nothing)))), ManifestDataHolder.GetString2(158472)), 1, 0) = ManifestKeyHolder.GetInt(227988) Or parentNode.HasChildren Then
+                ChildNodeAdder.AddNode(CellStyleGetter.GetStyle(parentNode.Cells(ManifestKeyHolder.GetInt(227992))), NodeStyleColorProvider.CreateDefault())
             Else
-                NodeExpander.AddNode(CellStyleGetter.GetStyle(parentNode.Cells(ManifestKeyHolder.GetInt(227996))), StyleColorReader.GetColor(CellStyleGetter.GetStyle(parentNode.Cells(ManifestKeyHolder.GetInt(228000)))))
+                ChildNodeAdder.AddNode(CellStyleGetter.GetStyle(parentNode.Cells(ManifestKeyHolder.GetInt(227996))), StyleColorReader.GetColor(CellStyleGetter.GetStyle(parentNode.Cells(ManifestKeyHolder.GetInt(228000)))))
             End If
             ' Returning here skips ToggleNodeFont and the colour check.
             Exit Sub
@@ -266,11 +266,11 @@ Partial Public Class Frm_Excel
             If App.StringComparer.CompareString(NumberFormatter.Format(originalTotal, ManifestDataHolder.GetString2(58274)), NumberFormatter.Format(originalCellAmount, ManifestDataHolder.GetString2(58274)), ManifestKeyHolder.GetInt(228004) <> 0) = ManifestKeyHolder.GetInt(228008) And App.StringComparer.CompareString(NumberFormatter.Format(currentTotal, ManifestDataHolder.GetString2(58274)), NumberFormatter.Format(currentCellAmount, ManifestDataHolder.GetString2(58274)), ManifestKeyHolder.GetInt(228012) <> 0) = ManifestKeyHolder.GetInt(228016) Then
                 ' The parent is coloured by this node's result alone. The parent's own amounts
                 ' are never compared here.
-                NodeExpander.AddNode(CellStyleGetter.GetStyle(node.Cells(ManifestKeyHolder.GetInt(228020))), DefaultStyle.Create())
-                NodeExpander.AddNode(CellStyleGetter.GetStyle(parentNode.Cells(ManifestKeyHolder.GetInt(228024))), DefaultStyle.Create())
+                ChildNodeAdder.AddNode(CellStyleGetter.GetStyle(node.Cells(ManifestKeyHolder.GetInt(228020))), DefaultStyle.Create())
+                ChildNodeAdder.AddNode(CellStyleGetter.GetStyle(parentNode.Cells(ManifestKeyHolder.GetInt(228024))), DefaultStyle.Create())
             Else
-                NodeExpander.AddNode(CellStyleGetter.GetStyle(node.Cells(ManifestKeyHolder.GetInt(228028))), AlertStyle.Create())
-                NodeExpander.AddNode(CellStyleGetter.GetStyle(parentNode.Cells(ManifestKeyHolder.GetInt(228032))), AlertStyle.Create())
+                ChildNodeAdder.AddNode(CellStyleGetter.GetStyle(node.Cells(ManifestKeyHolder.GetInt(228028))), AlertStyle.Create())
+                ChildNodeAdder.AddNode(CellStyleGetter.GetStyle(parentNode.Cells(ManifestKeyHolder.GetInt(228032))), AlertStyle.Create())
             End If
         Catch ex As Exception
         End Try

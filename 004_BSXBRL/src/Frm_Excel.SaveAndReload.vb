@@ -10,31 +10,31 @@ Partial Public Class Frm_Excel
             Mycmd = App.CommandFactory.Create()
             If App.RowCounter.Count(App.RowCollectionProvider.GetRows(dt_SaveData)) > App.ManifestKeyHolder.GetInt(217748) Then
                 Dim ywbs_p As OleDbParameter = App.TypedParameterAdder.AddParameter(App.CommandAccessor.GetParameters(Mycmd), App.ManifestDataHolder.GetString2(329971), CType(App.ManifestKeyHolder.GetInt(217752), OleDbType), App.ManifestKeyHolder.GetInt(217756))
-                Dim wgcb_p As OleDbParameter = App.ParameterFactory2.AddWithValue(App.CommandAccessor.GetParameters(Mycmd), App.ManifestDataHolder.GetString2(37901), "")
+                Dim wgcb_p As OleDbParameter = App.ParameterValueAdder.AddWithValue(App.CommandAccessor.GetParameters(Mycmd), App.ManifestDataHolder.GetString2(37901), "")
                 Dim yufb_p As OleDbParameter = App.TypedParameterAdder.AddParameter(App.CommandAccessor.GetParameters(Mycmd), App.ManifestDataHolder.GetString2(330705), CType(App.ManifestKeyHolder.GetInt(217760), OleDbType), App.ManifestKeyHolder.GetInt(217764))
                 Dim YcJe_p As OleDbParameter = App.TypedParameterAdder.AddParameter(App.CommandAccessor.GetParameters(Mycmd), App.ManifestDataHolder.GetString2(28440), CType(App.ManifestKeyHolder.GetInt(217768), OleDbType), App.ManifestKeyHolder.GetInt(217772))
                 Dim qdbs_p As OleDbParameter = App.TypedParameterAdder.AddParameter(App.CommandAccessor.GetParameters(Mycmd), App.ManifestDataHolder.GetString2(131109), CType(App.ManifestKeyHolder.GetInt(217776), OleDbType), App.ManifestKeyHolder.GetInt(217780))
                 Dim rs As OleDbParameter = App.TypedParameterAdder.AddParameter(App.CommandAccessor.GetParameters(Mycmd), App.ManifestDataHolder.GetString2(37937), CType(App.ManifestKeyHolder.GetInt(217784), OleDbType), App.ManifestKeyHolder.GetInt(217788))
-                Dim qymc As OleDbParameter = App.ParameterFactory2.AddWithValue(App.CommandAccessor.GetParameters(Mycmd), App.ManifestDataHolder.GetString2(330678), "")
+                Dim qymc As OleDbParameter = App.ParameterValueAdder.AddWithValue(App.CommandAccessor.GetParameters(Mycmd), App.ManifestDataHolder.GetString2(330678), "")
                 Dim ywzw_p As OleDbParameter = App.TypedParameterAdder.AddParameter(App.CommandAccessor.GetParameters(Mycmd), App.ManifestDataHolder.GetString2(331940), CType(App.ManifestKeyHolder.GetInt(217792), OleDbType), App.ManifestKeyHolder.GetInt(217796))
-                Dim yemb_p As OleDbParameter = App.ParameterFactory2.AddWithValue(App.CommandAccessor.GetParameters(Mycmd), App.ManifestDataHolder.GetString2(330230), "")
-                Dim dzay_p As OleDbParameter = App.ParameterFactory2.AddWithValue(App.CommandAccessor.GetParameters(Mycmd), App.ManifestDataHolder.GetString2(330742), "")
+                Dim yemb_p As OleDbParameter = App.ParameterValueAdder.AddWithValue(App.CommandAccessor.GetParameters(Mycmd), App.ManifestDataHolder.GetString2(330230), "")
+                Dim dzay_p As OleDbParameter = App.ParameterValueAdder.AddWithValue(App.CommandAccessor.GetParameters(Mycmd), App.ManifestDataHolder.GetString2(330742), "")
                 For Each miditem In App.RowCollectionProvider.GetRows(dt_SaveData)
                     App.CommandTextSetter.SetText(Mycmd, App.FilterBuilder2.Concat(App.ManifestDataHolder.GetString2(367527), App.SessionState.ToStr(App.KeyConverter.ToKey(App.RowFieldReader.GetColumnValue(miditem, App.ManifestDataHolder.GetString2(135666)))), App.ManifestDataHolder.GetString2(37681), App.DoubleFormatter.FormatValue(App.DoubleConverter.ToDouble(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(miditem, App.ManifestDataHolder.GetString2(45848)))))))
-                    Dim count As Integer = App.IntConverter.ToInteger(_remoteServer.ExecuteNonQueryNew(App.AppSettings.ReportSubtitle, App.CommandArgs.GetText(Mycmd), App.AppSettings.LastMessage, Nothing))
+                    Dim count As Integer = App.IntConverter.ToInteger(_remoteServer.ExecuteNonQueryNew(App.AppSettings.ReportSubtitle, App.CommandTextReader.GetText(Mycmd), App.AppSettings.LastMessage, Nothing))
                     App.CommandTextSetter.SetText(Mycmd, "")
-                    App.ParameterSetter.SetValue(App.CommandParameterFactory.GetParameter(App.CommandAccessor.GetParameters(Mycmd), App.ManifestDataHolder.GetString2(329971)), App.KeyConverter.ToKey(App.RowFieldReader.GetColumnValue(miditem, App.ManifestDataHolder.GetString2(218258))))
-                    App.ParameterSetter.SetValue(App.CommandParameterFactory.GetParameter(App.CommandAccessor.GetParameters(Mycmd), App.ManifestDataHolder.GetString2(37901)), App.KeyConverter.ToKey(App.RowFieldReader.GetColumnValue(miditem, App.ManifestDataHolder.GetString2(135666))))
-                    App.ParameterSetter.SetValue(App.CommandParameterFactory.GetParameter(App.CommandAccessor.GetParameters(Mycmd), App.ManifestDataHolder.GetString2(330705)), App.KeyConverter.ToKey(App.RowFieldReader.GetColumnValue(miditem, App.ManifestDataHolder.GetString2(219197))))
-                    App.ParameterSetter.SetValue(App.CommandParameterFactory.GetParameter(App.CommandAccessor.GetParameters(Mycmd), App.ManifestDataHolder.GetString2(28440)), App.KeyConverter.ToKey(App.RowFieldReader.GetColumnValue(miditem, App.ManifestDataHolder.GetString2(28060))))
-                    App.ParameterSetter.SetValue(App.CommandParameterFactory.GetParameter(App.CommandAccessor.GetParameters(Mycmd), App.ManifestDataHolder.GetString2(131109)), App.DoubleConverter.ToDouble(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(miditem, App.ManifestDataHolder.GetString2(21383)))))
-                    App.ParameterSetter.SetValue(App.CommandParameterFactory.GetParameter(App.CommandAccessor.GetParameters(Mycmd), App.ManifestDataHolder.GetString2(37937)), App.DoubleConverter.ToDouble(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(miditem, App.ManifestDataHolder.GetString2(45848)))))
-                    App.ParameterSetter.SetValue(App.CommandParameterFactory.GetParameter(App.CommandAccessor.GetParameters(Mycmd), App.ManifestDataHolder.GetString2(330678)), App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(miditem, App.ManifestDataHolder.GetString2(362122))))
-                    App.ParameterSetter.SetValue(App.CommandParameterFactory.GetParameter(App.CommandAccessor.GetParameters(Mycmd), App.ManifestDataHolder.GetString2(331940)), App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(miditem, App.ManifestDataHolder.GetString2(362086))))
-                    App.ParameterSetter.SetValue(App.CommandParameterFactory.GetParameter(App.CommandAccessor.GetParameters(Mycmd), App.ManifestDataHolder.GetString2(330230)), App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(miditem, App.ManifestDataHolder.GetString2(351251))))
-                    App.ParameterSetter.SetValue(App.CommandParameterFactory.GetParameter(App.CommandAccessor.GetParameters(Mycmd), App.ManifestDataHolder.GetString2(330742)), App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(miditem, App.ManifestDataHolder.GetString2(362101))))
+                    App.ParameterSetter.SetValue(App.CommandParameterReader.GetParameter(App.CommandAccessor.GetParameters(Mycmd), App.ManifestDataHolder.GetString2(329971)), App.KeyConverter.ToKey(App.RowFieldReader.GetColumnValue(miditem, App.ManifestDataHolder.GetString2(218258))))
+                    App.ParameterSetter.SetValue(App.CommandParameterReader.GetParameter(App.CommandAccessor.GetParameters(Mycmd), App.ManifestDataHolder.GetString2(37901)), App.KeyConverter.ToKey(App.RowFieldReader.GetColumnValue(miditem, App.ManifestDataHolder.GetString2(135666))))
+                    App.ParameterSetter.SetValue(App.CommandParameterReader.GetParameter(App.CommandAccessor.GetParameters(Mycmd), App.ManifestDataHolder.GetString2(330705)), App.KeyConverter.ToKey(App.RowFieldReader.GetColumnValue(miditem, App.ManifestDataHolder.GetString2(219197))))
+                    App.ParameterSetter.SetValue(App.CommandParameterReader.GetParameter(App.CommandAccessor.GetParameters(Mycmd), App.ManifestDataHolder.GetString2(28440)), App.KeyConverter.ToKey(App.RowFieldReader.GetColumnValue(miditem, App.ManifestDataHolder.GetString2(28060))))
+                    App.ParameterSetter.SetValue(App.CommandParameterReader.GetParameter(App.CommandAccessor.GetParameters(Mycmd), App.ManifestDataHolder.GetString2(131109)), App.DoubleConverter.ToDouble(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(miditem, App.ManifestDataHolder.GetString2(21383)))))
+                    App.ParameterSetter.SetValue(App.CommandParameterReader.GetParameter(App.CommandAccessor.GetParameters(Mycmd), App.ManifestDataHolder.GetString2(37937)), App.DoubleConverter.ToDouble(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(miditem, App.ManifestDataHolder.GetString2(45848)))))
+                    App.ParameterSetter.SetValue(App.CommandParameterReader.GetParameter(App.CommandAccessor.GetParameters(Mycmd), App.ManifestDataHolder.GetString2(330678)), App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(miditem, App.ManifestDataHolder.GetString2(362122))))
+                    App.ParameterSetter.SetValue(App.CommandParameterReader.GetParameter(App.CommandAccessor.GetParameters(Mycmd), App.ManifestDataHolder.GetString2(331940)), App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(miditem, App.ManifestDataHolder.GetString2(362086))))
+                    App.ParameterSetter.SetValue(App.CommandParameterReader.GetParameter(App.CommandAccessor.GetParameters(Mycmd), App.ManifestDataHolder.GetString2(330230)), App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(miditem, App.ManifestDataHolder.GetString2(351251))))
+                    App.ParameterSetter.SetValue(App.CommandParameterReader.GetParameter(App.CommandAccessor.GetParameters(Mycmd), App.ManifestDataHolder.GetString2(330742)), App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(miditem, App.ManifestDataHolder.GetString2(362101))))
                     App.CommandTextSetter.SetText(Mycmd, App.ManifestDataHolder.GetString2(362582))
-                    If Not (App.IntConverter.ToInteger(_remoteServer.ExecuteNonQueryNew(App.AppSettings.ReportSubtitle, App.CommandArgs.GetText(Mycmd), App.AppSettings.LastMessage, App.SessionState.ToValue(Mycmd))) > App.ManifestKeyHolder.GetInt(217800) Or App.StringComparer.CompareString(App.StringConverter2.AsString(App.AppSettings.LastMessage), "", App.ManifestKeyHolder.GetInt(217804) <> 0) = App.ManifestKeyHolder.GetInt(217808)) Then
+                    If Not (App.IntConverter.ToInteger(_remoteServer.ExecuteNonQueryNew(App.AppSettings.ReportSubtitle, App.CommandTextReader.GetText(Mycmd), App.AppSettings.LastMessage, App.SessionState.ToValue(Mycmd))) > App.ManifestKeyHolder.GetInt(217800) Or App.StringComparer.CompareString(App.StringConverter2.AsString(App.AppSettings.LastMessage), "", App.ManifestKeyHolder.GetInt(217804) <> 0) = App.ManifestKeyHolder.GetInt(217808)) Then
                         Dim msgResult As MsgBoxResult = App.MessageBoxHelper.Show(App.AppSettings.LastMessage, CType(App.ManifestKeyHolder.GetInt(217812), MsgBoxStyle), Nothing)
                     End If
                 Next
@@ -58,7 +58,7 @@ Partial Public Class Frm_Excel
                 Dim nodeCells As Object = App.NodeAccessor.GetCells(Node)
                 Dim indexArgs As Object() = New Object(App.ManifestKeyHolder.GetInt(217816) - 1) {}
                 indexArgs(App.ManifestKeyHolder.GetInt(217820)) = App.ManifestKeyHolder.GetInt(217824)
-                filter = App.FilterBuilder2.Concat(filterStart, App.SessionState.ToStr(App.ValueUnwrapper.GetObject(App.MethodInvoker.InvokeGet(nodeCells, indexArgs, Nothing))), App.ManifestDataHolder.GetString2(19918), App.TextConverter.Normalize(App.AppSettings.DefaultNumberFormat))
+                filter = App.FilterBuilder2.Concat(filterStart, App.SessionState.ToStr(App.ValueUnwrapper.GetObject(App.LateIndexReader.InvokeGet(nodeCells, indexArgs, Nothing))), App.ManifestDataHolder.GetString2(19918), App.TextConverter.Normalize(App.AppSettings.DefaultNumberFormat))
                 Dim newRow As DataRow
                 For Each rowitem As DataRow In App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.GetTables(_sessionDataSet), App.ManifestDataHolder.GetString2(19943)), filter)
                     If App.BoolConverter2.ToBoolean(App.BoolPairOperator.Combine(Justreflag = App.ManifestKeyHolder.GetInt(217832), App.ValueEqualityChecker.AreEqual(App.CellValueReader.GetCellValue(App.CellCollectionAccessor.GetCell(Node.Cells, App.ManifestKeyHolder.GetInt(217836))), "", App.ManifestKeyHolder.GetInt(217840) <> 0))) Then
@@ -70,7 +70,7 @@ Partial Public Class Frm_Excel
                         Dim keyCells As Object = App.NodeAccessor.GetCells(Node)
                         Dim keyArgs As Object() = New Object(App.ManifestKeyHolder.GetInt(217848) - 1) {}
                         keyArgs(App.ManifestKeyHolder.GetInt(217852)) = App.ManifestKeyHolder.GetInt(217856)
-                        App.RowValueWriter.SetRowValue(targetRow, keyColumn, App.SessionState.ToStr(App.ValueUnwrapper.GetObject(App.MethodInvoker.InvokeGet(keyCells, keyArgs, Nothing))))
+                        App.RowValueWriter.SetRowValue(targetRow, keyColumn, App.SessionState.ToStr(App.ValueUnwrapper.GetObject(App.LateIndexReader.InvokeGet(keyCells, keyArgs, Nothing))))
                         App.RowValueWriter.SetRowValue(newRow, App.ManifestDataHolder.GetString2(219197), App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(rowitem, App.ManifestDataHolder.GetString2(219197)))))
                         App.RowValueWriter.SetRowValue(newRow, App.ManifestDataHolder.GetString2(21383), App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(rowitem, App.ManifestDataHolder.GetString2(21383)))))
                         App.RowValueWriter.SetRowValue(newRow, App.ManifestDataHolder.GetString2(53881), App.AppSettings.DefaultNumberFormat)
@@ -89,7 +89,7 @@ Partial Public Class Frm_Excel
                         Dim keyCells As Object = App.NodeAccessor.GetCells(Node)
                         Dim keyArgs As Object() = New Object(App.ManifestKeyHolder.GetInt(217868) - 1) {}
                         keyArgs(App.ManifestKeyHolder.GetInt(217872)) = App.ManifestKeyHolder.GetInt(217876)
-                        App.RowValueWriter.SetRowValue(targetRow, keyColumn, App.SessionState.ToStr(App.ValueUnwrapper.GetObject(App.MethodInvoker.InvokeGet(keyCells, keyArgs, Nothing))))
+                        App.RowValueWriter.SetRowValue(targetRow, keyColumn, App.SessionState.ToStr(App.ValueUnwrapper.GetObject(App.LateIndexReader.InvokeGet(keyCells, keyArgs, Nothing))))
                         App.RowValueWriter.SetRowValue(newRow, App.ManifestDataHolder.GetString2(219197), App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(rowitem, App.ManifestDataHolder.GetString2(219197)))))
                         App.RowValueWriter.SetRowValue(newRow, App.ManifestDataHolder.GetString2(21383), App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(rowitem, App.ManifestDataHolder.GetString2(21383)))))
                         App.RowValueWriter.SetRowValue(newRow, App.ManifestDataHolder.GetString2(53881), App.AppSettings.DefaultNumberFormat)
@@ -127,7 +127,7 @@ Partial Public Class Frm_Excel
                     Dim addedNode As AdvancedDataGridView.TreeGridNode = tgv_Taxonomy.Nodes.Add("")
                     Dim Rowaddr As AdvancedDataGridView.TreeGridNode = tgv_Taxonomy.Nodes(App.ManifestKeyHolder.GetInt(217892))
                     Dim id As TreeNode = App.TreeNodeFactory.Create()
-                    App.NodeStyler.SetTag(Rowaddr, App.ListFactory.CreateStyle())
+                    App.NodeTagSetter.SetTag(Rowaddr, App.ListFactory.CreateStyle())
                     Dim rowCells As Object = App.NodeAccessor.GetCells(Rowaddr)
                     Dim memberName As String = App.ManifestDataHolder.GetString2(32923)
                     Dim callArgs As Object() = New Object(App.ManifestKeyHolder.GetInt(217896) - 1) {}
@@ -140,7 +140,7 @@ Partial Public Class Frm_Excel
                     If copyBack(App.ManifestKeyHolder.GetInt(217920)) Then
                         App.RowValueWriter.SetRowValue(sourceRow, App.ManifestDataHolder.GetString2(26016), App.ValueUnwrapper.GetObject(App.ValueUnwrapper.GetObject(callArgs(App.ManifestKeyHolder.GetInt(217924)))))
                     End If
-                    App.NodeExpander.AddNode(App.DefaultCellStyleReader.GetDefaultCellStyle(Rowaddr), App.NodeStyleColorProvider.CreateDefault())
+                    App.ChildNodeAdder.AddNode(App.DefaultCellStyleReader.GetDefaultCellStyle(Rowaddr), App.NodeStyleColorProvider.CreateDefault())
                     Try
                         App.CellWriter.SetValue(App.CellCollectionAccessor.GetCell(Rowaddr.Cells, App.ManifestKeyHolder.GetInt(217928)), App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(miditem, App.ManifestDataHolder.GetString2(21130))))
                     Catch ex As Exception
@@ -151,12 +151,12 @@ Partial Public Class Frm_Excel
                     Dim lookupCells As Object = App.NodeAccessor.GetCells(Rowaddr)
                     Dim lookupArgs As Object() = New Object(App.ManifestKeyHolder.GetInt(217936) - 1) {}
                     lookupArgs(App.ManifestKeyHolder.GetInt(217940)) = App.ManifestKeyHolder.GetInt(217944)
-                    If App.HashLookup.GetValue(lookupTable, App.KeyConverter.ToKey(App.MethodInvoker.InvokeGet(lookupCells, lookupArgs, Nothing))) Is Nothing Then
+                    If App.HashLookup.GetValue(lookupTable, App.KeyConverter.ToKey(App.LateIndexReader.InvokeGet(lookupCells, lookupArgs, Nothing))) Is Nothing Then
                         Dim targetTable As Hashtable = _expandedNodes
                         Dim targetCells As Object = App.NodeAccessor.GetCells(Rowaddr)
                         Dim targetArgs As Object() = New Object(App.ManifestKeyHolder.GetInt(217948) - 1) {}
                         targetArgs(App.ManifestKeyHolder.GetInt(217952)) = App.ManifestKeyHolder.GetInt(217956)
-                        App.HashAdder.AddEntry(targetTable, App.KeyConverter.ToKey(App.MethodInvoker.InvokeGet(targetCells, targetArgs, Nothing)), _keyPrefix)
+                        App.HashAdder.AddEntry(targetTable, App.KeyConverter.ToKey(App.LateIndexReader.InvokeGet(targetCells, targetArgs, Nothing)), _keyPrefix)
                     End If
                     If App.StringComparer.CompareString(App.ComboSelection.GetSelectedText(WebCombo1), App.ManifestDataHolder.GetString2(218516), App.ManifestKeyHolder.GetInt(217960) <> 0) = 0 Then
                         AddTaxonomyNodes(miditem, Rowaddr, App.TableLookup.GetTable(App.DataSetAccessor.GetTables(App.AppSettings.ExportData), App.ManifestDataHolder.GetString2(20559)), App.ManifestDataHolder.GetString2(219258), App.ManifestKeyHolder.GetInt(217964))
@@ -217,7 +217,7 @@ Partial Public Class Frm_Excel
                     Dim addedNode As AdvancedDataGridView.TreeGridNode = tgv_Taxonomy.Nodes.Add("")
                     Dim Rowaddr As AdvancedDataGridView.TreeGridNode = tgv_Taxonomy.Nodes(App.ManifestKeyHolder.GetInt(218012))
                     Dim id As TreeNode = App.TreeNodeFactory.Create()
-                    App.NodeStyler.SetTag(Rowaddr, App.ListFactory.CreateStyle())
+                    App.NodeTagSetter.SetTag(Rowaddr, App.ListFactory.CreateStyle())
                     Dim rowCells As Object = App.NodeAccessor.GetCells(Rowaddr)
                     Dim memberName As String = App.ManifestDataHolder.GetString2(32923)
                     Dim callArgs As Object() = New Object(App.ManifestKeyHolder.GetInt(218016) - 1) {}
@@ -230,7 +230,7 @@ Partial Public Class Frm_Excel
                     If copyBack(App.ManifestKeyHolder.GetInt(218040)) Then
                         App.RowValueWriter.SetRowValue(sourceRow, App.ManifestDataHolder.GetString2(26016), App.ValueUnwrapper.GetObject(App.ValueUnwrapper.GetObject(callArgs(App.ManifestKeyHolder.GetInt(218044)))))
                     End If
-                    App.NodeExpander.AddNode(App.DefaultCellStyleReader.GetDefaultCellStyle(Rowaddr), App.NodeStyleColorProvider.CreateDefault())
+                    App.ChildNodeAdder.AddNode(App.DefaultCellStyleReader.GetDefaultCellStyle(Rowaddr), App.NodeStyleColorProvider.CreateDefault())
                     Try
                         App.CellWriter.SetValue(App.CellCollectionAccessor.GetCell(Rowaddr.Cells, App.ManifestKeyHolder.GetInt(218048)), App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(miditem, App.ManifestDataHolder.GetString2(21130))))
                     Catch ex As Exception
@@ -240,12 +240,12 @@ Partial Public Class Frm_Excel
                     Dim lookupCells As Object = App.NodeAccessor.GetCells(Rowaddr)
                     Dim lookupArgs As Object() = New Object(App.ManifestKeyHolder.GetInt(218056) - 1) {}
                     lookupArgs(App.ManifestKeyHolder.GetInt(218060)) = App.ManifestKeyHolder.GetInt(218064)
-                    If App.HashLookup.GetValue(lookupTable, App.KeyConverter.ToKey(App.MethodInvoker.InvokeGet(lookupCells, lookupArgs, Nothing))) Is Nothing Then
+                    If App.HashLookup.GetValue(lookupTable, App.KeyConverter.ToKey(App.LateIndexReader.InvokeGet(lookupCells, lookupArgs, Nothing))) Is Nothing Then
                         Dim targetTable As Hashtable = _expandedNodes
                         Dim targetCells As Object = App.NodeAccessor.GetCells(Rowaddr)
                         Dim targetArgs As Object() = New Object(App.ManifestKeyHolder.GetInt(218068) - 1) {}
                         targetArgs(App.ManifestKeyHolder.GetInt(218072)) = App.ManifestKeyHolder.GetInt(218076)
-                        App.HashAdder.AddEntry(targetTable, App.KeyConverter.ToKey(App.MethodInvoker.InvokeGet(targetCells, targetArgs, Nothing)), _keyPrefix)
+                        App.HashAdder.AddEntry(targetTable, App.KeyConverter.ToKey(App.LateIndexReader.InvokeGet(targetCells, targetArgs, Nothing)), _keyPrefix)
                     End If
                     If App.StringComparer.CompareString(App.ComboSelection.GetSelectedText(WebCombo1), App.ManifestDataHolder.GetString2(218516), App.ManifestKeyHolder.GetInt(218080) <> 0) = 0 Then
                         BuildTreeNodes(miditem, Rowaddr, App.TableLookup.GetTable(App.DataSetAccessor.GetTables(App.AppSettings.ExportData), App.ManifestDataHolder.GetString2(20559)), App.ManifestDataHolder.GetString2(219258), App.ManifestKeyHolder.GetInt(218084))

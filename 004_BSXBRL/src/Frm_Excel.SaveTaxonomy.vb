@@ -7,7 +7,7 @@ Partial Public Class Frm_Excel
 
     Private Sub InitializeTables()
 
-        dt_SaveData = ConnectionFactory.NewTable()
+        dt_SaveData = DataTableFactory.NewTable()
         Dim F_C = ColumnFactory.AddColumn(SchemaReader.GetColumns(dt_SaveData), ManifestDataHolder.GetString2(218258), TypeResolver2.ResolveType(ManifestDataHolder.GetString2(12530)))
         Dim Context_ID = ColumnFactory.AddColumn(SchemaReader.GetColumns(dt_SaveData), ManifestDataHolder.GetString2(135666), TypeResolver2.ResolveType(ManifestDataHolder.GetString2(12530)))
         Dim Dim_Rel = ColumnFactory.AddColumn(SchemaReader.GetColumns(dt_SaveData), ManifestDataHolder.GetString2(219197), TypeResolver2.ResolveType(ManifestDataHolder.GetString2(12530)))
@@ -18,16 +18,16 @@ Partial Public Class Frm_Excel
         Dim P_Name = ColumnFactory.AddColumn(SchemaReader.GetColumns(dt_SaveData), ManifestDataHolder.GetString2(351251), TypeResolver2.ResolveType(ManifestDataHolder.GetString2(12530)))
         Dim ida = ColumnFactory.AddColumn(SchemaReader.GetColumns(dt_SaveData), ManifestDataHolder.GetString2(362101), TypeResolver2.ResolveType(ManifestDataHolder.GetString2(12530)))
         Dim ss = ColumnFactory.AddColumn(SchemaReader.GetColumns(dt_SaveData), ManifestDataHolder.GetString2(362122), TypeResolver2.ResolveType(ManifestDataHolder.GetString2(12530)))
-        TableRefresher.AcceptChanges(dt_SaveData)
+        TableChangesAccepter.AcceptChanges(dt_SaveData)
 
-        _sourceTable = ConnectionFactory.NewTable()
+        _sourceTable = DataTableFactory.NewTable()
         Dim frame = ColumnFactory.AddColumn(SchemaReader.GetColumns(_sourceTable), ManifestDataHolder.GetString2(218258), TypeResolver2.ResolveType(ManifestDataHolder.GetString2(12530)))
         Dim CTE = ColumnFactory.AddColumn(SchemaReader.GetColumns(_sourceTable), ManifestDataHolder.GetString2(135666), TypeResolver2.ResolveType(ManifestDataHolder.GetString2(12530)))
         Dim DimRel = ColumnFactory.AddColumn(SchemaReader.GetColumns(_sourceTable), ManifestDataHolder.GetString2(219197), TypeResolver2.ResolveType(ManifestDataHolder.GetString2(12530)))
         Dim ELm = ColumnFactory.AddColumn(SchemaReader.GetColumns(_sourceTable), ManifestDataHolder.GetString2(28060), TypeResolver2.ResolveType(ManifestDataHolder.GetString2(12530)))
         Dim p_Id = ColumnFactory.AddColumn(SchemaReader.GetColumns(_sourceTable), ManifestDataHolder.GetString2(45848), TypeResolver2.ResolveType(ManifestDataHolder.GetString2(76066)))
         _rowCounter = ManifestKeyHolder.GetInt(215144)
-        dt_taxonomy = ConnectionFactory.NewTable()
+        dt_taxonomy = DataTableFactory.NewTable()
         Dim tName = ColumnFactory.AddColumn(SchemaReader.GetColumns(dt_taxonomy), ManifestDataHolder.GetString2(26016), TypeResolver2.ResolveType(ManifestDataHolder.GetString2(76066)))
         Dim url = ColumnFactory.AddColumn(SchemaReader.GetColumns(dt_taxonomy), ManifestDataHolder.GetString2(219181), TypeResolver2.ResolveType(ManifestDataHolder.GetString2(76066)))
         Dim tCol3 = ColumnFactory.AddColumn(SchemaReader.GetColumns(dt_taxonomy), ManifestDataHolder.GetString2(128536), TypeResolver2.ResolveType(ManifestDataHolder.GetString2(76066)))
@@ -41,7 +41,7 @@ Partial Public Class Frm_Excel
         Dim tCol11 = ColumnFactory.AddColumn(SchemaReader.GetColumns(dt_taxonomy), ManifestDataHolder.GetString2(36402), TypeResolver2.ResolveType(ManifestDataHolder.GetString2(12530)))
         Dim tNamespace = ColumnFactory.AddColumn(SchemaReader.GetColumns(dt_taxonomy), ManifestDataHolder.GetString2(21383), TypeResolver2.ResolveType(ManifestDataHolder.GetString2(76066)))
         Dim tCol13 = ColumnFactory.AddColumn(SchemaReader.GetColumns(dt_taxonomy), ManifestDataHolder.GetString2(27604), TypeResolver2.ResolveType(ManifestDataHolder.GetString2(12530)))
-        TableRefresher.AcceptChanges(dt_taxonomy)
+        TableChangesAccepter.AcceptChanges(dt_taxonomy)
         SessionState.ShowError(ManifestDataHolder.GetString2(362147))
 
     End Sub
@@ -77,32 +77,32 @@ Partial Public Class Frm_Excel
 
             If RowCounter.CountOf(RowCollectionProvider.GetRows(dt_SaveData)) > ManifestKeyHolder.GetInt(215296) Then
                 Dim arp_Namespace = TypedParameterAdder.AddParameter(CommandAccessor.GetParameters(oCmd1), ManifestDataHolder.GetString2(329971), CType(ManifestKeyHolder.GetInt(215300), OleDbType), ManifestKeyHolder.GetInt(215304))
-                Dim arp_Name = ParameterFactory2.AddWithValue(CommandAccessor.GetParameters(oCmd1), ManifestDataHolder.GetString2(37901), "")
+                Dim arp_Name = ParameterValueAdder.AddWithValue(CommandAccessor.GetParameters(oCmd1), ManifestDataHolder.GetString2(37901), "")
                 Dim arp_Id = TypedParameterAdder.AddParameter(CommandAccessor.GetParameters(oCmd1), ManifestDataHolder.GetString2(330705), CType(ManifestKeyHolder.GetInt(215308), OleDbType), ManifestKeyHolder.GetInt(215312))
                 Dim arp_Context_Id = TypedParameterAdder.AddParameter(CommandAccessor.GetParameters(oCmd1), ManifestDataHolder.GetString2(28440), CType(ManifestKeyHolder.GetInt(215316), OleDbType), ManifestKeyHolder.GetInt(215320))
                 Dim arp_Value = TypedParameterAdder.AddParameter(CommandAccessor.GetParameters(oCmd1), ManifestDataHolder.GetString2(131109), CType(ManifestKeyHolder.GetInt(215324), OleDbType), ManifestKeyHolder.GetInt(215328))
                 Dim arp_Period_Id = TypedParameterAdder.AddParameter(CommandAccessor.GetParameters(oCmd1), ManifestDataHolder.GetString2(37937), CType(ManifestKeyHolder.GetInt(215332), OleDbType), ManifestKeyHolder.GetInt(215336))
-                Dim arp_Element_ida = ParameterFactory2.AddWithValue(CommandAccessor.GetParameters(oCmd1), ManifestDataHolder.GetString2(330678), "")
+                Dim arp_Element_ida = ParameterValueAdder.AddWithValue(CommandAccessor.GetParameters(oCmd1), ManifestDataHolder.GetString2(330678), "")
                 Dim arp_Row = TypedParameterAdder.AddParameter(CommandAccessor.GetParameters(oCmd1), ManifestDataHolder.GetString2(331940), CType(ManifestKeyHolder.GetInt(215340), OleDbType), ManifestKeyHolder.GetInt(215344))
-                Dim arp_P_Name = ParameterFactory2.AddWithValue(CommandAccessor.GetParameters(oCmd1), ManifestDataHolder.GetString2(330230), "")
-                Dim Dim_Rel = ParameterFactory2.AddWithValue(CommandAccessor.GetParameters(oCmd1), ManifestDataHolder.GetString2(330742), "")
+                Dim arp_P_Name = ParameterValueAdder.AddWithValue(CommandAccessor.GetParameters(oCmd1), ManifestDataHolder.GetString2(330230), "")
+                Dim Dim_Rel = ParameterValueAdder.AddWithValue(CommandAccessor.GetParameters(oCmd1), ManifestDataHolder.GetString2(330742), "")
                 For Each KVP As DataRow In RowCollectionProvider.GetRows(dt_SaveData)
 
 
-                    ParameterSetter.SetValue(CommandParameterFactory.GetParameter(CommandAccessor.GetParameters(oCmd1), ManifestDataHolder.GetString2(329971)), KeyConverter.ToKey(RowFieldReader.GetColumnValue(KVP, ManifestDataHolder.GetString2(218258))))
-                    ParameterSetter.SetValue(CommandParameterFactory.GetParameter(CommandAccessor.GetParameters(oCmd1), ManifestDataHolder.GetString2(37901)), KeyConverter.ToKey(RowFieldReader.GetColumnValue(KVP, ManifestDataHolder.GetString2(135666))))
-                    ParameterSetter.SetValue(CommandParameterFactory.GetParameter(CommandAccessor.GetParameters(oCmd1), ManifestDataHolder.GetString2(330705)), KeyConverter.ToKey(RowFieldReader.GetColumnValue(KVP, ManifestDataHolder.GetString2(219197))))
-                    ParameterSetter.SetValue(CommandParameterFactory.GetParameter(CommandAccessor.GetParameters(oCmd1), ManifestDataHolder.GetString2(28440)), KeyConverter.ToKey(RowFieldReader.GetColumnValue(KVP, ManifestDataHolder.GetString2(28060))))
-                    ParameterSetter.SetValue(CommandParameterFactory.GetParameter(CommandAccessor.GetParameters(oCmd1), ManifestDataHolder.GetString2(131109)), DoubleConverter.ToDouble(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(KVP, ManifestDataHolder.GetString2(21383)))))
-                    ParameterSetter.SetValue(CommandParameterFactory.GetParameter(CommandAccessor.GetParameters(oCmd1), ManifestDataHolder.GetString2(37937)), DoubleConverter.ToDouble(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(KVP, ManifestDataHolder.GetString2(45848)))))
-                    ParameterSetter.SetValue(CommandParameterFactory.GetParameter(CommandAccessor.GetParameters(oCmd1), ManifestDataHolder.GetString2(330678)), ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(KVP, ManifestDataHolder.GetString2(362122))))
-                    ParameterSetter.SetValue(CommandParameterFactory.GetParameter(CommandAccessor.GetParameters(oCmd1), ManifestDataHolder.GetString2(331940)), ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(KVP, ManifestDataHolder.GetString2(362086))))
-                    ParameterSetter.SetValue(CommandParameterFactory.GetParameter(CommandAccessor.GetParameters(oCmd1), ManifestDataHolder.GetString2(330230)), ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(KVP, ManifestDataHolder.GetString2(351251))))
-                    ParameterSetter.SetValue(CommandParameterFactory.GetParameter(CommandAccessor.GetParameters(oCmd1), ManifestDataHolder.GetString2(330742)), ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(KVP, ManifestDataHolder.GetString2(362101))))
+                    ParameterSetter.SetValue(CommandParameterReader.GetParameter(CommandAccessor.GetParameters(oCmd1), ManifestDataHolder.GetString2(329971)), KeyConverter.ToKey(RowFieldReader.GetColumnValue(KVP, ManifestDataHolder.GetString2(218258))))
+                    ParameterSetter.SetValue(CommandParameterReader.GetParameter(CommandAccessor.GetParameters(oCmd1), ManifestDataHolder.GetString2(37901)), KeyConverter.ToKey(RowFieldReader.GetColumnValue(KVP, ManifestDataHolder.GetString2(135666))))
+                    ParameterSetter.SetValue(CommandParameterReader.GetParameter(CommandAccessor.GetParameters(oCmd1), ManifestDataHolder.GetString2(330705)), KeyConverter.ToKey(RowFieldReader.GetColumnValue(KVP, ManifestDataHolder.GetString2(219197))))
+                    ParameterSetter.SetValue(CommandParameterReader.GetParameter(CommandAccessor.GetParameters(oCmd1), ManifestDataHolder.GetString2(28440)), KeyConverter.ToKey(RowFieldReader.GetColumnValue(KVP, ManifestDataHolder.GetString2(28060))))
+                    ParameterSetter.SetValue(CommandParameterReader.GetParameter(CommandAccessor.GetParameters(oCmd1), ManifestDataHolder.GetString2(131109)), DoubleConverter.ToDouble(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(KVP, ManifestDataHolder.GetString2(21383)))))
+                    ParameterSetter.SetValue(CommandParameterReader.GetParameter(CommandAccessor.GetParameters(oCmd1), ManifestDataHolder.GetString2(37937)), DoubleConverter.ToDouble(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(KVP, ManifestDataHolder.GetString2(45848)))))
+                    ParameterSetter.SetValue(CommandParameterReader.GetParameter(CommandAccessor.GetParameters(oCmd1), ManifestDataHolder.GetString2(330678)), ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(KVP, ManifestDataHolder.GetString2(362122))))
+                    ParameterSetter.SetValue(CommandParameterReader.GetParameter(CommandAccessor.GetParameters(oCmd1), ManifestDataHolder.GetString2(331940)), ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(KVP, ManifestDataHolder.GetString2(362086))))
+                    ParameterSetter.SetValue(CommandParameterReader.GetParameter(CommandAccessor.GetParameters(oCmd1), ManifestDataHolder.GetString2(330230)), ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(KVP, ManifestDataHolder.GetString2(351251))))
+                    ParameterSetter.SetValue(CommandParameterReader.GetParameter(CommandAccessor.GetParameters(oCmd1), ManifestDataHolder.GetString2(330742)), ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(KVP, ManifestDataHolder.GetString2(362101))))
 
                     CommandTextSetter.SetText(oCmd1, ManifestDataHolder.GetString2(362582))
 
-                    If Not (IntConverter.ToInteger(_remoteServer.ExecuteNonQueryNew(AppSettings.ReportSubtitle, CommandArgs.GetText(oCmd1), AppSettings.LastMessage, SessionState.GetParameterData(oCmd1))) > ManifestKeyHolder.GetInt(215348) Or App.StringComparer.CompareString(StringConverter2.AsString(AppSettings.LastMessage), "", ManifestKeyHolder.GetInt(215352) <> 0) = ManifestKeyHolder.GetInt(215356)) Then MessageBoxHelper.Show(AppSettings.LastMessage, CType(ManifestKeyHolder.GetInt(215360), MsgBoxStyle), Nothing)
+                    If Not (IntConverter.ToInteger(_remoteServer.ExecuteNonQueryNew(AppSettings.ReportSubtitle, CommandTextReader.GetText(oCmd1), AppSettings.LastMessage, SessionState.GetParameterData(oCmd1))) > ManifestKeyHolder.GetInt(215348) Or App.StringComparer.CompareString(StringConverter2.AsString(AppSettings.LastMessage), "", ManifestKeyHolder.GetInt(215352) <> 0) = ManifestKeyHolder.GetInt(215356)) Then MessageBoxHelper.Show(AppSettings.LastMessage, CType(ManifestKeyHolder.GetInt(215360), MsgBoxStyle), Nothing)
                 Next
 
             End If
@@ -163,12 +163,12 @@ Partial Public Class Frm_Excel
                 Exit Sub
             End If
             Dim cmd = CommandFactory.CreateCommand()
-            Dim arp_Element_Name = ParameterFactory2.AddWithValue(CommandAccessor.GetParameters(cmd), ManifestDataHolder.GetString2(37901), SessionState.Clean(FromStr))
-            Dim arp_Value = ParameterFactory2.AddWithValue(CommandAccessor.GetParameters(cmd), ManifestDataHolder.GetString2(131109), DoubleConverter.ToDouble(Value))
-            Dim arp_Period_Id = ParameterFactory2.AddWithValue(CommandAccessor.GetParameters(cmd), ManifestDataHolder.GetString2(37937), DoubleConverter.ToDouble(sndex))
-            Dim arp_Id = ParameterFactory2.AddWithValue(CommandAccessor.GetParameters(cmd), ManifestDataHolder.GetString2(363517), ManifestKeyHolder.GetInt(215392))
+            Dim arp_Element_Name = ParameterValueAdder.AddWithValue(CommandAccessor.GetParameters(cmd), ManifestDataHolder.GetString2(37901), SessionState.Clean(FromStr))
+            Dim arp_Value = ParameterValueAdder.AddWithValue(CommandAccessor.GetParameters(cmd), ManifestDataHolder.GetString2(131109), DoubleConverter.ToDouble(Value))
+            Dim arp_Period_Id = ParameterValueAdder.AddWithValue(CommandAccessor.GetParameters(cmd), ManifestDataHolder.GetString2(37937), DoubleConverter.ToDouble(sndex))
+            Dim arp_Id = ParameterValueAdder.AddWithValue(CommandAccessor.GetParameters(cmd), ManifestDataHolder.GetString2(363517), ManifestKeyHolder.GetInt(215392))
             CommandTextSetter.SetText(cmd, ManifestDataHolder.GetString2(363536))
-            Dim msi_Admin_save = IntConverter.ToInteger(_remoteServer.ExecuteNonQueryNew(AppSettings.ReportSubtitle, CommandArgs.GetText(cmd), AppSettings.LastMessage, SessionState.GetParameterData(cmd))) > ManifestKeyHolder.GetInt(215396) Or App.StringComparer.CompareString(StringConverter2.AsString(AppSettings.LastMessage), "", ManifestKeyHolder.GetInt(215400) <> 0) = ManifestKeyHolder.GetInt(215404)
+            Dim msi_Admin_save = IntConverter.ToInteger(_remoteServer.ExecuteNonQueryNew(AppSettings.ReportSubtitle, CommandTextReader.GetText(cmd), AppSettings.LastMessage, SessionState.GetParameterData(cmd))) > ManifestKeyHolder.GetInt(215396) Or App.StringComparer.CompareString(StringConverter2.AsString(AppSettings.LastMessage), "", ManifestKeyHolder.GetInt(215400) <> 0) = ManifestKeyHolder.GetInt(215404)
             If Not msi_Admin_save Then MessageBoxHelper.Show(AppSettings.LastMessage, MsgBoxStyle.Critical, Nothing)
         Catch ex As Exception
             ErrorLogger.LogException(ex)
@@ -204,7 +204,7 @@ Partial Public Class Frm_Excel
     Private Function GetSpanLength(ByVal formula As String) As Integer
         Dim FrmSt As Integer
         Try
-            FrmSt = CInt(NumberConverter.Format(StringReplacer2.Extract(formula, IndexFinder.IndexOf(formula, ManifestDataHolder.GetString2(4555)) + ManifestKeyHolder.GetInt(215420), (CharIndexFinder.Find(formula, ManifestDataHolder.GetString2(285665)) - (IndexFinder.IndexOf(formula, ManifestDataHolder.GetString2(4555)) + ManifestKeyHolder.GetInt(215424))))) - ManifestKeyHolder.GetConstant(215428))
+            FrmSt = CInt(NumberConverter.Format(SubstringExtractor.Extract(formula, IndexFinder.IndexOf(formula, ManifestDataHolder.GetString2(4555)) + ManifestKeyHolder.GetInt(215420), (CharIndexFinder.Find(formula, ManifestDataHolder.GetString2(285665)) - (IndexFinder.IndexOf(formula, ManifestDataHolder.GetString2(4555)) + ManifestKeyHolder.GetInt(215424))))) - ManifestKeyHolder.GetConstant(215428))
         Catch ex As Exception
             ErrorLogger.LogException(ex)
             ErrorHandler.Recover()
@@ -224,7 +224,7 @@ Partial Public Class Frm_Excel
     Private Function GetEndPosition(ByVal formula As String) As Integer
         Dim typ As Integer
         Try
-            typ = CInt(NumberConverter.Format(StringReplacer2.Extract(formula, IndexFinder.IndexOf(formula, ManifestDataHolder.GetString2(59025)) + ManifestKeyHolder.GetInt(215448), IndexFinder.IndexOf(formula, ManifestDataHolder.GetString2(4555)))) - ManifestKeyHolder.GetConstant(215452))
+            typ = CInt(NumberConverter.Format(SubstringExtractor.Extract(formula, IndexFinder.IndexOf(formula, ManifestDataHolder.GetString2(59025)) + ManifestKeyHolder.GetInt(215448), IndexFinder.IndexOf(formula, ManifestDataHolder.GetString2(4555)))) - ManifestKeyHolder.GetConstant(215452))
         Catch ex As Exception
             ErrorLogger.LogException(ex)
             ErrorHandler.Recover()
@@ -251,12 +251,12 @@ Partial Public Class Frm_Excel
         Dim Elementt = NodeAccessor.GetCells(FromNode)
         Dim indexArgs(ManifestKeyHolder.GetInt(215460) - 1) As Object
         indexArgs(ManifestKeyHolder.GetInt(215464)) = ManifestKeyHolder.GetInt(215468)
-        Dim key = StringReplacer.Replace(KeyConverter.ToKey(StringJoiner2.Join(ElementFID, App.MethodInvoker.InvokeGet(Elementt, indexArgs, Nothing))), ManifestDataHolder.GetString2(330669), ManifestDataHolder.GetString2(12799))
+        Dim key = StringReplacer.Replace(KeyConverter.ToKey(StringJoiner2.Join(ElementFID, App.LateIndexReader.InvokeGet(Elementt, indexArgs, Nothing))), ManifestDataHolder.GetString2(330669), ManifestDataHolder.GetString2(12799))
         Dim SavedValues As DataRow() = RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(AppSettings.ExportData), ManifestDataHolder.GetString2(12130)), FilterBuilder3.BuildFilter(ManifestDataHolder.GetString2(12716), SessionState.ToStr(key), ManifestDataHolder.GetString2(12688)))
         For Each KVP In SavedValues
             RowDeleter.DeleteRow(KVP)
         Next
-        TableRefresher.AcceptChanges(dt_SaveData)
+        TableChangesAccepter.AcceptChanges(dt_SaveData)
         AddReportRow(key, AppSettings.DefaultDateFormat)
         AddReportRow(key, AppSettings.DefaultNumberFormat)
         AddReportRow(key, AppSettings.DefaultCurrencyFormat)
@@ -264,7 +264,7 @@ Partial Public Class Frm_Excel
         CellWriter.SetValue(CellCollectionAccessor.GetCell(Parent.Cells, ManifestKeyHolder.GetInt(215484)), "")
         CellWriter.SetValue(CellCollectionAccessor.GetCell(Parent.Cells, ManifestKeyHolder.GetInt(215488)), "")
         SaveNodeTotals(Parent, FromNode)
-        TableRefresher.AcceptChanges(dt_SaveData)
+        TableChangesAccepter.AcceptChanges(dt_SaveData)
         Dim Value As Double = ManifestKeyHolder.GetConstant(215492)
         Dim Value1 As Double = ManifestKeyHolder.GetConstant(215500)
         Dim Value2 As Double = ManifestKeyHolder.GetConstant(215508)

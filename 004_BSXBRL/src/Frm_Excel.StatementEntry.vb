@@ -29,7 +29,7 @@ Partial Public Class Frm_Excel
             dt_SaveData.Rows.Add(row)
             ' Rows are added before SaveNodeTotals and AcceptChanges run, so both see the new entry.
             SaveNodeTotals(node, totalNode)
-            TableRefresher.AcceptChanges(dt_SaveData)
+            TableChangesAccepter.AcceptChanges(dt_SaveData)
 
             ' The totals start from configured seeds, not a literal zero. They are summed over the
             ' matching SecondaryTree nodes after the save, so the parent total includes the node
@@ -66,7 +66,7 @@ Partial Public Class Frm_Excel
             row(ManifestDataHolder.GetString2(362101)) = _periodCode
             dt_SaveData.Rows.Add(row)
             SaveNodeTotals(node, totalNode)
-            TableRefresher.AcceptChanges(dt_SaveData)
+            TableChangesAccepter.AcceptChanges(dt_SaveData)
 
             Dim firstTotal As Double = ManifestKeyHolder.GetConstant(231292)
             Dim secondTotal As Double = ManifestKeyHolder.GetConstant(231300)
@@ -97,7 +97,7 @@ Partial Public Class Frm_Excel
             row(ManifestDataHolder.GetString2(362101)) = _periodCode
             dt_SaveData.Rows.Add(row)
             SaveNodeTotals(node, totalNode)
-            TableRefresher.AcceptChanges(dt_SaveData)
+            TableChangesAccepter.AcceptChanges(dt_SaveData)
 
             Dim firstTotal As Double = ManifestKeyHolder.GetConstant(231376)
             Dim secondTotal As Double = ManifestKeyHolder.GetConstant(231384)
@@ -181,7 +181,7 @@ Partial Public Class Frm_Excel
             End If
 
             SaveNodeTotals(node, totalNode)
-            TableRefresher.AcceptChanges(dt_SaveData)
+            TableChangesAccepter.AcceptChanges(dt_SaveData)
 
             Dim firstTotal As Double = ManifestKeyHolder.GetConstant(231608)
             Dim secondTotal As Double = ManifestKeyHolder.GetConstant(231616)

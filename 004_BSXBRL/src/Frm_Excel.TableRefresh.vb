@@ -334,11 +334,11 @@ Partial Public Class Frm_Excel
                 ' threshold.
                 If IntConverter.ToInteger(_remoteServer.ExecuteNonQueryNew(AppSettings.Connection, FilterBuilder3.BuildFilter(ManifestDataHolder.GetString2(382008), Replace(SessionState.ToStr(tableName), "'", "''"), ManifestDataHolder.GetString2(12688)), AppSettings.ConnectionStatus, Nothing)) > ManifestKeyHolder.GetInt(232136) Then
                     Dim dtFromHand As DataTable = _remoteServer.GetDataTableNew1(AppSettings.Connection, ManifestDataHolder.GetString2(382093), AppSettings.ConnectionStatus)
-                    ColumnTagger.SetTableName(dtFromHand, ManifestDataHolder.GetString2(381899))
+                    DataTableNameSetter.SetTableName(dtFromHand, ManifestDataHolder.GetString2(381899))
                     ' Any table already stored under this name is removed before the fetched table
                     ' is added under it.
-                    If TableHasColumn.Contains(DataSetAccessor.GetTables(AppSettings.ExportData), ManifestDataHolder.GetString2(381899)) Then
-                        ColumnRemover.Remove(DataSetAccessor.GetTables(AppSettings.ExportData), ManifestDataHolder.GetString2(381899))
+                    If TableExistenceChecker.Contains(DataSetAccessor.GetTables(AppSettings.ExportData), ManifestDataHolder.GetString2(381899)) Then
+                        DataTableRemover.Remove(DataSetAccessor.GetTables(AppSettings.ExportData), ManifestDataHolder.GetString2(381899))
                         TableCleaner.Commit(AppSettings.ExportData)
                     End If
                     TableAdder.Add(DataSetAccessor.GetTables(AppSettings.ExportData), dtFromHand)
@@ -373,9 +373,9 @@ Partial Public Class Frm_Excel
                         CellWriter.SetValue(CellCollectionAccessor.GetCell(om.Cells, ManifestKeyHolder.GetInt(232188)), "")
 
                         tejoin = ArrayJoiner.JoinValues(New String() {ManifestDataHolder.GetString2(372547), SessionState.ToStr(Kibesu), ManifestDataHolder.GetString2(372586), SessionState.ToStr(tableName), ManifestDataHolder.GetString2(19918)})
-                        Dim tri As Double = NumberConverter.Format(SessionState.Clean(ColumnFilter.ComputeSum(TableLookup.GetTable(DataSetAccessor.GetTables(AppSettings.ExportData), ManifestDataHolder.GetString2(13055)), ManifestDataHolder.GetString2(360625), FilterBuilder.BuildFilter(tejoin, AppSettings.Original))))
-                        Dim cri As Double = NumberConverter.Format(SessionState.Clean(ColumnFilter.ComputeSum(TableLookup.GetTable(DataSetAccessor.GetTables(AppSettings.ExportData), ManifestDataHolder.GetString2(13055)), ManifestDataHolder.GetString2(360625), FilterBuilder.BuildFilter(tejoin, AppSettings.Current))))
-                        Dim fao As Double = NumberConverter.Format(SessionState.Clean(ColumnFilter.ComputeSum(TableLookup.GetTable(DataSetAccessor.GetTables(AppSettings.ExportData), ManifestDataHolder.GetString2(13055)), ManifestDataHolder.GetString2(360625), FilterBuilder.BuildFilter(tejoin, AppSettings.ElapsedSeconds))))
+                        Dim tri As Double = NumberConverter.Format(SessionState.Clean(ColumnSumCalculator.ComputeSum(TableLookup.GetTable(DataSetAccessor.GetTables(AppSettings.ExportData), ManifestDataHolder.GetString2(13055)), ManifestDataHolder.GetString2(360625), FilterBuilder.BuildFilter(tejoin, AppSettings.Original))))
+                        Dim cri As Double = NumberConverter.Format(SessionState.Clean(ColumnSumCalculator.ComputeSum(TableLookup.GetTable(DataSetAccessor.GetTables(AppSettings.ExportData), ManifestDataHolder.GetString2(13055)), ManifestDataHolder.GetString2(360625), FilterBuilder.BuildFilter(tejoin, AppSettings.Current))))
+                        Dim fao As Double = NumberConverter.Format(SessionState.Clean(ColumnSumCalculator.ComputeSum(TableLookup.GetTable(DataSetAccessor.GetTables(AppSettings.ExportData), ManifestDataHolder.GetString2(13055)), ManifestDataHolder.GetString2(360625), FilterBuilder.BuildFilter(tejoin, AppSettings.ElapsedSeconds))))
 
 
                         ' A period whose amount equals the key-holder constant keeps the empty

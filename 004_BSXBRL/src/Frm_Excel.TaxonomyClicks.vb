@@ -8,20 +8,20 @@ Partial Public Class Frm_Excel
     ''' slot for its column, and the other two slots are passed empty.
     ''' </summary>
     Private Sub ApplyCellAmount(sender As Object, e As DataGridViewCellEventArgs) Handles SecondaryTree.CellEndEdit
-        If AppHelpers.CellEventHelper.GetColumnIndex(e) = AppHelpers.EnumLookup.GetInt(216132) And AppHelpers.StringComparer.CompareString(AppHelpers.StringConverter2.AsString(AppHelpers.TextConverter.Normalize(AppHelpers.SessionState.Clean(AppHelpers.CellValueReader.GetCellValue(AppHelpers.GridCellLocator.GetItem(SecondaryTree, AppHelpers.CellEventHelper.GetColumnIndex(e), AppHelpers.ColumnIndexGetter.GetRowIndex(e)))))), _currentNodeName, AppHelpers.EnumLookup.GetInt(216136) <> 0) <> AppHelpers.EnumLookup.GetInt(216140) Then
+        If AppHelpers.CellEventHelper.GetColumnIndex(e) = AppHelpers.EnumLookup.GetInt(216132) And AppHelpers.StringComparer.CompareString(AppHelpers.StringConverter2.AsString(AppHelpers.TextConverter.Normalize(AppHelpers.SessionState.Clean(AppHelpers.CellValueReader.GetCellValue(AppHelpers.GridCellLocator.GetItem(SecondaryTree, AppHelpers.CellEventHelper.GetColumnIndex(e), AppHelpers.EventRowIndexReader.GetRowIndex(e)))))), _currentNodeName, AppHelpers.EnumLookup.GetInt(216136) <> 0) <> AppHelpers.EnumLookup.GetInt(216140) Then
             ' The cell text is formatted before ParseRoundedValue and turned back into text
             ' afterwards, so ExportNodeRows receives the rounded amount as text rather than the
             ' raw cell text.
-            Dim amount As Double = ParseRoundedValue(AppHelpers.DoubleFormatter.ToText(AppHelpers.NumberConverter.Format(AppHelpers.StringConverter2.AsString(AppHelpers.TextConverter.Normalize(AppHelpers.SessionState.Clean(AppHelpers.CellValueReader.GetCellValue(AppHelpers.GridCellLocator.GetItem(SecondaryTree, AppHelpers.CellEventHelper.GetColumnIndex(e), AppHelpers.ColumnIndexGetter.GetRowIndex(e)))))))), "")
+            Dim amount As Double = ParseRoundedValue(AppHelpers.DoubleFormatter.ToText(AppHelpers.NumberConverter.Format(AppHelpers.StringConverter2.AsString(AppHelpers.TextConverter.Normalize(AppHelpers.SessionState.Clean(AppHelpers.CellValueReader.GetCellValue(AppHelpers.GridCellLocator.GetItem(SecondaryTree, AppHelpers.CellEventHelper.GetColumnIndex(e), AppHelpers.EventRowIndexReader.GetRowIndex(e)))))))), "")
             ExportNodeRows(SecondaryTree.CurrentNode, tgv_Taxonomy.CurrentNode, Nothing, AppHelpers.DoubleFormatter.ToText(amount), "", "")
             ' The save runs only after ExportNodeRows has handled this edit.
             SaveTaxonomyData()
-        ElseIf AppHelpers.CellEventHelper.GetColumnIndex(e) = AppHelpers.EnumLookup.GetInt(216144) And AppHelpers.StringComparer.CompareString(AppHelpers.StringConverter2.AsString(AppHelpers.TextConverter.Normalize(AppHelpers.SessionState.Clean(AppHelpers.CellValueReader.GetCellValue(AppHelpers.GridCellLocator.GetItem(SecondaryTree, AppHelpers.CellEventHelper.GetColumnIndex(e), AppHelpers.ColumnIndexGetter.GetRowIndex(e)))))), _currentNodeCode, AppHelpers.EnumLookup.GetInt(216148) <> 0) <> AppHelpers.EnumLookup.GetInt(216152) Then
-            Dim amount As Double = ParseRoundedValue(AppHelpers.DoubleFormatter.ToText(AppHelpers.NumberConverter.Format(AppHelpers.StringConverter2.AsString(AppHelpers.TextConverter.Normalize(AppHelpers.SessionState.Clean(AppHelpers.CellValueReader.GetCellValue(AppHelpers.GridCellLocator.GetItem(SecondaryTree, AppHelpers.CellEventHelper.GetColumnIndex(e), AppHelpers.ColumnIndexGetter.GetRowIndex(e)))))))), "")
+        ElseIf AppHelpers.CellEventHelper.GetColumnIndex(e) = AppHelpers.EnumLookup.GetInt(216144) And AppHelpers.StringComparer.CompareString(AppHelpers.StringConverter2.AsString(AppHelpers.TextConverter.Normalize(AppHelpers.SessionState.Clean(AppHelpers.CellValueReader.GetCellValue(AppHelpers.GridCellLocator.GetItem(SecondaryTree, AppHelpers.CellEventHelper.GetColumnIndex(e), AppHelpers.EventRowIndexReader.GetRowIndex(e)))))), _currentNodeCode, AppHelpers.EnumLookup.GetInt(216148) <> 0) <> AppHelpers.EnumLookup.GetInt(216152) Then
+            Dim amount As Double = ParseRoundedValue(AppHelpers.DoubleFormatter.ToText(AppHelpers.NumberConverter.Format(AppHelpers.StringConverter2.AsString(AppHelpers.TextConverter.Normalize(AppHelpers.SessionState.Clean(AppHelpers.CellValueReader.GetCellValue(AppHelpers.GridCellLocator.GetItem(SecondaryTree, AppHelpers.CellEventHelper.GetColumnIndex(e), AppHelpers.EventRowIndexReader.GetRowIndex(e)))))))), "")
             ExportNodeRows(SecondaryTree.CurrentNode, tgv_Taxonomy.CurrentNode, Nothing, "", AppHelpers.DoubleFormatter.ToText(amount), "")
             SaveTaxonomyData()
-        ElseIf AppHelpers.CellEventHelper.GetColumnIndex(e) = AppHelpers.EnumLookup.GetInt(216156) And AppHelpers.StringComparer.CompareString(AppHelpers.StringConverter2.AsString(AppHelpers.TextConverter.Normalize(AppHelpers.SessionState.Clean(AppHelpers.CellValueReader.GetCellValue(AppHelpers.GridCellLocator.GetItem(SecondaryTree, AppHelpers.CellEventHelper.GetColumnIndex(e), AppHelpers.ColumnIndexGetter.GetRowIndex(e)))))), _currentNodeKey, AppHelpers.EnumLookup.GetInt(216160) <> 0) <> AppHelpers.EnumLookup.GetInt(216164) Then
-            Dim amount As Double = ParseRoundedValue(AppHelpers.DoubleFormatter.ToText(AppHelpers.NumberConverter.Format(AppHelpers.StringConverter2.AsString(AppHelpers.TextConverter.Normalize(AppHelpers.SessionState.Clean(AppHelpers.CellValueReader.GetCellValue(AppHelpers.GridCellLocator.GetItem(SecondaryTree, AppHelpers.CellEventHelper.GetColumnIndex(e), AppHelpers.ColumnIndexGetter.GetRowIndex(e)))))))), "")
+        ElseIf AppHelpers.CellEventHelper.GetColumnIndex(e) = AppHelpers.EnumLookup.GetInt(216156) And AppHelpers.StringComparer.CompareString(AppHelpers.StringConverter2.AsString(AppHelpers.TextConverter.Normalize(AppHelpers.SessionState.Clean(AppHelpers.CellValueReader.GetCellValue(AppHelpers.GridCellLocator.GetItem(SecondaryTree, AppHelpers.CellEventHelper.GetColumnIndex(e), AppHelpers.EventRowIndexReader.GetRowIndex(e)))))), _currentNodeKey, AppHelpers.EnumLookup.GetInt(216160) <> 0) <> AppHelpers.EnumLookup.GetInt(216164) Then
+            Dim amount As Double = ParseRoundedValue(AppHelpers.DoubleFormatter.ToText(AppHelpers.NumberConverter.Format(AppHelpers.StringConverter2.AsString(AppHelpers.TextConverter.Normalize(AppHelpers.SessionState.Clean(AppHelpers.CellValueReader.GetCellValue(AppHelpers.GridCellLocator.GetItem(SecondaryTree, AppHelpers.CellEventHelper.GetColumnIndex(e), AppHelpers.EventRowIndexReader.GetRowIndex(e)))))))), "")
             ExportNodeRows(SecondaryTree.CurrentNode, tgv_Taxonomy.CurrentNode, Nothing, "", "", AppHelpers.DoubleFormatter.ToText(amount))
             SaveTaxonomyData()
         End If
@@ -147,8 +147,8 @@ Partial Public Class Frm_Excel
     Private Sub TaxonomyCellClick(sender As Object, e As DataGridViewCellEventArgs) Handles tgv_Taxonomy.CellClick
         Try
             Dim rows As DataRow()
-            If AppHelpers.CellEventHelper.GetColumnIndex(e) = AppHelpers.EnumLookup.GetInt(216476) And If(AppHelpers.ColumnIndexGetter.GetRowIndex(e) < AppHelpers.EnumLookup.GetInt(216480), 1, 0) = AppHelpers.EnumLookup.GetInt(216484) Then
-                Dim node As AdvancedDataGridView.TreeGridNode = tgv_Taxonomy.GetNodeForRow(AppHelpers.ColumnIndexGetter.GetRowIndex(e))
+            If AppHelpers.CellEventHelper.GetColumnIndex(e) = AppHelpers.EnumLookup.GetInt(216476) And If(AppHelpers.EventRowIndexReader.GetRowIndex(e) < AppHelpers.EnumLookup.GetInt(216480), 1, 0) = AppHelpers.EnumLookup.GetInt(216484) Then
+                Dim node As AdvancedDataGridView.TreeGridNode = tgv_Taxonomy.GetNodeForRow(AppHelpers.EventRowIndexReader.GetRowIndex(e))
                 ' The filter pairs a cell of the clicked node with this column's period. Only the
                 ' first matching row is read, so any further rows for the same value and period
                 ' are never shown.
@@ -160,34 +160,34 @@ Partial Public Class Frm_Excel
                         PopupBalloon(AppHelpers.StringConverter2.AsString(AppHelpers.SessionState.Clean(AppHelpers.RowFieldReader.GetColumnValue(rows(AppHelpers.EnumLookup.GetInt(216512)), AppHelpers.ManifestDataHolder.GetString2(42294)))), Me, CType(AppHelpers.EnumLookup.GetInt(216516), ToolTipIcon), AppHelpers.ManifestDataHolder.GetString2(364763), AppHelpers.EnumLookup.GetInt(216520), AppHelpers.EnumLookup.GetInt(216524))
                     End If
                 End If
-            ElseIf AppHelpers.CellEventHelper.GetColumnIndex(e) = AppHelpers.EnumLookup.GetInt(216528) And If(AppHelpers.ColumnIndexGetter.GetRowIndex(e) < AppHelpers.EnumLookup.GetInt(216532), 1, 0) = AppHelpers.EnumLookup.GetInt(216536) Then
-                Dim node As AdvancedDataGridView.TreeGridNode = tgv_Taxonomy.GetNodeForRow(AppHelpers.ColumnIndexGetter.GetRowIndex(e))
+            ElseIf AppHelpers.CellEventHelper.GetColumnIndex(e) = AppHelpers.EnumLookup.GetInt(216528) And If(AppHelpers.EventRowIndexReader.GetRowIndex(e) < AppHelpers.EnumLookup.GetInt(216532), 1, 0) = AppHelpers.EnumLookup.GetInt(216536) Then
+                Dim node As AdvancedDataGridView.TreeGridNode = tgv_Taxonomy.GetNodeForRow(AppHelpers.EventRowIndexReader.GetRowIndex(e))
                 rows = AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.GetTables(AppHelpers.AppSettings.ExportData), AppHelpers.ManifestDataHolder.GetString2(364744)), AppHelpers.FilterBuilder2.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(129004), AppHelpers.SessionState.ToStr(AppHelpers.NodeAccessor.GetCells(node)(AppHelpers.EnumLookup.GetInt(216548))), AppHelpers.ManifestDataHolder.GetString2(21329), AppHelpers.AppSettings.Current))
                 If rows.Length > AppHelpers.EnumLookup.GetInt(216552) Then
                     If AppHelpers.StringComparer.CompareString(AppHelpers.StringConverter2.AsString(AppHelpers.SessionState.Clean(AppHelpers.RowFieldReader.GetColumnValue(rows(AppHelpers.EnumLookup.GetInt(216556)), AppHelpers.ManifestDataHolder.GetString2(42294)))), "", AppHelpers.EnumLookup.GetInt(216560) <> 0) <> 0 Then
                         PopupBalloon(AppHelpers.StringConverter2.AsString(AppHelpers.SessionState.Clean(AppHelpers.RowFieldReader.GetColumnValue(rows(AppHelpers.EnumLookup.GetInt(216564)), AppHelpers.ManifestDataHolder.GetString2(42294)))), Me, CType(AppHelpers.EnumLookup.GetInt(216568), ToolTipIcon), AppHelpers.ManifestDataHolder.GetString2(364763), AppHelpers.EnumLookup.GetInt(216572), AppHelpers.EnumLookup.GetInt(216576))
                     End If
                 End If
-            ElseIf AppHelpers.CellEventHelper.GetColumnIndex(e) = AppHelpers.EnumLookup.GetInt(216580) And If(AppHelpers.ColumnIndexGetter.GetRowIndex(e) < AppHelpers.EnumLookup.GetInt(216584), 1, 0) = AppHelpers.EnumLookup.GetInt(216588) Then
-                Dim node As AdvancedDataGridView.TreeGridNode = tgv_Taxonomy.GetNodeForRow(AppHelpers.ColumnIndexGetter.GetRowIndex(e))
+            ElseIf AppHelpers.CellEventHelper.GetColumnIndex(e) = AppHelpers.EnumLookup.GetInt(216580) And If(AppHelpers.EventRowIndexReader.GetRowIndex(e) < AppHelpers.EnumLookup.GetInt(216584), 1, 0) = AppHelpers.EnumLookup.GetInt(216588) Then
+                Dim node As AdvancedDataGridView.TreeGridNode = tgv_Taxonomy.GetNodeForRow(AppHelpers.EventRowIndexReader.GetRowIndex(e))
                 rows = AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.GetTables(AppHelpers.AppSettings.ExportData), AppHelpers.ManifestDataHolder.GetString2(364744)), AppHelpers.FilterBuilder2.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(129004), AppHelpers.SessionState.ToStr(AppHelpers.NodeAccessor.GetCells(node)(AppHelpers.EnumLookup.GetInt(216600))), AppHelpers.ManifestDataHolder.GetString2(21329), AppHelpers.AppSettings.ElapsedSeconds))
                 If rows.Length > AppHelpers.EnumLookup.GetInt(216604) Then
                     If AppHelpers.StringComparer.CompareString(AppHelpers.StringConverter2.AsString(AppHelpers.SessionState.Clean(AppHelpers.RowFieldReader.GetColumnValue(rows(AppHelpers.EnumLookup.GetInt(216608)), AppHelpers.ManifestDataHolder.GetString2(42294)))), "", AppHelpers.EnumLookup.GetInt(216612) <> 0) <> 0 Then
                         PopupBalloon(AppHelpers.StringConverter2.AsString(AppHelpers.SessionState.Clean(AppHelpers.RowFieldReader.GetColumnValue(rows(AppHelpers.EnumLookup.GetInt(216616)), AppHelpers.ManifestDataHolder.GetString2(42294)))), Me, CType(AppHelpers.EnumLookup.GetInt(216620), ToolTipIcon), AppHelpers.ManifestDataHolder.GetString2(364763), AppHelpers.EnumLookup.GetInt(216624), AppHelpers.EnumLookup.GetInt(216628))
                     End If
                 End If
-            ElseIf AppHelpers.CellEventHelper.GetColumnIndex(e) = AppHelpers.EnumLookup.GetInt(216632) And If(AppHelpers.ColumnIndexGetter.GetRowIndex(e) < AppHelpers.EnumLookup.GetInt(216636), 1, 0) = AppHelpers.EnumLookup.GetInt(216640) Then
-                Dim node As AdvancedDataGridView.TreeGridNode = tgv_Taxonomy.GetNodeForRow(AppHelpers.ColumnIndexGetter.GetRowIndex(e))
+            ElseIf AppHelpers.CellEventHelper.GetColumnIndex(e) = AppHelpers.EnumLookup.GetInt(216632) And If(AppHelpers.EventRowIndexReader.GetRowIndex(e) < AppHelpers.EnumLookup.GetInt(216636), 1, 0) = AppHelpers.EnumLookup.GetInt(216640) Then
+                Dim node As AdvancedDataGridView.TreeGridNode = tgv_Taxonomy.GetNodeForRow(AppHelpers.EventRowIndexReader.GetRowIndex(e))
                 rows = AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.GetTables(AppHelpers.AppSettings.ExportData), AppHelpers.ManifestDataHolder.GetString2(364782)), AppHelpers.FilterBuilder3.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(364801), AppHelpers.SessionState.ToStr(AppHelpers.NodeAccessor.GetCells(node)(AppHelpers.EnumLookup.GetInt(216652))), AppHelpers.ManifestDataHolder.GetString2(12688)))
                 If rows.Length > AppHelpers.EnumLookup.GetInt(216656) Then
                     If AppHelpers.StringComparer.CompareString(AppHelpers.StringConverter2.AsString(AppHelpers.SessionState.Clean(AppHelpers.RowFieldReader.GetColumnValue(rows(AppHelpers.EnumLookup.GetInt(216660)), AppHelpers.ManifestDataHolder.GetString2(21130)))), "", AppHelpers.EnumLookup.GetInt(216664) <> 0) <> 0 Then
                         PopupBalloon(AppHelpers.StringConverter2.AsString(AppHelpers.SessionState.Clean(AppHelpers.RowFieldReader.GetColumnValue(rows(AppHelpers.EnumLookup.GetInt(216668)), AppHelpers.ManifestDataHolder.GetString2(21130)))), Me, CType(AppHelpers.EnumLookup.GetInt(216672), ToolTipIcon), AppHelpers.ManifestDataHolder.GetString2(364848), AppHelpers.EnumLookup.GetInt(216676), AppHelpers.EnumLookup.GetInt(216680))
                     End If
                 End If
-            ElseIf AppHelpers.CellEventHelper.GetColumnIndex(e) = AppHelpers.EnumLookup.GetInt(216684) And If(AppHelpers.ColumnIndexGetter.GetRowIndex(e) < AppHelpers.EnumLookup.GetInt(216688), 1, 0) = AppHelpers.EnumLookup.GetInt(216692) Then
+            ElseIf AppHelpers.CellEventHelper.GetColumnIndex(e) = AppHelpers.EnumLookup.GetInt(216684) And If(AppHelpers.EventRowIndexReader.GetRowIndex(e) < AppHelpers.EnumLookup.GetInt(216688), 1, 0) = AppHelpers.EnumLookup.GetInt(216692) Then
                 ' For the fifth column the grid option depends on the clicked node's ImageIndex.
                 ' Any other click resets it to the default value.
-                If tgv_Taxonomy.GetNodeForRow(AppHelpers.ColumnIndexGetter.GetRowIndex(e)).ImageIndex = AppHelpers.EnumLookup.GetInt(216696) Then
+                If tgv_Taxonomy.GetNodeForRow(AppHelpers.EventRowIndexReader.GetRowIndex(e)).ImageIndex = AppHelpers.EnumLookup.GetInt(216696) Then
                     AppHelpers.ControlCursorSetter.Apply(tgv_Taxonomy, AppHelpers.TreeCursorProvider.GetValue())
                 Else
                     AppHelpers.ControlCursorSetter.Apply(tgv_Taxonomy, AppHelpers.DefaultProvider.GetDefault())
@@ -267,7 +267,7 @@ Partial Public Class Frm_Excel
                     AppHelpers.NodeCellReadOnlySetter.SetFlag(AppHelpers.CellCollectionAccessor.GetCell(tgv_Taxonomy.CurrentNode.Cells, AppHelpers.EnumLookup.GetInt(216804)), AppHelpers.EnumLookup.GetInt(216808) <> 0)
                     AppHelpers.NodeCellReadOnlySetter.SetFlag(AppHelpers.CellCollectionAccessor.GetCell(tgv_Taxonomy.CurrentNode.Cells, AppHelpers.EnumLookup.GetInt(216812)), AppHelpers.EnumLookup.GetInt(216816) <> 0)
                     If AppHelpers.RowIndexer.GetCount(AppHelpers.TreeGridCellReader.GetSelection(tgv_Taxonomy)) = 0 Then
-                        AppHelpers.TreeNodeValueSetter.SetCurrentCell(tgv_Taxonomy, AppHelpers.CellCollectionAccessor.GetCell(tgv_Taxonomy.CurrentNode.Cells, AppHelpers.EnumLookup.GetInt(216820)))
+                        AppHelpers.GridCurrentCellSetter.SetCurrentCell(tgv_Taxonomy, AppHelpers.CellCollectionAccessor.GetCell(tgv_Taxonomy.CurrentNode.Cells, AppHelpers.EnumLookup.GetInt(216820)))
                         AppHelpers.GridEditStarter.Apply(tgv_Taxonomy, AppHelpers.EnumLookup.GetInt(216824) <> 0)
                     End If
                 End If
@@ -275,7 +275,7 @@ Partial Public Class Frm_Excel
         ElseIf CInt(AppHelpers.KeyCodeReader.GetKeyCode(e)) = AppHelpers.EnumLookup.GetInt(216828) And If(tgv_Taxonomy.CurrentNode Is Nothing, 1, 0) = AppHelpers.EnumLookup.GetInt(216832) Then
             OpenPropertiesDialog(Nothing, Nothing)
         ElseIf CInt(AppHelpers.KeyCodeReader.GetKeyCode(e)) = AppHelpers.EnumLookup.GetInt(216836) And If(tgv_Taxonomy.CurrentNode Is Nothing, 1, 0) = AppHelpers.EnumLookup.GetInt(216840) Then
-            AppHelpers.TreeNodeValueSetter.SetCurrentCell(tgv_Taxonomy, AppHelpers.CellCollectionAccessor.GetCell(tgv_Taxonomy.CurrentNode.Cells, AppHelpers.EnumLookup.GetInt(216844)))
+            AppHelpers.GridCurrentCellSetter.SetCurrentCell(tgv_Taxonomy, AppHelpers.CellCollectionAccessor.GetCell(tgv_Taxonomy.CurrentNode.Cells, AppHelpers.EnumLookup.GetInt(216844)))
             AppHelpers.EventLog.Write(AppHelpers.ManifestDataHolder.GetString2(364970))
         ElseIf AppHelpers.ControlKeyChecker.IsControlKey(e) And CInt(AppHelpers.KeyCodeReader.GetKeyCode(e)) = AppHelpers.EnumLookup.GetInt(216848) Then
             If Not IsNothing(tgv_Taxonomy.CurrentNode) Then

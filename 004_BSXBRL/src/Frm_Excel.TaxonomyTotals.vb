@@ -106,7 +106,7 @@ Partial Public Class Frm_Excel
                         For Each drData As DataRow In drDatas
                             RowDeleter.RemoveRow(drData)
                         Next
-                        TableRefresher.AcceptChanges(dt_SaveData)
+                        TableChangesAccepter.AcceptChanges(dt_SaveData)
 
                         '外貨、外貨レート、デビット・クレジットを保存
                         dt_SaveData.Rows.Add("", matTreeNode.Tag(ManifestKeyHolder.GetInt(207292)), "", "", initialDebitSum, AppSettings.DefaultDateFormat)
@@ -129,7 +129,7 @@ Partial Public Class Frm_Excel
 
                     ' This single save covers both branches. In the first branch it is what
                     ' persists the three rows added above.
-                    TableRefresher.AcceptChanges(dt_SaveData)
+                    TableChangesAccepter.AcceptChanges(dt_SaveData)
 
                     ' Errors while propagating are caught here, so the remaining export rows
                     ' are still processed. When the tag matches the marker, the parent node's
@@ -255,13 +255,13 @@ Partial Public Class Frm_Excel
                                 Next
                                 ' The removal is saved before the new rows are added, and the
                                 ' additions are saved again after them.
-                                TableRefresher.AcceptChanges(dt_SaveData)
+                                TableChangesAccepter.AcceptChanges(dt_SaveData)
 
                                 '外貨、外貨レート、デビット・クレジットを保存
                                 dt_SaveData.Rows.Add("", targetNode.Tag(ManifestKeyHolder.GetInt(208192)), "", "", initialDebitSum, AppSettings.DefaultDateFormat)
                                 dt_SaveData.Rows.Add("", targetNode.Tag(ManifestKeyHolder.GetInt(208232)), "", "", debitSum, AppSettings.DefaultNumberFormat)
                                 dt_SaveData.Rows.Add("", targetNode.Tag(ManifestKeyHolder.GetInt(208272)), "", "", creditSum, AppSettings.DefaultCurrencyFormat)
-                                TableRefresher.AcceptChanges(dt_SaveData)
+                                TableChangesAccepter.AcceptChanges(dt_SaveData)
                             Else
                                 targetNode.Cells(ManifestKeyHolder.GetInt(208292)).Value = ""
                                 targetNode.Cells(ManifestKeyHolder.GetInt(208296)).Value = ""

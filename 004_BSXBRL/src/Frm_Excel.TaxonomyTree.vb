@@ -59,7 +59,7 @@ Partial Public Class Frm_Excel
                 values(App.ManifestKeyHolder.GetInt(218200)) = ""
                 ' The data row is added to dt_taxonomy before the tree node is styled and filled.
                 Dim newRow As DataRow = App.RowAdder.AddRow(rows, values)
-                App.NodeStyler.SetTag(categoryNode, App.ListFactory.CreateStyle())
+                App.NodeTagSetter.SetTag(categoryNode, App.ListFactory.CreateStyle())
                 '科目
                 Dim cells As Object = App.NodeAccessor.GetCells(categoryNode)
                 Dim memberName As String = App.ManifestDataHolder.GetString2(32923)
@@ -112,7 +112,7 @@ Partial Public Class Frm_Excel
                     End If
                 End If
                 '类目-Datatable
-                App.NodeExpander.AddNode(App.DefaultCellStyleReader.GetDefaultCellStyle(categoryNode), App.NodeStyleColorProvider.CreateDefault())
+                App.ChildNodeAdder.AddNode(App.DefaultCellStyleReader.GetDefaultCellStyle(categoryNode), App.NodeStyleColorProvider.CreateDefault())
 
                 ' A failure writing the code cell is ignored so the icon and child items are still
                 ' set.

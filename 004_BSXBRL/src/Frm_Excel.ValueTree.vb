@@ -195,14 +195,14 @@ Partial Public Class Frm_Excel
                 If StringMatcher.Contains(value, ManifestDataHolder.GetString2(3022)) Then
                     If NumberConverter.Format(value) >= ManifestKeyHolder.GetConstant(220916) Then
                         If NumberConverter.Format(StringSlicer.Substring(value, CharIndexFinder.IndexOf(value, ManifestDataHolder.GetString2(3022)))) >= ManifestKeyHolder.GetConstant(220924) Then
-                            result = NumberConverter.Format(StringReplacer2.Slice(value, ManifestKeyHolder.GetInt(220932), CharIndexFinder.IndexOf(value, ManifestDataHolder.GetString2(3022)))) + ManifestKeyHolder.GetConstant(220936)
+                            result = NumberConverter.Format(SubstringExtractor.Slice(value, ManifestKeyHolder.GetInt(220932), CharIndexFinder.IndexOf(value, ManifestDataHolder.GetString2(3022)))) + ManifestKeyHolder.GetConstant(220936)
                         Else
-                            result = NumberConverter.Format(StringReplacer2.Slice(value, ManifestKeyHolder.GetInt(220944), CharIndexFinder.IndexOf(value, ManifestDataHolder.GetString2(3022))))
+                            result = NumberConverter.Format(SubstringExtractor.Slice(value, ManifestKeyHolder.GetInt(220944), CharIndexFinder.IndexOf(value, ManifestDataHolder.GetString2(3022))))
                         End If
                     ElseIf NumberConverter.Format(StringSlicer.Substring(value, CharIndexFinder.IndexOf(value, ManifestDataHolder.GetString2(3022)))) >= ManifestKeyHolder.GetConstant(220948) Then
-                        result = NumberConverter.Format(StringReplacer2.Slice(value, ManifestKeyHolder.GetInt(220956), CharIndexFinder.IndexOf(value, ManifestDataHolder.GetString2(3022)))) - ManifestKeyHolder.GetConstant(220960)
+                        result = NumberConverter.Format(SubstringExtractor.Slice(value, ManifestKeyHolder.GetInt(220956), CharIndexFinder.IndexOf(value, ManifestDataHolder.GetString2(3022)))) - ManifestKeyHolder.GetConstant(220960)
                     Else
-                        result = NumberConverter.Format(StringReplacer2.Slice(value, ManifestKeyHolder.GetInt(220968), CharIndexFinder.IndexOf(value, ManifestDataHolder.GetString2(3022))))
+                        result = NumberConverter.Format(SubstringExtractor.Slice(value, ManifestKeyHolder.GetInt(220968), CharIndexFinder.IndexOf(value, ManifestDataHolder.GetString2(3022))))
                     End If
                 Else
                     result = NumberConverter.Format(value)
@@ -214,14 +214,14 @@ Partial Public Class Frm_Excel
                 If StringMatcher.Contains(value, ManifestDataHolder.GetString2(3022)) Then
                     If NumberConverter.Format(value) >= ManifestKeyHolder.GetConstant(220980) Then
                         If NumberConverter.Format(StringSlicer.Substring(value, CharIndexFinder.IndexOf(value, ManifestDataHolder.GetString2(3022)))) >= ManifestKeyHolder.GetConstant(220988) Then
-                            result = (NumberConverter.Format(StringReplacer2.Slice(value, ManifestKeyHolder.GetInt(220996), CharIndexFinder.IndexOf(value, ManifestDataHolder.GetString2(3022)))) + ManifestKeyHolder.GetConstant(221000)) / ManifestKeyHolder.GetConstant(221008)
+                            result = (NumberConverter.Format(SubstringExtractor.Slice(value, ManifestKeyHolder.GetInt(220996), CharIndexFinder.IndexOf(value, ManifestDataHolder.GetString2(3022)))) + ManifestKeyHolder.GetConstant(221000)) / ManifestKeyHolder.GetConstant(221008)
                         Else
-                            result = NumberConverter.Format(StringReplacer2.Slice(value, ManifestKeyHolder.GetInt(221016), CharIndexFinder.IndexOf(value, ManifestDataHolder.GetString2(3022)))) / ManifestKeyHolder.GetConstant(221020)
+                            result = NumberConverter.Format(SubstringExtractor.Slice(value, ManifestKeyHolder.GetInt(221016), CharIndexFinder.IndexOf(value, ManifestDataHolder.GetString2(3022)))) / ManifestKeyHolder.GetConstant(221020)
                         End If
                     ElseIf NumberConverter.Format(StringSlicer.Substring(value, CharIndexFinder.IndexOf(value, ManifestDataHolder.GetString2(3022)))) >= ManifestKeyHolder.GetConstant(221028) Then
-                        result = (NumberConverter.Format(StringReplacer2.Slice(value, ManifestKeyHolder.GetInt(221036), CharIndexFinder.IndexOf(value, ManifestDataHolder.GetString2(3022)))) - ManifestKeyHolder.GetConstant(221040)) / ManifestKeyHolder.GetConstant(221048)
+                        result = (NumberConverter.Format(SubstringExtractor.Slice(value, ManifestKeyHolder.GetInt(221036), CharIndexFinder.IndexOf(value, ManifestDataHolder.GetString2(3022)))) - ManifestKeyHolder.GetConstant(221040)) / ManifestKeyHolder.GetConstant(221048)
                     Else
-                        result = NumberConverter.Format(StringReplacer2.Slice(value, ManifestKeyHolder.GetInt(221056), CharIndexFinder.IndexOf(value, ManifestDataHolder.GetString2(3022)))) / ManifestKeyHolder.GetConstant(221060)
+                        result = NumberConverter.Format(SubstringExtractor.Slice(value, ManifestKeyHolder.GetInt(221056), CharIndexFinder.IndexOf(value, ManifestDataHolder.GetString2(3022)))) / ManifestKeyHolder.GetConstant(221060)
                     End If
                 Else
                     result = NumberConverter.Format(value) / ManifestKeyHolder.GetConstant(221068)
@@ -231,14 +231,14 @@ Partial Public Class Frm_Excel
             If StringMatcher.Contains(value, ManifestDataHolder.GetString2(3022)) Then
                 If NumberConverter.Format(value) >= ManifestKeyHolder.GetConstant(221084) Then
                     If NumberConverter.Format(StringSlicer.Substring(value, CharIndexFinder.IndexOf(value, ManifestDataHolder.GetString2(3022)))) >= ManifestKeyHolder.GetConstant(221092) Then
-                        result = NumberConverter.Format(StringReplacer2.Slice(value, ManifestKeyHolder.GetInt(221100), CharIndexFinder.IndexOf(value, ManifestDataHolder.GetString2(3022)))) + ManifestKeyHolder.GetConstant(221104)
+                        result = NumberConverter.Format(SubstringExtractor.Slice(value, ManifestKeyHolder.GetInt(221100), CharIndexFinder.IndexOf(value, ManifestDataHolder.GetString2(3022)))) + ManifestKeyHolder.GetConstant(221104)
                     Else
-                        result = NumberConverter.Format(StringReplacer2.Slice(value, ManifestKeyHolder.GetInt(221112), CharIndexFinder.IndexOf(value, ManifestDataHolder.GetString2(3022))))
+                        result = NumberConverter.Format(SubstringExtractor.Slice(value, ManifestKeyHolder.GetInt(221112), CharIndexFinder.IndexOf(value, ManifestDataHolder.GetString2(3022))))
                     End If
                 ElseIf NumberConverter.Format(StringSlicer.Substring(value, CharIndexFinder.IndexOf(value, ManifestDataHolder.GetString2(3022)))) >= ManifestKeyHolder.GetConstant(221116) Then
-                    result = NumberConverter.Format(StringReplacer2.Slice(value, ManifestKeyHolder.GetInt(221124), CharIndexFinder.IndexOf(value, ManifestDataHolder.GetString2(3022)))) - ManifestKeyHolder.GetConstant(221128)
+                    result = NumberConverter.Format(SubstringExtractor.Slice(value, ManifestKeyHolder.GetInt(221124), CharIndexFinder.IndexOf(value, ManifestDataHolder.GetString2(3022)))) - ManifestKeyHolder.GetConstant(221128)
                 Else
-                    result = NumberConverter.Format(StringReplacer2.Slice(value, ManifestKeyHolder.GetInt(221136), CharIndexFinder.IndexOf(value, ManifestDataHolder.GetString2(3022))))
+                    result = NumberConverter.Format(SubstringExtractor.Slice(value, ManifestKeyHolder.GetInt(221136), CharIndexFinder.IndexOf(value, ManifestDataHolder.GetString2(3022))))
                 End If
             Else
                 result = NumberConverter.Format(value)
@@ -248,14 +248,14 @@ Partial Public Class Frm_Excel
             If StringMatcher.Contains(value, ManifestDataHolder.GetString2(3022)) Then
                 If NumberConverter.Format(value) >= ManifestKeyHolder.GetConstant(221148) Then
                     If NumberConverter.Format(StringSlicer.Substring(value, CharIndexFinder.IndexOf(value, ManifestDataHolder.GetString2(3022)))) >= ManifestKeyHolder.GetConstant(221156) Then
-                        result = (NumberConverter.Format(StringReplacer2.Slice(value, ManifestKeyHolder.GetInt(221164), CharIndexFinder.IndexOf(value, ManifestDataHolder.GetString2(3022)))) + ManifestKeyHolder.GetConstant(221168)) / ManifestKeyHolder.GetConstant(221176)
+                        result = (NumberConverter.Format(SubstringExtractor.Slice(value, ManifestKeyHolder.GetInt(221164), CharIndexFinder.IndexOf(value, ManifestDataHolder.GetString2(3022)))) + ManifestKeyHolder.GetConstant(221168)) / ManifestKeyHolder.GetConstant(221176)
                     Else
-                        result = NumberConverter.Format(StringReplacer2.Slice(value, ManifestKeyHolder.GetInt(221184), CharIndexFinder.IndexOf(value, ManifestDataHolder.GetString2(3022)))) / ManifestKeyHolder.GetConstant(221188)
+                        result = NumberConverter.Format(SubstringExtractor.Slice(value, ManifestKeyHolder.GetInt(221184), CharIndexFinder.IndexOf(value, ManifestDataHolder.GetString2(3022)))) / ManifestKeyHolder.GetConstant(221188)
                     End If
                 ElseIf NumberConverter.Format(StringSlicer.Substring(value, CharIndexFinder.IndexOf(value, ManifestDataHolder.GetString2(3022)))) >= ManifestKeyHolder.GetConstant(221196) Then
-                    result = (NumberConverter.Format(StringReplacer2.Slice(value, ManifestKeyHolder.GetInt(221204), CharIndexFinder.IndexOf(value, ManifestDataHolder.GetString2(3022)))) - ManifestKeyHolder.GetConstant(221208)) / ManifestKeyHolder.GetConstant(221216)
+                    result = (NumberConverter.Format(SubstringExtractor.Slice(value, ManifestKeyHolder.GetInt(221204), CharIndexFinder.IndexOf(value, ManifestDataHolder.GetString2(3022)))) - ManifestKeyHolder.GetConstant(221208)) / ManifestKeyHolder.GetConstant(221216)
                 Else
-                    result = NumberConverter.Format(StringReplacer2.Slice(value, ManifestKeyHolder.GetInt(221224), CharIndexFinder.IndexOf(value, ManifestDataHolder.GetString2(3022)))) / ManifestKeyHolder.GetConstant(221228)
+                    result = NumberConverter.Format(SubstringExtractor.Slice(value, ManifestKeyHolder.GetInt(221224), CharIndexFinder.IndexOf(value, ManifestDataHolder.GetString2(3022)))) / ManifestKeyHolder.GetConstant(221228)
                 End If
             Else
                 result = NumberConverter.Format(value) / ManifestKeyHolder.GetConstant(221236)

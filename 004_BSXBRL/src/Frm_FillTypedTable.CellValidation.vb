@@ -58,7 +58,7 @@ Partial Public Class Frm_FillTypedTable
                                 Dim cellFont As OWC11.Font = AppHelpers.FontAccessor.GetFont(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(43489), AppHelpers.IndexFormatter.ToText(index)), System.Reflection.Missing.Value))
                                 colorValue = AppHelpers.ColorFactory4.FromRgb(AppHelpers.EnumLookup.GetInt(110332), AppHelpers.EnumLookup.GetInt(110336), AppHelpers.EnumLookup.GetInt(110340))
                                 AppHelpers.FontApplier.SetColor(cellFont, colorValue)
-                                AppHelpers.ComReleaser.SelectRange(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(43489), AppHelpers.IndexFormatter.ToText(index)), System.Reflection.Missing.Value))
+                                AppHelpers.ComRangeSelector.SelectRange(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(43489), AppHelpers.IndexFormatter.ToText(index)), System.Reflection.Missing.Value))
                                 AppHelpers.RangeFormatter.ActivateRange(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(43489), AppHelpers.IndexFormatter.ToText(index)), System.Reflection.Missing.Value))
                                 ' Returns before any matching rows further down, and before
                                 ' the type checks and colour step for the edited cell.
@@ -107,7 +107,7 @@ Partial Public Class Frm_FillTypedTable
                         Dim cellFont As OWC11.Font = AppHelpers.FontAccessor.GetFont(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(column, AppHelpers.IndexFormatter.ToText(row)), System.Reflection.Missing.Value))
                         colorValue = AppHelpers.ColorFactory4.FromRgb(AppHelpers.EnumLookup.GetInt(110392), AppHelpers.EnumLookup.GetInt(110396), AppHelpers.EnumLookup.GetInt(110400))
                         AppHelpers.FontApplier.SetColor(cellFont, colorValue)
-                        AppHelpers.ComReleaser.SelectRange(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(column, AppHelpers.IndexFormatter.ToText(row)), System.Reflection.Missing.Value))
+                        AppHelpers.ComRangeSelector.SelectRange(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(column, AppHelpers.IndexFormatter.ToText(row)), System.Reflection.Missing.Value))
                         AppHelpers.RangeFormatter.ActivateRange(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(column, AppHelpers.IndexFormatter.ToText(row)), System.Reflection.Missing.Value))
                         Return AppHelpers.EnumLookup.GetInt(110404) <> 0
                     End If
@@ -118,7 +118,7 @@ Partial Public Class Frm_FillTypedTable
                         Dim cellFont As OWC11.Font = AppHelpers.FontAccessor.GetFont(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(column, AppHelpers.IndexFormatter.ToText(row)), System.Reflection.Missing.Value))
                         colorValue = AppHelpers.ColorFactory4.FromRgb(AppHelpers.EnumLookup.GetInt(110416), AppHelpers.EnumLookup.GetInt(110420), AppHelpers.EnumLookup.GetInt(110424))
                         AppHelpers.FontApplier.SetColor(cellFont, colorValue)
-                        AppHelpers.ComReleaser.SelectRange(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(column, AppHelpers.IndexFormatter.ToText(row)), System.Reflection.Missing.Value))
+                        AppHelpers.ComRangeSelector.SelectRange(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(column, AppHelpers.IndexFormatter.ToText(row)), System.Reflection.Missing.Value))
                         AppHelpers.RangeFormatter.ActivateRange(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(column, AppHelpers.IndexFormatter.ToText(row)), System.Reflection.Missing.Value))
                         Return AppHelpers.EnumLookup.GetInt(110428) <> 0
                     End If
@@ -134,7 +134,7 @@ Partial Public Class Frm_FillTypedTable
                     Dim cellFont As OWC11.Font = AppHelpers.FontAccessor.GetFont(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(column, AppHelpers.IndexFormatter.ToText(row)), System.Reflection.Missing.Value))
                     colorValue = AppHelpers.ColorFactory4.FromRgb(AppHelpers.EnumLookup.GetInt(110460), AppHelpers.EnumLookup.GetInt(110464), AppHelpers.EnumLookup.GetInt(110468))
                     AppHelpers.FontApplier.SetColor(cellFont, colorValue)
-                    AppHelpers.ComReleaser.SelectRange(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(column, AppHelpers.IndexFormatter.ToText(row)), System.Reflection.Missing.Value))
+                    AppHelpers.ComRangeSelector.SelectRange(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(column, AppHelpers.IndexFormatter.ToText(row)), System.Reflection.Missing.Value))
                     AppHelpers.RangeFormatter.ActivateRange(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(column, AppHelpers.IndexFormatter.ToText(row)), System.Reflection.Missing.Value))
                     Return AppHelpers.EnumLookup.GetInt(110472) <> 0
                 End If
@@ -145,7 +145,7 @@ Partial Public Class Frm_FillTypedTable
                     Dim cellFont As OWC11.Font = AppHelpers.FontAccessor.GetFont(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(column, AppHelpers.IndexFormatter.ToText(row)), System.Reflection.Missing.Value))
                     colorValue = AppHelpers.ColorFactory4.FromRgb(AppHelpers.EnumLookup.GetInt(110492), AppHelpers.EnumLookup.GetInt(110496), AppHelpers.EnumLookup.GetInt(110500))
                     AppHelpers.FontApplier.SetColor(cellFont, colorValue)
-                    AppHelpers.ComReleaser.SelectRange(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(column, AppHelpers.IndexFormatter.ToText(row)), System.Reflection.Missing.Value))
+                    AppHelpers.ComRangeSelector.SelectRange(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(column, AppHelpers.IndexFormatter.ToText(row)), System.Reflection.Missing.Value))
                     AppHelpers.RangeFormatter.ActivateRange(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(column, AppHelpers.IndexFormatter.ToText(row)), System.Reflection.Missing.Value))
                     Return AppHelpers.EnumLookup.GetInt(110504) <> 0
                 End If
@@ -158,7 +158,7 @@ Partial Public Class Frm_FillTypedTable
                     Dim cellFont As OWC11.Font = AppHelpers.FontAccessor.GetFont(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(column, AppHelpers.IndexFormatter.ToText(row)), System.Reflection.Missing.Value))
                     colorValue = AppHelpers.ColorFactory4.FromRgb(AppHelpers.EnumLookup.GetInt(110520), AppHelpers.EnumLookup.GetInt(110524), AppHelpers.EnumLookup.GetInt(110528))
                     AppHelpers.FontApplier.SetColor(cellFont, colorValue)
-                    AppHelpers.ComReleaser.SelectRange(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(column, AppHelpers.IndexFormatter.ToText(row)), System.Reflection.Missing.Value))
+                    AppHelpers.ComRangeSelector.SelectRange(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(column, AppHelpers.IndexFormatter.ToText(row)), System.Reflection.Missing.Value))
                     AppHelpers.RangeFormatter.ActivateRange(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(column, AppHelpers.IndexFormatter.ToText(row)), System.Reflection.Missing.Value))
                     Return AppHelpers.EnumLookup.GetInt(110532) <> 0
                 End If
@@ -172,7 +172,7 @@ Partial Public Class Frm_FillTypedTable
                         Dim cellFont As OWC11.Font = AppHelpers.FontAccessor.GetFont(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(column, AppHelpers.IndexFormatter.ToText(row)), System.Reflection.Missing.Value))
                         colorValue = AppHelpers.ColorFactory4.FromRgb(AppHelpers.EnumLookup.GetInt(110552), AppHelpers.EnumLookup.GetInt(110556), AppHelpers.EnumLookup.GetInt(110560))
                         AppHelpers.FontApplier.SetColor(cellFont, colorValue)
-                        AppHelpers.ComReleaser.SelectRange(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(column, AppHelpers.IndexFormatter.ToText(row)), System.Reflection.Missing.Value))
+                        AppHelpers.ComRangeSelector.SelectRange(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(column, AppHelpers.IndexFormatter.ToText(row)), System.Reflection.Missing.Value))
                         AppHelpers.RangeFormatter.ActivateRange(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(column, AppHelpers.IndexFormatter.ToText(row)), System.Reflection.Missing.Value))
                         Return AppHelpers.EnumLookup.GetInt(110564) <> 0
                     End If
@@ -184,7 +184,7 @@ Partial Public Class Frm_FillTypedTable
                         Dim cellFont As OWC11.Font = AppHelpers.FontAccessor.GetFont(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(column, AppHelpers.IndexFormatter.ToText(row)), System.Reflection.Missing.Value))
                         colorValue = AppHelpers.ColorFactory4.FromRgb(AppHelpers.EnumLookup.GetInt(110576), AppHelpers.EnumLookup.GetInt(110580), AppHelpers.EnumLookup.GetInt(110584))
                         AppHelpers.FontApplier.SetColor(cellFont, colorValue)
-                        AppHelpers.ComReleaser.SelectRange(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(column, AppHelpers.IndexFormatter.ToText(row)), System.Reflection.Missing.Value))
+                        AppHelpers.ComRangeSelector.SelectRange(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(column, AppHelpers.IndexFormatter.ToText(row)), System.Reflection.Missing.Value))
                         AppHelpers.RangeFormatter.ActivateRange(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(column, AppHelpers.IndexFormatter.ToText(row)), System.Reflection.Missing.Value))
                         Return AppHelpers.EnumLookup.GetInt(110588) <> 0
                     End If
@@ -196,7 +196,7 @@ Partial Public Class Frm_FillTypedTable
                     Dim cellFont As OWC11.Font = AppHelpers.FontAccessor.GetFont(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(column, AppHelpers.IndexFormatter.ToText(row)), System.Reflection.Missing.Value))
                     colorValue = AppHelpers.ColorFactory4.FromRgb(AppHelpers.EnumLookup.GetInt(110604), AppHelpers.EnumLookup.GetInt(110608), AppHelpers.EnumLookup.GetInt(110612))
                     AppHelpers.FontApplier.SetColor(cellFont, colorValue)
-                    AppHelpers.ComReleaser.SelectRange(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(column, AppHelpers.IndexFormatter.ToText(row)), System.Reflection.Missing.Value))
+                    AppHelpers.ComRangeSelector.SelectRange(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(column, AppHelpers.IndexFormatter.ToText(row)), System.Reflection.Missing.Value))
                     AppHelpers.RangeFormatter.ActivateRange(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(column, AppHelpers.IndexFormatter.ToText(row)), System.Reflection.Missing.Value))
                     Return AppHelpers.EnumLookup.GetInt(110616) <> 0
                 End If
@@ -207,7 +207,7 @@ Partial Public Class Frm_FillTypedTable
                 ' rejected.
                 Try
                     ' The pattern comes from ManifestDataHolder and is applied to the raw
-                    ' value, not to a ComboValueReader.ReadValue result as in the branches
+                    ' value, not to a UpperCaseConverter.ReadValue result as in the branches
                     ' below.
                     Dim pattern As String = AppHelpers.ManifestDataHolder.GetString2(129965)
                     If Not AppHelpers.LikePatternMatcher.IsMatch(value, pattern) Then
@@ -215,7 +215,7 @@ Partial Public Class Frm_FillTypedTable
                         Dim cellFont As OWC11.Font = AppHelpers.FontAccessor.GetFont(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(column, AppHelpers.IndexFormatter.ToText(row)), System.Reflection.Missing.Value))
                         colorValue = AppHelpers.ColorFactory4.FromRgb(AppHelpers.EnumLookup.GetInt(110632), AppHelpers.EnumLookup.GetInt(110636), AppHelpers.EnumLookup.GetInt(110640))
                         AppHelpers.FontApplier.SetColor(cellFont, colorValue)
-                        AppHelpers.ComReleaser.SelectRange(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(column, AppHelpers.IndexFormatter.ToText(row)), System.Reflection.Missing.Value))
+                        AppHelpers.ComRangeSelector.SelectRange(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(column, AppHelpers.IndexFormatter.ToText(row)), System.Reflection.Missing.Value))
                         AppHelpers.RangeFormatter.ActivateRange(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(column, AppHelpers.IndexFormatter.ToText(row)), System.Reflection.Missing.Value))
                         Return AppHelpers.EnumLookup.GetInt(110644) <> 0
                     End If
@@ -228,18 +228,18 @@ Partial Public Class Frm_FillTypedTable
                     Dim cellFont As OWC11.Font = AppHelpers.FontAccessor.GetFont(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(column, AppHelpers.IndexFormatter.ToText(row)), System.Reflection.Missing.Value))
                     colorValue = AppHelpers.ColorFactory4.FromRgb(AppHelpers.EnumLookup.GetInt(110668), AppHelpers.EnumLookup.GetInt(110672), AppHelpers.EnumLookup.GetInt(110676))
                     AppHelpers.FontApplier.SetColor(cellFont, colorValue)
-                    AppHelpers.ComReleaser.SelectRange(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(column, AppHelpers.IndexFormatter.ToText(row)), System.Reflection.Missing.Value))
+                    AppHelpers.ComRangeSelector.SelectRange(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(column, AppHelpers.IndexFormatter.ToText(row)), System.Reflection.Missing.Value))
                     AppHelpers.RangeFormatter.ActivateRange(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(column, AppHelpers.IndexFormatter.ToText(row)), System.Reflection.Missing.Value))
                     Return AppHelpers.EnumLookup.GetInt(110680) <> 0
                 End If
                 ' Only checked once the length is in range.
                 Dim lengthPattern As String = AppHelpers.ManifestDataHolder.GetString2(130265)
-                If Not AppHelpers.LikePatternMatcher.IsMatch(AppHelpers.ComboValueReader.ReadValue(value), lengthPattern) Then
+                If Not AppHelpers.LikePatternMatcher.IsMatch(AppHelpers.UpperCaseConverter.ReadValue(value), lengthPattern) Then
                     Dim answer As DialogResult = AppHelpers.MessageBoxPresenter.Show(AppHelpers.ManifestDataHolder.GetString2(130226), AppHelpers.ManifestDataHolder.GetString2(49885), CType(AppHelpers.EnumLookup.GetInt(110684), MessageBoxButtons), CType(AppHelpers.EnumLookup.GetInt(110688), MessageBoxIcon))
                     Dim cellFont As OWC11.Font = AppHelpers.FontAccessor.GetFont(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(column, AppHelpers.IndexFormatter.ToText(row)), System.Reflection.Missing.Value))
                     colorValue = AppHelpers.ColorFactory4.FromRgb(AppHelpers.EnumLookup.GetInt(110692), AppHelpers.EnumLookup.GetInt(110696), AppHelpers.EnumLookup.GetInt(110700))
                     AppHelpers.FontApplier.SetColor(cellFont, colorValue)
-                    AppHelpers.ComReleaser.SelectRange(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(column, AppHelpers.IndexFormatter.ToText(row)), System.Reflection.Missing.Value))
+                    AppHelpers.ComRangeSelector.SelectRange(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(column, AppHelpers.IndexFormatter.ToText(row)), System.Reflection.Missing.Value))
                     AppHelpers.RangeFormatter.ActivateRange(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(column, AppHelpers.IndexFormatter.ToText(row)), System.Reflection.Missing.Value))
                     Return AppHelpers.EnumLookup.GetInt(110704) <> 0
                 End If
@@ -247,15 +247,15 @@ Partial Public Class Frm_FillTypedTable
             ElseIf AppHelpers.StringMatcher.Contains(AppHelpers.TextNormalizer.Normalize(AppHelpers.StringConverter2.AsString(AppHelpers.KeyConverter.ToKey(AppHelpers.RangeContentReader.GetText(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(column, AppHelpers.IndexFormatter.ToText(AppHelpers.EnumLookup.GetInt(110708))), System.Reflection.Missing.Value))))), AppHelpers.ManifestDataHolder.GetString2(130348)) Then
                 ' The value is valid only if at least one row matches in one table of the
                 ' current ArchiveData data set. The filter text is built from a column key,
-                ' the value after SessionState.ToStr and ComboValueReader.ReadValue, and a
+                ' the value after SessionState.ToStr and UpperCaseConverter.ReadValue, and a
                 ' closing piece. A value with no matching row, including an empty one, is
                 ' rejected.
-                If AppHelpers.RowSelector2.Select(AppHelpers.TableAccess.GetTable(AppHelpers.DataSetAccessor.GetTables(AppHelpers.AppSettings.ArchiveData), AppHelpers.EnumLookup.GetInt(110712)), AppHelpers.FilterBuilder3.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(130395), AppHelpers.ComboValueReader.ReadValue(AppHelpers.SessionState.ToStr(value)), AppHelpers.ManifestDataHolder.GetString2(12688))).Length = 0 Then
+                If AppHelpers.RowSelector2.Select(AppHelpers.TableAccess.GetTable(AppHelpers.DataSetAccessor.GetTables(AppHelpers.AppSettings.ArchiveData), AppHelpers.EnumLookup.GetInt(110712)), AppHelpers.FilterBuilder3.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(130395), AppHelpers.UpperCaseConverter.ReadValue(AppHelpers.SessionState.ToStr(value)), AppHelpers.ManifestDataHolder.GetString2(12688))).Length = 0 Then
                     Dim answer As DialogResult = AppHelpers.MessageBoxPresenter.Show(AppHelpers.ManifestDataHolder.GetString2(130422), AppHelpers.ManifestDataHolder.GetString2(49885), CType(AppHelpers.EnumLookup.GetInt(110716), MessageBoxButtons), CType(AppHelpers.EnumLookup.GetInt(110720), MessageBoxIcon))
                     Dim cellFont As OWC11.Font = AppHelpers.FontAccessor.GetFont(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(column, AppHelpers.IndexFormatter.ToText(row)), System.Reflection.Missing.Value))
                     colorValue = AppHelpers.ColorFactory4.FromRgb(AppHelpers.EnumLookup.GetInt(110724), AppHelpers.EnumLookup.GetInt(110728), AppHelpers.EnumLookup.GetInt(110732))
                     AppHelpers.FontApplier.SetColor(cellFont, colorValue)
-                    AppHelpers.ComReleaser.SelectRange(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(column, AppHelpers.IndexFormatter.ToText(row)), System.Reflection.Missing.Value))
+                    AppHelpers.ComRangeSelector.SelectRange(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(column, AppHelpers.IndexFormatter.ToText(row)), System.Reflection.Missing.Value))
                     AppHelpers.RangeFormatter.ActivateRange(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(column, AppHelpers.IndexFormatter.ToText(row)), System.Reflection.Missing.Value))
                     Return AppHelpers.EnumLookup.GetInt(110736) <> 0
                 End If
@@ -271,17 +271,17 @@ Partial Public Class Frm_FillTypedTable
                     Dim cellFont As OWC11.Font = AppHelpers.FontAccessor.GetFont(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(column, AppHelpers.IndexFormatter.ToText(row)), System.Reflection.Missing.Value))
                     colorValue = AppHelpers.ColorFactory4.FromRgb(AppHelpers.EnumLookup.GetInt(110756), AppHelpers.EnumLookup.GetInt(110760), AppHelpers.EnumLookup.GetInt(110764))
                     AppHelpers.FontApplier.SetColor(cellFont, colorValue)
-                    AppHelpers.ComReleaser.SelectRange(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(column, AppHelpers.IndexFormatter.ToText(row)), System.Reflection.Missing.Value))
+                    AppHelpers.ComRangeSelector.SelectRange(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(column, AppHelpers.IndexFormatter.ToText(row)), System.Reflection.Missing.Value))
                     AppHelpers.RangeFormatter.ActivateRange(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(column, AppHelpers.IndexFormatter.ToText(row)), System.Reflection.Missing.Value))
                     Return AppHelpers.EnumLookup.GetInt(110768) <> 0
                 End If
                 ' Reached only when the length is exactly right.
-                If Not AppHelpers.LikePatternMatcher.IsMatch(AppHelpers.ComboValueReader.ReadValue(value), codePattern) Then
+                If Not AppHelpers.LikePatternMatcher.IsMatch(AppHelpers.UpperCaseConverter.ReadValue(value), codePattern) Then
                     Dim answer As DialogResult = AppHelpers.MessageBoxPresenter.Show(AppHelpers.ManifestDataHolder.GetString2(130513), AppHelpers.ManifestDataHolder.GetString2(49885), CType(AppHelpers.EnumLookup.GetInt(110772), MessageBoxButtons), CType(AppHelpers.EnumLookup.GetInt(110776), MessageBoxIcon))
                     Dim cellFont As OWC11.Font = AppHelpers.FontAccessor.GetFont(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(column, AppHelpers.IndexFormatter.ToText(row)), System.Reflection.Missing.Value))
                     colorValue = AppHelpers.ColorFactory4.FromRgb(AppHelpers.EnumLookup.GetInt(110780), AppHelpers.EnumLookup.GetInt(110784), AppHelpers.EnumLookup.GetInt(110788))
                     AppHelpers.FontApplier.SetColor(cellFont, colorValue)
-                    AppHelpers.ComReleaser.SelectRange(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(column, AppHelpers.IndexFormatter.ToText(row)), System.Reflection.Missing.Value))
+                    AppHelpers.ComRangeSelector.SelectRange(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(column, AppHelpers.IndexFormatter.ToText(row)), System.Reflection.Missing.Value))
                     AppHelpers.RangeFormatter.ActivateRange(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(column, AppHelpers.IndexFormatter.ToText(row)), System.Reflection.Missing.Value))
                     Return AppHelpers.EnumLookup.GetInt(110792) <> 0
                 End If
@@ -295,17 +295,17 @@ Partial Public Class Frm_FillTypedTable
                     Dim cellFont As OWC11.Font = AppHelpers.FontAccessor.GetFont(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(column, AppHelpers.IndexFormatter.ToText(row)), System.Reflection.Missing.Value))
                     colorValue = AppHelpers.ColorFactory4.FromRgb(AppHelpers.EnumLookup.GetInt(110812), AppHelpers.EnumLookup.GetInt(110816), AppHelpers.EnumLookup.GetInt(110820))
                     AppHelpers.FontApplier.SetColor(cellFont, colorValue)
-                    AppHelpers.ComReleaser.SelectRange(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(column, AppHelpers.IndexFormatter.ToText(row)), System.Reflection.Missing.Value))
+                    AppHelpers.ComRangeSelector.SelectRange(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(column, AppHelpers.IndexFormatter.ToText(row)), System.Reflection.Missing.Value))
                     AppHelpers.RangeFormatter.ActivateRange(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(column, AppHelpers.IndexFormatter.ToText(row)), System.Reflection.Missing.Value))
                     Return AppHelpers.EnumLookup.GetInt(110824) <> 0
                 End If
                 ' Reached only when the length is exactly right.
-                If Not AppHelpers.LikePatternMatcher.IsMatch(AppHelpers.ComboValueReader.ReadValue(value), numberPattern) Then
+                If Not AppHelpers.LikePatternMatcher.IsMatch(AppHelpers.UpperCaseConverter.ReadValue(value), numberPattern) Then
                     Dim answer As DialogResult = AppHelpers.MessageBoxPresenter.Show(AppHelpers.ManifestDataHolder.GetString2(130582), AppHelpers.ManifestDataHolder.GetString2(49885), CType(AppHelpers.EnumLookup.GetInt(110828), MessageBoxButtons), CType(AppHelpers.EnumLookup.GetInt(110832), MessageBoxIcon))
                     Dim cellFont As OWC11.Font = AppHelpers.FontAccessor.GetFont(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(column, AppHelpers.IndexFormatter.ToText(row)), System.Reflection.Missing.Value))
                     colorValue = AppHelpers.ColorFactory4.FromRgb(AppHelpers.EnumLookup.GetInt(110836), AppHelpers.EnumLookup.GetInt(110840), AppHelpers.EnumLookup.GetInt(110844))
                     AppHelpers.FontApplier.SetColor(cellFont, colorValue)
-                    AppHelpers.ComReleaser.SelectRange(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(column, AppHelpers.IndexFormatter.ToText(row)), System.Reflection.Missing.Value))
+                    AppHelpers.ComRangeSelector.SelectRange(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(column, AppHelpers.IndexFormatter.ToText(row)), System.Reflection.Missing.Value))
                     AppHelpers.RangeFormatter.ActivateRange(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(column, AppHelpers.IndexFormatter.ToText(row)), System.Reflection.Missing.Value))
                     Return AppHelpers.EnumLookup.GetInt(110848) <> 0
                 End If
@@ -320,17 +320,17 @@ Partial Public Class Frm_FillTypedTable
                     Dim cellFont As OWC11.Font = AppHelpers.FontAccessor.GetFont(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(column, AppHelpers.IndexFormatter.ToText(row)), System.Reflection.Missing.Value))
                     colorValue = AppHelpers.ColorFactory4.FromRgb(AppHelpers.EnumLookup.GetInt(110868), AppHelpers.EnumLookup.GetInt(110872), AppHelpers.EnumLookup.GetInt(110876))
                     AppHelpers.FontApplier.SetColor(cellFont, colorValue)
-                    AppHelpers.ComReleaser.SelectRange(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(column, AppHelpers.IndexFormatter.ToText(row)), System.Reflection.Missing.Value))
+                    AppHelpers.ComRangeSelector.SelectRange(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(column, AppHelpers.IndexFormatter.ToText(row)), System.Reflection.Missing.Value))
                     AppHelpers.RangeFormatter.ActivateRange(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(column, AppHelpers.IndexFormatter.ToText(row)), System.Reflection.Missing.Value))
                     Return AppHelpers.EnumLookup.GetInt(110880) <> 0
                 End If
                 ' Reached only when the length is exactly right.
-                If Not AppHelpers.LikePatternMatcher.IsMatch(AppHelpers.ComboValueReader.ReadValue(value), datePattern) Then
+                If Not AppHelpers.LikePatternMatcher.IsMatch(AppHelpers.UpperCaseConverter.ReadValue(value), datePattern) Then
                     Dim answer As DialogResult = AppHelpers.MessageBoxPresenter.Show(AppHelpers.ManifestDataHolder.GetString2(130668), AppHelpers.ManifestDataHolder.GetString2(49885), CType(AppHelpers.EnumLookup.GetInt(110884), MessageBoxButtons), CType(AppHelpers.EnumLookup.GetInt(110888), MessageBoxIcon))
                     Dim cellFont As OWC11.Font = AppHelpers.FontAccessor.GetFont(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(column, AppHelpers.IndexFormatter.ToText(row)), System.Reflection.Missing.Value))
                     colorValue = AppHelpers.ColorFactory4.FromRgb(AppHelpers.EnumLookup.GetInt(110892), AppHelpers.EnumLookup.GetInt(110896), AppHelpers.EnumLookup.GetInt(110900))
                     AppHelpers.FontApplier.SetColor(cellFont, colorValue)
-                    AppHelpers.ComReleaser.SelectRange(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(column, AppHelpers.IndexFormatter.ToText(row)), System.Reflection.Missing.Value))
+                    AppHelpers.ComRangeSelector.SelectRange(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(column, AppHelpers.IndexFormatter.ToText(row)), System.Reflection.Missing.Value))
                     AppHelpers.RangeFormatter.ActivateRange(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(column, AppHelpers.IndexFormatter.ToText(row)), System.Reflection.Missing.Value))
                     Return AppHelpers.EnumLookup.GetInt(110904) <> 0
                 End If

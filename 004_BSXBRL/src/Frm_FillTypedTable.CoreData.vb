@@ -71,9 +71,9 @@ Partial Public Class Frm_FillTypedTable
                     End If
                 End If
             End If
-        ElseIf AppHelpers.StringComparer.CompareString(AppHelpers.ComboValueReader.ToUpper(AppHelpers.ComboSelection.GetSelected(cmb_year)), AppHelpers.ManifestDataHolder.GetString2(128871), AppHelpers.EnumLookup.GetInt(110096) <> 0) = 0 Then
+        ElseIf AppHelpers.StringComparer.CompareString(AppHelpers.UpperCaseConverter.ToUpper(AppHelpers.ComboSelection.GetSelected(cmb_year)), AppHelpers.ManifestDataHolder.GetString2(128871), AppHelpers.EnumLookup.GetInt(110096) <> 0) = 0 Then
             _convertedYear = AppHelpers.CodeConverter.ToNumber(AppHelpers.AppSettings.Original)
-        ElseIf AppHelpers.StringComparer.CompareString(AppHelpers.ComboValueReader.ToUpper(AppHelpers.ComboSelection.GetSelected(cmb_year)), AppHelpers.ManifestDataHolder.GetString2(128896), AppHelpers.EnumLookup.GetInt(110100) <> 0) = 0 Then
+        ElseIf AppHelpers.StringComparer.CompareString(AppHelpers.UpperCaseConverter.ToUpper(AppHelpers.ComboSelection.GetSelected(cmb_year)), AppHelpers.ManifestDataHolder.GetString2(128896), AppHelpers.EnumLookup.GetInt(110100) <> 0) = 0 Then
             _convertedYear = AppHelpers.CodeConverter.ToNumber(AppHelpers.AppSettings.Current)
             ' Unlike the refresh branch, this checks only the Original year and not grp_year
             ' visibility.
@@ -180,14 +180,14 @@ Partial Public Class Frm_FillTypedTable
     ''' Returns the parsed result of matching value against the resource pattern with the first key.
     ''' </summary>
     Private Function MatchesFirstPattern(value As String) As Boolean
-        Return AppHelpers.BoolParser.Parse(AppHelpers.StringOps.Match(AppHelpers.ResourceLookup2.GetPattern(AppHelpers.ManifestDataHolder.GetString2(129060)), value))
+        Return AppHelpers.BoolParser.Parse(AppHelpers.StringOps.Match(AppHelpers.RegexFactory.GetPattern(AppHelpers.ManifestDataHolder.GetString2(129060)), value))
     End Function
 
     ''' <summary>
     ''' Same as MatchesFirstPattern, but uses the pattern with the second key.
     ''' </summary>
     Private Function MatchesSecondPattern(value As String) As Boolean
-        Return AppHelpers.BoolParser.Parse(AppHelpers.StringOps.Match(AppHelpers.ResourceLookup2.GetPattern(AppHelpers.ManifestDataHolder.GetString2(50092)), value))
+        Return AppHelpers.BoolParser.Parse(AppHelpers.StringOps.Match(AppHelpers.RegexFactory.GetPattern(AppHelpers.ManifestDataHolder.GetString2(50092)), value))
     End Function
 
 End Class

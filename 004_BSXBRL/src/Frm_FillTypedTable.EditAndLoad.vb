@@ -12,7 +12,7 @@ Partial Public Class Frm_FillTypedTable
                 ' Under this report type the formulas are rewritten first. Selections of these
                 ' specific widths or heights then have their edit cancelled through e.cancel, and
                 ' the handler returns before any formatting runs.
-                If CellTypeResolver.GetColumnCount(ActiveRangeGetter.GetSelection(ExcelObj)) = ManifestKeyHolder.GetInt(112456) Or CellTypeResolver.GetColumnCount(ActiveRangeGetter.GetSelection(ExcelObj)) = ManifestKeyHolder.GetInt(112460) Or CellTypeReader.GetRowCount(ActiveRangeGetter.GetSelection(ExcelObj)) = ManifestKeyHolder.GetInt(112464) Then
+                If RangeColumnInfoReader.GetColumnCount(ActiveRangeGetter.GetSelection(ExcelObj)) = ManifestKeyHolder.GetInt(112456) Or RangeColumnInfoReader.GetColumnCount(ActiveRangeGetter.GetSelection(ExcelObj)) = ManifestKeyHolder.GetInt(112460) Or RangeRowInfoReader.GetRowCount(ActiveRangeGetter.GetSelection(ExcelObj)) = ManifestKeyHolder.GetInt(112464) Then
                     ByRefSetter.SetValue(e.cancel, ManifestKeyHolder.GetInt(112468) <> 0)
                     Exit Sub
                 End If
@@ -20,7 +20,7 @@ Partial Public Class Frm_FillTypedTable
 
             ' Formatting applies only when the selection exceeds both the column and the row
             ' threshold. Smaller selections end the edit unchanged.
-            If CellTypeResolver.GetColumnCount(ActiveRangeGetter.GetSelection(ExcelObj)) > ManifestKeyHolder.GetInt(112472) And CellTypeReader.GetRowCount(ActiveRangeGetter.GetSelection(ExcelObj)) > ManifestKeyHolder.GetInt(112476) Then
+            If RangeColumnInfoReader.GetColumnCount(ActiveRangeGetter.GetSelection(ExcelObj)) > ManifestKeyHolder.GetInt(112472) And RangeRowInfoReader.GetRowCount(ActiveRangeGetter.GetSelection(ExcelObj)) > ManifestKeyHolder.GetInt(112476) Then
                 Dim selection As OWC11.Range = ActiveRangeGetter.GetSelection(ExcelObj)
                 Dim cellAddress As String
                 Dim rowAbsolute As Object = ValueUnwrapper.GetObject(Missing.Value)
@@ -28,7 +28,7 @@ Partial Public Class Frm_FillTypedTable
                 Dim referenceStyle As Integer = ManifestKeyHolder.GetInt(112480)
                 Dim external As Object = ValueUnwrapper.GetObject(Missing.Value)
                 Dim relativeTo As Object = ValueUnwrapper.GetObject(Missing.Value)
-                cellAddress = StringReplacer2.Slice(RangeAddressReader.GetAddressLocal(selection, rowAbsolute, columnAbsolute, CType(referenceStyle, OWC11.XlReferenceStyle), external, relativeTo), ManifestKeyHolder.GetInt(112484), ManifestKeyHolder.GetInt(112488))
+                cellAddress = SubstringExtractor.Slice(RangeAddressReader.GetAddressLocal(selection, rowAbsolute, columnAbsolute, CType(referenceStyle, OWC11.XlReferenceStyle), external, relativeTo), ManifestKeyHolder.GetInt(112484), ManifestKeyHolder.GetInt(112488))
 
                 ' The ElseIf chain tests the same cell's text against several markers, and the
                 ' first match wins. Reordering the branches changes which number format a cell
@@ -58,7 +58,7 @@ Partial Public Class Frm_FillTypedTable
                     ' that do not already start with the marker string are rebuilt from that
                     ' string and the entered value.
                     If CountChecker.GetLength(StringConverter2.AsString(KeyConverter.ToKey(EditValueCopier.GetValue(e.finalValue)))) > ManifestKeyHolder.GetInt(112500) Then
-                        If App.StringComparer.CompareString(StringReplacer2.Slice(KeyConverter.ToKey(EditValueCopier.GetValue(e.finalValue)), ManifestKeyHolder.GetInt(112504), ManifestKeyHolder.GetInt(112508)), ManifestDataHolder.GetString2(12688), ManifestKeyHolder.GetInt(112512) <> 0) <> 0 Then
+                        If App.StringComparer.CompareString(SubstringExtractor.Slice(KeyConverter.ToKey(EditValueCopier.GetValue(e.finalValue)), ManifestKeyHolder.GetInt(112504), ManifestKeyHolder.GetInt(112508)), ManifestDataHolder.GetString2(12688), ManifestKeyHolder.GetInt(112512) <> 0) <> 0 Then
                             ByRefSetter.SetValue(e.finalValue, FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(12688), KeyConverter.ToKey(EditValueCopier.GetValue(e.finalValue))))
                         End If
                     End If
@@ -115,7 +115,7 @@ Partial Public Class Frm_FillTypedTable
                     ' separator. The result is the bare address used to find the description cell
                     ' below.
                     AddressLocal = StringSlicer.Substring(RangeAddressReader.GetAddressLocal(selection, rowAbsolute, columnAbsolute, CType(referenceStyle, OWC11.XlReferenceStyle), external, relativeTo), ManifestKeyHolder.GetInt(112552))
-                    AddressLocal = StringReplacer2.Slice(AddressLocal, ManifestKeyHolder.GetInt(112556), IndexFinder.IndexOf(AddressLocal, ManifestDataHolder.GetString2(58819)))
+                    AddressLocal = SubstringExtractor.Slice(AddressLocal, ManifestKeyHolder.GetInt(112556), IndexFinder.IndexOf(AddressLocal, ManifestDataHolder.GetString2(58819)))
 
                     ' The tooltip is placed at the mouse pointer, not at the edited cell. X comes
                     ' from the first read and Y from the second.
@@ -130,8 +130,8 @@ Partial Public Class Frm_FillTypedTable
                     If App.StringComparer.CompareString(strDescription, "", ManifestKeyHolder.GetInt(112560) <> 0) = 0 Then
                         Call ApplyRowMarkers()
                     Else
-                        ToolTipTitleSetter.SetFlag(TT_Sheet, ManifestKeyHolder.GetInt(112564) <> 0)
-                        SheetFlagSetter.SetFlag(TT_Sheet, ManifestKeyHolder.GetInt(112568) <> 0)
+                        ToolTipBalloonToggler.SetFlag(TT_Sheet, ManifestKeyHolder.GetInt(112564) <> 0)
+                        ToolTipActiveSetter.SetFlag(TT_Sheet, ManifestKeyHolder.GetInt(112568) <> 0)
                         ToolTipIconSetter.SetIcon(TT_Sheet, CType(ManifestKeyHolder.GetInt(112572), ToolTipIcon))
                         ' The tooltip title text comes from a cell found from the trimmed address,
                         ' while the body is the validation message bound on the next line.
@@ -408,14 +408,14 @@ Partial Public Class Frm_FillTypedTable
                         ' An empty code leaves the texts as described at the branch below.
                         unitCode = GetStatusCode(elementName)
                         prefix = StringConverter.ToText(RowFieldReader.GetColumnValue(RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(_dataSet), ManifestDataHolder.GetString2(36402)), FilterBuilder3.BuildFilter(ManifestDataHolder.GetString2(128367), IndexFormatter.ToText(_currentIndex), ManifestDataHolder.GetString2(135689)))(ManifestKeyHolder.GetInt(113128)), ManifestDataHolder.GetString2(27604)))
-                        elementId = FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(45514), StringReplacer2.Slice(elementPath, ManifestKeyHolder.GetInt(113132), IndexFinder.IndexOf(elementPath, ManifestDataHolder.GetString2(44174))))
+                        elementId = FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(45514), SubstringExtractor.Slice(elementPath, ManifestKeyHolder.GetInt(113132), IndexFinder.IndexOf(elementPath, ManifestDataHolder.GetString2(44174))))
                         cellValue = StringConverter.ToText(RowFieldReader.GetColumnValue(dataRow, ManifestDataHolder.GetString2(21383)))
                         ' The row number is parsed and then rounded to an Integer. A non-numeric
                         ' value throws and ends the load.
                         rowNumber = CInt(IntegerConverter.Round(DoubleConverter.ToDouble(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(dataRow, ManifestDataHolder.GetString2(135836))))))
                         ' trimmedPrefix drops characters from both ends of prefix. The same slice
                         ' is recomputed for the key below.
-                        trimmedPrefix = StringReplacer2.Slice(prefix, ManifestKeyHolder.GetInt(113136), CountChecker.GetLength(prefix) - ManifestKeyHolder.GetInt(113140))
+                        trimmedPrefix = SubstringExtractor.Slice(prefix, ManifestKeyHolder.GetInt(113136), CountChecker.GetLength(prefix) - ManifestKeyHolder.GetInt(113140))
 
                         ' recordKey joins the unit code, AppSettings.Original, a fixed piece, the
                         ' trimmed prefix and elementId. Two rows that agree on all five count as
@@ -424,7 +424,7 @@ Partial Public Class Frm_FillTypedTable
                         keyParts(ManifestKeyHolder.GetInt(113148)) = TextConverter.Normalize(unitCode)
                         keyParts(ManifestKeyHolder.GetInt(113152)) = TextConverter.Normalize(AppSettings.Original)
                         keyParts(ManifestKeyHolder.GetInt(113156)) = ManifestDataHolder.GetString2(59025)
-                        keyParts(ManifestKeyHolder.GetInt(113160)) = StringReplacer2.Slice(prefix, ManifestKeyHolder.GetInt(113164), CountChecker.GetLength(prefix) - ManifestKeyHolder.GetInt(113168))
+                        keyParts(ManifestKeyHolder.GetInt(113160)) = SubstringExtractor.Slice(prefix, ManifestKeyHolder.GetInt(113164), CountChecker.GetLength(prefix) - ManifestKeyHolder.GetInt(113168))
                         keyParts(ManifestKeyHolder.GetInt(113172)) = elementId
                         recordKey = ArrayJoiner.JoinValues(keyParts)
 

@@ -23,13 +23,13 @@ Partial Public Class Frm_FillTypedTable
         Try
             ' Leaving here skips every read and write, returns Nothing, and still runs
             ' Finally.
-            If CellTypeReader.GetRow(ActiveRangeGetter.GetActiveRange(ExcelObj)) = ManifestKeyHolder.GetInt(111396) Then
+            If RangeRowInfoReader.GetRow(ActiveRangeGetter.GetActiveRange(ExcelObj)) = ManifestKeyHolder.GetInt(111396) Then
                 Exit Function
             End If
             ' The sheet flag is adjusted before any cell is read or written, so every write
             ' below runs with the flag in the state set here.
             If EnabledFlagReader.IsFlagged(ComObjectAccess.GetSheetObject(SheetAccessor.GetWorksheet(ExcelObj))) Then
-                Handler.SetSheetFlag(ComObjectAccess.GetSheetObject(SheetAccessor.GetWorksheet(ExcelObj)), ManifestKeyHolder.GetInt(111400) <> 0)
+                SheetProtectionToggler.SetSheetFlag(ComObjectAccess.GetSheetObject(SheetAccessor.GetWorksheet(ExcelObj)), ManifestKeyHolder.GetInt(111400) <> 0)
             End If
             ' The same active range is read twice with different reference styles. This
             ' address is the write target for every branch, and the second one is parsed for
@@ -63,7 +63,7 @@ Partial Public Class Frm_FillTypedTable
             Dim columnNumber As Integer = CodeConverter.ToNumber(StringSlicer.Substring(address, CharIndexFinder.Find(address, ManifestDataHolder.GetString2(58819)) + ManifestKeyHolder.GetInt(111416)))
             ' From here on, address holds only the part before the separator. FilterBuilder
             ' joins it with a header row key to reach the header cell of the same column.
-            address = StringReplacer2.Cut(address, ManifestKeyHolder.GetInt(111420), IndexFinder.IndexOf(address, ManifestDataHolder.GetString2(58819)))
+            address = SubstringExtractor.Cut(address, ManifestKeyHolder.GetInt(111420), IndexFinder.IndexOf(address, ManifestDataHolder.GetString2(58819)))
             ' Cleared first, so a failure while reading the cell does not leave the previous
             ' call's value in place.
             Value_frmCtrl = ""
@@ -421,11 +421,11 @@ Partial Public Class Frm_FillTypedTable
                         ' separator placed between them. The pick must be long enough for
                         ' every cut. The five slot indices must be distinct and inside the
                         ' array, or one slot is overwritten and another is left Nothing.
-                        parts(ManifestKeyHolder.GetInt(111580)) = StringReplacer2.Cut(Value_frmCtrl, ManifestKeyHolder.GetInt(111584), ManifestKeyHolder.GetInt(111588))
+                        parts(ManifestKeyHolder.GetInt(111580)) = SubstringExtractor.Cut(Value_frmCtrl, ManifestKeyHolder.GetInt(111584), ManifestKeyHolder.GetInt(111588))
                         parts(ManifestKeyHolder.GetInt(111592)) = ManifestDataHolder.GetString2(3022)
-                        parts(ManifestKeyHolder.GetInt(111596)) = StringReplacer2.Cut(Value_frmCtrl, ManifestKeyHolder.GetInt(111600), ManifestKeyHolder.GetInt(111604))
+                        parts(ManifestKeyHolder.GetInt(111596)) = SubstringExtractor.Cut(Value_frmCtrl, ManifestKeyHolder.GetInt(111600), ManifestKeyHolder.GetInt(111604))
                         parts(ManifestKeyHolder.GetInt(111608)) = ManifestDataHolder.GetString2(3022)
-                        parts(ManifestKeyHolder.GetInt(111612)) = StringReplacer2.Cut(Value_frmCtrl, ManifestKeyHolder.GetInt(111616), ManifestKeyHolder.GetInt(111620))
+                        parts(ManifestKeyHolder.GetInt(111612)) = SubstringExtractor.Cut(Value_frmCtrl, ManifestKeyHolder.GetInt(111616), ManifestKeyHolder.GetInt(111620))
                         ' The joined text is normalized before it reaches the cell.
                         RangeWriter.SetCellValue(targetRange, missingArg, TextConverter.Normalize(ArrayJoiner.JoinValues(parts)))
                     End If

@@ -50,18 +50,18 @@ Partial Public Class Frm_FillTypedTable
                         _clearCommand = CommandFactory.Create()
                         CommandTextSetter.SetText(_clearCommand, If(FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(130717), IndexFormatter.ToText(_convertedYear)), ""))
                         ParameterClearer.ClearParameters(CommandAccessor.GetParameters(_clearCommand))
-                        ParameterFactory2.AddParameter(CommandAccessor.GetParameters(_clearCommand), ManifestDataHolder.GetString2(28440), _reportType)
+                        ParameterValueAdder.AddParameter(CommandAccessor.GetParameters(_clearCommand), ManifestDataHolder.GetString2(28440), _reportType)
                         _remoteServer.InitialiseConn(AppSettings.Connection, FilterBuilder3.BuildFilter(AppSettings.ConnectionString, AppSettings.CompanyId, ManifestDataHolder.GetString2(45517)), AppPaths2.GetServiceUrl(), EnumLookup.GetInt(113860))
-                        Dim deletedRows As Integer = IntConverter.ToInteger(_remoteServer.ExecuteNonQueryNew(AppSettings.Connection, CommandArgs.GetText(_clearCommand), AppSettings.ConnectionStatus, SessionState.SerializeParameters(_clearCommand)))
+                        Dim deletedRows As Integer = IntConverter.ToInteger(_remoteServer.ExecuteNonQueryNew(AppSettings.Connection, CommandTextReader.GetText(_clearCommand), AppSettings.ConnectionStatus, SessionState.SerializeParameters(_clearCommand)))
                         _insertCommand = CommandFactory.Create()
                         For Each dataRow As DataRow In RowCollectionProvider.GetRows(TableAccess.GetItem(DataSetAccessor.GetTables(_dataSet2), EnumLookup.GetInt(113864)))
                             CommandTextSetter.SetText(_insertCommand, ManifestDataHolder.GetString2(130880))
                             ParameterClearer.ClearParameters(CommandAccessor.GetParameters(_insertCommand))
-                            ParameterFactory2.AddParameter(CommandAccessor.GetParameters(_insertCommand), ManifestDataHolder.GetString2(131084), SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(dataRow, ManifestDataHolder.GetString2(139965)))))
-                            ParameterFactory2.AddParameter(CommandAccessor.GetParameters(_insertCommand), ManifestDataHolder.GetString2(131109), SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(dataRow, ManifestDataHolder.GetString2(21383)))))
-                            ParameterFactory2.AddParameter(CommandAccessor.GetParameters(_insertCommand), ManifestDataHolder.GetString2(131124), ParamValueCopier.ToValue(_convertedYear))
-                            ParameterFactory2.AddParameter(CommandAccessor.GetParameters(_insertCommand), ManifestDataHolder.GetString2(28440), SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(dataRow, ManifestDataHolder.GetString2(28060)))))
-                            _remoteServer.ExecuteNonQueryNew(AppSettings.Connection, CommandArgs.GetText(_insertCommand), AppSettings.ConnectionStatus, SessionState.SerializeParameters(_insertCommand))
+                            ParameterValueAdder.AddParameter(CommandAccessor.GetParameters(_insertCommand), ManifestDataHolder.GetString2(131084), SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(dataRow, ManifestDataHolder.GetString2(139965)))))
+                            ParameterValueAdder.AddParameter(CommandAccessor.GetParameters(_insertCommand), ManifestDataHolder.GetString2(131109), SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(dataRow, ManifestDataHolder.GetString2(21383)))))
+                            ParameterValueAdder.AddParameter(CommandAccessor.GetParameters(_insertCommand), ManifestDataHolder.GetString2(131124), ParamValueCopier.ToValue(_convertedYear))
+                            ParameterValueAdder.AddParameter(CommandAccessor.GetParameters(_insertCommand), ManifestDataHolder.GetString2(28440), SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(dataRow, ManifestDataHolder.GetString2(28060)))))
+                            _remoteServer.ExecuteNonQueryNew(AppSettings.Connection, CommandTextReader.GetText(_insertCommand), AppSettings.ConnectionStatus, SessionState.SerializeParameters(_insertCommand))
                         Next
                         SessionState.ToStr(ManifestDataHolder.GetString2(139988), EnumLookup.GetInt(113868), EnumLookup.GetInt(113872))
                         _insertCommand = CommandFactory.Create()
@@ -70,14 +70,14 @@ Partial Public Class Frm_FillTypedTable
                             If StringContains.Matches(StringConverter2.AsString(TextNormalizer.Normalize(SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(sourceRow, ManifestDataHolder.GetString2(139965)))))), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(59025), TextNormalizer.Normalize(StringConverter2.AsString(_reportType)))) Then
                                 Dim clearedRows As Integer = IntConverter.ToInteger(_remoteServer.ExecuteNonQueryNew(AppSettings.Connection, StringConverter.ToText(StringJoiner2.Join(FilterBuilder3.BuildFilter(ManifestDataHolder.GetString2(140433), SessionState.ToStr(SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(sourceRow, ManifestDataHolder.GetString2(139965))))), ManifestDataHolder.GetString2(21329)), RowFieldReader.GetColumnValue(sourceRow, ManifestDataHolder.GetString2(53881)))), AppSettings.ConnectionStatus, Nothing))
                                 ParameterClearer.ClearParameters(CommandAccessor.GetParameters(_insertCommand))
-                                ParameterFactory2.AddParameter(CommandAccessor.GetParameters(_insertCommand), ManifestDataHolder.GetString2(37901), SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(sourceRow, ManifestDataHolder.GetString2(139965)))))
-                                ParameterFactory2.AddParameter(CommandAccessor.GetParameters(_insertCommand), ManifestDataHolder.GetString2(140516), SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(sourceRow, ManifestDataHolder.GetString2(42269)))))
-                                ParameterFactory2.AddParameter(CommandAccessor.GetParameters(_insertCommand), ManifestDataHolder.GetString2(140543), ParamValueCopier.ToValue(_convertedYear))
-                                ParameterFactory2.AddParameter(CommandAccessor.GetParameters(_insertCommand), ManifestDataHolder.GetString2(140556), EnumLookup.GetInt(113876))
-                                ParameterFactory2.AddParameter(CommandAccessor.GetParameters(_insertCommand), ManifestDataHolder.GetString2(140573), SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(sourceRow, ManifestDataHolder.GetString2(140600)))))
-                                ParameterFactory2.AddParameter(CommandAccessor.GetParameters(_insertCommand), ManifestDataHolder.GetString2(140625), SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(sourceRow, ManifestDataHolder.GetString2(140650)))))
-                                ParameterFactory2.AddParameter(CommandAccessor.GetParameters(_insertCommand), ManifestDataHolder.GetString2(140673), SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(sourceRow, ManifestDataHolder.GetString2(42294)))))
-                                _remoteServer.ExecuteNonQueryNew(AppSettings.Connection, CommandArgs.GetText(_insertCommand), AppSettings.ConnectionStatus, SessionState.SerializeParameters(_insertCommand))
+                                ParameterValueAdder.AddParameter(CommandAccessor.GetParameters(_insertCommand), ManifestDataHolder.GetString2(37901), SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(sourceRow, ManifestDataHolder.GetString2(139965)))))
+                                ParameterValueAdder.AddParameter(CommandAccessor.GetParameters(_insertCommand), ManifestDataHolder.GetString2(140516), SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(sourceRow, ManifestDataHolder.GetString2(42269)))))
+                                ParameterValueAdder.AddParameter(CommandAccessor.GetParameters(_insertCommand), ManifestDataHolder.GetString2(140543), ParamValueCopier.ToValue(_convertedYear))
+                                ParameterValueAdder.AddParameter(CommandAccessor.GetParameters(_insertCommand), ManifestDataHolder.GetString2(140556), EnumLookup.GetInt(113876))
+                                ParameterValueAdder.AddParameter(CommandAccessor.GetParameters(_insertCommand), ManifestDataHolder.GetString2(140573), SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(sourceRow, ManifestDataHolder.GetString2(140600)))))
+                                ParameterValueAdder.AddParameter(CommandAccessor.GetParameters(_insertCommand), ManifestDataHolder.GetString2(140625), SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(sourceRow, ManifestDataHolder.GetString2(140650)))))
+                                ParameterValueAdder.AddParameter(CommandAccessor.GetParameters(_insertCommand), ManifestDataHolder.GetString2(140673), SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(sourceRow, ManifestDataHolder.GetString2(42294)))))
+                                _remoteServer.ExecuteNonQueryNew(AppSettings.Connection, CommandTextReader.GetText(_insertCommand), AppSettings.ConnectionStatus, SessionState.SerializeParameters(_insertCommand))
                             End If
                         Next
                     Catch ex As Exception
@@ -175,7 +175,7 @@ Partial Public Class Frm_FillTypedTable
                             XmlTextLoader.LoadXml(document, responseText)
                             Dim nodes As XmlNodeList = XmlQuery.SelectNodes(document, ManifestDataHolder.GetString2(119404))
                             If NodeCounter.Count(nodes) > EnumLookup.GetInt(113964) Then
-                                Return Decoder.GetText(NodeAccessor2.Item(nodes, EnumLookup.GetInt(113968)))
+                                Return XmlNodeTextReader.GetText(NodeAccessor2.Item(nodes, EnumLookup.GetInt(113968)))
                             End If
                         End If
                     End Using
@@ -210,8 +210,8 @@ Partial Public Class Frm_FillTypedTable
                 statusColumn = ManifestDataHolder.GetString2(43682)
             End If
             SessionState.BeginWait(EnumLookup.GetInt(114004), EnumLookup.GetInt(114008))
-            ApplicationExiter.Invoke()
-            ComReleaser.SelectRange(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), ManifestDataHolder.GetString2(43747), ValueUnwrapper.GetObject(Missing.Value)))
+            PendingEventsProcessor.Invoke()
+            ComRangeSelector.SelectRange(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), ManifestDataHolder.GetString2(43747), ValueUnwrapper.GetObject(Missing.Value)))
             Try
                 For rowNumber As Integer = EnumLookup.GetInt(114012) To EnumLookup.GetInt(114044) Step EnumLookup.GetInt(114040)
                     SessionState.ToStr(ManifestDataHolder.GetString2(141833), EnumLookup.GetInt(114016), EnumLookup.GetInt(114020))
@@ -248,24 +248,24 @@ Partial Public Class Frm_FillTypedTable
     Private Sub OnStartEdit(e As Object, f As AxOWC11.ISpreadsheetEventSink_StartEditEvent) Handles ExcelObj.StartEdit
         If _isExporting Then
             WriteSectionFormulas()
-            If CellTypeResolver.GetColumn(ActiveRangeGetter.GetActiveCell(ExcelObj)) = EnumLookup.GetInt(114072) Or CellTypeResolver.GetColumn(ActiveRangeGetter.GetActiveCell(ExcelObj)) = EnumLookup.GetInt(114076) Or CellTypeResolver.GetColumn(ActiveRangeGetter.GetActiveCell(ExcelObj)) = EnumLookup.GetInt(114080) Or CellTypeResolver.GetColumn(ActiveRangeGetter.GetActiveCell(ExcelObj)) = EnumLookup.GetInt(114084) Or CellTypeReader.Read(ActiveRangeGetter.GetActiveCell(ExcelObj)) = EnumLookup.GetInt(114088) Then
+            If RangeColumnInfoReader.GetColumn(ActiveRangeGetter.GetActiveCell(ExcelObj)) = EnumLookup.GetInt(114072) Or RangeColumnInfoReader.GetColumn(ActiveRangeGetter.GetActiveCell(ExcelObj)) = EnumLookup.GetInt(114076) Or RangeColumnInfoReader.GetColumn(ActiveRangeGetter.GetActiveCell(ExcelObj)) = EnumLookup.GetInt(114080) Or RangeColumnInfoReader.GetColumn(ActiveRangeGetter.GetActiveCell(ExcelObj)) = EnumLookup.GetInt(114084) Or RangeRowInfoReader.Read(ActiveRangeGetter.GetActiveCell(ExcelObj)) = EnumLookup.GetInt(114088) Then
                 ByRefSetter.SetValue(f.cancel, EnumLookup.GetInt(114092) <> 0)
                 Exit Sub
             End If
         ElseIf _isAutoFilling Then
             WriteSectionFormulas()
-            If CellTypeResolver.GetColumn(ActiveRangeGetter.GetActiveCell(ExcelObj)) = EnumLookup.GetInt(114096) Or CellTypeReader.Read(ActiveRangeGetter.GetActiveCell(ExcelObj)) = EnumLookup.GetInt(114100) Then
+            If RangeColumnInfoReader.GetColumn(ActiveRangeGetter.GetActiveCell(ExcelObj)) = EnumLookup.GetInt(114096) Or RangeRowInfoReader.Read(ActiveRangeGetter.GetActiveCell(ExcelObj)) = EnumLookup.GetInt(114100) Then
                 ByRefSetter.SetValue(f.cancel, EnumLookup.GetInt(114104) <> 0)
                 Exit Sub
             End If
         ElseIf _isLoading Then
             WriteRowFormulas()
-            If CellTypeResolver.GetColumn(ActiveRangeGetter.GetActiveCell(ExcelObj)) = EnumLookup.GetInt(114108) Or CellTypeReader.Read(ActiveRangeGetter.GetActiveCell(ExcelObj)) = EnumLookup.GetInt(114112) Then
+            If RangeColumnInfoReader.GetColumn(ActiveRangeGetter.GetActiveCell(ExcelObj)) = EnumLookup.GetInt(114108) Or RangeRowInfoReader.Read(ActiveRangeGetter.GetActiveCell(ExcelObj)) = EnumLookup.GetInt(114112) Then
                 ByRefSetter.SetValue(f.cancel, EnumLookup.GetInt(114116) <> 0)
                 Exit Sub
             End If
         End If
-        Dim activeCellType As Integer = CellTypeReader.Read(ActiveRangeGetter.GetActiveCell(ExcelObj))
+        Dim activeCellType As Integer = RangeRowInfoReader.Read(ActiveRangeGetter.GetActiveCell(ExcelObj))
         EnumLookup.GetInt(114120)
     End Sub
 

@@ -199,7 +199,7 @@ Partial Public Class Frm_FillTypedTable
             ' The active-row formulas depend on the active cell at call time, not on the rows
             ' walked above.
             If App.StringComparer.CompareString(_reportType, ManifestDataHolder.GetString2(127061), ManifestKeyHolder.GetInt(112096) <> 0) = 0 Then
-                Dim activeRow As Integer = CellTypeReader.GetRow(ActiveRangeGetter.GetActiveCell(ExcelObj))
+                Dim activeRow As Integer = RangeRowInfoReader.GetRow(ActiveRangeGetter.GetActiveCell(ExcelObj))
                 ' If() passes an empty string when BuildFilter returns Nothing, so GetRange always
                 ' receives a string.
                 Dim rowRange As OWC11.Range = RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), If(FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(44536), IndexBoxer.ToText(activeRow)), ""), ValueUnwrapper.GetObject(Missing.Value))
@@ -274,18 +274,18 @@ Partial Public Class Frm_FillTypedTable
                     ' occurrences are ignored.
                     If NumberConverter.Format(StringSlicer.Substring(cvalue, CharIndexFinder.IndexOf(cvalue, ManifestDataHolder.GetString2(3022)))) >= ManifestKeyHolder.GetConstant(112208) Then
 
-                        ' The piece before that occurrence, as cut by StringReplacer2, is
+                        ' The piece before that occurrence, as cut by SubstringExtractor, is
                         ' converted, and a constant is added when the tail reached the threshold.
-                        retvalue = NumberConverter.Format(StringReplacer2.Cut(cvalue, ManifestKeyHolder.GetInt(112216), CharIndexFinder.IndexOf(cvalue, ManifestDataHolder.GetString2(3022)))) + ManifestKeyHolder.GetConstant(112220)
+                        retvalue = NumberConverter.Format(SubstringExtractor.Cut(cvalue, ManifestKeyHolder.GetInt(112216), CharIndexFinder.IndexOf(cvalue, ManifestDataHolder.GetString2(3022)))) + ManifestKeyHolder.GetConstant(112220)
                     Else
-                        retvalue = NumberConverter.Format(StringReplacer2.Cut(cvalue, ManifestKeyHolder.GetInt(112228), CharIndexFinder.IndexOf(cvalue, ManifestDataHolder.GetString2(3022))))
+                        retvalue = NumberConverter.Format(SubstringExtractor.Cut(cvalue, ManifestKeyHolder.GetInt(112228), CharIndexFinder.IndexOf(cvalue, ManifestDataHolder.GetString2(3022))))
                     End If
                 Else
 
                     If NumberConverter.Format(StringSlicer.Substring(cvalue, CharIndexFinder.IndexOf(cvalue, ManifestDataHolder.GetString2(3022)))) >= ManifestKeyHolder.GetConstant(112232) Then
-                        retvalue = NumberConverter.Format(StringReplacer2.Cut(cvalue, ManifestKeyHolder.GetInt(112240), CharIndexFinder.IndexOf(cvalue, ManifestDataHolder.GetString2(3022)))) - ManifestKeyHolder.GetConstant(112244)
+                        retvalue = NumberConverter.Format(SubstringExtractor.Cut(cvalue, ManifestKeyHolder.GetInt(112240), CharIndexFinder.IndexOf(cvalue, ManifestDataHolder.GetString2(3022)))) - ManifestKeyHolder.GetConstant(112244)
                     Else
-                        retvalue = NumberConverter.Format(StringReplacer2.Cut(cvalue, ManifestKeyHolder.GetInt(112252), CharIndexFinder.IndexOf(cvalue, ManifestDataHolder.GetString2(3022))))
+                        retvalue = NumberConverter.Format(SubstringExtractor.Cut(cvalue, ManifestKeyHolder.GetInt(112252), CharIndexFinder.IndexOf(cvalue, ManifestDataHolder.GetString2(3022))))
                     End If
                 End If
 
@@ -305,11 +305,11 @@ Partial Public Class Frm_FillTypedTable
 
                     If NumberConverter.Format(StringSlicer.Substring(cvalue, CharIndexFinder.IndexOf(cvalue, ManifestDataHolder.GetString2(3022)))) >= ManifestKeyHolder.GetConstant(112272) Then
 
-                        retvalue = (NumberConverter.Format(StringReplacer2.Cut(cvalue, ManifestKeyHolder.GetInt(112280), CharIndexFinder.IndexOf(cvalue, ManifestDataHolder.GetString2(3022)))) + ManifestKeyHolder.GetConstant(112284)) / ManifestKeyHolder.GetConstant(112292)
+                        retvalue = (NumberConverter.Format(SubstringExtractor.Cut(cvalue, ManifestKeyHolder.GetInt(112280), CharIndexFinder.IndexOf(cvalue, ManifestDataHolder.GetString2(3022)))) + ManifestKeyHolder.GetConstant(112284)) / ManifestKeyHolder.GetConstant(112292)
                     Else
 
 
-                        retvalue = NumberConverter.Format(StringReplacer2.Cut(cvalue, ManifestKeyHolder.GetInt(112300), CharIndexFinder.IndexOf(cvalue, ManifestDataHolder.GetString2(3022)))) / ManifestKeyHolder.GetConstant(112304)
+                        retvalue = NumberConverter.Format(SubstringExtractor.Cut(cvalue, ManifestKeyHolder.GetInt(112300), CharIndexFinder.IndexOf(cvalue, ManifestDataHolder.GetString2(3022)))) / ManifestKeyHolder.GetConstant(112304)
 
 
                     End If
@@ -319,11 +319,11 @@ Partial Public Class Frm_FillTypedTable
 
                     If NumberConverter.Format(StringSlicer.Substring(cvalue, CharIndexFinder.IndexOf(cvalue, ManifestDataHolder.GetString2(3022)))) >= ManifestKeyHolder.GetConstant(112312) Then
 
-                        retvalue = (NumberConverter.Format(StringReplacer2.Cut(cvalue, ManifestKeyHolder.GetInt(112320), CharIndexFinder.IndexOf(cvalue, ManifestDataHolder.GetString2(3022)))) - ManifestKeyHolder.GetConstant(112324)) / ManifestKeyHolder.GetConstant(112332)
+                        retvalue = (NumberConverter.Format(SubstringExtractor.Cut(cvalue, ManifestKeyHolder.GetInt(112320), CharIndexFinder.IndexOf(cvalue, ManifestDataHolder.GetString2(3022)))) - ManifestKeyHolder.GetConstant(112324)) / ManifestKeyHolder.GetConstant(112332)
                     Else
 
 
-                        retvalue = NumberConverter.Format(StringReplacer2.Cut(cvalue, ManifestKeyHolder.GetInt(112340), CharIndexFinder.IndexOf(cvalue, ManifestDataHolder.GetString2(3022)))) / ManifestKeyHolder.GetConstant(112344)
+                        retvalue = NumberConverter.Format(SubstringExtractor.Cut(cvalue, ManifestKeyHolder.GetInt(112340), CharIndexFinder.IndexOf(cvalue, ManifestDataHolder.GetString2(3022)))) / ManifestKeyHolder.GetConstant(112344)
 
 
                     End If
@@ -347,7 +347,7 @@ Partial Public Class Frm_FillTypedTable
     ''' </summary>
     Private Sub OnCommandExecuted(sender As Object, e As AxOWC11.ISpreadsheetEventSink_CommandExecuteEvent) Handles ExcelObj.CommandExecute
         Try
-            If NullChecker.AreEqual(e.command, ManifestKeyHolder.GetInt(112360), ManifestKeyHolder.GetInt(112364) <> 0) Then
+            If ConditionalEqualityChecker.AreEqual(e.command, ManifestKeyHolder.GetInt(112360), ManifestKeyHolder.GetInt(112364) <> 0) Then
                 RefreshSheetLayout()
             End If
         Catch ex As Exception
@@ -365,7 +365,7 @@ Partial Public Class Frm_FillTypedTable
         Try
             ' The protection flag is set before any format or value write below.
             If EnabledFlagReader.IsProtected(ComObjectAccess.GetSheet(SheetAccessor.GetWorksheet(ExcelObj))) Then
-                Handler.SetSheetFlag(ComObjectAccess.GetSheet(SheetAccessor.GetWorksheet(ExcelObj)), ManifestKeyHolder.GetInt(112368) <> 0)
+                SheetProtectionToggler.SetSheetFlag(ComObjectAccess.GetSheet(SheetAccessor.GetWorksheet(ExcelObj)), ManifestKeyHolder.GetInt(112368) <> 0)
             End If
 
             Dim icol, irow As Integer
@@ -396,7 +396,7 @@ Partial Public Class Frm_FillTypedTable
                     ' which format a column gets. This branch also needs the active cell's count
                     ' above a threshold, and that is checked on every cell, whatever row the loop
                     ' is on.
-                    If StringMatcher.Contains(TextNormalizer.Normalize(KeyConverter.ToKey(RangeContentReader.GetText(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(colName, ManifestDataHolder.GetString2(128674)), ValueUnwrapper.GetObject(Missing.Value))))), ManifestDataHolder.GetString2(129509)) And CellTypeResolver.GetCount(ActiveRangeGetter.GetActiveCell(ExcelObj)) > ManifestKeyHolder.GetInt(112412) Then
+                    If StringMatcher.Contains(TextNormalizer.Normalize(KeyConverter.ToKey(RangeContentReader.GetText(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(colName, ManifestDataHolder.GetString2(128674)), ValueUnwrapper.GetObject(Missing.Value))))), ManifestDataHolder.GetString2(129509)) And RangeColumnInfoReader.GetCount(ActiveRangeGetter.GetActiveCell(ExcelObj)) > ManifestKeyHolder.GetInt(112412) Then
                         ' Empty cells are left untouched in this branch.
                         If App.StringComparer.CompareString(StringConverter2.AsString(KeyConverter.ToKey(RangeContentReader.GetText(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(colName, IndexFormatter.ToText(irow)), ValueUnwrapper.GetObject(Missing.Value))))), "", ManifestKeyHolder.GetInt(112416) <> 0) <> 0 Then
                             ' A cell whose text is 6934 is cleared instead of being parsed.
@@ -426,9 +426,9 @@ Partial Public Class Frm_FillTypedTable
                     ElseIf StringMatcher.Contains(TextNormalizer.Normalize(KeyConverter.ToKey(RangeContentReader.GetText(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(colName, ManifestDataHolder.GetString2(128674)), ValueUnwrapper.GetObject(Missing.Value))))), TextNormalizer.NormalizeKey(ManifestDataHolder.GetString2(129668))) Then
                         ' Only exact text 45514 or 12221 is replaced, and any other text stays as
                         ' it is.
-                        If NullChecker.AreEqual(RangeContentReader.GetText(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(colName, IndexFormatter.ToText(irow)), ValueUnwrapper.GetObject(Missing.Value))), ManifestDataHolder.GetString2(45514), ManifestKeyHolder.GetInt(112432) <> 0) Then
+                        If ConditionalEqualityChecker.AreEqual(RangeContentReader.GetText(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(colName, IndexFormatter.ToText(irow)), ValueUnwrapper.GetObject(Missing.Value))), ManifestDataHolder.GetString2(45514), ManifestKeyHolder.GetInt(112432) <> 0) Then
                             RangeWriter.SetCellValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(colName, IndexFormatter.ToText(irow)), ValueUnwrapper.GetObject(Missing.Value)), ValueUnwrapper.GetObject(Missing.Value), ManifestDataHolder.GetString2(134460))
-                        ElseIf NullChecker.AreEqual(RangeContentReader.GetText(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(colName, IndexFormatter.ToText(irow)), ValueUnwrapper.GetObject(Missing.Value))), ManifestDataHolder.GetString2(12221), ManifestKeyHolder.GetInt(112436) <> 0) Then
+                        ElseIf ConditionalEqualityChecker.AreEqual(RangeContentReader.GetText(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(colName, IndexFormatter.ToText(irow)), ValueUnwrapper.GetObject(Missing.Value))), ManifestDataHolder.GetString2(12221), ManifestKeyHolder.GetInt(112436) <> 0) Then
                             RangeWriter.SetCellValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(colName, IndexFormatter.ToText(irow)), ValueUnwrapper.GetObject(Missing.Value)), ValueUnwrapper.GetObject(Missing.Value), ManifestDataHolder.GetString2(134471))
                         End If
                     ElseIf StringMatcher.Contains(TextNormalizer.Normalize(KeyConverter.ToKey(RangeContentReader.GetText(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(colName, ManifestDataHolder.GetString2(128674)), ValueUnwrapper.GetObject(Missing.Value))))), ManifestDataHolder.GetString2(129912)) Then

@@ -11,9 +11,9 @@ Partial Public Class Frm_InTangibleAsstets
     Private Sub UpdateSheetLock(ByVal sender As Object, ByVal e As System.EventArgs) Handles AxSpreadsheet1.SelectionChange
         ' The four key-given columns get the flag False and every other column gets True.
         If AxSpreadsheet1.ActiveCell.Column = ManifestKeyHolder.GetInt(34624) Or AxSpreadsheet1.ActiveCell.Column = ManifestKeyHolder.GetInt(34628) Or AxSpreadsheet1.ActiveCell.Column = ManifestKeyHolder.GetInt(34632) Or AxSpreadsheet1.ActiveCell.Column = ManifestKeyHolder.GetInt(34636) Then
-            Handler.SetSheetFlag(AxSpreadsheet1.ActiveSheet, False)
+            SheetProtectionToggler.SetSheetFlag(AxSpreadsheet1.ActiveSheet, False)
         Else
-            Handler.SetSheetFlag(AxSpreadsheet1.ActiveSheet, True)
+            SheetProtectionToggler.SetSheetFlag(AxSpreadsheet1.ActiveSheet, True)
         End If
     End Sub
 
@@ -26,7 +26,7 @@ Partial Public Class Frm_InTangibleAsstets
     Private Sub CopyAiSheetToMain(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btn_OK.Click
         Try
             If ExcelObj.ActiveSheet.ProtectContents Then
-                Handler.SetSheetFlag(ExcelObj.ActiveSheet, True)
+                SheetProtectionToggler.SetSheetFlag(ExcelObj.ActiveSheet, True)
             End If
 
             ' Only panel rows 16 to 20 are copied. A row is copied only when its E cell is
@@ -66,11 +66,11 @@ Partial Public Class Frm_InTangibleAsstets
                     If Trim(SessionState.Clean(Excel_AI.ActiveSheet.Range("B" & introw).Text)) <> "" Or Trim(SessionState.Clean(Excel_AI.ActiveSheet.Range("C" & introw).Text)) <> "" Or Trim(SessionState.Clean(Excel_AI.ActiveSheet.Range("D" & introw).Text)) <> "" Then
                         If MessageBox.Show("Do you want to skip this automatic insertion facility?", ManifestDataHolder.GetString2(58988), MessageBoxButtons.YesNo, MessageBoxIcon.Information) = DialogResult.Yes Then
                             If Excel_AI.ActiveSheet.ProtectContents Then
-                                Handler.SetSheetFlag(Excel_AI.ActiveSheet, ManifestKeyHolder.GetInt(34728) <> 0)
+                                SheetProtectionToggler.SetSheetFlag(Excel_AI.ActiveSheet, ManifestKeyHolder.GetInt(34728) <> 0)
                             End If
 
                             If ExcelObj.ActiveSheet.ProtectContents Then
-                                Handler.SetSheetFlag(ExcelObj.ActiveSheet, ManifestKeyHolder.GetInt(34732) <> 0)
+                                SheetProtectionToggler.SetSheetFlag(ExcelObj.ActiveSheet, ManifestKeyHolder.GetInt(34732) <> 0)
                             End If
 
                             For i As Integer = 16 To 20
@@ -118,7 +118,7 @@ Partial Public Class Frm_InTangibleAsstets
     Private Sub OnAiKeyDown(ByVal sender As Object, ByVal f As AxOWC11.ISpreadsheetEventSink_KeyDownEvent) Handles Excel_AI.KeyDown
         ' The flag is cleared only for Delete in the three key-given panel columns.
         If f.keyCode = Windows.Forms.Keys.Delete And (Excel_AI.ActiveCell.Column = ManifestKeyHolder.GetInt(34788) Or Excel_AI.ActiveCell.Column = ManifestKeyHolder.GetInt(34792) Or Excel_AI.ActiveCell.Column = ManifestKeyHolder.GetInt(34796)) Then
-            Handler.SetSheetFlag(Excel_AI.ActiveSheet, False)
+            SheetProtectionToggler.SetSheetFlag(Excel_AI.ActiveSheet, False)
         End If
     End Sub
 
@@ -201,38 +201,38 @@ Partial Public Class Frm_InTangibleAsstets
             If Excel_AI.Visible Then
                 If Excel_AI.ActiveCell.Column = ManifestKeyHolder.GetInt(34864) Or Excel_AI.ActiveCell.Column = ManifestKeyHolder.GetInt(34868) Or Excel_AI.ActiveCell.Column = ManifestKeyHolder.GetInt(34872) Or Excel_AI.ActiveCell.Row = ManifestKeyHolder.GetInt(34876) Then
                     If Not Excel_AI.ActiveSheet.ProtectContents Then
-                        Handler.SetSheetFlag(Excel_AI.ActiveSheet, ManifestKeyHolder.GetInt(34880) <> 0)
+                        SheetProtectionToggler.SetSheetFlag(Excel_AI.ActiveSheet, ManifestKeyHolder.GetInt(34880) <> 0)
                     End If
                     ' Blocks the UI thread for the key-given milliseconds, then sends keystrokes
                     ' to whichever control has focus.
                     Threading.Thread.Sleep(ManifestKeyHolder.GetInt(34884))
                     SendKeys.Send(ManifestDataHolder.GetString2(58770))
                 Else
-                    Handler.SetSheetFlag(Excel_AI.ActiveSheet, ManifestKeyHolder.GetInt(34888) <> 0)
+                    SheetProtectionToggler.SetSheetFlag(Excel_AI.ActiveSheet, ManifestKeyHolder.GetInt(34888) <> 0)
                 End If
             End If
 
             If ExcelObj.Visible Then
                 If ExcelObj.ActiveCell.Column = ManifestKeyHolder.GetInt(34892) Or ExcelObj.ActiveCell.Column = ManifestKeyHolder.GetInt(34896) Or ExcelObj.ActiveCell.Column = ManifestKeyHolder.GetInt(34900) Or ExcelObj.ActiveCell.Column = ManifestKeyHolder.GetInt(34904) Or ExcelObj.ActiveCell.Column = ManifestKeyHolder.GetInt(34908) Or ExcelObj.ActiveCell.Column = ManifestKeyHolder.GetInt(34912) Or ExcelObj.ActiveCell.Row = ManifestKeyHolder.GetInt(34916) Then
                     If Not ExcelObj.ActiveSheet.ProtectContents Then
-                        Handler.SetSheetFlag(ExcelObj.ActiveSheet, ManifestKeyHolder.GetInt(34920) <> 0)
+                        SheetProtectionToggler.SetSheetFlag(ExcelObj.ActiveSheet, ManifestKeyHolder.GetInt(34920) <> 0)
                     End If
                     Threading.Thread.Sleep(ManifestKeyHolder.GetInt(34924))
                     SendKeys.Send(ManifestDataHolder.GetString2(58770))
                 Else
-                    Handler.SetSheetFlag(ExcelObj.ActiveSheet, ManifestKeyHolder.GetInt(34928) <> 0)
+                    SheetProtectionToggler.SetSheetFlag(ExcelObj.ActiveSheet, ManifestKeyHolder.GetInt(34928) <> 0)
                 End If
             End If
 
             If AxSpreadsheet1.Visible Then
                 If AxSpreadsheet1.ActiveCell.Column = ManifestKeyHolder.GetInt(34932) Or AxSpreadsheet1.ActiveCell.Column = ManifestKeyHolder.GetInt(34936) Or AxSpreadsheet1.ActiveCell.Column = ManifestKeyHolder.GetInt(34940) Or AxSpreadsheet1.ActiveCell.Column = ManifestKeyHolder.GetInt(34944) Then
                     If Not AxSpreadsheet1.ActiveSheet.ProtectContents Then
-                        Handler.SetSheetFlag(AxSpreadsheet1.ActiveSheet, ManifestKeyHolder.GetInt(34948) <> 0)
+                        SheetProtectionToggler.SetSheetFlag(AxSpreadsheet1.ActiveSheet, ManifestKeyHolder.GetInt(34948) <> 0)
                     End If
                     Threading.Thread.Sleep(ManifestKeyHolder.GetInt(34952))
                     SendKeys.Send(ManifestDataHolder.GetString2(58770))
                 Else
-                    Handler.SetSheetFlag(AxSpreadsheet1.ActiveSheet, ManifestKeyHolder.GetInt(34956) <> 0)
+                    SheetProtectionToggler.SetSheetFlag(AxSpreadsheet1.ActiveSheet, ManifestKeyHolder.GetInt(34956) <> 0)
                 End If
             End If
 

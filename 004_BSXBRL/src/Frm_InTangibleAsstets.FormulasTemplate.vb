@@ -106,11 +106,11 @@ Partial Public Class Frm_InTangibleAsstets
             Dim copied As Object = CType(template.Sheets(EnumLookup.GetInt(27352)), Microsoft.Office.Interop.Excel.Worksheet).UsedRange.Copy(ValueUnwrapper.GetObject(Missing.Value))
             ' The sheet flag is changed only when the sheet object exists.
             If EnabledFlagReader.IsEnabled(ComObjectAccess.GetTarget(SheetAccessor.GetWorksheet(ExcelObj))) Then
-                Handler.SetSheetFlag(ComObjectAccess.GetTarget(SheetAccessor.GetWorksheet(ExcelObj)), EnumLookup.GetInt(27356) <> 0)
+                SheetProtectionToggler.SetSheetFlag(ComObjectAccess.GetTarget(SheetAccessor.GetWorksheet(ExcelObj)), EnumLookup.GetInt(27356) <> 0)
             End If
-            ComReleaser.SelectRange(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), ManifestDataHolder.GetString2(43747), ValueUnwrapper.GetObject(Missing.Value)))
+            ComRangeSelector.SelectRange(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), ManifestDataHolder.GetString2(43747), ValueUnwrapper.GetObject(Missing.Value)))
             RangePaster.Paste(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), ManifestDataHolder.GetString2(43747), ValueUnwrapper.GetObject(Missing.Value)))
-            ComReleaser.SelectRange(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), ManifestDataHolder.GetString2(43747), ValueUnwrapper.GetObject(Missing.Value)))
+            ComRangeSelector.SelectRange(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), ManifestDataHolder.GetString2(43747), ValueUnwrapper.GetObject(Missing.Value)))
             AlertBeeper.Run()
             DirectCast(template, Microsoft.Office.Interop.Excel._Workbook).Close(ValueUnwrapper.GetObject(Missing.Value), ValueUnwrapper.GetObject(Missing.Value), ValueUnwrapper.GetObject(Missing.Value))
             template = Nothing
@@ -171,15 +171,15 @@ Partial Public Class Frm_InTangibleAsstets
         AppSettings.WaitForm = New frm_wait()
         FormShower.Show(AppSettings.WaitForm)
         ' DoEvents lets the wait form paint before the long work below blocks the UI thread.
-        ApplicationExiter.DoEvents()
+        PendingEventsProcessor.DoEvents()
         If EnabledFlagReader.IsEnabled(ComObjectAccess.GetTarget(SheetAccessor.GetWorksheet(ExcelObj))) Then
-            Handler.SetSheetFlag(ComObjectAccess.GetTarget(SheetAccessor.GetWorksheet(ExcelObj)), EnumLookup.GetInt(27472) <> 0)
+            SheetProtectionToggler.SetSheetFlag(ComObjectAccess.GetTarget(SheetAccessor.GetWorksheet(ExcelObj)), EnumLookup.GetInt(27472) <> 0)
         End If
         If EnabledFlagReader.IsEnabled(ComObjectAccess.GetTarget(SheetAccessor.GetWorksheet(Excel_AI))) Then
-            Handler.SetSheetFlag(ComObjectAccess.GetTarget(SheetAccessor.GetWorksheet(Excel_AI)), EnumLookup.GetInt(27476) <> 0)
+            SheetProtectionToggler.SetSheetFlag(ComObjectAccess.GetTarget(SheetAccessor.GetWorksheet(Excel_AI)), EnumLookup.GetInt(27476) <> 0)
         End If
         If EnabledFlagReader.IsEnabled(ComObjectAccess.GetTarget(SheetAccessor.GetWorksheet(AxSpreadsheet1))) Then
-            Handler.SetSheetFlag(ComObjectAccess.GetTarget(SheetAccessor.GetWorksheet(AxSpreadsheet1)), EnumLookup.GetInt(27480) <> 0)
+            SheetProtectionToggler.SetSheetFlag(ComObjectAccess.GetTarget(SheetAccessor.GetWorksheet(AxSpreadsheet1)), EnumLookup.GetInt(27480) <> 0)
         End If
         ' When validation fails, the wait form is closed and nothing is saved or sent.
         If Not ValidateWorkbook() Then
@@ -207,7 +207,7 @@ Partial Public Class Frm_InTangibleAsstets
                         Dim values As ArrayList = ListFactory.CreateStyle()
                         ' The order of these Add calls is the record layout that SubmitReport
                         ' receives. Inserting or removing one shifts every value after it.
-                        ListIndexer.Add(values, FILTER_Part(FilterPart.Convert(StringConverter.ToText(RangeContentReader.GetValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43469), IndexFormatter.ToText(row)), ValueUnwrapper.GetObject(Missing.Value)))), CType(EnumLookup.GetInt(27508), VbStrConv), EnumLookup.GetInt(27512))))
+                        ListIndexer.Add(values, FILTER_Part(TextCaseConverter.Convert(StringConverter.ToText(RangeContentReader.GetValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43469), IndexFormatter.ToText(row)), ValueUnwrapper.GetObject(Missing.Value)))), CType(EnumLookup.GetInt(27508), VbStrConv), EnumLookup.GetInt(27512))))
                         ListIndexer.Add(values, CleanNumericText(StringReplacer.Replace(KeyConverter.ToKey(RangeContentReader.GetValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43489), IndexFormatter.ToText(row)), ValueUnwrapper.GetObject(Missing.Value)))), ManifestDataHolder.GetString2(44521), "")))
                         ListIndexer.Add(values, CleanNumericText(StringConverter.ToText(RangeContentReader.GetValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43513), IndexFormatter.ToText(row)), ValueUnwrapper.GetObject(Missing.Value))))))
                         ListIndexer.Add(values, CleanNumericText(StringConverter.ToText(RangeContentReader.GetValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43634), IndexFormatter.ToText(row)), ValueUnwrapper.GetObject(Missing.Value))))))

@@ -104,17 +104,17 @@ Partial Public Class Frm_InTangibleAsstets
                 If _pageIndex = EnumLookup.GetInt(32316) Or _pageIndex = EnumLookup.GetInt(32320) Then
                     ' ExcelObj and AxSpreadsheet1 receive the same value in every branch, so both
                     ' sheets stay in step.
-                    NumberFormatSetter.SetNumberFormat(ControlHandleGetter.GetCells(SheetAccessor.GetWorksheet(ExcelObj)), ManifestDataHolder.GetString2(58269))
-                    NumberFormatSetter.SetNumberFormat(ControlHandleGetter.GetCells(SheetAccessor.GetWorksheet(AxSpreadsheet1)), ManifestDataHolder.GetString2(58269))
+                    NumberFormatSetter.SetNumberFormat(SheetCellsGetter.GetCells(SheetAccessor.GetWorksheet(ExcelObj)), ManifestDataHolder.GetString2(58269))
+                    NumberFormatSetter.SetNumberFormat(SheetCellsGetter.GetCells(SheetAccessor.GetWorksheet(AxSpreadsheet1)), ManifestDataHolder.GetString2(58269))
 
                 Else
-                    NumberFormatSetter.SetNumberFormat(ControlHandleGetter.GetCells(SheetAccessor.GetWorksheet(ExcelObj)), ManifestDataHolder.GetString2(58274))
-                    NumberFormatSetter.SetNumberFormat(ControlHandleGetter.GetCells(SheetAccessor.GetWorksheet(AxSpreadsheet1)), ManifestDataHolder.GetString2(58274))
+                    NumberFormatSetter.SetNumberFormat(SheetCellsGetter.GetCells(SheetAccessor.GetWorksheet(ExcelObj)), ManifestDataHolder.GetString2(58274))
+                    NumberFormatSetter.SetNumberFormat(SheetCellsGetter.GetCells(SheetAccessor.GetWorksheet(AxSpreadsheet1)), ManifestDataHolder.GetString2(58274))
 
                 End If
             Else
-                NumberFormatSetter.SetNumberFormat(ControlHandleGetter.GetCells(SheetAccessor.GetWorksheet(ExcelObj)), ManifestDataHolder.GetString2(58274))
-                NumberFormatSetter.SetNumberFormat(ControlHandleGetter.GetCells(SheetAccessor.GetWorksheet(AxSpreadsheet1)), ManifestDataHolder.GetString2(58274))
+                NumberFormatSetter.SetNumberFormat(SheetCellsGetter.GetCells(SheetAccessor.GetWorksheet(ExcelObj)), ManifestDataHolder.GetString2(58274))
+                NumberFormatSetter.SetNumberFormat(SheetCellsGetter.GetCells(SheetAccessor.GetWorksheet(AxSpreadsheet1)), ManifestDataHolder.GetString2(58274))
 
             End If
 
@@ -142,8 +142,8 @@ Partial Public Class Frm_InTangibleAsstets
                 Try
                     ' The table is named before it is copied because the copy looks it up by that
                     ' same name. If naming or copying fails, the cell writes below still run.
-                    ColumnTagger.SetTableName(TableAccess.GetItem(DataSetAccessor.GetTables(ds1), EnumLookup.GetInt(32328)), ManifestDataHolder.GetString2(58431))
-                    TableAdder.Add(DataSetAccessor.GetTables(_assetDataSet2), ColumnCollector.Copy(TableLookup.GetTable(DataSetAccessor.GetTables(ds1), ManifestDataHolder.GetString2(58431))))
+                    DataTableNameSetter.SetTableName(TableAccess.GetItem(DataSetAccessor.GetTables(ds1), EnumLookup.GetInt(32328)), ManifestDataHolder.GetString2(58431))
+                    TableAdder.Add(DataSetAccessor.GetTables(_assetDataSet2), DataTableDuplicator.Copy(TableLookup.GetTable(DataSetAccessor.GetTables(ds1), ManifestDataHolder.GetString2(58431))))
                 Catch ex As Exception
                 End Try
 
@@ -317,10 +317,10 @@ Partial Public Class Frm_InTangibleAsstets
     Private Sub LayoutLabels()
         VisibilitySetter.SetVisible(Label131, EnumLookup.GetInt(32468) <> 0)
         LocationSetter.SetLocation(Label3, New System.Drawing.Point(EnumLookup.GetInt(32472), EnumLookup.GetInt(32476)))
-        FontSetter3.SetSize(Label3, EnumLookup.GetInt(32480))
+        ControlWidthSetter.SetSize(Label3, EnumLookup.GetInt(32480))
         LocationSetter.SetLocation(Label23, New System.Drawing.Point(EnumLookup.GetInt(32484), EnumLookup.GetInt(32488)))
         LabelTextSetter.SetText(Label23, "")
-        FontSetter3.SetSize(Label23, EnumLookup.GetInt(32492))
+        ControlWidthSetter.SetSize(Label23, EnumLookup.GetInt(32492))
 
         ' The three bases are read once, so every pair below shifts together when one of them
         ' changes.
@@ -329,106 +329,106 @@ Partial Public Class Frm_InTangibleAsstets
         Dim rowStep As Integer = EnumLookup.GetInt(32504)
 
         LocationSetter.SetLocation(Label4, New System.Drawing.Point(leftCol + rowStep * EnumLookup.GetInt(32508), EnumLookup.GetInt(32512)))
-        FontSetter3.SetSize(Label4, EnumLookup.GetInt(32516))
+        ControlWidthSetter.SetSize(Label4, EnumLookup.GetInt(32516))
         LocationSetter.SetLocation(Label22, New System.Drawing.Point(rightCol + rowStep * EnumLookup.GetInt(32520), EnumLookup.GetInt(32524)))
         LabelTextSetter.SetText(Label22, "")
-        FontSetter3.SetSize(Label22, EnumLookup.GetInt(32528))
+        ControlWidthSetter.SetSize(Label22, EnumLookup.GetInt(32528))
 
         LocationSetter.SetLocation(Label5, New System.Drawing.Point(leftCol + rowStep * EnumLookup.GetInt(32532), EnumLookup.GetInt(32536)))
-        FontSetter3.SetSize(Label5, EnumLookup.GetInt(32540))
+        ControlWidthSetter.SetSize(Label5, EnumLookup.GetInt(32540))
         LocationSetter.SetLocation(Label21, New System.Drawing.Point(rightCol + rowStep * EnumLookup.GetInt(32544), EnumLookup.GetInt(32548)))
         LabelTextSetter.SetText(Label21, "")
-        FontSetter3.SetSize(Label21, EnumLookup.GetInt(32552))
+        ControlWidthSetter.SetSize(Label21, EnumLookup.GetInt(32552))
 
         LocationSetter.SetLocation(Label24, New System.Drawing.Point(leftCol + rowStep * EnumLookup.GetInt(32556), EnumLookup.GetInt(32560)))
-        FontSetter3.SetSize(Label24, EnumLookup.GetInt(32564))
+        ControlWidthSetter.SetSize(Label24, EnumLookup.GetInt(32564))
         LocationSetter.SetLocation(lbl_Acquisitions, New System.Drawing.Point(rightCol + rowStep * EnumLookup.GetInt(32568), EnumLookup.GetInt(32572)))
         LabelTextSetter.SetText(lbl_Acquisitions, "")
-        FontSetter3.SetSize(lbl_Acquisitions, EnumLookup.GetInt(32576))
+        ControlWidthSetter.SetSize(lbl_Acquisitions, EnumLookup.GetInt(32576))
 
         LocationSetter.SetLocation(Label26, New System.Drawing.Point(leftCol + rowStep * EnumLookup.GetInt(32580), EnumLookup.GetInt(32584)))
-        FontSetter3.SetSize(Label26, EnumLookup.GetInt(32588))
+        ControlWidthSetter.SetSize(Label26, EnumLookup.GetInt(32588))
         LocationSetter.SetLocation(Label25, New System.Drawing.Point(rightCol + rowStep * EnumLookup.GetInt(32592), EnumLookup.GetInt(32596)))
         LabelTextSetter.SetText(Label25, "")
-        FontSetter3.SetSize(Label25, EnumLookup.GetInt(32600))
+        ControlWidthSetter.SetSize(Label25, EnumLookup.GetInt(32600))
 
         LocationSetter.SetLocation(Label30, New System.Drawing.Point(leftCol + rowStep * EnumLookup.GetInt(32604), EnumLookup.GetInt(32608)))
-        FontSetter3.SetSize(Label30, EnumLookup.GetInt(32612))
+        ControlWidthSetter.SetSize(Label30, EnumLookup.GetInt(32612))
         LocationSetter.SetLocation(Label2, New System.Drawing.Point(rightCol + rowStep * EnumLookup.GetInt(32616), EnumLookup.GetInt(32620)))
         LabelTextSetter.SetText(Label2, "")
-        FontSetter3.SetSize(Label2, EnumLookup.GetInt(32624))
+        ControlWidthSetter.SetSize(Label2, EnumLookup.GetInt(32624))
 
         LocationSetter.SetLocation(Label34, New System.Drawing.Point(leftCol + rowStep * EnumLookup.GetInt(32628), EnumLookup.GetInt(32632)))
-        FontSetter3.SetSize(Label34, EnumLookup.GetInt(32636))
+        ControlWidthSetter.SetSize(Label34, EnumLookup.GetInt(32636))
         LocationSetter.SetLocation(Label33, New System.Drawing.Point(rightCol + rowStep * EnumLookup.GetInt(32640), EnumLookup.GetInt(32644)))
         LabelTextSetter.SetText(Label33, "")
-        FontSetter3.SetSize(Label33, EnumLookup.GetInt(32648))
+        ControlWidthSetter.SetSize(Label33, EnumLookup.GetInt(32648))
 
         LocationSetter.SetLocation(Label32, New System.Drawing.Point(leftCol + rowStep * EnumLookup.GetInt(32652), EnumLookup.GetInt(32656)))
-        FontSetter3.SetSize(Label32, EnumLookup.GetInt(32660))
+        ControlWidthSetter.SetSize(Label32, EnumLookup.GetInt(32660))
         LocationSetter.SetLocation(Label31, New System.Drawing.Point(rightCol + rowStep * EnumLookup.GetInt(32664), EnumLookup.GetInt(32668)))
         LabelTextSetter.SetText(Label31, "")
-        FontSetter3.SetSize(Label31, EnumLookup.GetInt(32672))
+        ControlWidthSetter.SetSize(Label31, EnumLookup.GetInt(32672))
 
         LocationSetter.SetLocation(Label6, New System.Drawing.Point(leftCol + rowStep * EnumLookup.GetInt(32676), EnumLookup.GetInt(32680)))
-        FontSetter3.SetSize(Label6, EnumLookup.GetInt(32684))
+        ControlWidthSetter.SetSize(Label6, EnumLookup.GetInt(32684))
         LocationSetter.SetLocation(Label20, New System.Drawing.Point(rightCol + rowStep * EnumLookup.GetInt(32688), EnumLookup.GetInt(32692)))
-        FontSetter3.SetSize(Label20, EnumLookup.GetInt(32696))
+        ControlWidthSetter.SetSize(Label20, EnumLookup.GetInt(32696))
         LabelTextSetter.SetText(Label20, "")
 
         LocationSetter.SetLocation(Label7, New System.Drawing.Point(leftCol + rowStep * EnumLookup.GetInt(32700), EnumLookup.GetInt(32704)))
-        FontSetter3.SetSize(Label7, EnumLookup.GetInt(32708))
+        ControlWidthSetter.SetSize(Label7, EnumLookup.GetInt(32708))
         LocationSetter.SetLocation(Label19, New System.Drawing.Point(rightCol + rowStep * EnumLookup.GetInt(32712), EnumLookup.GetInt(32716)))
         LabelTextSetter.SetText(Label19, "")
-        FontSetter3.SetSize(Label19, EnumLookup.GetInt(32720))
+        ControlWidthSetter.SetSize(Label19, EnumLookup.GetInt(32720))
 
         LocationSetter.SetLocation(Label8, New System.Drawing.Point(leftCol + rowStep * EnumLookup.GetInt(32724), EnumLookup.GetInt(32728)))
-        FontSetter3.SetSize(Label8, EnumLookup.GetInt(32732))
+        ControlWidthSetter.SetSize(Label8, EnumLookup.GetInt(32732))
         LocationSetter.SetLocation(Label18, New System.Drawing.Point(rightCol + rowStep * EnumLookup.GetInt(32736), EnumLookup.GetInt(32740)))
         LabelTextSetter.SetText(Label18, "")
-        FontSetter3.SetSize(Label18, EnumLookup.GetInt(32744))
+        ControlWidthSetter.SetSize(Label18, EnumLookup.GetInt(32744))
 
         LocationSetter.SetLocation(Label9, New System.Drawing.Point(leftCol + rowStep * EnumLookup.GetInt(32748), EnumLookup.GetInt(32752)))
-        FontSetter3.SetSize(Label9, EnumLookup.GetInt(32756))
+        ControlWidthSetter.SetSize(Label9, EnumLookup.GetInt(32756))
         LocationSetter.SetLocation(Label17, New System.Drawing.Point(rightCol + rowStep * EnumLookup.GetInt(32760), EnumLookup.GetInt(32764)))
         LabelTextSetter.SetText(Label17, "")
-        FontSetter3.SetSize(Label17, EnumLookup.GetInt(32768))
+        ControlWidthSetter.SetSize(Label17, EnumLookup.GetInt(32768))
 
         LocationSetter.SetLocation(Label10, New System.Drawing.Point(leftCol + rowStep * EnumLookup.GetInt(32772), EnumLookup.GetInt(32776)))
-        FontSetter3.SetSize(Label10, EnumLookup.GetInt(32780))
+        ControlWidthSetter.SetSize(Label10, EnumLookup.GetInt(32780))
         LocationSetter.SetLocation(Label16, New System.Drawing.Point(rightCol + rowStep * EnumLookup.GetInt(32784), EnumLookup.GetInt(32788)))
         LabelTextSetter.SetText(Label16, "")
-        FontSetter3.SetSize(Label16, EnumLookup.GetInt(32792))
+        ControlWidthSetter.SetSize(Label16, EnumLookup.GetInt(32792))
 
         LocationSetter.SetLocation(Label36, New System.Drawing.Point(leftCol + rowStep * EnumLookup.GetInt(32796), EnumLookup.GetInt(32800)))
-        FontSetter3.SetSize(Label36, EnumLookup.GetInt(32804))
+        ControlWidthSetter.SetSize(Label36, EnumLookup.GetInt(32804))
         LocationSetter.SetLocation(Label35, New System.Drawing.Point(rightCol + rowStep * EnumLookup.GetInt(32808), EnumLookup.GetInt(32812)))
         LabelTextSetter.SetText(Label35, "")
-        FontSetter3.SetSize(Label35, EnumLookup.GetInt(32816))
+        ControlWidthSetter.SetSize(Label35, EnumLookup.GetInt(32816))
 
         LocationSetter.SetLocation(Label11, New System.Drawing.Point(leftCol + rowStep * EnumLookup.GetInt(32820), EnumLookup.GetInt(32824)))
-        FontSetter3.SetSize(Label11, EnumLookup.GetInt(32828))
+        ControlWidthSetter.SetSize(Label11, EnumLookup.GetInt(32828))
         LocationSetter.SetLocation(Label15, New System.Drawing.Point(rightCol + rowStep * EnumLookup.GetInt(32832), EnumLookup.GetInt(32836)))
         LabelTextSetter.SetText(Label15, "")
-        FontSetter3.SetSize(Label15, EnumLookup.GetInt(32840))
+        ControlWidthSetter.SetSize(Label15, EnumLookup.GetInt(32840))
 
         LocationSetter.SetLocation(Label12, New System.Drawing.Point(leftCol + rowStep * EnumLookup.GetInt(32844), EnumLookup.GetInt(32848)))
-        FontSetter3.SetSize(Label12, EnumLookup.GetInt(32852))
+        ControlWidthSetter.SetSize(Label12, EnumLookup.GetInt(32852))
         LocationSetter.SetLocation(Label27, New System.Drawing.Point(rightCol + rowStep * EnumLookup.GetInt(32856), EnumLookup.GetInt(32860)))
         LabelTextSetter.SetText(Label27, "")
-        FontSetter3.SetSize(Label27, EnumLookup.GetInt(32864))
+        ControlWidthSetter.SetSize(Label27, EnumLookup.GetInt(32864))
 
         LocationSetter.SetLocation(Label13, New System.Drawing.Point(leftCol + rowStep * EnumLookup.GetInt(32868), EnumLookup.GetInt(32872)))
-        FontSetter3.SetSize(Label13, EnumLookup.GetInt(32876))
+        ControlWidthSetter.SetSize(Label13, EnumLookup.GetInt(32876))
         LocationSetter.SetLocation(Label28, New System.Drawing.Point(rightCol + rowStep * EnumLookup.GetInt(32880), EnumLookup.GetInt(32884)))
         LabelTextSetter.SetText(Label28, "")
-        FontSetter3.SetSize(Label28, EnumLookup.GetInt(32888))
+        ControlWidthSetter.SetSize(Label28, EnumLookup.GetInt(32888))
 
         LocationSetter.SetLocation(Label14, New System.Drawing.Point(leftCol + rowStep * EnumLookup.GetInt(32892), EnumLookup.GetInt(32896)))
-        FontSetter3.SetSize(Label14, EnumLookup.GetInt(32900))
+        ControlWidthSetter.SetSize(Label14, EnumLookup.GetInt(32900))
         LocationSetter.SetLocation(Label29, New System.Drawing.Point(rightCol + rowStep * EnumLookup.GetInt(32904), EnumLookup.GetInt(32908)))
         LabelTextSetter.SetText(Label29, "")
-        FontSetter3.SetSize(Label29, EnumLookup.GetInt(32912))
+        ControlWidthSetter.SetSize(Label29, EnumLookup.GetInt(32912))
     End Sub
 
     Private Sub HandleFormClosing(ByVal sender As System.Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles MyBase.FormClosing

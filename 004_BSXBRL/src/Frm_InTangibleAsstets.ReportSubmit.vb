@@ -102,7 +102,7 @@ Partial Public Class Frm_InTangibleAsstets
             ' Protection is lifted only after every row passed both checks. A rejected selection
             ' leaves the sheet's protection as it was.
             If App.EnabledFlagReader.IsProtected(App.ComObjectAccess.GetSheet(App.SheetAccessor.GetWorksheet(ExcelObj))) Then
-                App.Handler.SetSheetFlag(App.ComObjectAccess.GetSheet(App.SheetAccessor.GetWorksheet(ExcelObj)), App.ManifestKeyHolder.GetInt(34104) <> 0)
+                App.SheetProtectionToggler.SetSheetFlag(App.ComObjectAccess.GetSheet(App.SheetAccessor.GetWorksheet(ExcelObj)), App.ManifestKeyHolder.GetInt(34104) <> 0)
             End If
 
             ' The selection is written into the active cell, not into the row matched during the
@@ -129,7 +129,7 @@ Partial Public Class Frm_InTangibleAsstets
             ' it is kept as the column part. An address without the separator fails here and is
             ' reported by the outer Catch.
             rowNumber = App.CodeConverter.ToInteger(App.StringSlicer.Substring(cellAddress, App.CharIndexFinder.Find(cellAddress, App.ManifestDataHolder.GetString2(58819)) + App.ManifestKeyHolder.GetInt(34120)))
-            cellAddress = App.StringReplacer2.Extract(cellAddress, App.ManifestKeyHolder.GetInt(34124), App.IndexFinder.IndexOf(cellAddress, App.ManifestDataHolder.GetString2(58819)))
+            cellAddress = App.SubstringExtractor.Extract(cellAddress, App.ManifestKeyHolder.GetInt(34124), App.IndexFinder.IndexOf(cellAddress, App.ManifestDataHolder.GetString2(58819)))
 
             ' Colouring applies only when _reportTitle matches the configured title. Other reports
             ' keep whatever colour the cell had.
@@ -206,11 +206,11 @@ Partial Public Class Frm_InTangibleAsstets
             Dim lastPosition As Integer = App.CountChecker.GetLength(cellAddress) - App.ManifestKeyHolder.GetInt(34192)
 
             For position = App.ManifestKeyHolder.GetInt(34196) To lastPosition Step App.ManifestKeyHolder.GetInt(34204)
-                Dim character As String = App.StringConverter.ToText(App.StringReplacer2.Extract(cellAddress, position, App.ManifestKeyHolder.GetInt(34200)))
+                Dim character As String = App.StringConverter.ToText(App.SubstringExtractor.Extract(cellAddress, position, App.ManifestKeyHolder.GetInt(34200)))
                 If IsNumeric(character) Then
                     ' Everything from the first numeric character to the end of the address is
                     ' taken, so the parsed text may hold more than one digit.
-                    Dim rowText As String = App.StringReplacer2.Extract(cellAddress, position, App.CountChecker.GetLength(cellAddress) - position)
+                    Dim rowText As String = App.SubstringExtractor.Extract(cellAddress, position, App.CountChecker.GetLength(cellAddress) - position)
                     _columnCount = App.CodeConverter.ToInteger(rowText)
                     Return
                 End If
@@ -262,7 +262,7 @@ Partial Public Class Frm_InTangibleAsstets
     ''' </summary>
     Private Sub HandleFormClosing(sender As Object, e As EventArgs)
         If App.EnabledFlagReader.IsProtected(App.ComObjectAccess.GetSheet(App.SheetAccessor.GetWorksheet(ExcelObj))) Then
-            App.Handler.SetSheetFlag(App.ComObjectAccess.GetSheet(App.SheetAccessor.GetWorksheet(ExcelObj)), App.ManifestKeyHolder.GetInt(34216) <> 0)
+            App.SheetProtectionToggler.SetSheetFlag(App.ComObjectAccess.GetSheet(App.SheetAccessor.GetWorksheet(ExcelObj)), App.ManifestKeyHolder.GetInt(34216) <> 0)
         End If
         App.SpreadsheetActionRunner.Protect(ExcelObj)
     End Sub
@@ -274,7 +274,7 @@ Partial Public Class Frm_InTangibleAsstets
     Private Sub HandleCommandExecute(sender As Object, e As AxOWC11.ISpreadsheetEventSink_CommandExecuteEvent) Handles AxSpreadsheet1.CommandExecute
         Try
             If App.EnabledFlagReader.IsProtected(App.ComObjectAccess.GetSheet(App.SheetAccessor.GetWorksheet(AxSpreadsheet1))) Then
-                App.Handler.SetSheetFlag(App.ComObjectAccess.GetSheet(App.SheetAccessor.GetWorksheet(AxSpreadsheet1)), App.ManifestKeyHolder.GetInt(34220) <> 0)
+                App.SheetProtectionToggler.SetSheetFlag(App.ComObjectAccess.GetSheet(App.SheetAccessor.GetWorksheet(AxSpreadsheet1)), App.ManifestKeyHolder.GetInt(34220) <> 0)
             End If
 
             Dim rowCounter As Integer
@@ -372,14 +372,14 @@ Partial Public Class Frm_InTangibleAsstets
                 If App.StringMatcher.Contains(text, App.ManifestDataHolder.GetString2(3022)) Then
                     If App.NumberConverter.Format(text) >= App.ManifestKeyHolder.GetConstant(34292) Then
                         If App.NumberConverter.Format(App.StringSlicer.Substring(text, App.CharIndexFinder.Find(text, App.ManifestDataHolder.GetString2(3022)))) >= App.ManifestKeyHolder.GetConstant(34300) Then
-                            result = App.NumberConverter.Format(App.StringReplacer2.Extract(text, App.ManifestKeyHolder.GetInt(34308), App.CharIndexFinder.Find(text, App.ManifestDataHolder.GetString2(3022)))) + App.ManifestKeyHolder.GetConstant(34312)
+                            result = App.NumberConverter.Format(App.SubstringExtractor.Extract(text, App.ManifestKeyHolder.GetInt(34308), App.CharIndexFinder.Find(text, App.ManifestDataHolder.GetString2(3022)))) + App.ManifestKeyHolder.GetConstant(34312)
                         Else
-                            result = App.NumberConverter.Format(App.StringReplacer2.Extract(text, App.ManifestKeyHolder.GetInt(34320), App.CharIndexFinder.Find(text, App.ManifestDataHolder.GetString2(3022))))
+                            result = App.NumberConverter.Format(App.SubstringExtractor.Extract(text, App.ManifestKeyHolder.GetInt(34320), App.CharIndexFinder.Find(text, App.ManifestDataHolder.GetString2(3022))))
                         End If
                     ElseIf App.NumberConverter.Format(App.StringSlicer.Substring(text, App.CharIndexFinder.Find(text, App.ManifestDataHolder.GetString2(3022)))) >= App.ManifestKeyHolder.GetConstant(34324) Then
-                        result = App.NumberConverter.Format(App.StringReplacer2.Extract(text, App.ManifestKeyHolder.GetInt(34332), App.CharIndexFinder.Find(text, App.ManifestDataHolder.GetString2(3022)))) - App.ManifestKeyHolder.GetConstant(34336)
+                        result = App.NumberConverter.Format(App.SubstringExtractor.Extract(text, App.ManifestKeyHolder.GetInt(34332), App.CharIndexFinder.Find(text, App.ManifestDataHolder.GetString2(3022)))) - App.ManifestKeyHolder.GetConstant(34336)
                     Else
-                        result = App.NumberConverter.Format(App.StringReplacer2.Extract(text, App.ManifestKeyHolder.GetInt(34344), App.CharIndexFinder.Find(text, App.ManifestDataHolder.GetString2(3022))))
+                        result = App.NumberConverter.Format(App.SubstringExtractor.Extract(text, App.ManifestKeyHolder.GetInt(34344), App.CharIndexFinder.Find(text, App.ManifestDataHolder.GetString2(3022))))
                     End If
                 Else
                     result = App.NumberConverter.Format(text)
@@ -394,16 +394,16 @@ Partial Public Class Frm_InTangibleAsstets
                             ' Same adjustment as the unscaled path. The divisor is applied after
                             ' the configured amount is added, so the adjustment itself is rescaled
                             ' too.
-                            result = (App.NumberConverter.Format(App.StringReplacer2.Extract(text, App.ManifestKeyHolder.GetInt(34372), App.CharIndexFinder.Find(text, App.ManifestDataHolder.GetString2(3022)))) + App.ManifestKeyHolder.GetConstant(34376)) / App.ManifestKeyHolder.GetConstant(34384)
+                            result = (App.NumberConverter.Format(App.SubstringExtractor.Extract(text, App.ManifestKeyHolder.GetInt(34372), App.CharIndexFinder.Find(text, App.ManifestDataHolder.GetString2(3022)))) + App.ManifestKeyHolder.GetConstant(34376)) / App.ManifestKeyHolder.GetConstant(34384)
                         Else
-                            result = App.NumberConverter.Format(App.StringReplacer2.Extract(text, App.ManifestKeyHolder.GetInt(34392), App.CharIndexFinder.Find(text, App.ManifestDataHolder.GetString2(3022)))) / App.ManifestKeyHolder.GetConstant(34396)
+                            result = App.NumberConverter.Format(App.SubstringExtractor.Extract(text, App.ManifestKeyHolder.GetInt(34392), App.CharIndexFinder.Find(text, App.ManifestDataHolder.GetString2(3022)))) / App.ManifestKeyHolder.GetConstant(34396)
                         End If
                     ElseIf App.NumberConverter.Format(App.StringSlicer.Substring(text, App.CharIndexFinder.Find(text, App.ManifestDataHolder.GetString2(3022)))) >= App.ManifestKeyHolder.GetConstant(34404) Then
                         ' Mirror of the branch above for values under the first threshold: the
                         ' configured amount is subtracted before dividing.
-                        result = (App.NumberConverter.Format(App.StringReplacer2.Extract(text, App.ManifestKeyHolder.GetInt(34412), App.CharIndexFinder.Find(text, App.ManifestDataHolder.GetString2(3022)))) - App.ManifestKeyHolder.GetConstant(34416)) / App.ManifestKeyHolder.GetConstant(34424)
+                        result = (App.NumberConverter.Format(App.SubstringExtractor.Extract(text, App.ManifestKeyHolder.GetInt(34412), App.CharIndexFinder.Find(text, App.ManifestDataHolder.GetString2(3022)))) - App.ManifestKeyHolder.GetConstant(34416)) / App.ManifestKeyHolder.GetConstant(34424)
                     Else
-                        result = App.NumberConverter.Format(App.StringReplacer2.Extract(text, App.ManifestKeyHolder.GetInt(34432), App.CharIndexFinder.Find(text, App.ManifestDataHolder.GetString2(3022)))) / App.ManifestKeyHolder.GetConstant(34436)
+                        result = App.NumberConverter.Format(App.SubstringExtractor.Extract(text, App.ManifestKeyHolder.GetInt(34432), App.CharIndexFinder.Find(text, App.ManifestDataHolder.GetString2(3022)))) / App.ManifestKeyHolder.GetConstant(34436)
                     End If
                 Else
                     result = App.NumberConverter.Format(text) / App.ManifestKeyHolder.GetConstant(34444)
@@ -413,14 +413,14 @@ Partial Public Class Frm_InTangibleAsstets
             If App.StringMatcher.Contains(text, App.ManifestDataHolder.GetString2(3022)) Then
                 If App.NumberConverter.Format(text) >= App.ManifestKeyHolder.GetConstant(34460) Then
                     If App.NumberConverter.Format(App.StringSlicer.Substring(text, App.CharIndexFinder.Find(text, App.ManifestDataHolder.GetString2(3022)))) >= App.ManifestKeyHolder.GetConstant(34468) Then
-                        result = App.NumberConverter.Format(App.StringReplacer2.Extract(text, App.ManifestKeyHolder.GetInt(34476), App.CharIndexFinder.Find(text, App.ManifestDataHolder.GetString2(3022)))) + App.ManifestKeyHolder.GetConstant(34480)
+                        result = App.NumberConverter.Format(App.SubstringExtractor.Extract(text, App.ManifestKeyHolder.GetInt(34476), App.CharIndexFinder.Find(text, App.ManifestDataHolder.GetString2(3022)))) + App.ManifestKeyHolder.GetConstant(34480)
                     Else
-                        result = App.NumberConverter.Format(App.StringReplacer2.Extract(text, App.ManifestKeyHolder.GetInt(34488), App.CharIndexFinder.Find(text, App.ManifestDataHolder.GetString2(3022))))
+                        result = App.NumberConverter.Format(App.SubstringExtractor.Extract(text, App.ManifestKeyHolder.GetInt(34488), App.CharIndexFinder.Find(text, App.ManifestDataHolder.GetString2(3022))))
                     End If
                 ElseIf App.NumberConverter.Format(App.StringSlicer.Substring(text, App.CharIndexFinder.Find(text, App.ManifestDataHolder.GetString2(3022)))) >= App.ManifestKeyHolder.GetConstant(34492) Then
-                    result = App.NumberConverter.Format(App.StringReplacer2.Extract(text, App.ManifestKeyHolder.GetInt(34500), App.CharIndexFinder.Find(text, App.ManifestDataHolder.GetString2(3022)))) - App.ManifestKeyHolder.GetConstant(34504)
+                    result = App.NumberConverter.Format(App.SubstringExtractor.Extract(text, App.ManifestKeyHolder.GetInt(34500), App.CharIndexFinder.Find(text, App.ManifestDataHolder.GetString2(3022)))) - App.ManifestKeyHolder.GetConstant(34504)
                 Else
-                    result = App.NumberConverter.Format(App.StringReplacer2.Extract(text, App.ManifestKeyHolder.GetInt(34512), App.CharIndexFinder.Find(text, App.ManifestDataHolder.GetString2(3022))))
+                    result = App.NumberConverter.Format(App.SubstringExtractor.Extract(text, App.ManifestKeyHolder.GetInt(34512), App.CharIndexFinder.Find(text, App.ManifestDataHolder.GetString2(3022))))
                 End If
             Else
                 result = App.NumberConverter.Format(text)
@@ -432,14 +432,14 @@ Partial Public Class Frm_InTangibleAsstets
             If App.StringMatcher.Contains(text, App.ManifestDataHolder.GetString2(3022)) Then
                 If App.NumberConverter.Format(text) >= App.ManifestKeyHolder.GetConstant(34524) Then
                     If App.NumberConverter.Format(App.StringSlicer.Substring(text, App.CharIndexFinder.Find(text, App.ManifestDataHolder.GetString2(3022)))) >= App.ManifestKeyHolder.GetConstant(34532) Then
-                        result = (App.NumberConverter.Format(App.StringReplacer2.Extract(text, App.ManifestKeyHolder.GetInt(34540), App.CharIndexFinder.Find(text, App.ManifestDataHolder.GetString2(3022)))) + App.ManifestKeyHolder.GetConstant(34544)) / App.ManifestKeyHolder.GetConstant(34552)
+                        result = (App.NumberConverter.Format(App.SubstringExtractor.Extract(text, App.ManifestKeyHolder.GetInt(34540), App.CharIndexFinder.Find(text, App.ManifestDataHolder.GetString2(3022)))) + App.ManifestKeyHolder.GetConstant(34544)) / App.ManifestKeyHolder.GetConstant(34552)
                     Else
-                        result = App.NumberConverter.Format(App.StringReplacer2.Extract(text, App.ManifestKeyHolder.GetInt(34560), App.CharIndexFinder.Find(text, App.ManifestDataHolder.GetString2(3022)))) / App.ManifestKeyHolder.GetConstant(34564)
+                        result = App.NumberConverter.Format(App.SubstringExtractor.Extract(text, App.ManifestKeyHolder.GetInt(34560), App.CharIndexFinder.Find(text, App.ManifestDataHolder.GetString2(3022)))) / App.ManifestKeyHolder.GetConstant(34564)
                     End If
                 ElseIf App.NumberConverter.Format(App.StringSlicer.Substring(text, App.CharIndexFinder.Find(text, App.ManifestDataHolder.GetString2(3022)))) >= App.ManifestKeyHolder.GetConstant(34572) Then
-                    result = (App.NumberConverter.Format(App.StringReplacer2.Extract(text, App.ManifestKeyHolder.GetInt(34580), App.CharIndexFinder.Find(text, App.ManifestDataHolder.GetString2(3022)))) - App.ManifestKeyHolder.GetConstant(34584)) / App.ManifestKeyHolder.GetConstant(34592)
+                    result = (App.NumberConverter.Format(App.SubstringExtractor.Extract(text, App.ManifestKeyHolder.GetInt(34580), App.CharIndexFinder.Find(text, App.ManifestDataHolder.GetString2(3022)))) - App.ManifestKeyHolder.GetConstant(34584)) / App.ManifestKeyHolder.GetConstant(34592)
                 Else
-                    result = App.NumberConverter.Format(App.StringReplacer2.Extract(text, App.ManifestKeyHolder.GetInt(34600), App.CharIndexFinder.Find(text, App.ManifestDataHolder.GetString2(3022)))) / App.ManifestKeyHolder.GetConstant(34604)
+                    result = App.NumberConverter.Format(App.SubstringExtractor.Extract(text, App.ManifestKeyHolder.GetInt(34600), App.CharIndexFinder.Find(text, App.ManifestDataHolder.GetString2(3022)))) / App.ManifestKeyHolder.GetConstant(34604)
                 End If
             Else
                 result = App.NumberConverter.Format(text) / App.ManifestKeyHolder.GetConstant(34612)

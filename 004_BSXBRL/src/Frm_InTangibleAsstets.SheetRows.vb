@@ -14,7 +14,7 @@ Partial Public Class Frm_InTangibleAsstets
             TimerIntervalHelper.SetInterval(Timer1, ManifestKeyHolder.GetInt(32920))
             ' The stored value is the row count of the used range plus a configured offset.
             ' For a used range of 20 rows it is 20 plus that offset.
-            SessionState.Store(ManifestKeyHolder.GetInt(32924), RangeItemCounter.GetCount(RowCountProvider.GetRows(UsedRangeProvider.GetUsedRange(SheetAccessor.GetWorksheet(ExcelObj)))) + ManifestKeyHolder.GetInt(32928))
+            SessionState.Store(ManifestKeyHolder.GetInt(32924), RangeItemCounter.GetCount(RangeRowsReader.GetRows(UsedRangeProvider.GetUsedRange(SheetAccessor.GetWorksheet(ExcelObj)))) + ManifestKeyHolder.GetInt(32928))
             WindowStateSetter.SetState(Me, CType(ManifestKeyHolder.GetInt(32932), FormWindowState))
             VisibilitySetter.SetVisible(ExcelObj, ManifestKeyHolder.GetInt(32936) <> 0)
             _isDirty = ManifestKeyHolder.GetInt(32940) <> 0
@@ -61,7 +61,7 @@ Partial Public Class Frm_InTangibleAsstets
             ' Only rows whose label cell text passes this check are summed. A row without a
             ' label adds nothing, even if its amount cell has a value.
             If CountChecker.Check(StringConverter2.AsString(KeyConverter.ToKey(RangeContentReader.GetValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43469), IndexFormatter.ToText(R)), Missing.Value))))) > ManifestKeyHolder.GetInt(32984) Then
-                Dim lb As String = StringConverter2.AsString(FILTER_Part(FilterPart.Convert(StringConverter.ToText(RangeContentReader.GetValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ColumnLetterConverter.ToLetter(ColumnIndexConverter.ToColumnChar(QCol)), IndexFormatter.ToText(R)), Missing.Value))), CType(ManifestKeyHolder.GetInt(32988), VbStrConv), ManifestKeyHolder.GetInt(32992))))
+                Dim lb As String = StringConverter2.AsString(FILTER_Part(TextCaseConverter.Convert(StringConverter.ToText(RangeContentReader.GetValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ColumnLetterConverter.ToLetter(ColumnIndexConverter.ToColumnChar(QCol)), IndexFormatter.ToText(R)), Missing.Value))), CType(ManifestKeyHolder.GetInt(32988), VbStrConv), ManifestKeyHolder.GetInt(32992))))
                 ' Empty cell text is replaced by a fixed value before conversion, so a blank
                 ' amount contributes that value instead of being converted from empty text.
                 Dim amount As Double = DoubleValueConverter.ToDouble(ConditionalText.Choose(App.StringComparer.CompareString(lb, "", ManifestKeyHolder.GetInt(32996) <> 0) = ManifestKeyHolder.GetInt(33000), CObj(ManifestKeyHolder.GetInt(33004)), lb))
@@ -95,9 +95,9 @@ Partial Public Class Frm_InTangibleAsstets
         BackColorSetter.SetBackColor(Label38, ColorFactory.FromRgb(ManifestKeyHolder.GetInt(33032), ManifestKeyHolder.GetInt(33036), ManifestKeyHolder.GetInt(33040)))
         LabelTextSetter.SetText(Label38, "")
         VisibilitySetter.SetVisible(Label38, ManifestKeyHolder.GetInt(33044) <> 0)
-        ExcelCleanup.Update(Label38)
+        ControlRepaintHelper.Update(Label38)
         If App.StringComparer.CompareString(KeyConverter.ToKey(sender), ManifestDataHolder.GetString2(58722), ManifestKeyHolder.GetInt(33048) <> 0) = 0 Then
-            If CellTypeReader.Read(ActiveRangeGetter.GetActiveRange(ExcelObj)) = ManifestKeyHolder.GetInt(33052) Then
+            If RangeRowInfoReader.Read(ActiveRangeGetter.GetActiveRange(ExcelObj)) = ManifestKeyHolder.GetInt(33052) Then
                 Try
                     Dim str As String = KeyConverter.ToKey(RangeValueReader.GetValue(ActiveRangeGetter.GetActiveRange(ExcelObj), Missing.Value))
                     ' A VB array bound is the upper index, so this array has exactly the
@@ -130,27 +130,27 @@ Partial Public Class Frm_InTangibleAsstets
         ResetGrid(ManifestKeyHolder.GetInt(33092))
         ' The adjustments box appears only when IncludeAdjustmentsCheck is checked and the
         ' active cell matches. And evaluates both sides even when the first is false.
-        If CellTypeResolver.Resolve(ActiveRangeGetter.GetActiveRange(ExcelObj)) = ManifestKeyHolder.GetInt(33096) And CheckBoxStateReader.IsChecked(IncludeAdjustmentsCheck) Then
+        If RangeColumnInfoReader.Resolve(ActiveRangeGetter.GetActiveRange(ExcelObj)) = ManifestKeyHolder.GetInt(33096) And CheckBoxStateReader.IsChecked(IncludeAdjustmentsCheck) Then
             VisibilitySetter.SetVisible(AiGroupBox, ManifestKeyHolder.GetInt(33100) <> 0)
             LocationSetter.SetLocation(AiGroupBox, New System.Drawing.Point(ManifestKeyHolder.GetInt(33104), ManifestKeyHolder.GetInt(33108)))
-            ExcelCleanup.Update(ExcelObj)
+            ControlRepaintHelper.Update(ExcelObj)
             ControlRefresher2.BringToFront(AiGroupBox)
         End If
         ' VB's Or evaluates every operand, so the active range is resolved once per comparison
         ' here. For the listed cell positions, the flag is set only when not already set, and
         ' a message and a log entry follow. Anywhere else the flag is set on every call.
-        If CellTypeResolver.Resolve(ActiveRangeGetter.GetActiveRange(ExcelObj)) = ManifestKeyHolder.GetInt(33112) Or CellTypeResolver.Resolve(ActiveRangeGetter.GetActiveRange(ExcelObj)) = ManifestKeyHolder.GetInt(33116) Or CellTypeResolver.Resolve(ActiveRangeGetter.GetActiveRange(ExcelObj)) = ManifestKeyHolder.GetInt(33120) Or CellTypeResolver.Resolve(ActiveRangeGetter.GetActiveRange(ExcelObj)) = ManifestKeyHolder.GetInt(33124) Or CellTypeResolver.Resolve(ActiveRangeGetter.GetActiveRange(ExcelObj)) = ManifestKeyHolder.GetInt(33128) Or CellTypeReader.Read(ActiveRangeGetter.GetActiveRange(ExcelObj)) = ManifestKeyHolder.GetInt(33132) Or CellTypeReader.Read(ActiveRangeGetter.GetActiveRange(ExcelObj)) = ManifestKeyHolder.GetInt(33136) Then
+        If RangeColumnInfoReader.Resolve(ActiveRangeGetter.GetActiveRange(ExcelObj)) = ManifestKeyHolder.GetInt(33112) Or RangeColumnInfoReader.Resolve(ActiveRangeGetter.GetActiveRange(ExcelObj)) = ManifestKeyHolder.GetInt(33116) Or RangeColumnInfoReader.Resolve(ActiveRangeGetter.GetActiveRange(ExcelObj)) = ManifestKeyHolder.GetInt(33120) Or RangeColumnInfoReader.Resolve(ActiveRangeGetter.GetActiveRange(ExcelObj)) = ManifestKeyHolder.GetInt(33124) Or RangeColumnInfoReader.Resolve(ActiveRangeGetter.GetActiveRange(ExcelObj)) = ManifestKeyHolder.GetInt(33128) Or RangeRowInfoReader.Read(ActiveRangeGetter.GetActiveRange(ExcelObj)) = ManifestKeyHolder.GetInt(33132) Or RangeRowInfoReader.Read(ActiveRangeGetter.GetActiveRange(ExcelObj)) = ManifestKeyHolder.GetInt(33136) Then
             If Not EnabledFlagReader.IsSet(ComObjectAccess.GetSheet(SheetAccessor.GetWorksheet(ExcelObj))) Then
-                Handler.SetSheetFlag(ComObjectAccess.GetSheet(SheetAccessor.GetWorksheet(ExcelObj)), ManifestKeyHolder.GetInt(33140) <> 0)
+                SheetProtectionToggler.SetSheetFlag(ComObjectAccess.GetSheet(SheetAccessor.GetWorksheet(ExcelObj)), ManifestKeyHolder.GetInt(33140) <> 0)
             End If
-            MessageDisplay.Sleep(ManifestKeyHolder.GetInt(33144))
+            ThreadSleepHelper.Sleep(ManifestKeyHolder.GetInt(33144))
             App.EventLog.Write(ManifestDataHolder.GetString2(58770))
         Else
-            Handler.SetSheetFlag(ComObjectAccess.GetSheet(SheetAccessor.GetWorksheet(ExcelObj)), ManifestKeyHolder.GetInt(33148) <> 0)
+            SheetProtectionToggler.SetSheetFlag(ComObjectAccess.GetSheet(SheetAccessor.GetWorksheet(ExcelObj)), ManifestKeyHolder.GetInt(33148) <> 0)
         End If
         ' Both bounds are exclusive. SubmitAssetReport runs on every refresh while the active
         ' cell stays inside them.
-        If CellTypeResolver.Resolve(ActiveRangeGetter.GetActiveRange(ExcelObj)) = ManifestKeyHolder.GetInt(33152) And CellTypeReader.Read(ActiveRangeGetter.GetActiveRange(ExcelObj)) > ManifestKeyHolder.GetInt(33156) And CellTypeReader.Read(ActiveRangeGetter.GetActiveRange(ExcelObj)) < ManifestKeyHolder.GetInt(33160) Then
+        If RangeColumnInfoReader.Resolve(ActiveRangeGetter.GetActiveRange(ExcelObj)) = ManifestKeyHolder.GetInt(33152) And RangeRowInfoReader.Read(ActiveRangeGetter.GetActiveRange(ExcelObj)) > ManifestKeyHolder.GetInt(33156) And RangeRowInfoReader.Read(ActiveRangeGetter.GetActiveRange(ExcelObj)) < ManifestKeyHolder.GetInt(33160) Then
             SubmitAssetReport()
         End If
     End Sub
@@ -182,7 +182,7 @@ Partial Public Class Frm_InTangibleAsstets
             ' The sheet flag is changed before any cell is touched, so every clear and rewrite
             ' in the loops runs under that flag value.
             If EnabledFlagReader.IsSet(ComObjectAccess.GetSheet(SheetAccessor.GetWorksheet(ExcelObj))) Then
-                Handler.SetSheetFlag(ComObjectAccess.GetSheet(SheetAccessor.GetWorksheet(ExcelObj)), ManifestKeyHolder.GetInt(33164) <> 0)
+                SheetProtectionToggler.SetSheetFlag(ComObjectAccess.GetSheet(SheetAccessor.GetWorksheet(ExcelObj)), ManifestKeyHolder.GetInt(33164) <> 0)
             End If
             For rowIndex As Integer = ManifestKeyHolder.GetInt(33168) To ManifestKeyHolder.GetInt(33720) Step ManifestKeyHolder.GetInt(33716)
                 ' One configured row is never processed. The header lookup below reads from
@@ -205,7 +205,7 @@ Partial Public Class Frm_InTangibleAsstets
                             ' columns the loop visits next.
                             colIndex = CInt(ValueTypeChanger.ChangeType(args(ManifestKeyHolder.GetInt(33208)), TypeResolver.ResolveType(GetType(Integer).TypeHandle)))
                         End If
-                        Dim headerEmpty As Boolean = NullChecker.Matches(MemberInvoker2.InvokeSheetMember(headerCell, Nothing, ManifestDataHolder.GetString2(33016), New Object(ManifestKeyHolder.GetInt(33212) - 1) {}, Nothing, Nothing, Nothing), Nothing, ManifestKeyHolder.GetInt(33216) <> 0)
+                        Dim headerEmpty As Boolean = ConditionalEqualityChecker.Matches(MemberInvoker2.InvokeSheetMember(headerCell, Nothing, ManifestDataHolder.GetString2(33016), New Object(ManifestKeyHolder.GetInt(33212) - 1) {}, Nothing, Nothing, Nothing), Nothing, ManifestKeyHolder.GetInt(33216) <> 0)
                         Dim textRow As Object = ComInvoker.GetItem(WorksheetRangeReader.GetCells(SheetAccessor.GetWorksheet(ExcelObj)), CObj(rowIndex), Missing.Value)
                         Dim textMember As String = ManifestDataHolder.GetString2(49567)
                         Dim textArgs As Object() = New Object(ManifestKeyHolder.GetInt(33220) - 1) {}
@@ -256,7 +256,7 @@ Partial Public Class Frm_InTangibleAsstets
                                 Dim clearMember As String = ManifestDataHolder.GetString2(33016)
                                 Dim clearArgs As Object() = New Object(ManifestKeyHolder.GetInt(33320) - 1) {}
                                 clearArgs(ManifestKeyHolder.GetInt(33324)) = ""
-                                ComMethodInvoker.Invoke(clearCell, Nothing, clearMember, clearArgs, Nothing, Nothing, ManifestKeyHolder.GetInt(33328) <> 0, ManifestKeyHolder.GetInt(33332) <> 0)
+                                LateComplexSetter.Invoke(clearCell, Nothing, clearMember, clearArgs, Nothing, Nothing, ManifestKeyHolder.GetInt(33328) <> 0, ManifestKeyHolder.GetInt(33332) <> 0)
                             Else
                                 Dim amount As Double
                                 ' Only the matching date setting together with one of the two
@@ -284,7 +284,7 @@ Partial Public Class Frm_InTangibleAsstets
                                         Dim formatMember As String = ManifestDataHolder.GetString2(58794)
                                         Dim formatArgs As Object() = New Object(ManifestKeyHolder.GetInt(33376) - 1) {}
                                         formatArgs(ManifestKeyHolder.GetInt(33380)) = ManifestDataHolder.GetString2(58269)
-                                        ComMethodInvoker.Invoke(fmtCell, Nothing, formatMember, formatArgs, Nothing, Nothing, ManifestKeyHolder.GetInt(33384) <> 0, ManifestKeyHolder.GetInt(33388) <> 0)
+                                        LateComplexSetter.Invoke(fmtCell, Nothing, formatMember, formatArgs, Nothing, Nothing, ManifestKeyHolder.GetInt(33384) <> 0, ManifestKeyHolder.GetInt(33388) <> 0)
                                         Dim valueRow As Object = ComInvoker.GetItem(WorksheetRangeReader.GetCells(SheetAccessor.GetWorksheet(ExcelObj)), CObj(rowIndex), Missing.Value)
                                         Dim valueRowMember As String = ManifestDataHolder.GetString2(49567)
                                         Dim valueRowArgs As Object() = New Object(ManifestKeyHolder.GetInt(33392) - 1) {}
@@ -319,7 +319,7 @@ Partial Public Class Frm_InTangibleAsstets
                                         End If
                                         amount = ParseCellAmount(StringConverter.ToText(MemberInvoker2.InvokeSheetMember(sourceCell, Nothing, ManifestDataHolder.GetString2(33016), New Object(ManifestKeyHolder.GetInt(33456) - 1) {}, Nothing, Nothing, Nothing)))
                                         setTarget(setIndex) = NumberFormatter.Format(amount, ManifestDataHolder.GetString2(58269))
-                                        ComMethodInvoker.Invoke(valueCell, Nothing, setMember, setArgs, Nothing, Nothing, ManifestKeyHolder.GetInt(33460) <> 0, ManifestKeyHolder.GetInt(33464) <> 0)
+                                        LateComplexSetter.Invoke(valueCell, Nothing, setMember, setArgs, Nothing, Nothing, ManifestKeyHolder.GetInt(33460) <> 0, ManifestKeyHolder.GetInt(33464) <> 0)
                                     Else
                                         Dim fmtRow As Object = ComInvoker.GetItem(WorksheetRangeReader.GetCells(SheetAccessor.GetWorksheet(ExcelObj)), CObj(rowIndex), Missing.Value)
                                         Dim fmtRowMember As String = ManifestDataHolder.GetString2(49567)
@@ -336,7 +336,7 @@ Partial Public Class Frm_InTangibleAsstets
                                         Dim formatMember As String = ManifestDataHolder.GetString2(58794)
                                         Dim formatArgs As Object() = New Object(ManifestKeyHolder.GetInt(33496) - 1) {}
                                         formatArgs(ManifestKeyHolder.GetInt(33500)) = ManifestDataHolder.GetString2(58274)
-                                        ComMethodInvoker.Invoke(fmtCell, Nothing, formatMember, formatArgs, Nothing, Nothing, ManifestKeyHolder.GetInt(33504) <> 0, ManifestKeyHolder.GetInt(33508) <> 0)
+                                        LateComplexSetter.Invoke(fmtCell, Nothing, formatMember, formatArgs, Nothing, Nothing, ManifestKeyHolder.GetInt(33504) <> 0, ManifestKeyHolder.GetInt(33508) <> 0)
                                         Dim valueRow As Object = ComInvoker.GetItem(WorksheetRangeReader.GetCells(SheetAccessor.GetWorksheet(ExcelObj)), CObj(rowIndex), Missing.Value)
                                         Dim valueRowMember As String = ManifestDataHolder.GetString2(49567)
                                         Dim valueRowArgs As Object() = New Object(ManifestKeyHolder.GetInt(33512) - 1) {}
@@ -367,7 +367,7 @@ Partial Public Class Frm_InTangibleAsstets
                                         End If
                                         amount = ParseCellAmount(StringConverter.ToText(MemberInvoker2.InvokeSheetMember(sourceCell, Nothing, ManifestDataHolder.GetString2(33016), New Object(ManifestKeyHolder.GetInt(33576) - 1) {}, Nothing, Nothing, Nothing)))
                                         setTarget(setIndex) = NumberFormatter.Format(amount, ManifestDataHolder.GetString2(58274))
-                                        ComMethodInvoker.Invoke(valueCell, Nothing, setMember, setArgs, Nothing, Nothing, ManifestKeyHolder.GetInt(33580) <> 0, ManifestKeyHolder.GetInt(33584) <> 0)
+                                        LateComplexSetter.Invoke(valueCell, Nothing, setMember, setArgs, Nothing, Nothing, ManifestKeyHolder.GetInt(33580) <> 0, ManifestKeyHolder.GetInt(33584) <> 0)
                                     End If
                                 Else
                                     Dim fmtRow As Object = ComInvoker.GetItem(WorksheetRangeReader.GetCells(SheetAccessor.GetWorksheet(ExcelObj)), CObj(rowIndex), Missing.Value)
@@ -385,7 +385,7 @@ Partial Public Class Frm_InTangibleAsstets
                                     Dim formatMember As String = ManifestDataHolder.GetString2(58794)
                                     Dim formatArgs As Object() = New Object(ManifestKeyHolder.GetInt(33616) - 1) {}
                                     formatArgs(ManifestKeyHolder.GetInt(33620)) = ManifestDataHolder.GetString2(58274)
-                                    ComMethodInvoker.Invoke(fmtCell, Nothing, formatMember, formatArgs, Nothing, Nothing, ManifestKeyHolder.GetInt(33624) <> 0, ManifestKeyHolder.GetInt(33628) <> 0)
+                                    LateComplexSetter.Invoke(fmtCell, Nothing, formatMember, formatArgs, Nothing, Nothing, ManifestKeyHolder.GetInt(33624) <> 0, ManifestKeyHolder.GetInt(33628) <> 0)
                                     Dim valueRow As Object = ComInvoker.GetItem(WorksheetRangeReader.GetCells(SheetAccessor.GetWorksheet(ExcelObj)), CObj(rowIndex), Missing.Value)
                                     Dim valueRowMember As String = ManifestDataHolder.GetString2(49567)
                                     Dim valueRowArgs As Object() = New Object(ManifestKeyHolder.GetInt(33632) - 1) {}
@@ -416,7 +416,7 @@ Partial Public Class Frm_InTangibleAsstets
                                     End If
                                     amount = ParseCellAmount(StringConverter.ToText(MemberInvoker2.InvokeSheetMember(sourceCell, Nothing, ManifestDataHolder.GetString2(33016), New Object(ManifestKeyHolder.GetInt(33696) - 1) {}, Nothing, Nothing, Nothing)))
                                     setTarget(setIndex) = NumberFormatter.Format(amount, ManifestDataHolder.GetString2(58274))
-                                    ComMethodInvoker.Invoke(valueCell, Nothing, setMember, setArgs, Nothing, Nothing, ManifestKeyHolder.GetInt(33700) <> 0, ManifestKeyHolder.GetInt(33704) <> 0)
+                                    LateComplexSetter.Invoke(valueCell, Nothing, setMember, setArgs, Nothing, Nothing, ManifestKeyHolder.GetInt(33700) <> 0, ManifestKeyHolder.GetInt(33704) <> 0)
                                 End If
                             End If
                         End If
@@ -431,7 +431,7 @@ Partial Public Class Frm_InTangibleAsstets
     Private Sub OnCommandExecute(sender As Object, e As AxOWC11.ISpreadsheetEventSink_CommandExecuteEvent) Handles ExcelObj.CommandExecute
         ' Only this one command triggers the clearing and recalculation steps. Every other
         ' command passes through unchanged.
-        If NullChecker.Matches(e.command, ManifestKeyHolder.GetInt(33724), ManifestKeyHolder.GetInt(33728) <> 0) Then
+        If ConditionalEqualityChecker.Matches(e.command, ManifestKeyHolder.GetInt(33724), ManifestKeyHolder.GetInt(33728) <> 0) Then
             If Not CheckBoxStateReader.IsChecked(IncludeAdjustmentsCheck) Then
                 ' This clearing runs only when adjustments are excluded. It stops at the first
                 ' row whose label cell is empty after cleaning, so rows below a gap keep their
@@ -461,7 +461,7 @@ Partial Public Class Frm_InTangibleAsstets
             ' Both bounds are exclusive. Inside them the typed text is parsed, and the Double
             ' replaces the final value of the edit, so these cells hold numbers rather than
             ' text.
-            If CellTypeResolver.Resolve(ActiveRangeGetter.GetActiveRange(ExcelObj)) > ManifestKeyHolder.GetInt(33752) And CellTypeResolver.Resolve(ActiveRangeGetter.GetActiveRange(ExcelObj)) < ManifestKeyHolder.GetInt(33756) Then
+            If RangeColumnInfoReader.Resolve(ActiveRangeGetter.GetActiveRange(ExcelObj)) > ManifestKeyHolder.GetInt(33752) And RangeColumnInfoReader.Resolve(ActiveRangeGetter.GetActiveRange(ExcelObj)) < ManifestKeyHolder.GetInt(33756) Then
                 Dim amount As Double
                 ' Both page-index branches perform the same parse and write-back.
                 If _pageIndex = ManifestKeyHolder.GetInt(33760) Or _pageIndex = ManifestKeyHolder.GetInt(33764) Then
@@ -476,7 +476,7 @@ Partial Public Class Frm_InTangibleAsstets
                 SpreadsheetRefresher.Calculate(ExcelObj)
                 ResetGrid(ManifestKeyHolder.GetInt(33768))
             End If
-            If CellTypeResolver.Resolve(ActiveRangeGetter.GetActiveRange(ExcelObj)) = ManifestKeyHolder.GetInt(33772) And If(CellTypeReader.Read(ActiveRangeGetter.GetActiveRange(ExcelObj)) = ManifestKeyHolder.GetInt(33776), 1, 0) = ManifestKeyHolder.GetInt(33780) Then
+            If RangeColumnInfoReader.Resolve(ActiveRangeGetter.GetActiveRange(ExcelObj)) = ManifestKeyHolder.GetInt(33772) And If(RangeRowInfoReader.Read(ActiveRangeGetter.GetActiveRange(ExcelObj)) = ManifestKeyHolder.GetInt(33776), 1, 0) = ManifestKeyHolder.GetInt(33780) Then
                 Dim activeRange As OWC11.Range = ActiveRangeGetter.GetActiveRange(ExcelObj)
                 Dim C As Integer
                 Dim rowAbsolute As Object = Missing.Value
@@ -515,13 +515,13 @@ Partial Public Class Frm_InTangibleAsstets
 
     Private Sub OnKeyDown(sender As Object, e As AxOWC11.ISpreadsheetEventSink_KeyDownEvent) Handles ExcelObj.KeyDown
         ' One column and key combination is excluded from all of the flag handling below.
-        If Not (CellTypeResolver.Resolve(ActiveRangeGetter.GetActiveRange(ExcelObj)) = ManifestKeyHolder.GetInt(33820) And e.keyCode = ManifestKeyHolder.GetInt(33824)) Then
+        If Not (RangeColumnInfoReader.Resolve(ActiveRangeGetter.GetActiveRange(ExcelObj)) = ManifestKeyHolder.GetInt(33820) And e.keyCode = ManifestKeyHolder.GetInt(33824)) Then
             Try
-                If CellTypeResolver.Resolve(ActiveRangeGetter.GetActiveRange(ExcelObj)) = ManifestKeyHolder.GetInt(33872) Then
-                    Handler.SetSheetFlag(ComObjectAccess.GetSheet(SheetAccessor.GetWorksheet(ExcelObj)), ManifestKeyHolder.GetInt(33876) <> 0)
+                If RangeColumnInfoReader.Resolve(ActiveRangeGetter.GetActiveRange(ExcelObj)) = ManifestKeyHolder.GetInt(33872) Then
+                    SheetProtectionToggler.SetSheetFlag(ComObjectAccess.GetSheet(SheetAccessor.GetWorksheet(ExcelObj)), ManifestKeyHolder.GetInt(33876) <> 0)
                 End If
-                If e.keyCode = ManifestKeyHolder.GetInt(33880) And CellTypeResolver.Resolve(ActiveRangeGetter.GetActiveRange(ExcelObj)) = ManifestKeyHolder.GetInt(33884) Then
-                    Handler.SetSheetFlag(ComObjectAccess.GetSheet(SheetAccessor.GetWorksheet(ExcelObj)), ManifestKeyHolder.GetInt(33888) <> 0)
+                If e.keyCode = ManifestKeyHolder.GetInt(33880) And RangeColumnInfoReader.Resolve(ActiveRangeGetter.GetActiveRange(ExcelObj)) = ManifestKeyHolder.GetInt(33884) Then
+                    SheetProtectionToggler.SetSheetFlag(ComObjectAccess.GetSheet(SheetAccessor.GetWorksheet(ExcelObj)), ManifestKeyHolder.GetInt(33888) <> 0)
                 End If
             Catch ex As Exception
             End Try

@@ -209,7 +209,7 @@ Partial Public Class Frm_InTangibleAsstets
                         If copyBack(ManifestKeyHolder.GetInt(29696)) Then
                             I = CInt(ValueTypeChanger.ChangeType(ValueUnwrapper.GetObject(lateArgs(ManifestKeyHolder.GetInt(29700))), TypeResolver.ResolveType(GetType(Integer).TypeHandle)))
                         End If
-                        ComReleaser.SelectRange(RangeAccessor.GetRange(targetSheet, ValueUnwrapper.GetObject(cell), ValueUnwrapper.GetObject(System.Reflection.Missing.Value)))
+                        ComRangeSelector.SelectRange(RangeAccessor.GetRange(targetSheet, ValueUnwrapper.GetObject(cell), ValueUnwrapper.GetObject(System.Reflection.Missing.Value)))
                         targetSheet = SheetAccessor.GetWorksheet(ExcelObj)
                         lateArgs = New Object(ManifestKeyHolder.GetInt(29708) - 1) {}
                         lateArgs(ManifestKeyHolder.GetInt(29712)) = I
@@ -265,7 +265,7 @@ Partial Public Class Frm_InTangibleAsstets
                         If copyBack(ManifestKeyHolder.GetInt(29852)) Then
                             I = CInt(ValueTypeChanger.ChangeType(ValueUnwrapper.GetObject(lateArgs(ManifestKeyHolder.GetInt(29856))), TypeResolver.ResolveType(GetType(Integer).TypeHandle)))
                         End If
-                        ComReleaser.SelectRange(RangeAccessor.GetRange(targetSheet, ValueUnwrapper.GetObject(cell), ValueUnwrapper.GetObject(System.Reflection.Missing.Value)))
+                        ComRangeSelector.SelectRange(RangeAccessor.GetRange(targetSheet, ValueUnwrapper.GetObject(cell), ValueUnwrapper.GetObject(System.Reflection.Missing.Value)))
                         targetSheet = SheetAccessor.GetWorksheet(ExcelObj)
                         lateArgs = New Object(ManifestKeyHolder.GetInt(29864) - 1) {}
                         lateArgs(ManifestKeyHolder.GetInt(29868)) = I
@@ -316,7 +316,7 @@ Partial Public Class Frm_InTangibleAsstets
                         If copyBack(ManifestKeyHolder.GetInt(30008)) Then
                             I = CInt(ValueTypeChanger.ChangeType(ValueUnwrapper.GetObject(lateArgs(ManifestKeyHolder.GetInt(30012))), TypeResolver.ResolveType(GetType(Integer).TypeHandle)))
                         End If
-                        ComReleaser.SelectRange(RangeAccessor.GetRange(targetSheet, ValueUnwrapper.GetObject(cell), ValueUnwrapper.GetObject(System.Reflection.Missing.Value)))
+                        ComRangeSelector.SelectRange(RangeAccessor.GetRange(targetSheet, ValueUnwrapper.GetObject(cell), ValueUnwrapper.GetObject(System.Reflection.Missing.Value)))
                         targetSheet = SheetAccessor.GetWorksheet(ExcelObj)
                         lateArgs = New Object(ManifestKeyHolder.GetInt(30020) - 1) {}
                         lateArgs(ManifestKeyHolder.GetInt(30024)) = I
@@ -349,7 +349,7 @@ Partial Public Class Frm_InTangibleAsstets
                     End If
                     ' Cells whose value is Nothing are skipped entirely, so they keep whatever
                     ' font colour they already had.
-                    If Not NullChecker.IsEqual(MemberInvoker2.InvokeSheetMember(cell, Nothing, ManifestDataHolder.GetString2(33016), New Object(ManifestKeyHolder.GetInt(30096) - 1) {}, Nothing, Nothing, Nothing), Nothing, ManifestKeyHolder.GetInt(30100) <> 0) Then
+                    If Not ConditionalEqualityChecker.IsEqual(MemberInvoker2.InvokeSheetMember(cell, Nothing, ManifestDataHolder.GetString2(33016), New Object(ManifestKeyHolder.GetInt(30096) - 1) {}, Nothing, Nothing, Nothing), Nothing, ManifestKeyHolder.GetInt(30100) <> 0) Then
 
                         ' _pageIndex chooses between two sets of column constants. Both
                         ' branches have the same shape, so a rule change usually has to be

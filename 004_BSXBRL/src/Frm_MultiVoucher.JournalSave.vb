@@ -26,7 +26,7 @@ Partial Public Class Frm_MultiVoucher
 
                 ' AcceptChanges is called while dt has only its columns; the rows are added to this
                 ' same dt inside the loop.
-                AppHelpers.TableRefresher.AcceptChanges(dt)
+                AppHelpers.TableChangesAccepter.AcceptChanges(dt)
 
 
                 Dim smd As OleDbCommand = New OleDbCommand()

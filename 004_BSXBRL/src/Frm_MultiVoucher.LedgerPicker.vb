@@ -29,7 +29,7 @@ Partial Public Class Frm_MultiVoucher
             LabelTextSetter.SetText(lblmessage, GetString2(602023))
             Dim key As String = StringConverter.ToText(MemberInvoker2.InvokeSheetMember(sender, Nothing, GetString2(25774), New Object(GetInt(530264) - 1) {}, Nothing, Nothing, Nothing))
             Dim tb As Microsoft.Web.WebUtil.WebTextBox = sender
-            Dim index = CInt(IntegerConverter.Round(NumberConverter.Format(StringReplacer2.Slice(key, CountChecker.Length(key) - GetInt(530268), GetInt(530272)))))
+            Dim index = CInt(IntegerConverter.Round(NumberConverter.Format(SubstringExtractor.Slice(key, CountChecker.Length(key) - GetInt(530268), GetInt(530272)))))
             _focusedControlName = ControlNameReader.GetName(NextControlFinder.Resolve(Me, CType(sender, Control), GetInt(530276) <> 0))
             If CompareString(_focusedControlName, GetString2(598952), GetInt(530280) <> 0) = GetInt(530284) Or CompareString(_focusedControlName, GetString2(598933), GetInt(530288) <> 0) = GetInt(530292) Then
 
@@ -111,12 +111,12 @@ Partial Public Class Frm_MultiVoucher
                     If tb.SearchName(_currentText) Then
                         Dim arguments(GetInt(530576) - 1) As Object
                         arguments(GetInt(530580)) = _currentText
-                        ObjectInitializer.SetMember(sender, Nothing, GetString2(58785), arguments, Nothing, Nothing)
+                        LateMemberSetter.SetMember(sender, Nothing, GetString2(58785), arguments, Nothing, Nothing)
                     End If
                 ElseIf CountChecker.Length(StringConverter2.AsString(TextConverter.Normalize(_creditAccountSearch))) > GetInt(530584) And tb.SearchName(_creditAccountSearch) Then
                     Dim arguments(GetInt(530588) - 1) As Object
                     arguments(GetInt(530592)) = _creditAccountSearch
-                    ObjectInitializer.SetMember(sender, Nothing, GetString2(58785), arguments, Nothing, Nothing)
+                    LateMemberSetter.SetMember(sender, Nothing, GetString2(58785), arguments, Nothing, Nothing)
                     ' Cleared after use so the pending credit account search is applied only once.
                     _creditAccountSearch = ""
                 End If
@@ -125,14 +125,14 @@ Partial Public Class Frm_MultiVoucher
                 ' When the text holds the marker string, the name search runs again on the text
                 ' cut at its first occurrence, and the method stops here.
                 If StringMatcher.Contains(TextBoxReader.GetText(tb), GetString2(459056)) Then
-                    chk_trnf = tb.SearchName(StringConverter2.AsString(StringReplacer2.Slice(TextBoxReader.GetText(tb), GetInt(530596), IndexFinder.IndexOf(TextBoxReader.GetText(tb), GetString2(459056)))))
+                    chk_trnf = tb.SearchName(StringConverter2.AsString(SubstringExtractor.Slice(TextBoxReader.GetText(tb), GetInt(530596), IndexFinder.IndexOf(TextBoxReader.GetText(tb), GetString2(459056)))))
                     Exit Sub
                 End If
 
             Else
                 ' The focused control's name matched neither account box name, so no list is shown
                 ' and the resolved control gets focus instead.
-                Dim chk_trnf = ComboValueReader2.Focus(NextControlFinder.Resolve(Me, CType(sender, Control), GetInt(530600) <> 0))
+                Dim chk_trnf = ControlFocuser.Focus(NextControlFinder.Resolve(Me, CType(sender, Control), GetInt(530600) <> 0))
             End If
         End If
     End Sub
@@ -243,7 +243,7 @@ Partial Public Class Frm_MultiVoucher
         ' Description stores the description text, a separator string and the transaction number
         ' in one field.
         _voucherBll.obj_Vouchers.Description = FilterBuilder3.BuildFilter(TextBoxReader.GetText(txt_Description), GetString2(601440), StringConverter2.AsString(TextBoxReader.GetText(txt_TranNo)))
-        _voucherBll.obj_Vouchers.VoucherDate = DateNumberConverter.Convert(WebControlCS.UtilHelper.DateToNumber(DateConverter.GetValue(dtp_JournalDate)))
+        _voucherBll.obj_Vouchers.VoucherDate = DateNumberConverter.Convert(WebControlCS.UtilHelper.DateToNumber(DatePickerValueReader.GetValue(dtp_JournalDate)))
         ' The list reference is replaced before the rows are read, so entries from an earlier call
         ' are not carried into this one.
         _debitEntries = DebitEntryListFactory.Create()
@@ -265,10 +265,10 @@ Partial Public Class Frm_MultiVoucher
                     ledgerArgs(GetInt(530964)) = GetInt(530968)
                     ' LedgerID and Flag_N1 are read from the same Tag object with different index
                     ' arguments.
-                    _currentDebitEntry.LedgerID = CInt(IntegerConverter.Round(DoubleConverter.ToDouble(ValueUnwrapper.GetObject(AppHelpers.MethodInvoker.InvokeGet(ControlTagReader2.GetTag(accountBox), ledgerArgs, Nothing)))))
+                    _currentDebitEntry.LedgerID = CInt(IntegerConverter.Round(DoubleConverter.ToDouble(ValueUnwrapper.GetObject(AppHelpers.LateIndexReader.InvokeGet(ControlTagReader2.GetTag(accountBox), ledgerArgs, Nothing)))))
                     Dim flagArgs(GetInt(530972) - 1) As Object
                     flagArgs(GetInt(530976)) = GetInt(530980)
-                    _currentDebitEntry.Flag_N1 = CInt(IntegerConverter.Round(DoubleConverter.ToDouble(ValueUnwrapper.GetObject(AppHelpers.MethodInvoker.InvokeGet(ControlTagReader2.GetTag(accountBox), flagArgs, Nothing)))))
+                    _currentDebitEntry.Flag_N1 = CInt(IntegerConverter.Round(DoubleConverter.ToDouble(ValueUnwrapper.GetObject(AppHelpers.LateIndexReader.InvokeGet(ControlTagReader2.GetTag(accountBox), flagArgs, Nothing)))))
                     ' Flag_C2 is parsed from the last characters of the Tag string.
                     _currentDebitEntry.Flag_C2 = DoubleBoxer.Box(NumberConverter.Format(StringSlicer.Substring(ControlLookup.GetTag(accountBox), CountChecker.Length(ControlLookup.GetTag(accountBox)) - GetInt(530984))))
                     Dim amountBox As Microsoft.Web.WebUtil.WebTextBox = CType(ControlFinder.Find(ControlsAccessor.GetControls(grp_Voucher), FilterBuilder.BuildFilter(GetString2(601068), NumberFormatter.Format(DoubleConverter.ToDouble(number), GetString2(150242)))), Microsoft.Web.WebUtil.WebTextBox)
@@ -298,10 +298,10 @@ Partial Public Class Frm_MultiVoucher
                 If CompareString(StringConverter2.AsString(TextBoxReader.GetText(accountBox)), "", GetInt(530996) <> 0) <> 0 Then
                     Dim ledgerArgs(GetInt(531000) - 1) As Object
                     ledgerArgs(GetInt(531004)) = GetInt(531008)
-                    _creditLedgerEntry.LedgerID = CInt(IntegerConverter.Round(DoubleConverter.ToDouble(ValueUnwrapper.GetObject(AppHelpers.MethodInvoker.InvokeGet(ControlTagReader2.GetTag(accountBox), ledgerArgs, Nothing)))))
+                    _creditLedgerEntry.LedgerID = CInt(IntegerConverter.Round(DoubleConverter.ToDouble(ValueUnwrapper.GetObject(AppHelpers.LateIndexReader.InvokeGet(ControlTagReader2.GetTag(accountBox), ledgerArgs, Nothing)))))
                     Dim flagArgs(GetInt(531012) - 1) As Object
                     flagArgs(GetInt(531016)) = GetInt(531020)
-                    _creditLedgerEntry.Flag_N1 = CInt(IntegerConverter.Round(DoubleConverter.ToDouble(ValueUnwrapper.GetObject(AppHelpers.MethodInvoker.InvokeGet(ControlTagReader2.GetTag(accountBox), flagArgs, Nothing)))))
+                    _creditLedgerEntry.Flag_N1 = CInt(IntegerConverter.Round(DoubleConverter.ToDouble(ValueUnwrapper.GetObject(AppHelpers.LateIndexReader.InvokeGet(ControlTagReader2.GetTag(accountBox), flagArgs, Nothing)))))
                     _creditLedgerEntry.Flag_C2 = DoubleBoxer.Box(NumberConverter.Format(StringSlicer.Substring(ControlLookup.GetTag(accountBox), CountChecker.Length(ControlLookup.GetTag(accountBox)) - GetInt(531024))))
                     Dim amountBox As Microsoft.Web.WebUtil.WebTextBox = CType(ControlFinder.Find(ControlsAccessor.GetControls(grp_Voucher), FilterBuilder.BuildFilter(GetString2(601047), NumberFormatter.Format(DoubleConverter.ToDouble(number), GetString2(150242)))), Microsoft.Web.WebUtil.WebTextBox)
                     If Not ControlStateChecker.IsFilled(amountBox) Then
@@ -339,9 +339,9 @@ Partial Public Class Frm_MultiVoucher
                     ' When the first item of the bound list reads the marker value and one
                     ' particular key was pressed, a tooltip is shown and focus stays in the box
                     ' without opening an editor.
-                    If CompareString(ControlLookup.GetTag(tb), GetString2(597165), GetInt(531060) <> 0) = GetInt(531064) And (openfile = GetInt(531068) Or openfile = GetInt(531072)) And CompareString(StringConverter2.AsString(ValueConverter.Convert(ValueCombiner.GetSubItemText(ItemSelector.GetSubItems(IndexGetter.GetAt(ListViewItemsGetter.GetItems(tb.ListView), GetInt(531076))), GetInt(531080)))), GetString2(77933), GetInt(531084) <> 0) = GetInt(531088) And CInt(KeyCodeReader.GetKeyCode(e)) = GetInt(531092) Then
+                    If CompareString(ControlLookup.GetTag(tb), GetString2(597165), GetInt(531060) <> 0) = GetInt(531064) And (openfile = GetInt(531068) Or openfile = GetInt(531072)) And CompareString(StringConverter2.AsString(ValueConverter.Convert(SubItemTextReader.GetSubItemText(SubItemsReader.GetSubItems(IndexGetter.GetAt(ListViewItemsGetter.GetItems(tb.ListView), GetInt(531076))), GetInt(531080)))), GetString2(77933), GetInt(531084) <> 0) = GetInt(531088) And CInt(KeyCodeReader.GetKeyCode(e)) = GetInt(531092) Then
                         AppSettings.HelpTooltip.ShowToolTip(tb, GetString2(146469), GetString2(602100), GetInt(531096), CType(GetInt(531100), ToolTipIcon))
-                        ComboValueReader2.Focus(tb)
+                        ControlFocuser.Focus(tb)
                         Exit Sub
                     End If
                     If openfile = GetInt(531104) Then
@@ -364,9 +364,9 @@ Partial Public Class Frm_MultiVoucher
             Else
                 If (CInt(KeyCodeReader.GetKeyCode(e)) = GetInt(531140) Or CInt(KeyCodeReader.GetKeyCode(e)) = GetInt(531144)) And CompareString(StringConverter2.AsString(TextBoxReader.GetText(tb)), "", GetInt(531148) <> 0) = GetInt(531152) Then
                     Try
-                        If CompareString(ControlLookup.GetTag(tb), GetString2(597165), GetInt(531156) <> 0) = GetInt(531160) And (openfile = GetInt(531164) Or openfile = GetInt(531168)) And CompareString(StringConverter2.AsString(ValueConverter.Convert(ValueCombiner.GetSubItemText(ItemSelector.GetSubItems(IndexGetter.GetAt(ListViewItemsGetter.GetItems(tb.ListView), GetInt(531172))), GetInt(531176)))), GetString2(45514), GetInt(531180) <> 0) = GetInt(531184) And CInt(KeyCodeReader.GetKeyCode(e)) = GetInt(531188) Then
+                        If CompareString(ControlLookup.GetTag(tb), GetString2(597165), GetInt(531156) <> 0) = GetInt(531160) And (openfile = GetInt(531164) Or openfile = GetInt(531168)) And CompareString(StringConverter2.AsString(ValueConverter.Convert(SubItemTextReader.GetSubItemText(SubItemsReader.GetSubItems(IndexGetter.GetAt(ListViewItemsGetter.GetItems(tb.ListView), GetInt(531172))), GetInt(531176)))), GetString2(45514), GetInt(531180) <> 0) = GetInt(531184) And CInt(KeyCodeReader.GetKeyCode(e)) = GetInt(531188) Then
                             AppSettings.HelpTooltip.ShowToolTip(tb, GetString2(146469), GetString2(602100), GetInt(531192), CType(GetInt(531196), ToolTipIcon))
-                            ComboValueReader2.Focus(tb)
+                            ControlFocuser.Focus(tb)
                             Exit Sub
                         End If
                     Catch ex As Exception
@@ -375,17 +375,17 @@ Partial Public Class Frm_MultiVoucher
                     ' these two tags. Otherwise the bound list's visibility is set and focus moves
                     ' to txt_Description.
                     If openfile = GetInt(531200) Or CompareString(ControlLookup.GetTag(tb), GetString2(597196), GetInt(531204) <> 0) = GetInt(531208) Or CompareString(ControlLookup.GetTag(tb), GetString2(597165), GetInt(531212) <> 0) = GetInt(531216) Then
-                        ComboValueReader2.Focus(tb)
+                        ControlFocuser.Focus(tb)
                         Exit Sub
                     End If
                     VisibilitySetter.SetVisible(tb.ListView, GetInt(531220) <> 0)
-                    ComboValueReader2.Focus(txt_Description)
+                    ControlFocuser.Focus(txt_Description)
                     Exit Sub
                 End If
                 If ControlKeyChecker.IsModifierDown(e) And CInt(KeyCodeReader.GetKeyCode(e)) = GetInt(531224) Then
                     ' origin1 gets one value when txt_CrorDbAcc01 holds focus as the modifier
                     ' chord is pressed, and another in every other case.
-                    If ControlValidity.HasFocus(txt_CrorDbAcc01) Or ControlValidity.HasFocus(txt_CrorDbAcc01) Or ControlValidity.HasFocus(txt_CrorDbAcc01) Or ControlValidity.HasFocus(txt_CrorDbAcc01) Or ControlValidity.HasFocus(txt_CrorDbAcc01) Then
+                    If ControlFocusChecker.HasFocus(txt_CrorDbAcc01) Or ControlFocusChecker.HasFocus(txt_CrorDbAcc01) Or ControlFocusChecker.HasFocus(txt_CrorDbAcc01) Or ControlFocusChecker.HasFocus(txt_CrorDbAcc01) Or ControlFocusChecker.HasFocus(txt_CrorDbAcc01) Then
                         origin1 = GetInt(531228)
                         Exit Sub
                     End If
@@ -401,9 +401,9 @@ Partial Public Class Frm_MultiVoucher
             Dim box As Microsoft.Web.WebUtil.WebTextBox = CType(sender, Microsoft.Web.WebUtil.WebTextBox)
             If (CInt(KeyCodeReader.GetKeyCode(e)) = GetInt(531244) Or CInt(KeyCodeReader.GetKeyCode(e)) = GetInt(531248)) And CompareString(StringConverter2.AsString(TextBoxReader.GetText(box)), "", GetInt(531252) <> 0) <> GetInt(531256) Then
                 Try
-                    If CompareString(ControlLookup.GetTag(box), GetString2(597165), GetInt(531260) <> 0) = GetInt(531264) And (openfile = GetInt(531268) Or openfile = GetInt(531272)) And CompareString(StringConverter2.AsString(ValueConverter.Convert(ValueCombiner.GetSubItemText(ItemSelector.GetSubItems(IndexGetter.GetAt(ListViewItemsGetter.GetItems(box.ListView), GetInt(531276))), GetInt(531280)))), GetString2(77933), GetInt(531284) <> 0) = GetInt(531288) And CInt(KeyCodeReader.GetKeyCode(e)) = GetInt(531292) Then
+                    If CompareString(ControlLookup.GetTag(box), GetString2(597165), GetInt(531260) <> 0) = GetInt(531264) And (openfile = GetInt(531268) Or openfile = GetInt(531272)) And CompareString(StringConverter2.AsString(ValueConverter.Convert(SubItemTextReader.GetSubItemText(SubItemsReader.GetSubItems(IndexGetter.GetAt(ListViewItemsGetter.GetItems(box.ListView), GetInt(531276))), GetInt(531280)))), GetString2(77933), GetInt(531284) <> 0) = GetInt(531288) And CInt(KeyCodeReader.GetKeyCode(e)) = GetInt(531292) Then
                         AppSettings.HelpTooltip.ShowToolTip(box, GetString2(146469), GetString2(602100), GetInt(531296), CType(GetInt(531300), ToolTipIcon))
-                        ComboValueReader2.Focus(box)
+                        ControlFocuser.Focus(box)
                         Exit Sub
                     End If
                     If openfile = GetInt(531304) Then
@@ -425,21 +425,21 @@ Partial Public Class Frm_MultiVoucher
                 End Try
             Else
                 If (CInt(KeyCodeReader.GetKeyCode(e)) = GetInt(531340) Or CInt(KeyCodeReader.GetKeyCode(e)) = GetInt(531344)) And CompareString(StringConverter2.AsString(TextBoxReader.GetText(box)), "", GetInt(531348) <> 0) = GetInt(531352) Then
-                    If CompareString(ControlLookup.GetTag(box), GetString2(597165), GetInt(531356) <> 0) = GetInt(531360) And (openfile = GetInt(531364) Or openfile = GetInt(531368)) And CompareString(StringConverter2.AsString(ValueConverter.Convert(ValueCombiner.GetSubItemText(ItemSelector.GetSubItems(IndexGetter.GetAt(ListViewItemsGetter.GetItems(box.ListView), GetInt(531372))), GetInt(531376)))), GetString2(45514), GetInt(531380) <> 0) = GetInt(531384) And CInt(KeyCodeReader.GetKeyCode(e)) = GetInt(531388) Then
+                    If CompareString(ControlLookup.GetTag(box), GetString2(597165), GetInt(531356) <> 0) = GetInt(531360) And (openfile = GetInt(531364) Or openfile = GetInt(531368)) And CompareString(StringConverter2.AsString(ValueConverter.Convert(SubItemTextReader.GetSubItemText(SubItemsReader.GetSubItems(IndexGetter.GetAt(ListViewItemsGetter.GetItems(box.ListView), GetInt(531372))), GetInt(531376)))), GetString2(45514), GetInt(531380) <> 0) = GetInt(531384) And CInt(KeyCodeReader.GetKeyCode(e)) = GetInt(531388) Then
                         AppSettings.HelpTooltip.ShowToolTip(box, GetString2(146469), GetString2(602100), GetInt(531392), CType(GetInt(531396), ToolTipIcon))
-                        ComboValueReader2.Focus(box)
+                        ControlFocuser.Focus(box)
                         Exit Sub
                     End If
                     If openfile = GetInt(531400) Or openfile = GetInt(531404) Or openfile = GetInt(531408) Or CompareString(ControlLookup.GetTag(box), GetString2(597196), GetInt(531412) <> 0) = GetInt(531416) Or CompareString(ControlLookup.GetTag(box), GetString2(597165), GetInt(531420) <> 0) = GetInt(531424) Then
-                        ComboValueReader2.Focus(box)
+                        ControlFocuser.Focus(box)
                         Exit Sub
                     End If
                     VisibilitySetter.SetVisible(box.ListView, GetInt(531428) <> 0)
-                    ComboValueReader2.Focus(txt_Description)
+                    ControlFocuser.Focus(txt_Description)
                     Exit Sub
                 End If
                 If ControlKeyChecker.IsModifierDown(e) And CInt(KeyCodeReader.GetKeyCode(e)) = GetInt(531432) Then
-                    If ControlValidity.HasFocus(txt_CrorDbAcc01) Or ControlValidity.HasFocus(txt_CrorDbAcc01) Or ControlValidity.HasFocus(txt_CrorDbAcc01) Or ControlValidity.HasFocus(txt_CrorDbAcc01) Or ControlValidity.HasFocus(txt_CrorDbAcc01) Then
+                    If ControlFocusChecker.HasFocus(txt_CrorDbAcc01) Or ControlFocusChecker.HasFocus(txt_CrorDbAcc01) Or ControlFocusChecker.HasFocus(txt_CrorDbAcc01) Or ControlFocusChecker.HasFocus(txt_CrorDbAcc01) Or ControlFocusChecker.HasFocus(txt_CrorDbAcc01) Then
                         origin1 = GetInt(531436)
                         Exit Sub
                     End If

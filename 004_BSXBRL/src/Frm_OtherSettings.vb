@@ -287,7 +287,7 @@ Public Class Frm_OtherSettings
             Call Remo.InitialiseConn(AppSettings.ReportSubtitle, AppSettings.ReportFileName & AppSettings.InputFile, AppPaths2.sys_config_param, 13)
             ' A failure is any result other than 1 or a non-blank LastMessage. It is only shown to
             ' the user; AppSettings is still updated and the form still closes.
-            If Not CBool(Remo.ExecuteNonQueryNew(AppSettings.ReportSubtitle, CommandArgs.GetCommandText(RELsql), AppSettings.LastMessage, Nothing) = 1 And StringConverter2.AsString(AppSettings.LastMessage) = "") Then
+            If Not CBool(Remo.ExecuteNonQueryNew(AppSettings.ReportSubtitle, CommandTextReader.GetCommandText(RELsql), AppSettings.LastMessage, Nothing) = 1 And StringConverter2.AsString(AppSettings.LastMessage) = "") Then
                 Dim dialogmsg As DialogResult
                 dialogmsg = MessageBox.Show(AppSettings.LastMessage)
             End If

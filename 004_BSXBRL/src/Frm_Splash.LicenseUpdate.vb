@@ -24,16 +24,16 @@ Partial Public Class Frm_Splash
                 Return str_ReturnMessage
             End Try
 
-            int_TotalCount = IntValueCaster.ToInteger(Decoder.GetValue(NodeAccessor2.GetNodeText(XmlQuery.SelectNodes(xmlUpdatedDoc, ManifestDataHolder.GetString2(283862)), ManifestKeyHolder.GetInt(172256))))
-            int_emailCount = IntValueCaster.ToInteger(Decoder.GetValue(NodeAccessor2.GetNodeText(XmlQuery.SelectNodes(xmlUpdatedDoc, ManifestDataHolder.GetString2(283889)), ManifestKeyHolder.GetInt(172260))))
+            int_TotalCount = IntValueCaster.ToInteger(XmlNodeTextReader.GetValue(NodeAccessor2.GetNodeText(XmlQuery.SelectNodes(xmlUpdatedDoc, ManifestDataHolder.GetString2(283862)), ManifestKeyHolder.GetInt(172256))))
+            int_emailCount = IntValueCaster.ToInteger(XmlNodeTextReader.GetValue(NodeAccessor2.GetNodeText(XmlQuery.SelectNodes(xmlUpdatedDoc, ManifestDataHolder.GetString2(283889)), ManifestKeyHolder.GetInt(172260))))
             Dim ArrReturnValues(ManifestKeyHolder.GetInt(172264) - 1) As String
             ArrReturnValues(ManifestKeyHolder.GetInt(172268)) = IndexFormatter.ToText(int_TotalCount)
             ArrReturnValues(ManifestKeyHolder.GetInt(172272)) = ManifestDataHolder.GetString2(4308)
             ArrReturnValues(ManifestKeyHolder.GetInt(172276)) = IndexFormatter.ToText(int_emailCount)
             ArrReturnValues(ManifestKeyHolder.GetInt(172280)) = ManifestDataHolder.GetString2(4308)
-            ArrReturnValues(ManifestKeyHolder.GetInt(172284)) = StringConverter2.AsString(ComboValueReader.ReadValue(MachineInfoProvider.GetHostAddress()))
+            ArrReturnValues(ManifestKeyHolder.GetInt(172284)) = StringConverter2.AsString(UpperCaseConverter.ReadValue(MachineInfoProvider.GetHostAddress()))
             ArrReturnValues(ManifestKeyHolder.GetInt(172288)) = ManifestDataHolder.GetString2(4308)
-            ArrReturnValues(ManifestKeyHolder.GetInt(172292)) = ComboValueReader.ReadValue(TextConverter.Normalize(AppPaths2.GetApplicationPath()))
+            ArrReturnValues(ManifestKeyHolder.GetInt(172292)) = UpperCaseConverter.ReadValue(TextConverter.Normalize(AppPaths2.GetApplicationPath()))
             str_ReturnMessage = ArrayJoiner.JoinValues(ArrReturnValues)
         Catch ex As Exception
             str_ReturnMessage = ""
@@ -69,8 +69,8 @@ Partial Public Class Frm_Splash
             End Try
 
             'Get Major and Minor Version Value
-            intUpdMajVerVal = IntValueCaster.ToInteger(Decoder.GetValue(NodeAccessor2.GetNodeText(XmlQuery.SelectNodes(xmlUpdatedDoc, ManifestDataHolder.GetString2(283862)), ManifestKeyHolder.GetInt(172656))))
-            intUpdMinVerVal = IntValueCaster.ToInteger(Decoder.GetValue(NodeAccessor2.GetNodeText(XmlQuery.SelectNodes(xmlUpdatedDoc, ManifestDataHolder.GetString2(283889)), ManifestKeyHolder.GetInt(172660))))
+            intUpdMajVerVal = IntValueCaster.ToInteger(XmlNodeTextReader.GetValue(NodeAccessor2.GetNodeText(XmlQuery.SelectNodes(xmlUpdatedDoc, ManifestDataHolder.GetString2(283862)), ManifestKeyHolder.GetInt(172656))))
+            intUpdMinVerVal = IntValueCaster.ToInteger(XmlNodeTextReader.GetValue(NodeAccessor2.GetNodeText(XmlQuery.SelectNodes(xmlUpdatedDoc, ManifestDataHolder.GetString2(283889)), ManifestKeyHolder.GetInt(172660))))
 
             Dim currMajorNodes As XmlNodeList = XmlQuery.SelectNodes(xmlCurrentDoc, ManifestDataHolder.GetString2(283862))
             intCurrMajVerVal = AppSettings.ColumnWidthMin
@@ -99,7 +99,7 @@ Partial Public Class Frm_Splash
             If FileChecker.Exists(FilterBuilder.BuildFilter(AppPaths2.GetApplicationPath(), ManifestDataHolder.GetString2(279014))) Then
                 Dim xmlLicenseDetails As XmlDocument = XmlDocumentFactory.CreateXmlDocument()
                 XmlLoader.Load(xmlLicenseDetails, FilterBuilder.BuildFilter(AppPaths2.GetApplicationPath(), ManifestDataHolder.GetString2(279014)))
-                str_RetLicenceType = StringConverter2.AsString(Decoder.GetValue(NodeAccessor2.GetNodeText(XmlQuery.SelectNodes(xmlLicenseDetails, ManifestDataHolder.GetString2(283981)), ManifestKeyHolder.GetInt(172304))))
+                str_RetLicenceType = StringConverter2.AsString(XmlNodeTextReader.GetValue(NodeAccessor2.GetNodeText(XmlQuery.SelectNodes(xmlLicenseDetails, ManifestDataHolder.GetString2(283981)), ManifestKeyHolder.GetInt(172304))))
                 If App.StringComparer.CompareString(str_RetLicenceType, ManifestDataHolder.GetString2(283996), ManifestKeyHolder.GetInt(172308) <> 0) = 0 Then
                     XBRL.Type = CType(ManifestKeyHolder.GetInt(172312), XBRL.XBRLType)
                     DetermineActivation = ManifestKeyHolder.GetInt(172316) <> 0
@@ -171,11 +171,11 @@ Partial Public Class Frm_Splash
                 altRemot.InitialiseConn(AppSettings.ReportSubtitle, ArrayJoiner.JoinValues(arrAltConn), AppPaths2.GetApplicationPath(), ManifestKeyHolder.GetInt(172444))
 
                 str_SelectQuery = ManifestDataHolder.GetString2(284240)
-                If Not BoolConverter2.ToBool(BoolConverter.AndValues(Coalesce.CompareEqual(altRemot.ExecuteNonQueryNew(AppSettings.ReportSubtitle, str_SelectQuery, AppSettings.LastMessage, Nothing), ManifestKeyHolder.GetInt(172448), ManifestKeyHolder.GetInt(172452) <> 0), App.StringComparer.CompareString(StringConverter2.AsString(AppSettings.LastMessage), "", ManifestKeyHolder.GetInt(172456) <> 0) = ManifestKeyHolder.GetInt(172460))) Then
+                If Not BoolConverter2.ToBool(BoolConverter.AndValues(OperatorEqualityComparer.CompareEqual(altRemot.ExecuteNonQueryNew(AppSettings.ReportSubtitle, str_SelectQuery, AppSettings.LastMessage, Nothing), ManifestKeyHolder.GetInt(172448), ManifestKeyHolder.GetInt(172452) <> 0), App.StringComparer.CompareString(StringConverter2.AsString(AppSettings.LastMessage), "", ManifestKeyHolder.GetInt(172456) <> 0) = ManifestKeyHolder.GetInt(172460))) Then
                     Dim dlgResult As DialogResult = MessageDisplayer.Show(AppSettings.LastMessage)
                 End If
                 str_SelectQuery = ManifestDataHolder.GetString2(284283)
-                If Not BoolConverter2.ToBool(BoolConverter.AndValues(Coalesce.CompareEqual(altRemot.ExecuteNonQueryNew(AppSettings.ReportSubtitle, str_SelectQuery, AppSettings.LastMessage, Nothing), ManifestKeyHolder.GetInt(172464), ManifestKeyHolder.GetInt(172468) <> 0), App.StringComparer.CompareString(StringConverter2.AsString(AppSettings.LastMessage), "", ManifestKeyHolder.GetInt(172472) <> 0) = ManifestKeyHolder.GetInt(172476))) Then
+                If Not BoolConverter2.ToBool(BoolConverter.AndValues(OperatorEqualityComparer.CompareEqual(altRemot.ExecuteNonQueryNew(AppSettings.ReportSubtitle, str_SelectQuery, AppSettings.LastMessage, Nothing), ManifestKeyHolder.GetInt(172464), ManifestKeyHolder.GetInt(172468) <> 0), App.StringComparer.CompareString(StringConverter2.AsString(AppSettings.LastMessage), "", ManifestKeyHolder.GetInt(172472) <> 0) = ManifestKeyHolder.GetInt(172476))) Then
                     Dim dlgResult As DialogResult = MessageDisplayer.Show(AppSettings.LastMessage)
                 End If
 
@@ -186,7 +186,7 @@ Partial Public Class Frm_Splash
                 arrQuery(ManifestKeyHolder.GetInt(172496)) = AppSettings.UserName
                 arrQuery(ManifestKeyHolder.GetInt(172500)) = ManifestDataHolder.GetString2(284328)
                 Dim locQuery As String = ArrayJoiner.JoinValues(arrQuery)
-                If Not BoolConverter2.ToBool(BoolConverter.AndValues(Coalesce.CompareEqual(Remot.ExecuteNonQueryNew(AppSettings.ReportSubtitle, locQuery, AppSettings.LastMessage, Nothing), ManifestKeyHolder.GetInt(172504), ManifestKeyHolder.GetInt(172508) <> 0), App.StringComparer.CompareString(StringConverter2.AsString(AppSettings.LastMessage), "", ManifestKeyHolder.GetInt(172512) <> 0) = ManifestKeyHolder.GetInt(172516))) Then
+                If Not BoolConverter2.ToBool(BoolConverter.AndValues(OperatorEqualityComparer.CompareEqual(Remot.ExecuteNonQueryNew(AppSettings.ReportSubtitle, locQuery, AppSettings.LastMessage, Nothing), ManifestKeyHolder.GetInt(172504), ManifestKeyHolder.GetInt(172508) <> 0), App.StringComparer.CompareString(StringConverter2.AsString(AppSettings.LastMessage), "", ManifestKeyHolder.GetInt(172512) <> 0) = ManifestKeyHolder.GetInt(172516))) Then
                     Dim dlgResult As DialogResult = MessageDisplayer.Show(AppSettings.LastMessage)
                 End If
 
@@ -205,7 +205,7 @@ Partial Public Class Frm_Splash
                 arrAltQuery(ManifestKeyHolder.GetInt(172564)) = AppSettings.UserName
                 arrAltQuery(ManifestKeyHolder.GetInt(172568)) = ManifestDataHolder.GetString2(284393)
                 locQuery = ArrayJoiner.JoinValues(arrAltQuery)
-                If Not BoolConverter2.ToBool(BoolConverter.AndValues(Coalesce.CompareEqual(Remot.ExecuteNonQueryNew(AppSettings.ReportSubtitle, locQuery, AppSettings.LastMessage, Nothing), ManifestKeyHolder.GetInt(172572), ManifestKeyHolder.GetInt(172576) <> 0), App.StringComparer.CompareString(StringConverter2.AsString(AppSettings.LastMessage), "", ManifestKeyHolder.GetInt(172580) <> 0) = ManifestKeyHolder.GetInt(172584))) Then
+                If Not BoolConverter2.ToBool(BoolConverter.AndValues(OperatorEqualityComparer.CompareEqual(Remot.ExecuteNonQueryNew(AppSettings.ReportSubtitle, locQuery, AppSettings.LastMessage, Nothing), ManifestKeyHolder.GetInt(172572), ManifestKeyHolder.GetInt(172576) <> 0), App.StringComparer.CompareString(StringConverter2.AsString(AppSettings.LastMessage), "", ManifestKeyHolder.GetInt(172580) <> 0) = ManifestKeyHolder.GetInt(172584))) Then
                     Dim dlgResult As DialogResult = MessageDisplayer.Show(AppSettings.LastMessage)
                 End If
 
@@ -234,7 +234,7 @@ Partial Public Class Frm_Splash
             End Try
 
             Do
-                ApplicationExiter.ProcessEvents()
+                PendingEventsProcessor.ProcessEvents()
             Loop While Not _registrationChecked
 
             _progressValue = _progressValue + _progressStep
@@ -301,9 +301,9 @@ Partial Public Class Frm_Splash
 
     Private Sub CheckLicense()
         GridRefresher.RefreshForm(Me)
-        ApplicationExiter.ProcessEvents()
-        MessageDisplay.SetProgress(ManifestKeyHolder.GetInt(172624))
-        ApplicationExiter.ProcessEvents()
+        PendingEventsProcessor.ProcessEvents()
+        ThreadSleepHelper.SetProgress(ManifestKeyHolder.GetInt(172624))
+        PendingEventsProcessor.ProcessEvents()
         LoadAssemblyInfo()
         CheckDirectoryExists()
         Try
@@ -461,7 +461,7 @@ WaitForSplash:
         If Not Checks.Contains(str_RegkeyName, ManifestDataHolder.GetString2(3022)) Then
             str_RegkeyName = FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(3022), str_RegkeyName)
         End If
-        Dim str_RegkeyValue As String = StringReplacer2.Extract(str_RegkeyName, ManifestKeyHolder.GetInt(172724), CountChecker.GetLength(str_RegkeyName) - ManifestKeyHolder.GetInt(172728))
+        Dim str_RegkeyValue As String = SubstringExtractor.Extract(str_RegkeyName, ManifestKeyHolder.GetInt(172724), CountChecker.GetLength(str_RegkeyName) - ManifestKeyHolder.GetInt(172728))
 
         Try
             RegistryKeyDeleter.DeleteSubKeyTree(Microsoft.Win32.Registry.CurrentUser, FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(272945), str_RegkeyName))
@@ -552,7 +552,7 @@ WaitForSplash:
             CommandTimeoutSetter.SetTimeout(_dbCommand, ManifestKeyHolder.GetInt(172796))
             CommandTypeSetter.SetType(_dbCommand, CType(ManifestKeyHolder.GetInt(172800), CommandType))
             _dataSet = DataSetFactory.CreateDataSet()
-            remotServ.GetDataSet(AppSettings.ReportSubtitle, CommandArgs.Serialize(_dbCommand), AppSettings.LastMessage, _dataSet, ManifestDataHolder.GetString2(115760))
+            remotServ.GetDataSet(AppSettings.ReportSubtitle, CommandTextReader.Serialize(_dbCommand), AppSettings.LastMessage, _dataSet, ManifestDataHolder.GetString2(115760))
         Catch ex As Exception
         End Try
     End Sub

@@ -19,8 +19,8 @@ Partial Public Class Frm_Splash
             Dim StrQuery As String
             ' FilePath drops a fixed number of characters from the end of the file text, measured
             ' by CountChecker.Count.
-            Dim FilePath As String = AppHelpers.StringReplacer2.Slice(AppHelpers.StringConverter2.AsString(MainFilePath), AppHelpers.EnumLookup.GetInt(172808), AppHelpers.CountChecker.Count(AppHelpers.StringConverter2.AsString(MainFilePath)) - AppHelpers.EnumLookup.GetInt(172812))
-            Dim StrFilePath As String = AppHelpers.StringReplacer2.Slice(AppHelpers.StringConverter2.AsString(MainFilePath), AppHelpers.EnumLookup.GetInt(172816), AppHelpers.IndexFinder.IndexOf(MainFilePath, AppHelpers.ManifestDataHolder.GetString2(285665)))
+            Dim FilePath As String = AppHelpers.SubstringExtractor.Slice(AppHelpers.StringConverter2.AsString(MainFilePath), AppHelpers.EnumLookup.GetInt(172808), AppHelpers.CountChecker.Count(AppHelpers.StringConverter2.AsString(MainFilePath)) - AppHelpers.EnumLookup.GetInt(172812))
+            Dim StrFilePath As String = AppHelpers.SubstringExtractor.Slice(AppHelpers.StringConverter2.AsString(MainFilePath), AppHelpers.EnumLookup.GetInt(172816), AppHelpers.IndexFinder.IndexOf(MainFilePath, AppHelpers.ManifestDataHolder.GetString2(285665)))
             Dim SourcePath As String = MainFilePath
             Dim Separators As Char() = New Char(AppHelpers.EnumLookup.GetInt(172820) - 1) {}
             Separators(AppHelpers.EnumLookup.GetInt(172824)) = ChrW(AppHelpers.EnumLookup.GetInt(172828))
@@ -42,7 +42,7 @@ Partial Public Class Frm_Splash
                 Result = AppHelpers.MessageBoxHelper.Show(AppHelpers.FilterBuilder.BuildFilter(_registrationKey, AppHelpers.ManifestDataHolder.GetString2(285668)), CType(AppHelpers.EnumLookup.GetInt(172848), MsgBoxStyle), AppHelpers.ManifestDataHolder.GetString2(280266))
                 Select Case Result
                     Case AppHelpers.EnumLookup.GetInt(172852)
-                        Dim ds As DataTable = AppHelpers.ConnectionFactory.CreateTable()
+                        Dim ds As DataTable = AppHelpers.DataTableFactory.CreateTable()
                         ' Single quotes in the key are doubled so the key stays inside its quoted
                         ' SQL literal.
                         objRemoteServerRemote.GetDataTable(AppHelpers.AppSettings.Connection, AppHelpers.FilterBuilder3.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(285755), Replace(StrFile, "'", "''"), AppHelpers.ManifestDataHolder.GetString2(12688)), AppHelpers.AppSettings.ConnectionStatus, ds, AppHelpers.ManifestDataHolder.GetString2(5448))
@@ -75,7 +75,7 @@ Partial Public Class Frm_Splash
                             ' ConnectionStatus is shown when the combined check on the write
                             ' result and the status text fails. Configuration below still runs
                             ' either way.
-                            If Not AppHelpers.BoolConverter2.ToBoolean(AppHelpers.BoolConverter.Combine(AppHelpers.Coalesce.Compare(objRemoteServerRemote.ExecuteNonQueryNew(AppHelpers.AppSettings.Connection, StrQuery, AppHelpers.AppSettings.ConnectionStatus, Nothing), AppHelpers.EnumLookup.GetInt(172908), AppHelpers.EnumLookup.GetInt(172912) <> 0), AppHelpers.StringComparer.CompareString(AppHelpers.StringConverter2.AsString(AppHelpers.AppSettings.ConnectionStatus), "", AppHelpers.EnumLookup.GetInt(172916) <> 0) = AppHelpers.EnumLookup.GetInt(172920))) Then
+                            If Not AppHelpers.BoolConverter2.ToBoolean(AppHelpers.BoolConverter.Combine(AppHelpers.OperatorEqualityComparer.Compare(objRemoteServerRemote.ExecuteNonQueryNew(AppHelpers.AppSettings.Connection, StrQuery, AppHelpers.AppSettings.ConnectionStatus, Nothing), AppHelpers.EnumLookup.GetInt(172908), AppHelpers.EnumLookup.GetInt(172912) <> 0), AppHelpers.StringComparer.CompareString(AppHelpers.StringConverter2.AsString(AppHelpers.AppSettings.ConnectionStatus), "", AppHelpers.EnumLookup.GetInt(172916) <> 0) = AppHelpers.EnumLookup.GetInt(172920))) Then
                                 Dim MsgResult As DialogResult = AppHelpers.MessageDisplayer.Show(AppHelpers.AppSettings.ConnectionStatus)
                             End If
                             ' This runs even when the write above reported a problem.
@@ -103,7 +103,7 @@ Partial Public Class Frm_Splash
                     ' This query ends with its own closing fragment and uses UpdateID only once.
                     QueryParts(AppHelpers.EnumLookup.GetInt(172960)) = AppHelpers.ManifestDataHolder.GetString2(286016)
                     StrQuery = AppHelpers.ArrayJoiner.JoinValues(QueryParts)
-                    If Not AppHelpers.BoolConverter2.ToBoolean(AppHelpers.BoolConverter.Combine(AppHelpers.Coalesce.Compare(objRemoteServerRemote.ExecuteNonQueryNew(AppHelpers.AppSettings.Connection, StrQuery, AppHelpers.AppSettings.ConnectionStatus, Nothing), AppHelpers.EnumLookup.GetInt(172964), AppHelpers.EnumLookup.GetInt(172968) <> 0), AppHelpers.StringComparer.CompareString(AppHelpers.StringConverter2.AsString(AppHelpers.AppSettings.ConnectionStatus), "", AppHelpers.EnumLookup.GetInt(172972) <> 0) = AppHelpers.EnumLookup.GetInt(172976))) Then
+                    If Not AppHelpers.BoolConverter2.ToBoolean(AppHelpers.BoolConverter.Combine(AppHelpers.OperatorEqualityComparer.Compare(objRemoteServerRemote.ExecuteNonQueryNew(AppHelpers.AppSettings.Connection, StrQuery, AppHelpers.AppSettings.ConnectionStatus, Nothing), AppHelpers.EnumLookup.GetInt(172964), AppHelpers.EnumLookup.GetInt(172968) <> 0), AppHelpers.StringComparer.CompareString(AppHelpers.StringConverter2.AsString(AppHelpers.AppSettings.ConnectionStatus), "", AppHelpers.EnumLookup.GetInt(172972) <> 0) = AppHelpers.EnumLookup.GetInt(172976))) Then
                         Dim MsgResult As DialogResult = AppHelpers.MessageDisplayer.Show(AppHelpers.AppSettings.ConnectionStatus)
                     End If
                     Dim bConfigured As Boolean = ApplyConfiguration(AppHelpers.CodeConverter.ToNumber(StrCode), UpdateID)
@@ -174,12 +174,12 @@ Partial Public Class Frm_Splash
                             Dim TourStarter As Process = AppHelpers.ProcessStarter.Start(AppHelpers.FilterBuilder.BuildFilter(AppHelpers.AppPaths2.GetDataPath(), AppHelpers.ManifestDataHolder.GetString2(286237)))
                             ' This pause gives the started process time before the script files
                             ' are deleted below.
-                            AppHelpers.MessageDisplay.Wait(AppHelpers.EnumLookup.GetInt(173000))
+                            AppHelpers.ThreadSleepHelper.Wait(AppHelpers.EnumLookup.GetInt(173000))
                         End If
                     Else
                         If AppHelpers.FileChecker.Exists(AppHelpers.FilterBuilder.BuildFilter(AppHelpers.AppPaths2.GetDataPath(), AppHelpers.ManifestDataHolder.GetString2(286157))) Then
                             Dim TourStarter As Process = AppHelpers.ProcessStarter.Start(AppHelpers.FilterBuilder.BuildFilter(AppHelpers.AppPaths2.GetDataPath(), AppHelpers.ManifestDataHolder.GetString2(286157)))
-                            AppHelpers.MessageDisplay.Wait(AppHelpers.EnumLookup.GetInt(173004))
+                            AppHelpers.ThreadSleepHelper.Wait(AppHelpers.EnumLookup.GetInt(173004))
                         End If
                     End If
 
@@ -216,7 +216,7 @@ Partial Public Class Frm_Splash
             ' executeScalarNew is called.
             _dbCommand = AppHelpers.CommandFactory.Create()
             AppHelpers.CommandTextSetter.SetText(_dbCommand, AppHelpers.FilterBuilder3.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(286288), Replace(AppHelpers.SessionState.ToStr(StrFile), "'", "''"), AppHelpers.ManifestDataHolder.GetString2(286381)))
-            If CInt(AppHelpers.IntegerConverter.ToValue(AppHelpers.NumberConverter.Format(AppHelpers.SessionState.Clean(AppHelpers.ValueUnwrapper.GetObject(objRemoteServerRemote.executeScalarNew(AppHelpers.AppSettings.Connection, AppHelpers.CommandArgs.GetText(_dbCommand), AppHelpers.AppSettings.ConnectionStatus, Nothing)))))) > AppHelpers.EnumLookup.GetInt(173012) Then
+            If CInt(AppHelpers.IntegerConverter.ToValue(AppHelpers.NumberConverter.Format(AppHelpers.SessionState.Clean(AppHelpers.ValueUnwrapper.GetObject(objRemoteServerRemote.executeScalarNew(AppHelpers.AppSettings.Connection, AppHelpers.CommandTextReader.GetText(_dbCommand), AppHelpers.AppSettings.ConnectionStatus, Nothing)))))) > AppHelpers.EnumLookup.GetInt(173012) Then
                 Return AppHelpers.EnumLookup.GetInt(173016) <> 0
             End If
             Return AppHelpers.EnumLookup.GetInt(173020) <> 0

@@ -520,7 +520,7 @@ Public Class Frm_SplitEntry
                 GroupBox1.Visible = False
                 ' The flag is raised only for the duration of the isValid call.
                 Isusing_ListView = True
-                Dim b As Boolean = ComboValueReader2.Focus(dgv_split)
+                Dim b As Boolean = ControlFocuser.Focus(dgv_split)
                 Isusing_ListView = False
                 Return
             End If
@@ -530,7 +530,7 @@ Public Class Frm_SplitEntry
             NextCell.Tag = NextCell.Tag
             GroupBox1.Visible = False
             Isusing_ListView = True
-            Dim b As Boolean = ComboValueReader2.Focus(dgv_split)
+            Dim b As Boolean = ControlFocuser.Focus(dgv_split)
             Isusing_ListView = False
         End If
 
@@ -582,7 +582,7 @@ Public Class Frm_SplitEntry
 
             GroupBox1.Visible = False
             Isusing_ListView = True
-            Dim b As Boolean = ComboValueReader2.Focus(dgv_split)
+            Dim b As Boolean = ControlFocuser.Focus(dgv_split)
             Isusing_ListView = False
 
         End If

@@ -27,14 +27,14 @@ Partial Public Class Frm_TangibleAsstets
                         ' marker itself. The kept part is the slice up to that index. The constant
                         ' is added only when the tail reaches the threshold.
                         If NumberConverter.Format(StringSlicer.Substring(strcntx, CharIndexFinder.IndexOf(strcntx, ManifestDataHolder.GetString2(3022)))) >= ManifestKeyHolder.GetConstant(46384) Then
-                            ComputeAdjustedValue = NumberConverter.Format(StringReplacer2.Slice(strcntx, ManifestKeyHolder.GetInt(46392), CharIndexFinder.IndexOf(strcntx, ManifestDataHolder.GetString2(3022)))) + ManifestKeyHolder.GetConstant(46396)
+                            ComputeAdjustedValue = NumberConverter.Format(SubstringExtractor.Slice(strcntx, ManifestKeyHolder.GetInt(46392), CharIndexFinder.IndexOf(strcntx, ManifestDataHolder.GetString2(3022)))) + ManifestKeyHolder.GetConstant(46396)
                         Else
-                            ComputeAdjustedValue = NumberConverter.Format(StringReplacer2.Slice(strcntx, ManifestKeyHolder.GetInt(46404), CharIndexFinder.IndexOf(strcntx, ManifestDataHolder.GetString2(3022))))
+                            ComputeAdjustedValue = NumberConverter.Format(SubstringExtractor.Slice(strcntx, ManifestKeyHolder.GetInt(46404), CharIndexFinder.IndexOf(strcntx, ManifestDataHolder.GetString2(3022))))
                         End If
                     ElseIf NumberConverter.Format(StringSlicer.Substring(strcntx, CharIndexFinder.IndexOf(strcntx, ManifestDataHolder.GetString2(3022)))) >= ManifestKeyHolder.GetConstant(46408) Then
-                        ComputeAdjustedValue = NumberConverter.Format(StringReplacer2.Slice(strcntx, ManifestKeyHolder.GetInt(46416), CharIndexFinder.IndexOf(strcntx, ManifestDataHolder.GetString2(3022)))) - ManifestKeyHolder.GetConstant(46420)
+                        ComputeAdjustedValue = NumberConverter.Format(SubstringExtractor.Slice(strcntx, ManifestKeyHolder.GetInt(46416), CharIndexFinder.IndexOf(strcntx, ManifestDataHolder.GetString2(3022)))) - ManifestKeyHolder.GetConstant(46420)
                     Else
-                        ComputeAdjustedValue = NumberConverter.Format(StringReplacer2.Slice(strcntx, ManifestKeyHolder.GetInt(46428), CharIndexFinder.IndexOf(strcntx, ManifestDataHolder.GetString2(3022))))
+                        ComputeAdjustedValue = NumberConverter.Format(SubstringExtractor.Slice(strcntx, ManifestKeyHolder.GetInt(46428), CharIndexFinder.IndexOf(strcntx, ManifestDataHolder.GetString2(3022))))
                     End If
                 Else
                     ' With no marker in the text, the value is converted as it stands and nothing
@@ -51,14 +51,14 @@ Partial Public Class Frm_TangibleAsstets
 
                     If NumberConverter.Format(strcntx) >= ManifestKeyHolder.GetConstant(46440) Then
                         If NumberConverter.Format(StringSlicer.Substring(strcntx, CharIndexFinder.IndexOf(strcntx, ManifestDataHolder.GetString2(3022)))) >= ManifestKeyHolder.GetConstant(46448) Then
-                            ComputeAdjustedValue = (NumberConverter.Format(StringReplacer2.Slice(strcntx, ManifestKeyHolder.GetInt(46456), CharIndexFinder.IndexOf(strcntx, ManifestDataHolder.GetString2(3022)))) + ManifestKeyHolder.GetConstant(46460)) / ManifestKeyHolder.GetConstant(46468)
+                            ComputeAdjustedValue = (NumberConverter.Format(SubstringExtractor.Slice(strcntx, ManifestKeyHolder.GetInt(46456), CharIndexFinder.IndexOf(strcntx, ManifestDataHolder.GetString2(3022)))) + ManifestKeyHolder.GetConstant(46460)) / ManifestKeyHolder.GetConstant(46468)
                         Else
-                            ComputeAdjustedValue = NumberConverter.Format(StringReplacer2.Slice(strcntx, ManifestKeyHolder.GetInt(46476), CharIndexFinder.IndexOf(strcntx, ManifestDataHolder.GetString2(3022)))) / ManifestKeyHolder.GetConstant(46480)
+                            ComputeAdjustedValue = NumberConverter.Format(SubstringExtractor.Slice(strcntx, ManifestKeyHolder.GetInt(46476), CharIndexFinder.IndexOf(strcntx, ManifestDataHolder.GetString2(3022)))) / ManifestKeyHolder.GetConstant(46480)
                         End If
                     ElseIf NumberConverter.Format(StringSlicer.Substring(strcntx, CharIndexFinder.IndexOf(strcntx, ManifestDataHolder.GetString2(3022)))) >= ManifestKeyHolder.GetConstant(46488) Then
-                        ComputeAdjustedValue = (NumberConverter.Format(StringReplacer2.Slice(strcntx, ManifestKeyHolder.GetInt(46496), CharIndexFinder.IndexOf(strcntx, ManifestDataHolder.GetString2(3022)))) - ManifestKeyHolder.GetConstant(46500)) / ManifestKeyHolder.GetConstant(46508)
+                        ComputeAdjustedValue = (NumberConverter.Format(SubstringExtractor.Slice(strcntx, ManifestKeyHolder.GetInt(46496), CharIndexFinder.IndexOf(strcntx, ManifestDataHolder.GetString2(3022)))) - ManifestKeyHolder.GetConstant(46500)) / ManifestKeyHolder.GetConstant(46508)
                     Else
-                        ComputeAdjustedValue = NumberConverter.Format(StringReplacer2.Slice(strcntx, ManifestKeyHolder.GetInt(46516), CharIndexFinder.IndexOf(strcntx, ManifestDataHolder.GetString2(3022)))) / ManifestKeyHolder.GetConstant(46520)
+                        ComputeAdjustedValue = NumberConverter.Format(SubstringExtractor.Slice(strcntx, ManifestKeyHolder.GetInt(46516), CharIndexFinder.IndexOf(strcntx, ManifestDataHolder.GetString2(3022)))) / ManifestKeyHolder.GetConstant(46520)
                     End If
                 Else
                     ComputeAdjustedValue = NumberConverter.Format(strcntx) / ManifestKeyHolder.GetConstant(46528)
@@ -71,14 +71,14 @@ Partial Public Class Frm_TangibleAsstets
 
                 If NumberConverter.Format(strcntx) >= ManifestKeyHolder.GetConstant(46544) Then
                     If NumberConverter.Format(StringSlicer.Substring(strcntx, CharIndexFinder.IndexOf(strcntx, ManifestDataHolder.GetString2(3022)))) >= ManifestKeyHolder.GetConstant(46552) Then
-                        ComputeAdjustedValue = NumberConverter.Format(StringReplacer2.Slice(strcntx, ManifestKeyHolder.GetInt(46560), CharIndexFinder.IndexOf(strcntx, ManifestDataHolder.GetString2(3022)))) + ManifestKeyHolder.GetConstant(46564)
+                        ComputeAdjustedValue = NumberConverter.Format(SubstringExtractor.Slice(strcntx, ManifestKeyHolder.GetInt(46560), CharIndexFinder.IndexOf(strcntx, ManifestDataHolder.GetString2(3022)))) + ManifestKeyHolder.GetConstant(46564)
                     Else
-                        ComputeAdjustedValue = NumberConverter.Format(StringReplacer2.Slice(strcntx, ManifestKeyHolder.GetInt(46572), CharIndexFinder.IndexOf(strcntx, ManifestDataHolder.GetString2(3022))))
+                        ComputeAdjustedValue = NumberConverter.Format(SubstringExtractor.Slice(strcntx, ManifestKeyHolder.GetInt(46572), CharIndexFinder.IndexOf(strcntx, ManifestDataHolder.GetString2(3022))))
                     End If
                 ElseIf NumberConverter.Format(StringSlicer.Substring(strcntx, CharIndexFinder.IndexOf(strcntx, ManifestDataHolder.GetString2(3022)))) >= ManifestKeyHolder.GetConstant(46576) Then
-                    ComputeAdjustedValue = NumberConverter.Format(StringReplacer2.Slice(strcntx, ManifestKeyHolder.GetInt(46584), CharIndexFinder.IndexOf(strcntx, ManifestDataHolder.GetString2(3022)))) - ManifestKeyHolder.GetConstant(46588)
+                    ComputeAdjustedValue = NumberConverter.Format(SubstringExtractor.Slice(strcntx, ManifestKeyHolder.GetInt(46584), CharIndexFinder.IndexOf(strcntx, ManifestDataHolder.GetString2(3022)))) - ManifestKeyHolder.GetConstant(46588)
                 Else
-                    ComputeAdjustedValue = NumberConverter.Format(StringReplacer2.Slice(strcntx, ManifestKeyHolder.GetInt(46596), CharIndexFinder.IndexOf(strcntx, ManifestDataHolder.GetString2(3022))))
+                    ComputeAdjustedValue = NumberConverter.Format(SubstringExtractor.Slice(strcntx, ManifestKeyHolder.GetInt(46596), CharIndexFinder.IndexOf(strcntx, ManifestDataHolder.GetString2(3022))))
                 End If
             Else
                 ComputeAdjustedValue = NumberConverter.Format(strcntx)
@@ -92,14 +92,14 @@ Partial Public Class Frm_TangibleAsstets
 
                 If NumberConverter.Format(strcntx) >= ManifestKeyHolder.GetConstant(46608) Then
                     If NumberConverter.Format(StringSlicer.Substring(strcntx, CharIndexFinder.IndexOf(strcntx, ManifestDataHolder.GetString2(3022)))) >= ManifestKeyHolder.GetConstant(46616) Then
-                        ComputeAdjustedValue = (NumberConverter.Format(StringReplacer2.Slice(strcntx, ManifestKeyHolder.GetInt(46624), CharIndexFinder.IndexOf(strcntx, ManifestDataHolder.GetString2(3022)))) + ManifestKeyHolder.GetConstant(46628)) / ManifestKeyHolder.GetConstant(46636)
+                        ComputeAdjustedValue = (NumberConverter.Format(SubstringExtractor.Slice(strcntx, ManifestKeyHolder.GetInt(46624), CharIndexFinder.IndexOf(strcntx, ManifestDataHolder.GetString2(3022)))) + ManifestKeyHolder.GetConstant(46628)) / ManifestKeyHolder.GetConstant(46636)
                     Else
-                        ComputeAdjustedValue = NumberConverter.Format(StringReplacer2.Slice(strcntx, ManifestKeyHolder.GetInt(46644), CharIndexFinder.IndexOf(strcntx, ManifestDataHolder.GetString2(3022)))) / ManifestKeyHolder.GetConstant(46648)
+                        ComputeAdjustedValue = NumberConverter.Format(SubstringExtractor.Slice(strcntx, ManifestKeyHolder.GetInt(46644), CharIndexFinder.IndexOf(strcntx, ManifestDataHolder.GetString2(3022)))) / ManifestKeyHolder.GetConstant(46648)
                     End If
                 ElseIf NumberConverter.Format(StringSlicer.Substring(strcntx, CharIndexFinder.IndexOf(strcntx, ManifestDataHolder.GetString2(3022)))) >= ManifestKeyHolder.GetConstant(46656) Then
-                    ComputeAdjustedValue = (NumberConverter.Format(StringReplacer2.Slice(strcntx, ManifestKeyHolder.GetInt(46664), CharIndexFinder.IndexOf(strcntx, ManifestDataHolder.GetString2(3022)))) - ManifestKeyHolder.GetConstant(46668)) / ManifestKeyHolder.GetConstant(46676)
+                    ComputeAdjustedValue = (NumberConverter.Format(SubstringExtractor.Slice(strcntx, ManifestKeyHolder.GetInt(46664), CharIndexFinder.IndexOf(strcntx, ManifestDataHolder.GetString2(3022)))) - ManifestKeyHolder.GetConstant(46668)) / ManifestKeyHolder.GetConstant(46676)
                 Else
-                    ComputeAdjustedValue = NumberConverter.Format(StringReplacer2.Slice(strcntx, ManifestKeyHolder.GetInt(46684), CharIndexFinder.IndexOf(strcntx, ManifestDataHolder.GetString2(3022)))) / ManifestKeyHolder.GetConstant(46688)
+                    ComputeAdjustedValue = NumberConverter.Format(SubstringExtractor.Slice(strcntx, ManifestKeyHolder.GetInt(46684), CharIndexFinder.IndexOf(strcntx, ManifestDataHolder.GetString2(3022)))) / ManifestKeyHolder.GetConstant(46688)
                 End If
             Else
                 ComputeAdjustedValue = NumberConverter.Format(strcntx) / ManifestKeyHolder.GetConstant(46696)
@@ -120,10 +120,10 @@ Partial Public Class Frm_TangibleAsstets
     Private Sub ToggleSummaryProtection(sender As Object, e As EventArgs) Handles AxSpreadsheet1.SelectionChange
         ' Four columns select one flag value and every other active cell gets the other, so the
         ' flag is rewritten each time this runs.
-        If CellTypeResolver.GetColumn(ActiveRangeGetter.GetActiveCell(AxSpreadsheet1)) = ManifestKeyHolder.GetInt(46708) Or CellTypeResolver.GetColumn(ActiveRangeGetter.GetActiveCell(AxSpreadsheet1)) = ManifestKeyHolder.GetInt(46712) Or CellTypeResolver.GetColumn(ActiveRangeGetter.GetActiveCell(AxSpreadsheet1)) = ManifestKeyHolder.GetInt(46716) Or CellTypeResolver.GetColumn(ActiveRangeGetter.GetActiveCell(AxSpreadsheet1)) = ManifestKeyHolder.GetInt(46720) Then
-            Handler.SetSheetFlag(ComObjectAccess.GetSheetObject(SheetAccessor.GetWorksheet(AxSpreadsheet1)), ManifestKeyHolder.GetInt(46724) <> 0)
+        If RangeColumnInfoReader.GetColumn(ActiveRangeGetter.GetActiveCell(AxSpreadsheet1)) = ManifestKeyHolder.GetInt(46708) Or RangeColumnInfoReader.GetColumn(ActiveRangeGetter.GetActiveCell(AxSpreadsheet1)) = ManifestKeyHolder.GetInt(46712) Or RangeColumnInfoReader.GetColumn(ActiveRangeGetter.GetActiveCell(AxSpreadsheet1)) = ManifestKeyHolder.GetInt(46716) Or RangeColumnInfoReader.GetColumn(ActiveRangeGetter.GetActiveCell(AxSpreadsheet1)) = ManifestKeyHolder.GetInt(46720) Then
+            SheetProtectionToggler.SetSheetFlag(ComObjectAccess.GetSheetObject(SheetAccessor.GetWorksheet(AxSpreadsheet1)), ManifestKeyHolder.GetInt(46724) <> 0)
         Else
-            Handler.SetSheetFlag(ComObjectAccess.GetSheetObject(SheetAccessor.GetWorksheet(AxSpreadsheet1)), ManifestKeyHolder.GetInt(46728) <> 0)
+            SheetProtectionToggler.SetSheetFlag(ComObjectAccess.GetSheetObject(SheetAccessor.GetWorksheet(AxSpreadsheet1)), ManifestKeyHolder.GetInt(46728) <> 0)
         End If
     End Sub
 
@@ -140,7 +140,7 @@ Partial Public Class Frm_TangibleAsstets
             ' The flag on ExcelObj is changed before any writes, and only when it is currently
             ' set.
             If EnabledFlagReader.GetSheetFlag(ComObjectAccess.GetSheetObject(SheetAccessor.GetWorksheet(ExcelObj))) Then
-                Handler.SetSheetFlag(ComObjectAccess.GetSheetObject(SheetAccessor.GetWorksheet(ExcelObj)), ManifestKeyHolder.GetInt(46732) <> 0)
+                SheetProtectionToggler.SetSheetFlag(ComObjectAccess.GetSheetObject(SheetAccessor.GetWorksheet(ExcelObj)), ManifestKeyHolder.GetInt(46732) <> 0)
             End If
             For row As Integer = ManifestKeyHolder.GetInt(46736) To ManifestKeyHolder.GetInt(46748) Step ManifestKeyHolder.GetInt(46744)
                 ' Rows whose source value is empty are skipped, not cleared, so any earlier
@@ -157,7 +157,7 @@ Partial Public Class Frm_TangibleAsstets
         ' These steps sit outside the Try, so the group box is hidden and the sheet refreshed even
         ' when copying fails part-way. Rows copied before the failure stay.
         VisibilitySetter.SetVisible(AiGroupBox, ManifestKeyHolder.GetInt(46756) <> 0)
-        ExcelCleanup.Run(AiGroupBox)
+        ControlRepaintHelper.Run(AiGroupBox)
         ControlRefresher2.RefreshControl(ExcelObj)
     End Sub
 
@@ -169,7 +169,7 @@ Partial Public Class Frm_TangibleAsstets
                 ' The group box goes to a fixed point, so its placement does not follow the form
                 ' size.
                 LocationSetter.SetLocation(AiGroupBox, New Point(ManifestKeyHolder.GetInt(46764), ManifestKeyHolder.GetInt(46768)))
-                ExcelCleanup.Run(ExcelObj)
+                ControlRepaintHelper.Run(ExcelObj)
                 ControlRefresher2.RefreshControl(AiGroupBox)
 
             ElseIf Not CheckBoxStateReader.GetChecked(AiCheckBox) Then
@@ -187,10 +187,10 @@ Partial Public Class Frm_TangibleAsstets
                             ' Each sheet's flag is changed only when it is currently set, and
                             ' always before the clearing writes below.
                             If EnabledFlagReader.GetSheetFlag(ComObjectAccess.GetSheetObject(SheetAccessor.GetWorksheet(Excel_AI))) Then
-                                Handler.SetSheetFlag(ComObjectAccess.GetSheetObject(SheetAccessor.GetWorksheet(Excel_AI)), ManifestKeyHolder.GetInt(46812) <> 0)
+                                SheetProtectionToggler.SetSheetFlag(ComObjectAccess.GetSheetObject(SheetAccessor.GetWorksheet(Excel_AI)), ManifestKeyHolder.GetInt(46812) <> 0)
                             End If
                             If EnabledFlagReader.GetSheetFlag(ComObjectAccess.GetSheetObject(SheetAccessor.GetWorksheet(ExcelObj))) Then
-                                Handler.SetSheetFlag(ComObjectAccess.GetSheetObject(SheetAccessor.GetWorksheet(ExcelObj)), ManifestKeyHolder.GetInt(46816) <> 0)
+                                SheetProtectionToggler.SetSheetFlag(ComObjectAccess.GetSheetObject(SheetAccessor.GetWorksheet(ExcelObj)), ManifestKeyHolder.GetInt(46816) <> 0)
                             End If
 
                             ' The clearing ranges come from their own constants and need not match
@@ -224,7 +224,7 @@ Partial Public Class Frm_TangibleAsstets
 
     Private Sub ResetAiGroup(sender As Object, e As EventArgs) Handles btn_HideGrp.Click
         VisibilitySetter.SetVisible(AiGroupBox, ManifestKeyHolder.GetInt(46856) <> 0)
-        ExcelCleanup.Run(AiGroupBox)
+        ControlRepaintHelper.Run(AiGroupBox)
         ControlRefresher2.RefreshControl(ExcelObj)
         ' The check state is reset only when this single cell on the AI sheet is empty. Other
         ' filled cells do not prevent the reset.
@@ -244,8 +244,8 @@ Partial Public Class Frm_TangibleAsstets
     Private Sub OnSheetKeyDown(sender As Object, e As AxOWC11.ISpreadsheetEventSink_KeyDownEvent) Handles Excel_AI.KeyDown
         ' Only this one key, pressed in one of the three listed columns, sets the flag. Other keys
         ' leave it unchanged.
-        If e.keyCode = ManifestKeyHolder.GetInt(46868) And (CellTypeResolver.GetColumn(ActiveRangeGetter.GetActiveCell(Excel_AI)) = ManifestKeyHolder.GetInt(46872) Or CellTypeResolver.GetColumn(ActiveRangeGetter.GetActiveCell(Excel_AI)) = ManifestKeyHolder.GetInt(46876) Or CellTypeResolver.GetColumn(ActiveRangeGetter.GetActiveCell(Excel_AI)) = ManifestKeyHolder.GetInt(46880)) Then
-            Handler.SetSheetFlag(ComObjectAccess.GetSheetObject(SheetAccessor.GetWorksheet(Excel_AI)), ManifestKeyHolder.GetInt(46884) <> 0)
+        If e.keyCode = ManifestKeyHolder.GetInt(46868) And (RangeColumnInfoReader.GetColumn(ActiveRangeGetter.GetActiveCell(Excel_AI)) = ManifestKeyHolder.GetInt(46872) Or RangeColumnInfoReader.GetColumn(ActiveRangeGetter.GetActiveCell(Excel_AI)) = ManifestKeyHolder.GetInt(46876) Or RangeColumnInfoReader.GetColumn(ActiveRangeGetter.GetActiveCell(Excel_AI)) = ManifestKeyHolder.GetInt(46880)) Then
+            SheetProtectionToggler.SetSheetFlag(ComObjectAccess.GetSheetObject(SheetAccessor.GetWorksheet(Excel_AI)), ManifestKeyHolder.GetInt(46884) <> 0)
         End If
     End Sub
 
@@ -313,49 +313,49 @@ Partial Public Class Frm_TangibleAsstets
                 Exit Sub
             End If
 
-            If CellTypeResolver.GetColumn(ActiveRangeGetter.GetActiveCell(ExcelObj)) = ManifestKeyHolder.GetInt(46940) And KeyCodeReader.GetKeyCode(e) = ManifestKeyHolder.GetInt(46944) Then
+            If RangeColumnInfoReader.GetColumn(ActiveRangeGetter.GetActiveCell(ExcelObj)) = ManifestKeyHolder.GetInt(46940) And KeyCodeReader.GetKeyCode(e) = ManifestKeyHolder.GetInt(46944) Then
                 Exit Sub
             End If
 
-            If ControlValidity.IsActive(Excel_AI) Then
+            If ControlFocusChecker.IsActive(Excel_AI) Then
                 ' A cell counts as locked when it is in one of the listed columns or on the listed
                 ' row. The message and the log entry repeat on every keystroke in such a cell.
-                If CellTypeResolver.GetColumn(ActiveRangeGetter.GetActiveCell(Excel_AI)) = ManifestKeyHolder.GetInt(46948) Or CellTypeResolver.GetColumn(ActiveRangeGetter.GetActiveCell(Excel_AI)) = ManifestKeyHolder.GetInt(46952) Or CellTypeResolver.GetColumn(ActiveRangeGetter.GetActiveCell(Excel_AI)) = ManifestKeyHolder.GetInt(46956) Or CellTypeReader.GetRow(ActiveRangeGetter.GetActiveCell(Excel_AI)) = ManifestKeyHolder.GetInt(46960) Then
+                If RangeColumnInfoReader.GetColumn(ActiveRangeGetter.GetActiveCell(Excel_AI)) = ManifestKeyHolder.GetInt(46948) Or RangeColumnInfoReader.GetColumn(ActiveRangeGetter.GetActiveCell(Excel_AI)) = ManifestKeyHolder.GetInt(46952) Or RangeColumnInfoReader.GetColumn(ActiveRangeGetter.GetActiveCell(Excel_AI)) = ManifestKeyHolder.GetInt(46956) Or RangeRowInfoReader.GetRow(ActiveRangeGetter.GetActiveCell(Excel_AI)) = ManifestKeyHolder.GetInt(46960) Then
                     ' Here the flag is written only when it is not already set. The else branch
                     ' writes it on every keystroke.
                     If Not EnabledFlagReader.GetSheetFlag(ComObjectAccess.GetSheetObject(SheetAccessor.GetWorksheet(Excel_AI))) Then
-                        Handler.SetSheetFlag(ComObjectAccess.GetSheetObject(SheetAccessor.GetWorksheet(Excel_AI)), ManifestKeyHolder.GetInt(46964) <> 0)
+                        SheetProtectionToggler.SetSheetFlag(ComObjectAccess.GetSheetObject(SheetAccessor.GetWorksheet(Excel_AI)), ManifestKeyHolder.GetInt(46964) <> 0)
                     End If
-                    MessageDisplay.Sleep(ManifestKeyHolder.GetInt(46968))
+                    ThreadSleepHelper.Sleep(ManifestKeyHolder.GetInt(46968))
                     App.EventLog.Write(ManifestDataHolder.GetString2(58770))
                 Else
-                    Handler.SetSheetFlag(ComObjectAccess.GetSheetObject(SheetAccessor.GetWorksheet(Excel_AI)), ManifestKeyHolder.GetInt(46972) <> 0)
+                    SheetProtectionToggler.SetSheetFlag(ComObjectAccess.GetSheetObject(SheetAccessor.GetWorksheet(Excel_AI)), ManifestKeyHolder.GetInt(46972) <> 0)
                 End If
             End If
 
-            If ControlValidity.IsActive(ExcelObj) Then
+            If ControlFocusChecker.IsActive(ExcelObj) Then
                 ' The same rule applies to ExcelObj, with six locked columns and two locked rows.
-                If CellTypeResolver.GetColumn(ActiveRangeGetter.GetActiveCell(ExcelObj)) = ManifestKeyHolder.GetInt(46976) Or CellTypeResolver.GetColumn(ActiveRangeGetter.GetActiveCell(ExcelObj)) = ManifestKeyHolder.GetInt(46980) Or CellTypeResolver.GetColumn(ActiveRangeGetter.GetActiveCell(ExcelObj)) = ManifestKeyHolder.GetInt(46984) Or CellTypeResolver.GetColumn(ActiveRangeGetter.GetActiveCell(ExcelObj)) = ManifestKeyHolder.GetInt(46988) Or CellTypeResolver.GetColumn(ActiveRangeGetter.GetActiveCell(ExcelObj)) = ManifestKeyHolder.GetInt(46992) Or CellTypeResolver.GetColumn(ActiveRangeGetter.GetActiveCell(ExcelObj)) = ManifestKeyHolder.GetInt(46996) Or CellTypeReader.GetRow(ActiveRangeGetter.GetActiveCell(ExcelObj)) = ManifestKeyHolder.GetInt(47000) Or CellTypeReader.GetRow(ActiveRangeGetter.GetActiveCell(ExcelObj)) = ManifestKeyHolder.GetInt(47004) Then
+                If RangeColumnInfoReader.GetColumn(ActiveRangeGetter.GetActiveCell(ExcelObj)) = ManifestKeyHolder.GetInt(46976) Or RangeColumnInfoReader.GetColumn(ActiveRangeGetter.GetActiveCell(ExcelObj)) = ManifestKeyHolder.GetInt(46980) Or RangeColumnInfoReader.GetColumn(ActiveRangeGetter.GetActiveCell(ExcelObj)) = ManifestKeyHolder.GetInt(46984) Or RangeColumnInfoReader.GetColumn(ActiveRangeGetter.GetActiveCell(ExcelObj)) = ManifestKeyHolder.GetInt(46988) Or RangeColumnInfoReader.GetColumn(ActiveRangeGetter.GetActiveCell(ExcelObj)) = ManifestKeyHolder.GetInt(46992) Or RangeColumnInfoReader.GetColumn(ActiveRangeGetter.GetActiveCell(ExcelObj)) = ManifestKeyHolder.GetInt(46996) Or RangeRowInfoReader.GetRow(ActiveRangeGetter.GetActiveCell(ExcelObj)) = ManifestKeyHolder.GetInt(47000) Or RangeRowInfoReader.GetRow(ActiveRangeGetter.GetActiveCell(ExcelObj)) = ManifestKeyHolder.GetInt(47004) Then
                     If Not EnabledFlagReader.GetSheetFlag(ComObjectAccess.GetSheetObject(SheetAccessor.GetWorksheet(ExcelObj))) Then
-                        Handler.SetSheetFlag(ComObjectAccess.GetSheetObject(SheetAccessor.GetWorksheet(ExcelObj)), ManifestKeyHolder.GetInt(47008) <> 0)
+                        SheetProtectionToggler.SetSheetFlag(ComObjectAccess.GetSheetObject(SheetAccessor.GetWorksheet(ExcelObj)), ManifestKeyHolder.GetInt(47008) <> 0)
                     End If
-                    MessageDisplay.Sleep(ManifestKeyHolder.GetInt(47012))
+                    ThreadSleepHelper.Sleep(ManifestKeyHolder.GetInt(47012))
                     App.EventLog.Write(ManifestDataHolder.GetString2(58770))
                 Else
-                    Handler.SetSheetFlag(ComObjectAccess.GetSheetObject(SheetAccessor.GetWorksheet(ExcelObj)), ManifestKeyHolder.GetInt(47016) <> 0)
+                    SheetProtectionToggler.SetSheetFlag(ComObjectAccess.GetSheetObject(SheetAccessor.GetWorksheet(ExcelObj)), ManifestKeyHolder.GetInt(47016) <> 0)
                 End If
             End If
 
-            If ControlValidity.IsActive(AxSpreadsheet1) Then
+            If ControlFocusChecker.IsActive(AxSpreadsheet1) Then
                 ' The same rule applies to AxSpreadsheet1, with columns only.
-                If CellTypeResolver.GetColumn(ActiveRangeGetter.GetActiveCell(AxSpreadsheet1)) = ManifestKeyHolder.GetInt(47020) Or CellTypeResolver.GetColumn(ActiveRangeGetter.GetActiveCell(AxSpreadsheet1)) = ManifestKeyHolder.GetInt(47024) Or CellTypeResolver.GetColumn(ActiveRangeGetter.GetActiveCell(AxSpreadsheet1)) = ManifestKeyHolder.GetInt(47028) Or CellTypeResolver.GetColumn(ActiveRangeGetter.GetActiveCell(AxSpreadsheet1)) = ManifestKeyHolder.GetInt(47032) Then
+                If RangeColumnInfoReader.GetColumn(ActiveRangeGetter.GetActiveCell(AxSpreadsheet1)) = ManifestKeyHolder.GetInt(47020) Or RangeColumnInfoReader.GetColumn(ActiveRangeGetter.GetActiveCell(AxSpreadsheet1)) = ManifestKeyHolder.GetInt(47024) Or RangeColumnInfoReader.GetColumn(ActiveRangeGetter.GetActiveCell(AxSpreadsheet1)) = ManifestKeyHolder.GetInt(47028) Or RangeColumnInfoReader.GetColumn(ActiveRangeGetter.GetActiveCell(AxSpreadsheet1)) = ManifestKeyHolder.GetInt(47032) Then
                     If Not EnabledFlagReader.GetSheetFlag(ComObjectAccess.GetSheetObject(SheetAccessor.GetWorksheet(AxSpreadsheet1))) Then
-                        Handler.SetSheetFlag(ComObjectAccess.GetSheetObject(SheetAccessor.GetWorksheet(AxSpreadsheet1)), ManifestKeyHolder.GetInt(47036) <> 0)
+                        SheetProtectionToggler.SetSheetFlag(ComObjectAccess.GetSheetObject(SheetAccessor.GetWorksheet(AxSpreadsheet1)), ManifestKeyHolder.GetInt(47036) <> 0)
                     End If
-                    MessageDisplay.Sleep(ManifestKeyHolder.GetInt(47040))
+                    ThreadSleepHelper.Sleep(ManifestKeyHolder.GetInt(47040))
                     App.EventLog.Write(ManifestDataHolder.GetString2(58770))
                 Else
-                    Handler.SetSheetFlag(ComObjectAccess.GetSheetObject(SheetAccessor.GetWorksheet(AxSpreadsheet1)), ManifestKeyHolder.GetInt(47044) <> 0)
+                    SheetProtectionToggler.SetSheetFlag(ComObjectAccess.GetSheetObject(SheetAccessor.GetWorksheet(AxSpreadsheet1)), ManifestKeyHolder.GetInt(47044) <> 0)
                 End If
             End If
         Catch ex As Exception
@@ -433,8 +433,8 @@ Partial Public Class Frm_TangibleAsstets
     Private Function BuildFootNote(ByVal cell As OWC11.Range, ByVal textsource As Decimal) As String
         Try
             BuildFootNote = ""
-            Dim row As Integer = CellTypeReader.GetRow(cell)
-            Dim column As Integer = CellTypeResolver.GetColumn(cell)
+            Dim row As Integer = RangeRowInfoReader.GetRow(cell)
+            Dim column As Integer = RangeColumnInfoReader.GetColumn(cell)
             Dim label As String = GetPeriodLabel(column)
             Dim separators As String() = New String() {ManifestDataHolder.GetString2(12799)}
             Dim parts As String() = StringSplitter.Split(label, separators, CType(ManifestKeyHolder.GetInt(47084), StringSplitOptions))

@@ -174,15 +174,15 @@ Partial Public Class Frm_TangibleAsstets
             ' AxSpreadsheet1 always get the same setting.
             If AppHelpers.StringComparer.CompareString(AppHelpers.AppSettings.Original, AppHelpers.ManifestDataHolder.GetString2(42025), AppHelpers.EnumLookup.GetInt(44312) <> 0) = 0 Then
                 If _currentYear = AppHelpers.EnumLookup.GetInt(44316) Or _currentYear = AppHelpers.EnumLookup.GetInt(44320) Then
-                    AppHelpers.NumberFormatSetter.SetNumberFormat(AppHelpers.ControlHandleGetter.GetCells(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj)), AppHelpers.ManifestDataHolder.GetString2(58269))
-                    AppHelpers.NumberFormatSetter.SetNumberFormat(AppHelpers.ControlHandleGetter.GetCells(AppHelpers.SheetAccessor.GetWorksheet(AxSpreadsheet1)), AppHelpers.ManifestDataHolder.GetString2(58269))
+                    AppHelpers.NumberFormatSetter.SetNumberFormat(AppHelpers.SheetCellsGetter.GetCells(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj)), AppHelpers.ManifestDataHolder.GetString2(58269))
+                    AppHelpers.NumberFormatSetter.SetNumberFormat(AppHelpers.SheetCellsGetter.GetCells(AppHelpers.SheetAccessor.GetWorksheet(AxSpreadsheet1)), AppHelpers.ManifestDataHolder.GetString2(58269))
                 Else
-                    AppHelpers.NumberFormatSetter.SetNumberFormat(AppHelpers.ControlHandleGetter.GetCells(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj)), AppHelpers.ManifestDataHolder.GetString2(58274))
-                    AppHelpers.NumberFormatSetter.SetNumberFormat(AppHelpers.ControlHandleGetter.GetCells(AppHelpers.SheetAccessor.GetWorksheet(AxSpreadsheet1)), AppHelpers.ManifestDataHolder.GetString2(58274))
+                    AppHelpers.NumberFormatSetter.SetNumberFormat(AppHelpers.SheetCellsGetter.GetCells(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj)), AppHelpers.ManifestDataHolder.GetString2(58274))
+                    AppHelpers.NumberFormatSetter.SetNumberFormat(AppHelpers.SheetCellsGetter.GetCells(AppHelpers.SheetAccessor.GetWorksheet(AxSpreadsheet1)), AppHelpers.ManifestDataHolder.GetString2(58274))
                 End If
             Else
-                AppHelpers.NumberFormatSetter.SetNumberFormat(AppHelpers.ControlHandleGetter.GetCells(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj)), AppHelpers.ManifestDataHolder.GetString2(58274))
-                AppHelpers.NumberFormatSetter.SetNumberFormat(AppHelpers.ControlHandleGetter.GetCells(AppHelpers.SheetAccessor.GetWorksheet(AxSpreadsheet1)), AppHelpers.ManifestDataHolder.GetString2(58274))
+                AppHelpers.NumberFormatSetter.SetNumberFormat(AppHelpers.SheetCellsGetter.GetCells(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj)), AppHelpers.ManifestDataHolder.GetString2(58274))
+                AppHelpers.NumberFormatSetter.SetNumberFormat(AppHelpers.SheetCellsGetter.GetCells(AppHelpers.SheetAccessor.GetWorksheet(AxSpreadsheet1)), AppHelpers.ManifestDataHolder.GetString2(58274))
             End If
             ' Locking is applied before the data is loaded and written to the sheet.
             LoadDataTable()
@@ -210,8 +210,8 @@ Partial Public Class Frm_TangibleAsstets
                 ' Renaming and adding the table to _assetDataSet2 has its own handler, so a
                 ' failure there still lets the cell writes below run.
                 Try
-                    AppHelpers.ColumnTagger.SetTableName(AppHelpers.TableAccess.GetTable(AppHelpers.DataSetAccessor.GetTables(exlds), AppHelpers.EnumLookup.GetInt(44328)), AppHelpers.ManifestDataHolder.GetString2(58431))
-                    AppHelpers.TableAdder.Add(AppHelpers.DataSetAccessor.GetTables(_assetDataSet2), AppHelpers.ColumnCollector.Copy(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.GetTables(exlds), AppHelpers.ManifestDataHolder.GetString2(58431))))
+                    AppHelpers.DataTableNameSetter.SetTableName(AppHelpers.TableAccess.GetTable(AppHelpers.DataSetAccessor.GetTables(exlds), AppHelpers.EnumLookup.GetInt(44328)), AppHelpers.ManifestDataHolder.GetString2(58431))
+                    AppHelpers.TableAdder.Add(AppHelpers.DataSetAccessor.GetTables(_assetDataSet2), AppHelpers.DataTableDuplicator.Copy(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.GetTables(exlds), AppHelpers.ManifestDataHolder.GetString2(58431))))
                 Catch ex As Exception
                     AppHelpers.ErrorLogger.LogException(ex)
                     AppHelpers.ErrorHandler.Recover()

@@ -18,17 +18,17 @@ Partial Public Class Frm_TangibleAsstets
         ' long-running export and row loop.
         AppHelpers.AppSettings.WaitForm = New frm_wait()
         AppHelpers.FormShower.ShowForm(AppHelpers.AppSettings.WaitForm)
-        AppHelpers.ApplicationExiter.ProcessEvents()
+        AppHelpers.PendingEventsProcessor.ProcessEvents()
         ' The flag is set only when the sheet object is assigned. A spreadsheet control with no
         ' worksheet is left as it is.
         If AppHelpers.EnabledFlagReader.IsEnabled(AppHelpers.ComObjectAccess.GetSheetObject(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj))) Then
-            AppHelpers.Handler.SetSheetFlag(AppHelpers.ComObjectAccess.GetSheetObject(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj)), AppHelpers.EnumLookup.GetInt(39388) <> 0)
+            AppHelpers.SheetProtectionToggler.SetSheetFlag(AppHelpers.ComObjectAccess.GetSheetObject(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj)), AppHelpers.EnumLookup.GetInt(39388) <> 0)
         End If
         If AppHelpers.EnabledFlagReader.IsEnabled(AppHelpers.ComObjectAccess.GetSheetObject(AppHelpers.SheetAccessor.GetWorksheet(Excel_AI))) Then
-            AppHelpers.Handler.SetSheetFlag(AppHelpers.ComObjectAccess.GetSheetObject(AppHelpers.SheetAccessor.GetWorksheet(Excel_AI)), AppHelpers.EnumLookup.GetInt(39392) <> 0)
+            AppHelpers.SheetProtectionToggler.SetSheetFlag(AppHelpers.ComObjectAccess.GetSheetObject(AppHelpers.SheetAccessor.GetWorksheet(Excel_AI)), AppHelpers.EnumLookup.GetInt(39392) <> 0)
         End If
         If AppHelpers.EnabledFlagReader.IsEnabled(AppHelpers.ComObjectAccess.GetSheetObject(AppHelpers.SheetAccessor.GetWorksheet(AxSpreadsheet1))) Then
-            AppHelpers.Handler.SetSheetFlag(AppHelpers.ComObjectAccess.GetSheetObject(AppHelpers.SheetAccessor.GetWorksheet(AxSpreadsheet1)), AppHelpers.EnumLookup.GetInt(39396) <> 0)
+            AppHelpers.SheetProtectionToggler.SetSheetFlag(AppHelpers.ComObjectAccess.GetSheetObject(AppHelpers.SheetAccessor.GetWorksheet(AxSpreadsheet1)), AppHelpers.EnumLookup.GetInt(39396) <> 0)
         End If
         ' If the export fails, the wait form is closed and the rest of the load is skipped.
         ' RowIndexes stays unassigned in that case.
@@ -62,7 +62,7 @@ Partial Public Class Frm_TangibleAsstets
                         Dim values As ArrayList = AppHelpers.ListFactory.CreateStyle()
                         ' The code cell is converted with the given VbStrConv mode and locale id,
                         ' then passed through FILTER_Part, before becoming the first value.
-                        AppHelpers.ListIndexer.Add(values, FILTER_Part(AppHelpers.FilterPart.Convert(AppHelpers.StringConverter.ToText(AppHelpers.RangeContentReader.GetValue(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(43469), AppHelpers.IndexFormatter.ToText(rowIndex)), System.Reflection.Missing.Value))), CType(AppHelpers.EnumLookup.GetInt(39424), VbStrConv), AppHelpers.EnumLookup.GetInt(39428))))
+                        AppHelpers.ListIndexer.Add(values, FILTER_Part(AppHelpers.TextCaseConverter.Convert(AppHelpers.StringConverter.ToText(AppHelpers.RangeContentReader.GetValue(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(43469), AppHelpers.IndexFormatter.ToText(rowIndex)), System.Reflection.Missing.Value))), CType(AppHelpers.EnumLookup.GetInt(39424), VbStrConv), AppHelpers.EnumLookup.GetInt(39428))))
                         ' A fixed substring is removed from this cell before it is formatted.
                         AppHelpers.ListIndexer.Add(values, FormatCellValue(AppHelpers.StringReplacer.Replace(AppHelpers.KeyConverter.ToKey(AppHelpers.RangeContentReader.GetValue(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(43489), AppHelpers.IndexFormatter.ToText(rowIndex)), System.Reflection.Missing.Value))), AppHelpers.ManifestDataHolder.GetString2(44521), "")))
                         AppHelpers.ListIndexer.Add(values, FormatCellValue(AppHelpers.StringConverter.ToText(AppHelpers.RangeContentReader.GetValue(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(43513), AppHelpers.IndexFormatter.ToText(rowIndex)), System.Reflection.Missing.Value)))))
@@ -267,14 +267,14 @@ Partial Public Class Frm_TangibleAsstets
             query = AppHelpers.FilterBuilder3.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(45526), BuildFilterString(), AppHelpers.ManifestDataHolder.GetString2(43345))
             ' A failure is reported when the returned count differs from the expected value or
             ' when ConnectionStatus is not empty. Processing still goes on to the next statement.
-            If Not AppHelpers.BoolConverter2.ToBoolean(AppHelpers.BoolConverter.AndValues(AppHelpers.Coalesce.CompareEqual(_remoteServer3.ExecuteNonQueryNew(AppHelpers.AppSettings.Connection, query, AppHelpers.AppSettings.ConnectionStatus, Nothing), AppHelpers.EnumLookup.GetInt(39592), AppHelpers.EnumLookup.GetInt(39596) <> 0), AppHelpers.StringComparer.CompareString(AppHelpers.StringConverter2.AsString(AppHelpers.AppSettings.ConnectionStatus), "", AppHelpers.EnumLookup.GetInt(39600) <> 0) = AppHelpers.EnumLookup.GetInt(39604))) Then
+            If Not AppHelpers.BoolConverter2.ToBoolean(AppHelpers.BoolConverter.AndValues(AppHelpers.OperatorEqualityComparer.CompareEqual(_remoteServer3.ExecuteNonQueryNew(AppHelpers.AppSettings.Connection, query, AppHelpers.AppSettings.ConnectionStatus, Nothing), AppHelpers.EnumLookup.GetInt(39592), AppHelpers.EnumLookup.GetInt(39596) <> 0), AppHelpers.StringComparer.CompareString(AppHelpers.StringConverter2.AsString(AppHelpers.AppSettings.ConnectionStatus), "", AppHelpers.EnumLookup.GetInt(39600) <> 0) = AppHelpers.EnumLookup.GetInt(39604))) Then
                 AppHelpers.MessageDisplayer.Show(AppHelpers.AppSettings.ConnectionStatus)
             End If
             ' The connection is set up again before the second statement, instead of reusing the
             ' state left by the first one.
             _remoteServer3.InitialiseConn(AppHelpers.AppSettings.Connection, AppHelpers.FilterBuilder3.BuildFilter(AppHelpers.AppSettings.ConnectionString, AppHelpers.AppSettings.CompanyId, AppHelpers.ManifestDataHolder.GetString2(45517)), AppHelpers.AppPaths2.GetPath(), AppHelpers.EnumLookup.GetInt(39608))
             query = AppHelpers.FilterBuilder3.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(45611), BuildFilterString(), AppHelpers.ManifestDataHolder.GetString2(43345))
-            If Not AppHelpers.BoolConverter2.ToBoolean(AppHelpers.BoolConverter.AndValues(AppHelpers.Coalesce.CompareEqual(_remoteServer3.ExecuteNonQueryNew(AppHelpers.AppSettings.Connection, query, AppHelpers.AppSettings.ConnectionStatus, Nothing), AppHelpers.EnumLookup.GetInt(39612), AppHelpers.EnumLookup.GetInt(39616) <> 0), AppHelpers.StringComparer.CompareString(AppHelpers.StringConverter2.AsString(AppHelpers.AppSettings.ConnectionStatus), "", AppHelpers.EnumLookup.GetInt(39620) <> 0) = AppHelpers.EnumLookup.GetInt(39624))) Then
+            If Not AppHelpers.BoolConverter2.ToBoolean(AppHelpers.BoolConverter.AndValues(AppHelpers.OperatorEqualityComparer.CompareEqual(_remoteServer3.ExecuteNonQueryNew(AppHelpers.AppSettings.Connection, query, AppHelpers.AppSettings.ConnectionStatus, Nothing), AppHelpers.EnumLookup.GetInt(39612), AppHelpers.EnumLookup.GetInt(39616) <> 0), AppHelpers.StringComparer.CompareString(AppHelpers.StringConverter2.AsString(AppHelpers.AppSettings.ConnectionStatus), "", AppHelpers.EnumLookup.GetInt(39620) <> 0) = AppHelpers.EnumLookup.GetInt(39624))) Then
                 AppHelpers.MessageDisplayer.Show(AppHelpers.AppSettings.ConnectionStatus)
             End If
             ' Only rows for the Original period are taken, in the order given by the fixed sort
@@ -283,7 +283,7 @@ Partial Public Class Frm_TangibleAsstets
             originalIndex = AppHelpers.EnumLookup.GetInt(39632)
             Do While originalIndex < originalRows.Length
                 originalRow = originalRows(originalIndex)
-                For Each column As DataColumn In AppHelpers.SchemaReader.GetColumns(AppHelpers.Fields.GetTable(originalRow))
+                For Each column As DataColumn In AppHelpers.SchemaReader.GetColumns(AppHelpers.RowTableReader.GetTable(originalRow))
                     ' Every column except the eight named here is treated as an amount. The list
                     ' must stay identical to the one in the current-period loop. Two of the
                     ' excluded columns are passed as arguments rather than as amounts.
@@ -303,7 +303,7 @@ Partial Public Class Frm_TangibleAsstets
             currentIndex = AppHelpers.EnumLookup.GetInt(39708)
             Do While currentIndex < currentRows.Length
                 currentRow = currentRows(currentIndex)
-                For Each column As DataColumn In AppHelpers.SchemaReader.GetColumns(AppHelpers.Fields.GetTable(currentRow))
+                For Each column As DataColumn In AppHelpers.SchemaReader.GetColumns(AppHelpers.RowTableReader.GetTable(currentRow))
                     If (AppHelpers.StringComparer.CompareString(AppHelpers.ColumnName.GetName(column), AppHelpers.ManifestDataHolder.GetString2(45762), AppHelpers.EnumLookup.GetInt(39712) <> 0) <> AppHelpers.EnumLookup.GetInt(39716)) And (AppHelpers.StringComparer.CompareString(AppHelpers.ColumnName.GetName(column), AppHelpers.ManifestDataHolder.GetString2(45787), AppHelpers.EnumLookup.GetInt(39720) <> 0) <> AppHelpers.EnumLookup.GetInt(39724)) And (AppHelpers.StringComparer.CompareString(AppHelpers.ColumnName.GetName(column), AppHelpers.ManifestDataHolder.GetString2(45816), AppHelpers.EnumLookup.GetInt(39728) <> 0) <> AppHelpers.EnumLookup.GetInt(39732)) And (AppHelpers.StringComparer.CompareString(AppHelpers.ColumnName.GetName(column), AppHelpers.ManifestDataHolder.GetString2(45839), AppHelpers.EnumLookup.GetInt(39736) <> 0) <> AppHelpers.EnumLookup.GetInt(39740)) And (AppHelpers.StringComparer.CompareString(AppHelpers.ColumnName.GetName(column), AppHelpers.ManifestDataHolder.GetString2(45848), AppHelpers.EnumLookup.GetInt(39744) <> 0) <> AppHelpers.EnumLookup.GetInt(39748)) And (AppHelpers.StringComparer.CompareString(AppHelpers.ColumnName.GetName(column), AppHelpers.ManifestDataHolder.GetString2(45859), AppHelpers.EnumLookup.GetInt(39752) <> 0) <> AppHelpers.EnumLookup.GetInt(39756)) And (AppHelpers.StringComparer.CompareString(AppHelpers.ColumnName.GetName(column), AppHelpers.ManifestDataHolder.GetString2(45870), AppHelpers.EnumLookup.GetInt(39760) <> 0) <> AppHelpers.EnumLookup.GetInt(39764)) And (AppHelpers.StringComparer.CompareString(AppHelpers.ColumnName.GetName(column), AppHelpers.ManifestDataHolder.GetString2(45881), AppHelpers.EnumLookup.GetInt(39768) <> 0) <> AppHelpers.EnumLookup.GetInt(39772)) Then
                         ApplyAdjustment(AppHelpers.NumberConverter.Format(AppHelpers.SessionState.Clean(AppHelpers.RowFieldReader.GetColumnValue(currentRow, AppHelpers.ColumnName.GetName(column)))), AppHelpers.StringConverter2.AsString(AppHelpers.SessionState.Clean(AppHelpers.RowFieldReader.GetColumnValue(currentRow, AppHelpers.ManifestDataHolder.GetString2(45787)))), AppHelpers.StringConverter2.AsString(AppHelpers.SessionState.Clean(AppHelpers.ColumnName.GetName(column))), _command, AppHelpers.SessionState.Clean(AppHelpers.RowFieldReader.GetColumnValue(currentRow, AppHelpers.ManifestDataHolder.GetString2(45839))))
                     End If

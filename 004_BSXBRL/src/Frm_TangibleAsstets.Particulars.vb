@@ -96,7 +96,7 @@ Partial Public Class Frm_TangibleAsstets
             ' This step runs only when the protection check reports true, before the active cell
             ' is written.
             If EnabledFlagReader.isWorkSheetProtect(ComObjectAccess.GetSheet(SheetAccessor.GetWorksheet(ExcelObj))) Then
-                Handler.SetSheetFlag(ComObjectAccess.GetSheet(SheetAccessor.GetWorksheet(ExcelObj)), True)
+                SheetProtectionToggler.SetSheetFlag(ComObjectAccess.GetSheet(SheetAccessor.GetWorksheet(ExcelObj)), True)
             End If
 
             ' This is reached only when no row from 9 to 100 triggered an exit. The active cell is
@@ -110,7 +110,7 @@ Partial Public Class Frm_TangibleAsstets
             Dim RowIdx As Integer = CodeConverter.ToInt(StringSlicer.Substring(ColName, CharIndexFinder.Find(ColName, ManifestDataHolder.GetString2(58819)) + ManifestKeyHolder.GetInt(46148)))
             ' This must run after the row number is parsed on the line above, because it
             ' overwrites ColName with the part before the separator.
-            ColName = StringReplacer2.Slice(ColName, ManifestKeyHolder.GetInt(46152), IndexFinder.IndexOf(ColName, ManifestDataHolder.GetString2(58819)))
+            ColName = SubstringExtractor.Slice(ColName, ManifestKeyHolder.GetInt(46152), IndexFinder.IndexOf(ColName, ManifestDataHolder.GetString2(58819)))
 
             ' Which column gets coloured depends on the report. Within each report, comparisons of
             ' the selected name against fixed keys choose between the two colour providers.
@@ -185,9 +185,9 @@ Partial Public Class Frm_TangibleAsstets
             CellAddr = RangeAddressReader.GetAddress(ActiveRangeGetter.GetActive(ExcelObj), Reflection.Missing.Value, Reflection.Missing.Value, CType(ManifestKeyHolder.GetInt(46268), OWC11.XlReferenceStyle), Reflection.Missing.Value, Reflection.Missing.Value)
             idx = ManifestKeyHolder.GetInt(46272)
             For idx = ManifestKeyHolder.GetInt(46280) To CountChecker.Length(CellAddr) - ManifestKeyHolder.GetInt(46276) Step ManifestKeyHolder.GetInt(46288)
-                Dim Ch As String = StringConverter.ToText(StringReplacer2.Slice(CellAddr, idx, ManifestKeyHolder.GetInt(46284)))
+                Dim Ch As String = StringConverter.ToText(SubstringExtractor.Slice(CellAddr, idx, ManifestKeyHolder.GetInt(46284)))
                 If IsValidValue(Ch) Then
-                    Dim RowPart As String = StringReplacer2.Slice(CellAddr, idx, CountChecker.Length(CellAddr) - idx)
+                    Dim RowPart As String = SubstringExtractor.Slice(CellAddr, idx, CountChecker.Length(CellAddr) - idx)
                     _resultRow = CodeConverter.ToInt(RowPart)
                     Exit Sub
                 End If
@@ -227,7 +227,7 @@ Partial Public Class Frm_TangibleAsstets
     Private Sub OnSheetRefresh(ByVal sender As Object, ByVal e As System.EventArgs)
         ' The same protection step runs after every refresh. Shapes are then unselected.
         If EnabledFlagReader.isWorkSheetProtect(ComObjectAccess.GetSheet(SheetAccessor.GetWorksheet(ExcelObj))) Then
-            Handler.SetSheetFlag(ComObjectAccess.GetSheet(SheetAccessor.GetWorksheet(ExcelObj)), True)
+            SheetProtectionToggler.SetSheetFlag(ComObjectAccess.GetSheet(SheetAccessor.GetWorksheet(ExcelObj)), True)
         End If
         SpreadsheetActionRunner.unSelectShapes(ExcelObj)
     End Sub
@@ -241,7 +241,7 @@ Partial Public Class Frm_TangibleAsstets
         Try
             ' This handler works on AxSpreadsheet1, while the other handlers use ExcelObj.
             If EnabledFlagReader.isWorkSheetProtect(ComObjectAccess.GetSheet(SheetAccessor.GetWorksheet(AxSpreadsheet1))) Then
-                Handler.SetSheetFlag(ComObjectAccess.GetSheet(SheetAccessor.GetWorksheet(AxSpreadsheet1)), True)
+                SheetProtectionToggler.SetSheetFlag(ComObjectAccess.GetSheet(SheetAccessor.GetWorksheet(AxSpreadsheet1)), True)
             End If
             Dim ColIdx As Integer = ManifestKeyHolder.GetInt(46308)
             ' RowIdx2 only counts passes and never appears in an address. The loop walks one fixed

@@ -264,10 +264,10 @@ Partial Public Class Frm_TangibleAsstets
         ' give "B4".
         Excel_AI.ActiveSheet.Range(ManifestDataHolder.GetString2(43469) & ManifestKeyHolder.GetInt(38760)).Value = ManifestDataHolder.GetString2(43472)
         Excel_AI.ActiveSheet.Range(ManifestDataHolder.GetString2(43489) & ManifestKeyHolder.GetInt(38764)).Value = ManifestDataHolder.GetString2(43492)
-        Excel_AI.ActiveSheet.Range(ManifestDataHolder.GetString2(43513) & ManifestKeyHolder.GetInt(38768)).Value = ComboValueReader.ReadValue(ManifestDataHolder.GetString2(43516))
-        Excel_AI.ActiveSheet.Range(ManifestDataHolder.GetString2(3179) & ManifestKeyHolder.GetInt(38772)).Value = ComboValueReader.ReadValue(ManifestDataHolder.GetString2(43577))
-        Excel_AI.ActiveSheet.Range(ManifestDataHolder.GetString2(43634) & ManifestKeyHolder.GetInt(38776)).Value = ComboValueReader.ReadValue(ManifestDataHolder.GetString2(43637))
-        Excel_AI.ActiveSheet.Range(ManifestDataHolder.GetString2(43682) & ManifestKeyHolder.GetInt(38780)).Value = ComboValueReader.ReadValue(ManifestDataHolder.GetString2(43685))
+        Excel_AI.ActiveSheet.Range(ManifestDataHolder.GetString2(43513) & ManifestKeyHolder.GetInt(38768)).Value = UpperCaseConverter.ReadValue(ManifestDataHolder.GetString2(43516))
+        Excel_AI.ActiveSheet.Range(ManifestDataHolder.GetString2(3179) & ManifestKeyHolder.GetInt(38772)).Value = UpperCaseConverter.ReadValue(ManifestDataHolder.GetString2(43577))
+        Excel_AI.ActiveSheet.Range(ManifestDataHolder.GetString2(43634) & ManifestKeyHolder.GetInt(38776)).Value = UpperCaseConverter.ReadValue(ManifestDataHolder.GetString2(43637))
+        Excel_AI.ActiveSheet.Range(ManifestDataHolder.GetString2(43682) & ManifestKeyHolder.GetInt(38780)).Value = UpperCaseConverter.ReadValue(ManifestDataHolder.GetString2(43685))
 
         For col As Integer = ManifestKeyHolder.GetInt(38784) To ManifestKeyHolder.GetInt(38812) Step ManifestKeyHolder.GetInt(38808)
             ' CallByName with CallType.Let assigns the named property on each column object

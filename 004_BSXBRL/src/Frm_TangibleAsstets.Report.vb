@@ -16,7 +16,7 @@ Partial Public Class Frm_TangibleAsstets
         Else
             Try
                 Dim Point() As String
-                Dim re As Regex = ResourceLookup2.CreateRegex(ManifestDataHolder.GetString2(49896))
+                Dim re As Regex = RegexFactory.CreateRegex(ManifestDataHolder.GetString2(49896))
                 If StringMatcher.Contains(WhereStr, ManifestDataHolder.GetString2(4555)) Then
                     Dim Separators(ManifestKeyHolder.GetInt(42844) - 1) As Char
                     Separators(ManifestKeyHolder.GetInt(42848)) = ChrW(ManifestKeyHolder.GetInt(42852))
@@ -43,7 +43,7 @@ Partial Public Class Frm_TangibleAsstets
         Else
             Try
                 Dim Point() As String
-                Dim re As Regex = ResourceLookup2.CreateRegex(ManifestDataHolder.GetString2(49915))
+                Dim re As Regex = RegexFactory.CreateRegex(ManifestDataHolder.GetString2(49915))
                 If StringMatcher.Contains(AmountStr, ManifestDataHolder.GetString2(4555)) Then
                     Dim Separators(ManifestKeyHolder.GetInt(42900) - 1) As Char
                     Separators(ManifestKeyHolder.GetInt(42904)) = ChrW(ManifestKeyHolder.GetInt(42908))
@@ -65,11 +65,11 @@ Partial Public Class Frm_TangibleAsstets
     End Function
 
     Private Function IsFirstCodeValid(ByVal CodeStr As String) As Boolean
-        Return BoolParser.ToBoolean(StringOps.IsMatch(ResourceLookup2.CreateRegex(ManifestDataHolder.GetString2(49936)), CodeStr))
+        Return BoolParser.ToBoolean(StringOps.IsMatch(RegexFactory.CreateRegex(ManifestDataHolder.GetString2(49936)), CodeStr))
     End Function
 
     Private Function IsSecondCodeValid(ByVal CodeStr As String) As Boolean
-        Return BoolParser.ToBoolean(StringOps.IsMatch(ResourceLookup2.CreateRegex(ManifestDataHolder.GetString2(50092)), CodeStr))
+        Return BoolParser.ToBoolean(StringOps.IsMatch(RegexFactory.CreateRegex(ManifestDataHolder.GetString2(50092)), CodeStr))
     End Function
 
     Private Function ExecuteReport(ByVal RemObj As RemoteServer, ByVal Col As ArrayList) As Integer
@@ -130,7 +130,7 @@ Partial Public Class Frm_TangibleAsstets
             AddParameter(_command, ManifestDataHolder.GetString2(45881), IndexedItemReader.GetItem(Col, ManifestKeyHolder.GetInt(43292)), ManifestKeyHolder.GetInt(43296), ManifestKeyHolder.GetInt(43300))
             AddParameter(_command, ManifestDataHolder.GetString2(53963), IndexedItemReader.GetItem(Col, ManifestKeyHolder.GetInt(43304)), ManifestKeyHolder.GetInt(43308), ManifestKeyHolder.GetInt(43312))
 
-            If Not BoolConverter2.ToBoolean(BoolConverter.Combine(Coalesce.Compare(RemObj.ExecuteNonQueryNew(AppSettings.ReportSubtitle, InsertStr, AppSettings.LastMessage, SessionState.ToBytes(_command)), ManifestKeyHolder.GetInt(43316), ManifestKeyHolder.GetInt(43320) <> 0), App.StringComparer.CompareString(StringConverter2.AsString(AppSettings.LastMessage), "", ManifestKeyHolder.GetInt(43324) <> 0) = ManifestKeyHolder.GetInt(43328))) Then
+            If Not BoolConverter2.ToBoolean(BoolConverter.Combine(OperatorEqualityComparer.Compare(RemObj.ExecuteNonQueryNew(AppSettings.ReportSubtitle, InsertStr, AppSettings.LastMessage, SessionState.ToBytes(_command)), ManifestKeyHolder.GetInt(43316), ManifestKeyHolder.GetInt(43320) <> 0), App.StringComparer.CompareString(StringConverter2.AsString(AppSettings.LastMessage), "", ManifestKeyHolder.GetInt(43324) <> 0) = ManifestKeyHolder.GetInt(43328))) Then
                 Dim Msg As DialogResult = MessageDisplayer.Show(AppSettings.LastMessage)
             End If
 
@@ -220,7 +220,7 @@ Partial Public Class Frm_TangibleAsstets
             Parts(ManifestKeyHolder.GetInt(43540)) = ManifestDataHolder.GetString2(43345)
             QueryStr = ArrayJoiner.JoinValues(Parts)
 
-            If Not BoolConverter2.ToBoolean(BoolConverter.Combine(Coalesce.Compare(remObj.ExecuteNonQueryNew(AppSettings.ReportSubtitle, QueryStr, AppSettings.LastMessage, Nothing), ManifestKeyHolder.GetInt(43544), ManifestKeyHolder.GetInt(43548) <> 0), App.StringComparer.CompareString(StringConverter2.AsString(AppSettings.LastMessage), "", ManifestKeyHolder.GetInt(43552) <> 0) = ManifestKeyHolder.GetInt(43556))) Then
+            If Not BoolConverter2.ToBoolean(BoolConverter.Combine(OperatorEqualityComparer.Compare(remObj.ExecuteNonQueryNew(AppSettings.ReportSubtitle, QueryStr, AppSettings.LastMessage, Nothing), ManifestKeyHolder.GetInt(43544), ManifestKeyHolder.GetInt(43548) <> 0), App.StringComparer.CompareString(StringConverter2.AsString(AppSettings.LastMessage), "", ManifestKeyHolder.GetInt(43552) <> 0) = ManifestKeyHolder.GetInt(43556))) Then
                 Dim Msg As DialogResult = MessageDisplayer.Show(AppSettings.LastMessage)
             End If
         Catch ex As Exception
@@ -231,7 +231,7 @@ Partial Public Class Frm_TangibleAsstets
     Private Sub RunPostProcess(ByVal remObj As RemoteServer)
         Dim QueryStr As String = Nothing
         Try
-            If Not BoolConverter2.ToBoolean(BoolConverter.Combine(Coalesce.Compare(remObj.ExecuteNonQueryNew(AppSettings.ReportSubtitle, QueryStr, AppSettings.LastMessage, Nothing), ManifestKeyHolder.GetInt(43560), ManifestKeyHolder.GetInt(43564) <> 0), App.StringComparer.CompareString(StringConverter2.AsString(AppSettings.LastMessage), "", ManifestKeyHolder.GetInt(43568) <> 0) = ManifestKeyHolder.GetInt(43572))) Then
+            If Not BoolConverter2.ToBoolean(BoolConverter.Combine(OperatorEqualityComparer.Compare(remObj.ExecuteNonQueryNew(AppSettings.ReportSubtitle, QueryStr, AppSettings.LastMessage, Nothing), ManifestKeyHolder.GetInt(43560), ManifestKeyHolder.GetInt(43564) <> 0), App.StringComparer.CompareString(StringConverter2.AsString(AppSettings.LastMessage), "", ManifestKeyHolder.GetInt(43568) <> 0) = ManifestKeyHolder.GetInt(43572))) Then
                 Dim Msg As DialogResult = MessageDisplayer.Show(AppSettings.LastMessage)
             End If
         Catch ex As Exception

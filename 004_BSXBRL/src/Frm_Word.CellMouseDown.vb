@@ -30,7 +30,7 @@ Partial Public Class Frm_Word
             ' .Cells access throws and the Catch block handles it.
             oCurrentNode = tgv_Taxonomy.CurrentNode
             ' The mode doubles as a column index. On the link path this value selects the cell
-            ' handed to TreeNodeValueSetter.
+            ' handed to GridCurrentCellSetter.
             Dim ntGrid As Integer = RowIndexer.ToInt32(TreeGridCellReader.GetCurrentCell(tgv_Taxonomy))
             ' Each mode keeps the element's value in a different column, so the seed for
             ' Value_frmCtrl comes from the column that belongs to the mode.
@@ -53,7 +53,7 @@ Partial Public Class Frm_Word
                     ' A shared application setting, so the new value stays in effect after the
                     ' handler returns.
                     AppSettings.ShowPrintDialog = ManifestKeyHolder.GetInt(377020) <> 0
-                    TreeNodeValueSetter.SetCurrentCell(tgv_Taxonomy, CellCollectionAccessor.GetCell(oCurrentNode.Cells, ntGrid))
+                    GridCurrentCellSetter.SetCurrentCell(tgv_Taxonomy, CellCollectionAccessor.GetCell(oCurrentNode.Cells, ntGrid))
                     ' Receives the cleaned text of a cell in the current row, not Value_frmCtrl,
                     ' which this path never assigns.
                     PopulateLinkList(StringConverter2.AsString(SessionState.Clean(ValueUnwrapper.GetObject(CellValueReader.GetCellValue(CellCollectionAccessor.GetCell(tgv_Taxonomy.CurrentNode.Cells, ManifestKeyHolder.GetInt(377024)))))))

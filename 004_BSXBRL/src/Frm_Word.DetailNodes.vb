@@ -53,7 +53,7 @@ Partial Public Class Frm_Word
                 ' Runs after the recursive call so the children passed on are already fully
                 ' populated.
                 If x.HasChildren Then
-                    App.NodeExpander.AddNode(App.DefaultCellStyleReader.GetDefaultCellStyle(x), App.NodeStyleColorProvider.CreateDefault())
+                    App.ChildNodeAdder.AddNode(App.DefaultCellStyleReader.GetDefaultCellStyle(x), App.NodeStyleColorProvider.CreateDefault())
                 End If
             Next
         Else
@@ -62,7 +62,7 @@ Partial Public Class Frm_Word
             If currDetailTable.Select(colid.FieldName & "=" & icol).Length = 1 Then
                 PopulateNodes(e, currDetailTable.Select(colid.FieldName & "=" & icol)(0).Item(TypeColumnName), currDetailTable, rowid, searchCol, strnumofRowCount, strrowID, strcolname)
                 If e.HasChildren Then
-                    App.NodeExpander.AddNode(App.DefaultCellStyleReader.GetDefaultCellStyle(e), App.NodeStyleColorProvider.CreateDefault())
+                    App.ChildNodeAdder.AddNode(App.DefaultCellStyleReader.GetDefaultCellStyle(e), App.NodeStyleColorProvider.CreateDefault())
                 End If
                 Exit Sub
             End If
@@ -79,7 +79,7 @@ Partial Public Class Frm_Word
                     Dim addedNode = e.Nodes.Add(dr.Item(colNo.FieldName))
                     ' Takes the last child, which relies on Add appending at the end.
                     Dim newNode = e.Nodes(e.Nodes.Count - 1)
-                    App.NodeStyler.SetTag(newNode, App.ListFactory.CreateStyle())
+                    App.NodeTagSetter.SetTag(newNode, App.ListFactory.CreateStyle())
 
                     CallByName(App.NodeAccessor.GetCells(newNode), App.ManifestDataHolder.GetString2(218048), CallType.Method, dr.Item(TypeColumnName))
 
@@ -185,13 +185,13 @@ Partial Public Class Frm_Word
                     ' Holds the row id and the detail row's number joined by a separator.
                     App.CellSetter.SetCellValue(newNode.Cells(App.ManifestKeyHolder.GetInt(370976)), strrowID & App.ManifestDataHolder.GetString2(59025) & dr.Item(colNo.FieldName))
                     ' Saved after every row, not once at the end of the walk.
-                    App.TableRefresher.AcceptChanges(ResultTable)
+                    App.TableChangesAccepter.AcceptChanges(ResultTable)
 
                     ' Children are found by this row's type value, and the current RowSequence
                     ' becomes their parent number.
                     PopulateNodes(newNode, dr.Item(TypeColumnName), currDetailTable, App.SessionState.Clean(App.NodeAccessor.GetCells(newNode)(App.ManifestKeyHolder.GetInt(370988))), searchCol, RowSequence, strrowID, strcolname)
                     If newNode.HasChildren Then
-                        App.NodeExpander.AddNode(App.DefaultCellStyleReader.GetDefaultCellStyle(newNode), App.NodeStyleColorProvider.CreateDefault())
+                        App.ChildNodeAdder.AddNode(App.DefaultCellStyleReader.GetDefaultCellStyle(newNode), App.NodeStyleColorProvider.CreateDefault())
                     End If
                 Catch ex As Exception
                 End Try

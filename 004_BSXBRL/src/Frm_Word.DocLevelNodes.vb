@@ -32,7 +32,7 @@ Partial Public Class Frm_Word
                     Dim RootNode = e.Nodes.Add(dr(App.ManifestDataHolder.GetString2(21130)))
                     ' The node just added is taken as the last one in the collection.
                     Dim mNode = e.Nodes(e.Nodes.Count - 1)
-                    App.NodeStyler.SetTag(mNode, App.ListFactory.CreateStyle())
+                    App.NodeTagSetter.SetTag(mNode, App.ListFactory.CreateStyle())
 
                     CallByName(App.NodeAccessor.GetCells(mNode), App.ManifestDataHolder.GetString2(218048), CallType.Method, dr(App.ManifestDataHolder.GetString2(26016)))
 
@@ -129,13 +129,13 @@ Partial Public Class Frm_Word
                     App.CellSetter.Assign(mNode.Cells(App.ManifestKeyHolder.GetInt(372808)), sheetId & App.ManifestDataHolder.GetString2(59025) & dr(App.ManifestDataHolder.GetString2(21130)))
                     ' The table is saved after every row, so rows added before a later failure are
                     ' kept.
-                    App.TableRefresher.AcceptChanges(ResultTable)
+                    App.TableChangesAccepter.AcceptChanges(ResultTable)
 
                     ' RowSequence now holds this row's number and is passed on as the children's
                     ' ChildIndex.
                     LoadChildNodes(mNode, App.IntConverter.ToInteger(dr(App.ManifestDataHolder.GetString2(26016))), drv, RowSequence, sheetId, strTabref)
                     If mNode.HasChildren Then
-                        App.NodeExpander.AddNode(App.DefaultCellStyleReader.GetDefaultCellStyle(mNode), App.NodeStyleColorProvider.CreateDefault())
+                        App.ChildNodeAdder.AddNode(App.DefaultCellStyleReader.GetDefaultCellStyle(mNode), App.NodeStyleColorProvider.CreateDefault())
                     Else
                         ' A conditionally shown node with no children is removed. Its lookup
                         ' entries and results row remain.

@@ -80,12 +80,12 @@ Partial Public Class Frm_Word
             AppHelpers.HtmlEditorClearer.SetHtml(HtmlEditor1, "")
 
             If AppHelpers.RowIndexer.GetIndex(AppHelpers.TreeGridCellReader.GetCurrentCell(tgv_Taxonomy)) = AppHelpers.EnumLookup.GetInt(378292) Then
-                AppHelpers.HtmlEditorClearer.SetHtml(HtmlEditor1, AppHelpers.SessionState.Clean(AppHelpers.CellValueReader.GetCellValue(AppHelpers.CellCollectionAccessor.GetCell(tgv_Taxonomy.GetNodeForRow(AppHelpers.ColumnIndexGetter.GetIndex(e)).Cells, AppHelpers.EnumLookup.GetInt(378296)))))
+                AppHelpers.HtmlEditorClearer.SetHtml(HtmlEditor1, AppHelpers.SessionState.Clean(AppHelpers.CellValueReader.GetCellValue(AppHelpers.CellCollectionAccessor.GetCell(tgv_Taxonomy.GetNodeForRow(AppHelpers.EventRowIndexReader.GetIndex(e)).Cells, AppHelpers.EnumLookup.GetInt(378296)))))
             ElseIf AppHelpers.RowIndexer.GetIndex(AppHelpers.TreeGridCellReader.GetCurrentCell(tgv_Taxonomy)) = AppHelpers.EnumLookup.GetInt(378300) Then
-                AppHelpers.HtmlEditorClearer.SetHtml(HtmlEditor1, AppHelpers.SessionState.Clean(AppHelpers.CellValueReader.GetCellValue(AppHelpers.CellCollectionAccessor.GetCell(tgv_Taxonomy.GetNodeForRow(AppHelpers.ColumnIndexGetter.GetIndex(e)).Cells, AppHelpers.EnumLookup.GetInt(378304)))))
+                AppHelpers.HtmlEditorClearer.SetHtml(HtmlEditor1, AppHelpers.SessionState.Clean(AppHelpers.CellValueReader.GetCellValue(AppHelpers.CellCollectionAccessor.GetCell(tgv_Taxonomy.GetNodeForRow(AppHelpers.EventRowIndexReader.GetIndex(e)).Cells, AppHelpers.EnumLookup.GetInt(378304)))))
             ElseIf AppHelpers.RowIndexer.GetIndex(AppHelpers.TreeGridCellReader.GetCurrentCell(tgv_Taxonomy)) = AppHelpers.EnumLookup.GetInt(378308) Then
             Else
-                AppHelpers.HtmlEditorClearer.SetHtml(HtmlEditor1, AppHelpers.SessionState.Clean(AppHelpers.CellValueReader.GetCellValue(AppHelpers.CellCollectionAccessor.GetCell(tgv_Taxonomy.GetNodeForRow(AppHelpers.ColumnIndexGetter.GetIndex(e)).Cells, AppHelpers.EnumLookup.GetInt(378312)))))
+                AppHelpers.HtmlEditorClearer.SetHtml(HtmlEditor1, AppHelpers.SessionState.Clean(AppHelpers.CellValueReader.GetCellValue(AppHelpers.CellCollectionAccessor.GetCell(tgv_Taxonomy.GetNodeForRow(AppHelpers.EventRowIndexReader.GetIndex(e)).Cells, AppHelpers.EnumLookup.GetInt(378312)))))
             End If
 
         Catch ex As Exception
@@ -177,12 +177,12 @@ Partial Public Class Frm_Word
             Dim bmardownTaxdiI As ArrayList = AppHelpers.ListFactory.CreateStyle()
 
             For n As Integer = AppHelpers.EnumLookup.GetInt(378380) To AppHelpers.ParagraphCounter.Count(AppHelpers.DocumentAccessor.GetBookmarks(_richDocument)) - AppHelpers.EnumLookup.GetInt(378376) Step AppHelpers.EnumLookup.GetInt(378392)
-                If AppHelpers.StringComparer.CompareString(AppHelpers.RangeTextReader.GetName(AppHelpers.BookmarkItemReader.GetItem(AppHelpers.DocumentAccessor.GetBookmarks(_richDocument), n)), AppHelpers.ManifestDataHolder.GetString2(386376), AppHelpers.EnumLookup.GetInt(378384) <> 0) <> 0 Then
+                If AppHelpers.StringComparer.CompareString(AppHelpers.BookmarkNameReader.GetName(AppHelpers.BookmarkItemReader.GetItem(AppHelpers.DocumentAccessor.GetBookmarks(_richDocument), n)), AppHelpers.ManifestDataHolder.GetString2(386376), AppHelpers.EnumLookup.GetInt(378384) <> 0) <> 0 Then
                     ' The filter is built as _currentRowIndex, a separator and the bookmark text.
                     ' SaveTaxonomyNode passes a key in the same format to BuildNodeKey, so both
                     ' places must change together or every bookmark stops matching its row and is
                     ' removed here.
-                    If AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.GetTables(AppHelpers.AppSettings.ExportData), AppHelpers.ManifestDataHolder.GetString2(19827)), AppHelpers.FilterBuilder3.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(382739), AppHelpers.SessionState.ToStr(AppHelpers.FilterBuilder3.BuildFilter(AppHelpers.IndexFormatter.ToText(_currentRowIndex), AppHelpers.ManifestDataHolder.GetString2(59025), AppHelpers.RangeTextReader.GetName(AppHelpers.BookmarkItemReader.GetItem(AppHelpers.DocumentAccessor.GetBookmarks(_richDocument), n)))), AppHelpers.ManifestDataHolder.GetString2(12688))).Length <= AppHelpers.EnumLookup.GetInt(378388) Then
+                    If AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.GetTables(AppHelpers.AppSettings.ExportData), AppHelpers.ManifestDataHolder.GetString2(19827)), AppHelpers.FilterBuilder3.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(382739), AppHelpers.SessionState.ToStr(AppHelpers.FilterBuilder3.BuildFilter(AppHelpers.IndexFormatter.ToText(_currentRowIndex), AppHelpers.ManifestDataHolder.GetString2(59025), AppHelpers.BookmarkNameReader.GetName(AppHelpers.BookmarkItemReader.GetItem(AppHelpers.DocumentAccessor.GetBookmarks(_richDocument), n)))), AppHelpers.ManifestDataHolder.GetString2(12688))).Length <= AppHelpers.EnumLookup.GetInt(378388) Then
                         Dim added As Integer = AppHelpers.ListIndexer.Add(bmardownTaxdiI, AppHelpers.BookmarkItemReader.GetItem(AppHelpers.DocumentAccessor.GetBookmarks(_richDocument), n)) 'tag 
                     End If
                 End If
@@ -236,13 +236,13 @@ Partial Public Class Frm_Word
                 ' The updated row is chosen by _currentRowIndex, which is appended to the command
                 ' text.
                 AppHelpers.CommandTextSetter.SetText(cmd, AppHelpers.FilterBuilder.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(388662), AppHelpers.IndexFormatter.ToText(_currentRowIndex)))
-                Dim p5 As OleDbParameter = AppHelpers.ParameterFactory2.Add(AppHelpers.CommandAccessor.GetParameters(cmd), AppHelpers.ManifestDataHolder.GetString2(358813), gyt)
+                Dim p5 As OleDbParameter = AppHelpers.ParameterValueAdder.Add(AppHelpers.CommandAccessor.GetParameters(cmd), AppHelpers.ManifestDataHolder.GetString2(358813), gyt)
 
                 ' The connection is set up again on every save, just before the command runs.
                 _remoteServer.InitialiseConn(AppHelpers.AppSettings.Connection, AppHelpers.FilterBuilder.BuildFilter(AppHelpers.AppSettings.ConnectionString, AppHelpers.AppSettings.SourcePath), AppHelpers.AppPaths2.GetPath(), AppHelpers.EnumLookup.GetInt(378400))
                 ' A result other than the expected one only shows ConnectionStatus. Nothing is
                 ' thrown, so the copy is still deleted after a failed update.
-                If Not AppHelpers.ResultChecker.IsEqual(_remoteServer.ExecuteNonQueryNew(AppHelpers.AppSettings.Connection, AppHelpers.CommandArgs.GetText(cmd), AppHelpers.AppSettings.ConnectionStatus, AppHelpers.SessionState.ToValue(cmd)), AppHelpers.EnumLookup.GetInt(378404), AppHelpers.EnumLookup.GetInt(378408) <> 0) Then
+                If Not AppHelpers.ResultChecker.IsEqual(_remoteServer.ExecuteNonQueryNew(AppHelpers.AppSettings.Connection, AppHelpers.CommandTextReader.GetText(cmd), AppHelpers.AppSettings.ConnectionStatus, AppHelpers.SessionState.ToValue(cmd)), AppHelpers.EnumLookup.GetInt(378404), AppHelpers.EnumLookup.GetInt(378408) <> 0) Then
                     Dim flagx As DialogResult = AppHelpers.MessageDisplayer.Show(AppHelpers.AppSettings.ConnectionStatus)
                 End If
 
@@ -285,8 +285,8 @@ Partial Public Class Frm_Word
             Dim bokmark As Bookmark = AppHelpers.BookmarkCreator.CreateBookmark(AppHelpers.DocumentAccessor.GetBookmarks(_richDocument), AppHelpers.DocumentSelectionReader.GetRange(_richDocument), AppHelpers.FilterBuilder.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(75992), AppHelpers.KeyConverter.ToKey(AppHelpers.NodeAccessor.GetCells(tgv_Taxonomy.CurrentNode)(AppHelpers.EnumLookup.GetInt(378428)))))
             Dim noteid As String = ""
             AppHelpers.EditorCommandInvoker.Focus(WordEditor)
-            AppHelpers.MessageDisplay.Wait(AppHelpers.EnumLookup.GetInt(378432))
-            AppHelpers.ApplicationExiter.Run()
+            AppHelpers.ThreadSleepHelper.Wait(AppHelpers.EnumLookup.GetInt(378432))
+            AppHelpers.PendingEventsProcessor.Run()
             If AppHelpers.StringComparer.CompareString(AppHelpers.StringConverter2.AsString(AppHelpers.SessionState.Clean(AppHelpers.ClipboardReader.GetText())), "", AppHelpers.EnumLookup.GetInt(378436) <> 0) <> 0 Then
                 AppHelpers.HtmlEditorClearer.SetHtml(HtmlEditor1, "")
                 ' The editor is cleared before the paste, so noteid holds only the pasted content
@@ -307,26 +307,26 @@ Partial Public Class Frm_Word
             If AppHelpers.RowIndexer.GetIndex(AppHelpers.TreeGridCellReader.GetCurrentCell(tgv_Taxonomy)) = AppHelpers.EnumLookup.GetInt(378440) Then
                 AppHelpers.CellWriter.SetValue(AppHelpers.CellCollectionAccessor.GetCell(tgv_Taxonomy.CurrentNode.Cells, AppHelpers.EnumLookup.GetInt(378444)), noteid)
                 Dim nodeCells As Object = AppHelpers.NodeAccessor.GetCells(tgv_Taxonomy.CurrentNode)
-                nodeCells(AppHelpers.EnumLookup.GetInt(378456)) = AppHelpers.RangeTextReader.GetName(bokmark)
+                nodeCells(AppHelpers.EnumLookup.GetInt(378456)) = AppHelpers.BookmarkNameReader.GetName(bokmark)
                 ' The key matches the filter in SaveBookmarksToDocument, so bookmarks saved here
                 ' survive that cleanup.
-                BuildNodeKey(tgv_Taxonomy.CurrentNode, noteid, AppHelpers.AppSettings.ElapsedSeconds, AppHelpers.FilterBuilder3.BuildFilter(AppHelpers.IndexFormatter.ToText(_currentRowIndex), AppHelpers.ManifestDataHolder.GetString2(59025), AppHelpers.RangeTextReader.GetName(bokmark)))
+                BuildNodeKey(tgv_Taxonomy.CurrentNode, noteid, AppHelpers.AppSettings.ElapsedSeconds, AppHelpers.FilterBuilder3.BuildFilter(AppHelpers.IndexFormatter.ToText(_currentRowIndex), AppHelpers.ManifestDataHolder.GetString2(59025), AppHelpers.BookmarkNameReader.GetName(bokmark)))
                 ' SaveDocumentToDatabase does nothing unless _autoExpandEnabled is True, so a note
                 ' can reach the grid without the document being stored.
                 SaveDocumentToDatabase(Nothing, AppHelpers.EmptyEventArgsProvider.CreateArgs())
             ElseIf AppHelpers.RowIndexer.GetIndex(AppHelpers.TreeGridCellReader.GetCurrentCell(tgv_Taxonomy)) = AppHelpers.EnumLookup.GetInt(378472) Then
                 AppHelpers.CellWriter.SetValue(AppHelpers.CellCollectionAccessor.GetCell(tgv_Taxonomy.CurrentNode.Cells, AppHelpers.EnumLookup.GetInt(378476)), noteid)
                 Dim nodeCells As Object = AppHelpers.NodeAccessor.GetCells(tgv_Taxonomy.CurrentNode)
-                nodeCells(AppHelpers.EnumLookup.GetInt(378488)) = AppHelpers.RangeTextReader.GetName(bokmark)
-                BuildNodeKey(tgv_Taxonomy.CurrentNode, noteid, AppHelpers.AppSettings.Current, AppHelpers.FilterBuilder3.BuildFilter(AppHelpers.IndexFormatter.ToText(_currentRowIndex), AppHelpers.ManifestDataHolder.GetString2(59025), AppHelpers.RangeTextReader.GetName(bokmark)))
+                nodeCells(AppHelpers.EnumLookup.GetInt(378488)) = AppHelpers.BookmarkNameReader.GetName(bokmark)
+                BuildNodeKey(tgv_Taxonomy.CurrentNode, noteid, AppHelpers.AppSettings.Current, AppHelpers.FilterBuilder3.BuildFilter(AppHelpers.IndexFormatter.ToText(_currentRowIndex), AppHelpers.ManifestDataHolder.GetString2(59025), AppHelpers.BookmarkNameReader.GetName(bokmark)))
                 SaveDocumentToDatabase(Nothing, AppHelpers.EmptyEventArgsProvider.CreateArgs())
             ElseIf AppHelpers.RowIndexer.GetIndex(AppHelpers.TreeGridCellReader.GetCurrentCell(tgv_Taxonomy)) = AppHelpers.EnumLookup.GetInt(378504) Then
                 Exit Sub
             Else
                 AppHelpers.CellWriter.SetValue(AppHelpers.CellCollectionAccessor.GetCell(tgv_Taxonomy.CurrentNode.Cells, AppHelpers.EnumLookup.GetInt(378508)), noteid)
                 Dim nodeCells As Object = AppHelpers.NodeAccessor.GetCells(tgv_Taxonomy.CurrentNode)
-                nodeCells(AppHelpers.EnumLookup.GetInt(378520)) = AppHelpers.RangeTextReader.GetName(bokmark)
-                BuildNodeKey(tgv_Taxonomy.CurrentNode, noteid, AppHelpers.AppSettings.Original, AppHelpers.FilterBuilder3.BuildFilter(AppHelpers.IndexFormatter.ToText(_currentRowIndex), AppHelpers.ManifestDataHolder.GetString2(59025), AppHelpers.RangeTextReader.GetName(bokmark)))
+                nodeCells(AppHelpers.EnumLookup.GetInt(378520)) = AppHelpers.BookmarkNameReader.GetName(bokmark)
+                BuildNodeKey(tgv_Taxonomy.CurrentNode, noteid, AppHelpers.AppSettings.Original, AppHelpers.FilterBuilder3.BuildFilter(AppHelpers.IndexFormatter.ToText(_currentRowIndex), AppHelpers.ManifestDataHolder.GetString2(59025), AppHelpers.BookmarkNameReader.GetName(bokmark)))
                 SaveDocumentToDatabase(Nothing, AppHelpers.EmptyEventArgsProvider.CreateArgs())
             End If
         Catch ex As Exception
@@ -366,17 +366,17 @@ Partial Public Class Frm_Word
             End If
 
             If isSelected = True Then
-                AppHelpers.TreeNodeValueSetter.SetCurrentCell(tgv_Taxonomy, AppHelpers.CellCollectionAccessor.GetCell(lastnodeaa.Cells, AppHelpers.EnumLookup.GetInt(378576)))
+                AppHelpers.GridCurrentCellSetter.SetCurrentCell(tgv_Taxonomy, AppHelpers.CellCollectionAccessor.GetCell(lastnodeaa.Cells, AppHelpers.EnumLookup.GetInt(378576)))
                 ' Scrolls so the selected row sits a fixed number of rows below the top.
                 AppHelpers.GridScrollPositioner.SetFirstDisplayedRow(tgv_Taxonomy, Math.Max(0, AppHelpers.CellIndexReader.GetRowIndex(AppHelpers.CellCollectionAccessor.GetCell(lastnodeaa.Cells, AppHelpers.EnumLookup.GetInt(378580))) - AppHelpers.EnumLookup.GetInt(378584)))
             End If
         End If
 
-        Dim flag As Boolean = AppHelpers.ComboValueReader2.Focus(tgv_Taxonomy)
+        Dim flag As Boolean = AppHelpers.ControlFocuser.Focus(tgv_Taxonomy)
     End Sub
 
     Private Sub OpenNodeDetails(node As AdvancedDataGridView.TreeGridNode)
-        AppHelpers.StyleAppearanceSetter.SetValue(AppHelpers.DefaultCellStyleReader.GetDefaultCellStyle(node), AppHelpers.EmptyArgsProvider.GetValue())
+        AppHelpers.StyleAppearanceSetter.SetValue(AppHelpers.DefaultCellStyleReader.GetDefaultCellStyle(node), AppHelpers.EmptyBackColorProvider.GetValue())
     End Sub
 
 
@@ -513,7 +513,7 @@ Partial Public Class Frm_Word
 
     Private Sub OnSpreadsheetSheetChanged(sender As Object, e As AxOWC11.ISpreadsheetEventSink_SheetChangeEvent) Handles ExcelSpreadsheet.SheetChange
         ' Any change to the sheet sets the flag on the worksheet range.
-        Call AppHelpers.Handler.SetSheetFlag(AppHelpers.ComObjectAccess.GetSheet(AppHelpers.SheetAccessor.GetWorksheet(ExcelSpreadsheet)), AppHelpers.EnumLookup.GetInt(378712) <> 0)
+        Call AppHelpers.SheetProtectionToggler.SetSheetFlag(AppHelpers.ComObjectAccess.GetSheet(AppHelpers.SheetAccessor.GetWorksheet(ExcelSpreadsheet)), AppHelpers.EnumLookup.GetInt(378712) <> 0)
     End Sub
 
 #End Region

@@ -74,7 +74,7 @@ Partial Public Class Frm_Word
                 End If
             Else
                 Dim reply As DialogResult = App.MessageBoxPresenter.Show(App.ManifestDataHolder.GetString2(469646), App.ManifestDataHolder.GetString2(99458), CType(App.ManifestKeyHolder.GetInt(378796), MessageBoxButtons), CType(App.ManifestKeyHolder.GetInt(378800), MessageBoxIcon))
-                App.ExcelCleanup.Apply(GroupBox2)
+                App.ControlRepaintHelper.Apply(GroupBox2)
             End If
         Catch ex As Exception
             App.SessionState.ShowError(App.FilterBuilder.BuildFilter(App.ManifestDataHolder.GetString2(474743), App.ExceptionFormatter.FormatMessage(ex)))
@@ -98,7 +98,7 @@ Partial Public Class Frm_Word
                 keyArgs(App.ManifestKeyHolder.GetInt(378808)) = App.ManifestKeyHolder.GetInt(378812)
                 ' The filter is rebuilt from each child's own key cell. No value carries over
                 ' between nodes.
-                filter = App.FilterBuilder3.BuildFilter(App.ManifestDataHolder.GetString2(12716), App.SessionState.ToStr(App.MethodInvoker.InvokeGet(App.NodeAccessor.GetCells(Row), keyArgs, Nothing)), App.ManifestDataHolder.GetString2(12688))
+                filter = App.FilterBuilder3.BuildFilter(App.ManifestDataHolder.GetString2(12716), App.SessionState.ToStr(App.LateIndexReader.InvokeGet(App.NodeAccessor.GetCells(Row), keyArgs, Nothing)), App.ManifestDataHolder.GetString2(12688))
 
                 Dim drow As DataRow
                 ' Single-table layout. Rows are taken from the first-named table only.
@@ -119,7 +119,7 @@ Partial Public Class Frm_Word
                                 drow = App.DataRowFactory.NewRow(_rowSource)
                                 Dim cellArgs As Object() = New Object(App.ManifestKeyHolder.GetInt(378844) - 1) {}
                                 cellArgs(App.ManifestKeyHolder.GetInt(378848)) = App.ManifestKeyHolder.GetInt(378852)
-                                App.RowValueWriter.SetRowValue(drow, App.ManifestDataHolder.GetString2(135666), App.SessionState.ToStr(App.MethodInvoker.InvokeGet(App.NodeAccessor.GetCells(Row), cellArgs, Nothing)))
+                                App.RowValueWriter.SetRowValue(drow, App.ManifestDataHolder.GetString2(135666), App.SessionState.ToStr(App.LateIndexReader.InvokeGet(App.NodeAccessor.GetCells(Row), cellArgs, Nothing)))
                                 App.RowValueWriter.SetRowValue(drow, App.ManifestDataHolder.GetString2(19943), App.SessionState.Clean(App.RowFieldReader.GetColumnValue(dr, App.ManifestDataHolder.GetString2(19943))))
                                 App.RowValueWriter.SetRowValue(drow, App.ManifestDataHolder.GetString2(53881), App.AppSettings.Original)
                                 App.DataRowAdder.AddRow(App.RowCollectionProvider.GetRows(_rowSource), drow)
@@ -128,7 +128,7 @@ Partial Public Class Frm_Word
                                 drow = App.DataRowFactory.NewRow(_rowSource)
                                 Dim cellArgs As Object() = New Object(App.ManifestKeyHolder.GetInt(378864) - 1) {}
                                 cellArgs(App.ManifestKeyHolder.GetInt(378868)) = App.ManifestKeyHolder.GetInt(378872)
-                                App.RowValueWriter.SetRowValue(drow, App.ManifestDataHolder.GetString2(135666), App.SessionState.ToStr(App.MethodInvoker.InvokeGet(App.NodeAccessor.GetCells(Row), cellArgs, Nothing)))
+                                App.RowValueWriter.SetRowValue(drow, App.ManifestDataHolder.GetString2(135666), App.SessionState.ToStr(App.LateIndexReader.InvokeGet(App.NodeAccessor.GetCells(Row), cellArgs, Nothing)))
                                 App.RowValueWriter.SetRowValue(drow, App.ManifestDataHolder.GetString2(19943), App.SessionState.Clean(App.RowFieldReader.GetColumnValue(dr, App.ManifestDataHolder.GetString2(19943))))
                                 App.RowValueWriter.SetRowValue(drow, App.ManifestDataHolder.GetString2(53881), App.AppSettings.Original)
                                 App.DataRowAdder.AddRow(App.RowCollectionProvider.GetRows(_rowSource), drow)
@@ -139,7 +139,7 @@ Partial Public Class Frm_Word
                                 drow = App.DataRowFactory.NewRow(_rowSource)
                                 Dim cellArgs As Object() = New Object(App.ManifestKeyHolder.GetInt(378896) - 1) {}
                                 cellArgs(App.ManifestKeyHolder.GetInt(378900)) = App.ManifestKeyHolder.GetInt(378904)
-                                App.RowValueWriter.SetRowValue(drow, App.ManifestDataHolder.GetString2(135666), App.SessionState.ToStr(App.MethodInvoker.InvokeGet(App.NodeAccessor.GetCells(Row), cellArgs, Nothing)))
+                                App.RowValueWriter.SetRowValue(drow, App.ManifestDataHolder.GetString2(135666), App.SessionState.ToStr(App.LateIndexReader.InvokeGet(App.NodeAccessor.GetCells(Row), cellArgs, Nothing)))
                                 App.RowValueWriter.SetRowValue(drow, App.ManifestDataHolder.GetString2(19943), App.SessionState.Clean(App.RowFieldReader.GetColumnValue(dr, App.ManifestDataHolder.GetString2(19943))))
                                 App.RowValueWriter.SetRowValue(drow, App.ManifestDataHolder.GetString2(53881), App.AppSettings.Current)
                                 App.DataRowAdder.AddRow(App.RowCollectionProvider.GetRows(_rowSource), drow)
@@ -148,7 +148,7 @@ Partial Public Class Frm_Word
                                 drow = App.DataRowFactory.NewRow(_rowSource)
                                 Dim cellArgs As Object() = New Object(App.ManifestKeyHolder.GetInt(378916) - 1) {}
                                 cellArgs(App.ManifestKeyHolder.GetInt(378920)) = App.ManifestKeyHolder.GetInt(378924)
-                                App.RowValueWriter.SetRowValue(drow, App.ManifestDataHolder.GetString2(135666), App.SessionState.ToStr(App.MethodInvoker.InvokeGet(App.NodeAccessor.GetCells(Row), cellArgs, Nothing)))
+                                App.RowValueWriter.SetRowValue(drow, App.ManifestDataHolder.GetString2(135666), App.SessionState.ToStr(App.LateIndexReader.InvokeGet(App.NodeAccessor.GetCells(Row), cellArgs, Nothing)))
                                 App.RowValueWriter.SetRowValue(drow, App.ManifestDataHolder.GetString2(19943), App.SessionState.Clean(App.RowFieldReader.GetColumnValue(dr, App.ManifestDataHolder.GetString2(19943))))
                                 App.RowValueWriter.SetRowValue(drow, App.ManifestDataHolder.GetString2(53881), App.AppSettings.Current)
                                 App.DataRowAdder.AddRow(App.RowCollectionProvider.GetRows(_rowSource), drow)
@@ -172,7 +172,7 @@ Partial Public Class Frm_Word
                                 drow = App.DataRowFactory.NewRow(_rowSource)
                                 Dim cellArgs As Object() = New Object(App.ManifestKeyHolder.GetInt(378960) - 1) {}
                                 cellArgs(App.ManifestKeyHolder.GetInt(378964)) = App.ManifestKeyHolder.GetInt(378968)
-                                App.RowValueWriter.SetRowValue(drow, App.ManifestDataHolder.GetString2(135666), App.SessionState.ToStr(App.MethodInvoker.InvokeGet(App.NodeAccessor.GetCells(Row), cellArgs, Nothing)))
+                                App.RowValueWriter.SetRowValue(drow, App.ManifestDataHolder.GetString2(135666), App.SessionState.ToStr(App.LateIndexReader.InvokeGet(App.NodeAccessor.GetCells(Row), cellArgs, Nothing)))
                                 App.RowValueWriter.SetRowValue(drow, App.ManifestDataHolder.GetString2(19943), App.SessionState.Clean(App.RowFieldReader.GetColumnValue(dr, App.ManifestDataHolder.GetString2(19943))))
                                 App.RowValueWriter.SetRowValue(drow, App.ManifestDataHolder.GetString2(53881), App.AppSettings.Original)
                                 App.DataRowAdder.AddRow(App.RowCollectionProvider.GetRows(_rowSource), drow)
@@ -181,7 +181,7 @@ Partial Public Class Frm_Word
                                 drow = App.DataRowFactory.NewRow(_rowSource)
                                 Dim cellArgs As Object() = New Object(App.ManifestKeyHolder.GetInt(378980) - 1) {}
                                 cellArgs(App.ManifestKeyHolder.GetInt(378984)) = App.ManifestKeyHolder.GetInt(378988)
-                                App.RowValueWriter.SetRowValue(drow, App.ManifestDataHolder.GetString2(135666), App.SessionState.ToStr(App.MethodInvoker.InvokeGet(App.NodeAccessor.GetCells(Row), cellArgs, Nothing)))
+                                App.RowValueWriter.SetRowValue(drow, App.ManifestDataHolder.GetString2(135666), App.SessionState.ToStr(App.LateIndexReader.InvokeGet(App.NodeAccessor.GetCells(Row), cellArgs, Nothing)))
                                 App.RowValueWriter.SetRowValue(drow, App.ManifestDataHolder.GetString2(19943), App.SessionState.Clean(App.RowFieldReader.GetColumnValue(dr, App.ManifestDataHolder.GetString2(19943))))
                                 App.RowValueWriter.SetRowValue(drow, App.ManifestDataHolder.GetString2(53881), App.AppSettings.Original)
                                 App.DataRowAdder.AddRow(App.RowCollectionProvider.GetRows(_rowSource), drow)
@@ -198,7 +198,7 @@ Partial Public Class Frm_Word
                             drow = App.DataRowFactory.NewRow(_rowSource)
                             Dim cellArgs As Object() = New Object(App.ManifestKeyHolder.GetInt(379016) - 1) {}
                             cellArgs(App.ManifestKeyHolder.GetInt(379020)) = App.ManifestKeyHolder.GetInt(379024)
-                            App.RowValueWriter.SetRowValue(drow, App.ManifestDataHolder.GetString2(135666), App.SessionState.ToStr(App.MethodInvoker.InvokeGet(App.NodeAccessor.GetCells(Row), cellArgs, Nothing)))
+                            App.RowValueWriter.SetRowValue(drow, App.ManifestDataHolder.GetString2(135666), App.SessionState.ToStr(App.LateIndexReader.InvokeGet(App.NodeAccessor.GetCells(Row), cellArgs, Nothing)))
                             App.RowValueWriter.SetRowValue(drow, App.ManifestDataHolder.GetString2(19943), App.SessionState.Clean(App.RowFieldReader.GetColumnValue(dr, App.ManifestDataHolder.GetString2(19943))))
                             App.RowValueWriter.SetRowValue(drow, App.ManifestDataHolder.GetString2(53881), App.AppSettings.Current)
                             App.DataRowAdder.AddRow(App.RowCollectionProvider.GetRows(_rowSource), drow)
@@ -207,7 +207,7 @@ Partial Public Class Frm_Word
                             drow = App.DataRowFactory.NewRow(_rowSource)
                             Dim cellArgs As Object() = New Object(App.ManifestKeyHolder.GetInt(379036) - 1) {}
                             cellArgs(App.ManifestKeyHolder.GetInt(379040)) = App.ManifestKeyHolder.GetInt(379044)
-                            App.RowValueWriter.SetRowValue(drow, App.ManifestDataHolder.GetString2(135666), App.SessionState.ToStr(App.MethodInvoker.InvokeGet(App.NodeAccessor.GetCells(Row), cellArgs, Nothing)))
+                            App.RowValueWriter.SetRowValue(drow, App.ManifestDataHolder.GetString2(135666), App.SessionState.ToStr(App.LateIndexReader.InvokeGet(App.NodeAccessor.GetCells(Row), cellArgs, Nothing)))
                             App.RowValueWriter.SetRowValue(drow, App.ManifestDataHolder.GetString2(19943), App.SessionState.Clean(App.RowFieldReader.GetColumnValue(dr, App.ManifestDataHolder.GetString2(19943))))
                             App.RowValueWriter.SetRowValue(drow, App.ManifestDataHolder.GetString2(53881), App.AppSettings.Current)
                             App.DataRowAdder.AddRow(App.RowCollectionProvider.GetRows(_rowSource), drow)
@@ -229,7 +229,7 @@ Partial Public Class Frm_Word
     ''' </summary>
     Private Sub RefreshTagOptions(ByVal sender As System.Object, ByVal e As System.EventArgs)
         App.ControlRefresher2.Refresh(GroupBox2)
-        Dim focused As Boolean = App.ComboValueReader2.FocusControl(GroupBox2)
+        Dim focused As Boolean = App.ControlFocuser.FocusControl(GroupBox2)
         App.SelectionSetter.SetChecked(RadioOthersTags, App.ManifestKeyHolder.GetInt(379052) <> 0)
         App.SelectionSetter.SetChecked(RadioWhetherTags, App.ManifestKeyHolder.GetInt(379056) <> 0)
         App.SelectionSetter.SetChecked(RadioBothTags, App.ManifestKeyHolder.GetInt(379060) <> 0)
@@ -251,7 +251,7 @@ Partial Public Class Frm_Word
                 App.FormRegistry.WorddocForm.sendoption(App.ManifestKeyHolder.GetInt(379072), App.ManifestKeyHolder.GetInt(379076))
                 Dim reshown As DialogResult = App.DialogRunner.Run(App.FormRegistry.WorddocForm)
             Else
-                Dim focused As Boolean = App.ComboValueReader2.FocusControl(App.FormRegistry.WorddocForm)
+                Dim focused As Boolean = App.ControlFocuser.FocusControl(App.FormRegistry.WorddocForm)
 
             End If
         Catch ex As Exception
@@ -260,7 +260,7 @@ Partial Public Class Frm_Word
     End Sub
 
     Private Sub ShowTagOptions(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        App.ExcelCleanup.Apply(GroupBox2)
+        App.ControlRepaintHelper.Apply(GroupBox2)
     End Sub
 
     ''' <summary>
@@ -300,10 +300,10 @@ Partial Public Class Frm_Word
     Private Sub OnTaxonomyCellClick(ByVal Sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs)
         ' The right-hand test is turned into 1 or 0 before being compared. The node lookup in the
         ' inner If runs only after this column and row-index test passes.
-        If App.CellEventHelper.GetColumnIndex(e) = App.ManifestKeyHolder.GetInt(379092) And If(App.ColumnIndexGetter.GetRowIndex(e) < App.ManifestKeyHolder.GetInt(379096), 1, 0) = App.ManifestKeyHolder.GetInt(379100) Then
+        If App.CellEventHelper.GetColumnIndex(e) = App.ManifestKeyHolder.GetInt(379092) And If(App.EventRowIndexReader.GetRowIndex(e) < App.ManifestKeyHolder.GetInt(379096), 1, 0) = App.ManifestKeyHolder.GetInt(379100) Then
             ' A special cursor is shown only over cells whose cleaned text equals the stored
             ' marker. Every other case falls back to the default cursor.
-            If App.StringComparer.CompareString(App.SessionState.Clean(App.CellValueReader.GetCellValue(App.CellCollectionAccessor.GetCell(tgv_Taxonomy.GetNodeForRow(App.ColumnIndexGetter.GetRowIndex(e)).Cells, App.ManifestKeyHolder.GetInt(379104)))), App.ManifestDataHolder.GetString2(468620), App.ManifestKeyHolder.GetInt(379108) <> 0) = 0 Then
+            If App.StringComparer.CompareString(App.SessionState.Clean(App.CellValueReader.GetCellValue(App.CellCollectionAccessor.GetCell(tgv_Taxonomy.GetNodeForRow(App.EventRowIndexReader.GetRowIndex(e)).Cells, App.ManifestKeyHolder.GetInt(379104)))), App.ManifestDataHolder.GetString2(468620), App.ManifestKeyHolder.GetInt(379108) <> 0) = 0 Then
                 App.ControlCursorSetter.SetCursor(tgv_Taxonomy, App.TreeCursorProvider.GetCursor())
             Else
                 App.ControlCursorSetter.SetCursor(tgv_Taxonomy, App.DefaultProvider.GetCursor())
@@ -365,7 +365,7 @@ Partial Public Class Frm_Word
     ''' </summary>
     Private Function BuildTableFromHashtable(ByVal entries As Hashtable) As DataTable
 
-        _convertedTable = App.ConnectionFactory.CreateTable()
+        _convertedTable = App.DataTableFactory.CreateTable()
         App.DataColumnAdder.AddColumn(App.SchemaReader.GetColumns(_convertedTable), App.DataColumnFactory.CreateColumn(App.ManifestDataHolder.GetString2(272931)))
         App.DataColumnAdder.AddColumn(App.SchemaReader.GetColumns(_convertedTable), App.DataColumnFactory.CreateColumn(App.ManifestDataHolder.GetString2(6338)))
 
@@ -375,7 +375,7 @@ Partial Public Class Frm_Word
             Dim entry As DictionaryEntry = CType(App.EnumeratorCurrent.GetCurrent(enumerator), DictionaryEntry)
 
             Dim drow As DataRow = App.DataRowFactory.NewRow(_convertedTable)
-            App.RowValueWriter.SetRowValue(drow, App.ManifestDataHolder.GetString2(272931), App.ByRefReader.GetKey(entry))
+            App.RowValueWriter.SetRowValue(drow, App.ManifestDataHolder.GetString2(272931), App.DictionaryEntryReader.GetKey(entry))
             App.RowValueWriter.SetRowValue(drow, App.ManifestDataHolder.GetString2(6338), App.ReferenceValueReader.GetValue(entry))
             App.DataRowAdder.AddRow(App.RowCollectionProvider.GetRows(_convertedTable), drow)
         Loop
@@ -403,7 +403,7 @@ Partial Public Class Frm_Word
                 ' differ only by those substrings match the same result.
                 Dim rowKey As String = App.StringConverter2.AsString(App.StringReplacer.Replace(App.StringReplacer.Replace(App.StringReplacer.Replace(App.KeyConverter.ToKey(App.ColumnReader.GetItem(App.DataRowAccessor.GetRow(App.RowCollectionProvider.GetRows(_convertedTable), index), App.ManifestKeyHolder.GetInt(379148))), App.ManifestDataHolder.GetString2(468471), ""), App.ManifestDataHolder.GetString2(468476), ""), App.ManifestDataHolder.GetString2(4308), ""))
 
-                If tagType = App.CommandTypeLookup.GetValue(App.AppSettings.Original) Then
+                If tagType = App.TextNumberParser.GetValue(App.AppSettings.Original) Then
                     If App.StringComparer.CompareString(App.TextNormalizer.Normalize(rowKey), App.FilterBuilder.BuildFilter(App.TextNormalizer.Normalize(result), App.ManifestDataHolder.GetString2(474874)), App.ManifestKeyHolder.GetInt(379152) <> 0) = 0 Then
                         ' An empty RadioTagsChoice jumps to the next row, so with no choice no row
                         ' is ever marked found. Only the list styling below can still run.
@@ -418,7 +418,7 @@ Partial Public Class Frm_Word
                     End If
                 End If
 
-                If tagType = App.CommandTypeLookup.GetValue(App.AppSettings.Current) Then
+                If tagType = App.TextNumberParser.GetValue(App.AppSettings.Current) Then
                     If App.StringComparer.CompareString(App.TextNormalizer.Normalize(rowKey), App.FilterBuilder.BuildFilter(App.TextNormalizer.Normalize(result), App.ManifestDataHolder.GetString2(474948)), App.ManifestKeyHolder.GetInt(379168) <> 0) = 0 Then
                         If App.StringComparer.CompareString(RadioTagsChoice, "", App.ManifestKeyHolder.GetInt(379172) <> 0) = 0 Then
                             GoTo nn
@@ -441,7 +441,7 @@ nn:
                 App.RowValueWriter.SetRowValue(drow, App.ManifestDataHolder.GetString2(6338), text)
                 App.DataRowAdder.AddRow(App.RowCollectionProvider.GetRows(_convertedTable), drow)
                 ' Saved only when a row was actually replaced.
-                App.TableRefresher.AcceptChanges(_convertedTable)
+                App.TableChangesAccepter.AcceptChanges(_convertedTable)
             End If
             ' The list is styled only when the mandatory form exists and is not disposed. It is
             ' never opened from here.
@@ -453,7 +453,7 @@ nn:
                         ' Items without enough sub-items are skipped, so reading the compared
                         ' sub-item cannot go out of range.
                         If App.SubItemCounter.Count(App.ItemAccess.GetSubItems(App.ListItemIndexer.GetItem(App.ControlAccess.GetItems(App.FormRegistry.WhetherMandatoryForm.Lst_Mandatory), i))) > App.ManifestKeyHolder.GetInt(379196) Then
-                            If tagType = App.CommandTypeLookup.GetValue(App.AppSettings.Original) Then
+                            If tagType = App.TextNumberParser.GetValue(App.AppSettings.Original) Then
                                 ' Uses the same suffix as the _convertedTable comparison for this
                                 ' tagType, so the list and the table agree on what matches.
                                 If App.StringComparer.CompareString(
@@ -467,7 +467,7 @@ nn:
                             End If
 
 
-                            If tagType = App.CommandTypeLookup.GetValue(App.AppSettings.Current) Then
+                            If tagType = App.TextNumberParser.GetValue(App.AppSettings.Current) Then
                                 If App.StringComparer.CompareString(
                                         App.StringConverter2.AsString(
                                             App.TextNormalizer.Normalize(App.StringConverter3.ToText(App.CellAccess.GetSubItem(App.ItemAccess.GetSubItems(App.ListItemIndexer.GetItem(App.ControlAccess.GetItems(App.FormRegistry.WhetherMandatoryForm.Lst_Mandatory), i)), App.ManifestKeyHolder.GetInt(379212))))), App.FilterBuilder.BuildFilter(App.TextNormalizer.Normalize(result), App.ManifestDataHolder.GetString2(474948)), App.ManifestKeyHolder.GetInt(379216) <> 0) = 0 Then
@@ -493,7 +493,7 @@ nn:
         ElseIf App.FormOpenChecker.IsDisposed(App.FormRegistry.WhetherMandatoryForm) Then
             App.FormRegistry.WhetherMandatoryForm = New Frm_WhetherMandatory()
         Else
-            Dim focused As Boolean = App.ComboValueReader2.FocusControl(App.FormRegistry.WhetherMandatoryForm)
+            Dim focused As Boolean = App.ControlFocuser.FocusControl(App.FormRegistry.WhetherMandatoryForm)
             Exit Sub
         End If
 

@@ -80,10 +80,10 @@ Partial Public Class Frm_Word
                 Dim nodenodename As TreeNode = App.TreeNodeFactory.CreateNode()
                 ' The row's name column is turned into a key and used as the text of a TreeNode
                 ' that exists only here. That node is never added to the grid.
-                App.TreeNodeBinder.SetText(nodenodename, App.KeyConverter.ToKey(App.RowFieldReader.GetColumnValue(drhh, App.ManifestDataHolder.GetString2(21130))))
+                App.TreeNodeTextSetter.SetText(nodenodename, App.KeyConverter.ToKey(App.RowFieldReader.GetColumnValue(drhh, App.ManifestDataHolder.GetString2(21130))))
                 App.NodeKeySetter.SetName(nodenodename, App.NodeKeyProvider.GetText(nodenodename))
 
-                App.NodeStyler.SetTag(tncnodemain, App.ListFactory.CreateStyle())
+                App.NodeTagSetter.SetTag(tncnodemain, App.ListFactory.CreateStyle())
 
                 ' This is a late-bound call on the node's cells. If the callee marks argument slot
                 ' 0 as written back, the possibly changed value is copied into the row's same
@@ -199,7 +199,7 @@ Partial Public Class Frm_Word
     ''' </summary>
     Private Sub BuildTables()
         RowSequence = App.ManifestKeyHolder.GetInt(369240)
-        ResultTable = App.ConnectionFactory.CreateTable()
+        ResultTable = App.DataTableFactory.CreateTable()
         ' ResultTable gets twelve columns, each typed by one of two resolved type names. Several
         ' names share string keys with the element and amount rows read in AddChildNodes,
         ' including the amount column and the context column. Renaming one side breaks that match.
@@ -215,15 +215,15 @@ Partial Public Class Frm_Word
         Dim Col11 As DataColumn = App.ColumnFactory.AddColumn(App.SchemaReader.GetColumns(ResultTable), App.ManifestDataHolder.GetString2(81691), App.TypeResolver2.ResolveType(App.ManifestDataHolder.GetString2(12530)))
         Dim Col12 As DataColumn = App.ColumnFactory.AddColumn(App.SchemaReader.GetColumns(ResultTable), App.ManifestDataHolder.GetString2(36402), App.TypeResolver2.ResolveType(App.ManifestDataHolder.GetString2(12530)))
         Dim Col13 As DataColumn = App.ColumnFactory.AddColumn(App.SchemaReader.GetColumns(ResultTable), App.ManifestDataHolder.GetString2(21383), App.TypeResolver2.ResolveType(App.ManifestDataHolder.GetString2(76066)))
-        ' The table is handed to TableRefresher only after all of its columns exist.
-        App.TableRefresher.AcceptChanges(ResultTable)
-        _rowSource = App.ConnectionFactory.CreateTable()
+        ' The table is handed to TableChangesAccepter only after all of its columns exist.
+        App.TableChangesAccepter.AcceptChanges(ResultTable)
+        _rowSource = App.DataTableFactory.CreateTable()
         ' _rowSource holds three columns. Its first column uses the same key as one of
         ' ResultTable's columns.
         Dim Cols1 As DataColumn = App.ColumnFactory.AddColumn(App.SchemaReader.GetColumns(_rowSource), App.ManifestDataHolder.GetString2(135666), App.TypeResolver2.ResolveType(App.ManifestDataHolder.GetString2(12530)))
         Dim Cols2 As DataColumn = App.ColumnFactory.AddColumn(App.SchemaReader.GetColumns(_rowSource), App.ManifestDataHolder.GetString2(19943), App.TypeResolver2.ResolveType(App.ManifestDataHolder.GetString2(12530)))
         Dim Cols4 As DataColumn = App.ColumnFactory.AddColumn(App.SchemaReader.GetColumns(_rowSource), App.ManifestDataHolder.GetString2(45848), App.TypeResolver2.ResolveType(App.ManifestDataHolder.GetString2(76066)))
-        App.TableRefresher.AcceptChanges(_rowSource)
+        App.TableChangesAccepter.AcceptChanges(_rowSource)
     End Sub
 
 #Region "Financial Tree"
@@ -261,10 +261,10 @@ Partial Public Class Frm_Word
                 Dim tncnode As AdvancedDataGridView.TreeGridNode = tgv_Taxonomy.Nodes.Add(App.ManifestDataHolder.GetString2(4552))
                 Dim tncnodemain As AdvancedDataGridView.TreeGridNode = tgv_Taxonomy.Nodes(App.ManifestKeyHolder.GetInt(369248))
                 Dim nodenodename As TreeNode = App.TreeNodeFactory.CreateNode()
-                App.TreeNodeBinder.SetText(nodenodename, App.KeyConverter.ToKey(App.RowFieldReader.GetColumnValue(drhh, App.ManifestDataHolder.GetString2(21130))))
+                App.TreeNodeTextSetter.SetText(nodenodename, App.KeyConverter.ToKey(App.RowFieldReader.GetColumnValue(drhh, App.ManifestDataHolder.GetString2(21130))))
                 App.NodeKeySetter.SetName(nodenodename, App.NodeKeyProvider.GetText(nodenodename))
 
-                App.NodeStyler.SetTag(tncnodemain, App.ListFactory.CreateStyle())
+                App.NodeTagSetter.SetTag(tncnodemain, App.ListFactory.CreateStyle())
 
                 Dim cells As Object = App.NodeAccessor.GetCells(tncnodemain)
                 Dim memberName As String = App.ManifestDataHolder.GetString2(32923)
@@ -378,10 +378,10 @@ Partial Public Class Frm_Word
                 Dim tncnode As AdvancedDataGridView.TreeGridNode = tgv_Taxonomy.Nodes.Add(App.ManifestDataHolder.GetString2(4552))
                 Dim tncnodemain As AdvancedDataGridView.TreeGridNode = tgv_Taxonomy.Nodes(App.ManifestKeyHolder.GetInt(369360))
                 Dim nodenodename As TreeNode = App.TreeNodeFactory.CreateNode()
-                App.TreeNodeBinder.SetText(nodenodename, App.KeyConverter.ToKey(App.RowFieldReader.GetColumnValue(drhh, App.ManifestDataHolder.GetString2(21130))))
+                App.TreeNodeTextSetter.SetText(nodenodename, App.KeyConverter.ToKey(App.RowFieldReader.GetColumnValue(drhh, App.ManifestDataHolder.GetString2(21130))))
                 App.NodeKeySetter.SetName(nodenodename, App.NodeKeyProvider.GetText(nodenodename))
 
-                App.NodeStyler.SetTag(tncnodemain, App.ListFactory.CreateStyle())
+                App.NodeTagSetter.SetTag(tncnodemain, App.ListFactory.CreateStyle())
 
                 Dim cells As Object = App.NodeAccessor.GetCells(tncnodemain)
                 Dim memberName As String = App.ManifestDataHolder.GetString2(32923)
@@ -505,7 +505,7 @@ Partial Public Class Frm_Word
                 ' The plain name from the row is used later to look up amounts, unless the
                 ' file-name step below shortens it.
                 Dim nodenodename As String = App.StringConverter.ToText(App.RowFieldReader.GetColumnValue(dr2, App.ManifestDataHolder.GetString2(21130)))
-                App.NodeStyler.SetTag(tncnodemain, App.ListFactory.CreateStyle())
+                App.NodeTagSetter.SetTag(tncnodemain, App.ListFactory.CreateStyle())
 
                 Dim labelCells As Object = App.NodeAccessor.GetCells(tncnodemain)
                 Dim labelMember As String = App.ManifestDataHolder.GetString2(32923)
@@ -636,8 +636,8 @@ Partial Public Class Frm_Word
                         ' Each matching row is added to the cell's current value. If the cell
                         ' holds 0 and the rows carry 120 and 30, the cell ends at 150. Running
                         ' this twice would count the amounts twice.
-                        setValues(valuePos) = App.DoubleConverter.ToDouble(App.ValueUnwrapper.GetObject(App.MethodInvoker.InvokeGet(sourceCells, getArgs, Nothing))) + App.DoubleConverter.ToDouble(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(drDALEach, App.ManifestDataHolder.GetString2(21383))))
-                        App.ActionRunner.InvokeSet(targetCells, setArgs, Nothing, App.ManifestKeyHolder.GetInt(369892) <> 0, App.ManifestKeyHolder.GetInt(369896) <> 0)
+                        setValues(valuePos) = App.DoubleConverter.ToDouble(App.ValueUnwrapper.GetObject(App.LateIndexReader.InvokeGet(sourceCells, getArgs, Nothing))) + App.DoubleConverter.ToDouble(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(drDALEach, App.ManifestDataHolder.GetString2(21383))))
+                        App.LateIndexSetter.InvokeSet(targetCells, setArgs, Nothing, App.ManifestKeyHolder.GetInt(369892) <> 0, App.ManifestKeyHolder.GetInt(369896) <> 0)
                         rowPos = rowPos + App.ManifestKeyHolder.GetInt(369900)
                     End While
 
@@ -663,15 +663,15 @@ Partial Public Class Frm_Word
                         Dim sourceCells2 As Object = App.NodeAccessor.GetCells(tncnodemain)
                         Dim getArgs2 As Object() = New Object(App.ManifestKeyHolder.GetInt(369956) - 1) {}
                         getArgs2(App.ManifestKeyHolder.GetInt(369960)) = App.ManifestKeyHolder.GetInt(369964)
-                        setValues2(valuePos2) = App.DoubleConverter.ToDouble(App.ValueUnwrapper.GetObject(App.MethodInvoker.InvokeGet(sourceCells2, getArgs2, Nothing))) + App.DoubleConverter.ToDouble(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(drDALEach2, App.ManifestDataHolder.GetString2(21383))))
-                        App.ActionRunner.InvokeSet(targetCells2, setArgs2, Nothing, App.ManifestKeyHolder.GetInt(369968) <> 0, App.ManifestKeyHolder.GetInt(369972) <> 0)
+                        setValues2(valuePos2) = App.DoubleConverter.ToDouble(App.ValueUnwrapper.GetObject(App.LateIndexReader.InvokeGet(sourceCells2, getArgs2, Nothing))) + App.DoubleConverter.ToDouble(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(drDALEach2, App.ManifestDataHolder.GetString2(21383))))
+                        App.LateIndexSetter.InvokeSet(targetCells2, setArgs2, Nothing, App.ManifestKeyHolder.GetInt(369968) <> 0, App.ManifestKeyHolder.GetInt(369972) <> 0)
                         rowPos2 = rowPos2 + App.ManifestKeyHolder.GetInt(369976)
                     End While
 
                     ' When the cleaned column does not contain the manifest text, a default child
                     ' node is added under the node. Otherwise the node is kept in NodeList.
                     If Not App.StringMatcher.Contains(App.TextNormalizer.Normalize(App.StringConverter2.AsString(App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(dr2, App.ManifestDataHolder.GetString2(79519)))))), App.ManifestDataHolder.GetString2(129509)) Then
-                        App.NodeExpander.AddNode(App.DefaultCellStyleReader.GetDefaultCellStyle(tncnodemain), App.NodeStyleColorProvider.CreateDefault())
+                        App.ChildNodeAdder.AddNode(App.DefaultCellStyleReader.GetDefaultCellStyle(tncnodemain), App.NodeStyleColorProvider.CreateDefault())
                     Else
                         Dim index As Integer = App.ListIndexer.AddItem(NodeList, tncnodemain)
                     End If

@@ -87,7 +87,7 @@ Partial Public Class Frm_Word
                     End If
                     App.CellWriter.SetValue(App.CellCollectionAccessor.GetCell(LN.Cells, App.ManifestKeyHolder.GetInt(374588)), NName)
 
-                    App.NodeStyler.SetTag(LN, App.ListFactory.CreateStyle())
+                    App.NodeTagSetter.SetTag(LN, App.ListFactory.CreateStyle())
                     callArgs = New Object(App.ManifestKeyHolder.GetInt(374592) - 1) {}
                     sourceRow = childRow
                     callArgs(App.ManifestKeyHolder.GetInt(374596)) = App.RowFieldReader.GetColumnValue(sourceRow, App.ManifestDataHolder.GetString2(26016))
@@ -256,10 +256,10 @@ Partial Public Class Frm_Word
                         ' The same check is repeated after the recursion, so a key stored here is
                         ' never replaced there, and later nodes with an equal key all resolve to
                         ' the first node's path.
-                        If App.HashLookup.GetValue(NodePaths, App.KeyConverter.ToKey(App.MethodInvoker.InvokeGet(App.NodeAccessor.GetCells(LN), indexArgs, Nothing))) Is Nothing Then
+                        If App.HashLookup.GetValue(NodePaths, App.KeyConverter.ToKey(App.LateIndexReader.InvokeGet(App.NodeAccessor.GetCells(LN), indexArgs, Nothing))) Is Nothing Then
                             indexArgs = New Object(App.ManifestKeyHolder.GetInt(375116) - 1) {}
                             indexArgs(App.ManifestKeyHolder.GetInt(375120)) = App.ManifestKeyHolder.GetInt(375124)
-                            App.HashAdder.AddEntry(NodePaths, App.KeyConverter.ToKey(App.MethodInvoker.InvokeGet(App.NodeAccessor.GetCells(LN), indexArgs, Nothing)), tgv_Taxonomy.FullIndexPath(LN))
+                            App.HashAdder.AddEntry(NodePaths, App.KeyConverter.ToKey(App.LateIndexReader.InvokeGet(App.NodeAccessor.GetCells(LN), indexArgs, Nothing)), tgv_Taxonomy.FullIndexPath(LN))
                         End If
                         ' _elementLookup keeps the first path seen for each id. A later row with
                         ' the same id is not added. Instead it is appended to _logBuilder as id,
@@ -281,7 +281,7 @@ Partial Public Class Frm_Word
                             App.CellWriter.SetValue(App.CellCollectionAccessor.GetCell(LN.Cells, App.ManifestKeyHolder.GetInt(375140)), "")
                             indexArgs = New Object(App.ManifestKeyHolder.GetInt(375144) - 1) {}
                             indexArgs(App.ManifestKeyHolder.GetInt(375148)) = App.ManifestKeyHolder.GetInt(375152)
-                            Dim dr() As DataRow = App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.GetTables(App.AppSettings.ExportData), App.ManifestDataHolder.GetString2(19827)), App.FilterBuilder2.BuildFilter(App.ManifestDataHolder.GetString2(12716), App.SessionState.ToStr(App.ValueUnwrapper.GetObject(App.MethodInvoker.InvokeGet(App.NodeAccessor.GetCells(LN), indexArgs, Nothing))), App.ManifestDataHolder.GetString2(218233), App.AppSettings.DefaultDateFormat))
+                            Dim dr() As DataRow = App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.GetTables(App.AppSettings.ExportData), App.ManifestDataHolder.GetString2(19827)), App.FilterBuilder2.BuildFilter(App.ManifestDataHolder.GetString2(12716), App.SessionState.ToStr(App.ValueUnwrapper.GetObject(App.LateIndexReader.InvokeGet(App.NodeAccessor.GetCells(LN), indexArgs, Nothing))), App.ManifestDataHolder.GetString2(218233), App.AppSettings.DefaultDateFormat))
                             If dr.Length > App.ManifestKeyHolder.GetInt(375156) Then
                                 ' Only the first matching row is used. Its value field goes into
                                 ' the cell, and a second indexed set on the cells stores its other
@@ -290,7 +290,7 @@ Partial Public Class Frm_Word
                                 indexArgs = New Object(App.ManifestKeyHolder.GetInt(375168) - 1) {}
                                 indexArgs(App.ManifestKeyHolder.GetInt(375172)) = App.ManifestKeyHolder.GetInt(375176)
                                 indexArgs(App.ManifestKeyHolder.GetInt(375180)) = App.StringConverter2.AsString(App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(dr(App.ManifestKeyHolder.GetInt(375184)), App.ManifestDataHolder.GetString2(218258)))))
-                                App.ActionRunner.SetIndex(App.NodeAccessor.GetCells(LN), indexArgs, Nothing, App.ManifestKeyHolder.GetInt(375188) <> 0, App.ManifestKeyHolder.GetInt(375192) <> 0)
+                                App.LateIndexSetter.SetIndex(App.NodeAccessor.GetCells(LN), indexArgs, Nothing, App.ManifestKeyHolder.GetInt(375188) <> 0, App.ManifestKeyHolder.GetInt(375192) <> 0)
                             End If
                         Catch ex As Exception
                             App.ErrorLogger.LogException(ex)
@@ -301,13 +301,13 @@ Partial Public Class Frm_Word
                             App.CellWriter.SetValue(App.CellCollectionAccessor.GetCell(LN.Cells, App.ManifestKeyHolder.GetInt(375196)), "")
                             indexArgs = New Object(App.ManifestKeyHolder.GetInt(375200) - 1) {}
                             indexArgs(App.ManifestKeyHolder.GetInt(375204)) = App.ManifestKeyHolder.GetInt(375208)
-                            Dim dr() As DataRow = App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.GetTables(App.AppSettings.ExportData), App.ManifestDataHolder.GetString2(19827)), App.FilterBuilder2.BuildFilter(App.ManifestDataHolder.GetString2(12716), App.SessionState.ToStr(App.ValueUnwrapper.GetObject(App.MethodInvoker.InvokeGet(App.NodeAccessor.GetCells(LN), indexArgs, Nothing))), App.ManifestDataHolder.GetString2(218233), App.AppSettings.DefaultNumberFormat))
+                            Dim dr() As DataRow = App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.GetTables(App.AppSettings.ExportData), App.ManifestDataHolder.GetString2(19827)), App.FilterBuilder2.BuildFilter(App.ManifestDataHolder.GetString2(12716), App.SessionState.ToStr(App.ValueUnwrapper.GetObject(App.LateIndexReader.InvokeGet(App.NodeAccessor.GetCells(LN), indexArgs, Nothing))), App.ManifestDataHolder.GetString2(218233), App.AppSettings.DefaultNumberFormat))
                             If dr.Length > App.ManifestKeyHolder.GetInt(375212) Then
                                 App.CellWriter.SetValue(App.CellCollectionAccessor.GetCell(LN.Cells, App.ManifestKeyHolder.GetInt(375216)), App.StringConverter2.AsString(App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(dr(App.ManifestKeyHolder.GetInt(375220)), App.ManifestDataHolder.GetString2(19943))))))
                                 indexArgs = New Object(App.ManifestKeyHolder.GetInt(375224) - 1) {}
                                 indexArgs(App.ManifestKeyHolder.GetInt(375228)) = App.ManifestKeyHolder.GetInt(375232)
                                 indexArgs(App.ManifestKeyHolder.GetInt(375236)) = App.StringConverter2.AsString(App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(dr(App.ManifestKeyHolder.GetInt(375240)), App.ManifestDataHolder.GetString2(218258)))))
-                                App.ActionRunner.SetIndex(App.NodeAccessor.GetCells(LN), indexArgs, Nothing, App.ManifestKeyHolder.GetInt(375244) <> 0, App.ManifestKeyHolder.GetInt(375248) <> 0)
+                                App.LateIndexSetter.SetIndex(App.NodeAccessor.GetCells(LN), indexArgs, Nothing, App.ManifestKeyHolder.GetInt(375244) <> 0, App.ManifestKeyHolder.GetInt(375248) <> 0)
                             End If
                         Catch ex As Exception
                             App.ErrorLogger.LogException(ex)
@@ -319,13 +319,13 @@ Partial Public Class Frm_Word
                             App.CellWriter.SetValue(App.CellCollectionAccessor.GetCell(LN.Cells, App.ManifestKeyHolder.GetInt(375252)), "")
                             indexArgs = New Object(App.ManifestKeyHolder.GetInt(375256) - 1) {}
                             indexArgs(App.ManifestKeyHolder.GetInt(375260)) = App.ManifestKeyHolder.GetInt(375264)
-                            Dim dr() As DataRow = App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.GetTables(App.AppSettings.ExportData), App.ManifestDataHolder.GetString2(19827)), App.FilterBuilder2.BuildFilter(App.ManifestDataHolder.GetString2(12716), App.SessionState.ToStr(App.ValueUnwrapper.GetObject(App.MethodInvoker.InvokeGet(App.NodeAccessor.GetCells(LN), indexArgs, Nothing))), App.ManifestDataHolder.GetString2(218233), App.AppSettings.DefaultCurrencyFormat))
+                            Dim dr() As DataRow = App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.GetTables(App.AppSettings.ExportData), App.ManifestDataHolder.GetString2(19827)), App.FilterBuilder2.BuildFilter(App.ManifestDataHolder.GetString2(12716), App.SessionState.ToStr(App.ValueUnwrapper.GetObject(App.LateIndexReader.InvokeGet(App.NodeAccessor.GetCells(LN), indexArgs, Nothing))), App.ManifestDataHolder.GetString2(218233), App.AppSettings.DefaultCurrencyFormat))
                             If dr.Length > App.ManifestKeyHolder.GetInt(375268) Then
                                 App.CellWriter.SetValue(App.CellCollectionAccessor.GetCell(LN.Cells, App.ManifestKeyHolder.GetInt(375272)), App.StringConverter2.AsString(App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(dr(App.ManifestKeyHolder.GetInt(375276)), App.ManifestDataHolder.GetString2(19943))))))
                                 indexArgs = New Object(App.ManifestKeyHolder.GetInt(375280) - 1) {}
                                 indexArgs(App.ManifestKeyHolder.GetInt(375284)) = App.ManifestKeyHolder.GetInt(375288)
                                 indexArgs(App.ManifestKeyHolder.GetInt(375292)) = App.StringConverter2.AsString(App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(dr(App.ManifestKeyHolder.GetInt(375296)), App.ManifestDataHolder.GetString2(218258)))))
-                                App.ActionRunner.SetIndex(App.NodeAccessor.GetCells(LN), indexArgs, Nothing, App.ManifestKeyHolder.GetInt(375300) <> 0, App.ManifestKeyHolder.GetInt(375304) <> 0)
+                                App.LateIndexSetter.SetIndex(App.NodeAccessor.GetCells(LN), indexArgs, Nothing, App.ManifestKeyHolder.GetInt(375300) <> 0, App.ManifestKeyHolder.GetInt(375304) <> 0)
                             End If
                         Catch ex As Exception
                             App.ErrorLogger.LogException(ex)
@@ -354,7 +354,7 @@ Partial Public Class Frm_Word
                     indexArgs(App.ManifestKeyHolder.GetInt(375356)) = App.ManifestKeyHolder.GetInt(375360)
                     ' The key stored in the row is read from the node's cells after the copy-back
                     ' calls above, so it reflects any change those calls made.
-                    rowValues(keyPosition) = App.MethodInvoker.InvokeGet(App.NodeAccessor.GetCells(LN), indexArgs, Nothing)
+                    rowValues(keyPosition) = App.LateIndexReader.InvokeGet(App.NodeAccessor.GetCells(LN), indexArgs, Nothing)
                     rowValues(App.ManifestKeyHolder.GetInt(375364)) = ""
                     rowValues(App.ManifestKeyHolder.GetInt(375368)) = ""
                     rowValues(App.ManifestKeyHolder.GetInt(375372)) = ""
@@ -365,7 +365,7 @@ Partial Public Class Frm_Word
                     ' This node's row is added and saved before its children are built.
                     ' ResultTable therefore receives rows in depth-first pre-order, with every
                     ' parent row ahead of its descendants' rows.
-                    App.TableRefresher.AcceptChanges(ResultTable)
+                    App.TableChangesAccepter.AcceptChanges(ResultTable)
                     ' Each child is recursed with an empty filter, so filterValue narrows only the
                     ' level it is passed to. Every deeper level uses the selection by parent value
                     ' alone. RowSequence is passed as the children's parentSequence, and it is the
@@ -377,13 +377,13 @@ Partial Public Class Frm_Word
                     ' is why dropping an empty image node has to happen here and not before the
                     ' recursion.
                     If LN.HasChildren Then 'Kiểm tra xem có con không
-                        App.NodeExpander.AddNode(App.DefaultCellStyleReader.GetDefaultCellStyle(LN), App.NodeStyleColorProvider.CreateDefault())
+                        App.ChildNodeAdder.AddNode(App.DefaultCellStyleReader.GetDefaultCellStyle(LN), App.NodeStyleColorProvider.CreateDefault())
                         indexArgs = New Object(App.ManifestKeyHolder.GetInt(375388) - 1) {}
                         indexArgs(App.ManifestKeyHolder.GetInt(375392)) = App.ManifestKeyHolder.GetInt(375396)
-                        If App.HashLookup.GetValue(NodePaths, App.KeyConverter.ToKey(App.MethodInvoker.InvokeGet(App.NodeAccessor.GetCells(LN), indexArgs, Nothing))) Is Nothing Then
+                        If App.HashLookup.GetValue(NodePaths, App.KeyConverter.ToKey(App.LateIndexReader.InvokeGet(App.NodeAccessor.GetCells(LN), indexArgs, Nothing))) Is Nothing Then
                             indexArgs = New Object(App.ManifestKeyHolder.GetInt(375400) - 1) {}
                             indexArgs(App.ManifestKeyHolder.GetInt(375404)) = App.ManifestKeyHolder.GetInt(375408)
-                            App.HashAdder.AddEntry(NodePaths, App.KeyConverter.ToKey(App.MethodInvoker.InvokeGet(App.NodeAccessor.GetCells(LN), indexArgs, Nothing)), tgv_Taxonomy.FullIndexPath(LN))
+                            App.HashAdder.AddEntry(NodePaths, App.KeyConverter.ToKey(App.LateIndexReader.InvokeGet(App.NodeAccessor.GetCells(LN), indexArgs, Nothing)), tgv_Taxonomy.FullIndexPath(LN))
                         End If
                         indexArgs = New Object(App.ManifestKeyHolder.GetInt(375412) - 1) {}
                         indexArgs(App.ManifestKeyHolder.GetInt(375416)) = App.ManifestKeyHolder.GetInt(375420)
@@ -392,10 +392,10 @@ Partial Public Class Frm_Word
                         ' and hold a path. Both kinds share one dictionary. A key that is already
                         ' present, from either kind, is kept and this add is skipped, so the first
                         ' writer wins.
-                        If App.HashLookup.GetValue(_elementLookup, App.KeyConverter.ToKey(App.MethodInvoker.InvokeGet(App.NodeAccessor.GetCells(LN), indexArgs, Nothing))) Is Nothing Then
+                        If App.HashLookup.GetValue(_elementLookup, App.KeyConverter.ToKey(App.LateIndexReader.InvokeGet(App.NodeAccessor.GetCells(LN), indexArgs, Nothing))) Is Nothing Then
                             indexArgs = New Object(App.ManifestKeyHolder.GetInt(375424) - 1) {}
                             indexArgs(App.ManifestKeyHolder.GetInt(375428)) = App.ManifestKeyHolder.GetInt(375432)
-                            App.HashAdder.AddEntry(_elementLookup, App.KeyConverter.ToKey(App.MethodInvoker.InvokeGet(App.NodeAccessor.GetCells(LN), indexArgs, Nothing)), _selectedTag)
+                            App.HashAdder.AddEntry(_elementLookup, App.KeyConverter.ToKey(App.LateIndexReader.InvokeGet(App.NodeAccessor.GetCells(LN), indexArgs, Nothing)), _selectedTag)
                         End If
                     Else
                         ' A childless node with ImageHas set is removed from the tree here. Its
@@ -410,17 +410,17 @@ Partial Public Class Frm_Word
                         End If
                         indexArgs = New Object(App.ManifestKeyHolder.GetInt(375436) - 1) {}
                         indexArgs(App.ManifestKeyHolder.GetInt(375440)) = App.ManifestKeyHolder.GetInt(375444)
-                        If App.HashLookup.GetValue(NodePaths, App.KeyConverter.ToKey(App.MethodInvoker.InvokeGet(App.NodeAccessor.GetCells(LN), indexArgs, Nothing))) Is Nothing Then
+                        If App.HashLookup.GetValue(NodePaths, App.KeyConverter.ToKey(App.LateIndexReader.InvokeGet(App.NodeAccessor.GetCells(LN), indexArgs, Nothing))) Is Nothing Then
                             indexArgs = New Object(App.ManifestKeyHolder.GetInt(375448) - 1) {}
                             indexArgs(App.ManifestKeyHolder.GetInt(375452)) = App.ManifestKeyHolder.GetInt(375456)
-                            App.HashAdder.AddEntry(NodePaths, App.KeyConverter.ToKey(App.MethodInvoker.InvokeGet(App.NodeAccessor.GetCells(LN), indexArgs, Nothing)), tgv_Taxonomy.FullIndexPath(LN))
+                            App.HashAdder.AddEntry(NodePaths, App.KeyConverter.ToKey(App.LateIndexReader.InvokeGet(App.NodeAccessor.GetCells(LN), indexArgs, Nothing)), tgv_Taxonomy.FullIndexPath(LN))
                         End If
                         indexArgs = New Object(App.ManifestKeyHolder.GetInt(375460) - 1) {}
                         indexArgs(App.ManifestKeyHolder.GetInt(375464)) = App.ManifestKeyHolder.GetInt(375468)
-                        If App.HashLookup.GetValue(_elementLookup, App.KeyConverter.ToKey(App.MethodInvoker.InvokeGet(App.NodeAccessor.GetCells(LN), indexArgs, Nothing))) Is Nothing Then
+                        If App.HashLookup.GetValue(_elementLookup, App.KeyConverter.ToKey(App.LateIndexReader.InvokeGet(App.NodeAccessor.GetCells(LN), indexArgs, Nothing))) Is Nothing Then
                             indexArgs = New Object(App.ManifestKeyHolder.GetInt(375472) - 1) {}
                             indexArgs(App.ManifestKeyHolder.GetInt(375476)) = App.ManifestKeyHolder.GetInt(375480)
-                            App.HashAdder.AddEntry(_elementLookup, App.KeyConverter.ToKey(App.MethodInvoker.InvokeGet(App.NodeAccessor.GetCells(LN), indexArgs, Nothing)), _selectedTag)
+                            App.HashAdder.AddEntry(_elementLookup, App.KeyConverter.ToKey(App.LateIndexReader.InvokeGet(App.NodeAccessor.GetCells(LN), indexArgs, Nothing)), _selectedTag)
                         End If
                     End If
                 Catch ex As Exception

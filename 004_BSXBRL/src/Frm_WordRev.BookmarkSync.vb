@@ -204,8 +204,8 @@ Partial Public Class Frm_WordRev
                 strText = ""
                 oBokmark.Range.Copy()
                 ' Runs between copying the range and reading the clipboard.
-                AppHelpers.MessageDisplay.Pause(AppHelpers.EnumLookup.GetInt(468792))
-                AppHelpers.ApplicationExiter.Process()
+                AppHelpers.ThreadSleepHelper.Pause(AppHelpers.EnumLookup.GetInt(468792))
+                AppHelpers.PendingEventsProcessor.Process()
 
                 If CStr(AppHelpers.ClipboardReader.GetData()) <> "" Then
 
@@ -260,8 +260,8 @@ Partial Public Class Frm_WordRev
 
             ' This branch has no Try, so failures propagate to the caller.
             AppHelpers.RangeCopier.CopyRange(AppHelpers.SpreadsheetSelectionReader.GetSelection(Spreadsheet), System.Reflection.Missing.Value)
-            AppHelpers.MessageDisplay.Pause(AppHelpers.EnumLookup.GetInt(468900))
-            AppHelpers.ApplicationExiter.Process()
+            AppHelpers.ThreadSleepHelper.Pause(AppHelpers.EnumLookup.GetInt(468900))
+            AppHelpers.PendingEventsProcessor.Process()
 
             If CStr(AppHelpers.ClipboardReader.GetData()) <> "" Then
 
@@ -344,7 +344,7 @@ Partial Public Class Frm_WordRev
 
             _remoteServer.InitialiseConn(AppHelpers.AppSettings.Connection, AppHelpers.AppSettings.ConnectionString & AppHelpers.AppSettings.SourcePath, AppHelpers.AppPaths2.GetPath(), AppHelpers.EnumLookup.GetInt(469016))
 
-            If Not AppHelpers.BoolConverter2.IsTrue(AppHelpers.BoolConverter.Combine(AppHelpers.Coalesce.Compare(_remoteServer.ExecuteNonQueryNew(AppHelpers.AppSettings.Connection, AppHelpers.CommandArgs.Wrap(DBCommand), AppHelpers.AppSettings.ConnectionStatus, Nothing), AppHelpers.EnumLookup.GetInt(469020), False), AppHelpers.AppSettings.ConnectionStatus = "")) Then
+            If Not AppHelpers.BoolConverter2.IsTrue(AppHelpers.BoolConverter.Combine(AppHelpers.OperatorEqualityComparer.Compare(_remoteServer.ExecuteNonQueryNew(AppHelpers.AppSettings.Connection, AppHelpers.CommandTextReader.Wrap(DBCommand), AppHelpers.AppSettings.ConnectionStatus, Nothing), AppHelpers.EnumLookup.GetInt(469020), False), AppHelpers.AppSettings.ConnectionStatus = "")) Then
                 MessageBox.Show(AppHelpers.AppSettings.ConnectionStatus)
             End If
 
@@ -354,7 +354,7 @@ Partial Public Class Frm_WordRev
 
             _remoteServer.InitialiseConn(AppHelpers.AppSettings.Connection, AppHelpers.AppSettings.ConnectionString & AppHelpers.AppSettings.SourcePath, AppHelpers.AppPaths2.GetPath(), AppHelpers.EnumLookup.GetInt(469048))
 
-            If Not AppHelpers.BoolConverter2.IsTrue(AppHelpers.BoolConverter.Combine(AppHelpers.Coalesce.Compare(_remoteServer.ExecuteNonQueryNew(AppHelpers.AppSettings.Connection, AppHelpers.CommandArgs.Wrap(DBCommand), AppHelpers.AppSettings.ConnectionStatus, Nothing), AppHelpers.EnumLookup.GetInt(469052), False), AppHelpers.AppSettings.ConnectionStatus = "")) Then
+            If Not AppHelpers.BoolConverter2.IsTrue(AppHelpers.BoolConverter.Combine(AppHelpers.OperatorEqualityComparer.Compare(_remoteServer.ExecuteNonQueryNew(AppHelpers.AppSettings.Connection, AppHelpers.CommandTextReader.Wrap(DBCommand), AppHelpers.AppSettings.ConnectionStatus, Nothing), AppHelpers.EnumLookup.GetInt(469052), False), AppHelpers.AppSettings.ConnectionStatus = "")) Then
                 MessageBox.Show(AppHelpers.AppSettings.ConnectionStatus)
             End If
 
@@ -369,7 +369,7 @@ Partial Public Class Frm_WordRev
 
             _remoteServer.InitialiseConn(AppHelpers.AppSettings.Connection, AppHelpers.AppSettings.ConnectionString & AppHelpers.AppSettings.SourcePath, AppHelpers.AppPaths2.GetPath(), AppHelpers.EnumLookup.GetInt(469084))
 
-            If Not AppHelpers.ResultChecker.Check(_remoteServer.ExecuteNonQueryNew(AppHelpers.AppSettings.Connection, AppHelpers.CommandArgs.Wrap(DBCommand), AppHelpers.AppSettings.ConnectionStatus, AppHelpers.SessionState.GetPayload(DBCommand)), AppHelpers.EnumLookup.GetInt(469088), False) Then
+            If Not AppHelpers.ResultChecker.Check(_remoteServer.ExecuteNonQueryNew(AppHelpers.AppSettings.Connection, AppHelpers.CommandTextReader.Wrap(DBCommand), AppHelpers.AppSettings.ConnectionStatus, AppHelpers.SessionState.GetPayload(DBCommand)), AppHelpers.EnumLookup.GetInt(469088), False) Then
                 MessageBox.Show(AppHelpers.AppSettings.ConnectionStatus)
             End If
             Dim ocon As OleDbConnection = Nothing
@@ -421,7 +421,7 @@ Partial Public Class Frm_WordRev
         Dim dcFYPY As DataColumn = _resultTable.Columns.Add(AppHelpers.ManifestDataHolder.GetString2(21383), System.Type.GetType(AppHelpers.ManifestDataHolder.GetString2(76066)))
         Dim dcLongDesc As DataColumn = _resultTable.Columns.Add(AppHelpers.ManifestDataHolder.GetString2(27604), System.Type.GetType(AppHelpers.ManifestDataHolder.GetString2(12530)))
 
-        AppHelpers.TableRefresher.AcceptChanges(_resultTable)
+        AppHelpers.TableChangesAccepter.AcceptChanges(_resultTable)
 
     End Sub
 

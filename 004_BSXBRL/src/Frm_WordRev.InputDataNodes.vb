@@ -52,13 +52,13 @@ Partial Public Class Frm_WordRev
                         For Each memberId As Integer In _historyList
                             indexArgs = New Object(ManifestKeyHolder.GetInt(472416) - 1) {}
                             indexArgs(ManifestKeyHolder.GetInt(472420)) = ManifestKeyHolder.GetInt(472424)
-                            PopulateTree(parentNode, memberId, table, SessionState.Clean(ValueUnwrapper.GetObject(MethodInvoker.InvokeGet(NodeAccessor.GetCells(parentNode), indexArgs, Nothing))), ManifestKeyHolder.GetInt(472428), level, "", StringConverter.ToText(RowFieldReader.GetColumnValue(row, ManifestDataHolder.GetString2(21130))))
+                            PopulateTree(parentNode, memberId, table, SessionState.Clean(ValueUnwrapper.GetObject(LateIndexReader.InvokeGet(NodeAccessor.GetCells(parentNode), indexArgs, Nothing))), ManifestKeyHolder.GetInt(472428), level, "", StringConverter.ToText(RowFieldReader.GetColumnValue(row, ManifestDataHolder.GetString2(21130))))
                         Next
                         ' This runs once per group row, not once per call. With several
                         ' groups, the parent node can receive the default entry more than
                         ' once.
                         If parentNode.HasChildren Then
-                            NodeExpander.AddNode(DefaultCellStyleReader.GetDefaultCellStyle(parentNode), NodeStyleColorProvider.CreateDefault())
+                            ChildNodeAdder.AddNode(DefaultCellStyleReader.GetDefaultCellStyle(parentNode), NodeStyleColorProvider.CreateDefault())
                         End If
                     Next
                     ' Input-data rows are fully handled by PopulateTree above. Returning here
@@ -102,7 +102,7 @@ Partial Public Class Frm_WordRev
                             ' This index picks the node just added, which relies on Add
                             ' putting the new node at the end of the collection.
                             Dim itemNode As TreeGridNode = parentNode.Nodes(parentNode.Nodes.Count - ManifestKeyHolder.GetInt(472468))
-                            NodeStyler.SetTag(itemNode, ListFactory.CreateStyle())
+                            NodeTagSetter.SetTag(itemNode, ListFactory.CreateStyle())
                             argValues = New Object(ManifestKeyHolder.GetInt(472472) - 1) {}
                             argValues(ManifestKeyHolder.GetInt(472476)) = RowFieldReader.GetColumnValue(itemRow, ManifestDataHolder.GetString2(26016))
                             copyBack = New Boolean(ManifestKeyHolder.GetInt(472480) - 1) {}
@@ -264,10 +264,10 @@ Partial Public Class Frm_WordRev
                             ' node with the same key does not overwrite the stored index path.
                             indexArgs = New Object(ManifestKeyHolder.GetInt(472976) - 1) {}
                             indexArgs(ManifestKeyHolder.GetInt(472980)) = ManifestKeyHolder.GetInt(472984)
-                            If HashLookup.GetValue(NodeIndex, KeyConverter.ToKey(MethodInvoker.InvokeGet(NodeAccessor.GetCells(itemNode), indexArgs, Nothing))) Is Nothing Then
+                            If HashLookup.GetValue(NodeIndex, KeyConverter.ToKey(LateIndexReader.InvokeGet(NodeAccessor.GetCells(itemNode), indexArgs, Nothing))) Is Nothing Then
                                 indexArgs = New Object(ManifestKeyHolder.GetInt(472988) - 1) {}
                                 indexArgs(ManifestKeyHolder.GetInt(472992)) = ManifestKeyHolder.GetInt(472996)
-                                HashAdder.AddEntry(NodeIndex, KeyConverter.ToKey(MethodInvoker.InvokeGet(NodeAccessor.GetCells(itemNode), indexArgs, Nothing)), tgv_Taxonomy.FullIndexPath(itemNode))
+                                HashAdder.AddEntry(NodeIndex, KeyConverter.ToKey(LateIndexReader.InvokeGet(NodeAccessor.GetCells(itemNode), indexArgs, Nothing)), tgv_Taxonomy.FullIndexPath(itemNode))
                             End If
                             ' The first node for each item id has its index path stored. Any
                             ' later node for the same id is not stored; instead a line with
@@ -293,17 +293,17 @@ Partial Public Class Frm_WordRev
                                     ' DefaultDateFormat. The second lookup below is the same
                                     ' except that it uses DefaultNumberFormat. Only the first
                                     ' matching row is used.
-                                    If RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(_dataSet), ManifestDataHolder.GetString2(19827)), FilterBuilder2.BuildFilter(ManifestDataHolder.GetString2(12716), SessionState.ToStr(ValueUnwrapper.GetObject(MethodInvoker.InvokeGet(NodeAccessor.GetCells(itemNode), indexArgs, Nothing))), ManifestDataHolder.GetString2(218233), AppSettings.DefaultDateFormat)).Length > ManifestKeyHolder.GetInt(473020) Then
+                                    If RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(_dataSet), ManifestDataHolder.GetString2(19827)), FilterBuilder2.BuildFilter(ManifestDataHolder.GetString2(12716), SessionState.ToStr(ValueUnwrapper.GetObject(LateIndexReader.InvokeGet(NodeAccessor.GetCells(itemNode), indexArgs, Nothing))), ManifestDataHolder.GetString2(218233), AppSettings.DefaultDateFormat)).Length > ManifestKeyHolder.GetInt(473020) Then
                                         indexArgs = New Object(ManifestKeyHolder.GetInt(473024) - 1) {}
                                         indexArgs(ManifestKeyHolder.GetInt(473028)) = ManifestKeyHolder.GetInt(473032)
-                                        Dim originalRow As DataRow = RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(_dataSet), ManifestDataHolder.GetString2(19827)), FilterBuilder2.BuildFilter(ManifestDataHolder.GetString2(12716), SessionState.ToStr(ValueUnwrapper.GetObject(MethodInvoker.InvokeGet(NodeAccessor.GetCells(itemNode), indexArgs, Nothing))), ManifestDataHolder.GetString2(218233), AppSettings.DefaultDateFormat))(ManifestKeyHolder.GetInt(473036))
+                                        Dim originalRow As DataRow = RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(_dataSet), ManifestDataHolder.GetString2(19827)), FilterBuilder2.BuildFilter(ManifestDataHolder.GetString2(12716), SessionState.ToStr(ValueUnwrapper.GetObject(LateIndexReader.InvokeGet(NodeAccessor.GetCells(itemNode), indexArgs, Nothing))), ManifestDataHolder.GetString2(218233), AppSettings.DefaultDateFormat))(ManifestKeyHolder.GetInt(473036))
                                         CellWriter.SetValue(CellCollectionAccessor.GetCell(itemNode.Cells, ManifestKeyHolder.GetInt(473040)), StringConverter2.AsString(SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(originalRow, ManifestDataHolder.GetString2(19943))))))
                                         Dim setArgs As Object() = New Object(ManifestKeyHolder.GetInt(473044) - 1) {}
                                         setArgs(ManifestKeyHolder.GetInt(473048)) = ManifestKeyHolder.GetInt(473052)
                                         setArgs(ManifestKeyHolder.GetInt(473056)) = StringConverter2.AsString(SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(originalRow, ManifestDataHolder.GetString2(218258)))))
                                         ' This writes the second looked-up field into another
                                         ' cell of the node through the cells' indexer.
-                                        ActionRunner.SetIndex(NodeAccessor.GetCells(itemNode), setArgs, Nothing, ManifestKeyHolder.GetInt(473060) <> 0, ManifestKeyHolder.GetInt(473064) <> 0)
+                                        LateIndexSetter.SetIndex(NodeAccessor.GetCells(itemNode), setArgs, Nothing, ManifestKeyHolder.GetInt(473060) <> 0, ManifestKeyHolder.GetInt(473064) <> 0)
                                     End If
                                 Catch ex As Exception
                                 End Try
@@ -311,15 +311,15 @@ Partial Public Class Frm_WordRev
                                     CellWriter.SetValue(CellCollectionAccessor.GetCell(itemNode.Cells, ManifestKeyHolder.GetInt(473068)), "")
                                     indexArgs = New Object(ManifestKeyHolder.GetInt(473072) - 1) {}
                                     indexArgs(ManifestKeyHolder.GetInt(473076)) = ManifestKeyHolder.GetInt(473080)
-                                    If RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(_dataSet), ManifestDataHolder.GetString2(19827)), FilterBuilder2.BuildFilter(ManifestDataHolder.GetString2(12716), SessionState.ToStr(ValueUnwrapper.GetObject(MethodInvoker.InvokeGet(NodeAccessor.GetCells(itemNode), indexArgs, Nothing))), ManifestDataHolder.GetString2(218233), AppSettings.DefaultNumberFormat)).Length > ManifestKeyHolder.GetInt(473084) Then
+                                    If RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(_dataSet), ManifestDataHolder.GetString2(19827)), FilterBuilder2.BuildFilter(ManifestDataHolder.GetString2(12716), SessionState.ToStr(ValueUnwrapper.GetObject(LateIndexReader.InvokeGet(NodeAccessor.GetCells(itemNode), indexArgs, Nothing))), ManifestDataHolder.GetString2(218233), AppSettings.DefaultNumberFormat)).Length > ManifestKeyHolder.GetInt(473084) Then
                                         indexArgs = New Object(ManifestKeyHolder.GetInt(473088) - 1) {}
                                         indexArgs(ManifestKeyHolder.GetInt(473092)) = ManifestKeyHolder.GetInt(473096)
-                                        Dim currentRow As DataRow = RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(_dataSet), ManifestDataHolder.GetString2(19827)), FilterBuilder2.BuildFilter(ManifestDataHolder.GetString2(12716), SessionState.ToStr(ValueUnwrapper.GetObject(MethodInvoker.InvokeGet(NodeAccessor.GetCells(itemNode), indexArgs, Nothing))), ManifestDataHolder.GetString2(218233), AppSettings.DefaultNumberFormat))(ManifestKeyHolder.GetInt(473100))
+                                        Dim currentRow As DataRow = RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(_dataSet), ManifestDataHolder.GetString2(19827)), FilterBuilder2.BuildFilter(ManifestDataHolder.GetString2(12716), SessionState.ToStr(ValueUnwrapper.GetObject(LateIndexReader.InvokeGet(NodeAccessor.GetCells(itemNode), indexArgs, Nothing))), ManifestDataHolder.GetString2(218233), AppSettings.DefaultNumberFormat))(ManifestKeyHolder.GetInt(473100))
                                         CellWriter.SetValue(CellCollectionAccessor.GetCell(itemNode.Cells, ManifestKeyHolder.GetInt(473104)), StringConverter2.AsString(SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(currentRow, ManifestDataHolder.GetString2(19943))))))
                                         Dim setArgs As Object() = New Object(ManifestKeyHolder.GetInt(473108) - 1) {}
                                         setArgs(ManifestKeyHolder.GetInt(473112)) = ManifestKeyHolder.GetInt(473116)
                                         setArgs(ManifestKeyHolder.GetInt(473120)) = StringConverter2.AsString(SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(currentRow, ManifestDataHolder.GetString2(218258)))))
-                                        ActionRunner.SetIndex(NodeAccessor.GetCells(itemNode), setArgs, Nothing, ManifestKeyHolder.GetInt(473124) <> 0, ManifestKeyHolder.GetInt(473128) <> 0)
+                                        LateIndexSetter.SetIndex(NodeAccessor.GetCells(itemNode), setArgs, Nothing, ManifestKeyHolder.GetInt(473124) <> 0, ManifestKeyHolder.GetInt(473128) <> 0)
                                     End If
                                 Catch ex As Exception
                                 End Try
@@ -338,7 +338,7 @@ Partial Public Class Frm_WordRev
                             rowValues(ManifestKeyHolder.GetInt(473168)) = RowFieldReader.GetColumnValue(itemRow, ManifestDataHolder.GetString2(28060))
                             indexArgs = New Object(ManifestKeyHolder.GetInt(473176) - 1) {}
                             indexArgs(ManifestKeyHolder.GetInt(473180)) = ManifestKeyHolder.GetInt(473184)
-                            rowValues(ManifestKeyHolder.GetInt(473172)) = MethodInvoker.InvokeGet(NodeAccessor.GetCells(itemNode), indexArgs, Nothing)
+                            rowValues(ManifestKeyHolder.GetInt(473172)) = LateIndexReader.InvokeGet(NodeAccessor.GetCells(itemNode), indexArgs, Nothing)
                             rowValues(ManifestKeyHolder.GetInt(473188)) = ""
                             rowValues(ManifestKeyHolder.GetInt(473192)) = ""
                             ' In section mode, the last text column records the calling row's
@@ -349,7 +349,7 @@ Partial Public Class Frm_WordRev
                             CellSetter.SetValue(CellCollectionAccessor.GetCell(itemNode.Cells, ManifestKeyHolder.GetInt(473208)), ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(itemRow, ManifestDataHolder.GetString2(21130))))
                             ' The result table is saved after every row, so rows logged before
                             ' a later failure are already kept.
-                            TableRefresher.AcceptChanges(_resultTable)
+                            TableChangesAccepter.AcceptChanges(_resultTable)
                             ' This call comes before the HasChildren check below, which only
                             ' means something once this call has tried to add children. The
                             ' recursion uses the section row's key as the context and
@@ -361,7 +361,7 @@ Partial Public Class Frm_WordRev
                             ' item that turned out to have descendants stays in the tree. A
                             ' non-optional item stays even when it has no children.
                             If itemNode.HasChildren Then
-                                NodeExpander.AddNode(DefaultCellStyleReader.GetDefaultCellStyle(itemNode), NodeStyleColorProvider.CreateDefault())
+                                ChildNodeAdder.AddNode(DefaultCellStyleReader.GetDefaultCellStyle(itemNode), NodeStyleColorProvider.CreateDefault())
                             ElseIf isOptional Then
                                 parentNode.Nodes.Remove(itemNode)
                             End If
@@ -416,7 +416,7 @@ Partial Public Class Frm_WordRev
                         title = StringConverter2.AsString(StringSlicer.Substring(title, IndexFinder.IndexOf(title, ManifestDataHolder.GetString2(26361)) + ManifestKeyHolder.GetInt(473248)))
                     End If
                     CellWriter.SetValue(CellCollectionAccessor.GetCell(childNode.Cells, ManifestKeyHolder.GetInt(473252)), title)
-                    NodeStyler.SetTag(childNode, ListFactory.CreateStyle())
+                    NodeTagSetter.SetTag(childNode, ListFactory.CreateStyle())
                     argValues = New Object(ManifestKeyHolder.GetInt(473256) - 1) {}
                     argValues(ManifestKeyHolder.GetInt(473260)) = RowFieldReader.GetColumnValue(childRow, ManifestDataHolder.GetString2(26016))
                     copyBack = New Boolean(ManifestKeyHolder.GetInt(473264) - 1) {}
@@ -563,10 +563,10 @@ Partial Public Class Frm_WordRev
                         ' rather than stored again.
                         indexArgs = New Object(ManifestKeyHolder.GetInt(473768) - 1) {}
                         indexArgs(ManifestKeyHolder.GetInt(473772)) = ManifestKeyHolder.GetInt(473776)
-                        If HashLookup.GetValue(NodeIndex, KeyConverter.ToKey(MethodInvoker.InvokeGet(NodeAccessor.GetCells(childNode), indexArgs, Nothing))) Is Nothing Then
+                        If HashLookup.GetValue(NodeIndex, KeyConverter.ToKey(LateIndexReader.InvokeGet(NodeAccessor.GetCells(childNode), indexArgs, Nothing))) Is Nothing Then
                             indexArgs = New Object(ManifestKeyHolder.GetInt(473780) - 1) {}
                             indexArgs(ManifestKeyHolder.GetInt(473784)) = ManifestKeyHolder.GetInt(473788)
-                            HashAdder.AddEntry(NodeIndex, KeyConverter.ToKey(MethodInvoker.InvokeGet(NodeAccessor.GetCells(childNode), indexArgs, Nothing)), tgv_Taxonomy.FullIndexPath(childNode))
+                            HashAdder.AddEntry(NodeIndex, KeyConverter.ToKey(LateIndexReader.InvokeGet(NodeAccessor.GetCells(childNode), indexArgs, Nothing)), tgv_Taxonomy.FullIndexPath(childNode))
                         End If
                         If HashLookup.GetValue(_nodePaths, KeyConverter.ToKey(RowFieldReader.GetColumnValue(childRow, ManifestDataHolder.GetString2(26016)))) Is Nothing Then
                             HashAdder.AddEntry(_nodePaths, KeyConverter.ToKey(RowFieldReader.GetColumnValue(childRow, ManifestDataHolder.GetString2(26016))), tgv_Taxonomy.FullIndexPath(childNode))
@@ -584,15 +584,15 @@ Partial Public Class Frm_WordRev
                             CellWriter.SetValue(CellCollectionAccessor.GetCell(childNode.Cells, ManifestKeyHolder.GetInt(473796)), "")
                             indexArgs = New Object(ManifestKeyHolder.GetInt(473800) - 1) {}
                             indexArgs(ManifestKeyHolder.GetInt(473804)) = ManifestKeyHolder.GetInt(473808)
-                            If RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(_dataSet), ManifestDataHolder.GetString2(19827)), FilterBuilder2.BuildFilter(ManifestDataHolder.GetString2(12716), SessionState.ToStr(ValueUnwrapper.GetObject(MethodInvoker.InvokeGet(NodeAccessor.GetCells(childNode), indexArgs, Nothing))), ManifestDataHolder.GetString2(218233), AppSettings.DefaultDateFormat)).Length > ManifestKeyHolder.GetInt(473812) Then
+                            If RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(_dataSet), ManifestDataHolder.GetString2(19827)), FilterBuilder2.BuildFilter(ManifestDataHolder.GetString2(12716), SessionState.ToStr(ValueUnwrapper.GetObject(LateIndexReader.InvokeGet(NodeAccessor.GetCells(childNode), indexArgs, Nothing))), ManifestDataHolder.GetString2(218233), AppSettings.DefaultDateFormat)).Length > ManifestKeyHolder.GetInt(473812) Then
                                 indexArgs = New Object(ManifestKeyHolder.GetInt(473816) - 1) {}
                                 indexArgs(ManifestKeyHolder.GetInt(473820)) = ManifestKeyHolder.GetInt(473824)
-                                Dim originalRow As DataRow = RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(_dataSet), ManifestDataHolder.GetString2(19827)), FilterBuilder2.BuildFilter(ManifestDataHolder.GetString2(12716), SessionState.ToStr(ValueUnwrapper.GetObject(MethodInvoker.InvokeGet(NodeAccessor.GetCells(childNode), indexArgs, Nothing))), ManifestDataHolder.GetString2(218233), AppSettings.DefaultDateFormat))(ManifestKeyHolder.GetInt(473828))
+                                Dim originalRow As DataRow = RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(_dataSet), ManifestDataHolder.GetString2(19827)), FilterBuilder2.BuildFilter(ManifestDataHolder.GetString2(12716), SessionState.ToStr(ValueUnwrapper.GetObject(LateIndexReader.InvokeGet(NodeAccessor.GetCells(childNode), indexArgs, Nothing))), ManifestDataHolder.GetString2(218233), AppSettings.DefaultDateFormat))(ManifestKeyHolder.GetInt(473828))
                                 CellWriter.SetValue(CellCollectionAccessor.GetCell(childNode.Cells, ManifestKeyHolder.GetInt(473832)), StringConverter2.AsString(SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(originalRow, ManifestDataHolder.GetString2(19943))))))
                                 Dim setArgs As Object() = New Object(ManifestKeyHolder.GetInt(473836) - 1) {}
                                 setArgs(ManifestKeyHolder.GetInt(473840)) = ManifestKeyHolder.GetInt(473844)
                                 setArgs(ManifestKeyHolder.GetInt(473848)) = StringConverter2.AsString(SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(originalRow, ManifestDataHolder.GetString2(218258)))))
-                                ActionRunner.SetIndex(NodeAccessor.GetCells(childNode), setArgs, Nothing, ManifestKeyHolder.GetInt(473852) <> 0, ManifestKeyHolder.GetInt(473856) <> 0)
+                                LateIndexSetter.SetIndex(NodeAccessor.GetCells(childNode), setArgs, Nothing, ManifestKeyHolder.GetInt(473852) <> 0, ManifestKeyHolder.GetInt(473856) <> 0)
                             End If
                         Catch ex As Exception
                         End Try
@@ -601,15 +601,15 @@ Partial Public Class Frm_WordRev
                             CellWriter.SetValue(CellCollectionAccessor.GetCell(childNode.Cells, ManifestKeyHolder.GetInt(473860)), "")
                             indexArgs = New Object(ManifestKeyHolder.GetInt(473864) - 1) {}
                             indexArgs(ManifestKeyHolder.GetInt(473868)) = ManifestKeyHolder.GetInt(473872)
-                            If RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(_dataSet), ManifestDataHolder.GetString2(19827)), FilterBuilder2.BuildFilter(ManifestDataHolder.GetString2(12716), SessionState.ToStr(ValueUnwrapper.GetObject(MethodInvoker.InvokeGet(NodeAccessor.GetCells(childNode), indexArgs, Nothing))), ManifestDataHolder.GetString2(218233), AppSettings.DefaultNumberFormat)).Length > ManifestKeyHolder.GetInt(473876) Then
+                            If RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(_dataSet), ManifestDataHolder.GetString2(19827)), FilterBuilder2.BuildFilter(ManifestDataHolder.GetString2(12716), SessionState.ToStr(ValueUnwrapper.GetObject(LateIndexReader.InvokeGet(NodeAccessor.GetCells(childNode), indexArgs, Nothing))), ManifestDataHolder.GetString2(218233), AppSettings.DefaultNumberFormat)).Length > ManifestKeyHolder.GetInt(473876) Then
                                 indexArgs = New Object(ManifestKeyHolder.GetInt(473880) - 1) {}
                                 indexArgs(ManifestKeyHolder.GetInt(473884)) = ManifestKeyHolder.GetInt(473888)
-                                Dim currentRow As DataRow = RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(_dataSet), ManifestDataHolder.GetString2(19827)), FilterBuilder2.BuildFilter(ManifestDataHolder.GetString2(12716), SessionState.ToStr(ValueUnwrapper.GetObject(MethodInvoker.InvokeGet(NodeAccessor.GetCells(childNode), indexArgs, Nothing))), ManifestDataHolder.GetString2(218233), AppSettings.DefaultNumberFormat))(ManifestKeyHolder.GetInt(473892))
+                                Dim currentRow As DataRow = RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(_dataSet), ManifestDataHolder.GetString2(19827)), FilterBuilder2.BuildFilter(ManifestDataHolder.GetString2(12716), SessionState.ToStr(ValueUnwrapper.GetObject(LateIndexReader.InvokeGet(NodeAccessor.GetCells(childNode), indexArgs, Nothing))), ManifestDataHolder.GetString2(218233), AppSettings.DefaultNumberFormat))(ManifestKeyHolder.GetInt(473892))
                                 CellWriter.SetValue(CellCollectionAccessor.GetCell(childNode.Cells, ManifestKeyHolder.GetInt(473896)), StringConverter2.AsString(SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(currentRow, ManifestDataHolder.GetString2(19943))))))
                                 Dim setArgs As Object() = New Object(ManifestKeyHolder.GetInt(473900) - 1) {}
                                 setArgs(ManifestKeyHolder.GetInt(473904)) = ManifestKeyHolder.GetInt(473908)
                                 setArgs(ManifestKeyHolder.GetInt(473912)) = StringConverter2.AsString(SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(currentRow, ManifestDataHolder.GetString2(218258)))))
-                                ActionRunner.SetIndex(NodeAccessor.GetCells(childNode), setArgs, Nothing, ManifestKeyHolder.GetInt(473916) <> 0, ManifestKeyHolder.GetInt(473920) <> 0)
+                                LateIndexSetter.SetIndex(NodeAccessor.GetCells(childNode), setArgs, Nothing, ManifestKeyHolder.GetInt(473916) <> 0, ManifestKeyHolder.GetInt(473920) <> 0)
                             End If
                         Catch ex As Exception
                         End Try
@@ -628,14 +628,14 @@ Partial Public Class Frm_WordRev
                     rowValues(ManifestKeyHolder.GetInt(473960)) = RowFieldReader.GetColumnValue(childRow, ManifestDataHolder.GetString2(28060))
                     indexArgs = New Object(ManifestKeyHolder.GetInt(473968) - 1) {}
                     indexArgs(ManifestKeyHolder.GetInt(473972)) = ManifestKeyHolder.GetInt(473976)
-                    rowValues(ManifestKeyHolder.GetInt(473964)) = MethodInvoker.InvokeGet(NodeAccessor.GetCells(childNode), indexArgs, Nothing)
+                    rowValues(ManifestKeyHolder.GetInt(473964)) = LateIndexReader.InvokeGet(NodeAccessor.GetCells(childNode), indexArgs, Nothing)
                     rowValues(ManifestKeyHolder.GetInt(473980)) = ""
                     rowValues(ManifestKeyHolder.GetInt(473984)) = ""
                     rowValues(ManifestKeyHolder.GetInt(473988)) = ""
                     rowValues(ManifestKeyHolder.GetInt(473992)) = ManifestKeyHolder.GetInt(473996)
                     RowAdder.AddRow(RowCollectionProvider.GetRows(_resultTable), rowValues)
                     CellSetter.SetValue(CellCollectionAccessor.GetCell(childNode.Cells, ManifestKeyHolder.GetInt(474000)), ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(childRow, ManifestDataHolder.GetString2(21130))))
-                    TableRefresher.AcceptChanges(_resultTable)
+                    TableChangesAccepter.AcceptChanges(_resultTable)
 
                     ' Recursion passes an empty contextId, so the child's own rows are
                     ' selected by the first filter form. RowCounter, not a depth count,
@@ -645,7 +645,7 @@ Partial Public Class Frm_WordRev
                     ' recursive call above. An optional child is removed only when nothing was
                     ' added beneath it, and non-optional leaves are always kept.
                     If childNode.HasChildren Then
-                        NodeExpander.AddNode(DefaultCellStyleReader.GetDefaultCellStyle(childNode), NodeStyleColorProvider.CreateDefault())
+                        ChildNodeAdder.AddNode(DefaultCellStyleReader.GetDefaultCellStyle(childNode), NodeStyleColorProvider.CreateDefault())
                     ElseIf isOptional Then
                         ' Remove this node from the tree.
                         parentNode.Nodes.Remove(childNode)

@@ -22,7 +22,7 @@ Partial Public Class Frm_WordRev
                 PopulateTree(child, layer, data, labelText, addIndex, ManifestKeyHolder.GetInt(469568), "", "")
                 If child.HasChildren Then
                     ' Runs only after the recursive call has filled the child's subtree.
-                    NodeExpander.AddNode(DefaultCellStyleReader.GetDefaultCellStyle(child), NodeStyleColorProvider.CreateDefault())
+                    ChildNodeAdder.AddNode(DefaultCellStyleReader.GetDefaultCellStyle(child), NodeStyleColorProvider.CreateDefault())
                 End If
             Next
         ElseIf RowSelector2.Select(data, FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(26021), IndexFormatter.ToText(layer))).Length = ManifestKeyHolder.GetInt(469572) Then
@@ -31,7 +31,7 @@ Partial Public Class Frm_WordRev
             ' changes; all other arguments pass through unchanged.
             PopulateTree(node, IntConverter.ToInteger(RowFieldReader.GetColumnValue(RowSelector2.Select(data, FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(26021), IndexFormatter.ToText(layer)))(ManifestKeyHolder.GetInt(469576)), ManifestDataHolder.GetString2(26016))), data, labelText, addIndex, parentRow, code, labelCode)
             If node.HasChildren Then
-                NodeExpander.AddNode(DefaultCellStyleReader.GetDefaultCellStyle(node), NodeStyleColorProvider.CreateDefault())
+                ChildNodeAdder.AddNode(DefaultCellStyleReader.GetDefaultCellStyle(node), NodeStyleColorProvider.CreateDefault())
             End If
         ElseIf RowSelector2.Select(data, FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(26021), IndexFormatter.ToText(layer))).Length = ManifestKeyHolder.GetInt(469580) And addIndex = ManifestKeyHolder.GetInt(469584) Then
             ' Only reached when the layer's row count and addIndex both equal their keyed
@@ -53,7 +53,7 @@ Partial Public Class Frm_WordRev
                     ' The new child is taken from the end of the collection, counted back from
                     ' Count. This relies on Add placing the new node last.
                     Dim child As TreeGridNode = node.Nodes(node.Nodes.Count - ManifestKeyHolder.GetInt(469604))
-                    NodeStyler.SetTag(child, ListFactory.CreateStyle())
+                    NodeTagSetter.SetTag(child, ListFactory.CreateStyle())
 
                     Dim fullPath As String
                     Dim sourceRow As DataRow
@@ -272,7 +272,7 @@ Partial Public Class Frm_WordRev
                         ' The two lookups use the same table and filter column and differ only
                         ' in the last filter value: DefaultDateFormat here,
                         ' DefaultNumberFormat below.
-                        Dim previousRows As DataRow() = RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(_dataSet), ManifestDataHolder.GetString2(12130)), FilterBuilder2.BuildFilter(ManifestDataHolder.GetString2(12716), SessionState.ToStr(ValueUnwrapper.GetObject(App.MethodInvoker.InvokeGet(NodeAccessor.GetCells(child), args, Nothing))), ManifestDataHolder.GetString2(21329), AppSettings.DefaultDateFormat))
+                        Dim previousRows As DataRow() = RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(_dataSet), ManifestDataHolder.GetString2(12130)), FilterBuilder2.BuildFilter(ManifestDataHolder.GetString2(12716), SessionState.ToStr(ValueUnwrapper.GetObject(App.LateIndexReader.InvokeGet(NodeAccessor.GetCells(child), args, Nothing))), ManifestDataHolder.GetString2(21329), AppSettings.DefaultDateFormat))
                         For Each previousRow As DataRow In previousRows
                             ' Each pass replaces previousValue instead of adding to it, so
                             ' only the last matching row counts. For example, a cell of 100
@@ -283,7 +283,7 @@ Partial Public Class Frm_WordRev
 
                         args = New Object(ManifestKeyHolder.GetInt(470232) - 1) {}
                         args(ManifestKeyHolder.GetInt(470236)) = ManifestKeyHolder.GetInt(470240)
-                        Dim currentRows As DataRow() = RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(_dataSet), ManifestDataHolder.GetString2(12130)), FilterBuilder2.BuildFilter(ManifestDataHolder.GetString2(12716), SessionState.ToStr(ValueUnwrapper.GetObject(App.MethodInvoker.InvokeGet(NodeAccessor.GetCells(child), args, Nothing))), ManifestDataHolder.GetString2(21329), AppSettings.DefaultNumberFormat))
+                        Dim currentRows As DataRow() = RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(_dataSet), ManifestDataHolder.GetString2(12130)), FilterBuilder2.BuildFilter(ManifestDataHolder.GetString2(12716), SessionState.ToStr(ValueUnwrapper.GetObject(App.LateIndexReader.InvokeGet(NodeAccessor.GetCells(child), args, Nothing))), ManifestDataHolder.GetString2(21329), AppSettings.DefaultNumberFormat))
                         For Each currentRow As DataRow In currentRows
                             ' Same overwrite rule as the loop above: currentValue ends as the
                             ' cell plus the last matching row only, or keeps its starting
@@ -319,10 +319,10 @@ Partial Public Class Frm_WordRev
                     ' Only the first node seen with a given key is indexed. A later node with
                     ' the same key keeps the earlier full index path, even across different
                     ' recursive calls.
-                    If HashLookup.GetValue(NodeIndex, KeyConverter.ToKey(App.MethodInvoker.InvokeGet(NodeAccessor.GetCells(child), args, Nothing))) Is Nothing Then
+                    If HashLookup.GetValue(NodeIndex, KeyConverter.ToKey(App.LateIndexReader.InvokeGet(NodeAccessor.GetCells(child), args, Nothing))) Is Nothing Then
                         args = New Object(ManifestKeyHolder.GetInt(470332) - 1) {}
                         args(ManifestKeyHolder.GetInt(470336)) = ManifestKeyHolder.GetInt(470340)
-                        HashAdder.AddEntry(NodeIndex, KeyConverter.ToKey(App.MethodInvoker.InvokeGet(NodeAccessor.GetCells(child), args, Nothing)), tgv_Taxonomy.FullIndexPath(child))
+                        HashAdder.AddEntry(NodeIndex, KeyConverter.ToKey(App.LateIndexReader.InvokeGet(NodeAccessor.GetCells(child), args, Nothing)), tgv_Taxonomy.FullIndexPath(child))
                     End If
 
                     ' This Try is separate so that a failed label lookup leaves only this cell
@@ -334,17 +334,17 @@ Partial Public Class Frm_WordRev
                         CellWriter.SetValue(CellCollectionAccessor.GetCell(child.Cells, ManifestKeyHolder.GetInt(470344)), "")
                         args = New Object(ManifestKeyHolder.GetInt(470348) - 1) {}
                         args(ManifestKeyHolder.GetInt(470352)) = ManifestKeyHolder.GetInt(470356)
-                        If RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(_dataSet), ManifestDataHolder.GetString2(19827)), FilterBuilder2.BuildFilter(ManifestDataHolder.GetString2(12716), SessionState.ToStr(ValueUnwrapper.GetObject(App.MethodInvoker.InvokeGet(NodeAccessor.GetCells(child), args, Nothing))), ManifestDataHolder.GetString2(218233), AppSettings.DefaultDateFormat)).Length > ManifestKeyHolder.GetInt(470360) Then
+                        If RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(_dataSet), ManifestDataHolder.GetString2(19827)), FilterBuilder2.BuildFilter(ManifestDataHolder.GetString2(12716), SessionState.ToStr(ValueUnwrapper.GetObject(App.LateIndexReader.InvokeGet(NodeAccessor.GetCells(child), args, Nothing))), ManifestDataHolder.GetString2(218233), AppSettings.DefaultDateFormat)).Length > ManifestKeyHolder.GetInt(470360) Then
                             args = New Object(ManifestKeyHolder.GetInt(470364) - 1) {}
                             args(ManifestKeyHolder.GetInt(470368)) = ManifestKeyHolder.GetInt(470372)
                             ' Repeats the Select from the test above; keep the two filters
                             ' identical.
-                            Dim previousLabelRow As DataRow = RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(_dataSet), ManifestDataHolder.GetString2(19827)), FilterBuilder2.BuildFilter(ManifestDataHolder.GetString2(12716), SessionState.ToStr(ValueUnwrapper.GetObject(App.MethodInvoker.InvokeGet(NodeAccessor.GetCells(child), args, Nothing))), ManifestDataHolder.GetString2(218233), AppSettings.DefaultDateFormat))(ManifestKeyHolder.GetInt(470376))
+                            Dim previousLabelRow As DataRow = RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(_dataSet), ManifestDataHolder.GetString2(19827)), FilterBuilder2.BuildFilter(ManifestDataHolder.GetString2(12716), SessionState.ToStr(ValueUnwrapper.GetObject(App.LateIndexReader.InvokeGet(NodeAccessor.GetCells(child), args, Nothing))), ManifestDataHolder.GetString2(218233), AppSettings.DefaultDateFormat))(ManifestKeyHolder.GetInt(470376))
                             CellWriter.SetValue(CellCollectionAccessor.GetCell(child.Cells, ManifestKeyHolder.GetInt(470380)), StringConverter2.AsString(SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(previousLabelRow, ManifestDataHolder.GetString2(19943))))))
                             args = New Object(ManifestKeyHolder.GetInt(470384) - 1) {}
                             args(ManifestKeyHolder.GetInt(470388)) = ManifestKeyHolder.GetInt(470392)
                             args(ManifestKeyHolder.GetInt(470396)) = StringConverter2.AsString(SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(previousLabelRow, ManifestDataHolder.GetString2(218258)))))
-                            ActionRunner.SetItem(NodeAccessor.GetCells(child), args, Nothing, ManifestKeyHolder.GetInt(470400) <> 0, ManifestKeyHolder.GetInt(470404) <> 0)
+                            LateIndexSetter.SetItem(NodeAccessor.GetCells(child), args, Nothing, ManifestKeyHolder.GetInt(470400) <> 0, ManifestKeyHolder.GetInt(470404) <> 0)
                         End If
                     Catch ex As Exception
                     End Try
@@ -355,17 +355,17 @@ Partial Public Class Frm_WordRev
                         CellWriter.SetValue(CellCollectionAccessor.GetCell(child.Cells, ManifestKeyHolder.GetInt(470408)), "")
                         args = New Object(ManifestKeyHolder.GetInt(470412) - 1) {}
                         args(ManifestKeyHolder.GetInt(470416)) = ManifestKeyHolder.GetInt(470420)
-                        If RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(_dataSet), ManifestDataHolder.GetString2(19827)), FilterBuilder2.BuildFilter(ManifestDataHolder.GetString2(12716), SessionState.ToStr(ValueUnwrapper.GetObject(App.MethodInvoker.InvokeGet(NodeAccessor.GetCells(child), args, Nothing))), ManifestDataHolder.GetString2(218233), AppSettings.DefaultNumberFormat)).Length > ManifestKeyHolder.GetInt(470424) Then
+                        If RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(_dataSet), ManifestDataHolder.GetString2(19827)), FilterBuilder2.BuildFilter(ManifestDataHolder.GetString2(12716), SessionState.ToStr(ValueUnwrapper.GetObject(App.LateIndexReader.InvokeGet(NodeAccessor.GetCells(child), args, Nothing))), ManifestDataHolder.GetString2(218233), AppSettings.DefaultNumberFormat)).Length > ManifestKeyHolder.GetInt(470424) Then
                             args = New Object(ManifestKeyHolder.GetInt(470428) - 1) {}
                             args(ManifestKeyHolder.GetInt(470432)) = ManifestKeyHolder.GetInt(470436)
                             ' Repeats the Select from the test above; keep the two filters
                             ' identical.
-                            Dim currentLabelRow As DataRow = RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(_dataSet), ManifestDataHolder.GetString2(19827)), FilterBuilder2.BuildFilter(ManifestDataHolder.GetString2(12716), SessionState.ToStr(ValueUnwrapper.GetObject(App.MethodInvoker.InvokeGet(NodeAccessor.GetCells(child), args, Nothing))), ManifestDataHolder.GetString2(218233), AppSettings.DefaultNumberFormat))(ManifestKeyHolder.GetInt(470440))
+                            Dim currentLabelRow As DataRow = RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(_dataSet), ManifestDataHolder.GetString2(19827)), FilterBuilder2.BuildFilter(ManifestDataHolder.GetString2(12716), SessionState.ToStr(ValueUnwrapper.GetObject(App.LateIndexReader.InvokeGet(NodeAccessor.GetCells(child), args, Nothing))), ManifestDataHolder.GetString2(218233), AppSettings.DefaultNumberFormat))(ManifestKeyHolder.GetInt(470440))
                             CellWriter.SetValue(CellCollectionAccessor.GetCell(child.Cells, ManifestKeyHolder.GetInt(470444)), StringConverter2.AsString(SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(currentLabelRow, ManifestDataHolder.GetString2(19943))))))
                             args = New Object(ManifestKeyHolder.GetInt(470448) - 1) {}
                             args(ManifestKeyHolder.GetInt(470452)) = ManifestKeyHolder.GetInt(470456)
                             args(ManifestKeyHolder.GetInt(470460)) = StringConverter2.AsString(SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(currentLabelRow, ManifestDataHolder.GetString2(218258)))))
-                            ActionRunner.SetItem(NodeAccessor.GetCells(child), args, Nothing, ManifestKeyHolder.GetInt(470464) <> 0, ManifestKeyHolder.GetInt(470468) <> 0)
+                            LateIndexSetter.SetItem(NodeAccessor.GetCells(child), args, Nothing, ManifestKeyHolder.GetInt(470464) <> 0, ManifestKeyHolder.GetInt(470468) <> 0)
                         End If
                     Catch ex As Exception
                     End Try
@@ -388,7 +388,7 @@ Partial Public Class Frm_WordRev
                     Dim pathIndex As Integer = ManifestKeyHolder.GetInt(470508)
                     args = New Object(ManifestKeyHolder.GetInt(470512) - 1) {}
                     args(ManifestKeyHolder.GetInt(470516)) = ManifestKeyHolder.GetInt(470520)
-                    rowValues(pathIndex) = App.MethodInvoker.InvokeGet(NodeAccessor.GetCells(child), args, Nothing)
+                    rowValues(pathIndex) = App.LateIndexReader.InvokeGet(NodeAccessor.GetCells(child), args, Nothing)
                     rowValues(ManifestKeyHolder.GetInt(470524)) = ""
                     ' code and labelCode arrive unchanged from the caller, except under
                     ' pre-existing children, where they arrive empty.
@@ -403,7 +403,7 @@ Partial Public Class Frm_WordRev
                     CellSetter.SetValue(CellCollectionAccessor.GetCell(child.Cells, ManifestKeyHolder.GetInt(470544)), StringJoiner2.Join(FilterBuilder.BuildFilter(code, ManifestDataHolder.GetString2(59025)), RowFieldReader.GetColumnValue(row, ManifestDataHolder.GetString2(21130))))
                     ' The result table is saved after every row, before recursing. Rows added
                     ' so far are already saved if a later row or subtree throws.
-                    TableRefresher.AcceptChanges(_resultTable)
+                    TableChangesAccepter.AcceptChanges(_resultTable)
 
                     ' The child's layer comes from the same field that may have been rewritten
                     ' by copy-back earlier in this row.
@@ -412,10 +412,10 @@ Partial Public Class Frm_WordRev
                     args(ManifestKeyHolder.GetInt(470552)) = ManifestKeyHolder.GetInt(470556)
                     ' The recursion passes the child's own cell as labelText and this row's
                     ' counter as parentRow. code, labelCode and addIndex pass down unchanged.
-                    PopulateTree(child, childLayer, data, SessionState.Clean(ValueUnwrapper.GetObject(App.MethodInvoker.InvokeGet(NodeAccessor.GetCells(child), args, Nothing))), addIndex, RowCounter, code, labelCode)
+                    PopulateTree(child, childLayer, data, SessionState.Clean(ValueUnwrapper.GetObject(App.LateIndexReader.InvokeGet(NodeAccessor.GetCells(child), args, Nothing))), addIndex, RowCounter, code, labelCode)
 
                     If child.HasChildren Then
-                        NodeExpander.AddNode(DefaultCellStyleReader.GetDefaultCellStyle(child), NodeStyleColorProvider.CreateDefault())
+                        ChildNodeAdder.AddNode(DefaultCellStyleReader.GetDefaultCellStyle(child), NodeStyleColorProvider.CreateDefault())
                     End If
                 Catch ex As Exception
                     WriteErrorLog(ex)

@@ -378,9 +378,9 @@ Partial Public Class Frm_WordRev
             ' The element type decides whether the Current or the Original column is cleared.
             ' UpdateNodeValue uses the same value to choose which cell to empty.
             If RowIndexer.ToIndex(TreeGridCellReader.GetCurrentCell(Me.tgv_Taxonomy)) = EnumLookup.GetInt(475072) Then
-                Call UpdateNodeValue(Me.tgv_Taxonomy.CurrentNode, CommandTypeLookup.ToDouble(AppSettings.Current))
+                Call UpdateNodeValue(Me.tgv_Taxonomy.CurrentNode, TextNumberParser.ToDouble(AppSettings.Current))
             Else
-                Call UpdateNodeValue(Me.tgv_Taxonomy.CurrentNode, CommandTypeLookup.ToDouble(AppSettings.Original))
+                Call UpdateNodeValue(Me.tgv_Taxonomy.CurrentNode, TextNumberParser.ToDouble(AppSettings.Original))
             End If
 
             Exit Sub
@@ -402,7 +402,7 @@ Partial Public Class Frm_WordRev
 
             Call NodeCellReadOnlySetter.SetCellState(CellCollectionAccessor.GetCell(Me.tgv_Taxonomy.CurrentNode.Cells, EnumLookup.GetInt(475096)), EnumLookup.GetInt(475100) <> 0)
             ' Apply runs after the state change, so it works on the updated cell.
-            Call TreeNodeValueSetter.Apply(Me.tgv_Taxonomy, CellCollectionAccessor.GetCell(Me.tgv_Taxonomy.CurrentNode.Cells, EnumLookup.GetInt(475104)))
+            Call GridCurrentCellSetter.Apply(Me.tgv_Taxonomy, CellCollectionAccessor.GetCell(Me.tgv_Taxonomy.CurrentNode.Cells, EnumLookup.GetInt(475104)))
 
         ElseIf e.Control And e.KeyCode = EnumLookup.GetInt(475108) Then
 
@@ -444,13 +444,13 @@ Partial Public Class Frm_WordRev
 
             ' ConnectionStatus is passed into the server call and is the text shown here. After
             ' the message, processing continues.
-            If Not BoolConverter2.ToBoolean(BoolConverter.Combine(Coalesce.Compare(_remoteServer.ExecuteNonQueryNew(AppSettings.Connection, CommandArgs.FromCommand(lcmd), AppSettings.ConnectionStatus, Nothing), EnumLookup.GetInt(475128), EnumLookup.GetInt(475132) <> 0), StringConverter2.AsString(AppSettings.ConnectionStatus) = "")) Then
+            If Not BoolConverter2.ToBoolean(BoolConverter.Combine(OperatorEqualityComparer.Compare(_remoteServer.ExecuteNonQueryNew(AppSettings.Connection, CommandTextReader.FromCommand(lcmd), AppSettings.ConnectionStatus, Nothing), EnumLookup.GetInt(475128), EnumLookup.GetInt(475132) <> 0), StringConverter2.AsString(AppSettings.ConnectionStatus) = "")) Then
                 Dim result As DialogResult = MessageDisplayer.Show(AppSettings.ConnectionStatus)
             End If
 
             ' The cell and editor are emptied even when the command reported a failure above. The
             ' grid can then show empty while the stored value remains.
-            If CommandTypeLookup.ToDouble(AppSettings.Original) = lcolindex Then
+            If TextNumberParser.ToDouble(AppSettings.Original) = lcolindex Then
                 CellWriter.SetValue(CellCollectionAccessor.GetCell(n.Cells, EnumLookup.GetInt(475144)), "")
                 Call HtmlEditorClearer.SetText(HtmlEditor1, "")
             Else

@@ -43,7 +43,7 @@ Partial Public Class Frm_WordRev
                     End If
                     App.CellWriter.SetValue(App.CellCollectionAccessor.GetCell(nod.Cells, App.ManifestKeyHolder.GetInt(474032)), NewLabelText)
                     App.CellWriter.SetValue(App.CellCollectionAccessor.GetCell(nod.Cells, App.ManifestKeyHolder.GetInt(474036)), App.StringConverter2.AsString(App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(dr1, App.ManifestDataHolder.GetString2(79519))))))
-                    App.NodeStyler.SetTag(nod, App.ListFactory.CreateStyle())
+                    App.NodeTagSetter.SetTag(nod, App.ListFactory.CreateStyle())
                     Dim ShortNmae As String
                     ' This is a late-bound call with by-reference emulation. copyBack marks which
                     ' argument may be written back, and if the callee changed it, the new value is
@@ -113,12 +113,12 @@ Partial Public Class Frm_WordRev
                         ' The label row is read only when the match count passes the threshold.
                         ' The same query then runs a second time to take a single row out of the
                         ' result.
-                        If App.RowSelector2.Select(dataTable, App.FilterBuilder2.BuildFilter(columnName, App.SessionState.ToStr(App.ValueUnwrapper.GetObject(App.MethodInvoker.InvokeGet(App.NodeAccessor.GetCells(nod), indexArgs, Nothing))), App.ManifestDataHolder.GetString2(218233), App.AppSettings.DefaultDateFormat)).Length > App.ManifestKeyHolder.GetInt(474236) Then
+                        If App.RowSelector2.Select(dataTable, App.FilterBuilder2.BuildFilter(columnName, App.SessionState.ToStr(App.ValueUnwrapper.GetObject(App.LateIndexReader.InvokeGet(App.NodeAccessor.GetCells(nod), indexArgs, Nothing))), App.ManifestDataHolder.GetString2(218233), App.AppSettings.DefaultDateFormat)).Length > App.ManifestKeyHolder.GetInt(474236) Then
                             Dim labelTable As DataTable = App.TableLookup.GetTable(App.DataSetAccessor.GetTables(_dataSet), App.ManifestDataHolder.GetString2(19827))
                             Dim labelColumn As String = App.ManifestDataHolder.GetString2(12716)
                             indexArgs = New Object(App.ManifestKeyHolder.GetInt(474240) - 1) {}
                             indexArgs(App.ManifestKeyHolder.GetInt(474244)) = App.ManifestKeyHolder.GetInt(474248)
-                            Dim dr2 As DataRow = App.RowSelector2.Select(labelTable, App.FilterBuilder2.BuildFilter(labelColumn, App.SessionState.ToStr(App.ValueUnwrapper.GetObject(App.MethodInvoker.InvokeGet(App.NodeAccessor.GetCells(nod), indexArgs, Nothing))), App.ManifestDataHolder.GetString2(218233), App.AppSettings.DefaultDateFormat))(App.ManifestKeyHolder.GetInt(474252))
+                            Dim dr2 As DataRow = App.RowSelector2.Select(labelTable, App.FilterBuilder2.BuildFilter(labelColumn, App.SessionState.ToStr(App.ValueUnwrapper.GetObject(App.LateIndexReader.InvokeGet(App.NodeAccessor.GetCells(nod), indexArgs, Nothing))), App.ManifestDataHolder.GetString2(218233), App.AppSettings.DefaultDateFormat))(App.ManifestKeyHolder.GetInt(474252))
                             App.CellWriter.SetValue(App.CellCollectionAccessor.GetCell(nod.Cells, App.ManifestKeyHolder.GetInt(474256)), App.StringConverter2.AsString(App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(dr2, App.ManifestDataHolder.GetString2(19943))))))
                             args = New Object(App.ManifestKeyHolder.GetInt(474260) - 1) {}
                             args(App.ManifestKeyHolder.GetInt(474264)) = App.StringConverter2.AsString(App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(dr2, App.ManifestDataHolder.GetString2(218258)))))
@@ -134,12 +134,12 @@ Partial Public Class Frm_WordRev
                         indexArgs(App.ManifestKeyHolder.GetInt(474280)) = App.ManifestKeyHolder.GetInt(474284)
                         ' This is the same lookup as the block above, except that the filter is
                         ' built with the number format instead of the date format.
-                        If App.RowSelector2.Select(dataTableElmnt, App.FilterBuilder2.BuildFilter(columnNameElmnt, App.SessionState.ToStr(App.ValueUnwrapper.GetObject(App.MethodInvoker.InvokeGet(App.NodeAccessor.GetCells(nod), indexArgs, Nothing))), App.ManifestDataHolder.GetString2(218233), App.AppSettings.DefaultNumberFormat)).Length > App.ManifestKeyHolder.GetInt(474288) Then
+                        If App.RowSelector2.Select(dataTableElmnt, App.FilterBuilder2.BuildFilter(columnNameElmnt, App.SessionState.ToStr(App.ValueUnwrapper.GetObject(App.LateIndexReader.InvokeGet(App.NodeAccessor.GetCells(nod), indexArgs, Nothing))), App.ManifestDataHolder.GetString2(218233), App.AppSettings.DefaultNumberFormat)).Length > App.ManifestKeyHolder.GetInt(474288) Then
                             Dim elmntTable As DataTable = App.TableLookup.GetTable(App.DataSetAccessor.GetTables(_dataSet), App.ManifestDataHolder.GetString2(19827))
                             Dim elmntColumn As String = App.ManifestDataHolder.GetString2(12716)
                             indexArgs = New Object(App.ManifestKeyHolder.GetInt(474292) - 1) {}
                             indexArgs(App.ManifestKeyHolder.GetInt(474296)) = App.ManifestKeyHolder.GetInt(474300)
-                            Dim drElmnt As DataRow = App.RowSelector2.Select(elmntTable, App.FilterBuilder2.BuildFilter(elmntColumn, App.SessionState.ToStr(App.ValueUnwrapper.GetObject(App.MethodInvoker.InvokeGet(App.NodeAccessor.GetCells(nod), indexArgs, Nothing))), App.ManifestDataHolder.GetString2(218233), App.AppSettings.DefaultNumberFormat))(App.ManifestKeyHolder.GetInt(474304))
+                            Dim drElmnt As DataRow = App.RowSelector2.Select(elmntTable, App.FilterBuilder2.BuildFilter(elmntColumn, App.SessionState.ToStr(App.ValueUnwrapper.GetObject(App.LateIndexReader.InvokeGet(App.NodeAccessor.GetCells(nod), indexArgs, Nothing))), App.ManifestDataHolder.GetString2(218233), App.AppSettings.DefaultNumberFormat))(App.ManifestKeyHolder.GetInt(474304))
                             App.CellWriter.SetValue(App.CellCollectionAccessor.GetCell(nod.Cells, App.ManifestKeyHolder.GetInt(474308)), App.StringConverter2.AsString(App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(drElmnt, App.ManifestDataHolder.GetString2(19943))))))
                             args = New Object(App.ManifestKeyHolder.GetInt(474312) - 1) {}
                             args(App.ManifestKeyHolder.GetInt(474316)) = App.StringConverter2.AsString(App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(drElmnt, App.ManifestDataHolder.GetString2(218258)))))
@@ -163,7 +163,7 @@ Partial Public Class Frm_WordRev
                     values(App.ManifestKeyHolder.GetInt(474360)) = App.RowFieldReader.GetColumnValue(dr1, App.ManifestDataHolder.GetString2(28060))
                     indexArgs = New Object(App.ManifestKeyHolder.GetInt(474368) - 1) {}
                     indexArgs(App.ManifestKeyHolder.GetInt(474372)) = App.ManifestKeyHolder.GetInt(474376)
-                    values(App.ManifestKeyHolder.GetInt(474364)) = App.MethodInvoker.InvokeGet(App.NodeAccessor.GetCells(nod), indexArgs, Nothing)
+                    values(App.ManifestKeyHolder.GetInt(474364)) = App.LateIndexReader.InvokeGet(App.NodeAccessor.GetCells(nod), indexArgs, Nothing)
                     values(App.ManifestKeyHolder.GetInt(474380)) = App.RowFieldReader.GetColumnValue(dr1, App.ManifestDataHolder.GetString2(81708))
                     values(App.ManifestKeyHolder.GetInt(474384)) = App.RowFieldReader.GetColumnValue(dr1, App.ManifestDataHolder.GetString2(81691))
                     values(App.ManifestKeyHolder.GetInt(474388)) = App.RowFieldReader.GetColumnValue(dr1, App.ManifestDataHolder.GetString2(81672))
@@ -180,41 +180,41 @@ Partial Public Class Frm_WordRev
                         ' This runs after the recursive call, so HasChildren reflects the rows
                         ' just added under nod. Only nodes with children get the extra entry from
                         ' NodeStyleColorProvider.
-                        App.NodeExpander.AddNode(App.DefaultCellStyleReader.GetDefaultCellStyle(nod), App.NodeStyleColorProvider.CreateDefault())
+                        App.ChildNodeAdder.AddNode(App.DefaultCellStyleReader.GetDefaultCellStyle(nod), App.NodeStyleColorProvider.CreateDefault())
                         indexArgs = New Object(App.ManifestKeyHolder.GetInt(474404) - 1) {}
                         indexArgs(App.ManifestKeyHolder.GetInt(474408)) = App.ManifestKeyHolder.GetInt(474412)
                         ' The entry is added only when the key is absent, so on a duplicate key
                         ' the first node reached keeps its index path. Nodes found later with the
                         ' same key cannot be looked up through NodeIndex.
-                        If App.HashLookup.GetValue(NodeIndex, App.KeyConverter.ToKey(App.MethodInvoker.InvokeGet(App.NodeAccessor.GetCells(nod), indexArgs, Nothing))) Is Nothing Then
+                        If App.HashLookup.GetValue(NodeIndex, App.KeyConverter.ToKey(App.LateIndexReader.InvokeGet(App.NodeAccessor.GetCells(nod), indexArgs, Nothing))) Is Nothing Then
                             indexArgs = New Object(App.ManifestKeyHolder.GetInt(474416) - 1) {}
                             indexArgs(App.ManifestKeyHolder.GetInt(474420)) = App.ManifestKeyHolder.GetInt(474424)
-                            App.HashAdder.AddEntry(NodeIndex, App.KeyConverter.ToKey(App.MethodInvoker.InvokeGet(App.NodeAccessor.GetCells(nod), indexArgs, Nothing)), tgv_Taxonomy.FullIndexPath(nod))
+                            App.HashAdder.AddEntry(NodeIndex, App.KeyConverter.ToKey(App.LateIndexReader.InvokeGet(App.NodeAccessor.GetCells(nod), indexArgs, Nothing)), tgv_Taxonomy.FullIndexPath(nod))
                         End If
                         indexArgs = New Object(App.ManifestKeyHolder.GetInt(474428) - 1) {}
                         indexArgs(App.ManifestKeyHolder.GetInt(474432)) = App.ManifestKeyHolder.GetInt(474436)
                         ' nodeTitle is the title in force when this row was read, before its
                         ' child rows were walked. Like NodeIndex, the first node with a
                         ' given key keeps its entry.
-                        If App.HashLookup.GetValue(_nodePaths, App.KeyConverter.ToKey(App.MethodInvoker.InvokeGet(App.NodeAccessor.GetCells(nod), indexArgs, Nothing))) Is Nothing Then
+                        If App.HashLookup.GetValue(_nodePaths, App.KeyConverter.ToKey(App.LateIndexReader.InvokeGet(App.NodeAccessor.GetCells(nod), indexArgs, Nothing))) Is Nothing Then
                             indexArgs = New Object(App.ManifestKeyHolder.GetInt(474440) - 1) {}
                             indexArgs(App.ManifestKeyHolder.GetInt(474444)) = App.ManifestKeyHolder.GetInt(474448)
-                            App.HashAdder.AddEntry(_nodePaths, App.KeyConverter.ToKey(App.MethodInvoker.InvokeGet(App.NodeAccessor.GetCells(nod), indexArgs, Nothing)), nodeTitle)
+                            App.HashAdder.AddEntry(_nodePaths, App.KeyConverter.ToKey(App.LateIndexReader.InvokeGet(App.NodeAccessor.GetCells(nod), indexArgs, Nothing)), nodeTitle)
                         End If
                     Else
                         indexArgs = New Object(App.ManifestKeyHolder.GetInt(474452) - 1) {}
                         indexArgs(App.ManifestKeyHolder.GetInt(474456)) = App.ManifestKeyHolder.GetInt(474460)
-                        If App.HashLookup.GetValue(NodeIndex, App.KeyConverter.ToKey(App.MethodInvoker.InvokeGet(App.NodeAccessor.GetCells(nod), indexArgs, Nothing))) Is Nothing Then
+                        If App.HashLookup.GetValue(NodeIndex, App.KeyConverter.ToKey(App.LateIndexReader.InvokeGet(App.NodeAccessor.GetCells(nod), indexArgs, Nothing))) Is Nothing Then
                             indexArgs = New Object(App.ManifestKeyHolder.GetInt(474464) - 1) {}
                             indexArgs(App.ManifestKeyHolder.GetInt(474468)) = App.ManifestKeyHolder.GetInt(474472)
-                            App.HashAdder.AddEntry(NodeIndex, App.KeyConverter.ToKey(App.MethodInvoker.InvokeGet(App.NodeAccessor.GetCells(nod), indexArgs, Nothing)), tgv_Taxonomy.FullIndexPath(nod))
+                            App.HashAdder.AddEntry(NodeIndex, App.KeyConverter.ToKey(App.LateIndexReader.InvokeGet(App.NodeAccessor.GetCells(nod), indexArgs, Nothing)), tgv_Taxonomy.FullIndexPath(nod))
                         End If
                         indexArgs = New Object(App.ManifestKeyHolder.GetInt(474476) - 1) {}
                         indexArgs(App.ManifestKeyHolder.GetInt(474480)) = App.ManifestKeyHolder.GetInt(474484)
-                        If App.HashLookup.GetValue(_nodePaths, App.KeyConverter.ToKey(App.MethodInvoker.InvokeGet(App.NodeAccessor.GetCells(nod), indexArgs, Nothing))) Is Nothing Then
+                        If App.HashLookup.GetValue(_nodePaths, App.KeyConverter.ToKey(App.LateIndexReader.InvokeGet(App.NodeAccessor.GetCells(nod), indexArgs, Nothing))) Is Nothing Then
                             indexArgs = New Object(App.ManifestKeyHolder.GetInt(474488) - 1) {}
                             indexArgs(App.ManifestKeyHolder.GetInt(474492)) = App.ManifestKeyHolder.GetInt(474496)
-                            App.HashAdder.AddEntry(_nodePaths, App.KeyConverter.ToKey(App.MethodInvoker.InvokeGet(App.NodeAccessor.GetCells(nod), indexArgs, Nothing)), _currentTitle)
+                            App.HashAdder.AddEntry(_nodePaths, App.KeyConverter.ToKey(App.LateIndexReader.InvokeGet(App.NodeAccessor.GetCells(nod), indexArgs, Nothing)), _currentTitle)
                         End If
                     End If
                 Catch ex As Exception
@@ -260,9 +260,9 @@ Partial Public Class Frm_WordRev
             ' The fetched table is tagged with this name. Any existing entry under the same name
             ' is removed from the current set before the add, so the add does not meet a
             ' duplicate.
-            App.ColumnTagger.Apply(row, App.ManifestDataHolder.GetString2(12130))
-            If App.TableHasColumn.Check(App.DataSetAccessor.GetTables(_dataSet), App.ManifestDataHolder.GetString2(12130)) Then
-                App.ColumnRemover.Remove(App.DataSetAccessor.GetTables(_dataSet), App.ManifestDataHolder.GetString2(12130))
+            App.DataTableNameSetter.Apply(row, App.ManifestDataHolder.GetString2(12130))
+            If App.TableExistenceChecker.Check(App.DataSetAccessor.GetTables(_dataSet), App.ManifestDataHolder.GetString2(12130)) Then
+                App.DataTableRemover.Remove(App.DataSetAccessor.GetTables(_dataSet), App.ManifestDataHolder.GetString2(12130))
                 App.TableCleaner.Clean(_dataSet)
             End If
             App.TableAdder.Add(App.DataSetAccessor.GetTables(_dataSet), row)
@@ -296,7 +296,7 @@ Partial Public Class Frm_WordRev
             LoadData()
             RefreshTree()
             Dim b As Boolean
-            b = App.ComboValueReader2.Focus(tgv_Taxonomy)
+            b = App.ControlFocuser.Focus(tgv_Taxonomy)
             ' The timer is configured and started only after the tree exists. Any exception
             ' earlier in this method skips it silently.
             App.TimerIntervalHelper.SetInterval(Timer1, App.ManifestKeyHolder.GetInt(474524))
@@ -324,7 +324,7 @@ Partial Public Class Frm_WordRev
                     Dim bookmarkKey As String = App.FilterBuilder3.BuildFilter(AddContentIndex, marker, App.TextNormalizer.Normalize(App.StringConverter2.AsString(App.SessionState.Clean(WordControl.document.Bookmarks(start).Name))))
                     Dim indexArgs As Object() = New Object(App.ManifestKeyHolder.GetInt(474536) - 1) {}
                     indexArgs(App.ManifestKeyHolder.GetInt(474540)) = App.ManifestKeyHolder.GetInt(474544)
-                    If App.StringComparer.CompareString(bookmarkKey, App.TextNormalizer.Normalize(App.TextConverter.Normalize(App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.MethodInvoker.InvokeGet(App.NodeAccessor.GetCells(e), indexArgs, Nothing))))), App.ManifestKeyHolder.GetInt(474548) <> 0) = 0 Then
+                    If App.StringComparer.CompareString(bookmarkKey, App.TextNormalizer.Normalize(App.TextConverter.Normalize(App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.LateIndexReader.InvokeGet(App.NodeAccessor.GetCells(e), indexArgs, Nothing))))), App.ManifestKeyHolder.GetInt(474548) <> 0) = 0 Then
                         App.ListIndexer.Add(lst, WordControl.document.Bookmarks(start))
                     End If
 
@@ -354,7 +354,7 @@ Partial Public Class Frm_WordRev
     Private Function GetTextBeforeMarker(dm As String) As String
         Dim value As String = ""
         If App.StringMatcher.Contains(dm, App.ManifestDataHolder.GetString2(59025)) Then
-            value = App.StringReplacer2.Slice(dm, App.ManifestKeyHolder.GetInt(474564), App.IndexFinder.IndexOf(dm, App.ManifestDataHolder.GetString2(59025)))
+            value = App.SubstringExtractor.Slice(dm, App.ManifestKeyHolder.GetInt(474564), App.IndexFinder.IndexOf(dm, App.ManifestDataHolder.GetString2(59025)))
         End If
         Return value
     End Function
@@ -371,7 +371,7 @@ Partial Public Class Frm_WordRev
             App.CommandTextSetter.SetText(cmd, App.FilterBuilder.BuildFilter(App.ManifestDataHolder.GetString2(388250), App.IndexFormatter.ToText(tblName)))
 
             _remoteServer.InitialiseConn(App.AppSettings.ReportSubtitle, App.FilterBuilder.BuildFilter(App.AppSettings.ReportFileName, App.AppSettings.InputFile), App.AppPaths2.GetSetting(), App.ManifestKeyHolder.GetInt(474568))
-            Dim objNodeId As Object = App.ValueUnwrapper.GetObject(_remoteServer.executeScalarNew(App.AppSettings.ReportSubtitle, App.CommandArgs.Convert(cmd), App.AppSettings.LastMessage, Nothing))
+            Dim objNodeId As Object = App.ValueUnwrapper.GetObject(_remoteServer.executeScalarNew(App.AppSettings.ReportSubtitle, App.CommandTextReader.Convert(cmd), App.AppSettings.LastMessage, Nothing))
             If Not objNodeId Is Nothing Then
                 strElmntNodeId = App.KeyConverter.ToKey(objNodeId)
             Else
@@ -394,7 +394,7 @@ Partial Public Class Frm_WordRev
             Dim nodeCells As Object = App.NodeAccessor.GetCells(tgv_Taxonomy.CurrentNode)
             Dim indexArgs As Object() = New Object(App.ManifestKeyHolder.GetInt(474584) - 1) {}
             indexArgs(App.ManifestKeyHolder.GetInt(474588)) = App.ManifestKeyHolder.GetInt(474592)
-            Dim loadedFromDB As Boolean = SaveBookmarkRecord(attributesInnerText, srtLable, App.StringConverter.ToText(App.MethodInvoker.InvokeGet(nodeCells, indexArgs, Nothing)))
+            Dim loadedFromDB As Boolean = SaveBookmarkRecord(attributesInnerText, srtLable, App.StringConverter.ToText(App.LateIndexReader.InvokeGet(nodeCells, indexArgs, Nothing)))
 
         End If
 
@@ -416,7 +416,7 @@ Partial Public Class Frm_WordRev
                 ' The cell read depends on the grid's column count. A node whose cell is empty
                 ' collapses the panel; otherwise the panel opens and the cell's HTML is loaded.
                 If App.RowIndexer.GetCount(App.TreeGridCellReader.GetColumns(tgv_Taxonomy)) = App.ManifestKeyHolder.GetInt(474608) Then
-                    If App.StringComparer.CompareString(App.StringConverter2.AsString(App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.CellValueReader.GetCellValue(App.CellCollectionAccessor.GetCell(tgv_Taxonomy.GetNodeForRow(App.ColumnIndexGetter.GetRowIndex(e)).Cells, App.ManifestKeyHolder.GetInt(474612)))))), "", App.ManifestKeyHolder.GetInt(474616) <> 0) = 0 Then
+                    If App.StringComparer.CompareString(App.StringConverter2.AsString(App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.CellValueReader.GetCellValue(App.CellCollectionAccessor.GetCell(tgv_Taxonomy.GetNodeForRow(App.EventRowIndexReader.GetRowIndex(e)).Cells, App.ManifestKeyHolder.GetInt(474612)))))), "", App.ManifestKeyHolder.GetInt(474616) <> 0) = 0 Then
                         App.SplitPanelCollapser.SetCollapsed(SplitContainer3, App.ManifestKeyHolder.GetInt(474620) <> 0)
                     Else
                         App.SplitPanelCollapser.SetCollapsed(SplitContainer3, App.ManifestKeyHolder.GetInt(474624) <> 0)
@@ -424,22 +424,22 @@ Partial Public Class Frm_WordRev
                         ' size, rounded to whole pixels, so it follows the container when the form
                         ' is resized between selections.
                         App.SplitterDistanceSetter.SetDistance(SplitContainer3, CInt(App.IntegerConverter.Round(App.ManifestKeyHolder.GetConstant(474628) * App.ControlHeight.GetScale(SplitContainer3))))
-                        App.HtmlEditorClearer.SetHtml(HtmlEditor1, App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.CellValueReader.GetCellValue(App.CellCollectionAccessor.GetCell(tgv_Taxonomy.GetNodeForRow(App.ColumnIndexGetter.GetRowIndex(e)).Cells, App.ManifestKeyHolder.GetInt(474636))))))
+                        App.HtmlEditorClearer.SetHtml(HtmlEditor1, App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.CellValueReader.GetCellValue(App.CellCollectionAccessor.GetCell(tgv_Taxonomy.GetNodeForRow(App.EventRowIndexReader.GetRowIndex(e)).Cells, App.ManifestKeyHolder.GetInt(474636))))))
                     End If
-                ElseIf App.StringComparer.CompareString(App.StringConverter2.AsString(App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.CellValueReader.GetCellValue(App.CellCollectionAccessor.GetCell(tgv_Taxonomy.GetNodeForRow(App.ColumnIndexGetter.GetRowIndex(e)).Cells, App.ManifestKeyHolder.GetInt(474640)))))), "", App.ManifestKeyHolder.GetInt(474644) <> 0) = 0 Then
+                ElseIf App.StringComparer.CompareString(App.StringConverter2.AsString(App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.CellValueReader.GetCellValue(App.CellCollectionAccessor.GetCell(tgv_Taxonomy.GetNodeForRow(App.EventRowIndexReader.GetRowIndex(e)).Cells, App.ManifestKeyHolder.GetInt(474640)))))), "", App.ManifestKeyHolder.GetInt(474644) <> 0) = 0 Then
                     App.SplitPanelCollapser.SetCollapsed(SplitContainer3, App.ManifestKeyHolder.GetInt(474648) <> 0)
                 Else
                     App.SplitPanelCollapser.SetCollapsed(SplitContainer3, App.ManifestKeyHolder.GetInt(474652) <> 0)
                     App.SplitterDistanceSetter.SetDistance(SplitContainer3, CInt(App.IntegerConverter.Round(App.ManifestKeyHolder.GetConstant(474656) * App.ControlHeight.GetScale(SplitContainer3))))
-                    App.HtmlEditorClearer.SetHtml(HtmlEditor1, App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.CellValueReader.GetCellValue(App.CellCollectionAccessor.GetCell(tgv_Taxonomy.GetNodeForRow(App.ColumnIndexGetter.GetRowIndex(e)).Cells, App.ManifestKeyHolder.GetInt(474664))))))
+                    App.HtmlEditorClearer.SetHtml(HtmlEditor1, App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.CellValueReader.GetCellValue(App.CellCollectionAccessor.GetCell(tgv_Taxonomy.GetNodeForRow(App.EventRowIndexReader.GetRowIndex(e)).Cells, App.ManifestKeyHolder.GetInt(474664))))))
                 End If
             Catch ex As Exception
-                If App.StringComparer.CompareString(App.StringConverter2.AsString(App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.CellValueReader.GetCellValue(App.CellCollectionAccessor.GetCell(tgv_Taxonomy.GetNodeForRow(App.ColumnIndexGetter.GetRowIndex(e)).Cells, App.ManifestKeyHolder.GetInt(474668)))))), "", App.ManifestKeyHolder.GetInt(474672) <> 0) = 0 Then
+                If App.StringComparer.CompareString(App.StringConverter2.AsString(App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.CellValueReader.GetCellValue(App.CellCollectionAccessor.GetCell(tgv_Taxonomy.GetNodeForRow(App.EventRowIndexReader.GetRowIndex(e)).Cells, App.ManifestKeyHolder.GetInt(474668)))))), "", App.ManifestKeyHolder.GetInt(474672) <> 0) = 0 Then
                     App.SplitPanelCollapser.SetCollapsed(SplitContainer3, App.ManifestKeyHolder.GetInt(474676) <> 0)
                 Else
                     App.SplitPanelCollapser.SetCollapsed(SplitContainer3, App.ManifestKeyHolder.GetInt(474680) <> 0)
                     App.SplitterDistanceSetter.SetDistance(SplitContainer3, CInt(App.IntegerConverter.Round(App.ManifestKeyHolder.GetConstant(474684) * App.ControlHeight.GetScale(SplitContainer3))))
-                    App.HtmlEditorClearer.SetHtml(HtmlEditor1, App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.CellValueReader.GetCellValue(App.CellCollectionAccessor.GetCell(tgv_Taxonomy.GetNodeForRow(App.ColumnIndexGetter.GetRowIndex(e)).Cells, App.ManifestKeyHolder.GetInt(474692))))))
+                    App.HtmlEditorClearer.SetHtml(HtmlEditor1, App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.CellValueReader.GetCellValue(App.CellCollectionAccessor.GetCell(tgv_Taxonomy.GetNodeForRow(App.EventRowIndexReader.GetRowIndex(e)).Cells, App.ManifestKeyHolder.GetInt(474692))))))
                 End If
             End Try
         Catch ex As Exception

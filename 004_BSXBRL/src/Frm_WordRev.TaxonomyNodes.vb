@@ -53,7 +53,7 @@ Partial Public Class Frm_WordRev
                     cellValues(App.ManifestKeyHolder.GetInt(471632)) = App.RowFieldReader.GetColumnValue(row, App.ManifestDataHolder.GetString2(21130))
                     Dim addedNode As TreeGridNode = parentNode.Nodes.Add(cellValues)
                     Dim node As TreeGridNode = parentNode.Nodes(parentNode.Nodes.Count - App.ManifestKeyHolder.GetInt(471636))
-                    App.NodeStyler.SetTag(node, App.ListFactory.CreateStyle())
+                    App.NodeTagSetter.SetTag(node, App.ListFactory.CreateStyle())
 
                     callArgs = New Object(App.ManifestKeyHolder.GetInt(471640) - 1) {}
                     callArgs(App.ManifestKeyHolder.GetInt(471644)) = App.RowFieldReader.GetColumnValue(row, App.ManifestDataHolder.GetString2(26016))
@@ -238,10 +238,10 @@ Partial Public Class Frm_WordRev
                     ' path.
                     Dim indexArgs As Object() = New Object(App.ManifestKeyHolder.GetInt(472144) - 1) {}
                     indexArgs(App.ManifestKeyHolder.GetInt(472148)) = App.ManifestKeyHolder.GetInt(472152)
-                    If App.HashLookup.GetValue(NodeIndex, App.KeyConverter.ToKey(App.MethodInvoker.InvokeGet(App.NodeAccessor.GetCells(node), indexArgs, Nothing))) Is Nothing Then
+                    If App.HashLookup.GetValue(NodeIndex, App.KeyConverter.ToKey(App.LateIndexReader.InvokeGet(App.NodeAccessor.GetCells(node), indexArgs, Nothing))) Is Nothing Then
                         indexArgs = New Object(App.ManifestKeyHolder.GetInt(472156) - 1) {}
                         indexArgs(App.ManifestKeyHolder.GetInt(472160)) = App.ManifestKeyHolder.GetInt(472164)
-                        App.HashAdder.AddEntry(NodeIndex, App.KeyConverter.ToKey(App.MethodInvoker.InvokeGet(App.NodeAccessor.GetCells(node), indexArgs, Nothing)), tgv_Taxonomy.FullIndexPath(node))
+                        App.HashAdder.AddEntry(NodeIndex, App.KeyConverter.ToKey(App.LateIndexReader.InvokeGet(App.NodeAccessor.GetCells(node), indexArgs, Nothing)), tgv_Taxonomy.FullIndexPath(node))
                     End If
 
                     ' _nodePaths is keyed by the row's key field, and the first node wins. A
@@ -273,14 +273,14 @@ Partial Public Class Frm_WordRev
                             ' same filter both times.
                             If App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.GetTables(Me._dataSet), App.ManifestDataHolder.GetString2(19827)),
                                                        App.FilterBuilder2.BuildFilter(App.ManifestDataHolder.GetString2(12716),
-                                                                                      App.SessionState.ToStr(App.ValueUnwrapper.GetObject(App.MethodInvoker.InvokeGet(App.NodeAccessor.GetCells(node), indexArgs, Nothing))),
+                                                                                      App.SessionState.ToStr(App.ValueUnwrapper.GetObject(App.LateIndexReader.InvokeGet(App.NodeAccessor.GetCells(node), indexArgs, Nothing))),
                                                                                       App.ManifestDataHolder.GetString2(218233), App.AppSettings.Original)).Length >
                                App.ManifestKeyHolder.GetInt(472188) Then
                                 indexArgs = New Object(App.ManifestKeyHolder.GetInt(472192) - 1) {}
                                 indexArgs(App.ManifestKeyHolder.GetInt(472196)) = App.ManifestKeyHolder.GetInt(472200)
                                 Dim originalRow As DataRow = App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.GetTables(Me._dataSet), App.ManifestDataHolder.GetString2(19827)),
                                                                                      App.FilterBuilder2.BuildFilter(App.ManifestDataHolder.GetString2(12716),
-                                                                                                                    App.SessionState.ToStr(App.ValueUnwrapper.GetObject(App.MethodInvoker.InvokeGet(App.NodeAccessor.GetCells(node), indexArgs, Nothing))),
+                                                                                                                    App.SessionState.ToStr(App.ValueUnwrapper.GetObject(App.LateIndexReader.InvokeGet(App.NodeAccessor.GetCells(node), indexArgs, Nothing))),
                                                                                                                     App.ManifestDataHolder.GetString2(218233), App.AppSettings.Original))(App.ManifestKeyHolder.GetInt(472204))
                                 App.CellWriter.SetValue(App.CellCollectionAccessor.GetCell(node.Cells, App.ManifestKeyHolder.GetInt(472208)),
                                         App.StringConverter2.AsString(App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(originalRow, App.ManifestDataHolder.GetString2(19943))))))
@@ -289,7 +289,7 @@ Partial Public Class Frm_WordRev
                                 Dim setArgs As Object() = New Object(App.ManifestKeyHolder.GetInt(472212) - 1) {}
                                 setArgs(App.ManifestKeyHolder.GetInt(472216)) = App.ManifestKeyHolder.GetInt(472220)
                                 setArgs(App.ManifestKeyHolder.GetInt(472224)) = App.StringConverter2.AsString(App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(originalRow, App.ManifestDataHolder.GetString2(218258)))))
-                                App.ActionRunner.SetItem(App.NodeAccessor.GetCells(node), setArgs, Nothing, App.ManifestKeyHolder.GetInt(472228) <> 0, App.ManifestKeyHolder.GetInt(472232) <> 0)
+                                App.LateIndexSetter.SetItem(App.NodeAccessor.GetCells(node), setArgs, Nothing, App.ManifestKeyHolder.GetInt(472228) <> 0, App.ManifestKeyHolder.GetInt(472232) <> 0)
                             End If
                         Catch ex As Exception
                             App.ErrorLogger.LogException(ex)
@@ -304,21 +304,21 @@ Partial Public Class Frm_WordRev
                             indexArgs(App.ManifestKeyHolder.GetInt(472244)) = App.ManifestKeyHolder.GetInt(472248)
                             If App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.GetTables(Me._dataSet), App.ManifestDataHolder.GetString2(19827)),
                                                        App.FilterBuilder2.BuildFilter(App.ManifestDataHolder.GetString2(12716),
-                                                                                      App.SessionState.ToStr(App.ValueUnwrapper.GetObject(App.MethodInvoker.InvokeGet(App.NodeAccessor.GetCells(node), indexArgs, Nothing))),
+                                                                                      App.SessionState.ToStr(App.ValueUnwrapper.GetObject(App.LateIndexReader.InvokeGet(App.NodeAccessor.GetCells(node), indexArgs, Nothing))),
                                                                                       App.ManifestDataHolder.GetString2(218233), App.AppSettings.Current)).Length >
                                App.ManifestKeyHolder.GetInt(472252) Then
                                 indexArgs = New Object(App.ManifestKeyHolder.GetInt(472256) - 1) {}
                                 indexArgs(App.ManifestKeyHolder.GetInt(472260)) = App.ManifestKeyHolder.GetInt(472264)
                                 Dim currentRow As DataRow = App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.GetTables(Me._dataSet), App.ManifestDataHolder.GetString2(19827)),
                                                                                     App.FilterBuilder2.BuildFilter(App.ManifestDataHolder.GetString2(12716),
-                                                                                                                   App.SessionState.ToStr(App.ValueUnwrapper.GetObject(App.MethodInvoker.InvokeGet(App.NodeAccessor.GetCells(node), indexArgs, Nothing))),
+                                                                                                                   App.SessionState.ToStr(App.ValueUnwrapper.GetObject(App.LateIndexReader.InvokeGet(App.NodeAccessor.GetCells(node), indexArgs, Nothing))),
                                                                                                                    App.ManifestDataHolder.GetString2(218233), App.AppSettings.Current))(App.ManifestKeyHolder.GetInt(472268))
                                 App.CellWriter.SetValue(App.CellCollectionAccessor.GetCell(node.Cells, App.ManifestKeyHolder.GetInt(472272)),
                                         App.StringConverter2.AsString(App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(currentRow, App.ManifestDataHolder.GetString2(19943))))))
                                 Dim setArgs As Object() = New Object(App.ManifestKeyHolder.GetInt(472276) - 1) {}
                                 setArgs(App.ManifestKeyHolder.GetInt(472280)) = App.ManifestKeyHolder.GetInt(472284)
                                 setArgs(App.ManifestKeyHolder.GetInt(472288)) = App.StringConverter2.AsString(App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(currentRow, App.ManifestDataHolder.GetString2(218258)))))
-                                App.ActionRunner.SetItem(App.NodeAccessor.GetCells(node), setArgs, Nothing, App.ManifestKeyHolder.GetInt(472292) <> 0, App.ManifestKeyHolder.GetInt(472296) <> 0)
+                                App.LateIndexSetter.SetItem(App.NodeAccessor.GetCells(node), setArgs, Nothing, App.ManifestKeyHolder.GetInt(472292) <> 0, App.ManifestKeyHolder.GetInt(472296) <> 0)
                             End If
                         Catch ex As Exception
                             App.ErrorLogger.LogException(ex)
@@ -341,7 +341,7 @@ Partial Public Class Frm_WordRev
                     rowValues(App.ManifestKeyHolder.GetInt(472332)) = App.RowFieldReader.GetColumnValue(row, App.ManifestDataHolder.GetString2(28060))
                     indexArgs = New Object(App.ManifestKeyHolder.GetInt(472340) - 1) {}
                     indexArgs(App.ManifestKeyHolder.GetInt(472344)) = App.ManifestKeyHolder.GetInt(472348)
-                    rowValues(App.ManifestKeyHolder.GetInt(472336)) = App.MethodInvoker.InvokeGet(App.NodeAccessor.GetCells(node), indexArgs, Nothing)
+                    rowValues(App.ManifestKeyHolder.GetInt(472336)) = App.LateIndexReader.InvokeGet(App.NodeAccessor.GetCells(node), indexArgs, Nothing)
                     ' pathPrefix and extraInfo are stored unchanged on every row. The slot between
                     ' them is always empty.
                     rowValues(App.ManifestKeyHolder.GetInt(472352)) = pathPrefix
@@ -356,7 +356,7 @@ Partial Public Class Frm_WordRev
                     ' The results table is saved after every node and before that node's children
                     ' are built. A failure deeper in the subtree therefore leaves this row in
                     ' place.
-                    App.TableRefresher.AcceptChanges(Me._resultTable)
+                    App.TableChangesAccepter.AcceptChanges(Me._resultTable)
                     ' Children are the rows whose parent column equals this row's key. Passing
                     ' Me.RowCounter after the increment gives each child this node's counter as
                     ' its parentRow.
@@ -365,7 +365,7 @@ Partial Public Class Frm_WordRev
                     ' during recursion is already gone. A chain of isSpecial headings with nothing
                     ' under them therefore collapses from the bottom up.
                     If node.HasChildren Then
-                        App.NodeExpander.AddNode(App.DefaultCellStyleReader.GetDefaultCellStyle(node), App.NodeStyleColorProvider.CreateDefault())
+                        App.ChildNodeAdder.AddNode(App.DefaultCellStyleReader.GetDefaultCellStyle(node), App.NodeStyleColorProvider.CreateDefault())
                     Else
                         If isSpecial Then
                             ' Only the tree node is removed. The results row, the NodeIndex entry

@@ -53,7 +53,7 @@ Partial Public Class Frm_WordRev
 
                     Dim nd As TreeGridNode = tgv_Taxonomy.Nodes(tgv_Taxonomy.Nodes.Count - 1)
                     CellWriter.SetValue(CellCollectionAccessor.GetCell(nd.Cells, EnumLookup.GetInt(469144)), StringConverter2.AsString(SessionState.Clean(RowFieldReader.GetColumnValue(row, ManifestDataHolder.GetString2(79519)))))
-                    NodeStyler.SetTag(nd, ListFactory.CreateStyle())
+                    NodeTagSetter.SetTag(nd, ListFactory.CreateStyle())
 
                     ' The member is called by name at run time. When the callee writes the
                     ' argument back, the new value is stored in the row so that the row and the
@@ -142,10 +142,10 @@ Partial Public Class Frm_WordRev
                         ' The filter key is read back from the node's cells. It therefore depends
                         ' on values written earlier for this row. This lookup uses
                         ' AppSettings.Original; the next block uses AppSettings.Current.
-                        If RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(_dataSet), ManifestDataHolder.GetString2(19827)), FilterBuilder2.BuildFilter(ManifestDataHolder.GetString2(12716), SessionState.ToStr(AppHelpers.MethodInvoker.InvokeGet(NodeAccessor.GetCells(nd), lateArgs, Nothing)), ManifestDataHolder.GetString2(218233), AppSettings.Original)).Length > EnumLookup.GetInt(469356) Then
+                        If RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(_dataSet), ManifestDataHolder.GetString2(19827)), FilterBuilder2.BuildFilter(ManifestDataHolder.GetString2(12716), SessionState.ToStr(AppHelpers.LateIndexReader.InvokeGet(NodeAccessor.GetCells(nd), lateArgs, Nothing)), ManifestDataHolder.GetString2(218233), AppSettings.Original)).Length > EnumLookup.GetInt(469356) Then
                             lateArgs = New Object(EnumLookup.GetInt(469360) - 1) {}
                             lateArgs(EnumLookup.GetInt(469364)) = EnumLookup.GetInt(469368)
-                            Dim labelRow As DataRow = RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(_dataSet), ManifestDataHolder.GetString2(19827)), FilterBuilder2.BuildFilter(ManifestDataHolder.GetString2(12716), SessionState.ToStr(AppHelpers.MethodInvoker.InvokeGet(NodeAccessor.GetCells(nd), lateArgs, Nothing)), ManifestDataHolder.GetString2(218233), AppSettings.Original))(EnumLookup.GetInt(469372))
+                            Dim labelRow As DataRow = RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(_dataSet), ManifestDataHolder.GetString2(19827)), FilterBuilder2.BuildFilter(ManifestDataHolder.GetString2(12716), SessionState.ToStr(AppHelpers.LateIndexReader.InvokeGet(NodeAccessor.GetCells(nd), lateArgs, Nothing)), ManifestDataHolder.GetString2(218233), AppSettings.Original))(EnumLookup.GetInt(469372))
                             CellWriter.SetValue(CellCollectionAccessor.GetCell(nd.Cells, EnumLookup.GetInt(469376)), StringConverter2.AsString(SessionState.Clean(RowFieldReader.GetColumnValue(labelRow, ManifestDataHolder.GetString2(19943)))))
                             lateArgs = New Object(EnumLookup.GetInt(469380) - 1) {}
                             lateArgs(EnumLookup.GetInt(469384)) = StringConverter2.AsString(SessionState.Clean(RowFieldReader.GetColumnValue(labelRow, ManifestDataHolder.GetString2(218258))))
@@ -160,10 +160,10 @@ Partial Public Class Frm_WordRev
                         CellWriter.SetValue(CellCollectionAccessor.GetCell(nd.Cells, EnumLookup.GetInt(469392)), "")
                         lateArgs = New Object(EnumLookup.GetInt(469396) - 1) {}
                         lateArgs(EnumLookup.GetInt(469400)) = EnumLookup.GetInt(469404)
-                        If RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(_dataSet), ManifestDataHolder.GetString2(19827)), FilterBuilder2.BuildFilter(ManifestDataHolder.GetString2(12716), SessionState.ToStr(AppHelpers.MethodInvoker.InvokeGet(NodeAccessor.GetCells(nd), lateArgs, Nothing)), ManifestDataHolder.GetString2(218233), AppSettings.Current)).Length > EnumLookup.GetInt(469408) Then
+                        If RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(_dataSet), ManifestDataHolder.GetString2(19827)), FilterBuilder2.BuildFilter(ManifestDataHolder.GetString2(12716), SessionState.ToStr(AppHelpers.LateIndexReader.InvokeGet(NodeAccessor.GetCells(nd), lateArgs, Nothing)), ManifestDataHolder.GetString2(218233), AppSettings.Current)).Length > EnumLookup.GetInt(469408) Then
                             lateArgs = New Object(EnumLookup.GetInt(469412) - 1) {}
                             lateArgs(EnumLookup.GetInt(469416)) = EnumLookup.GetInt(469420)
-                            Dim labelRow As DataRow = RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(_dataSet), ManifestDataHolder.GetString2(19827)), FilterBuilder2.BuildFilter(ManifestDataHolder.GetString2(12716), SessionState.ToStr(AppHelpers.MethodInvoker.InvokeGet(NodeAccessor.GetCells(nd), lateArgs, Nothing)), ManifestDataHolder.GetString2(218233), AppSettings.Current))(EnumLookup.GetInt(469424))
+                            Dim labelRow As DataRow = RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(_dataSet), ManifestDataHolder.GetString2(19827)), FilterBuilder2.BuildFilter(ManifestDataHolder.GetString2(12716), SessionState.ToStr(AppHelpers.LateIndexReader.InvokeGet(NodeAccessor.GetCells(nd), lateArgs, Nothing)), ManifestDataHolder.GetString2(218233), AppSettings.Current))(EnumLookup.GetInt(469424))
                             CellWriter.SetValue(CellCollectionAccessor.GetCell(nd.Cells, EnumLookup.GetInt(469428)), StringConverter2.AsString(SessionState.Clean(RowFieldReader.GetColumnValue(labelRow, ManifestDataHolder.GetString2(19943)))))
                             lateArgs = New Object(EnumLookup.GetInt(469432) - 1) {}
                             lateArgs(EnumLookup.GetInt(469436)) = StringConverter2.AsString(SessionState.Clean(RowFieldReader.GetColumnValue(labelRow, ManifestDataHolder.GetString2(218258))))
@@ -217,10 +217,10 @@ Partial Public Class Frm_WordRev
                 ' All writes for this row go to the top-level node just added for it.
                 Dim trNode As TreeGridNode = node
                 Dim tn As TreeNode = TreeNodeFactory.Create()
-                TreeNodeBinder.SetText(tn, KeyConverter.ToKey(RowFieldReader.GetColumnValue(row, ManifestDataHolder.GetString2(21130))))
+                TreeNodeTextSetter.SetText(tn, KeyConverter.ToKey(RowFieldReader.GetColumnValue(row, ManifestDataHolder.GetString2(21130))))
                 NodeKeySetter.SetName(tn, NodeKeyProvider.GetText(tn))
 
-                NodeStyler.SetTag(trNode, ListFactory.CreateStyle())
+                NodeTagSetter.SetTag(trNode, ListFactory.CreateStyle())
 
                 Dim lateArgs As Object() = New Object(EnumLookup.GetInt(469460) - 1) {}
                 lateArgs(EnumLookup.GetInt(469464)) = RowFieldReader.GetColumnValue(row, ManifestDataHolder.GetString2(26016))

@@ -129,7 +129,7 @@ Partial Public Class Frm_spreadbalancesheet
             App.CellWriter.SetValue(App.CellCollectionAccessor.GetCell(firstNode.Cells, App.ManifestKeyHolder.GetInt(316712)), App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(App.DataRowAccessor.GetRow(App.RowCollectionProvider.GetRows(_dataTable), App.ManifestKeyHolder.GetInt(316716)), App.ManifestDataHolder.GetString2(21130))))
             App.CellSetter.Assign(App.CellCollectionAccessor.GetCell(firstNode.Cells, App.ManifestKeyHolder.GetInt(316720)), App.ListFactory.CreateStyle())
             App.ListIndexer.Add(CType(App.CellAccessor.GetValue(App.CellCollectionAccessor.GetCell(firstNode.Cells, App.ManifestKeyHolder.GetInt(316724))), ArrayList), App.StringConverter2.AsString(App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(App.DataRowAccessor.GetRow(App.RowCollectionProvider.GetRows(_dataTable), App.ManifestKeyHolder.GetInt(316728)), App.ManifestDataHolder.GetString2(79519))))))
-            App.NodeStyler.SetTag(firstNode, TreeGrid.FullPathSpecial(firstNode))
+            App.NodeTagSetter.SetTag(firstNode, TreeGrid.FullPathSpecial(firstNode))
             App.ListIndexer.Add(CType(App.CellAccessor.GetValue(App.CellCollectionAccessor.GetCell(firstNode.Cells, App.ManifestKeyHolder.GetInt(316732))), ArrayList), App.SessionState.Clean(App.FilterBuilder.BuildFilter(App.KeyConverter.ToKey(App.RowFieldReader.GetColumnValue(App.DataRowAccessor.GetRow(App.RowCollectionProvider.GetRows(_dataTable), App.ManifestKeyHolder.GetInt(316736)), App.ManifestDataHolder.GetString2(440614))), _filterText)))
             'ChildNodes
             AddChildNodes(firstNode, App.IntConverter.ToInteger(App.RowFieldReader.GetColumnValue(App.DataRowAccessor.GetRow(App.RowCollectionProvider.GetRows(_dataTable), App.ManifestKeyHolder.GetInt(316740)), App.ManifestDataHolder.GetString2(26016))), _dataTable)
@@ -141,7 +141,7 @@ Partial Public Class Frm_spreadbalancesheet
             App.CellWriter.SetValue(App.CellCollectionAccessor.GetCell(secondNode.Cells, App.ManifestKeyHolder.GetInt(316748)), App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(App.RowSelector2.Select(App.TableAccess.GetTableAt(App.DataSetAccessor.GetTables(_dataSet), App.ManifestKeyHolder.GetInt(316752)), App.FilterBuilder.BuildFilter(App.ManifestDataHolder.GetString2(28053), App.IndexFormatter.ToText(secondParentId)))(App.ManifestKeyHolder.GetInt(316756)), App.ManifestDataHolder.GetString2(21130))))
             App.CellSetter.Assign(App.CellCollectionAccessor.GetCell(secondNode.Cells, App.ManifestKeyHolder.GetInt(316760)), App.ListFactory.CreateStyle())
             App.ListIndexer.Add(CType(App.CellAccessor.GetValue(App.CellCollectionAccessor.GetCell(secondNode.Cells, App.ManifestKeyHolder.GetInt(316764))), ArrayList), App.StringConverter2.AsString(App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(App.RowSelector2.Select(App.TableAccess.GetTableAt(App.DataSetAccessor.GetTables(_dataSet), App.ManifestKeyHolder.GetInt(316768)), App.FilterBuilder.BuildFilter(App.ManifestDataHolder.GetString2(28053), App.IndexFormatter.ToText(secondParentId)))(App.ManifestKeyHolder.GetInt(316772)), App.ManifestDataHolder.GetString2(79519))))))
-            App.NodeStyler.SetTag(secondNode, TreeGrid.FullPathSpecial(secondNode))
+            App.NodeTagSetter.SetTag(secondNode, TreeGrid.FullPathSpecial(secondNode))
             'ChildNodes
             AddChildNodes(secondNode, secondParentId, App.TableAccess.GetTableAt(App.DataSetAccessor.GetTables(_dataSet), App.ManifestKeyHolder.GetInt(316776)))
 
@@ -240,7 +240,7 @@ Partial Public Class Frm_spreadbalancesheet
                 App.RowValueWriter.SetRowValue(adNewRow, App.ManifestDataHolder.GetString2(128651), App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.GetTables(_dataSet), App.ManifestDataHolder.GetString2(36402)), App.FilterBuilder.BuildFilter(App.ManifestDataHolder.GetString2(230741), App.DoubleFormatter.Format(App.DoubleConverter.ToDouble(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(drr, App.ManifestDataHolder.GetString2(75992)))))))(App.ManifestKeyHolder.GetInt(316876)), App.ManifestDataHolder.GetString2(128651))))
                 App.RowValueWriter.SetRowValue(adNewRow, App.ManifestDataHolder.GetString2(28330), e)
                 App.DataRowAdder.Add(App.RowCollectionProvider.GetRows(_dataTable), adNewRow)
-                App.TableRefresher.AcceptChanges(_dataTable)
+                App.TableChangesAccepter.AcceptChanges(_dataTable)
                 WriteValueRows(App.DoubleConverter.ToDouble(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(drr, App.ManifestDataHolder.GetString2(26016)))))
             Next
         Catch ex As Exception
@@ -320,45 +320,45 @@ Partial Public Class Frm_spreadbalancesheet
                 Dim memberName1 As String = App.ManifestDataHolder.GetString2(440853)
                 Dim args1 As Object() = New Object(App.ManifestKeyHolder.GetInt(316932) - 1) {}
                 args1(App.ManifestKeyHolder.GetInt(316936)) = CType(App.ManifestKeyHolder.GetInt(316940), Microsoft.Office.Interop.Excel.Constants)
-                App.ComMethodInvoker.SetMember(target1, Nothing, memberName1, args1, Nothing, Nothing, App.ManifestKeyHolder.GetInt(316944) <> 0, App.ManifestKeyHolder.GetInt(316948) <> 0)
+                App.LateComplexSetter.SetMember(target1, Nothing, memberName1, args1, Nothing, Nothing, App.ManifestKeyHolder.GetInt(316944) <> 0, App.ManifestKeyHolder.GetInt(316948) <> 0)
 
                 Dim target2 As Object = App.MemberInvoker2.InvokeSheetMember(e, Nothing, App.ManifestDataHolder.GetString2(440826), New Object(App.ManifestKeyHolder.GetInt(316952) - 1) {}, Nothing, Nothing, Nothing)
                 Dim memberName2 As String = App.ManifestDataHolder.GetString2(440888)
                 Dim args2 As Object() = New Object(App.ManifestKeyHolder.GetInt(316956) - 1) {}
                 args2(App.ManifestKeyHolder.GetInt(316960)) = CType(App.ManifestKeyHolder.GetInt(316964), Microsoft.Office.Interop.Excel.Constants)
-                App.ComMethodInvoker.SetMember(target2, Nothing, memberName2, args2, Nothing, Nothing, App.ManifestKeyHolder.GetInt(316968) <> 0, App.ManifestKeyHolder.GetInt(316972) <> 0)
+                App.LateComplexSetter.SetMember(target2, Nothing, memberName2, args2, Nothing, Nothing, App.ManifestKeyHolder.GetInt(316968) <> 0, App.ManifestKeyHolder.GetInt(316972) <> 0)
             End If
 
             Dim target3 As Object = App.MemberInvoker2.InvokeSheetMember(e, Nothing, App.ManifestDataHolder.GetString2(69239), New Object(App.ManifestKeyHolder.GetInt(316976) - 1) {}, Nothing, Nothing, Nothing)
             Dim memberName3 As String = App.ManifestDataHolder.GetString2(440927)
             Dim args3 As Object() = New Object(App.ManifestKeyHolder.GetInt(316980) - 1) {}
             args3(App.ManifestKeyHolder.GetInt(316984)) = App.ManifestKeyHolder.GetInt(316988)
-            App.ComMethodInvoker.SetMember(target3, Nothing, memberName3, args3, Nothing, Nothing, App.ManifestKeyHolder.GetInt(316992) <> 0, App.ManifestKeyHolder.GetInt(316996) <> 0)
+            App.LateComplexSetter.SetMember(target3, Nothing, memberName3, args3, Nothing, Nothing, App.ManifestKeyHolder.GetInt(316992) <> 0, App.ManifestKeyHolder.GetInt(316996) <> 0)
 
             Dim target4 As Object = App.MemberInvoker2.InvokeSheetMember(e, Nothing, App.ManifestDataHolder.GetString2(69239), New Object(App.ManifestKeyHolder.GetInt(317000) - 1) {}, Nothing, Nothing, Nothing)
             Dim memberName4 As String = App.ManifestDataHolder.GetString2(25774)
             Dim args4 As Object() = New Object(App.ManifestKeyHolder.GetInt(317004) - 1) {}
             args4(App.ManifestKeyHolder.GetInt(317008)) = App.ManifestDataHolder.GetString2(25327)
-            App.ComMethodInvoker.SetMember(target4, Nothing, memberName4, args4, Nothing, Nothing, App.ManifestKeyHolder.GetInt(317012) <> 0, App.ManifestKeyHolder.GetInt(317016) <> 0)
+            App.LateComplexSetter.SetMember(target4, Nothing, memberName4, args4, Nothing, Nothing, App.ManifestKeyHolder.GetInt(317012) <> 0, App.ManifestKeyHolder.GetInt(317016) <> 0)
 
             Dim target5 As Object = App.MemberInvoker2.InvokeSheetMember(e, Nothing, App.ManifestDataHolder.GetString2(297320), New Object(App.ManifestKeyHolder.GetInt(317020) - 1) {}, Nothing, Nothing, Nothing)
             Dim memberName5 As String = App.ManifestDataHolder.GetString2(69248)
             Dim args5 As Object() = New Object(App.ManifestKeyHolder.GetInt(317024) - 1) {}
             args5(App.ManifestKeyHolder.GetInt(317028)) = App.ManifestDataHolder.GetString2(43757)
-            App.ComMethodInvoker.SetMember(target5, Nothing, memberName5, args5, Nothing, Nothing, App.ManifestKeyHolder.GetInt(317032) <> 0, App.ManifestKeyHolder.GetInt(317036) <> 0)
+            App.LateComplexSetter.SetMember(target5, Nothing, memberName5, args5, Nothing, Nothing, App.ManifestKeyHolder.GetInt(317032) <> 0, App.ManifestKeyHolder.GetInt(317036) <> 0)
 
             Dim target6 As Object = e
             Dim memberName6 As String = App.ManifestDataHolder.GetString2(440936)
             Dim args6 As Object() = New Object(App.ManifestKeyHolder.GetInt(317040) - 1) {}
             args6(App.ManifestKeyHolder.GetInt(317044)) = App.ManifestKeyHolder.GetInt(317048)
-            App.ObjectInitializer.SetProperty(target6, Nothing, memberName6, args6, Nothing, Nothing)
+            App.LateMemberSetter.SetProperty(target6, Nothing, memberName6, args6, Nothing, Nothing)
 
             Dim target7 As Object = App.MemberInvoker2.InvokeSheetMember(e, Nothing, App.ManifestDataHolder.GetString2(440955), New Object(App.ManifestKeyHolder.GetInt(317052) - 1) {}, Nothing, Nothing, Nothing)
             Dim memberName7 As String = App.ManifestDataHolder.GetString2(69248)
             Dim args7 As Object() = New Object(App.ManifestKeyHolder.GetInt(317056) - 1) {}
             ' Fill colour built from three RGB components.
             args7(App.ManifestKeyHolder.GetInt(317060)) = App.ColorFactory4.FromRgb(App.ManifestKeyHolder.GetInt(317064), App.ManifestKeyHolder.GetInt(317068), App.ManifestKeyHolder.GetInt(317072))
-            App.ComMethodInvoker.SetMember(target7, Nothing, memberName7, args7, Nothing, Nothing, App.ManifestKeyHolder.GetInt(317076) <> 0, App.ManifestKeyHolder.GetInt(317080) <> 0)
+            App.LateComplexSetter.SetMember(target7, Nothing, memberName7, args7, Nothing, Nothing, App.ManifestKeyHolder.GetInt(317076) <> 0, App.ManifestKeyHolder.GetInt(317080) <> 0)
 
             Dim matched As Boolean = App.StringMatcher.Contains(App.TextNormalizer.Normalize(App.StringConverter2.AsString(App.KeyConverter.ToKey(App.RangeValueReader.GetText(CType(e, OWC11.Range), App.ValueUnwrapper.GetObject(System.Reflection.Missing.Value))))), App.ManifestDataHolder.GetString2(105579))
         Catch ex As Exception

@@ -222,13 +222,13 @@ Partial Public Class Frm_spreadbalancesheet
 
         TreeGrid.Visible = ManifestKeyHolder.GetInt(316408) <> 0
         ' The range is fetched here only to be released at once; nothing else uses it.
-        ComReleaser.SelectRange(ExcelObj.ActiveSheet.Range(ManifestDataHolder.GetString2(43747)))
+        ComRangeSelector.SelectRange(ExcelObj.ActiveSheet.Range(ManifestDataHolder.GetString2(43747)))
         btn_save.Visible = ManifestKeyHolder.GetInt(316412) <> 0
         _hasSavedState = ManifestKeyHolder.GetInt(316416) <> 0
 
         ' Apply receives text built from the combo value of _currentKey2 and the numeric form of
         ' _endColumnText.
-        ActiveSheetRangeSelector.Apply(ExcelObj, ManifestDataHolder.GetString2(126656) & ComboValueReader.ToUpper(_currentKey2) & ManifestDataHolder.GetString2(58819) & NumberConverter.Format(_endColumnText).ToString())
+        ActiveSheetRangeSelector.Apply(ExcelObj, ManifestDataHolder.GetString2(126656) & UpperCaseConverter.ToUpper(_currentKey2) & ManifestDataHolder.GetString2(58819) & NumberConverter.Format(_endColumnText).ToString())
 
         FormatSheetCells()
 
@@ -250,7 +250,7 @@ Partial Public Class Frm_spreadbalancesheet
 
         Dim SectionContext As DataColumn = _dataTable.Columns.Add(ManifestDataHolder.GetString2(27666), Type.GetType(ManifestDataHolder.GetString2(76066)))
 
-        TableRefresher.AcceptChanges(_dataTable)
+        TableChangesAccepter.AcceptChanges(_dataTable)
 
     End Sub
     ''' <summary>

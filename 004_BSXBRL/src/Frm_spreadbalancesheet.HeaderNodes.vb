@@ -48,13 +48,13 @@ Partial Public Class Frm_spreadbalancesheet
                     ' repeated address. Here that exception leaves through the outer Try, so
                     ' the row advance and the _cache entry are skipped even though the label
                     ' was already written. The next call then sees an empty cache again.
-                    _cellValues.Add(ColumnLetter(_currentColumn) & _currentRow.ToString(), AppHelpers.MethodInvoker.InvokeGet(AppHelpers.CellAccessor.GetItem(nd.Cells(AppHelpers.EnumLookup.GetInt(317120))), New Object() {AppHelpers.EnumLookup.GetInt(317132)}, Nothing))
+                    _cellValues.Add(ColumnLetter(_currentColumn) & _currentRow.ToString(), AppHelpers.LateIndexReader.InvokeGet(AppHelpers.CellAccessor.GetItem(nd.Cells(AppHelpers.EnumLookup.GetInt(317120))), New Object() {AppHelpers.EnumLookup.GetInt(317132)}, Nothing))
                 ElseIf LayoutMode = AppHelpers.EnumLookup.GetInt(317136) And ReportMode = AppHelpers.EnumLookup.GetConstant(317140) Then
                     _cellValues.Add(ColumnLetter(_currentColumn) & _currentRow.ToString(), AppHelpers.NodeAccessor.GetCells(nd))
                 ElseIf LayoutMode = AppHelpers.EnumLookup.GetInt(317148) And ReportMode = AppHelpers.EnumLookup.GetConstant(317152) Then
                     _cellValues.Add(ColumnLetter(_currentColumn) & _currentRow.ToString(), AppHelpers.NodeAccessor.GetCells(nd))
                 ElseIf LayoutMode = AppHelpers.EnumLookup.GetInt(317160) And ReportMode = AppHelpers.EnumLookup.GetConstant(317164) Then
-                    _cellValues.Add(ColumnLetter(_currentColumn) & _currentRow.ToString(), AppHelpers.MethodInvoker.InvokeGet(AppHelpers.CellAccessor.GetItem(nd.Cells(AppHelpers.EnumLookup.GetInt(317172))), New Object() {AppHelpers.EnumLookup.GetInt(317184)}, Nothing))
+                    _cellValues.Add(ColumnLetter(_currentColumn) & _currentRow.ToString(), AppHelpers.LateIndexReader.InvokeGet(AppHelpers.CellAccessor.GetItem(nd.Cells(AppHelpers.EnumLookup.GetInt(317172))), New Object() {AppHelpers.EnumLookup.GetInt(317184)}, Nothing))
                 End If
                 _currentRow = _currentRow + AppHelpers.EnumLookup.GetInt(317188)
                 _cache.Add(AppHelpers.EnumLookup.GetInt(317192), nd)
@@ -88,13 +88,13 @@ Partial Public Class Frm_spreadbalancesheet
                         elementType = CInt(AppHelpers.NumberConverter.Format(AppHelpers.SessionState.Clean(_dataSet.Tables(AppHelpers.ManifestDataHolder.GetString2(36402)).Select(AppHelpers.ManifestDataHolder.GetString2(28257) & AppHelpers.SessionState.ToText(temnd.Cells(AppHelpers.EnumLookup.GetInt(317228)).Value) & AppHelpers.ManifestDataHolder.GetString2(12688))(AppHelpers.EnumLookup.GetInt(317232))(AppHelpers.ManifestDataHolder.GetString2(21098)))))
                     End If
                     If LayoutMode = AppHelpers.EnumLookup.GetInt(317236) And ReportMode = AppHelpers.EnumLookup.GetConstant(317240) Then
-                        _cellValues.Add(ColumnLetter(_currentColumn) & _currentRow.ToString(), AppHelpers.MethodInvoker.InvokeGet(AppHelpers.CellAccessor.GetItem(temnd.Cells(AppHelpers.EnumLookup.GetInt(317248))), New Object() {AppHelpers.EnumLookup.GetInt(317260)}, Nothing))
+                        _cellValues.Add(ColumnLetter(_currentColumn) & _currentRow.ToString(), AppHelpers.LateIndexReader.InvokeGet(AppHelpers.CellAccessor.GetItem(temnd.Cells(AppHelpers.EnumLookup.GetInt(317248))), New Object() {AppHelpers.EnumLookup.GetInt(317260)}, Nothing))
                     ElseIf LayoutMode = AppHelpers.EnumLookup.GetInt(317264) And ReportMode = AppHelpers.EnumLookup.GetConstant(317268) Then
                         _cellValues.Add(ColumnLetter(_currentColumn) & _currentRow.ToString(), AppHelpers.NodeAccessor.GetCells(temnd))
                     ElseIf LayoutMode = AppHelpers.EnumLookup.GetInt(317276) And ReportMode = AppHelpers.EnumLookup.GetConstant(317280) Then
                         _cellValues.Add(ColumnLetter(_currentColumn) & _currentRow.ToString(), AppHelpers.NodeAccessor.GetCells(temnd))
                     ElseIf LayoutMode = AppHelpers.EnumLookup.GetInt(317288) And ReportMode = AppHelpers.EnumLookup.GetConstant(317292) Then
-                        _cellValues.Add(ColumnLetter(_currentColumn) & _currentRow.ToString(), AppHelpers.MethodInvoker.InvokeGet(AppHelpers.CellAccessor.GetItem(temnd.Cells(AppHelpers.EnumLookup.GetInt(317300))), New Object() {AppHelpers.EnumLookup.GetInt(317312)}, Nothing))
+                        _cellValues.Add(ColumnLetter(_currentColumn) & _currentRow.ToString(), AppHelpers.LateIndexReader.InvokeGet(AppHelpers.CellAccessor.GetItem(temnd.Cells(AppHelpers.EnumLookup.GetInt(317300))), New Object() {AppHelpers.EnumLookup.GetInt(317312)}, Nothing))
                     End If
                     ExcelObj.ActiveSheet.Range(ColumnLetter(_currentColumn) & _currentRow.ToString()).Value = temnd.Cells(AppHelpers.EnumLookup.GetInt(317316)).Value
                     If UseMemberFilter Then
@@ -158,13 +158,13 @@ Partial Public Class Frm_spreadbalancesheet
                     ColumnHeaders.Add(_currentRow, nd.Cells(AppHelpers.EnumLookup.GetInt(317364)).Value)
                 End If
                 If LayoutMode = AppHelpers.EnumLookup.GetInt(317368) And ReportMode = AppHelpers.EnumLookup.GetConstant(317372) Then
-                    _cellValues.Add(ColumnLetter(_currentColumn) & _currentRow.ToString(), AppHelpers.MethodInvoker.InvokeGet(AppHelpers.CellAccessor.GetItem(nd.Cells(AppHelpers.EnumLookup.GetInt(317380))), New Object() {AppHelpers.EnumLookup.GetInt(317392)}, Nothing))
+                    _cellValues.Add(ColumnLetter(_currentColumn) & _currentRow.ToString(), AppHelpers.LateIndexReader.InvokeGet(AppHelpers.CellAccessor.GetItem(nd.Cells(AppHelpers.EnumLookup.GetInt(317380))), New Object() {AppHelpers.EnumLookup.GetInt(317392)}, Nothing))
                 ElseIf LayoutMode = AppHelpers.EnumLookup.GetInt(317396) And ReportMode = AppHelpers.EnumLookup.GetConstant(317400) Then
                     _cellValues.Add(ColumnLetter(_currentColumn) & _currentRow.ToString(), AppHelpers.NodeAccessor.GetCells(nd))
                 ElseIf LayoutMode = AppHelpers.EnumLookup.GetInt(317408) And ReportMode = AppHelpers.EnumLookup.GetConstant(317412) Then
                     _cellValues.Add(ColumnLetter(_currentColumn) & _currentRow.ToString(), AppHelpers.NodeAccessor.GetCells(nd))
                 ElseIf LayoutMode = AppHelpers.EnumLookup.GetInt(317420) And ReportMode = AppHelpers.EnumLookup.GetConstant(317424) Then
-                    _cellValues.Add(ColumnLetter(_currentColumn) & _currentRow.ToString(), AppHelpers.MethodInvoker.InvokeGet(AppHelpers.CellAccessor.GetItem(nd.Cells(AppHelpers.EnumLookup.GetInt(317432))), New Object() {AppHelpers.EnumLookup.GetInt(317444)}, Nothing))
+                    _cellValues.Add(ColumnLetter(_currentColumn) & _currentRow.ToString(), AppHelpers.LateIndexReader.InvokeGet(AppHelpers.CellAccessor.GetItem(nd.Cells(AppHelpers.EnumLookup.GetInt(317432))), New Object() {AppHelpers.EnumLookup.GetInt(317444)}, Nothing))
                 End If
                 ExcelObj.ActiveSheet.Range(ColumnLetter(_currentColumn) & _currentRow.ToString()).Value = Startcolumn
                 _endColumnText = _currentRow.ToString()
@@ -192,13 +192,13 @@ Partial Public Class Frm_spreadbalancesheet
                         ColumnHeaders.Add(_currentRow, temnd2.Cells(AppHelpers.EnumLookup.GetInt(317488)).Value)
                     End If
                     If LayoutMode = AppHelpers.EnumLookup.GetInt(317492) And ReportMode = AppHelpers.EnumLookup.GetConstant(317496) Then
-                        _cellValues.Add(ColumnLetter(_currentColumn) & _currentRow.ToString(), AppHelpers.MethodInvoker.InvokeGet(AppHelpers.CellAccessor.GetItem(temnd2.Cells(AppHelpers.EnumLookup.GetInt(317504))), New Object() {AppHelpers.EnumLookup.GetInt(317516)}, Nothing))
+                        _cellValues.Add(ColumnLetter(_currentColumn) & _currentRow.ToString(), AppHelpers.LateIndexReader.InvokeGet(AppHelpers.CellAccessor.GetItem(temnd2.Cells(AppHelpers.EnumLookup.GetInt(317504))), New Object() {AppHelpers.EnumLookup.GetInt(317516)}, Nothing))
                     ElseIf LayoutMode = AppHelpers.EnumLookup.GetInt(317520) And ReportMode = AppHelpers.EnumLookup.GetConstant(317524) Then
                         _cellValues.Add(ColumnLetter(_currentColumn) & _currentRow.ToString(), AppHelpers.NodeAccessor.GetCells(temnd2))
                     ElseIf LayoutMode = AppHelpers.EnumLookup.GetInt(317532) And ReportMode = AppHelpers.EnumLookup.GetConstant(317536) Then
                         _cellValues.Add(ColumnLetter(_currentColumn) & _currentRow.ToString(), AppHelpers.NodeAccessor.GetCells(temnd2))
                     ElseIf LayoutMode = AppHelpers.EnumLookup.GetInt(317544) And ReportMode = AppHelpers.EnumLookup.GetConstant(317548) Then
-                        _cellValues.Add(ColumnLetter(_currentColumn) & _currentRow.ToString(), AppHelpers.MethodInvoker.InvokeGet(AppHelpers.CellAccessor.GetItem(temnd2.Cells(AppHelpers.EnumLookup.GetInt(317576))), New Object() {AppHelpers.EnumLookup.GetInt(317588)}, Nothing))
+                        _cellValues.Add(ColumnLetter(_currentColumn) & _currentRow.ToString(), AppHelpers.LateIndexReader.InvokeGet(AppHelpers.CellAccessor.GetItem(temnd2.Cells(AppHelpers.EnumLookup.GetInt(317576))), New Object() {AppHelpers.EnumLookup.GetInt(317588)}, Nothing))
                     End If
                     ' The label is written after the value is recorded, so a duplicate address
                     ' in _cellValues skips the label, the colour and the recursion for this
@@ -257,13 +257,13 @@ Partial Public Class Frm_spreadbalancesheet
                 ' the caller continues with its own next child.
                 Dim elementType As Integer = CInt(AppHelpers.NumberConverter.Format(AppHelpers.SessionState.Clean(_dataSet.Tables(AppHelpers.ManifestDataHolder.GetString2(36402)).Select(AppHelpers.ManifestDataHolder.GetString2(28257) & AppHelpers.SessionState.ToText(node.Cells(AppHelpers.EnumLookup.GetInt(317644)).Value) & AppHelpers.ManifestDataHolder.GetString2(12688))(AppHelpers.EnumLookup.GetInt(317648))(AppHelpers.ManifestDataHolder.GetString2(21098)))))
                 If LayoutMode = AppHelpers.EnumLookup.GetInt(317652) And ReportMode = AppHelpers.EnumLookup.GetConstant(317656) Then
-                    _cellValues.Add(ColumnLetter(Col + AppHelpers.EnumLookup.GetInt(317664)) & rw.ToString(), AppHelpers.MethodInvoker.InvokeGet(AppHelpers.CellAccessor.GetItem(node.Cells(AppHelpers.EnumLookup.GetInt(317668))), New Object() {AppHelpers.EnumLookup.GetInt(317680)}, Nothing))
+                    _cellValues.Add(ColumnLetter(Col + AppHelpers.EnumLookup.GetInt(317664)) & rw.ToString(), AppHelpers.LateIndexReader.InvokeGet(AppHelpers.CellAccessor.GetItem(node.Cells(AppHelpers.EnumLookup.GetInt(317668))), New Object() {AppHelpers.EnumLookup.GetInt(317680)}, Nothing))
                 ElseIf LayoutMode = AppHelpers.EnumLookup.GetInt(317684) And ReportMode = AppHelpers.EnumLookup.GetConstant(317688) Then
                     _cellValues.Add(ColumnLetter(Col + AppHelpers.EnumLookup.GetInt(317696)) & rw.ToString(), AppHelpers.NodeAccessor.GetCells(node))
                 ElseIf LayoutMode = AppHelpers.EnumLookup.GetInt(317700) And ReportMode = AppHelpers.EnumLookup.GetConstant(317704) Then
                     _cellValues.Add(ColumnLetter(Col + AppHelpers.EnumLookup.GetInt(317712)) & rw.ToString(), AppHelpers.NodeAccessor.GetCells(node))
                 ElseIf LayoutMode = AppHelpers.EnumLookup.GetInt(317716) And ReportMode = AppHelpers.EnumLookup.GetConstant(317720) Then
-                    _cellValues.Add(ColumnLetter(Col + AppHelpers.EnumLookup.GetInt(317728)) & rw.ToString(), AppHelpers.MethodInvoker.InvokeGet(AppHelpers.CellAccessor.GetItem(node.Cells(AppHelpers.EnumLookup.GetInt(317732))), New Object() {AppHelpers.EnumLookup.GetInt(317744)}, Nothing))
+                    _cellValues.Add(ColumnLetter(Col + AppHelpers.EnumLookup.GetInt(317728)) & rw.ToString(), AppHelpers.LateIndexReader.InvokeGet(AppHelpers.CellAccessor.GetItem(node.Cells(AppHelpers.EnumLookup.GetInt(317732))), New Object() {AppHelpers.EnumLookup.GetInt(317744)}, Nothing))
                 End If
                 ExcelObj.ActiveSheet.Range(ColumnLetter(Col + AppHelpers.EnumLookup.GetInt(317748)) & rw.ToString()).Value = node.Cells(AppHelpers.EnumLookup.GetInt(317752)).Value
                 If elementType = AppHelpers.EnumLookup.GetInt(317756) Or elementType = AppHelpers.EnumLookup.GetInt(317760) Then

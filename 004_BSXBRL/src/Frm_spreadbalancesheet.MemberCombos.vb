@@ -161,13 +161,13 @@ Partial Public Class Frm_spreadbalancesheet
         Try
             If node Is Nothing Then
                 For Each child As TreeGridNode In tgv.Nodes
-                    AppHelpers.NodeStyler.SetTag(child, tgv.FullPathSpecial(child))
+                    AppHelpers.NodeTagSetter.SetTag(child, tgv.FullPathSpecial(child))
                     CType(child.Cells(AppHelpers.EnumLookup.GetInt(315736)).Tag, ArrayList).Add(CStr(AppHelpers.NodeAccessor.GetCells(child)) & _filterText)
                     UpdateNodePaths(child)
                 Next
             Else
                 For Each child As TreeGridNode In node.Nodes
-                    AppHelpers.NodeStyler.SetTag(child, tgv.FullPathSpecial(child))
+                    AppHelpers.NodeTagSetter.SetTag(child, tgv.FullPathSpecial(child))
                     CType(child.Cells(AppHelpers.EnumLookup.GetInt(315740)).Tag, ArrayList).Add(CStr(AppHelpers.NodeAccessor.GetCells(child)) & _filterText)
                     UpdateNodePaths(child)
                 Next

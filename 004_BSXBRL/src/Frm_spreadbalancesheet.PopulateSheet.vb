@@ -10,15 +10,15 @@ Partial Public Class Frm_spreadbalancesheet
             ' matches, PeriodYear keeps whatever value it already had.
             If YearMode = AppHelpers.EnumLookup.GetInt(317804) Then
                 PeriodYear = AppHelpers.CodeConverter.ToInteger(AppHelpers.AppSettings.Original)
-            ElseIf AppHelpers.StringComparer.CompareString(AppHelpers.ComboValueReader.ToUpper(AppHelpers.ComboSelection.GetText(cmb_year)), AppHelpers.ManifestDataHolder.GetString2(128871), AppHelpers.EnumLookup.GetInt(317808) <> 0) = 0 Then
+            ElseIf AppHelpers.StringComparer.CompareString(AppHelpers.UpperCaseConverter.ToUpper(AppHelpers.ComboSelection.GetText(cmb_year)), AppHelpers.ManifestDataHolder.GetString2(128871), AppHelpers.EnumLookup.GetInt(317808) <> 0) = 0 Then
                 PeriodYear = AppHelpers.CodeConverter.ToInteger(AppHelpers.AppSettings.Original)
-            ElseIf AppHelpers.StringComparer.CompareString(AppHelpers.ComboValueReader.ToUpper(AppHelpers.ComboSelection.GetText(cmb_year)), AppHelpers.ManifestDataHolder.GetString2(128896), AppHelpers.EnumLookup.GetInt(317812) <> 0) = 0 Then
+            ElseIf AppHelpers.StringComparer.CompareString(AppHelpers.UpperCaseConverter.ToUpper(AppHelpers.ComboSelection.GetText(cmb_year)), AppHelpers.ManifestDataHolder.GetString2(128896), AppHelpers.EnumLookup.GetInt(317812) <> 0) = 0 Then
                 PeriodYear = AppHelpers.CodeConverter.ToInteger(AppHelpers.AppSettings.Current)
             End If
 
             waitForm = New frm_wait()
             AppHelpers.FormShower.Show(waitForm)
-            AppHelpers.ApplicationExiter.Run()
+            AppHelpers.PendingEventsProcessor.Run()
 
             ' ReportData is replaced before the fetch, so amounts from an earlier year never
             ' mix with the new ones.
@@ -63,8 +63,8 @@ Partial Public Class Frm_spreadbalancesheet
                             ' number. The row label is read from this row entry's column at
                             ' row EndColumn. The column label is read from column StartColumn
                             ' at this column entry's row.
-                            rowLabel = AppHelpers.StringConverter.ToText(AppHelpers.HashLookup.GetValue(_cellValues, AppHelpers.FilterBuilder.BuildFilter(ColumnLetter(AppHelpers.IntConverter.ToInteger(AppHelpers.ByRefReader.Read(rowEntry))), AppHelpers.TextConverter.Normalize(EndColumn))))
-                            columnLabel = AppHelpers.StringConverter.ToText(AppHelpers.HashLookup.GetValue(_cellValues, AppHelpers.StringJoiner2.Join(ColumnLetter(AppHelpers.CodeConverter.ToInteger(AppHelpers.TextConverter.Normalize(StartColumn))), AppHelpers.ByRefReader.Read(colEntry))))
+                            rowLabel = AppHelpers.StringConverter.ToText(AppHelpers.HashLookup.GetValue(_cellValues, AppHelpers.FilterBuilder.BuildFilter(ColumnLetter(AppHelpers.IntConverter.ToInteger(AppHelpers.DictionaryEntryReader.Read(rowEntry))), AppHelpers.TextConverter.Normalize(EndColumn))))
+                            columnLabel = AppHelpers.StringConverter.ToText(AppHelpers.HashLookup.GetValue(_cellValues, AppHelpers.StringJoiner2.Join(ColumnLetter(AppHelpers.CodeConverter.ToInteger(AppHelpers.TextConverter.Normalize(StartColumn))), AppHelpers.DictionaryEntryReader.Read(colEntry))))
 
                             ' VB evaluates the To and Step expressions once, before the first
                             ' pass. Here the end value is always 0 or -1 and depends on
@@ -75,7 +75,7 @@ Partial Public Class Frm_spreadbalancesheet
                                 If AppHelpers.StringComparer.CompareString(columnLabel, "", AppHelpers.EnumLookup.GetInt(317844) <> 0) <> 0 Then
                                     Exit For
                                 End If
-                                columnLabel = AppHelpers.StringConverter.ToText(AppHelpers.HashLookup.GetValue(_cellValues, AppHelpers.StringJoiner2.Join(ColumnLetter(AppHelpers.CodeConverter.ToInteger(AppHelpers.IndexBoxer.ToText(labelColumn))), AppHelpers.ByRefReader.Read(colEntry))))
+                                columnLabel = AppHelpers.StringConverter.ToText(AppHelpers.HashLookup.GetValue(_cellValues, AppHelpers.StringJoiner2.Join(ColumnLetter(AppHelpers.CodeConverter.ToInteger(AppHelpers.IndexBoxer.ToText(labelColumn))), AppHelpers.DictionaryEntryReader.Read(colEntry))))
                             Next
 
                             ' Same bounded walk as the column search, but for the row label,
@@ -86,7 +86,7 @@ Partial Public Class Frm_spreadbalancesheet
                                 If AppHelpers.StringComparer.CompareString(rowLabel, "", AppHelpers.EnumLookup.GetInt(317860) <> 0) <> 0 Then
                                     Exit For
                                 End If
-                                rowLabel = AppHelpers.StringConverter.ToText(AppHelpers.HashLookup.GetValue(_cellValues, AppHelpers.FilterBuilder.BuildFilter(ColumnLetter(AppHelpers.IntConverter.ToInteger(AppHelpers.ByRefReader.Read(rowEntry))), AppHelpers.IndexBoxer.ToText(labelRow))))
+                                rowLabel = AppHelpers.StringConverter.ToText(AppHelpers.HashLookup.GetValue(_cellValues, AppHelpers.FilterBuilder.BuildFilter(ColumnLetter(AppHelpers.IntConverter.ToInteger(AppHelpers.DictionaryEntryReader.Read(rowEntry))), AppHelpers.IndexBoxer.ToText(labelRow))))
                             Next
 
                             ' The member filter takes precedence; the type filters are applied
@@ -115,7 +115,7 @@ Partial Public Class Frm_spreadbalancesheet
                             ' every copy, or the count test and the value read will look at
                             ' different rows.
                             If AppHelpers.RowSelector2.[Select](AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.GetTables(ReportData), AppHelpers.ManifestDataHolder.GetString2(12130)), AppHelpers.FilterBuilder3.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(441593), AppHelpers.SessionState.ToText(cellKey), AppHelpers.ManifestDataHolder.GetString2(235902))).Length > AppHelpers.EnumLookup.GetInt(317892) Then
-                                cellValue = AppHelpers.SessionState.Clean(AppHelpers.ColumnFilter.ComputeSum(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.GetTables(ReportData), AppHelpers.ManifestDataHolder.GetString2(12130)), AppHelpers.ManifestDataHolder.GetString2(441622), AppHelpers.FilterBuilder3.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(441593), AppHelpers.SessionState.ToText(cellKey), AppHelpers.ManifestDataHolder.GetString2(235902))))
+                                cellValue = AppHelpers.SessionState.Clean(AppHelpers.ColumnSumCalculator.ComputeSum(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.GetTables(ReportData), AppHelpers.ManifestDataHolder.GetString2(12130)), AppHelpers.ManifestDataHolder.GetString2(441622), AppHelpers.FilterBuilder3.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(441593), AppHelpers.SessionState.ToText(cellKey), AppHelpers.ManifestDataHolder.GetString2(235902))))
                             ElseIf AppHelpers.RowSelector2.[Select](AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.GetTables(ReportData), AppHelpers.ManifestDataHolder.GetString2(12130)), AppHelpers.FilterBuilder3.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(441593), AppHelpers.SessionState.ToText(cellKey), AppHelpers.ManifestDataHolder.GetString2(235902))).Length = AppHelpers.EnumLookup.GetInt(317896) Then
                                 ' Reached only when the match count equals the second
                                 ' constant. The value comes from one fixed row of the selected
@@ -125,8 +125,8 @@ Partial Public Class Frm_spreadbalancesheet
 
                             ' Alignment is set only in the detail branch; the totals branch
                             ' writes the value without it.
-                            AppHelpers.HorizontalAlignmentSetter.SetAlignment(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(ColumnLetter(AppHelpers.IntConverter.ToInteger(AppHelpers.ByRefReader.Read(rowEntry))), AppHelpers.KeyConverter.ToKey(AppHelpers.ByRefReader.Read(colEntry))), Missing.Value), CType(AppHelpers.EnumLookup.GetInt(317904), OWC11.XlHAlign))
-                            AppHelpers.RangeWriter.SetCellValue(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(ColumnLetter(AppHelpers.IntConverter.ToInteger(AppHelpers.ByRefReader.Read(rowEntry))), AppHelpers.KeyConverter.ToKey(AppHelpers.ByRefReader.Read(colEntry))), Missing.Value), Missing.Value, AppHelpers.TextConverter.Normalize(cellValue))
+                            AppHelpers.HorizontalAlignmentSetter.SetAlignment(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(ColumnLetter(AppHelpers.IntConverter.ToInteger(AppHelpers.DictionaryEntryReader.Read(rowEntry))), AppHelpers.KeyConverter.ToKey(AppHelpers.DictionaryEntryReader.Read(colEntry))), Missing.Value), CType(AppHelpers.EnumLookup.GetInt(317904), OWC11.XlHAlign))
+                            AppHelpers.RangeWriter.SetCellValue(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(ColumnLetter(AppHelpers.IntConverter.ToInteger(AppHelpers.DictionaryEntryReader.Read(rowEntry))), AppHelpers.KeyConverter.ToKey(AppHelpers.DictionaryEntryReader.Read(colEntry))), Missing.Value), Missing.Value, AppHelpers.TextConverter.Normalize(cellValue))
 
                             ' Formatting errors are swallowed here so that a failure on one
                             ' cell's footnote does not skip the highlight and SavedValues
@@ -135,15 +135,15 @@ Partial Public Class Frm_spreadbalancesheet
                                 ' Footnote underlining is only applied when the type-member
                                 ' combo is disabled.
                                 If Not AppHelpers.ControlStateChecker.IsEnabled(cmb_TypMembers) Then
-                                    footNote = BuildFootNoteText(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(ColumnLetter(AppHelpers.IntConverter.ToInteger(AppHelpers.ByRefReader.Read(rowEntry))), AppHelpers.KeyConverter.ToKey(AppHelpers.ByRefReader.Read(colEntry))), Missing.Value))
+                                    footNote = BuildFootNoteText(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(ColumnLetter(AppHelpers.IntConverter.ToInteger(AppHelpers.DictionaryEntryReader.Read(rowEntry))), AppHelpers.KeyConverter.ToKey(AppHelpers.DictionaryEntryReader.Read(colEntry))), Missing.Value))
                                     ' An empty result from LookupYearCode means no row was
                                     ' found for this footnote and year, or the lookup failed.
                                     ' Either way the underline is removed; any other result
                                     ' applies it.
                                     If AppHelpers.StringComparer.CompareString(AppHelpers.StringConverter2.AsString(LookupYearCode(footNote)), "", AppHelpers.EnumLookup.GetInt(317908) <> 0) = 0 Then
-                                        RemoveUnderline(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(ColumnLetter(AppHelpers.IntConverter.ToInteger(AppHelpers.ByRefReader.Read(rowEntry))), AppHelpers.KeyConverter.ToKey(AppHelpers.ByRefReader.Read(colEntry))), Missing.Value))
+                                        RemoveUnderline(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(ColumnLetter(AppHelpers.IntConverter.ToInteger(AppHelpers.DictionaryEntryReader.Read(rowEntry))), AppHelpers.KeyConverter.ToKey(AppHelpers.DictionaryEntryReader.Read(colEntry))), Missing.Value))
                                     Else
-                                        ApplyUnderline(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(ColumnLetter(AppHelpers.IntConverter.ToInteger(AppHelpers.ByRefReader.Read(rowEntry))), AppHelpers.KeyConverter.ToKey(AppHelpers.ByRefReader.Read(colEntry))), Missing.Value))
+                                        ApplyUnderline(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(ColumnLetter(AppHelpers.IntConverter.ToInteger(AppHelpers.DictionaryEntryReader.Read(rowEntry))), AppHelpers.KeyConverter.ToKey(AppHelpers.DictionaryEntryReader.Read(colEntry))), Missing.Value))
                                     End If
                                 End If
                             Catch ex As Exception
@@ -155,20 +155,20 @@ Partial Public Class Frm_spreadbalancesheet
                             ' the member code from the column label. Any other value swaps the
                             ' two sources.
                             If LayoutMode = 0 Then
-                                prefCode = AppHelpers.StringReplacer2.Extract(rowLabel, AppHelpers.EnumLookup.GetInt(317912), AppHelpers.IndexFinder.IndexOf(rowLabel, AppHelpers.ManifestDataHolder.GetString2(26361)) - AppHelpers.EnumLookup.GetInt(317916))
+                                prefCode = AppHelpers.SubstringExtractor.Extract(rowLabel, AppHelpers.EnumLookup.GetInt(317912), AppHelpers.IndexFinder.IndexOf(rowLabel, AppHelpers.ManifestDataHolder.GetString2(26361)) - AppHelpers.EnumLookup.GetInt(317916))
                                 memberCode = AppHelpers.StringSlicer.Substring(columnLabel, AppHelpers.EnumLookup.GetInt(317920))
                                 ' The member code is cut at the separator only when the
                                 ' separator is present. Otherwise the tail of the label is
                                 ' kept whole.
                                 If AppHelpers.StringMatcher.Contains(memberCode, AppHelpers.ManifestDataHolder.GetString2(12799)) Then
-                                    memberCode = AppHelpers.StringReplacer2.Extract(memberCode, AppHelpers.EnumLookup.GetInt(317924), AppHelpers.IndexFinder.IndexOf(memberCode, AppHelpers.ManifestDataHolder.GetString2(12799)))
+                                    memberCode = AppHelpers.SubstringExtractor.Extract(memberCode, AppHelpers.EnumLookup.GetInt(317924), AppHelpers.IndexFinder.IndexOf(memberCode, AppHelpers.ManifestDataHolder.GetString2(12799)))
                                 End If
                             Else
                                 memberCode = AppHelpers.TextConverter.Normalize(rowLabel)
-                                prefCode = AppHelpers.StringReplacer2.Extract(columnLabel, AppHelpers.EnumLookup.GetInt(317928), AppHelpers.IndexFinder.IndexOf(columnLabel, AppHelpers.ManifestDataHolder.GetString2(26361)) - AppHelpers.EnumLookup.GetInt(317932))
+                                prefCode = AppHelpers.SubstringExtractor.Extract(columnLabel, AppHelpers.EnumLookup.GetInt(317928), AppHelpers.IndexFinder.IndexOf(columnLabel, AppHelpers.ManifestDataHolder.GetString2(26361)) - AppHelpers.EnumLookup.GetInt(317932))
                                 memberCode = AppHelpers.StringSlicer.Substring(rowLabel, AppHelpers.EnumLookup.GetInt(317936))
                                 If AppHelpers.StringMatcher.Contains(memberCode, AppHelpers.ManifestDataHolder.GetString2(12799)) Then
-                                    memberCode = AppHelpers.StringReplacer2.Extract(memberCode, AppHelpers.EnumLookup.GetInt(317940), AppHelpers.IndexFinder.IndexOf(memberCode, AppHelpers.ManifestDataHolder.GetString2(12799)))
+                                    memberCode = AppHelpers.SubstringExtractor.Extract(memberCode, AppHelpers.EnumLookup.GetInt(317940), AppHelpers.IndexFinder.IndexOf(memberCode, AppHelpers.ManifestDataHolder.GetString2(12799)))
                                 End If
                             End If
 
@@ -185,7 +185,7 @@ Partial Public Class Frm_spreadbalancesheet
                                 ' reaches SavedValues.
                                 If AppHelpers.RowSelector2.[Select](lookupTable, AppHelpers.ArrayJoiner.JoinValues(filterParts)).Length > AppHelpers.EnumLookup.GetInt(317968) Then
                                     Try
-                                        Dim cellInterior As OWC11.Interior = AppHelpers.InteriorGetter.GetInterior(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(ColumnLetter(AppHelpers.IntConverter.ToInteger(AppHelpers.ByRefReader.Read(rowEntry))), AppHelpers.KeyConverter.ToKey(AppHelpers.ByRefReader.Read(colEntry))), Missing.Value))
+                                        Dim cellInterior As OWC11.Interior = AppHelpers.InteriorGetter.GetInterior(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(ColumnLetter(AppHelpers.IntConverter.ToInteger(AppHelpers.DictionaryEntryReader.Read(rowEntry))), AppHelpers.KeyConverter.ToKey(AppHelpers.DictionaryEntryReader.Read(colEntry))), Missing.Value))
                                         highlightColor = AppHelpers.ManifestDataHolder.GetString2(441707)
                                         AppHelpers.InteriorStyleSetter.SetColor(cellInterior, highlightColor)
                                     Catch ex As Exception
@@ -201,8 +201,8 @@ Partial Public Class Frm_spreadbalancesheet
                             Dim totalValue As String = ""
                             Dim totalColumn As Integer = AppHelpers.EnumLookup.GetInt(317980)
                             Dim totalRow As Integer = AppHelpers.EnumLookup.GetInt(317984)
-                            Dim totalRowLabel As String = AppHelpers.StringConverter.ToText(AppHelpers.HashLookup.GetValue(_cellValues, AppHelpers.FilterBuilder.BuildFilter(ColumnLetter(AppHelpers.IntConverter.ToInteger(AppHelpers.ByRefReader.Read(rowEntry))), AppHelpers.TextConverter.Normalize(EndColumn))))
-                            Dim totalColumnLabel As String = AppHelpers.StringConverter.ToText(AppHelpers.HashLookup.GetValue(_cellValues, AppHelpers.StringJoiner2.Join(ColumnLetter(AppHelpers.CodeConverter.ToInteger(AppHelpers.TextConverter.Normalize(StartColumn))), AppHelpers.ByRefReader.Read(colEntry))))
+                            Dim totalRowLabel As String = AppHelpers.StringConverter.ToText(AppHelpers.HashLookup.GetValue(_cellValues, AppHelpers.FilterBuilder.BuildFilter(ColumnLetter(AppHelpers.IntConverter.ToInteger(AppHelpers.DictionaryEntryReader.Read(rowEntry))), AppHelpers.TextConverter.Normalize(EndColumn))))
+                            Dim totalColumnLabel As String = AppHelpers.StringConverter.ToText(AppHelpers.HashLookup.GetValue(_cellValues, AppHelpers.StringJoiner2.Join(ColumnLetter(AppHelpers.CodeConverter.ToInteger(AppHelpers.TextConverter.Normalize(StartColumn))), AppHelpers.DictionaryEntryReader.Read(colEntry))))
                             Dim totalKey As String
                             Dim totalMemberCode As String
                             Dim totalPrefCode As String
@@ -214,7 +214,7 @@ Partial Public Class Frm_spreadbalancesheet
                                 If AppHelpers.StringComparer.CompareString(totalColumnLabel, "", AppHelpers.EnumLookup.GetInt(317996) <> 0) <> 0 Then
                                     Exit For
                                 End If
-                                totalColumnLabel = AppHelpers.StringConverter.ToText(AppHelpers.HashLookup.GetValue(_cellValues, AppHelpers.StringJoiner2.Join(ColumnLetter(AppHelpers.CodeConverter.ToInteger(AppHelpers.IndexBoxer.ToText(totalColumn))), AppHelpers.ByRefReader.Read(colEntry))))
+                                totalColumnLabel = AppHelpers.StringConverter.ToText(AppHelpers.HashLookup.GetValue(_cellValues, AppHelpers.StringJoiner2.Join(ColumnLetter(AppHelpers.CodeConverter.ToInteger(AppHelpers.IndexBoxer.ToText(totalColumn))), AppHelpers.DictionaryEntryReader.Read(colEntry))))
                             Next
 
                             ' Same row-label walk as in the detail branch. The end value is
@@ -223,7 +223,7 @@ Partial Public Class Frm_spreadbalancesheet
                                 If AppHelpers.StringComparer.CompareString(totalRowLabel, "", AppHelpers.EnumLookup.GetInt(318036) <> 0) <> 0 Then
                                     Exit For
                                 End If
-                                totalRowLabel = AppHelpers.StringConverter.ToText(AppHelpers.HashLookup.GetValue(_cellValues, AppHelpers.FilterBuilder.BuildFilter(ColumnLetter(AppHelpers.IntConverter.ToInteger(AppHelpers.ByRefReader.Read(rowEntry))), AppHelpers.IndexBoxer.ToText(totalRow))))
+                                totalRowLabel = AppHelpers.StringConverter.ToText(AppHelpers.HashLookup.GetValue(_cellValues, AppHelpers.FilterBuilder.BuildFilter(ColumnLetter(AppHelpers.IntConverter.ToInteger(AppHelpers.DictionaryEntryReader.Read(rowEntry))), AppHelpers.IndexBoxer.ToText(totalRow))))
                             Next
 
                             ' Here the filter decoration is applied to the row label after
@@ -251,17 +251,17 @@ Partial Public Class Frm_spreadbalancesheet
                             totalMemberCode = ""
                             totalPrefCode = ""
                             If LayoutMode = 0 Then
-                                totalPrefCode = AppHelpers.StringReplacer2.Extract(totalRowLabel, AppHelpers.EnumLookup.GetInt(318044), AppHelpers.IndexFinder.IndexOf(totalRowLabel, AppHelpers.ManifestDataHolder.GetString2(26361)) - AppHelpers.EnumLookup.GetInt(318048))
+                                totalPrefCode = AppHelpers.SubstringExtractor.Extract(totalRowLabel, AppHelpers.EnumLookup.GetInt(318044), AppHelpers.IndexFinder.IndexOf(totalRowLabel, AppHelpers.ManifestDataHolder.GetString2(26361)) - AppHelpers.EnumLookup.GetInt(318048))
                                 totalMemberCode = AppHelpers.StringSlicer.Substring(totalColumnLabel, AppHelpers.EnumLookup.GetInt(318052))
                                 If AppHelpers.StringMatcher.Contains(totalMemberCode, AppHelpers.ManifestDataHolder.GetString2(12799)) Then
-                                    totalMemberCode = AppHelpers.StringReplacer2.Extract(totalMemberCode, AppHelpers.EnumLookup.GetInt(318056), AppHelpers.IndexFinder.IndexOf(totalMemberCode, AppHelpers.ManifestDataHolder.GetString2(12799)))
+                                    totalMemberCode = AppHelpers.SubstringExtractor.Extract(totalMemberCode, AppHelpers.EnumLookup.GetInt(318056), AppHelpers.IndexFinder.IndexOf(totalMemberCode, AppHelpers.ManifestDataHolder.GetString2(12799)))
                                 End If
                             Else
                                 totalMemberCode = AppHelpers.TextConverter.Normalize(totalRowLabel)
-                                totalPrefCode = AppHelpers.StringReplacer2.Extract(totalColumnLabel, AppHelpers.EnumLookup.GetInt(318060), AppHelpers.IndexFinder.IndexOf(totalColumnLabel, AppHelpers.ManifestDataHolder.GetString2(26361)) - AppHelpers.EnumLookup.GetInt(318064))
+                                totalPrefCode = AppHelpers.SubstringExtractor.Extract(totalColumnLabel, AppHelpers.EnumLookup.GetInt(318060), AppHelpers.IndexFinder.IndexOf(totalColumnLabel, AppHelpers.ManifestDataHolder.GetString2(26361)) - AppHelpers.EnumLookup.GetInt(318064))
                                 totalMemberCode = AppHelpers.StringSlicer.Substring(totalRowLabel, AppHelpers.EnumLookup.GetInt(318068))
                                 If AppHelpers.StringMatcher.Contains(totalMemberCode, AppHelpers.ManifestDataHolder.GetString2(12799)) Then
-                                    totalMemberCode = AppHelpers.StringReplacer2.Extract(totalMemberCode, AppHelpers.EnumLookup.GetInt(318072), AppHelpers.IndexFinder.IndexOf(totalMemberCode, AppHelpers.ManifestDataHolder.GetString2(12799)))
+                                    totalMemberCode = AppHelpers.SubstringExtractor.Extract(totalMemberCode, AppHelpers.EnumLookup.GetInt(318072), AppHelpers.IndexFinder.IndexOf(totalMemberCode, AppHelpers.ManifestDataHolder.GetString2(12799)))
                                 End If
                             End If
 
@@ -275,7 +275,7 @@ Partial Public Class Frm_spreadbalancesheet
                                 filterParts(AppHelpers.EnumLookup.GetInt(318096)) = AppHelpers.ManifestDataHolder.GetString2(12688)
                                 If AppHelpers.RowSelector2.[Select](lookupTable, AppHelpers.ArrayJoiner.JoinValues(filterParts)).Length > AppHelpers.EnumLookup.GetInt(318100) Then
                                     Try
-                                        Dim cellInterior As OWC11.Interior = AppHelpers.InteriorGetter.GetInterior(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(ColumnLetter(AppHelpers.IntConverter.ToInteger(AppHelpers.ByRefReader.Read(rowEntry))), AppHelpers.KeyConverter.ToKey(AppHelpers.ByRefReader.Read(colEntry))), Missing.Value))
+                                        Dim cellInterior As OWC11.Interior = AppHelpers.InteriorGetter.GetInterior(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(ColumnLetter(AppHelpers.IntConverter.ToInteger(AppHelpers.DictionaryEntryReader.Read(rowEntry))), AppHelpers.KeyConverter.ToKey(AppHelpers.DictionaryEntryReader.Read(colEntry))), Missing.Value))
                                         highlightColor = AppHelpers.ManifestDataHolder.GetString2(441707)
                                         AppHelpers.InteriorStyleSetter.SetColor(cellInterior, highlightColor)
                                     Catch ex As Exception
@@ -284,22 +284,22 @@ Partial Public Class Frm_spreadbalancesheet
                             End If
 
                             If AppHelpers.RowSelector2.[Select](AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.GetTables(ReportData), AppHelpers.ManifestDataHolder.GetString2(12130)), AppHelpers.FilterBuilder3.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(441593), AppHelpers.SessionState.ToText(totalKey), AppHelpers.ManifestDataHolder.GetString2(235902))).Length > AppHelpers.EnumLookup.GetInt(318104) Then
-                                totalValue = AppHelpers.SessionState.Clean(AppHelpers.ColumnFilter.ComputeSum(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.GetTables(ReportData), AppHelpers.ManifestDataHolder.GetString2(12130)), AppHelpers.ManifestDataHolder.GetString2(441622), AppHelpers.FilterBuilder3.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(441593), AppHelpers.SessionState.ToText(totalKey), AppHelpers.ManifestDataHolder.GetString2(235902))))
+                                totalValue = AppHelpers.SessionState.Clean(AppHelpers.ColumnSumCalculator.ComputeSum(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.GetTables(ReportData), AppHelpers.ManifestDataHolder.GetString2(12130)), AppHelpers.ManifestDataHolder.GetString2(441622), AppHelpers.FilterBuilder3.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(441593), AppHelpers.SessionState.ToText(totalKey), AppHelpers.ManifestDataHolder.GetString2(235902))))
                             ElseIf AppHelpers.RowSelector2.[Select](AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.GetTables(ReportData), AppHelpers.ManifestDataHolder.GetString2(12130)), AppHelpers.FilterBuilder3.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(441593), AppHelpers.SessionState.ToText(totalKey), AppHelpers.ManifestDataHolder.GetString2(235902))).Length = AppHelpers.EnumLookup.GetInt(318108) Then
                                 totalValue = AppHelpers.SessionState.Clean(AppHelpers.RowFieldReader.GetColumnValue(AppHelpers.RowSelector2.[Select](AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.GetTables(ReportData), AppHelpers.ManifestDataHolder.GetString2(12130)), AppHelpers.FilterBuilder3.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(441593), AppHelpers.SessionState.ToText(totalKey), AppHelpers.ManifestDataHolder.GetString2(235902)))(AppHelpers.EnumLookup.GetInt(318112)), AppHelpers.ManifestDataHolder.GetString2(21383)))
                             End If
 
                             ' The total is written after the highlight step. A failed
                             ' highlight is caught, so the value is still written.
-                            AppHelpers.RangeWriter.SetCellValue(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(ColumnLetter(AppHelpers.IntConverter.ToInteger(AppHelpers.ByRefReader.Read(rowEntry))), AppHelpers.KeyConverter.ToKey(AppHelpers.ByRefReader.Read(colEntry))), Missing.Value), Missing.Value, AppHelpers.TextConverter.Normalize(totalValue))
+                            AppHelpers.RangeWriter.SetCellValue(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(ColumnLetter(AppHelpers.IntConverter.ToInteger(AppHelpers.DictionaryEntryReader.Read(rowEntry))), AppHelpers.KeyConverter.ToKey(AppHelpers.DictionaryEntryReader.Read(colEntry))), Missing.Value), Missing.Value, AppHelpers.TextConverter.Normalize(totalValue))
 
                             Try
                                 If Not AppHelpers.ControlStateChecker.IsEnabled(cmb_TypMembers) Then
-                                    Dim totalFootNote As String = BuildFootNoteText(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(ColumnLetter(AppHelpers.IntConverter.ToInteger(AppHelpers.ByRefReader.Read(rowEntry))), AppHelpers.KeyConverter.ToKey(AppHelpers.ByRefReader.Read(colEntry))), Missing.Value))
+                                    Dim totalFootNote As String = BuildFootNoteText(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(ColumnLetter(AppHelpers.IntConverter.ToInteger(AppHelpers.DictionaryEntryReader.Read(rowEntry))), AppHelpers.KeyConverter.ToKey(AppHelpers.DictionaryEntryReader.Read(colEntry))), Missing.Value))
                                     If AppHelpers.StringComparer.CompareString(AppHelpers.StringConverter2.AsString(LookupYearCode(totalFootNote)), "", AppHelpers.EnumLookup.GetInt(318116) <> 0) = 0 Then
-                                        RemoveUnderline(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(ColumnLetter(AppHelpers.IntConverter.ToInteger(AppHelpers.ByRefReader.Read(rowEntry))), AppHelpers.KeyConverter.ToKey(AppHelpers.ByRefReader.Read(colEntry))), Missing.Value))
+                                        RemoveUnderline(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(ColumnLetter(AppHelpers.IntConverter.ToInteger(AppHelpers.DictionaryEntryReader.Read(rowEntry))), AppHelpers.KeyConverter.ToKey(AppHelpers.DictionaryEntryReader.Read(colEntry))), Missing.Value))
                                     Else
-                                        ApplyUnderline(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(ColumnLetter(AppHelpers.IntConverter.ToInteger(AppHelpers.ByRefReader.Read(rowEntry))), AppHelpers.KeyConverter.ToKey(AppHelpers.ByRefReader.Read(colEntry))), Missing.Value))
+                                        ApplyUnderline(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(ColumnLetter(AppHelpers.IntConverter.ToInteger(AppHelpers.DictionaryEntryReader.Read(rowEntry))), AppHelpers.KeyConverter.ToKey(AppHelpers.DictionaryEntryReader.Read(colEntry))), Missing.Value))
                                     End If
                                 End If
                             Catch ex As Exception

@@ -27,11 +27,11 @@ Partial Public Class Frm_spreadbalancesheet
         Try
             ' Cells of this type are left alone. Exit Try goes straight to Finally, so nothing is
             ' read or written and the method returns Nothing.
-            If AppHelpers.CellTypeReader.Read(AppHelpers.ActiveRangeGetter.GetActive(ExcelObj)) = AppHelpers.EnumLookup.GetInt(319244) Then
+            If AppHelpers.RangeRowInfoReader.Read(AppHelpers.ActiveRangeGetter.GetActive(ExcelObj)) = AppHelpers.EnumLookup.GetInt(319244) Then
                 Exit Try
             End If
             If AppHelpers.EnabledFlagReader.IsEnabled(AppHelpers.ComObjectAccess.GetSheet(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj))) Then
-                AppHelpers.Handler.SetSheetFlag(AppHelpers.ComObjectAccess.GetSheet(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj)), AppHelpers.EnumLookup.GetInt(319248) <> 0)
+                AppHelpers.SheetProtectionToggler.SetSheetFlag(AppHelpers.ComObjectAccess.GetSheet(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj)), AppHelpers.EnumLookup.GetInt(319248) <> 0)
             End If
 
             Dim sAddress As String
@@ -46,7 +46,7 @@ Partial Public Class Frm_spreadbalancesheet
             ' The text after the separator parses as the row index used in the row scans. Text
             ' that does not convert throws into the empty Catch.
             iRowIndex = AppHelpers.CodeConverter.ToInteger(AppHelpers.StringSlicer.Substring(sAddress, AppHelpers.CharIndexFinder.IndexOf(sAddress, AppHelpers.ManifestDataHolder.GetString2(58819)) + AppHelpers.EnumLookup.GetInt(319264)))
-            sAddress = AppHelpers.StringReplacer2.Slice(sAddress, AppHelpers.EnumLookup.GetInt(319268), AppHelpers.IndexFinder.IndexOf(sAddress, AppHelpers.ManifestDataHolder.GetString2(58819)))
+            sAddress = AppHelpers.SubstringExtractor.Slice(sAddress, AppHelpers.EnumLookup.GetInt(319268), AppHelpers.IndexFinder.IndexOf(sAddress, AppHelpers.ManifestDataHolder.GetString2(58819)))
 
             Value_frmCtrl = ""
             ' The cell's current value is primed here. Each picker branch writes Value_frmCtrl
@@ -508,11 +508,11 @@ Partial Public Class Frm_spreadbalancesheet
                         ' value shorter than the slice offsets makes Slice throw into the empty
                         ' Catch, after the format has already been changed.
                         Dim dateParts As String() = New String(AppHelpers.EnumLookup.GetInt(319600) - 1) {}
-                        dateParts(AppHelpers.EnumLookup.GetInt(319604)) = AppHelpers.StringReplacer2.Slice(Value_frmCtrl, AppHelpers.EnumLookup.GetInt(319608), AppHelpers.EnumLookup.GetInt(319612))
+                        dateParts(AppHelpers.EnumLookup.GetInt(319604)) = AppHelpers.SubstringExtractor.Slice(Value_frmCtrl, AppHelpers.EnumLookup.GetInt(319608), AppHelpers.EnumLookup.GetInt(319612))
                         dateParts(AppHelpers.EnumLookup.GetInt(319616)) = AppHelpers.ManifestDataHolder.GetString2(3022)
-                        dateParts(AppHelpers.EnumLookup.GetInt(319620)) = AppHelpers.StringReplacer2.Slice(Value_frmCtrl, AppHelpers.EnumLookup.GetInt(319624), AppHelpers.EnumLookup.GetInt(319628))
+                        dateParts(AppHelpers.EnumLookup.GetInt(319620)) = AppHelpers.SubstringExtractor.Slice(Value_frmCtrl, AppHelpers.EnumLookup.GetInt(319624), AppHelpers.EnumLookup.GetInt(319628))
                         dateParts(AppHelpers.EnumLookup.GetInt(319632)) = AppHelpers.ManifestDataHolder.GetString2(3022)
-                        dateParts(AppHelpers.EnumLookup.GetInt(319636)) = AppHelpers.StringReplacer2.Slice(Value_frmCtrl, AppHelpers.EnumLookup.GetInt(319640), AppHelpers.EnumLookup.GetInt(319644))
+                        dateParts(AppHelpers.EnumLookup.GetInt(319636)) = AppHelpers.SubstringExtractor.Slice(Value_frmCtrl, AppHelpers.EnumLookup.GetInt(319640), AppHelpers.EnumLookup.GetInt(319644))
                         AppHelpers.RangeWriter.SetCellValue(targetRange, Missing.Value, AppHelpers.TextConverter.Normalize(AppHelpers.ArrayJoiner.JoinValues(dateParts)))
                     End If
                     Value_frmCtrl = ""

@@ -15,7 +15,7 @@ Partial Public Class Frm_spreadbalancesheet
             AppHelpers.BackColorSetter.SetBackColor(Label2, AppHelpers.ColorFactory.FromRgb(AppHelpers.EnumLookup.GetInt(319748), AppHelpers.EnumLookup.GetInt(319752), AppHelpers.EnumLookup.GetInt(319756)))
             AppHelpers.LabelTextSetter.SetText(Label2, "")
             AppHelpers.VisibilitySetter.SetVisible(Label2, CBool(AppHelpers.EnumLookup.GetInt(319760)))
-            AppHelpers.ExcelCleanup.Run(Label2)
+            AppHelpers.ControlRepaintHelper.Run(Label2)
             Dim address As String
             Dim tipPosition As Point
             Dim tipText As String
@@ -24,10 +24,10 @@ Partial Public Class Frm_spreadbalancesheet
             ' VB gives And higher precedence than Or, so this reads as (first pair) Or (second
             ' pair). And/Or do not short-circuit, so all four bound checks run, and each one reads
             ' the active range again.
-            If If(AppHelpers.CellTypeReader.Read(AppHelpers.ActiveRangeGetter.GetActiveRange(ExcelObj)) > AppHelpers.CommandTypeLookup.Lookup(_endColumnText), 1, 0) = AppHelpers.EnumLookup.GetInt(319764) And
-               If(AppHelpers.CellTypeResolver.Resolve(AppHelpers.ActiveRangeGetter.GetActiveRange(ExcelObj)) > AppHelpers.NumberConverter.Format(StartColumn) - AppHelpers.EnumLookup.GetConstant(319768), 1, 0) = AppHelpers.EnumLookup.GetInt(319776) Or
-               If(AppHelpers.CellTypeReader.Read(AppHelpers.ActiveRangeGetter.GetActiveRange(ExcelObj)) > AppHelpers.CommandTypeLookup.Lookup(EndColumn), 1, 0) = AppHelpers.EnumLookup.GetInt(319780) And
-               If(AppHelpers.CellTypeResolver.Resolve(AppHelpers.ActiveRangeGetter.GetActiveRange(ExcelObj)) > AppHelpers.CommandTypeLookup.Lookup(_codeText), 1, 0) = AppHelpers.EnumLookup.GetInt(319784) Then
+            If If(AppHelpers.RangeRowInfoReader.Read(AppHelpers.ActiveRangeGetter.GetActiveRange(ExcelObj)) > AppHelpers.TextNumberParser.Lookup(_endColumnText), 1, 0) = AppHelpers.EnumLookup.GetInt(319764) And
+               If(AppHelpers.RangeColumnInfoReader.Resolve(AppHelpers.ActiveRangeGetter.GetActiveRange(ExcelObj)) > AppHelpers.NumberConverter.Format(StartColumn) - AppHelpers.EnumLookup.GetConstant(319768), 1, 0) = AppHelpers.EnumLookup.GetInt(319776) Or
+               If(AppHelpers.RangeRowInfoReader.Read(AppHelpers.ActiveRangeGetter.GetActiveRange(ExcelObj)) > AppHelpers.TextNumberParser.Lookup(EndColumn), 1, 0) = AppHelpers.EnumLookup.GetInt(319780) And
+               If(AppHelpers.RangeColumnInfoReader.Resolve(AppHelpers.ActiveRangeGetter.GetActiveRange(ExcelObj)) > AppHelpers.TextNumberParser.Lookup(_codeText), 1, 0) = AppHelpers.EnumLookup.GetInt(319784) Then
                 ' A failure while splitting or placing the label is swallowed here, so the tooltip
                 ' part below still runs.
                 Try
@@ -69,7 +69,7 @@ Partial Public Class Frm_spreadbalancesheet
             ' occurrence of a marker string. The result is used below as a reference prefix, so it
             ' must contain that marker.
             address = AppHelpers.StringSlicer.Substring(AppHelpers.RangeAddressReader.GetAddress(activeRange, optional1, optional2, CType(styleValue, OWC11.XlReferenceStyle), optional3, optional4), AppHelpers.EnumLookup.GetInt(319828))
-            address = AppHelpers.StringReplacer2.Apply(address, AppHelpers.EnumLookup.GetInt(319832), AppHelpers.IndexFinder.IndexOf(address, AppHelpers.ManifestDataHolder.GetString2(58819)))
+            address = AppHelpers.SubstringExtractor.Apply(address, AppHelpers.EnumLookup.GetInt(319832), AppHelpers.IndexFinder.IndexOf(address, AppHelpers.ManifestDataHolder.GetString2(58819)))
             mousePoint = AppHelpers.PointFactory.GetCursorPosition()
             Dim tipX As Integer = AppHelpers.XCoordinateReader.GetX(mousePoint)
             mousePoint = AppHelpers.PointFactory.GetCursorPosition()
@@ -78,8 +78,8 @@ Partial Public Class Frm_spreadbalancesheet
             ' The balloon is shown only when BuildSelectionResult returns non-empty text.
             ' Otherwise the label is the only hint.
             If AppHelpers.StringComparer.CompareString(tipText, "", CBool(AppHelpers.EnumLookup.GetInt(319836))) <> 0 Then
-                AppHelpers.ToolTipTitleSetter.SetValue(TT_Sheet, CBool(AppHelpers.EnumLookup.GetInt(319840)))
-                AppHelpers.SheetFlagSetter.SetFlag(TT_Sheet, CBool(AppHelpers.EnumLookup.GetInt(319844)))
+                AppHelpers.ToolTipBalloonToggler.SetValue(TT_Sheet, CBool(AppHelpers.EnumLookup.GetInt(319840)))
+                AppHelpers.ToolTipActiveSetter.SetFlag(TT_Sheet, CBool(AppHelpers.EnumLookup.GetInt(319844)))
                 AppHelpers.ToolTipIconSetter.SetIcon(TT_Sheet, CType(AppHelpers.EnumLookup.GetInt(319848), ToolTipIcon))
                 ' The balloon body is read from another cell, whose reference is the trimmed
                 ' address plus a fixed suffix. The BuildSelectionResult text is passed separately
@@ -156,7 +156,7 @@ Partial Public Class Frm_spreadbalancesheet
                     Dim optional3 As Object = AppHelpers.ValueUnwrapper.GetObject(Missing.Value)
                     Dim optional4 As Object = AppHelpers.ValueUnwrapper.GetObject(Missing.Value)
                     address = AppHelpers.StringSlicer.Substring(AppHelpers.RangeAddressReader.GetAddress(activeRange, optional1, optional2, CType(styleValue, OWC11.XlReferenceStyle), optional3, optional4), AppHelpers.EnumLookup.GetInt(319920))
-                    address = AppHelpers.StringReplacer2.Apply(address, AppHelpers.EnumLookup.GetInt(319924), AppHelpers.IndexFinder.IndexOf(address, AppHelpers.ManifestDataHolder.GetString2(58819)))
+                    address = AppHelpers.SubstringExtractor.Apply(address, AppHelpers.EnumLookup.GetInt(319924), AppHelpers.IndexFinder.IndexOf(address, AppHelpers.ManifestDataHolder.GetString2(58819)))
                     Dim mousePoint As Point = AppHelpers.PointFactory.GetCursorPosition()
                     Dim tipX As Integer = AppHelpers.XCoordinateReader.GetX(mousePoint)
                     mousePoint = AppHelpers.PointFactory.GetCursorPosition()
@@ -167,8 +167,8 @@ Partial Public Class Frm_spreadbalancesheet
                     If AppHelpers.StringComparer.CompareString(tipText, "", CBool(AppHelpers.EnumLookup.GetInt(319928))) = 0 Then
                         ValidateEntryRange()
                     Else
-                        AppHelpers.ToolTipTitleSetter.SetValue(TT_Sheet, CBool(AppHelpers.EnumLookup.GetInt(319932)))
-                        AppHelpers.SheetFlagSetter.SetFlag(TT_Sheet, CBool(AppHelpers.EnumLookup.GetInt(319936)))
+                        AppHelpers.ToolTipBalloonToggler.SetValue(TT_Sheet, CBool(AppHelpers.EnumLookup.GetInt(319932)))
+                        AppHelpers.ToolTipActiveSetter.SetFlag(TT_Sheet, CBool(AppHelpers.EnumLookup.GetInt(319936)))
                         AppHelpers.ToolTipIconSetter.SetIcon(TT_Sheet, CType(AppHelpers.EnumLookup.GetInt(319940), ToolTipIcon))
                         AppHelpers.ToolTipTextSetter.SetText(TT_Sheet, AppHelpers.StringConverter.ToText(AppHelpers.RangeValueReader.GetValue(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(address, AppHelpers.ManifestDataHolder.GetString2(128674)), AppHelpers.ValueUnwrapper.GetObject(Missing.Value)), AppHelpers.ValueUnwrapper.GetObject(Missing.Value))))
                         AppHelpers.ToolTipSheetBinder.Bind(TT_Sheet, ExcelObj, tipText)
@@ -179,16 +179,16 @@ Partial Public Class Frm_spreadbalancesheet
             Else
                 ' The message and log entry appear only on the first blocked key, because the flag
                 ' set here is checked first. Later keys in the same state stay silent.
-                If AppHelpers.CellTypeReader.Read(AppHelpers.ActiveRangeGetter.GetActiveRange(ExcelObj)) = AppHelpers.EnumLookup.GetInt(319944) Then
+                If AppHelpers.RangeRowInfoReader.Read(AppHelpers.ActiveRangeGetter.GetActiveRange(ExcelObj)) = AppHelpers.EnumLookup.GetInt(319944) Then
                     If Not AppHelpers.EnabledFlagReader.IsSet(AppHelpers.ComObjectAccess.GetSheet(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj))) Then
-                        AppHelpers.Handler.SetSheetFlag(AppHelpers.ComObjectAccess.GetSheet(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj)), CBool(AppHelpers.EnumLookup.GetInt(319948)))
-                        AppHelpers.MessageDisplay.Sleep(AppHelpers.EnumLookup.GetInt(319952))
+                        AppHelpers.SheetProtectionToggler.SetSheetFlag(AppHelpers.ComObjectAccess.GetSheet(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj)), CBool(AppHelpers.EnumLookup.GetInt(319948)))
+                        AppHelpers.ThreadSleepHelper.Sleep(AppHelpers.EnumLookup.GetInt(319952))
                         AppHelpers.EventLog.Write(AppHelpers.ManifestDataHolder.GetString2(58770))
                     End If
                 Else
                     ' Any other cell type resets the flag, so the next key on a blocked cell shows
                     ' the message again.
-                    AppHelpers.Handler.SetSheetFlag(AppHelpers.ComObjectAccess.GetSheet(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj)), CBool(AppHelpers.EnumLookup.GetInt(319956)))
+                    AppHelpers.SheetProtectionToggler.SetSheetFlag(AppHelpers.ComObjectAccess.GetSheet(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj)), CBool(AppHelpers.EnumLookup.GetInt(319956)))
                 End If
             End If
         Catch ex As Exception
@@ -210,36 +210,36 @@ Partial Public Class Frm_spreadbalancesheet
         address = AppHelpers.StringSlicer.Substring(AppHelpers.RangeAddressReader.GetAddress(activeRange, optional1, optional2, CType(styleValue, OWC11.XlReferenceStyle), optional3, optional4), AppHelpers.EnumLookup.GetInt(319964))
         ' The first block depends on the cell's fill colour alone. Cells painted with the matched
         ' colour cannot be typed into, whatever their position.
-        If AppHelpers.NullChecker.Check(AppHelpers.InteriorColorReader.GetValue(AppHelpers.InteriorGetter.GetInterior(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), address, AppHelpers.ValueUnwrapper.GetObject(Missing.Value)))), AppHelpers.EnumLookup.GetInt(319968), CBool(AppHelpers.EnumLookup.GetInt(319972))) Then
-            AppHelpers.Handler.SetSheetFlag(AppHelpers.ComObjectAccess.GetSheet(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj)), CBool(AppHelpers.EnumLookup.GetInt(319976)))
-            AppHelpers.MessageDisplay.Sleep(AppHelpers.EnumLookup.GetInt(319980))
+        If AppHelpers.ConditionalEqualityChecker.Check(AppHelpers.InteriorColorReader.GetValue(AppHelpers.InteriorGetter.GetInterior(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), address, AppHelpers.ValueUnwrapper.GetObject(Missing.Value)))), AppHelpers.EnumLookup.GetInt(319968), CBool(AppHelpers.EnumLookup.GetInt(319972))) Then
+            AppHelpers.SheetProtectionToggler.SetSheetFlag(AppHelpers.ComObjectAccess.GetSheet(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj)), CBool(AppHelpers.EnumLookup.GetInt(319976)))
+            AppHelpers.ThreadSleepHelper.Sleep(AppHelpers.EnumLookup.GetInt(319980))
             AppHelpers.EventLog.Write(AppHelpers.ManifestDataHolder.GetString2(58770))
             Exit Sub
         End If
         ' The second block applies to cells past either bound. This check converts _codeText
         ' differently from the check below, so the two bounds can differ for the same value.
-        If AppHelpers.CellTypeReader.Read(AppHelpers.ActiveRangeGetter.GetActiveRange(ExcelObj)) > AppHelpers.CommandTypeLookup.Lookup(_endColumnText) Or
-           AppHelpers.CellTypeResolver.Resolve(AppHelpers.ActiveRangeGetter.GetActiveRange(ExcelObj)) > AppHelpers.DoubleConverter.ToDouble(AppHelpers.NumberConverter.Format(_codeText) - AppHelpers.EnumLookup.GetConstant(319984)) Then
-            AppHelpers.Handler.SetSheetFlag(AppHelpers.ComObjectAccess.GetSheet(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj)), CBool(AppHelpers.EnumLookup.GetInt(319992)))
-            AppHelpers.MessageDisplay.Sleep(AppHelpers.EnumLookup.GetInt(319996))
+        If AppHelpers.RangeRowInfoReader.Read(AppHelpers.ActiveRangeGetter.GetActiveRange(ExcelObj)) > AppHelpers.TextNumberParser.Lookup(_endColumnText) Or
+           AppHelpers.RangeColumnInfoReader.Resolve(AppHelpers.ActiveRangeGetter.GetActiveRange(ExcelObj)) > AppHelpers.DoubleConverter.ToDouble(AppHelpers.NumberConverter.Format(_codeText) - AppHelpers.EnumLookup.GetConstant(319984)) Then
+            AppHelpers.SheetProtectionToggler.SetSheetFlag(AppHelpers.ComObjectAccess.GetSheet(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj)), CBool(AppHelpers.EnumLookup.GetInt(319992)))
+            AppHelpers.ThreadSleepHelper.Sleep(AppHelpers.EnumLookup.GetInt(319996))
             AppHelpers.EventLog.Write(AppHelpers.ManifestDataHolder.GetString2(58770))
             Exit Sub
         End If
         ' The flag is set here before the last range check, and each Exit Sub leaves it as the
         ' blocking branch set it. Only a key that passes every check reaches the final assignment.
-        AppHelpers.Handler.SetSheetFlag(AppHelpers.ComObjectAccess.GetSheet(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj)), CBool(AppHelpers.EnumLookup.GetInt(320000)))
+        AppHelpers.SheetProtectionToggler.SetSheetFlag(AppHelpers.ComObjectAccess.GetSheet(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj)), CBool(AppHelpers.EnumLookup.GetInt(320000)))
         ' Same grouping as in RefreshSheetStatus: (first pair) Or (second pair), with all operands
         ' evaluated.
-        If If(AppHelpers.CellTypeReader.Read(AppHelpers.ActiveRangeGetter.GetActiveRange(ExcelObj)) > AppHelpers.CommandTypeLookup.Lookup(_endColumnText), 1, 0) = AppHelpers.EnumLookup.GetInt(320004) And
-           If(AppHelpers.CellTypeResolver.Resolve(AppHelpers.ActiveRangeGetter.GetActiveRange(ExcelObj)) > AppHelpers.NumberConverter.Format(StartColumn) - AppHelpers.EnumLookup.GetConstant(320008), 1, 0) = AppHelpers.EnumLookup.GetInt(320016) Or
-           If(AppHelpers.CellTypeReader.Read(AppHelpers.ActiveRangeGetter.GetActiveRange(ExcelObj)) > AppHelpers.CommandTypeLookup.Lookup(EndColumn), 1, 0) = AppHelpers.EnumLookup.GetInt(320020) And
-           If(AppHelpers.CellTypeResolver.Resolve(AppHelpers.ActiveRangeGetter.GetActiveRange(ExcelObj)) > AppHelpers.NumberConverter.Format(_codeText) - AppHelpers.EnumLookup.GetConstant(320024), 1, 0) = AppHelpers.EnumLookup.GetInt(320032) Then
-            AppHelpers.Handler.SetSheetFlag(AppHelpers.ComObjectAccess.GetSheet(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj)), CBool(AppHelpers.EnumLookup.GetInt(320036)))
-            AppHelpers.MessageDisplay.Sleep(AppHelpers.EnumLookup.GetInt(320040))
+        If If(AppHelpers.RangeRowInfoReader.Read(AppHelpers.ActiveRangeGetter.GetActiveRange(ExcelObj)) > AppHelpers.TextNumberParser.Lookup(_endColumnText), 1, 0) = AppHelpers.EnumLookup.GetInt(320004) And
+           If(AppHelpers.RangeColumnInfoReader.Resolve(AppHelpers.ActiveRangeGetter.GetActiveRange(ExcelObj)) > AppHelpers.NumberConverter.Format(StartColumn) - AppHelpers.EnumLookup.GetConstant(320008), 1, 0) = AppHelpers.EnumLookup.GetInt(320016) Or
+           If(AppHelpers.RangeRowInfoReader.Read(AppHelpers.ActiveRangeGetter.GetActiveRange(ExcelObj)) > AppHelpers.TextNumberParser.Lookup(EndColumn), 1, 0) = AppHelpers.EnumLookup.GetInt(320020) And
+           If(AppHelpers.RangeColumnInfoReader.Resolve(AppHelpers.ActiveRangeGetter.GetActiveRange(ExcelObj)) > AppHelpers.NumberConverter.Format(_codeText) - AppHelpers.EnumLookup.GetConstant(320024), 1, 0) = AppHelpers.EnumLookup.GetInt(320032) Then
+            AppHelpers.SheetProtectionToggler.SetSheetFlag(AppHelpers.ComObjectAccess.GetSheet(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj)), CBool(AppHelpers.EnumLookup.GetInt(320036)))
+            AppHelpers.ThreadSleepHelper.Sleep(AppHelpers.EnumLookup.GetInt(320040))
             AppHelpers.EventLog.Write(AppHelpers.ManifestDataHolder.GetString2(58770))
             Exit Sub
         End If
-        AppHelpers.Handler.SetSheetFlag(AppHelpers.ComObjectAccess.GetSheet(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj)), CBool(AppHelpers.EnumLookup.GetInt(320044)))
+        AppHelpers.SheetProtectionToggler.SetSheetFlag(AppHelpers.ComObjectAccess.GetSheet(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj)), CBool(AppHelpers.EnumLookup.GetInt(320044)))
     End Sub
 
     ''' <summary>
@@ -249,13 +249,13 @@ Partial Public Class Frm_spreadbalancesheet
     Private Sub PopulateComboBoxes(ByVal sender As Object, ByVal e As EventArgs) Handles btn_Load.Click
         Try
             RemoveUnderline(AppHelpers.SheetRangeGetter.GetRange(AppHelpers.ActiveSheetReader.GetSheet(ExcelObj), AppHelpers.ManifestDataHolder.GetString2(444966), AppHelpers.ValueUnwrapper.GetObject(Missing.Value)))
-            AppHelpers.ComboBinder.ClearItems(AppHelpers.ComboItemsProvider.GetItems(cmb_memb))
+            AppHelpers.ComboItemsClearer.ClearItems(AppHelpers.ComboItemsProvider.GetItems(cmb_memb))
             ' The three ItemData lists are recorded together. Later lookups index ItemData1 and
             ' ItemData2 with the combo's selected index, so these lists must stay aligned with the
             ' combo items.
-            AppHelpers.ItemRecorder.Clear(cmb_memb.ItemData)
-            AppHelpers.ItemRecorder.Clear(cmb_memb.ItemData1)
-            AppHelpers.ItemRecorder.Clear(cmb_memb.ItemData2)
+            AppHelpers.ListClearer.Clear(cmb_memb.ItemData)
+            AppHelpers.ListClearer.Clear(cmb_memb.ItemData1)
+            AppHelpers.ListClearer.Clear(cmb_memb.ItemData2)
             ' The cmb_EqPref selection picks which of two filter prefixes is used. Each branch
             ' walks its own fixed index range.
             If AppHelpers.ComboSelectedIndexReader.GetIndex(cmb_EqPref) = 0 Then
@@ -264,14 +264,14 @@ Partial Public Class Frm_spreadbalancesheet
                 ' end value.
                 Do
                     Dim itemIndex As Integer = AppHelpers.CodeIndexer.IndexOf(AppHelpers.ComboItemsProvider.GetItems(cmb_memb), AppHelpers.FilterBuilder3.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(444979), AppHelpers.IndexBoxer.Box(index), AppHelpers.ManifestDataHolder.GetString2(28034)))
-                    AppHelpers.ComboRefresher.SetSelectedIndex(cmb_memb, AppHelpers.EnumLookup.GetInt(320052))
+                    AppHelpers.ComboIndexSelector.SetSelectedIndex(cmb_memb, AppHelpers.EnumLookup.GetInt(320052))
                     index = index + AppHelpers.EnumLookup.GetInt(320056)
                 Loop While index <= AppHelpers.EnumLookup.GetInt(320060)
             Else
                 Dim index As Integer = AppHelpers.EnumLookup.GetInt(320064)
                 Do
                     Dim itemIndex As Integer = AppHelpers.CodeIndexer.IndexOf(AppHelpers.ComboItemsProvider.GetItems(cmb_memb), AppHelpers.FilterBuilder3.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(445008), AppHelpers.IndexBoxer.Box(index), AppHelpers.ManifestDataHolder.GetString2(28034)))
-                    AppHelpers.ComboRefresher.SetSelectedIndex(cmb_memb, AppHelpers.EnumLookup.GetInt(320068))
+                    AppHelpers.ComboIndexSelector.SetSelectedIndex(cmb_memb, AppHelpers.EnumLookup.GetInt(320068))
                     index = index + AppHelpers.EnumLookup.GetInt(320072)
                 Loop While index <= AppHelpers.EnumLookup.GetInt(320076)
             End If
@@ -330,7 +330,7 @@ Partial Public Class Frm_spreadbalancesheet
             ' The target column number is the numeric sum of StartColumn and EndColumn; for
             ' example, 2 and 5 give column 7 before ColumnLetter. The row is the EndColumn lookup
             ' plus a fixed offset, and the value combines _currentKey2 and _endColumnText.
-            AppHelpers.RangeActivator.Apply(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(ColumnLetter(CInt(Fix(AppHelpers.IntegerConverter.ToWholeNumber(AppHelpers.NumberConverter.Format(StartColumn) + AppHelpers.NumberConverter.Format(EndColumn))))), AppHelpers.DoubleFormatter.Format(AppHelpers.DoubleConverter.ToDouble(AppHelpers.CommandTypeLookup.Lookup(EndColumn) + AppHelpers.EnumLookup.GetConstant(320104)))), AppHelpers.FilterBuilder.BuildFilter(AppHelpers.TextConverter.Normalize(_currentKey2), AppHelpers.TextConverter.Normalize(_endColumnText))))
+            AppHelpers.RangeActivator.Apply(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(ColumnLetter(CInt(Fix(AppHelpers.IntegerConverter.ToWholeNumber(AppHelpers.NumberConverter.Format(StartColumn) + AppHelpers.NumberConverter.Format(EndColumn))))), AppHelpers.DoubleFormatter.Format(AppHelpers.DoubleConverter.ToDouble(AppHelpers.TextNumberParser.Lookup(EndColumn) + AppHelpers.EnumLookup.GetConstant(320104)))), AppHelpers.FilterBuilder.BuildFilter(AppHelpers.TextConverter.Normalize(_currentKey2), AppHelpers.TextConverter.Normalize(_endColumnText))))
             PopulateSheet()
         End If
     End Sub
@@ -339,7 +339,7 @@ Partial Public Class Frm_spreadbalancesheet
         If _hasSavedState Then
             RemoveUnderline(AppHelpers.SheetRangeGetter.GetRange(AppHelpers.ActiveSheetReader.GetSheet(ExcelObj), AppHelpers.ManifestDataHolder.GetString2(444966), AppHelpers.ValueUnwrapper.GetObject(Missing.Value)))
             AppHelpers.ValuesClearer.Apply(SavedValues)
-            AppHelpers.RangeActivator.Apply(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(ColumnLetter(CInt(Fix(AppHelpers.IntegerConverter.ToWholeNumber(AppHelpers.NumberConverter.Format(StartColumn) + AppHelpers.NumberConverter.Format(EndColumn))))), AppHelpers.DoubleFormatter.Format(AppHelpers.DoubleConverter.ToDouble(AppHelpers.CommandTypeLookup.Lookup(EndColumn) + AppHelpers.EnumLookup.GetConstant(320112)))), AppHelpers.FilterBuilder.BuildFilter(AppHelpers.TextConverter.Normalize(_currentKey2), AppHelpers.TextConverter.Normalize(_endColumnText))))
+            AppHelpers.RangeActivator.Apply(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(ColumnLetter(CInt(Fix(AppHelpers.IntegerConverter.ToWholeNumber(AppHelpers.NumberConverter.Format(StartColumn) + AppHelpers.NumberConverter.Format(EndColumn))))), AppHelpers.DoubleFormatter.Format(AppHelpers.DoubleConverter.ToDouble(AppHelpers.TextNumberParser.Lookup(EndColumn) + AppHelpers.EnumLookup.GetConstant(320112)))), AppHelpers.FilterBuilder.BuildFilter(AppHelpers.TextConverter.Normalize(_currentKey2), AppHelpers.TextConverter.Normalize(_endColumnText))))
             PopulateSheet()
         End If
     End Sub
@@ -350,7 +350,7 @@ Partial Public Class Frm_spreadbalancesheet
     ''' </summary>
     Private Sub ReleaseSheet(ByVal sender As Object, ByVal e As EventArgs) Handles Me.FormClosed
         If AppHelpers.EnabledFlagReader.IsSet(AppHelpers.ComObjectAccess.GetSheet(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj))) Then
-            AppHelpers.Handler.SetSheetFlag(AppHelpers.ComObjectAccess.GetSheet(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj)), CBool(AppHelpers.EnumLookup.GetInt(320120)))
+            AppHelpers.SheetProtectionToggler.SetSheetFlag(AppHelpers.ComObjectAccess.GetSheet(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj)), CBool(AppHelpers.EnumLookup.GetInt(320120)))
         End If
         AppHelpers.SpreadsheetActionRunner.Release(ExcelObj)
     End Sub
@@ -368,14 +368,14 @@ Partial Public Class Frm_spreadbalancesheet
                 ' duplicated.
                 If AppHelpers.FormRegistry.DirectorMasterForm Is Nothing Then
                     AppHelpers.FormRegistry.DirectorMasterForm = New Frm_DirectorMas
-                    AppHelpers.FormDataBinder.Bind(AppHelpers.FormRegistry.DirectorMasterForm, AppHelpers.FormRegistry.MainForm)
+                    AppHelpers.MdiParentSetter.Bind(AppHelpers.FormRegistry.DirectorMasterForm, AppHelpers.FormRegistry.MainForm)
                     AppHelpers.FormShower.Show(AppHelpers.FormRegistry.DirectorMasterForm)
                 ElseIf AppHelpers.FormOpenChecker.IsDisposed(AppHelpers.FormRegistry.DirectorMasterForm) Then
                     AppHelpers.FormRegistry.DirectorMasterForm = New Frm_DirectorMas
-                    AppHelpers.FormDataBinder.Bind(AppHelpers.FormRegistry.DirectorMasterForm, AppHelpers.FormRegistry.MainForm)
+                    AppHelpers.MdiParentSetter.Bind(AppHelpers.FormRegistry.DirectorMasterForm, AppHelpers.FormRegistry.MainForm)
                     AppHelpers.FormShower.Show(AppHelpers.FormRegistry.DirectorMasterForm)
                 Else
-                    AppHelpers.ComboValueReader2.Focus(AppHelpers.FormRegistry.DirectorMasterForm)
+                    AppHelpers.ControlFocuser.Focus(AppHelpers.FormRegistry.DirectorMasterForm)
                 End If
             ElseIf AppHelpers.StringComparer.CompareString(AppHelpers.ButtonHelper.GetText(btn_Add), AppHelpers.ManifestDataHolder.GetString2(439618), CBool(AppHelpers.EnumLookup.GetInt(320140))) = 0 Then
                 Dim typedTableForm As Frm_FillTypedTable
@@ -383,7 +383,7 @@ Partial Public Class Frm_spreadbalancesheet
                 typedTableForm = New Frm_FillTypedTable
                 AppHelpers.WindowStateSetter.SetWindowState(typedTableForm, CType(AppHelpers.EnumLookup.GetInt(320144), FormWindowState))
                 typedTableForm.AddTypedTables(AppHelpers.EnumLookup.GetInt(320148), AppHelpers.ManifestDataHolder.GetString2(445205))
-                AppHelpers.FormDataBinder.Bind(typedTableForm, AppHelpers.FormRegistry.MainForm)
+                AppHelpers.MdiParentSetter.Bind(typedTableForm, AppHelpers.FormRegistry.MainForm)
                 AppHelpers.FormShower.Show(typedTableForm)
             End If
             AppHelpers.FormCloser.Close(Me)

@@ -119,10 +119,10 @@ Partial Class FrmfixedassetsExcel3
         'Changing the Column Names.
         Excel_AI.ActiveSheet.Range("B" & 8).Value = " Sl. No."
         Excel_AI.ActiveSheet.Range("C" & 8).Value = "Particulars"
-        Excel_AI.ActiveSheet.Range("D" & 8).Value = App.ComboValueReader.ToUpper("Previous Year")
-        Excel_AI.ActiveSheet.Range("E" & 8).Value = App.ComboValueReader.ToUpper("Current Year")
-        Excel_AI.ActiveSheet.Range("F" & 8).Value = App.ComboValueReader.ToUpper("Note No.")
-        Excel_AI.ActiveSheet.Range("G" & 8).Value = App.ComboValueReader.ToUpper("Reference")
+        Excel_AI.ActiveSheet.Range("D" & 8).Value = App.UpperCaseConverter.ToUpper("Previous Year")
+        Excel_AI.ActiveSheet.Range("E" & 8).Value = App.UpperCaseConverter.ToUpper("Current Year")
+        Excel_AI.ActiveSheet.Range("F" & 8).Value = App.UpperCaseConverter.ToUpper("Note No.")
+        Excel_AI.ActiveSheet.Range("G" & 8).Value = App.UpperCaseConverter.ToUpper("Reference")
 
         Dim i As Integer
 
@@ -230,7 +230,7 @@ Partial Class FrmfixedassetsExcel3
     Private Function LookupCategory(comments As String) As String
         Dim strCommname As String
 
-        Dim cmnts As String = CStr(App.ComboValueReader.ToUpper(comments))
+        Dim cmnts As String = CStr(App.UpperCaseConverter.ToUpper(comments))
         If cmnts = "Rate of Depreciation" Then
             strCommname = "E"
         End If

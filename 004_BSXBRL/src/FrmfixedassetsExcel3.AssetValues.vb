@@ -10,7 +10,7 @@ Partial Public Class FrmfixedassetsExcel3
 		Dim sSql As String
 
 		' Any Schedule value other than these two does nothing beyond opening the connection.
-		If Schedule = AppHelpers.CommandTypeLookup.GetCode(AppHelpers.AppSettings.Original) Then
+		If Schedule = AppHelpers.TextNumberParser.GetCode(AppHelpers.AppSettings.Original) Then
 
 			' Any other exception ends this level and is shown in a message box. Rows already
 			' written stay written.
@@ -75,7 +75,7 @@ Partial Public Class FrmfixedassetsExcel3
 							' A failed statement only shows ConnectionStatus in a message box and
 							' execution goes on, so the second statement still runs after a failed
 							' first one.
-							If Not AppHelpers.BoolConverter2.ToBoolean(AppHelpers.BoolConverter.AndValues(AppHelpers.Coalesce.NotEqual(_backupServer.ExecuteNonQueryNew(AppHelpers.AppSettings.Connection, sSql, AppHelpers.AppSettings.ConnectionStatus, Nothing), AppHelpers.EnumLookup.GetInt(64636), AppHelpers.EnumLookup.GetInt(64640) <> 0), AppHelpers.StringComparer.CompareString(AppHelpers.StringConverter2.AsString(AppHelpers.AppSettings.ConnectionStatus), "", AppHelpers.EnumLookup.GetInt(64644) <> 0) = AppHelpers.EnumLookup.GetInt(64648))) Then
+							If Not AppHelpers.BoolConverter2.ToBoolean(AppHelpers.BoolConverter.AndValues(AppHelpers.OperatorEqualityComparer.NotEqual(_backupServer.ExecuteNonQueryNew(AppHelpers.AppSettings.Connection, sSql, AppHelpers.AppSettings.ConnectionStatus, Nothing), AppHelpers.EnumLookup.GetInt(64636), AppHelpers.EnumLookup.GetInt(64640) <> 0), AppHelpers.StringComparer.CompareString(AppHelpers.StringConverter2.AsString(AppHelpers.AppSettings.ConnectionStatus), "", AppHelpers.EnumLookup.GetInt(64644) <> 0) = AppHelpers.EnumLookup.GetInt(64648))) Then
 								MessageBox.Show(AppHelpers.AppSettings.ConnectionStatus)
 							End If
 
@@ -85,7 +85,7 @@ Partial Public Class FrmfixedassetsExcel3
 							_backupServer.InitialiseConn(AppHelpers.AppSettings.Connection, AppHelpers.AppSettings.ConnectionString & AppHelpers.AppSettings.CompanyId & AppHelpers.ManifestDataHolder.GetString2(45517), AppHelpers.AppPaths2.GetYear(), AppHelpers.EnumLookup.GetInt(64652))
 
 							sSql = AppHelpers.ManifestDataHolder.GetString2(46273) & AppHelpers.IndexFormatter.ToText(ds) & AppHelpers.ManifestDataHolder.GetString2(43338) & AppHelpers.DoubleFormatter.ToText(as3) & AppHelpers.ManifestDataHolder.GetString2(46171)
-							If Not AppHelpers.BoolConverter2.ToBoolean(AppHelpers.BoolConverter.AndValues(AppHelpers.Coalesce.NotEqual(_backupServer.ExecuteNonQueryNew(AppHelpers.AppSettings.Connection, sSql, AppHelpers.AppSettings.ConnectionStatus, Nothing), AppHelpers.EnumLookup.GetInt(64680), AppHelpers.EnumLookup.GetInt(64684) <> 0), AppHelpers.StringComparer.CompareString(AppHelpers.StringConverter2.AsString(AppHelpers.AppSettings.ConnectionStatus), "", AppHelpers.EnumLookup.GetInt(64688) <> 0) = AppHelpers.EnumLookup.GetInt(64692))) Then
+							If Not AppHelpers.BoolConverter2.ToBoolean(AppHelpers.BoolConverter.AndValues(AppHelpers.OperatorEqualityComparer.NotEqual(_backupServer.ExecuteNonQueryNew(AppHelpers.AppSettings.Connection, sSql, AppHelpers.AppSettings.ConnectionStatus, Nothing), AppHelpers.EnumLookup.GetInt(64680), AppHelpers.EnumLookup.GetInt(64684) <> 0), AppHelpers.StringComparer.CompareString(AppHelpers.StringConverter2.AsString(AppHelpers.AppSettings.ConnectionStatus), "", AppHelpers.EnumLookup.GetInt(64688) <> 0) = AppHelpers.EnumLookup.GetInt(64692))) Then
 								MessageBox.Show(AppHelpers.AppSettings.ConnectionStatus)
 							End If
 
@@ -105,14 +105,14 @@ Partial Public Class FrmfixedassetsExcel3
 							' The first statement of each key pass uses the connection opened at
 							' the top of this call or by the recursive call just before it.
 							sSql = AppHelpers.ManifestDataHolder.GetString2(45526) & AppHelpers.IndexFormatter.ToText(ds) & AppHelpers.ManifestDataHolder.GetString2(43345)
-							If Not AppHelpers.BoolConverter2.ToBoolean(AppHelpers.BoolConverter.AndValues(AppHelpers.Coalesce.NotEqual(_backupServer.ExecuteNonQueryNew(AppHelpers.AppSettings.Connection, sSql, AppHelpers.AppSettings.ConnectionStatus, Nothing), AppHelpers.EnumLookup.GetInt(64700), AppHelpers.EnumLookup.GetInt(64704) <> 0), AppHelpers.StringComparer.CompareString(AppHelpers.StringConverter2.AsString(AppHelpers.AppSettings.ConnectionStatus), "", AppHelpers.EnumLookup.GetInt(64708) <> 0) = AppHelpers.EnumLookup.GetInt(64712))) Then
+							If Not AppHelpers.BoolConverter2.ToBoolean(AppHelpers.BoolConverter.AndValues(AppHelpers.OperatorEqualityComparer.NotEqual(_backupServer.ExecuteNonQueryNew(AppHelpers.AppSettings.Connection, sSql, AppHelpers.AppSettings.ConnectionStatus, Nothing), AppHelpers.EnumLookup.GetInt(64700), AppHelpers.EnumLookup.GetInt(64704) <> 0), AppHelpers.StringComparer.CompareString(AppHelpers.StringConverter2.AsString(AppHelpers.AppSettings.ConnectionStatus), "", AppHelpers.EnumLookup.GetInt(64708) <> 0) = AppHelpers.EnumLookup.GetInt(64712))) Then
 								MessageBox.Show(AppHelpers.AppSettings.ConnectionStatus)
 							End If
 
 							_backupServer.InitialiseConn(AppHelpers.AppSettings.Connection, AppHelpers.AppSettings.ConnectionString & AppHelpers.AppSettings.CompanyId & AppHelpers.ManifestDataHolder.GetString2(45517), AppHelpers.AppPaths2.GetYear(), AppHelpers.EnumLookup.GetInt(64716))
 
 							sSql = AppHelpers.ManifestDataHolder.GetString2(46066) & AppHelpers.IndexFormatter.ToText(ds) & AppHelpers.ManifestDataHolder.GetString2(43338) & AppHelpers.DoubleFormatter.ToText(as3) & AppHelpers.ManifestDataHolder.GetString2(46171)
-							If Not AppHelpers.BoolConverter2.ToBoolean(AppHelpers.BoolConverter.AndValues(AppHelpers.Coalesce.NotEqual(_backupServer.ExecuteNonQueryNew(AppHelpers.AppSettings.Connection, sSql, AppHelpers.AppSettings.ConnectionStatus, Nothing), AppHelpers.EnumLookup.GetInt(64744), AppHelpers.EnumLookup.GetInt(64748) <> 0), AppHelpers.StringComparer.CompareString(AppHelpers.StringConverter2.AsString(AppHelpers.AppSettings.ConnectionStatus), "", AppHelpers.EnumLookup.GetInt(64752) <> 0) = AppHelpers.EnumLookup.GetInt(64756))) Then
+							If Not AppHelpers.BoolConverter2.ToBoolean(AppHelpers.BoolConverter.AndValues(AppHelpers.OperatorEqualityComparer.NotEqual(_backupServer.ExecuteNonQueryNew(AppHelpers.AppSettings.Connection, sSql, AppHelpers.AppSettings.ConnectionStatus, Nothing), AppHelpers.EnumLookup.GetInt(64744), AppHelpers.EnumLookup.GetInt(64748) <> 0), AppHelpers.StringComparer.CompareString(AppHelpers.StringConverter2.AsString(AppHelpers.AppSettings.ConnectionStatus), "", AppHelpers.EnumLookup.GetInt(64752) <> 0) = AppHelpers.EnumLookup.GetInt(64756))) Then
 								MessageBox.Show(AppHelpers.AppSettings.ConnectionStatus)
 							End If
 
@@ -131,7 +131,7 @@ Partial Public Class FrmfixedassetsExcel3
 				MessageBox.Show(ex.Message)
 			End Try
 
-		ElseIf Schedule = AppHelpers.CommandTypeLookup.GetCode(AppHelpers.AppSettings.Current) Then
+		ElseIf Schedule = AppHelpers.TextNumberParser.GetCode(AppHelpers.AppSettings.Current) Then
 
 			Try
 				Dim parentaccounts() As DataRow = _assetData.Tables(AppHelpers.EnumLookup.GetInt(64768)).Select(AppHelpers.ManifestDataHolder.GetString2(45226) & Parent_Account_id & AppHelpers.ManifestDataHolder.GetString2(45892) & AppHelpers.IndexFormatter.ToText(_assetIndex))
@@ -169,14 +169,14 @@ Partial Public Class FrmfixedassetsExcel3
 						' subtree is left unchanged under this schedule.
 						If AppHelpers.StringComparer.CompareString(Type, AppHelpers.ManifestDataHolder.GetString2(45917), AppHelpers.EnumLookup.GetInt(64856) <> 0) <> 0 Then
 							sSql = AppHelpers.ManifestDataHolder.GetString2(45611) & AppHelpers.IndexFormatter.ToText(ds) & AppHelpers.ManifestDataHolder.GetString2(43345)
-							If Not AppHelpers.BoolConverter2.ToBoolean(AppHelpers.BoolConverter.AndValues(AppHelpers.Coalesce.NotEqual(_backupServer.ExecuteNonQueryNew(AppHelpers.AppSettings.Connection, sSql, AppHelpers.AppSettings.ConnectionStatus, Nothing), AppHelpers.EnumLookup.GetInt(64860), AppHelpers.EnumLookup.GetInt(64864) <> 0), AppHelpers.StringComparer.CompareString(AppHelpers.StringConverter2.AsString(AppHelpers.AppSettings.ConnectionStatus), "", AppHelpers.EnumLookup.GetInt(64868) <> 0) = AppHelpers.EnumLookup.GetInt(64872))) Then
+							If Not AppHelpers.BoolConverter2.ToBoolean(AppHelpers.BoolConverter.AndValues(AppHelpers.OperatorEqualityComparer.NotEqual(_backupServer.ExecuteNonQueryNew(AppHelpers.AppSettings.Connection, sSql, AppHelpers.AppSettings.ConnectionStatus, Nothing), AppHelpers.EnumLookup.GetInt(64860), AppHelpers.EnumLookup.GetInt(64864) <> 0), AppHelpers.StringComparer.CompareString(AppHelpers.StringConverter2.AsString(AppHelpers.AppSettings.ConnectionStatus), "", AppHelpers.EnumLookup.GetInt(64868) <> 0) = AppHelpers.EnumLookup.GetInt(64872))) Then
 								MessageBox.Show(AppHelpers.AppSettings.ConnectionStatus)
 							End If
 
 							_backupServer.InitialiseConn(AppHelpers.AppSettings.Connection, AppHelpers.AppSettings.ConnectionString & AppHelpers.AppSettings.CompanyId & AppHelpers.ManifestDataHolder.GetString2(45517), AppHelpers.AppPaths2.GetYear(), AppHelpers.EnumLookup.GetInt(64876))
 
 							sSql = AppHelpers.ManifestDataHolder.GetString2(46273) & AppHelpers.IndexFormatter.ToText(ds) & AppHelpers.ManifestDataHolder.GetString2(43338) & AppHelpers.DoubleFormatter.ToText(as3) & AppHelpers.ManifestDataHolder.GetString2(46171)
-							If Not AppHelpers.BoolConverter2.ToBoolean(AppHelpers.BoolConverter.AndValues(AppHelpers.Coalesce.NotEqual(_backupServer.ExecuteNonQueryNew(AppHelpers.AppSettings.Connection, sSql, AppHelpers.AppSettings.ConnectionStatus, Nothing), AppHelpers.EnumLookup.GetInt(64904), AppHelpers.EnumLookup.GetInt(64908) <> 0), AppHelpers.StringComparer.CompareString(AppHelpers.StringConverter2.AsString(AppHelpers.AppSettings.ConnectionStatus), "", AppHelpers.EnumLookup.GetInt(64912) <> 0) = AppHelpers.EnumLookup.GetInt(64916))) Then
+							If Not AppHelpers.BoolConverter2.ToBoolean(AppHelpers.BoolConverter.AndValues(AppHelpers.OperatorEqualityComparer.NotEqual(_backupServer.ExecuteNonQueryNew(AppHelpers.AppSettings.Connection, sSql, AppHelpers.AppSettings.ConnectionStatus, Nothing), AppHelpers.EnumLookup.GetInt(64904), AppHelpers.EnumLookup.GetInt(64908) <> 0), AppHelpers.StringComparer.CompareString(AppHelpers.StringConverter2.AsString(AppHelpers.AppSettings.ConnectionStatus), "", AppHelpers.EnumLookup.GetInt(64912) <> 0) = AppHelpers.EnumLookup.GetInt(64916))) Then
 								MessageBox.Show(AppHelpers.AppSettings.ConnectionStatus)
 							End If
 
@@ -285,14 +285,14 @@ Partial Public Class FrmfixedassetsExcel3
 					If AppHelpers.StringComparer.CompareString(Uploadcomment, AppHelpers.ManifestDataHolder.GetString2(45917), AppHelpers.EnumLookup.GetInt(65096) <> 0) = 0 Then
 						If AppHelpers.StringMatcher.Contains(AppHelpers.KeyConverter.ToKey(r(AppHelpers.ManifestDataHolder.GetString2(45964))), AppHelpers.ManifestDataHolder.GetString2(45917)) Then
 							sSql = AppHelpers.ManifestDataHolder.GetString2(46176) & AppHelpers.DoubleFormatter.ToText(AppHelpers.DoubleConverter.ToDouble(r(AppHelpers.ManifestDataHolder.GetString2(26016))))
-							If Not AppHelpers.BoolConverter2.ToBoolean(AppHelpers.BoolConverter.AndValues(AppHelpers.Coalesce.NotEqual(_backupServer.ExecuteNonQueryNew(AppHelpers.AppSettings.Connection, sSql, AppHelpers.AppSettings.ConnectionStatus, Nothing), AppHelpers.EnumLookup.GetInt(65100), AppHelpers.EnumLookup.GetInt(65104) <> 0), AppHelpers.StringComparer.CompareString(AppHelpers.StringConverter2.AsString(AppHelpers.AppSettings.ConnectionStatus), "", AppHelpers.EnumLookup.GetInt(65108) <> 0) = AppHelpers.EnumLookup.GetInt(65112))) Then
+							If Not AppHelpers.BoolConverter2.ToBoolean(AppHelpers.BoolConverter.AndValues(AppHelpers.OperatorEqualityComparer.NotEqual(_backupServer.ExecuteNonQueryNew(AppHelpers.AppSettings.Connection, sSql, AppHelpers.AppSettings.ConnectionStatus, Nothing), AppHelpers.EnumLookup.GetInt(65100), AppHelpers.EnumLookup.GetInt(65104) <> 0), AppHelpers.StringComparer.CompareString(AppHelpers.StringConverter2.AsString(AppHelpers.AppSettings.ConnectionStatus), "", AppHelpers.EnumLookup.GetInt(65108) <> 0) = AppHelpers.EnumLookup.GetInt(65112))) Then
 								MessageBox.Show(AppHelpers.AppSettings.ConnectionStatus)
 							End If
 
 							_backupServer.InitialiseConn(AppHelpers.AppSettings.Connection, AppHelpers.AppSettings.ConnectionString & AppHelpers.AppSettings.CompanyId & AppHelpers.ManifestDataHolder.GetString2(45517), AppHelpers.AppPaths2.GetYear(), AppHelpers.EnumLookup.GetInt(65116))
 
 							sSql = AppHelpers.ManifestDataHolder.GetString2(46273) & AppHelpers.DoubleFormatter.ToText(AppHelpers.DoubleConverter.ToDouble(r(AppHelpers.ManifestDataHolder.GetString2(26016)))) & AppHelpers.ManifestDataHolder.GetString2(43338) & AppHelpers.DoubleFormatter.ToText(Amount) & AppHelpers.ManifestDataHolder.GetString2(46171)
-							If Not AppHelpers.BoolConverter2.ToBoolean(AppHelpers.BoolConverter.AndValues(AppHelpers.Coalesce.NotEqual(_backupServer.ExecuteNonQueryNew(AppHelpers.AppSettings.Connection, sSql, AppHelpers.AppSettings.ConnectionStatus, Nothing), AppHelpers.EnumLookup.GetInt(65144), AppHelpers.EnumLookup.GetInt(65148) <> 0), AppHelpers.StringComparer.CompareString(AppHelpers.StringConverter2.AsString(AppHelpers.AppSettings.ConnectionStatus), "", AppHelpers.EnumLookup.GetInt(65152) <> 0) = AppHelpers.EnumLookup.GetInt(65156))) Then
+							If Not AppHelpers.BoolConverter2.ToBoolean(AppHelpers.BoolConverter.AndValues(AppHelpers.OperatorEqualityComparer.NotEqual(_backupServer.ExecuteNonQueryNew(AppHelpers.AppSettings.Connection, sSql, AppHelpers.AppSettings.ConnectionStatus, Nothing), AppHelpers.EnumLookup.GetInt(65144), AppHelpers.EnumLookup.GetInt(65148) <> 0), AppHelpers.StringComparer.CompareString(AppHelpers.StringConverter2.AsString(AppHelpers.AppSettings.ConnectionStatus), "", AppHelpers.EnumLookup.GetInt(65152) <> 0) = AppHelpers.EnumLookup.GetInt(65156))) Then
 								MessageBox.Show(AppHelpers.AppSettings.ConnectionStatus)
 							End If
 
@@ -306,13 +306,13 @@ Partial Public Class FrmfixedassetsExcel3
 					ElseIf AppHelpers.StringComparer.CompareString(Uploadcomment, AppHelpers.ManifestDataHolder.GetString2(46394), AppHelpers.EnumLookup.GetInt(65164) <> 0) = AppHelpers.EnumLookup.GetInt(65168) Or AppHelpers.StringComparer.CompareString(Uploadcomment, "", AppHelpers.EnumLookup.GetInt(65172) <> 0) = AppHelpers.EnumLookup.GetInt(65176) Then
 						If Not AppHelpers.StringMatcher.Contains(AppHelpers.KeyConverter.ToKey(r(AppHelpers.ManifestDataHolder.GetString2(45964))), AppHelpers.ManifestDataHolder.GetString2(45917)) Then
 							sSql = AppHelpers.ManifestDataHolder.GetString2(46176) & AppHelpers.DoubleFormatter.ToText(AppHelpers.DoubleConverter.ToDouble(r(AppHelpers.ManifestDataHolder.GetString2(26016))))
-							If Not AppHelpers.BoolConverter2.ToBoolean(AppHelpers.BoolConverter.AndValues(AppHelpers.Coalesce.NotEqual(_backupServer.ExecuteNonQueryNew(AppHelpers.AppSettings.Connection, sSql, AppHelpers.AppSettings.ConnectionStatus, Nothing), AppHelpers.EnumLookup.GetInt(65180), AppHelpers.EnumLookup.GetInt(65184) <> 0), AppHelpers.StringComparer.CompareString(AppHelpers.StringConverter2.AsString(AppHelpers.AppSettings.ConnectionStatus), "", AppHelpers.EnumLookup.GetInt(65188) <> 0) = AppHelpers.EnumLookup.GetInt(65192))) Then
+							If Not AppHelpers.BoolConverter2.ToBoolean(AppHelpers.BoolConverter.AndValues(AppHelpers.OperatorEqualityComparer.NotEqual(_backupServer.ExecuteNonQueryNew(AppHelpers.AppSettings.Connection, sSql, AppHelpers.AppSettings.ConnectionStatus, Nothing), AppHelpers.EnumLookup.GetInt(65180), AppHelpers.EnumLookup.GetInt(65184) <> 0), AppHelpers.StringComparer.CompareString(AppHelpers.StringConverter2.AsString(AppHelpers.AppSettings.ConnectionStatus), "", AppHelpers.EnumLookup.GetInt(65188) <> 0) = AppHelpers.EnumLookup.GetInt(65192))) Then
 								MessageBox.Show(AppHelpers.AppSettings.ConnectionStatus)
 							End If
 
 							sSql = AppHelpers.ManifestDataHolder.GetString2(46273) & AppHelpers.DoubleFormatter.ToText(AppHelpers.DoubleConverter.ToDouble(r(AppHelpers.ManifestDataHolder.GetString2(26016)))) & AppHelpers.ManifestDataHolder.GetString2(43338) & AppHelpers.DoubleFormatter.ToText(Amount) & AppHelpers.ManifestDataHolder.GetString2(46171)
 							_backupServer.InitialiseConn(AppHelpers.AppSettings.Connection, AppHelpers.AppSettings.ConnectionString & AppHelpers.AppSettings.CompanyId & AppHelpers.ManifestDataHolder.GetString2(45517), AppHelpers.AppPaths2.GetYear(), AppHelpers.EnumLookup.GetInt(65220))
-							If Not AppHelpers.BoolConverter2.ToBoolean(AppHelpers.BoolConverter.AndValues(AppHelpers.Coalesce.NotEqual(_backupServer.ExecuteNonQueryNew(AppHelpers.AppSettings.Connection, sSql, AppHelpers.AppSettings.ConnectionStatus, Nothing), AppHelpers.EnumLookup.GetInt(65224), AppHelpers.EnumLookup.GetInt(65228) <> 0), AppHelpers.StringComparer.CompareString(AppHelpers.StringConverter2.AsString(AppHelpers.AppSettings.ConnectionStatus), "", AppHelpers.EnumLookup.GetInt(65232) <> 0) = AppHelpers.EnumLookup.GetInt(65236))) Then
+							If Not AppHelpers.BoolConverter2.ToBoolean(AppHelpers.BoolConverter.AndValues(AppHelpers.OperatorEqualityComparer.NotEqual(_backupServer.ExecuteNonQueryNew(AppHelpers.AppSettings.Connection, sSql, AppHelpers.AppSettings.ConnectionStatus, Nothing), AppHelpers.EnumLookup.GetInt(65224), AppHelpers.EnumLookup.GetInt(65228) <> 0), AppHelpers.StringComparer.CompareString(AppHelpers.StringConverter2.AsString(AppHelpers.AppSettings.ConnectionStatus), "", AppHelpers.EnumLookup.GetInt(65232) <> 0) = AppHelpers.EnumLookup.GetInt(65236))) Then
 								MessageBox.Show(AppHelpers.AppSettings.ConnectionStatus)
 							End If
 

@@ -22,7 +22,7 @@ Partial Public Class FrmfixedassetsExcel3
             Try
                 Dim sarr() As String
                 ' The pattern is looked up and built again on every call.
-                Dim Expression As Regex = ResourceLookup2.GetPattern(ManifestDataHolder.GetString2(49896))
+                Dim Expression As Regex = RegexFactory.GetPattern(ManifestDataHolder.GetString2(49896))
 
                 ' Text that contains the separator string is split into items. Any other text is
                 ' matched whole and returned at once.
@@ -73,7 +73,7 @@ Partial Public Class FrmfixedassetsExcel3
         Else
             Try
                 Dim sarr() As String
-                Dim Expression As Regex = ResourceLookup2.GetPattern(ManifestDataHolder.GetString2(49915))
+                Dim Expression As Regex = RegexFactory.GetPattern(ManifestDataHolder.GetString2(49915))
 
                 If StringMatcher.Contains(strComment, ManifestDataHolder.GetString2(4555)) Then
 
@@ -109,11 +109,11 @@ Partial Public Class FrmfixedassetsExcel3
     ''' tested as a single string.
     ''' </summary>
     Private Function IsClassCodeMatch(ByVal strComment As String) As Boolean
-        Return BoolParser.Parse(StringOps.IsMatch(ResourceLookup2.GetPattern(ManifestDataHolder.GetString2(49936)), strComment))
+        Return BoolParser.Parse(StringOps.IsMatch(RegexFactory.GetPattern(ManifestDataHolder.GetString2(49936)), strComment))
     End Function
 
     Private Function IsLocationMatch(ByVal strComment As String) As Boolean
-        Return BoolParser.Parse(StringOps.IsMatch(ResourceLookup2.GetPattern(ManifestDataHolder.GetString2(50092)), strComment))
+        Return BoolParser.Parse(StringOps.IsMatch(RegexFactory.GetPattern(ManifestDataHolder.GetString2(50092)), strComment))
     End Function
 
     ''' <summary>
@@ -218,7 +218,7 @@ Partial Public Class FrmfixedassetsExcel3
 
             ' The server result and whether AppSettings.LastMessage is empty together decide
             ' whether LastMessage is shown. A failed save is reported here, not thrown.
-            If Not BoolConverter2.ToBoolean(BoolConverter.AndValues(Coalesce.CompareEqual(server.ExecuteNonQueryNew(AppSettings.ReportSubtitle, StrQuery, AppSettings.LastMessage, SessionState.SerializeCommand(_dbCommand)), ManifestKeyHolder.GetInt(68048), ManifestKeyHolder.GetInt(68052) <> 0), App.StringComparer.CompareString(StringConverter2.AsString(AppSettings.LastMessage), "", ManifestKeyHolder.GetInt(68056) <> 0) = ManifestKeyHolder.GetInt(68060))) Then
+            If Not BoolConverter2.ToBoolean(BoolConverter.AndValues(OperatorEqualityComparer.CompareEqual(server.ExecuteNonQueryNew(AppSettings.ReportSubtitle, StrQuery, AppSettings.LastMessage, SessionState.SerializeCommand(_dbCommand)), ManifestKeyHolder.GetInt(68048), ManifestKeyHolder.GetInt(68052) <> 0), App.StringComparer.CompareString(StringConverter2.AsString(AppSettings.LastMessage), "", ManifestKeyHolder.GetInt(68056) <> 0) = ManifestKeyHolder.GetInt(68060))) Then
                 Dim rec As DialogResult = MessageDisplayer.ShowMessage(AppSettings.LastMessage)
             End If
 
@@ -340,7 +340,7 @@ Partial Public Class FrmfixedassetsExcel3
 
 
             ' Same result and message check as the row save.
-            If Not BoolConverter2.ToBoolean(BoolConverter.AndValues(Coalesce.CompareEqual(server.ExecuteNonQueryNew(AppSettings.ReportSubtitle, strValue, AppSettings.LastMessage, Nothing), ManifestKeyHolder.GetInt(68276), ManifestKeyHolder.GetInt(68280) <> 0), App.StringComparer.CompareString(StringConverter2.AsString(AppSettings.LastMessage), "", ManifestKeyHolder.GetInt(68284) <> 0) = ManifestKeyHolder.GetInt(68288))) Then
+            If Not BoolConverter2.ToBoolean(BoolConverter.AndValues(OperatorEqualityComparer.CompareEqual(server.ExecuteNonQueryNew(AppSettings.ReportSubtitle, strValue, AppSettings.LastMessage, Nothing), ManifestKeyHolder.GetInt(68276), ManifestKeyHolder.GetInt(68280) <> 0), App.StringComparer.CompareString(StringConverter2.AsString(AppSettings.LastMessage), "", ManifestKeyHolder.GetInt(68284) <> 0) = ManifestKeyHolder.GetInt(68288))) Then
                 Dim rec11 As DialogResult = MessageDisplayer.ShowMessage(AppSettings.LastMessage)
             End If
 
@@ -361,7 +361,7 @@ Partial Public Class FrmfixedassetsExcel3
 
             Dim strValue As String
 
-            If Not BoolConverter2.ToBoolean(BoolConverter.AndValues(Coalesce.CompareEqual(server.ExecuteNonQueryNew(AppSettings.ReportSubtitle, strValue, AppSettings.LastMessage, Nothing), ManifestKeyHolder.GetInt(68292), ManifestKeyHolder.GetInt(68296) <> 0), App.StringComparer.CompareString(StringConverter2.AsString(AppSettings.LastMessage), "", ManifestKeyHolder.GetInt(68300) <> 0) = ManifestKeyHolder.GetInt(68304))) Then
+            If Not BoolConverter2.ToBoolean(BoolConverter.AndValues(OperatorEqualityComparer.CompareEqual(server.ExecuteNonQueryNew(AppSettings.ReportSubtitle, strValue, AppSettings.LastMessage, Nothing), ManifestKeyHolder.GetInt(68292), ManifestKeyHolder.GetInt(68296) <> 0), App.StringComparer.CompareString(StringConverter2.AsString(AppSettings.LastMessage), "", ManifestKeyHolder.GetInt(68300) <> 0) = ManifestKeyHolder.GetInt(68304))) Then
 
                 Dim rec11 As DialogResult = MessageDisplayer.ShowMessage(AppSettings.LastMessage)
             End If

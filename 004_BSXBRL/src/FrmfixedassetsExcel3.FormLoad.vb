@@ -25,11 +25,11 @@ Partial Public Class FrmfixedassetsExcel3
             ' Both sheets have the same cell cleared in either branch, so the two sheets stay in
             ' step; only the address depends on the mode.
             If _assetMode = EnumLookup.GetInt(69032) Or _assetMode = EnumLookup.GetInt(69036) Then
-                NumberFormatSetter.SetNumberFormat(ControlHandleGetter.GetCells(SheetAccessor.GetWorksheet(ExcelObj)), ManifestDataHolder.GetString2(58269))
-                NumberFormatSetter.SetNumberFormat(ControlHandleGetter.GetCells(SheetAccessor.GetWorksheet(AxSpreadsheet1)), ManifestDataHolder.GetString2(58269))
+                NumberFormatSetter.SetNumberFormat(SheetCellsGetter.GetCells(SheetAccessor.GetWorksheet(ExcelObj)), ManifestDataHolder.GetString2(58269))
+                NumberFormatSetter.SetNumberFormat(SheetCellsGetter.GetCells(SheetAccessor.GetWorksheet(AxSpreadsheet1)), ManifestDataHolder.GetString2(58269))
             Else
-                NumberFormatSetter.SetNumberFormat(ControlHandleGetter.GetCells(SheetAccessor.GetWorksheet(ExcelObj)), ManifestDataHolder.GetString2(58274))
-                NumberFormatSetter.SetNumberFormat(ControlHandleGetter.GetCells(SheetAccessor.GetWorksheet(AxSpreadsheet1)), ManifestDataHolder.GetString2(58274))
+                NumberFormatSetter.SetNumberFormat(SheetCellsGetter.GetCells(SheetAccessor.GetWorksheet(ExcelObj)), ManifestDataHolder.GetString2(58274))
+                NumberFormatSetter.SetNumberFormat(SheetCellsGetter.GetCells(SheetAccessor.GetWorksheet(AxSpreadsheet1)), ManifestDataHolder.GetString2(58274))
             End If
             ' FillSpreadsheet and LoadAssetData run only when the active data set is set.
             ' Otherwise the sheets keep just the cleared cell, and _reportData keeps whatever it
@@ -58,8 +58,8 @@ Partial Public Class FrmfixedassetsExcel3
                 ' The inner Try lets the sheet cells below still be filled when renaming or
                 ' copying the table into _exportData fails.
                 Try
-                    ColumnTagger.SetTableName(TableAccess.GetItem(DataSetAccessor.GetTables(assetData), EnumLookup.GetInt(69044)), ManifestDataHolder.GetString2(58431))
-                    TableAdder.Add(DataSetAccessor.GetTables(_exportData), ColumnCollector.Copy(TableLookup.GetTable(DataSetAccessor.GetTables(assetData), ManifestDataHolder.GetString2(58431))))
+                    DataTableNameSetter.SetTableName(TableAccess.GetItem(DataSetAccessor.GetTables(assetData), EnumLookup.GetInt(69044)), ManifestDataHolder.GetString2(58431))
+                    TableAdder.Add(DataSetAccessor.GetTables(_exportData), DataTableDuplicator.Copy(TableLookup.GetTable(DataSetAccessor.GetTables(assetData), ManifestDataHolder.GetString2(58431))))
                 Catch ex As Exception
                     ErrorLogger.LogException(ex)
                     ErrorHandler.Recover()
@@ -236,12 +236,12 @@ Partial Public Class FrmfixedassetsExcel3
         VisibilitySetter.SetVisible(Label131, EnumLookup.GetInt(69184) <> 0)
 
         LocationSetter.SetLocation(Label3, New Point(EnumLookup.GetInt(69188), EnumLookup.GetInt(69192)))
-        FontSetter3.SetWidth(Label3, EnumLookup.GetInt(69196))
+        ControlWidthSetter.SetWidth(Label3, EnumLookup.GetInt(69196))
         LocationSetter.SetLocation(Label23, New Point(EnumLookup.GetInt(69200), EnumLookup.GetInt(69204)))
         ' Value labels are emptied as they are placed, so no amount from an earlier layout stays
         ' on screen.
         LabelTextSetter.SetText(Label23, "")
-        FontSetter3.SetWidth(Label23, EnumLookup.GetInt(69208))
+        ControlWidthSetter.SetWidth(Label23, EnumLookup.GetInt(69208))
 
         ' Each caption label is placed at labelLeft and each value label at valueLeft, both
         ' shifted by offset times a per-row multiplier. For example, labelLeft 10, offset 20 and
@@ -251,106 +251,106 @@ Partial Public Class FrmfixedassetsExcel3
         Dim offset As Integer = EnumLookup.GetInt(69220)
 
         LocationSetter.SetLocation(Label4, New Point(labelLeft + offset * EnumLookup.GetInt(69224), EnumLookup.GetInt(69228)))
-        FontSetter3.SetWidth(Label4, EnumLookup.GetInt(69232))
+        ControlWidthSetter.SetWidth(Label4, EnumLookup.GetInt(69232))
         LocationSetter.SetLocation(Label22, New Point(valueLeft + offset * EnumLookup.GetInt(69236), EnumLookup.GetInt(69240)))
         LabelTextSetter.SetText(Label22, "")
-        FontSetter3.SetWidth(Label22, EnumLookup.GetInt(69244))
+        ControlWidthSetter.SetWidth(Label22, EnumLookup.GetInt(69244))
 
         LocationSetter.SetLocation(Label5, New Point(labelLeft + offset * EnumLookup.GetInt(69248), EnumLookup.GetInt(69252)))
-        FontSetter3.SetWidth(Label5, EnumLookup.GetInt(69256))
+        ControlWidthSetter.SetWidth(Label5, EnumLookup.GetInt(69256))
         LocationSetter.SetLocation(Label21, New Point(valueLeft + offset * EnumLookup.GetInt(69260), EnumLookup.GetInt(69264)))
         LabelTextSetter.SetText(Label21, "")
-        FontSetter3.SetWidth(Label21, EnumLookup.GetInt(69268))
+        ControlWidthSetter.SetWidth(Label21, EnumLookup.GetInt(69268))
 
         LocationSetter.SetLocation(Label24, New Point(labelLeft + offset * EnumLookup.GetInt(69272), EnumLookup.GetInt(69276)))
-        FontSetter3.SetWidth(Label24, EnumLookup.GetInt(69280))
+        ControlWidthSetter.SetWidth(Label24, EnumLookup.GetInt(69280))
         LocationSetter.SetLocation(lbl_Acquisitions, New Point(valueLeft + offset * EnumLookup.GetInt(69284), EnumLookup.GetInt(69288)))
         LabelTextSetter.SetText(lbl_Acquisitions, "")
-        FontSetter3.SetWidth(lbl_Acquisitions, EnumLookup.GetInt(69292))
+        ControlWidthSetter.SetWidth(lbl_Acquisitions, EnumLookup.GetInt(69292))
 
         LocationSetter.SetLocation(Label26, New Point(labelLeft + offset * EnumLookup.GetInt(69296), EnumLookup.GetInt(69300)))
-        FontSetter3.SetWidth(Label26, EnumLookup.GetInt(69304))
+        ControlWidthSetter.SetWidth(Label26, EnumLookup.GetInt(69304))
         LocationSetter.SetLocation(Label25, New Point(valueLeft + offset * EnumLookup.GetInt(69308), EnumLookup.GetInt(69312)))
         LabelTextSetter.SetText(Label25, "")
-        FontSetter3.SetWidth(Label25, EnumLookup.GetInt(69316))
+        ControlWidthSetter.SetWidth(Label25, EnumLookup.GetInt(69316))
 
         LocationSetter.SetLocation(Label30, New Point(labelLeft + offset * EnumLookup.GetInt(69320), EnumLookup.GetInt(69324)))
-        FontSetter3.SetWidth(Label30, EnumLookup.GetInt(69328))
+        ControlWidthSetter.SetWidth(Label30, EnumLookup.GetInt(69328))
         LocationSetter.SetLocation(Label2, New Point(valueLeft + offset * EnumLookup.GetInt(69332), EnumLookup.GetInt(69336)))
         LabelTextSetter.SetText(Label2, "")
-        FontSetter3.SetWidth(Label2, EnumLookup.GetInt(69340))
+        ControlWidthSetter.SetWidth(Label2, EnumLookup.GetInt(69340))
 
         LocationSetter.SetLocation(Label34, New Point(labelLeft + offset * EnumLookup.GetInt(69344), EnumLookup.GetInt(69348)))
-        FontSetter3.SetWidth(Label34, EnumLookup.GetInt(69352))
+        ControlWidthSetter.SetWidth(Label34, EnumLookup.GetInt(69352))
         LocationSetter.SetLocation(Label33, New Point(valueLeft + offset * EnumLookup.GetInt(69356), EnumLookup.GetInt(69360)))
         LabelTextSetter.SetText(Label33, "")
-        FontSetter3.SetWidth(Label33, EnumLookup.GetInt(69364))
+        ControlWidthSetter.SetWidth(Label33, EnumLookup.GetInt(69364))
 
         LocationSetter.SetLocation(Label32, New Point(labelLeft + offset * EnumLookup.GetInt(69368), EnumLookup.GetInt(69372)))
-        FontSetter3.SetWidth(Label32, EnumLookup.GetInt(69376))
+        ControlWidthSetter.SetWidth(Label32, EnumLookup.GetInt(69376))
         LocationSetter.SetLocation(Label31, New Point(valueLeft + offset * EnumLookup.GetInt(69380), EnumLookup.GetInt(69384)))
         LabelTextSetter.SetText(Label31, "")
-        FontSetter3.SetWidth(Label31, EnumLookup.GetInt(69388))
+        ControlWidthSetter.SetWidth(Label31, EnumLookup.GetInt(69388))
 
         LocationSetter.SetLocation(Label6, New Point(labelLeft + offset * EnumLookup.GetInt(69392), EnumLookup.GetInt(69396)))
-        FontSetter3.SetWidth(Label6, EnumLookup.GetInt(69400))
+        ControlWidthSetter.SetWidth(Label6, EnumLookup.GetInt(69400))
         LocationSetter.SetLocation(Label20, New Point(valueLeft + offset * EnumLookup.GetInt(69404), EnumLookup.GetInt(69408)))
-        FontSetter3.SetWidth(Label20, EnumLookup.GetInt(69412))
+        ControlWidthSetter.SetWidth(Label20, EnumLookup.GetInt(69412))
         LabelTextSetter.SetText(Label20, "")
 
         LocationSetter.SetLocation(Label7, New Point(labelLeft + offset * EnumLookup.GetInt(69416), EnumLookup.GetInt(69420)))
-        FontSetter3.SetWidth(Label7, EnumLookup.GetInt(69424))
+        ControlWidthSetter.SetWidth(Label7, EnumLookup.GetInt(69424))
         LocationSetter.SetLocation(Label19, New Point(valueLeft + offset * EnumLookup.GetInt(69428), EnumLookup.GetInt(69432)))
         LabelTextSetter.SetText(Label19, "")
-        FontSetter3.SetWidth(Label19, EnumLookup.GetInt(69436))
+        ControlWidthSetter.SetWidth(Label19, EnumLookup.GetInt(69436))
 
         LocationSetter.SetLocation(Label8, New Point(labelLeft + offset * EnumLookup.GetInt(69440), EnumLookup.GetInt(69444)))
-        FontSetter3.SetWidth(Label8, EnumLookup.GetInt(69448))
+        ControlWidthSetter.SetWidth(Label8, EnumLookup.GetInt(69448))
         LocationSetter.SetLocation(Label18, New Point(valueLeft + offset * EnumLookup.GetInt(69452), EnumLookup.GetInt(69456)))
         LabelTextSetter.SetText(Label18, "")
-        FontSetter3.SetWidth(Label18, EnumLookup.GetInt(69460))
+        ControlWidthSetter.SetWidth(Label18, EnumLookup.GetInt(69460))
 
         LocationSetter.SetLocation(Label9, New Point(labelLeft + offset * EnumLookup.GetInt(69464), EnumLookup.GetInt(69468)))
-        FontSetter3.SetWidth(Label9, EnumLookup.GetInt(69472))
+        ControlWidthSetter.SetWidth(Label9, EnumLookup.GetInt(69472))
         LocationSetter.SetLocation(Label17, New Point(valueLeft + offset * EnumLookup.GetInt(69476), EnumLookup.GetInt(69480)))
         LabelTextSetter.SetText(Label17, "")
-        FontSetter3.SetWidth(Label17, EnumLookup.GetInt(69484))
+        ControlWidthSetter.SetWidth(Label17, EnumLookup.GetInt(69484))
 
         LocationSetter.SetLocation(Label10, New Point(labelLeft + offset * EnumLookup.GetInt(69488), EnumLookup.GetInt(69492)))
-        FontSetter3.SetWidth(Label10, EnumLookup.GetInt(69496))
+        ControlWidthSetter.SetWidth(Label10, EnumLookup.GetInt(69496))
         LocationSetter.SetLocation(Label16, New Point(valueLeft + offset * EnumLookup.GetInt(69500), EnumLookup.GetInt(69504)))
         LabelTextSetter.SetText(Label16, "")
-        FontSetter3.SetWidth(Label16, EnumLookup.GetInt(69508))
+        ControlWidthSetter.SetWidth(Label16, EnumLookup.GetInt(69508))
 
         LocationSetter.SetLocation(Label36, New Point(labelLeft + offset * EnumLookup.GetInt(69512), EnumLookup.GetInt(69516)))
-        FontSetter3.SetWidth(Label36, EnumLookup.GetInt(69520))
+        ControlWidthSetter.SetWidth(Label36, EnumLookup.GetInt(69520))
         LocationSetter.SetLocation(Label35, New Point(valueLeft + offset * EnumLookup.GetInt(69524), EnumLookup.GetInt(69528)))
         LabelTextSetter.SetText(Label35, "")
-        FontSetter3.SetWidth(Label35, EnumLookup.GetInt(69532))
+        ControlWidthSetter.SetWidth(Label35, EnumLookup.GetInt(69532))
 
         LocationSetter.SetLocation(Label11, New Point(labelLeft + offset * EnumLookup.GetInt(69536), EnumLookup.GetInt(69540)))
-        FontSetter3.SetWidth(Label11, EnumLookup.GetInt(69544))
+        ControlWidthSetter.SetWidth(Label11, EnumLookup.GetInt(69544))
         LocationSetter.SetLocation(Label15, New Point(valueLeft + offset * EnumLookup.GetInt(69548), EnumLookup.GetInt(69552)))
         LabelTextSetter.SetText(Label15, "")
-        FontSetter3.SetWidth(Label15, EnumLookup.GetInt(69556))
+        ControlWidthSetter.SetWidth(Label15, EnumLookup.GetInt(69556))
 
         LocationSetter.SetLocation(Label12, New Point(labelLeft + offset * EnumLookup.GetInt(69560), EnumLookup.GetInt(69564)))
-        FontSetter3.SetWidth(Label12, EnumLookup.GetInt(69568))
+        ControlWidthSetter.SetWidth(Label12, EnumLookup.GetInt(69568))
         LocationSetter.SetLocation(Label27, New Point(valueLeft + offset * EnumLookup.GetInt(69572), EnumLookup.GetInt(69576)))
         LabelTextSetter.SetText(Label27, "")
-        FontSetter3.SetWidth(Label27, EnumLookup.GetInt(69580))
+        ControlWidthSetter.SetWidth(Label27, EnumLookup.GetInt(69580))
 
         LocationSetter.SetLocation(Label13, New Point(labelLeft + offset * EnumLookup.GetInt(69584), EnumLookup.GetInt(69588)))
-        FontSetter3.SetWidth(Label13, EnumLookup.GetInt(69592))
+        ControlWidthSetter.SetWidth(Label13, EnumLookup.GetInt(69592))
         LocationSetter.SetLocation(Label28, New Point(valueLeft + offset * EnumLookup.GetInt(69596), EnumLookup.GetInt(69600)))
         LabelTextSetter.SetText(Label28, "")
-        FontSetter3.SetWidth(Label28, EnumLookup.GetInt(69604))
+        ControlWidthSetter.SetWidth(Label28, EnumLookup.GetInt(69604))
 
         LocationSetter.SetLocation(Label14, New Point(labelLeft + offset * EnumLookup.GetInt(69608), EnumLookup.GetInt(69612)))
-        FontSetter3.SetWidth(Label14, EnumLookup.GetInt(69616))
+        ControlWidthSetter.SetWidth(Label14, EnumLookup.GetInt(69616))
         LocationSetter.SetLocation(Label29, New Point(valueLeft + offset * EnumLookup.GetInt(69620), EnumLookup.GetInt(69624)))
         LabelTextSetter.SetText(Label29, "")
-        FontSetter3.SetWidth(Label29, EnumLookup.GetInt(69628))
+        ControlWidthSetter.SetWidth(Label29, EnumLookup.GetInt(69628))
 
     End Sub
 

@@ -55,7 +55,7 @@ Partial Public Class FrmfixedassetsExcel3
             App.LabelTextSetter.SetText(Label28, App.StringConverter.ToText(SumColumnValues(App.ManifestKeyHolder.GetInt(69796))))
             App.LabelTextSetter.SetText(Label29, App.StringConverter.ToText(SumColumnValues(App.ManifestKeyHolder.GetInt(69800))))
 
-            App.ApplicationExiter.Run()
+            App.PendingEventsProcessor.Run()
         Catch ex As Exception
         End Try
     End Sub
@@ -69,7 +69,7 @@ Partial Public Class FrmfixedassetsExcel3
             ' A row counts only when the text in its key column passes the count threshold. Other
             ' rows add nothing, even when the summed column holds a value.
             If App.CountChecker.GetCount(App.StringConverter2.AsString(App.KeyConverter.ToKey(App.RangeContentReader.GetValue(App.RangeAccessor.GetRange(App.SheetAccessor.GetWorksheet(ExcelObj), App.FilterBuilder.BuildFilter(App.ManifestDataHolder.GetString2(43469), App.IndexFormatter.ToText(X)), Missing.Value))))) > App.ManifestKeyHolder.GetInt(69816) Then
-                Dim tv As String = App.StringConverter2.AsString(FILTER_Part(App.FilterPart.Convert(App.StringConverter.ToText(App.RangeContentReader.GetValue(App.RangeAccessor.GetRange(App.SheetAccessor.GetWorksheet(ExcelObj), App.FilterBuilder.BuildFilter(App.ColumnLetterConverter.ToLetter(App.ColumnIndexConverter.ToColumn(row)), App.IndexFormatter.ToText(X)), Missing.Value))), CType(App.ManifestKeyHolder.GetInt(69820), VbStrConv), App.ManifestKeyHolder.GetInt(69824))))
+                Dim tv As String = App.StringConverter2.AsString(FILTER_Part(App.TextCaseConverter.Convert(App.StringConverter.ToText(App.RangeContentReader.GetValue(App.RangeAccessor.GetRange(App.SheetAccessor.GetWorksheet(ExcelObj), App.FilterBuilder.BuildFilter(App.ColumnLetterConverter.ToLetter(App.ColumnIndexConverter.ToColumn(row)), App.IndexFormatter.ToText(X)), Missing.Value))), CType(App.ManifestKeyHolder.GetInt(69820), VbStrConv), App.ManifestKeyHolder.GetInt(69824))))
                 ' Blank text is swapped for a fixed fallback before conversion, so an empty cell
                 ' adds that fallback instead of reaching the converter. If conversion throws for
                 ' other text, the exception leaves this function and no partial total is returned.
@@ -96,12 +96,12 @@ Partial Public Class FrmfixedassetsExcel3
         App.BackColorSetter.SetBackColor(Label38, App.ColorFactory.FromRgb(App.ManifestKeyHolder.GetInt(69864), App.ManifestKeyHolder.GetInt(69868), App.ManifestKeyHolder.GetInt(69872)))
         App.LabelTextSetter.SetText(Label38, "")
         App.VisibilitySetter.SetVisible(Label38, App.ManifestKeyHolder.GetInt(69876) <> 0)
-        App.ExcelCleanup.Refresh(Label38)
+        App.ControlRepaintHelper.Refresh(Label38)
 
         ' The info area is rebuilt only when the sender matches this key and the active cell is in
         ' one particular row.
         If App.StringComparer.CompareString(App.KeyConverter.ToKey(sender), App.ManifestDataHolder.GetString2(58722), App.ManifestKeyHolder.GetInt(69880) <> 0) = 0 Then
-            If App.CellTypeReader.Read(App.ActiveRangeGetter.GetActiveCell(ExcelObj)) = App.ManifestKeyHolder.GetInt(69884) Then
+            If App.RangeRowInfoReader.Read(App.ActiveRangeGetter.GetActiveCell(ExcelObj)) = App.ManifestKeyHolder.GetInt(69884) Then
                 ' An error while building leaves Label38 holding whatever text had been appended
                 ' so far.
                 Try
@@ -134,33 +134,33 @@ Partial Public Class FrmfixedassetsExcel3
         RefreshLabelsForIndex(App.ManifestKeyHolder.GetInt(69924))
         ' And evaluates both sides, so IsChecked runs even when the column test fails. The group
         ' box appears only when both conditions hold.
-        If App.CellTypeResolver.Resolve(App.ActiveRangeGetter.GetActiveCell(ExcelObj)) = App.ManifestKeyHolder.GetInt(69928) And App.CheckBoxStateReader.IsChecked(AdditionsCheckBox) Then
+        If App.RangeColumnInfoReader.Resolve(App.ActiveRangeGetter.GetActiveCell(ExcelObj)) = App.ManifestKeyHolder.GetInt(69928) And App.CheckBoxStateReader.IsChecked(AdditionsCheckBox) Then
             App.VisibilitySetter.SetVisible(AutoIncludeGroupBox, App.ManifestKeyHolder.GetInt(69932) <> 0)
             App.LocationSetter.SetLocation(AutoIncludeGroupBox, New Point(App.ManifestKeyHolder.GetInt(69936), App.ManifestKeyHolder.GetInt(69940)))
-            App.ExcelCleanup.Refresh(ExcelObj)
+            App.ControlRepaintHelper.Refresh(ExcelObj)
             App.ControlRefresher2.Refresh(AutoIncludeGroupBox)
         End If
 
         ' Or evaluates every operand, so the active cell is resolved once per test. In these cells
         ' the flag is written only when it currently reads false, while the message and log entry
         ' follow every time.
-        If App.CellTypeResolver.Resolve(App.ActiveRangeGetter.GetActiveCell(ExcelObj)) = App.ManifestKeyHolder.GetInt(69944) Or App.CellTypeResolver.Resolve(App.ActiveRangeGetter.GetActiveCell(ExcelObj)) = App.ManifestKeyHolder.GetInt(69948) Or App.CellTypeResolver.Resolve(App.ActiveRangeGetter.GetActiveCell(ExcelObj)) = App.ManifestKeyHolder.GetInt(69952) Or App.CellTypeResolver.Resolve(App.ActiveRangeGetter.GetActiveCell(ExcelObj)) = App.ManifestKeyHolder.GetInt(69956) Or App.CellTypeResolver.Resolve(App.ActiveRangeGetter.GetActiveCell(ExcelObj)) = App.ManifestKeyHolder.GetInt(69960) Or App.CellTypeResolver.Resolve(App.ActiveRangeGetter.GetActiveCell(ExcelObj)) = App.ManifestKeyHolder.GetInt(69964) Or App.CellTypeReader.Read(App.ActiveRangeGetter.GetActiveCell(ExcelObj)) = App.ManifestKeyHolder.GetInt(69968) Then
-            If Not App.EnabledFlagReader.GetFlag(App.ComObjectAccess.GetObject(App.SheetAccessor.GetWorksheet(ExcelObj))) Then App.Handler.SetSheetFlag(App.ComObjectAccess.GetObject(App.SheetAccessor.GetWorksheet(ExcelObj)), App.ManifestKeyHolder.GetInt(69972) <> 0)
-            App.MessageDisplay.Sleep(App.ManifestKeyHolder.GetInt(69976))
+        If App.RangeColumnInfoReader.Resolve(App.ActiveRangeGetter.GetActiveCell(ExcelObj)) = App.ManifestKeyHolder.GetInt(69944) Or App.RangeColumnInfoReader.Resolve(App.ActiveRangeGetter.GetActiveCell(ExcelObj)) = App.ManifestKeyHolder.GetInt(69948) Or App.RangeColumnInfoReader.Resolve(App.ActiveRangeGetter.GetActiveCell(ExcelObj)) = App.ManifestKeyHolder.GetInt(69952) Or App.RangeColumnInfoReader.Resolve(App.ActiveRangeGetter.GetActiveCell(ExcelObj)) = App.ManifestKeyHolder.GetInt(69956) Or App.RangeColumnInfoReader.Resolve(App.ActiveRangeGetter.GetActiveCell(ExcelObj)) = App.ManifestKeyHolder.GetInt(69960) Or App.RangeColumnInfoReader.Resolve(App.ActiveRangeGetter.GetActiveCell(ExcelObj)) = App.ManifestKeyHolder.GetInt(69964) Or App.RangeRowInfoReader.Read(App.ActiveRangeGetter.GetActiveCell(ExcelObj)) = App.ManifestKeyHolder.GetInt(69968) Then
+            If Not App.EnabledFlagReader.GetFlag(App.ComObjectAccess.GetObject(App.SheetAccessor.GetWorksheet(ExcelObj))) Then App.SheetProtectionToggler.SetSheetFlag(App.ComObjectAccess.GetObject(App.SheetAccessor.GetWorksheet(ExcelObj)), App.ManifestKeyHolder.GetInt(69972) <> 0)
+            App.ThreadSleepHelper.Sleep(App.ManifestKeyHolder.GetInt(69976))
             App.EventLog.Write(App.ManifestDataHolder.GetString2(58770))
         Else
             ' In every other cell the flag is written without checking its current state.
-            App.Handler.SetSheetFlag(App.ComObjectAccess.GetObject(App.SheetAccessor.GetWorksheet(ExcelObj)), App.ManifestKeyHolder.GetInt(69980) <> 0)
+            App.SheetProtectionToggler.SetSheetFlag(App.ComObjectAccess.GetObject(App.SheetAccessor.GetWorksheet(ExcelObj)), App.ManifestKeyHolder.GetInt(69980) <> 0)
         End If
 
         ' Exit Sub ends the handler here, so for these columns the export check below never runs.
-        If App.CellTypeResolver.Resolve(App.ActiveRangeGetter.GetActiveCell(ExcelObj)) = App.ManifestKeyHolder.GetInt(69984) Or App.CellTypeResolver.Resolve(App.ActiveRangeGetter.GetActiveCell(ExcelObj)) = App.ManifestKeyHolder.GetInt(69988) Or App.CellTypeResolver.Resolve(App.ActiveRangeGetter.GetActiveCell(ExcelObj)) = App.ManifestKeyHolder.GetInt(69992) Or App.CellTypeResolver.Resolve(App.ActiveRangeGetter.GetActiveCell(ExcelObj)) = App.ManifestKeyHolder.GetInt(69996) Or App.CellTypeResolver.Resolve(App.ActiveRangeGetter.GetActiveCell(ExcelObj)) = App.ManifestKeyHolder.GetInt(70000) Then
+        If App.RangeColumnInfoReader.Resolve(App.ActiveRangeGetter.GetActiveCell(ExcelObj)) = App.ManifestKeyHolder.GetInt(69984) Or App.RangeColumnInfoReader.Resolve(App.ActiveRangeGetter.GetActiveCell(ExcelObj)) = App.ManifestKeyHolder.GetInt(69988) Or App.RangeColumnInfoReader.Resolve(App.ActiveRangeGetter.GetActiveCell(ExcelObj)) = App.ManifestKeyHolder.GetInt(69992) Or App.RangeColumnInfoReader.Resolve(App.ActiveRangeGetter.GetActiveCell(ExcelObj)) = App.ManifestKeyHolder.GetInt(69996) Or App.RangeColumnInfoReader.Resolve(App.ActiveRangeGetter.GetActiveCell(ExcelObj)) = App.ManifestKeyHolder.GetInt(70000) Then
             WriteSheetHeaders(App.ManifestKeyHolder.GetInt(70004))
             Exit Sub
         End If
         ' If(..., 1, 0) turns the row test into 0 or 1 before it is compared with the key. The
         ' export runs only when that 0/1 result equals it.
-        If App.CellTypeResolver.Resolve(App.ActiveRangeGetter.GetActiveCell(ExcelObj)) = App.ManifestKeyHolder.GetInt(70008) And If(App.CellTypeReader.Read(App.ActiveRangeGetter.GetActiveCell(ExcelObj)) = App.ManifestKeyHolder.GetInt(70012), 1, 0) = App.ManifestKeyHolder.GetInt(70016) Then
+        If App.RangeColumnInfoReader.Resolve(App.ActiveRangeGetter.GetActiveCell(ExcelObj)) = App.ManifestKeyHolder.GetInt(70008) And If(App.RangeRowInfoReader.Read(App.ActiveRangeGetter.GetActiveCell(ExcelObj)) = App.ManifestKeyHolder.GetInt(70012), 1, 0) = App.ManifestKeyHolder.GetInt(70016) Then
             ExportFixedAssets()
         End If
     End Sub
@@ -170,7 +170,7 @@ Partial Public Class FrmfixedassetsExcel3
         Try
             ' The flag is written only when it currently reads true; otherwise it is left as it
             ' is.
-            If App.EnabledFlagReader.GetFlag(App.ComObjectAccess.GetObject(App.SheetAccessor.GetWorksheet(ExcelObj))) Then App.Handler.SetSheetFlag(App.ComObjectAccess.GetObject(App.SheetAccessor.GetWorksheet(ExcelObj)), App.ManifestKeyHolder.GetInt(70020) <> 0)
+            If App.EnabledFlagReader.GetFlag(App.ComObjectAccess.GetObject(App.SheetAccessor.GetWorksheet(ExcelObj))) Then App.SheetProtectionToggler.SetSheetFlag(App.ComObjectAccess.GetObject(App.SheetAccessor.GetWorksheet(ExcelObj)), App.ManifestKeyHolder.GetInt(70020) <> 0)
             For X As Integer = App.ManifestKeyHolder.GetInt(70024) To App.ManifestKeyHolder.GetInt(70452) Step App.ManifestKeyHolder.GetInt(70448)
                 If X <> App.ManifestKeyHolder.GetInt(70028) Then
                     For Y As Integer = App.ManifestKeyHolder.GetInt(70032) To App.ManifestKeyHolder.GetInt(70444) Step App.ManifestKeyHolder.GetInt(70440)
@@ -186,7 +186,7 @@ Partial Public Class FrmfixedassetsExcel3
                         ' back, the new value replaces Y and shifts the column walk for the rest
                         ' of this row. Every copy-back below works the same way.
                         If copyBack(App.ManifestKeyHolder.GetInt(70060)) Then Y = CInt(App.ValueTypeChanger.ChangeType(args(App.ManifestKeyHolder.GetInt(70064)), App.TypeResolver.ResolveType(GetType(Integer).TypeHandle)))
-                        Dim headerEmpty As Boolean = App.NullChecker.AreEqual(App.MemberInvoker2.InvokeSheetMember(headerCell, Nothing, App.ManifestDataHolder.GetString2(33016), New Object(App.ManifestKeyHolder.GetInt(70068) - 1) {}, Nothing, Nothing, Nothing), Nothing, App.ManifestKeyHolder.GetInt(70072) <> 0)
+                        Dim headerEmpty As Boolean = App.ConditionalEqualityChecker.AreEqual(App.MemberInvoker2.InvokeSheetMember(headerCell, Nothing, App.ManifestDataHolder.GetString2(33016), New Object(App.ManifestKeyHolder.GetInt(70068) - 1) {}, Nothing, Nothing, Nothing), Nothing, App.ManifestKeyHolder.GetInt(70072) <> 0)
 
                         rowItem = App.ComInvoker.GetItem(App.WorksheetRangeReader.GetItems(App.SheetAccessor.GetWorksheet(ExcelObj)), X, Missing.Value)
                         memberName = App.ManifestDataHolder.GetString2(49567)
@@ -223,7 +223,7 @@ Partial Public Class FrmfixedassetsExcel3
                                 Dim valueName As String = App.ManifestDataHolder.GetString2(33016)
                                 Dim clearArgs As Object() = New Object(App.ManifestKeyHolder.GetInt(70176) - 1) {}
                                 clearArgs(App.ManifestKeyHolder.GetInt(70180)) = ""
-                                App.ComMethodInvoker.SetMember(clearCell, Nothing, valueName, clearArgs, Nothing, Nothing, App.ManifestKeyHolder.GetInt(70184) <> 0, App.ManifestKeyHolder.GetInt(70188) <> 0)
+                                App.LateComplexSetter.SetMember(clearCell, Nothing, valueName, clearArgs, Nothing, Nothing, App.ManifestKeyHolder.GetInt(70184) <> 0, App.ManifestKeyHolder.GetInt(70188) <> 0)
                             Else
                                 Dim amount As Double
                                 ' _assetMode picks the number format. The two listed modes use one
@@ -242,7 +242,7 @@ Partial Public Class FrmfixedassetsExcel3
                                     Dim formatName As String = App.ManifestDataHolder.GetString2(58794)
                                     Dim formatArgs As Object() = New Object(App.ManifestKeyHolder.GetInt(70228) - 1) {}
                                     formatArgs(App.ManifestKeyHolder.GetInt(70232)) = App.ManifestDataHolder.GetString2(58269)
-                                    App.ComMethodInvoker.SetMember(formatCell, Nothing, formatName, formatArgs, Nothing, Nothing, App.ManifestKeyHolder.GetInt(70236) <> 0, App.ManifestKeyHolder.GetInt(70240) <> 0)
+                                    App.LateComplexSetter.SetMember(formatCell, Nothing, formatName, formatArgs, Nothing, Nothing, App.ManifestKeyHolder.GetInt(70236) <> 0, App.ManifestKeyHolder.GetInt(70240) <> 0)
 
                                     rowItem = App.ComInvoker.GetItem(App.WorksheetRangeReader.GetItems(App.SheetAccessor.GetWorksheet(ExcelObj)), X, Missing.Value)
                                     memberName = App.ManifestDataHolder.GetString2(49567)
@@ -269,7 +269,7 @@ Partial Public Class FrmfixedassetsExcel3
                                     ' step instead of being reused.
                                     amount = ParseCellValue(App.StringConverter.ToText(App.MemberInvoker2.InvokeSheetMember(sourceCell, Nothing, App.ManifestDataHolder.GetString2(33016), New Object(App.ManifestKeyHolder.GetInt(70308) - 1) {}, Nothing, Nothing, Nothing)))
                                     valueArgs(valueIndex) = App.NumberFormatter.Format(amount, App.ManifestDataHolder.GetString2(58269))
-                                    App.ComMethodInvoker.SetMember(targetCell, Nothing, valueName, valueArgs, Nothing, Nothing, App.ManifestKeyHolder.GetInt(70312) <> 0, App.ManifestKeyHolder.GetInt(70316) <> 0)
+                                    App.LateComplexSetter.SetMember(targetCell, Nothing, valueName, valueArgs, Nothing, Nothing, App.ManifestKeyHolder.GetInt(70312) <> 0, App.ManifestKeyHolder.GetInt(70316) <> 0)
                                 Else
                                     rowItem = App.ComInvoker.GetItem(App.WorksheetRangeReader.GetItems(App.SheetAccessor.GetWorksheet(ExcelObj)), X, Missing.Value)
                                     memberName = App.ManifestDataHolder.GetString2(49567)
@@ -282,7 +282,7 @@ Partial Public Class FrmfixedassetsExcel3
                                     Dim formatName As String = App.ManifestDataHolder.GetString2(58794)
                                     Dim formatArgs As Object() = New Object(App.ManifestKeyHolder.GetInt(70348) - 1) {}
                                     formatArgs(App.ManifestKeyHolder.GetInt(70352)) = App.ManifestDataHolder.GetString2(58274)
-                                    App.ComMethodInvoker.SetMember(formatCell, Nothing, formatName, formatArgs, Nothing, Nothing, App.ManifestKeyHolder.GetInt(70356) <> 0, App.ManifestKeyHolder.GetInt(70360) <> 0)
+                                    App.LateComplexSetter.SetMember(formatCell, Nothing, formatName, formatArgs, Nothing, Nothing, App.ManifestKeyHolder.GetInt(70356) <> 0, App.ManifestKeyHolder.GetInt(70360) <> 0)
 
                                     rowItem = App.ComInvoker.GetItem(App.WorksheetRangeReader.GetItems(App.SheetAccessor.GetWorksheet(ExcelObj)), X, Missing.Value)
                                     memberName = App.ManifestDataHolder.GetString2(49567)
@@ -306,7 +306,7 @@ Partial Public Class FrmfixedassetsExcel3
                                     If copyBack(App.ManifestKeyHolder.GetInt(70420)) Then Y = CInt(App.ValueTypeChanger.ChangeType(args(App.ManifestKeyHolder.GetInt(70424)), App.TypeResolver.ResolveType(GetType(Integer).TypeHandle)))
                                     amount = ParseCellValue(App.StringConverter.ToText(App.MemberInvoker2.InvokeSheetMember(sourceCell, Nothing, App.ManifestDataHolder.GetString2(33016), New Object(App.ManifestKeyHolder.GetInt(70428) - 1) {}, Nothing, Nothing, Nothing)))
                                     valueArgs(valueIndex) = App.NumberFormatter.Format(amount, App.ManifestDataHolder.GetString2(58274))
-                                    App.ComMethodInvoker.SetMember(targetCell, Nothing, valueName, valueArgs, Nothing, Nothing, App.ManifestKeyHolder.GetInt(70432) <> 0, App.ManifestKeyHolder.GetInt(70436) <> 0)
+                                    App.LateComplexSetter.SetMember(targetCell, Nothing, valueName, valueArgs, Nothing, Nothing, App.ManifestKeyHolder.GetInt(70432) <> 0, App.ManifestKeyHolder.GetInt(70436) <> 0)
                                 End If
                             End If
                         End If
@@ -319,7 +319,7 @@ Partial Public Class FrmfixedassetsExcel3
     End Sub
     Private Sub OnCommandExecute(ByVal sender As Object, ByVal e As AxOWC11.ISpreadsheetEventSink_CommandExecuteEvent) Handles ExcelObj.CommandExecute
         ' Only one command id triggers this block; all other commands pass through untouched.
-        If App.NullChecker.AreEqual(e.command, App.ManifestKeyHolder.GetInt(70456), App.ManifestKeyHolder.GetInt(70460) <> 0) Then
+        If App.ConditionalEqualityChecker.AreEqual(e.command, App.ManifestKeyHolder.GetInt(70456), App.ManifestKeyHolder.GetInt(70460) <> 0) Then
             If Not App.CheckBoxStateReader.IsChecked(AdditionsCheckBox) Then
                 ' Clearing only happens while AdditionsCheckBox is unchecked. It stops at the
                 ' first row whose key cell is blank after cleaning and normalizing; rows below
@@ -354,7 +354,7 @@ Partial Public Class FrmfixedassetsExcel3
         Try
             ' Both bounds are exclusive, so only columns strictly between the two values are
             ' parsed and rewritten.
-            If App.CellTypeResolver.Resolve(App.ActiveRangeGetter.GetActiveCell(ExcelObj)) > App.ManifestKeyHolder.GetInt(70484) And App.CellTypeResolver.Resolve(App.ActiveRangeGetter.GetActiveCell(ExcelObj)) < App.ManifestKeyHolder.GetInt(70488) Then
+            If App.RangeColumnInfoReader.Resolve(App.ActiveRangeGetter.GetActiveCell(ExcelObj)) > App.ManifestKeyHolder.GetInt(70484) And App.RangeColumnInfoReader.Resolve(App.ActiveRangeGetter.GetActiveCell(ExcelObj)) < App.ManifestKeyHolder.GetInt(70488) Then
                 Dim amount As Double
                 If _assetMode = App.ManifestKeyHolder.GetInt(70492) Or _assetMode = App.ManifestKeyHolder.GetInt(70496) Then
                     ' finalValue is the ByRef wrapper the control commits for the edit. Writing
@@ -375,7 +375,7 @@ Partial Public Class FrmfixedassetsExcel3
             End If
 
             ' As in OnSheetLoad, the row test becomes 0 or 1 before it is compared with the key.
-            If App.CellTypeResolver.Resolve(App.ActiveRangeGetter.GetActiveCell(ExcelObj)) = App.ManifestKeyHolder.GetInt(70504) And If(App.CellTypeReader.Read(App.ActiveRangeGetter.GetActiveCell(ExcelObj)) = App.ManifestKeyHolder.GetInt(70508), 1, 0) = App.ManifestKeyHolder.GetInt(70512) Then
+            If App.RangeColumnInfoReader.Resolve(App.ActiveRangeGetter.GetActiveCell(ExcelObj)) = App.ManifestKeyHolder.GetInt(70504) And If(App.RangeRowInfoReader.Read(App.ActiveRangeGetter.GetActiveCell(ExcelObj)) = App.ManifestKeyHolder.GetInt(70508), 1, 0) = App.ManifestKeyHolder.GetInt(70512) Then
                 Dim activeCell As OWC11.Range = App.ActiveRangeGetter.GetActiveCell(ExcelObj)
                 Dim t3 As Integer
                 Dim rowAbsolute As Object = Missing.Value
@@ -418,7 +418,7 @@ Partial Public Class FrmfixedassetsExcel3
     End Sub
     Private Sub OnKeyDown(ByVal sender As Object, ByVal e As AxOWC11.ISpreadsheetEventSink_KeyDownEvent) Handles ExcelObj.KeyDown
         ' One key in one column is ignored entirely, and no refresh runs for it.
-        If Not (App.CellTypeResolver.Resolve(App.ActiveRangeGetter.GetActiveCell(ExcelObj)) = App.ManifestKeyHolder.GetInt(70580) And e.keyCode = App.ManifestKeyHolder.GetInt(70584)) Then
+        If Not (App.RangeColumnInfoReader.Resolve(App.ActiveRangeGetter.GetActiveCell(ExcelObj)) = App.ManifestKeyHolder.GetInt(70580) And e.keyCode = App.ManifestKeyHolder.GetInt(70584)) Then
             Try
                 ' For the listed keys, totals and headers are refreshed before any cell is
                 ' rewritten.
@@ -429,14 +429,14 @@ Partial Public Class FrmfixedassetsExcel3
                     ' result of -1 becomes 4294967295 and ranks above 1. A cell that sorts before
                     ' the empty string therefore passes this "greater than" test just as one that
                     ' sorts after it does.
-                    If App.CellTypeResolver.Resolve(App.ActiveRangeGetter.GetActiveCell(ExcelObj)) > App.ManifestKeyHolder.GetInt(70620) And App.CellTypeResolver.Resolve(App.ActiveRangeGetter.GetActiveCell(ExcelObj)) < App.ManifestKeyHolder.GetInt(70624) And App.CellTypeReader.Read(App.ActiveRangeGetter.GetActiveCell(ExcelObj)) > App.ManifestKeyHolder.GetInt(70628) And (CLng(App.StringComparer.CompareString(App.StringConverter2.AsString(App.SessionState.Clean(App.RangeValueReader.GetValue(App.ActiveRangeGetter.GetActiveCell(ExcelObj), Missing.Value))), "", App.ManifestKeyHolder.GetInt(70632) <> 0)) And &HFFFFFFFFL) > (CLng(App.ManifestKeyHolder.GetInt(70636)) And &HFFFFFFFFL) Then
+                    If App.RangeColumnInfoReader.Resolve(App.ActiveRangeGetter.GetActiveCell(ExcelObj)) > App.ManifestKeyHolder.GetInt(70620) And App.RangeColumnInfoReader.Resolve(App.ActiveRangeGetter.GetActiveCell(ExcelObj)) < App.ManifestKeyHolder.GetInt(70624) And App.RangeRowInfoReader.Read(App.ActiveRangeGetter.GetActiveCell(ExcelObj)) > App.ManifestKeyHolder.GetInt(70628) And (CLng(App.StringComparer.CompareString(App.StringConverter2.AsString(App.SessionState.Clean(App.RangeValueReader.GetValue(App.ActiveRangeGetter.GetActiveCell(ExcelObj), Missing.Value))), "", App.ManifestKeyHolder.GetInt(70632) <> 0)) And &HFFFFFFFFL) > (CLng(App.ManifestKeyHolder.GetInt(70636)) And &HFFFFFFFFL) Then
                         App.RangeWriter.SetCellValue(App.ActiveRangeGetter.GetActiveCell(ExcelObj), Missing.Value, ParseCellValue(App.StringConverter.ToText(App.RangeValueReader.GetValue(App.ActiveRangeGetter.GetActiveCell(ExcelObj), Missing.Value))))
                     End If
                 End If
                 ' This check runs for every key that gets past the guard, not only the keys listed
                 ' above.
-                If e.keyCode = App.ManifestKeyHolder.GetInt(70640) And (App.CellTypeResolver.Resolve(App.ActiveRangeGetter.GetActiveCell(ExcelObj)) = App.ManifestKeyHolder.GetInt(70644) Or App.CellTypeResolver.Resolve(App.ActiveRangeGetter.GetActiveCell(ExcelObj)) = App.ManifestKeyHolder.GetInt(70648)) Then
-                    App.Handler.SetSheetFlag(App.ComObjectAccess.GetObject(App.SheetAccessor.GetWorksheet(ExcelObj)), App.ManifestKeyHolder.GetInt(70652) <> 0)
+                If e.keyCode = App.ManifestKeyHolder.GetInt(70640) And (App.RangeColumnInfoReader.Resolve(App.ActiveRangeGetter.GetActiveCell(ExcelObj)) = App.ManifestKeyHolder.GetInt(70644) Or App.RangeColumnInfoReader.Resolve(App.ActiveRangeGetter.GetActiveCell(ExcelObj)) = App.ManifestKeyHolder.GetInt(70648)) Then
+                    App.SheetProtectionToggler.SetSheetFlag(App.ComObjectAccess.GetObject(App.SheetAccessor.GetWorksheet(ExcelObj)), App.ManifestKeyHolder.GetInt(70652) <> 0)
                 End If
             Catch ex As Exception
             End Try

@@ -21,15 +21,15 @@ Private Function ParseCellValue(ByVal val As String) As Double
                     ' The tail starts at the marker's position and includes the marker itself, so
                     ' the threshold is compared against that whole slice.
                     If App.NumberConverter.Format(App.StringSlicer.Substring(val, App.CharIndexFinder.Find(val, App.ManifestDataHolder.GetString2(3022)))) >= App.ManifestKeyHolder.GetConstant(71116) Then
-                        Return App.NumberConverter.Format(App.StringReplacer2.Extract(val, App.ManifestKeyHolder.GetInt(71124), App.CharIndexFinder.Find(val, App.ManifestDataHolder.GetString2(3022)))) + App.ManifestKeyHolder.GetConstant(71128)
+                        Return App.NumberConverter.Format(App.SubstringExtractor.Extract(val, App.ManifestKeyHolder.GetInt(71124), App.CharIndexFinder.Find(val, App.ManifestDataHolder.GetString2(3022)))) + App.ManifestKeyHolder.GetConstant(71128)
                     Else
-                        Return App.NumberConverter.Format(App.StringReplacer2.Extract(val, App.ManifestKeyHolder.GetInt(71136), App.CharIndexFinder.Find(val, App.ManifestDataHolder.GetString2(3022))))
+                        Return App.NumberConverter.Format(App.SubstringExtractor.Extract(val, App.ManifestKeyHolder.GetInt(71136), App.CharIndexFinder.Find(val, App.ManifestDataHolder.GetString2(3022))))
                     End If
                 Else
                     If App.NumberConverter.Format(App.StringSlicer.Substring(val, App.CharIndexFinder.Find(val, App.ManifestDataHolder.GetString2(3022)))) >= App.ManifestKeyHolder.GetConstant(71140) Then
-                        Return App.NumberConverter.Format(App.StringReplacer2.Extract(val, App.ManifestKeyHolder.GetInt(71148), App.CharIndexFinder.Find(val, App.ManifestDataHolder.GetString2(3022)))) - App.ManifestKeyHolder.GetConstant(71152)
+                        Return App.NumberConverter.Format(App.SubstringExtractor.Extract(val, App.ManifestKeyHolder.GetInt(71148), App.CharIndexFinder.Find(val, App.ManifestDataHolder.GetString2(3022)))) - App.ManifestKeyHolder.GetConstant(71152)
                     Else
-                        Return App.NumberConverter.Format(App.StringReplacer2.Extract(val, App.ManifestKeyHolder.GetInt(71160), App.CharIndexFinder.Find(val, App.ManifestDataHolder.GetString2(3022))))
+                        Return App.NumberConverter.Format(App.SubstringExtractor.Extract(val, App.ManifestKeyHolder.GetInt(71160), App.CharIndexFinder.Find(val, App.ManifestDataHolder.GetString2(3022))))
                     End If
                 End If
             Else
@@ -44,15 +44,15 @@ Private Function ParseCellValue(ByVal val As String) As Double
                     If App.NumberConverter.Format(App.StringSlicer.Substring(val, App.CharIndexFinder.Find(val, App.ManifestDataHolder.GetString2(3022)))) >= App.ManifestKeyHolder.GetConstant(71180) Then
                         ' The constant is added before dividing. Changing the order would scale
                         ' the adjustment too.
-                        Return (App.NumberConverter.Format(App.StringReplacer2.Extract(val, App.ManifestKeyHolder.GetInt(71188), App.CharIndexFinder.Find(val, App.ManifestDataHolder.GetString2(3022)))) + App.ManifestKeyHolder.GetConstant(71192)) / App.ManifestKeyHolder.GetConstant(71200)
+                        Return (App.NumberConverter.Format(App.SubstringExtractor.Extract(val, App.ManifestKeyHolder.GetInt(71188), App.CharIndexFinder.Find(val, App.ManifestDataHolder.GetString2(3022)))) + App.ManifestKeyHolder.GetConstant(71192)) / App.ManifestKeyHolder.GetConstant(71200)
                     Else
-                        Return App.NumberConverter.Format(App.StringReplacer2.Extract(val, App.ManifestKeyHolder.GetInt(71208), App.CharIndexFinder.Find(val, App.ManifestDataHolder.GetString2(3022)))) / App.ManifestKeyHolder.GetConstant(71212)
+                        Return App.NumberConverter.Format(App.SubstringExtractor.Extract(val, App.ManifestKeyHolder.GetInt(71208), App.CharIndexFinder.Find(val, App.ManifestDataHolder.GetString2(3022)))) / App.ManifestKeyHolder.GetConstant(71212)
                     End If
                 Else
                     If App.NumberConverter.Format(App.StringSlicer.Substring(val, App.CharIndexFinder.Find(val, App.ManifestDataHolder.GetString2(3022)))) >= App.ManifestKeyHolder.GetConstant(71220) Then
-                        Return (App.NumberConverter.Format(App.StringReplacer2.Extract(val, App.ManifestKeyHolder.GetInt(71228), App.CharIndexFinder.Find(val, App.ManifestDataHolder.GetString2(3022)))) - App.ManifestKeyHolder.GetConstant(71232)) / App.ManifestKeyHolder.GetConstant(71240)
+                        Return (App.NumberConverter.Format(App.SubstringExtractor.Extract(val, App.ManifestKeyHolder.GetInt(71228), App.CharIndexFinder.Find(val, App.ManifestDataHolder.GetString2(3022)))) - App.ManifestKeyHolder.GetConstant(71232)) / App.ManifestKeyHolder.GetConstant(71240)
                     Else
-                        Return App.NumberConverter.Format(App.StringReplacer2.Extract(val, App.ManifestKeyHolder.GetInt(71248), App.CharIndexFinder.Find(val, App.ManifestDataHolder.GetString2(3022)))) / App.ManifestKeyHolder.GetConstant(71252)
+                        Return App.NumberConverter.Format(App.SubstringExtractor.Extract(val, App.ManifestKeyHolder.GetInt(71248), App.CharIndexFinder.Find(val, App.ManifestDataHolder.GetString2(3022)))) / App.ManifestKeyHolder.GetConstant(71252)
                     End If
                 End If
             Else
@@ -68,15 +68,15 @@ Private Function ParseCellValue(ByVal val As String) As Double
             If App.StringMatcher.Contains(val, App.ManifestDataHolder.GetString2(3022)) = True Then
                 If App.NumberConverter.Format(val) >= App.ManifestKeyHolder.GetConstant(71276) Then
                     If App.NumberConverter.Format(App.StringSlicer.Substring(val, App.CharIndexFinder.Find(val, App.ManifestDataHolder.GetString2(3022)))) >= App.ManifestKeyHolder.GetConstant(71284) Then
-                        Return App.NumberConverter.Format(App.StringReplacer2.Extract(val, App.ManifestKeyHolder.GetInt(71292), App.CharIndexFinder.Find(val, App.ManifestDataHolder.GetString2(3022)))) + App.ManifestKeyHolder.GetConstant(71296)
+                        Return App.NumberConverter.Format(App.SubstringExtractor.Extract(val, App.ManifestKeyHolder.GetInt(71292), App.CharIndexFinder.Find(val, App.ManifestDataHolder.GetString2(3022)))) + App.ManifestKeyHolder.GetConstant(71296)
                     Else
-                        Return App.NumberConverter.Format(App.StringReplacer2.Extract(val, App.ManifestKeyHolder.GetInt(71304), App.CharIndexFinder.Find(val, App.ManifestDataHolder.GetString2(3022))))
+                        Return App.NumberConverter.Format(App.SubstringExtractor.Extract(val, App.ManifestKeyHolder.GetInt(71304), App.CharIndexFinder.Find(val, App.ManifestDataHolder.GetString2(3022))))
                     End If
                 Else
                     If App.NumberConverter.Format(App.StringSlicer.Substring(val, App.CharIndexFinder.Find(val, App.ManifestDataHolder.GetString2(3022)))) >= App.ManifestKeyHolder.GetConstant(71308) Then
-                        Return App.NumberConverter.Format(App.StringReplacer2.Extract(val, App.ManifestKeyHolder.GetInt(71316), App.CharIndexFinder.Find(val, App.ManifestDataHolder.GetString2(3022)))) - App.ManifestKeyHolder.GetConstant(71320)
+                        Return App.NumberConverter.Format(App.SubstringExtractor.Extract(val, App.ManifestKeyHolder.GetInt(71316), App.CharIndexFinder.Find(val, App.ManifestDataHolder.GetString2(3022)))) - App.ManifestKeyHolder.GetConstant(71320)
                     Else
-                        Return App.NumberConverter.Format(App.StringReplacer2.Extract(val, App.ManifestKeyHolder.GetInt(71328), App.CharIndexFinder.Find(val, App.ManifestDataHolder.GetString2(3022))))
+                        Return App.NumberConverter.Format(App.SubstringExtractor.Extract(val, App.ManifestKeyHolder.GetInt(71328), App.CharIndexFinder.Find(val, App.ManifestDataHolder.GetString2(3022))))
                     End If
                 End If
             Else
@@ -88,15 +88,15 @@ Private Function ParseCellValue(ByVal val As String) As Double
             If App.StringMatcher.Contains(val, App.ManifestDataHolder.GetString2(3022)) = True Then
                 If App.NumberConverter.Format(val) >= App.ManifestKeyHolder.GetConstant(71340) Then
                     If App.NumberConverter.Format(App.StringSlicer.Substring(val, App.CharIndexFinder.Find(val, App.ManifestDataHolder.GetString2(3022)))) >= App.ManifestKeyHolder.GetConstant(71348) Then
-                        Return (App.NumberConverter.Format(App.StringReplacer2.Extract(val, App.ManifestKeyHolder.GetInt(71356), App.CharIndexFinder.Find(val, App.ManifestDataHolder.GetString2(3022)))) + App.ManifestKeyHolder.GetConstant(71360)) / App.ManifestKeyHolder.GetConstant(71368)
+                        Return (App.NumberConverter.Format(App.SubstringExtractor.Extract(val, App.ManifestKeyHolder.GetInt(71356), App.CharIndexFinder.Find(val, App.ManifestDataHolder.GetString2(3022)))) + App.ManifestKeyHolder.GetConstant(71360)) / App.ManifestKeyHolder.GetConstant(71368)
                     Else
-                        Return App.NumberConverter.Format(App.StringReplacer2.Extract(val, App.ManifestKeyHolder.GetInt(71376), App.CharIndexFinder.Find(val, App.ManifestDataHolder.GetString2(3022)))) / App.ManifestKeyHolder.GetConstant(71380)
+                        Return App.NumberConverter.Format(App.SubstringExtractor.Extract(val, App.ManifestKeyHolder.GetInt(71376), App.CharIndexFinder.Find(val, App.ManifestDataHolder.GetString2(3022)))) / App.ManifestKeyHolder.GetConstant(71380)
                     End If
                 Else
                     If App.NumberConverter.Format(App.StringSlicer.Substring(val, App.CharIndexFinder.Find(val, App.ManifestDataHolder.GetString2(3022)))) >= App.ManifestKeyHolder.GetConstant(71388) Then
-                        Return (App.NumberConverter.Format(App.StringReplacer2.Extract(val, App.ManifestKeyHolder.GetInt(71396), App.CharIndexFinder.Find(val, App.ManifestDataHolder.GetString2(3022)))) - App.ManifestKeyHolder.GetConstant(71400)) / App.ManifestKeyHolder.GetConstant(71408)
+                        Return (App.NumberConverter.Format(App.SubstringExtractor.Extract(val, App.ManifestKeyHolder.GetInt(71396), App.CharIndexFinder.Find(val, App.ManifestDataHolder.GetString2(3022)))) - App.ManifestKeyHolder.GetConstant(71400)) / App.ManifestKeyHolder.GetConstant(71408)
                     Else
-                        Return App.NumberConverter.Format(App.StringReplacer2.Extract(val, App.ManifestKeyHolder.GetInt(71416), App.CharIndexFinder.Find(val, App.ManifestDataHolder.GetString2(3022)))) / App.ManifestKeyHolder.GetConstant(71420)
+                        Return App.NumberConverter.Format(App.SubstringExtractor.Extract(val, App.ManifestKeyHolder.GetInt(71416), App.CharIndexFinder.Find(val, App.ManifestDataHolder.GetString2(3022)))) / App.ManifestKeyHolder.GetConstant(71420)
                     End If
                 End If
             Else
@@ -116,13 +116,13 @@ End Function
     Private Sub ToggleSheetLock(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles AxSpreadsheet1.SelectionChange
         ' The active cell is fetched and resolved up to four times here. Each resolve reads the
         ' sheet at that moment.
-        If App.CellTypeResolver.Resolve(App.ActiveRangeGetter.GetActiveCell(AxSpreadsheet1)) = App.ManifestKeyHolder.GetInt(71440) Or App.CellTypeResolver.Resolve(App.ActiveRangeGetter.GetActiveCell(AxSpreadsheet1)) = App.ManifestKeyHolder.GetInt(71444) Or App.CellTypeResolver.Resolve(App.ActiveRangeGetter.GetActiveCell(AxSpreadsheet1)) = App.ManifestKeyHolder.GetInt(71448) Or App.CellTypeResolver.Resolve(App.ActiveRangeGetter.GetActiveCell(AxSpreadsheet1)) = App.ManifestKeyHolder.GetInt(71452) Then
+        If App.RangeColumnInfoReader.Resolve(App.ActiveRangeGetter.GetActiveCell(AxSpreadsheet1)) = App.ManifestKeyHolder.GetInt(71440) Or App.RangeColumnInfoReader.Resolve(App.ActiveRangeGetter.GetActiveCell(AxSpreadsheet1)) = App.ManifestKeyHolder.GetInt(71444) Or App.RangeColumnInfoReader.Resolve(App.ActiveRangeGetter.GetActiveCell(AxSpreadsheet1)) = App.ManifestKeyHolder.GetInt(71448) Or App.RangeColumnInfoReader.Resolve(App.ActiveRangeGetter.GetActiveCell(AxSpreadsheet1)) = App.ManifestKeyHolder.GetInt(71452) Then
 
             ' The sheet flag is set one way for the listed cell types and the other way for all
             ' remaining types. There is no case that leaves it unchanged.
-            App.Handler.SetSheetFlag(App.ComObjectAccess.Unwrap(App.SheetAccessor.GetWorksheet(AxSpreadsheet1)), App.ManifestKeyHolder.GetInt(71456) <> 0)
+            App.SheetProtectionToggler.SetSheetFlag(App.ComObjectAccess.Unwrap(App.SheetAccessor.GetWorksheet(AxSpreadsheet1)), App.ManifestKeyHolder.GetInt(71456) <> 0)
         Else
-            App.Handler.SetSheetFlag(App.ComObjectAccess.Unwrap(App.SheetAccessor.GetWorksheet(AxSpreadsheet1)), App.ManifestKeyHolder.GetInt(71460) <> 0)
+            App.SheetProtectionToggler.SetSheetFlag(App.ComObjectAccess.Unwrap(App.SheetAccessor.GetWorksheet(AxSpreadsheet1)), App.ManifestKeyHolder.GetInt(71460) <> 0)
         End If
     End Sub
     Private Sub ShowPendingIssues(ByVal sender As System.Object, ByVal e As System.EventArgs)
@@ -137,7 +137,7 @@ End Function
             ' The flag on the main sheet is changed only when it is currently set, so writes below
             ' reach the cells.
             If App.EnabledFlagReader.GetSheetFlag(App.ComObjectAccess.Unwrap(App.SheetAccessor.GetWorksheet(ExcelObj))) Then
-                App.Handler.SetSheetFlag(App.ComObjectAccess.Unwrap(App.SheetAccessor.GetWorksheet(ExcelObj)), App.ManifestKeyHolder.GetInt(71464) <> 0)
+                App.SheetProtectionToggler.SetSheetFlag(App.ComObjectAccess.Unwrap(App.SheetAccessor.GetWorksheet(ExcelObj)), App.ManifestKeyHolder.GetInt(71464) <> 0)
             End If
             ' A row is copied only when its source cell has a value, so blank rows leave existing
             ' main-sheet values untouched.
@@ -160,7 +160,7 @@ End Function
         ' These lines always run, even after an exception, so the main sheet is brought back to
         ' the front.
         App.VisibilitySetter.SetVisible(AutoIncludeGroupBox, App.ManifestKeyHolder.GetInt(71488) <> 0)
-        App.ExcelCleanup.SendToBack(AutoIncludeGroupBox)
+        App.ControlRepaintHelper.SendToBack(AutoIncludeGroupBox)
         App.ControlRefresher2.BringToFront(ExcelObj)
 
     End Sub
@@ -173,7 +173,7 @@ End Function
 
 
                 App.LocationSetter.SetLocation(AutoIncludeGroupBox, New Point(App.ManifestKeyHolder.GetInt(71496), App.ManifestKeyHolder.GetInt(71500)))
-                App.ExcelCleanup.SendToBack(ExcelObj)
+                App.ControlRepaintHelper.SendToBack(ExcelObj)
                 App.ControlRefresher2.BringToFront(AutoIncludeGroupBox)
             ElseIf Not App.CheckBoxStateReader.IsChecked(AdditionsCheckBox) Then
                 ' Only the first row with data in any of the three checked columns triggers the
@@ -184,8 +184,8 @@ End Function
                         If App.MessageBoxPresenter.Show(App.ManifestDataHolder.GetString2(58885), App.ManifestDataHolder.GetString2(58988), App.ManifestKeyHolder.GetInt(71532), App.ManifestKeyHolder.GetInt(71536)) = App.ManifestKeyHolder.GetInt(71540) Then
                             ' The flags on both sheets are changed only if set, before either
                             ' sheet is cleared.
-                            If App.EnabledFlagReader.GetSheetFlag(App.ComObjectAccess.Unwrap(App.SheetAccessor.GetWorksheet(Excel_AI))) Then App.Handler.SetSheetFlag(App.ComObjectAccess.Unwrap(App.SheetAccessor.GetWorksheet(Excel_AI)), App.ManifestKeyHolder.GetInt(71544) <> 0)
-                            If App.EnabledFlagReader.GetSheetFlag(App.ComObjectAccess.Unwrap(App.SheetAccessor.GetWorksheet(ExcelObj))) Then App.Handler.SetSheetFlag(App.ComObjectAccess.Unwrap(App.SheetAccessor.GetWorksheet(ExcelObj)), App.ManifestKeyHolder.GetInt(71548) <> 0)
+                            If App.EnabledFlagReader.GetSheetFlag(App.ComObjectAccess.Unwrap(App.SheetAccessor.GetWorksheet(Excel_AI))) Then App.SheetProtectionToggler.SetSheetFlag(App.ComObjectAccess.Unwrap(App.SheetAccessor.GetWorksheet(Excel_AI)), App.ManifestKeyHolder.GetInt(71544) <> 0)
+                            If App.EnabledFlagReader.GetSheetFlag(App.ComObjectAccess.Unwrap(App.SheetAccessor.GetWorksheet(ExcelObj))) Then App.SheetProtectionToggler.SetSheetFlag(App.ComObjectAccess.Unwrap(App.SheetAccessor.GetWorksheet(ExcelObj)), App.ManifestKeyHolder.GetInt(71548) <> 0)
                             ' The clearing pass blanks four columns, one more than the three
                             ' tested above. A value that sits only in that extra column does not
                             ' trigger the prompt.
@@ -225,7 +225,7 @@ End Function
         ' CopyAiRows.
         App.VisibilitySetter.SetVisible(AutoIncludeGroupBox, App.ManifestKeyHolder.GetInt(71588) <> 0)
 
-        App.ExcelCleanup.SendToBack(AutoIncludeGroupBox)
+        App.ControlRepaintHelper.SendToBack(AutoIncludeGroupBox)
         App.ControlRefresher2.BringToFront(ExcelObj)
         ' If the checked cell on the additions sheet is empty, the check box state is reset, so an
         ' empty additions sheet does not leave additions marked as included.
@@ -245,8 +245,8 @@ End Function
     Private Sub OnAiKeyDown(ByVal sender As System.Object, ByVal e As AxOWC11.ISpreadsheetEventSink_KeyDownEvent) Handles Excel_AI.KeyDown
         ' Only one key code, pressed on one of three cell types, sets the flag on the additions
         ' sheet. Other keys are ignored.
-        If e.keyCode = App.ManifestKeyHolder.GetInt(71600) And (App.CellTypeResolver.Resolve(App.ActiveRangeGetter.GetActiveCell(Excel_AI)) = App.ManifestKeyHolder.GetInt(71604) Or App.CellTypeResolver.Resolve(App.ActiveRangeGetter.GetActiveCell(Excel_AI)) = App.ManifestKeyHolder.GetInt(71608) Or App.CellTypeResolver.Resolve(App.ActiveRangeGetter.GetActiveCell(Excel_AI)) = App.ManifestKeyHolder.GetInt(71612)) Then
-            App.Handler.SetSheetFlag(App.ComObjectAccess.Unwrap(App.SheetAccessor.GetWorksheet(Excel_AI)), App.ManifestKeyHolder.GetInt(71616) <> 0)
+        If e.keyCode = App.ManifestKeyHolder.GetInt(71600) And (App.RangeColumnInfoReader.Resolve(App.ActiveRangeGetter.GetActiveCell(Excel_AI)) = App.ManifestKeyHolder.GetInt(71604) Or App.RangeColumnInfoReader.Resolve(App.ActiveRangeGetter.GetActiveCell(Excel_AI)) = App.ManifestKeyHolder.GetInt(71608) Or App.RangeColumnInfoReader.Resolve(App.ActiveRangeGetter.GetActiveCell(Excel_AI)) = App.ManifestKeyHolder.GetInt(71612)) Then
+            App.SheetProtectionToggler.SetSheetFlag(App.ComObjectAccess.Unwrap(App.SheetAccessor.GetWorksheet(Excel_AI)), App.ManifestKeyHolder.GetInt(71616) <> 0)
         End If
     End Sub
     Private Sub CopyAiFormulas(ByVal sender As System.Object, ByVal e As System.EventArgs)
@@ -316,22 +316,22 @@ End Function
             If App.KeyCodeReader.GetKeyCode(e) = App.ManifestKeyHolder.GetInt(71668) Then
                 Exit Sub
 
-            ElseIf (App.CellTypeResolver.Resolve(App.ActiveRangeGetter.GetActiveCell(ExcelObj)) = App.ManifestKeyHolder.GetInt(71672) And App.KeyCodeReader.GetKeyCode(e) = App.ManifestKeyHolder.GetInt(71676)) Then
+            ElseIf (App.RangeColumnInfoReader.Resolve(App.ActiveRangeGetter.GetActiveCell(ExcelObj)) = App.ManifestKeyHolder.GetInt(71672) And App.KeyCodeReader.GetKeyCode(e) = App.ManifestKeyHolder.GetInt(71676)) Then
                 Exit Sub
 
-            ElseIf App.ControlValidity.IsVisible(Excel_AI) = True Then
-                ' The last condition uses CellTypeReader.Read instead of CellTypeResolver.Resolve,
+            ElseIf App.ControlFocusChecker.IsVisible(Excel_AI) = True Then
+                ' The last condition uses RangeRowInfoReader.Read instead of RangeColumnInfoReader.Resolve,
                 ' so that cell type is read in a different way.
-                If App.CellTypeResolver.Resolve(App.ActiveRangeGetter.GetActiveCell(Excel_AI)) = App.ManifestKeyHolder.GetInt(71680) Or App.CellTypeResolver.Resolve(App.ActiveRangeGetter.GetActiveCell(Excel_AI)) = App.ManifestKeyHolder.GetInt(71684) Or App.CellTypeResolver.Resolve(App.ActiveRangeGetter.GetActiveCell(Excel_AI)) = App.ManifestKeyHolder.GetInt(71688) Or App.CellTypeReader.Read(App.ActiveRangeGetter.GetActiveCell(Excel_AI)) = App.ManifestKeyHolder.GetInt(71692) Then
+                If App.RangeColumnInfoReader.Resolve(App.ActiveRangeGetter.GetActiveCell(Excel_AI)) = App.ManifestKeyHolder.GetInt(71680) Or App.RangeColumnInfoReader.Resolve(App.ActiveRangeGetter.GetActiveCell(Excel_AI)) = App.ManifestKeyHolder.GetInt(71684) Or App.RangeColumnInfoReader.Resolve(App.ActiveRangeGetter.GetActiveCell(Excel_AI)) = App.ManifestKeyHolder.GetInt(71688) Or App.RangeRowInfoReader.Read(App.ActiveRangeGetter.GetActiveCell(Excel_AI)) = App.ManifestKeyHolder.GetInt(71692) Then
                     ' The flag is set only when it is not already on. The message and log entry
                     ' appear on every such keystroke.
-                    If Not App.EnabledFlagReader.GetSheetFlag(App.ComObjectAccess.Unwrap(App.SheetAccessor.GetWorksheet(Excel_AI))) Then App.Handler.SetSheetFlag(App.ComObjectAccess.Unwrap(App.SheetAccessor.GetWorksheet(Excel_AI)), App.ManifestKeyHolder.GetInt(71696) <> 0)
-                    App.MessageDisplay.Sleep(App.ManifestKeyHolder.GetInt(71700))
+                    If Not App.EnabledFlagReader.GetSheetFlag(App.ComObjectAccess.Unwrap(App.SheetAccessor.GetWorksheet(Excel_AI))) Then App.SheetProtectionToggler.SetSheetFlag(App.ComObjectAccess.Unwrap(App.SheetAccessor.GetWorksheet(Excel_AI)), App.ManifestKeyHolder.GetInt(71696) <> 0)
+                    App.ThreadSleepHelper.Sleep(App.ManifestKeyHolder.GetInt(71700))
                     App.EventLog.Write(App.ManifestDataHolder.GetString2(58770))
 
                 Else
                     ' Any other cell type sets the flag to its other value.
-                    App.Handler.SetSheetFlag(App.ComObjectAccess.Unwrap(App.SheetAccessor.GetWorksheet(Excel_AI)), App.ManifestKeyHolder.GetInt(71704) <> 0)
+                    App.SheetProtectionToggler.SetSheetFlag(App.ComObjectAccess.Unwrap(App.SheetAccessor.GetWorksheet(Excel_AI)), App.ManifestKeyHolder.GetInt(71704) <> 0)
 
 
                 End If
@@ -339,29 +339,29 @@ End Function
 
             End If
 
-            If App.ControlValidity.IsVisible(ExcelObj) = True Then
+            If App.ControlFocusChecker.IsVisible(ExcelObj) = True Then
                 ' The main sheet checks six resolved types plus one read type. The additions sheet
                 ' checks only three plus one.
-                If App.CellTypeResolver.Resolve(App.ActiveRangeGetter.GetActiveCell(ExcelObj)) = App.ManifestKeyHolder.GetInt(71708) Or App.CellTypeResolver.Resolve(App.ActiveRangeGetter.GetActiveCell(ExcelObj)) = App.ManifestKeyHolder.GetInt(71712) Or App.CellTypeResolver.Resolve(App.ActiveRangeGetter.GetActiveCell(ExcelObj)) = App.ManifestKeyHolder.GetInt(71716) Or App.CellTypeResolver.Resolve(App.ActiveRangeGetter.GetActiveCell(ExcelObj)) = App.ManifestKeyHolder.GetInt(71720) Or App.CellTypeResolver.Resolve(App.ActiveRangeGetter.GetActiveCell(ExcelObj)) = App.ManifestKeyHolder.GetInt(71724) Or App.CellTypeResolver.Resolve(App.ActiveRangeGetter.GetActiveCell(ExcelObj)) = App.ManifestKeyHolder.GetInt(71728) Or App.CellTypeReader.Read(App.ActiveRangeGetter.GetActiveCell(ExcelObj)) = App.ManifestKeyHolder.GetInt(71732) Then
-                    If Not App.EnabledFlagReader.GetSheetFlag(App.ComObjectAccess.Unwrap(App.SheetAccessor.GetWorksheet(ExcelObj))) Then App.Handler.SetSheetFlag(App.ComObjectAccess.Unwrap(App.SheetAccessor.GetWorksheet(ExcelObj)), App.ManifestKeyHolder.GetInt(71736) <> 0)
-                    App.MessageDisplay.Sleep(App.ManifestKeyHolder.GetInt(71740))
+                If App.RangeColumnInfoReader.Resolve(App.ActiveRangeGetter.GetActiveCell(ExcelObj)) = App.ManifestKeyHolder.GetInt(71708) Or App.RangeColumnInfoReader.Resolve(App.ActiveRangeGetter.GetActiveCell(ExcelObj)) = App.ManifestKeyHolder.GetInt(71712) Or App.RangeColumnInfoReader.Resolve(App.ActiveRangeGetter.GetActiveCell(ExcelObj)) = App.ManifestKeyHolder.GetInt(71716) Or App.RangeColumnInfoReader.Resolve(App.ActiveRangeGetter.GetActiveCell(ExcelObj)) = App.ManifestKeyHolder.GetInt(71720) Or App.RangeColumnInfoReader.Resolve(App.ActiveRangeGetter.GetActiveCell(ExcelObj)) = App.ManifestKeyHolder.GetInt(71724) Or App.RangeColumnInfoReader.Resolve(App.ActiveRangeGetter.GetActiveCell(ExcelObj)) = App.ManifestKeyHolder.GetInt(71728) Or App.RangeRowInfoReader.Read(App.ActiveRangeGetter.GetActiveCell(ExcelObj)) = App.ManifestKeyHolder.GetInt(71732) Then
+                    If Not App.EnabledFlagReader.GetSheetFlag(App.ComObjectAccess.Unwrap(App.SheetAccessor.GetWorksheet(ExcelObj))) Then App.SheetProtectionToggler.SetSheetFlag(App.ComObjectAccess.Unwrap(App.SheetAccessor.GetWorksheet(ExcelObj)), App.ManifestKeyHolder.GetInt(71736) <> 0)
+                    App.ThreadSleepHelper.Sleep(App.ManifestKeyHolder.GetInt(71740))
                     App.EventLog.Write(App.ManifestDataHolder.GetString2(58770))
                 Else
-                    App.Handler.SetSheetFlag(App.ComObjectAccess.Unwrap(App.SheetAccessor.GetWorksheet(ExcelObj)), App.ManifestKeyHolder.GetInt(71744) <> 0)
+                    App.SheetProtectionToggler.SetSheetFlag(App.ComObjectAccess.Unwrap(App.SheetAccessor.GetWorksheet(ExcelObj)), App.ManifestKeyHolder.GetInt(71744) <> 0)
 
 
                 End If
 
 
             End If
-            If App.ControlValidity.IsVisible(AxSpreadsheet1) = True Then
-                ' This sheet uses only resolved types, with no CellTypeReader check.
-                If App.CellTypeResolver.Resolve(App.ActiveRangeGetter.GetActiveCell(AxSpreadsheet1)) = App.ManifestKeyHolder.GetInt(71748) Or App.CellTypeResolver.Resolve(App.ActiveRangeGetter.GetActiveCell(AxSpreadsheet1)) = App.ManifestKeyHolder.GetInt(71752) Or App.CellTypeResolver.Resolve(App.ActiveRangeGetter.GetActiveCell(AxSpreadsheet1)) = App.ManifestKeyHolder.GetInt(71756) Or App.CellTypeResolver.Resolve(App.ActiveRangeGetter.GetActiveCell(AxSpreadsheet1)) = App.ManifestKeyHolder.GetInt(71760) Then
-                    If Not App.EnabledFlagReader.GetSheetFlag(App.ComObjectAccess.Unwrap(App.SheetAccessor.GetWorksheet(AxSpreadsheet1))) Then App.Handler.SetSheetFlag(App.ComObjectAccess.Unwrap(App.SheetAccessor.GetWorksheet(AxSpreadsheet1)), App.ManifestKeyHolder.GetInt(71764) <> 0)
-                    App.MessageDisplay.Sleep(App.ManifestKeyHolder.GetInt(71768))
+            If App.ControlFocusChecker.IsVisible(AxSpreadsheet1) = True Then
+                ' This sheet uses only resolved types, with no RangeRowInfoReader check.
+                If App.RangeColumnInfoReader.Resolve(App.ActiveRangeGetter.GetActiveCell(AxSpreadsheet1)) = App.ManifestKeyHolder.GetInt(71748) Or App.RangeColumnInfoReader.Resolve(App.ActiveRangeGetter.GetActiveCell(AxSpreadsheet1)) = App.ManifestKeyHolder.GetInt(71752) Or App.RangeColumnInfoReader.Resolve(App.ActiveRangeGetter.GetActiveCell(AxSpreadsheet1)) = App.ManifestKeyHolder.GetInt(71756) Or App.RangeColumnInfoReader.Resolve(App.ActiveRangeGetter.GetActiveCell(AxSpreadsheet1)) = App.ManifestKeyHolder.GetInt(71760) Then
+                    If Not App.EnabledFlagReader.GetSheetFlag(App.ComObjectAccess.Unwrap(App.SheetAccessor.GetWorksheet(AxSpreadsheet1))) Then App.SheetProtectionToggler.SetSheetFlag(App.ComObjectAccess.Unwrap(App.SheetAccessor.GetWorksheet(AxSpreadsheet1)), App.ManifestKeyHolder.GetInt(71764) <> 0)
+                    App.ThreadSleepHelper.Sleep(App.ManifestKeyHolder.GetInt(71768))
                     App.EventLog.Write(App.ManifestDataHolder.GetString2(58770))
                 Else
-                    App.Handler.SetSheetFlag(App.ComObjectAccess.Unwrap(App.SheetAccessor.GetWorksheet(AxSpreadsheet1)), App.ManifestKeyHolder.GetInt(71772) <> 0)
+                    App.SheetProtectionToggler.SetSheetFlag(App.ComObjectAccess.Unwrap(App.SheetAccessor.GetWorksheet(AxSpreadsheet1)), App.ManifestKeyHolder.GetInt(71772) <> 0)
 
                 End If
             End If

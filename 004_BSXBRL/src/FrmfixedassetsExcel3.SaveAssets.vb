@@ -67,19 +67,19 @@ Partial Public Class FrmfixedassetsExcel3
             ' The status message is shown when the return value or ConnectionStatus fails this
             ' check. The method continues either way, so the second statement and the row writes
             ' still run after a failed first statement.
-            If Not App.BoolConverter2.ToBoolean(App.BoolConverter.BothTrue(App.Coalesce.AreEqual(_backupServer.ExecuteNonQueryNew(App.AppSettings.Connection, sql, App.AppSettings.ConnectionStatus, Nothing), App.EnumLookup.GetInt(64092), App.EnumLookup.GetInt(64096) <> 0), App.StringComparer.CompareString(App.StringConverter2.AsString(App.AppSettings.ConnectionStatus), "", App.EnumLookup.GetInt(64100) <> 0) = App.EnumLookup.GetInt(64104))) Then
+            If Not App.BoolConverter2.ToBoolean(App.BoolConverter.BothTrue(App.OperatorEqualityComparer.AreEqual(_backupServer.ExecuteNonQueryNew(App.AppSettings.Connection, sql, App.AppSettings.ConnectionStatus, Nothing), App.EnumLookup.GetInt(64092), App.EnumLookup.GetInt(64096) <> 0), App.StringComparer.CompareString(App.StringConverter2.AsString(App.AppSettings.ConnectionStatus), "", App.EnumLookup.GetInt(64100) <> 0) = App.EnumLookup.GetInt(64104))) Then
                 App.MessageDisplayer.Show(App.AppSettings.ConnectionStatus)
             End If
             _backupServer.InitialiseConn(App.AppSettings.Connection, App.FilterBuilder3.BuildFilter(App.AppSettings.ConnectionString, App.AppSettings.CompanyId, App.ManifestDataHolder.GetString2(45517)), App.AppPaths2.GetDataPath(), App.EnumLookup.GetInt(64108))
             sql = App.FilterBuilder3.BuildFilter(App.ManifestDataHolder.GetString2(45611), BuildSelectedIds(), App.ManifestDataHolder.GetString2(43345))
-            If Not App.BoolConverter2.ToBoolean(App.BoolConverter.BothTrue(App.Coalesce.AreEqual(_backupServer.ExecuteNonQueryNew(App.AppSettings.Connection, sql, App.AppSettings.ConnectionStatus, Nothing), App.EnumLookup.GetInt(64112), App.EnumLookup.GetInt(64116) <> 0), App.StringComparer.CompareString(App.StringConverter2.AsString(App.AppSettings.ConnectionStatus), "", App.EnumLookup.GetInt(64120) <> 0) = App.EnumLookup.GetInt(64124))) Then
+            If Not App.BoolConverter2.ToBoolean(App.BoolConverter.BothTrue(App.OperatorEqualityComparer.AreEqual(_backupServer.ExecuteNonQueryNew(App.AppSettings.Connection, sql, App.AppSettings.ConnectionStatus, Nothing), App.EnumLookup.GetInt(64112), App.EnumLookup.GetInt(64116) <> 0), App.StringComparer.CompareString(App.StringConverter2.AsString(App.AppSettings.ConnectionStatus), "", App.EnumLookup.GetInt(64120) <> 0) = App.EnumLookup.GetInt(64124))) Then
                 App.MessageDisplayer.Show(App.AppSettings.ConnectionStatus)
             End If
 
             Dim originalRows As DataRow() = App.RowSelector.SelectRows(App.TableAccess.GetTable(App.DataSetAccessor.GetTables(_columnMappings), App.EnumLookup.GetInt(64128)), App.FilterBuilder.BuildFilter(App.ManifestDataHolder.GetString2(45712), App.AppSettings.Original), App.ManifestDataHolder.GetString2(45729))
 
             For Each row As DataRow In originalRows
-                For Each column As DataColumn In App.SchemaReader.GetColumns(App.Fields.GetOwnerTable(row))
+                For Each column As DataColumn In App.SchemaReader.GetColumns(App.RowTableReader.GetOwnerTable(row))
                     ' Eight fixed columns are excluded, among them the asset code and category
                     ' columns read below. Every other column produces one call, with that column's
                     ' value as the amount and its name as the column name. And (not AndAlso)
@@ -95,7 +95,7 @@ Partial Public Class FrmfixedassetsExcel3
             ' through InsertAssetRow.
             Dim currentRows As DataRow() = App.RowSelector.SelectRows(App.TableAccess.GetTable(App.DataSetAccessor.GetTables(_columnMappings), App.EnumLookup.GetInt(64204)), App.FilterBuilder.BuildFilter(App.ManifestDataHolder.GetString2(45712), App.AppSettings.Current), App.ManifestDataHolder.GetString2(45729))
             For Each row As DataRow In currentRows
-                For Each column As DataColumn In App.SchemaReader.GetColumns(App.Fields.GetOwnerTable(row))
+                For Each column As DataColumn In App.SchemaReader.GetColumns(App.RowTableReader.GetOwnerTable(row))
                     If App.StringComparer.CompareString(App.ColumnName.GetName(column), App.ManifestDataHolder.GetString2(45762), App.EnumLookup.GetInt(64212) <> 0) <> App.EnumLookup.GetInt(64216) And App.StringComparer.CompareString(App.ColumnName.GetName(column), App.ManifestDataHolder.GetString2(45787), App.EnumLookup.GetInt(64220) <> 0) <> App.EnumLookup.GetInt(64224) And App.StringComparer.CompareString(App.ColumnName.GetName(column), App.ManifestDataHolder.GetString2(45816), App.EnumLookup.GetInt(64228) <> 0) <> App.EnumLookup.GetInt(64232) And App.StringComparer.CompareString(App.ColumnName.GetName(column), App.ManifestDataHolder.GetString2(45839), App.EnumLookup.GetInt(64236) <> 0) <> App.EnumLookup.GetInt(64240) And App.StringComparer.CompareString(App.ColumnName.GetName(column), App.ManifestDataHolder.GetString2(45848), App.EnumLookup.GetInt(64244) <> 0) <> App.EnumLookup.GetInt(64248) And App.StringComparer.CompareString(App.ColumnName.GetName(column), App.ManifestDataHolder.GetString2(45859), App.EnumLookup.GetInt(64252) <> 0) <> App.EnumLookup.GetInt(64256) And App.StringComparer.CompareString(App.ColumnName.GetName(column), App.ManifestDataHolder.GetString2(45870), App.EnumLookup.GetInt(64260) <> 0) <> App.EnumLookup.GetInt(64264) And App.StringComparer.CompareString(App.ColumnName.GetName(column), App.ManifestDataHolder.GetString2(45881), App.EnumLookup.GetInt(64268) <> 0) <> App.EnumLookup.GetInt(64272) Then
                         UpdateAssetValues(App.NumberConverter.Format(App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(row, App.ColumnName.GetName(column))))), App.StringConverter2.AsString(App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(row, App.ManifestDataHolder.GetString2(45787))))), App.StringConverter2.AsString(App.SessionState.Clean(App.ColumnName.GetName(column))), _dbCommand, App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(row, App.ManifestDataHolder.GetString2(45839)))))
                     End If
@@ -150,7 +150,7 @@ Partial Public Class FrmfixedassetsExcel3
                             updateParts(App.EnumLookup.GetInt(64324)) = App.ManifestDataHolder.GetString2(46171)
                             sql = App.ArrayJoiner.JoinValues(updateParts)
 
-                            If Not App.BoolConverter2.ToBoolean(App.BoolConverter.BothTrue(App.Coalesce.AreEqual(_backupServer.ExecuteNonQueryNew(App.AppSettings.Connection, sql, App.AppSettings.ConnectionStatus, Nothing), App.EnumLookup.GetInt(64328), App.EnumLookup.GetInt(64332) <> 0), App.StringComparer.CompareString(App.StringConverter2.AsString(App.AppSettings.ConnectionStatus), "", App.EnumLookup.GetInt(64336) <> 0) = App.EnumLookup.GetInt(64340))) Then
+                            If Not App.BoolConverter2.ToBoolean(App.BoolConverter.BothTrue(App.OperatorEqualityComparer.AreEqual(_backupServer.ExecuteNonQueryNew(App.AppSettings.Connection, sql, App.AppSettings.ConnectionStatus, Nothing), App.EnumLookup.GetInt(64328), App.EnumLookup.GetInt(64332) <> 0), App.StringComparer.CompareString(App.StringConverter2.AsString(App.AppSettings.ConnectionStatus), "", App.EnumLookup.GetInt(64336) <> 0) = App.EnumLookup.GetInt(64340))) Then
                                 App.MessageDisplayer.Show(App.AppSettings.ConnectionStatus)
                             End If
                             ' A new DataSet replaces _categoryData after the write, so the
@@ -164,7 +164,7 @@ Partial Public Class FrmfixedassetsExcel3
 
                         Else
                             sql = App.FilterBuilder.BuildFilter(App.ManifestDataHolder.GetString2(46176), App.DoubleFormatter.ToText(App.DoubleConverter.ToDouble(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(row, App.ManifestDataHolder.GetString2(26016))))))
-                            If Not App.BoolConverter2.ToBoolean(App.BoolConverter.BothTrue(App.Coalesce.AreEqual(_backupServer.ExecuteNonQueryNew(App.AppSettings.Connection, sql, App.AppSettings.ConnectionStatus, Nothing), App.EnumLookup.GetInt(64348), App.EnumLookup.GetInt(64352) <> 0), App.StringComparer.CompareString(App.StringConverter2.AsString(App.AppSettings.ConnectionStatus), "", App.EnumLookup.GetInt(64356) <> 0) = App.EnumLookup.GetInt(64360))) Then
+                            If Not App.BoolConverter2.ToBoolean(App.BoolConverter.BothTrue(App.OperatorEqualityComparer.AreEqual(_backupServer.ExecuteNonQueryNew(App.AppSettings.Connection, sql, App.AppSettings.ConnectionStatus, Nothing), App.EnumLookup.GetInt(64348), App.EnumLookup.GetInt(64352) <> 0), App.StringComparer.CompareString(App.StringConverter2.AsString(App.AppSettings.ConnectionStatus), "", App.EnumLookup.GetInt(64356) <> 0) = App.EnumLookup.GetInt(64360))) Then
                                 App.MessageDisplayer.Show(App.AppSettings.ConnectionStatus)
                             End If
                             _backupServer.InitialiseConn(App.AppSettings.Connection, App.FilterBuilder3.BuildFilter(App.AppSettings.ConnectionString, App.AppSettings.CompanyId, App.ManifestDataHolder.GetString2(45517)), App.AppPaths2.GetDataPath(), App.EnumLookup.GetInt(64364))
@@ -175,7 +175,7 @@ Partial Public Class FrmfixedassetsExcel3
                             additionParts(App.EnumLookup.GetInt(64384)) = App.DoubleFormatter.ToText(amount)
                             additionParts(App.EnumLookup.GetInt(64388)) = App.ManifestDataHolder.GetString2(46171)
                             sql = App.ArrayJoiner.JoinValues(additionParts)
-                            If Not App.BoolConverter2.ToBoolean(App.BoolConverter.BothTrue(App.Coalesce.AreEqual(_backupServer.ExecuteNonQueryNew(App.AppSettings.Connection, sql, App.AppSettings.ConnectionStatus, Nothing), App.EnumLookup.GetInt(64392), App.EnumLookup.GetInt(64396) <> 0), App.StringComparer.CompareString(App.StringConverter2.AsString(App.AppSettings.ConnectionStatus), "", App.EnumLookup.GetInt(64400) <> 0) = App.EnumLookup.GetInt(64404))) Then
+                            If Not App.BoolConverter2.ToBoolean(App.BoolConverter.BothTrue(App.OperatorEqualityComparer.AreEqual(_backupServer.ExecuteNonQueryNew(App.AppSettings.Connection, sql, App.AppSettings.ConnectionStatus, Nothing), App.EnumLookup.GetInt(64392), App.EnumLookup.GetInt(64396) <> 0), App.StringComparer.CompareString(App.StringConverter2.AsString(App.AppSettings.ConnectionStatus), "", App.EnumLookup.GetInt(64400) <> 0) = App.EnumLookup.GetInt(64404))) Then
                                 App.MessageDisplayer.Show(App.AppSettings.ConnectionStatus)
                             End If
                             ' The same applies to _additionDataSet, which only this branch
@@ -191,7 +191,7 @@ Partial Public Class FrmfixedassetsExcel3
                         ' ProcessRecords below still runs for them.
                         If Not App.StringMatcher.Contains(App.KeyConverter.ToKey(App.RowFieldReader.GetColumnValue(row, App.ManifestDataHolder.GetString2(45964))), App.ManifestDataHolder.GetString2(45917)) Then
                             sql = App.FilterBuilder.BuildFilter(App.ManifestDataHolder.GetString2(45985), App.DoubleFormatter.ToText(App.DoubleConverter.ToDouble(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(row, App.ManifestDataHolder.GetString2(26016))))))
-                            If Not App.BoolConverter2.ToBoolean(App.BoolConverter.BothTrue(App.Coalesce.AreEqual(_backupServer.ExecuteNonQueryNew(App.AppSettings.Connection, sql, App.AppSettings.ConnectionStatus, Nothing), App.EnumLookup.GetInt(64428), App.EnumLookup.GetInt(64432) <> 0), App.StringComparer.CompareString(App.StringConverter2.AsString(App.AppSettings.ConnectionStatus), "", App.EnumLookup.GetInt(64436) <> 0) = App.EnumLookup.GetInt(64440))) Then
+                            If Not App.BoolConverter2.ToBoolean(App.BoolConverter.BothTrue(App.OperatorEqualityComparer.AreEqual(_backupServer.ExecuteNonQueryNew(App.AppSettings.Connection, sql, App.AppSettings.ConnectionStatus, Nothing), App.EnumLookup.GetInt(64428), App.EnumLookup.GetInt(64432) <> 0), App.StringComparer.CompareString(App.StringConverter2.AsString(App.AppSettings.ConnectionStatus), "", App.EnumLookup.GetInt(64436) <> 0) = App.EnumLookup.GetInt(64440))) Then
                                 App.MessageDisplayer.Show(App.AppSettings.ConnectionStatus)
                             End If
 
@@ -208,7 +208,7 @@ Partial Public Class FrmfixedassetsExcel3
                             ' start of the method.
                             _backupServer.InitialiseConn(App.AppSettings.Connection, App.FilterBuilder3.BuildFilter(App.AppSettings.ConnectionString, App.AppSettings.CompanyId, App.ManifestDataHolder.GetString2(45517)), App.AppPaths2.GetDataPath(), App.EnumLookup.GetInt(64468))
 
-                            If Not App.BoolConverter2.ToBoolean(App.BoolConverter.BothTrue(App.Coalesce.AreEqual(_backupServer.ExecuteNonQueryNew(App.AppSettings.Connection, sql, App.AppSettings.ConnectionStatus, Nothing), App.EnumLookup.GetInt(64472), App.EnumLookup.GetInt(64476) <> 0), App.StringComparer.CompareString(App.StringConverter2.AsString(App.AppSettings.ConnectionStatus), "", App.EnumLookup.GetInt(64480) <> 0) = App.EnumLookup.GetInt(64484))) Then
+                            If Not App.BoolConverter2.ToBoolean(App.BoolConverter.BothTrue(App.OperatorEqualityComparer.AreEqual(_backupServer.ExecuteNonQueryNew(App.AppSettings.Connection, sql, App.AppSettings.ConnectionStatus, Nothing), App.EnumLookup.GetInt(64472), App.EnumLookup.GetInt(64476) <> 0), App.StringComparer.CompareString(App.StringConverter2.AsString(App.AppSettings.ConnectionStatus), "", App.EnumLookup.GetInt(64480) <> 0) = App.EnumLookup.GetInt(64484))) Then
                                 App.MessageDisplayer.Show(App.AppSettings.ConnectionStatus)
                             End If
                             _categoryData = App.DataSetFactory.Create()

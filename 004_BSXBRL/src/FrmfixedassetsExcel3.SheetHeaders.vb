@@ -49,10 +49,10 @@ Partial Public Class FrmfixedassetsExcel3
         Try
             Dim col As Integer
             Try
-                FontStyleSetter.Invoke(ControlHandleGetter.Invoke(ExcelObj.ActiveSheet).Font, ManifestKeyHolder.GetConstant(63580))
-                FontColorSetter.Invoke(ControlHandleGetter.Invoke(ExcelObj.ActiveSheet).Font, ManifestDataHolder.GetString2(69202))
-                FontStyleSetter.Invoke(ControlHandleGetter.Invoke(AxSpreadsheet1.ActiveSheet).Font, ManifestKeyHolder.GetConstant(63588))
-                FontColorSetter.Invoke(ControlHandleGetter.Invoke(AxSpreadsheet1.ActiveSheet).Font, ManifestDataHolder.GetString2(69202))
+                RangeFontSizeSetter.Invoke(SheetCellsGetter.Invoke(ExcelObj.ActiveSheet).Font, ManifestKeyHolder.GetConstant(63580))
+                FontColorSetter.Invoke(SheetCellsGetter.Invoke(ExcelObj.ActiveSheet).Font, ManifestDataHolder.GetString2(69202))
+                RangeFontSizeSetter.Invoke(SheetCellsGetter.Invoke(AxSpreadsheet1.ActiveSheet).Font, ManifestKeyHolder.GetConstant(63588))
+                FontColorSetter.Invoke(SheetCellsGetter.Invoke(AxSpreadsheet1.ActiveSheet).Font, ManifestDataHolder.GetString2(69202))
             Catch ex As Exception
             End Try
 
@@ -73,7 +73,7 @@ Partial Public Class FrmfixedassetsExcel3
                 CallByName(column, ManifestDataHolder.GetString2(43724), CallType.Let, ManifestKeyHolder.GetConstant(63700) * _scaleFactor)
             Next
 
-            ComReleaser.Invoke(ExcelObj.ActiveSheet.Range(ManifestDataHolder.GetString2(43747)))
+            ComRangeSelector.Invoke(ExcelObj.ActiveSheet.Range(ManifestDataHolder.GetString2(43747)))
             ' Each toggle is on when its constant is nonzero.
             GridlinesToggle.Invoke(ComObjectAccess.Invoke(ExcelObj.ActiveSheet), ManifestKeyHolder.GetInt(63724) <> 0)
             HeadersToggle.Invoke(ComObjectAccess.Invoke(ExcelObj.ActiveSheet), ManifestKeyHolder.GetInt(63728) <> 0)
@@ -143,13 +143,13 @@ Partial Public Class FrmfixedassetsExcel3
         ' The flag is set separately on each sheet, and only when the check on that sheet returns
         ' True.
         If (EnabledFlagReader.Invoke(ComObjectAccess.Invoke(ExcelObj.ActiveSheet))) Then
-            Handler.SetSheetFlag(ComObjectAccess.Invoke(ExcelObj.ActiveSheet), True)
+            SheetProtectionToggler.SetSheetFlag(ComObjectAccess.Invoke(ExcelObj.ActiveSheet), True)
         End If
         If (EnabledFlagReader.Invoke(ComObjectAccess.Invoke(Excel_AI.ActiveSheet))) Then
-            Handler.SetSheetFlag(ComObjectAccess.Invoke(Excel_AI.ActiveSheet), True)
+            SheetProtectionToggler.SetSheetFlag(ComObjectAccess.Invoke(Excel_AI.ActiveSheet), True)
         End If
         If (EnabledFlagReader.Invoke(ComObjectAccess.Invoke(AxSpreadsheet1.ActiveSheet))) Then
-            Handler.SetSheetFlag(ComObjectAccess.Invoke(AxSpreadsheet1.ActiveSheet), True)
+            SheetProtectionToggler.SetSheetFlag(ComObjectAccess.Invoke(AxSpreadsheet1.ActiveSheet), True)
         End If
 
         ' If formatting fails, the wait form is closed before leaving, and no rows are sent.

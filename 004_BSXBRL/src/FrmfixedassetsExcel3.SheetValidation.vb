@@ -217,9 +217,9 @@ Partial Public Class FrmfixedassetsExcel3
                             row = CInt(ValueTypeChanger.ChangeType(ValueUnwrapper.GetObject(args(EnumLookup.GetInt(66144))), TypeResolver.ResolveType(GetType(Integer).TypeHandle)))
                         End If
                         ' The same cell address is resolved twice, once for
-                        ' ComReleaser.SelectRange and once for RangeFormatter.Run. Both
+                        ' ComRangeSelector.SelectRange and once for RangeFormatter.Run. Both
                         ' lookups go through copy-back, so row can change between them.
-                        ComReleaser.SelectRange(RangeAccessor.GetRange(sheet, ValueUnwrapper.GetObject(cellRef), ValueUnwrapper.GetObject(Missing.Value)))
+                        ComRangeSelector.SelectRange(RangeAccessor.GetRange(sheet, ValueUnwrapper.GetObject(cellRef), ValueUnwrapper.GetObject(Missing.Value)))
                         sheet = SheetAccessor.GetWorksheet(ExcelObj)
                         cellItem = ComInvoker.GetItem(WorksheetRangeReader.GetCells(SheetAccessor.GetWorksheet(ExcelObj)), EnumLookup.GetInt(66148), ValueUnwrapper.GetObject(Missing.Value))
                         args = New Object(EnumLookup.GetInt(66152) - 1) {}
@@ -279,7 +279,7 @@ Partial Public Class FrmfixedassetsExcel3
                         If copyBack(EnumLookup.GetInt(66296)) Then
                             row = CInt(ValueTypeChanger.ChangeType(ValueUnwrapper.GetObject(args(EnumLookup.GetInt(66300))), TypeResolver.ResolveType(GetType(Integer).TypeHandle)))
                         End If
-                        ComReleaser.SelectRange(RangeAccessor.GetRange(sheet, ValueUnwrapper.GetObject(cellRef), ValueUnwrapper.GetObject(Missing.Value)))
+                        ComRangeSelector.SelectRange(RangeAccessor.GetRange(sheet, ValueUnwrapper.GetObject(cellRef), ValueUnwrapper.GetObject(Missing.Value)))
                         sheet = SheetAccessor.GetWorksheet(ExcelObj)
                         cellItem = ComInvoker.GetItem(WorksheetRangeReader.GetCells(SheetAccessor.GetWorksheet(ExcelObj)), EnumLookup.GetInt(66304), ValueUnwrapper.GetObject(Missing.Value))
                         args = New Object(EnumLookup.GetInt(66308) - 1) {}
@@ -336,7 +336,7 @@ Partial Public Class FrmfixedassetsExcel3
                         If copyBack(EnumLookup.GetInt(66452)) Then
                             row = CInt(ValueTypeChanger.ChangeType(ValueUnwrapper.GetObject(args(EnumLookup.GetInt(66456))), TypeResolver.ResolveType(GetType(Integer).TypeHandle)))
                         End If
-                        ComReleaser.SelectRange(RangeAccessor.GetRange(sheet, ValueUnwrapper.GetObject(cellRef), ValueUnwrapper.GetObject(Missing.Value)))
+                        ComRangeSelector.SelectRange(RangeAccessor.GetRange(sheet, ValueUnwrapper.GetObject(cellRef), ValueUnwrapper.GetObject(Missing.Value)))
                         sheet = SheetAccessor.GetWorksheet(ExcelObj)
                         cellItem = ComInvoker.GetItem(WorksheetRangeReader.GetCells(SheetAccessor.GetWorksheet(ExcelObj)), EnumLookup.GetInt(66460), ValueUnwrapper.GetObject(Missing.Value))
                         args = New Object(EnumLookup.GetInt(66464) - 1) {}
@@ -376,7 +376,7 @@ Partial Public Class FrmfixedassetsExcel3
                     End If
                     ' Cells equal to Nothing are skipped entirely. They keep whatever font
                     ' colour they had and never add to errorCount.
-                    If Not NullChecker.AreEqual(MemberInvoker2.InvokeSheetMember(cellRef, Nothing, ManifestDataHolder.GetString2(33016), New Object(EnumLookup.GetInt(66540) - 1) {}, Nothing, Nothing, Nothing), Nothing, EnumLookup.GetInt(66544) <> 0) Then
+                    If Not ConditionalEqualityChecker.AreEqual(MemberInvoker2.InvokeSheetMember(cellRef, Nothing, ManifestDataHolder.GetString2(33016), New Object(EnumLookup.GetInt(66540) - 1) {}, Nothing, Nothing, Nothing), Nothing, EnumLookup.GetInt(66544) <> 0) Then
                         If _assetMode = EnumLookup.GetInt(66548) Or _assetMode = EnumLookup.GetInt(66552) Then
                             If col = EnumLookup.GetInt(66556) Or col = EnumLookup.GetInt(66560) Or col = EnumLookup.GetInt(66564) Then
                                 sheet = SheetAccessor.GetWorksheet(ExcelObj)
@@ -623,7 +623,7 @@ Partial Public Class FrmfixedassetsExcel3
                 Try
                     ' Columns whose addressed cell is Nothing are skipped and keep their
                     ' current colour.
-                    If Not NullChecker.AreEqual(RangeValueReader.GetValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(AxSpreadsheet1), FilterBuilder.BuildFilter(ColumnLetterConverter.ToLetter(ColumnIndexConverter.ToColumn(col)), ManifestDataHolder.GetString2(12221)), ValueUnwrapper.GetObject(Missing.Value)), ValueUnwrapper.GetObject(Missing.Value)), Nothing, EnumLookup.GetInt(67176) <> 0) Then
+                    If Not ConditionalEqualityChecker.AreEqual(RangeValueReader.GetValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(AxSpreadsheet1), FilterBuilder.BuildFilter(ColumnLetterConverter.ToLetter(ColumnIndexConverter.ToColumn(col)), ManifestDataHolder.GetString2(12221)), ValueUnwrapper.GetObject(Missing.Value)), ValueUnwrapper.GetObject(Missing.Value)), Nothing, EnumLookup.GetInt(67176) <> 0) Then
                         If _assetMode = EnumLookup.GetInt(67180) Or _assetMode = EnumLookup.GetInt(67184) Then
                             ' All three letter comparisons run every time, because Or does not
                             ' short-circuit.

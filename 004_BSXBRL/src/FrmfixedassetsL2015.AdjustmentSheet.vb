@@ -27,17 +27,17 @@ Partial Public Class FrmfixedassetsL2015
                         ' marker, and the constant is added only when that tail reaches the
                         ' threshold.
                         If App.NumberConverter.Format(App.StringSlicer.Substring(value, App.CharIndexFinder.IndexOf(value, App.ManifestDataHolder.GetString2(3022)))) >= App.ManifestKeyHolder.GetConstant(58916) Then
-                            result = App.NumberConverter.Format(App.StringReplacer2.Slice(value, App.ManifestKeyHolder.GetInt(58924), App.CharIndexFinder.IndexOf(value, App.ManifestDataHolder.GetString2(3022)))) + App.ManifestKeyHolder.GetConstant(58928)
+                            result = App.NumberConverter.Format(App.SubstringExtractor.Slice(value, App.ManifestKeyHolder.GetInt(58924), App.CharIndexFinder.IndexOf(value, App.ManifestDataHolder.GetString2(3022)))) + App.ManifestKeyHolder.GetConstant(58928)
                         Else
-                            result = App.NumberConverter.Format(App.StringReplacer2.Slice(value, App.ManifestKeyHolder.GetInt(58936), App.CharIndexFinder.IndexOf(value, App.ManifestDataHolder.GetString2(3022))))
+                            result = App.NumberConverter.Format(App.SubstringExtractor.Slice(value, App.ManifestKeyHolder.GetInt(58936), App.CharIndexFinder.IndexOf(value, App.ManifestDataHolder.GetString2(3022))))
                         End If
                     Else
                         ' Same tail test as above. On this side of the whole-value threshold the
                         ' constant is subtracted, not added.
                         If App.NumberConverter.Format(App.StringSlicer.Substring(value, App.CharIndexFinder.IndexOf(value, App.ManifestDataHolder.GetString2(3022)))) >= App.ManifestKeyHolder.GetConstant(58940) Then
-                            result = App.NumberConverter.Format(App.StringReplacer2.Slice(value, App.ManifestKeyHolder.GetInt(58948), App.CharIndexFinder.IndexOf(value, App.ManifestDataHolder.GetString2(3022)))) - App.ManifestKeyHolder.GetConstant(58952)
+                            result = App.NumberConverter.Format(App.SubstringExtractor.Slice(value, App.ManifestKeyHolder.GetInt(58948), App.CharIndexFinder.IndexOf(value, App.ManifestDataHolder.GetString2(3022)))) - App.ManifestKeyHolder.GetConstant(58952)
                         Else
-                            result = App.NumberConverter.Format(App.StringReplacer2.Slice(value, App.ManifestKeyHolder.GetInt(58960), App.CharIndexFinder.IndexOf(value, App.ManifestDataHolder.GetString2(3022))))
+                            result = App.NumberConverter.Format(App.SubstringExtractor.Slice(value, App.ManifestKeyHolder.GetInt(58960), App.CharIndexFinder.IndexOf(value, App.ManifestDataHolder.GetString2(3022))))
                         End If
                     End If
                 Else
@@ -51,15 +51,15 @@ Partial Public Class FrmfixedassetsL2015
                 If App.StringMatcher.Contains(value, App.ManifestDataHolder.GetString2(3022)) Then
                     If App.NumberConverter.Format(value) >= App.ManifestKeyHolder.GetConstant(58972) Then
                         If App.NumberConverter.Format(App.StringSlicer.Substring(value, App.CharIndexFinder.IndexOf(value, App.ManifestDataHolder.GetString2(3022)))) >= App.ManifestKeyHolder.GetConstant(58980) Then
-                            result = (App.NumberConverter.Format(App.StringReplacer2.Slice(value, App.ManifestKeyHolder.GetInt(58988), App.CharIndexFinder.IndexOf(value, App.ManifestDataHolder.GetString2(3022)))) + App.ManifestKeyHolder.GetConstant(58992)) / App.ManifestKeyHolder.GetConstant(59000)
+                            result = (App.NumberConverter.Format(App.SubstringExtractor.Slice(value, App.ManifestKeyHolder.GetInt(58988), App.CharIndexFinder.IndexOf(value, App.ManifestDataHolder.GetString2(3022)))) + App.ManifestKeyHolder.GetConstant(58992)) / App.ManifestKeyHolder.GetConstant(59000)
                         Else
-                            result = App.NumberConverter.Format(App.StringReplacer2.Slice(value, App.ManifestKeyHolder.GetInt(59008), App.CharIndexFinder.IndexOf(value, App.ManifestDataHolder.GetString2(3022)))) / App.ManifestKeyHolder.GetConstant(59012)
+                            result = App.NumberConverter.Format(App.SubstringExtractor.Slice(value, App.ManifestKeyHolder.GetInt(59008), App.CharIndexFinder.IndexOf(value, App.ManifestDataHolder.GetString2(3022)))) / App.ManifestKeyHolder.GetConstant(59012)
                         End If
                     Else
                         If App.NumberConverter.Format(App.StringSlicer.Substring(value, App.CharIndexFinder.IndexOf(value, App.ManifestDataHolder.GetString2(3022)))) >= App.ManifestKeyHolder.GetConstant(59020) Then
-                            result = (App.NumberConverter.Format(App.StringReplacer2.Slice(value, App.ManifestKeyHolder.GetInt(59028), App.CharIndexFinder.IndexOf(value, App.ManifestDataHolder.GetString2(3022)))) - App.ManifestKeyHolder.GetConstant(59032)) / App.ManifestKeyHolder.GetConstant(59040)
+                            result = (App.NumberConverter.Format(App.SubstringExtractor.Slice(value, App.ManifestKeyHolder.GetInt(59028), App.CharIndexFinder.IndexOf(value, App.ManifestDataHolder.GetString2(3022)))) - App.ManifestKeyHolder.GetConstant(59032)) / App.ManifestKeyHolder.GetConstant(59040)
                         Else
-                            result = App.NumberConverter.Format(App.StringReplacer2.Slice(value, App.ManifestKeyHolder.GetInt(59048), App.CharIndexFinder.IndexOf(value, App.ManifestDataHolder.GetString2(3022)))) / App.ManifestKeyHolder.GetConstant(59052)
+                            result = App.NumberConverter.Format(App.SubstringExtractor.Slice(value, App.ManifestKeyHolder.GetInt(59048), App.CharIndexFinder.IndexOf(value, App.ManifestDataHolder.GetString2(3022)))) / App.ManifestKeyHolder.GetConstant(59052)
                         End If
                     End If
                 Else
@@ -74,15 +74,15 @@ Partial Public Class FrmfixedassetsL2015
                 If App.StringMatcher.Contains(value, App.ManifestDataHolder.GetString2(3022)) Then
                     If App.NumberConverter.Format(value) >= App.ManifestKeyHolder.GetConstant(59076) Then
                         If App.NumberConverter.Format(App.StringSlicer.Substring(value, App.CharIndexFinder.IndexOf(value, App.ManifestDataHolder.GetString2(3022)))) >= App.ManifestKeyHolder.GetConstant(59084) Then
-                            result = App.NumberConverter.Format(App.StringReplacer2.Slice(value, App.ManifestKeyHolder.GetInt(59092), App.CharIndexFinder.IndexOf(value, App.ManifestDataHolder.GetString2(3022)))) + App.ManifestKeyHolder.GetConstant(59096)
+                            result = App.NumberConverter.Format(App.SubstringExtractor.Slice(value, App.ManifestKeyHolder.GetInt(59092), App.CharIndexFinder.IndexOf(value, App.ManifestDataHolder.GetString2(3022)))) + App.ManifestKeyHolder.GetConstant(59096)
                         Else
-                            result = App.NumberConverter.Format(App.StringReplacer2.Slice(value, App.ManifestKeyHolder.GetInt(59104), App.CharIndexFinder.IndexOf(value, App.ManifestDataHolder.GetString2(3022))))
+                            result = App.NumberConverter.Format(App.SubstringExtractor.Slice(value, App.ManifestKeyHolder.GetInt(59104), App.CharIndexFinder.IndexOf(value, App.ManifestDataHolder.GetString2(3022))))
                         End If
                     Else
                         If App.NumberConverter.Format(App.StringSlicer.Substring(value, App.CharIndexFinder.IndexOf(value, App.ManifestDataHolder.GetString2(3022)))) >= App.ManifestKeyHolder.GetConstant(59108) Then
-                            result = App.NumberConverter.Format(App.StringReplacer2.Slice(value, App.ManifestKeyHolder.GetInt(59116), App.CharIndexFinder.IndexOf(value, App.ManifestDataHolder.GetString2(3022)))) - App.ManifestKeyHolder.GetConstant(59120)
+                            result = App.NumberConverter.Format(App.SubstringExtractor.Slice(value, App.ManifestKeyHolder.GetInt(59116), App.CharIndexFinder.IndexOf(value, App.ManifestDataHolder.GetString2(3022)))) - App.ManifestKeyHolder.GetConstant(59120)
                         Else
-                            result = App.NumberConverter.Format(App.StringReplacer2.Slice(value, App.ManifestKeyHolder.GetInt(59128), App.CharIndexFinder.IndexOf(value, App.ManifestDataHolder.GetString2(3022))))
+                            result = App.NumberConverter.Format(App.SubstringExtractor.Slice(value, App.ManifestKeyHolder.GetInt(59128), App.CharIndexFinder.IndexOf(value, App.ManifestDataHolder.GetString2(3022))))
                         End If
                     End If
                 Else
@@ -93,15 +93,15 @@ Partial Public Class FrmfixedassetsL2015
                 If App.StringMatcher.Contains(value, App.ManifestDataHolder.GetString2(3022)) Then
                     If App.NumberConverter.Format(value) >= App.ManifestKeyHolder.GetConstant(59140) Then
                         If App.NumberConverter.Format(App.StringSlicer.Substring(value, App.CharIndexFinder.IndexOf(value, App.ManifestDataHolder.GetString2(3022)))) >= App.ManifestKeyHolder.GetConstant(59148) Then
-                            result = (App.NumberConverter.Format(App.StringReplacer2.Slice(value, App.ManifestKeyHolder.GetInt(59156), App.CharIndexFinder.IndexOf(value, App.ManifestDataHolder.GetString2(3022)))) + App.ManifestKeyHolder.GetConstant(59160)) / App.ManifestKeyHolder.GetConstant(59168)
+                            result = (App.NumberConverter.Format(App.SubstringExtractor.Slice(value, App.ManifestKeyHolder.GetInt(59156), App.CharIndexFinder.IndexOf(value, App.ManifestDataHolder.GetString2(3022)))) + App.ManifestKeyHolder.GetConstant(59160)) / App.ManifestKeyHolder.GetConstant(59168)
                         Else
-                            result = App.NumberConverter.Format(App.StringReplacer2.Slice(value, App.ManifestKeyHolder.GetInt(59176), App.CharIndexFinder.IndexOf(value, App.ManifestDataHolder.GetString2(3022)))) / App.ManifestKeyHolder.GetConstant(59180)
+                            result = App.NumberConverter.Format(App.SubstringExtractor.Slice(value, App.ManifestKeyHolder.GetInt(59176), App.CharIndexFinder.IndexOf(value, App.ManifestDataHolder.GetString2(3022)))) / App.ManifestKeyHolder.GetConstant(59180)
                         End If
                     Else
                         If App.NumberConverter.Format(App.StringSlicer.Substring(value, App.CharIndexFinder.IndexOf(value, App.ManifestDataHolder.GetString2(3022)))) >= App.ManifestKeyHolder.GetConstant(59188) Then
-                            result = (App.NumberConverter.Format(App.StringReplacer2.Slice(value, App.ManifestKeyHolder.GetInt(59196), App.CharIndexFinder.IndexOf(value, App.ManifestDataHolder.GetString2(3022)))) - App.ManifestKeyHolder.GetConstant(59200)) / App.ManifestKeyHolder.GetConstant(59208)
+                            result = (App.NumberConverter.Format(App.SubstringExtractor.Slice(value, App.ManifestKeyHolder.GetInt(59196), App.CharIndexFinder.IndexOf(value, App.ManifestDataHolder.GetString2(3022)))) - App.ManifestKeyHolder.GetConstant(59200)) / App.ManifestKeyHolder.GetConstant(59208)
                         Else
-                            result = App.NumberConverter.Format(App.StringReplacer2.Slice(value, App.ManifestKeyHolder.GetInt(59216), App.CharIndexFinder.IndexOf(value, App.ManifestDataHolder.GetString2(3022)))) / App.ManifestKeyHolder.GetConstant(59220)
+                            result = App.NumberConverter.Format(App.SubstringExtractor.Slice(value, App.ManifestKeyHolder.GetInt(59216), App.CharIndexFinder.IndexOf(value, App.ManifestDataHolder.GetString2(3022)))) / App.ManifestKeyHolder.GetConstant(59220)
                         End If
                     End If
                 Else
@@ -127,10 +127,10 @@ Partial Public Class FrmfixedassetsL2015
     ''' </summary>
     Private Sub UpdateSheetLock(ByVal sender As Object, ByVal e As System.EventArgs) Handles AxSpreadsheet1.SelectionChange
 
-        If App.CellTypeResolver.Resolve(App.ActiveRangeGetter.GetActiveCell(AxSpreadsheet1)) = App.ManifestKeyHolder.GetInt(59240) Or App.CellTypeResolver.Resolve(App.ActiveRangeGetter.GetActiveCell(AxSpreadsheet1)) = App.ManifestKeyHolder.GetInt(59244) Or App.CellTypeResolver.Resolve(App.ActiveRangeGetter.GetActiveCell(AxSpreadsheet1)) = App.ManifestKeyHolder.GetInt(59248) Or App.CellTypeResolver.Resolve(App.ActiveRangeGetter.GetActiveCell(AxSpreadsheet1)) = App.ManifestKeyHolder.GetInt(59252) Then
-            App.Handler.SetSheetFlag(App.ComObjectAccess.GetSheet(App.SheetAccessor.GetWorksheet(AxSpreadsheet1)), App.ManifestKeyHolder.GetInt(59256) <> 0)
+        If App.RangeColumnInfoReader.Resolve(App.ActiveRangeGetter.GetActiveCell(AxSpreadsheet1)) = App.ManifestKeyHolder.GetInt(59240) Or App.RangeColumnInfoReader.Resolve(App.ActiveRangeGetter.GetActiveCell(AxSpreadsheet1)) = App.ManifestKeyHolder.GetInt(59244) Or App.RangeColumnInfoReader.Resolve(App.ActiveRangeGetter.GetActiveCell(AxSpreadsheet1)) = App.ManifestKeyHolder.GetInt(59248) Or App.RangeColumnInfoReader.Resolve(App.ActiveRangeGetter.GetActiveCell(AxSpreadsheet1)) = App.ManifestKeyHolder.GetInt(59252) Then
+            App.SheetProtectionToggler.SetSheetFlag(App.ComObjectAccess.GetSheet(App.SheetAccessor.GetWorksheet(AxSpreadsheet1)), App.ManifestKeyHolder.GetInt(59256) <> 0)
         Else
-            App.Handler.SetSheetFlag(App.ComObjectAccess.GetSheet(App.SheetAccessor.GetWorksheet(AxSpreadsheet1)), App.ManifestKeyHolder.GetInt(59260) <> 0)
+            App.SheetProtectionToggler.SetSheetFlag(App.ComObjectAccess.GetSheet(App.SheetAccessor.GetWorksheet(AxSpreadsheet1)), App.ManifestKeyHolder.GetInt(59260) <> 0)
         End If
 
     End Sub
@@ -176,7 +176,7 @@ Partial Public Class FrmfixedassetsL2015
         Try
             ' Protection is switched off first because the loop below writes into ExcelObj.
             If App.EnabledFlagReader.IsEnabled(App.ComObjectAccess.GetSheet(App.SheetAccessor.GetWorksheet(ExcelObj))) = True Then
-                App.Handler.SetSheetFlag(App.ComObjectAccess.GetSheet(App.SheetAccessor.GetWorksheet(ExcelObj)), App.ManifestKeyHolder.GetInt(59276) <> 0)
+                App.SheetProtectionToggler.SetSheetFlag(App.ComObjectAccess.GetSheet(App.SheetAccessor.GetWorksheet(ExcelObj)), App.ManifestKeyHolder.GetInt(59276) <> 0)
             End If
 
             For row As Integer = App.ManifestKeyHolder.GetInt(59280) To App.ManifestKeyHolder.GetInt(59292) Step App.ManifestKeyHolder.GetInt(59288)
@@ -197,7 +197,7 @@ Partial Public Class FrmfixedassetsL2015
         ' These lines sit outside the Try, so the group box is hidden and ExcelObj brought forward
         ' even when the copy fails.
         App.VisibilitySetter.SetVisible(AiGroupBox, App.ManifestKeyHolder.GetInt(59300) <> 0)
-        App.ExcelCleanup.SendToBack(AiGroupBox)
+        App.ControlRepaintHelper.SendToBack(AiGroupBox)
         App.ControlRefresher2.BringToFront(ExcelObj)
 
     End Sub
@@ -212,7 +212,7 @@ Partial Public Class FrmfixedassetsL2015
             If App.CheckBoxStateReader.GetChecked(AdjustmentCheckBox) = True Then
                 App.VisibilitySetter.SetVisible(AiGroupBox, App.ManifestKeyHolder.GetInt(59304) <> 0)
                 App.LocationSetter.SetLocation(AiGroupBox, New System.Drawing.Point(App.ManifestKeyHolder.GetInt(59308), App.ManifestKeyHolder.GetInt(59312)))
-                App.ExcelCleanup.SendToBack(ExcelObj)
+                App.ControlRepaintHelper.SendToBack(ExcelObj)
                 App.ControlRefresher2.BringToFront(AiGroupBox)
             Else
                 If App.CheckBoxStateReader.GetChecked(AdjustmentCheckBox) = False Then
@@ -228,10 +228,10 @@ Partial Public Class FrmfixedassetsL2015
                                     ' Both sheets have protection removed before clearing, because
                                     ' both are written below.
                                     If App.EnabledFlagReader.IsEnabled(App.ComObjectAccess.GetSheet(App.SheetAccessor.GetWorksheet(Excel_AI))) = True Then
-                                        App.Handler.SetSheetFlag(App.ComObjectAccess.GetSheet(App.SheetAccessor.GetWorksheet(Excel_AI)), App.ManifestKeyHolder.GetInt(59356) <> 0)
+                                        App.SheetProtectionToggler.SetSheetFlag(App.ComObjectAccess.GetSheet(App.SheetAccessor.GetWorksheet(Excel_AI)), App.ManifestKeyHolder.GetInt(59356) <> 0)
                                     End If
                                     If App.EnabledFlagReader.IsEnabled(App.ComObjectAccess.GetSheet(App.SheetAccessor.GetWorksheet(ExcelObj))) = True Then
-                                        App.Handler.SetSheetFlag(App.ComObjectAccess.GetSheet(App.SheetAccessor.GetWorksheet(ExcelObj)), App.ManifestKeyHolder.GetInt(59360) <> 0)
+                                        App.SheetProtectionToggler.SetSheetFlag(App.ComObjectAccess.GetSheet(App.SheetAccessor.GetWorksheet(ExcelObj)), App.ManifestKeyHolder.GetInt(59360) <> 0)
                                     End If
                                     ' The clearing loops take their own bounds from the keys. The
                                     ' rows cleared are not tied to the rows scanned above.
@@ -274,7 +274,7 @@ Partial Public Class FrmfixedassetsL2015
     ''' </summary>
     Private Sub ResetAiGroup(ByVal sender As Object, ByVal e As System.EventArgs) Handles btn_HideGrp.Click
         App.VisibilitySetter.SetVisible(AiGroupBox, App.ManifestKeyHolder.GetInt(59400) <> 0)
-        App.ExcelCleanup.SendToBack(AiGroupBox)
+        App.ControlRepaintHelper.SendToBack(AiGroupBox)
         App.ControlRefresher2.BringToFront(ExcelObj)
 
         If App.StringComparer.CompareString(App.StringConverter2.AsString(App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RangeValueReader.GetValue(App.RangeAccessor.GetRange(App.SheetAccessor.GetWorksheet(Excel_AI), App.ManifestDataHolder.GetString2(59013), App.ValueUnwrapper.GetObject(Type.Missing)), App.ValueUnwrapper.GetObject(Type.Missing))))), "", App.ManifestKeyHolder.GetInt(59404) <> 0) = 0 Then
@@ -293,8 +293,8 @@ Partial Public Class FrmfixedassetsL2015
     End Sub
 
     Private Sub OnSheetKeyDown(ByVal sender As Object, ByVal e As AxOWC11.ISpreadsheetEventSink_KeyDownEvent) Handles Excel_AI.KeyDown
-        If e.keyCode = App.ManifestKeyHolder.GetInt(59412) And (App.CellTypeResolver.Resolve(App.ActiveRangeGetter.GetActiveCell(Excel_AI)) = App.ManifestKeyHolder.GetInt(59416) Or App.CellTypeResolver.Resolve(App.ActiveRangeGetter.GetActiveCell(Excel_AI)) = App.ManifestKeyHolder.GetInt(59420) Or App.CellTypeResolver.Resolve(App.ActiveRangeGetter.GetActiveCell(Excel_AI)) = App.ManifestKeyHolder.GetInt(59424)) Then
-            App.Handler.SetSheetFlag(App.ComObjectAccess.GetSheet(App.SheetAccessor.GetWorksheet(Excel_AI)), App.ManifestKeyHolder.GetInt(59428) <> 0)
+        If e.keyCode = App.ManifestKeyHolder.GetInt(59412) And (App.RangeColumnInfoReader.Resolve(App.ActiveRangeGetter.GetActiveCell(Excel_AI)) = App.ManifestKeyHolder.GetInt(59416) Or App.RangeColumnInfoReader.Resolve(App.ActiveRangeGetter.GetActiveCell(Excel_AI)) = App.ManifestKeyHolder.GetInt(59420) Or App.RangeColumnInfoReader.Resolve(App.ActiveRangeGetter.GetActiveCell(Excel_AI)) = App.ManifestKeyHolder.GetInt(59424)) Then
+            App.SheetProtectionToggler.SetSheetFlag(App.ComObjectAccess.GetSheet(App.SheetAccessor.GetWorksheet(Excel_AI)), App.ManifestKeyHolder.GetInt(59428) <> 0)
         End If
     End Sub
 
@@ -369,49 +369,49 @@ Partial Public Class FrmfixedassetsL2015
                     Exit Sub
             End Select
 
-            If App.CellTypeResolver.Resolve(App.ActiveRangeGetter.GetActiveCell(ExcelObj)) = App.ManifestKeyHolder.GetInt(59484) And App.KeyCodeReader.GetKeyCode(e) = App.ManifestKeyHolder.GetInt(59488) Then
+            If App.RangeColumnInfoReader.Resolve(App.ActiveRangeGetter.GetActiveCell(ExcelObj)) = App.ManifestKeyHolder.GetInt(59484) And App.KeyCodeReader.GetKeyCode(e) = App.ManifestKeyHolder.GetInt(59488) Then
                 Exit Sub
             End If
 
             ' Each focused grid is handled on its own. For the listed cell types, protection is
             ' turned back on when it is off, and the user is shown a message and an entry is
             ' logged. Any other cell type writes the other flag value.
-            If App.ControlValidity.IsFocused(Excel_AI) Then
-                If App.CellTypeResolver.Resolve(App.ActiveRangeGetter.GetActiveCell(Excel_AI)) = App.ManifestKeyHolder.GetInt(59492) Or App.CellTypeResolver.Resolve(App.ActiveRangeGetter.GetActiveCell(Excel_AI)) = App.ManifestKeyHolder.GetInt(59496) Or App.CellTypeResolver.Resolve(App.ActiveRangeGetter.GetActiveCell(Excel_AI)) = App.ManifestKeyHolder.GetInt(59500) Or App.CellTypeReader.Read(App.ActiveRangeGetter.GetActiveCell(Excel_AI)) = App.ManifestKeyHolder.GetInt(59504) Then
+            If App.ControlFocusChecker.IsFocused(Excel_AI) Then
+                If App.RangeColumnInfoReader.Resolve(App.ActiveRangeGetter.GetActiveCell(Excel_AI)) = App.ManifestKeyHolder.GetInt(59492) Or App.RangeColumnInfoReader.Resolve(App.ActiveRangeGetter.GetActiveCell(Excel_AI)) = App.ManifestKeyHolder.GetInt(59496) Or App.RangeColumnInfoReader.Resolve(App.ActiveRangeGetter.GetActiveCell(Excel_AI)) = App.ManifestKeyHolder.GetInt(59500) Or App.RangeRowInfoReader.Read(App.ActiveRangeGetter.GetActiveCell(Excel_AI)) = App.ManifestKeyHolder.GetInt(59504) Then
                     If App.EnabledFlagReader.IsEnabled(App.ComObjectAccess.GetSheet(App.SheetAccessor.GetWorksheet(Excel_AI))) = False Then
-                        App.Handler.SetSheetFlag(App.ComObjectAccess.GetSheet(App.SheetAccessor.GetWorksheet(Excel_AI)), App.ManifestKeyHolder.GetInt(59508) <> 0)
+                        App.SheetProtectionToggler.SetSheetFlag(App.ComObjectAccess.GetSheet(App.SheetAccessor.GetWorksheet(Excel_AI)), App.ManifestKeyHolder.GetInt(59508) <> 0)
                     End If
 
-                    App.MessageDisplay.Sleep(App.ManifestKeyHolder.GetInt(59512))
+                    App.ThreadSleepHelper.Sleep(App.ManifestKeyHolder.GetInt(59512))
                     App.EventLog.Write(App.ManifestDataHolder.GetString2(58770))
                 Else
-                    App.Handler.SetSheetFlag(App.ComObjectAccess.GetSheet(App.SheetAccessor.GetWorksheet(Excel_AI)), App.ManifestKeyHolder.GetInt(59516) <> 0)
+                    App.SheetProtectionToggler.SetSheetFlag(App.ComObjectAccess.GetSheet(App.SheetAccessor.GetWorksheet(Excel_AI)), App.ManifestKeyHolder.GetInt(59516) <> 0)
                 End If
             End If
 
-            If App.ControlValidity.IsFocused(ExcelObj) Then
-                If App.CellTypeResolver.Resolve(App.ActiveRangeGetter.GetActiveCell(ExcelObj)) = App.ManifestKeyHolder.GetInt(59520) Or App.CellTypeResolver.Resolve(App.ActiveRangeGetter.GetActiveCell(ExcelObj)) = App.ManifestKeyHolder.GetInt(59524) Or App.CellTypeResolver.Resolve(App.ActiveRangeGetter.GetActiveCell(ExcelObj)) = App.ManifestKeyHolder.GetInt(59528) Or App.CellTypeResolver.Resolve(App.ActiveRangeGetter.GetActiveCell(ExcelObj)) = App.ManifestKeyHolder.GetInt(59532) Or App.CellTypeResolver.Resolve(App.ActiveRangeGetter.GetActiveCell(ExcelObj)) = App.ManifestKeyHolder.GetInt(59536) Or App.CellTypeResolver.Resolve(App.ActiveRangeGetter.GetActiveCell(ExcelObj)) = App.ManifestKeyHolder.GetInt(59540) Or App.CellTypeReader.Read(App.ActiveRangeGetter.GetActiveCell(ExcelObj)) = App.ManifestKeyHolder.GetInt(59544) Then
+            If App.ControlFocusChecker.IsFocused(ExcelObj) Then
+                If App.RangeColumnInfoReader.Resolve(App.ActiveRangeGetter.GetActiveCell(ExcelObj)) = App.ManifestKeyHolder.GetInt(59520) Or App.RangeColumnInfoReader.Resolve(App.ActiveRangeGetter.GetActiveCell(ExcelObj)) = App.ManifestKeyHolder.GetInt(59524) Or App.RangeColumnInfoReader.Resolve(App.ActiveRangeGetter.GetActiveCell(ExcelObj)) = App.ManifestKeyHolder.GetInt(59528) Or App.RangeColumnInfoReader.Resolve(App.ActiveRangeGetter.GetActiveCell(ExcelObj)) = App.ManifestKeyHolder.GetInt(59532) Or App.RangeColumnInfoReader.Resolve(App.ActiveRangeGetter.GetActiveCell(ExcelObj)) = App.ManifestKeyHolder.GetInt(59536) Or App.RangeColumnInfoReader.Resolve(App.ActiveRangeGetter.GetActiveCell(ExcelObj)) = App.ManifestKeyHolder.GetInt(59540) Or App.RangeRowInfoReader.Read(App.ActiveRangeGetter.GetActiveCell(ExcelObj)) = App.ManifestKeyHolder.GetInt(59544) Then
                     If App.EnabledFlagReader.IsEnabled(App.ComObjectAccess.GetSheet(App.SheetAccessor.GetWorksheet(ExcelObj))) = False Then
-                        App.Handler.SetSheetFlag(App.ComObjectAccess.GetSheet(App.SheetAccessor.GetWorksheet(ExcelObj)), App.ManifestKeyHolder.GetInt(59548) <> 0)
+                        App.SheetProtectionToggler.SetSheetFlag(App.ComObjectAccess.GetSheet(App.SheetAccessor.GetWorksheet(ExcelObj)), App.ManifestKeyHolder.GetInt(59548) <> 0)
                     End If
 
-                    App.MessageDisplay.Sleep(App.ManifestKeyHolder.GetInt(59552))
+                    App.ThreadSleepHelper.Sleep(App.ManifestKeyHolder.GetInt(59552))
                     App.EventLog.Write(App.ManifestDataHolder.GetString2(58770))
 
                 Else
-                    App.Handler.SetSheetFlag(App.ComObjectAccess.GetSheet(App.SheetAccessor.GetWorksheet(ExcelObj)), App.ManifestKeyHolder.GetInt(59556) <> 0)
+                    App.SheetProtectionToggler.SetSheetFlag(App.ComObjectAccess.GetSheet(App.SheetAccessor.GetWorksheet(ExcelObj)), App.ManifestKeyHolder.GetInt(59556) <> 0)
                 End If
             End If
 
-            If App.ControlValidity.IsFocused(AxSpreadsheet1) Then
-                If App.CellTypeResolver.Resolve(App.ActiveRangeGetter.GetActiveCell(AxSpreadsheet1)) = App.ManifestKeyHolder.GetInt(59560) Or App.CellTypeResolver.Resolve(App.ActiveRangeGetter.GetActiveCell(AxSpreadsheet1)) = App.ManifestKeyHolder.GetInt(59564) Or App.CellTypeResolver.Resolve(App.ActiveRangeGetter.GetActiveCell(AxSpreadsheet1)) = App.ManifestKeyHolder.GetInt(59568) Or App.CellTypeResolver.Resolve(App.ActiveRangeGetter.GetActiveCell(AxSpreadsheet1)) = App.ManifestKeyHolder.GetInt(59572) Then
+            If App.ControlFocusChecker.IsFocused(AxSpreadsheet1) Then
+                If App.RangeColumnInfoReader.Resolve(App.ActiveRangeGetter.GetActiveCell(AxSpreadsheet1)) = App.ManifestKeyHolder.GetInt(59560) Or App.RangeColumnInfoReader.Resolve(App.ActiveRangeGetter.GetActiveCell(AxSpreadsheet1)) = App.ManifestKeyHolder.GetInt(59564) Or App.RangeColumnInfoReader.Resolve(App.ActiveRangeGetter.GetActiveCell(AxSpreadsheet1)) = App.ManifestKeyHolder.GetInt(59568) Or App.RangeColumnInfoReader.Resolve(App.ActiveRangeGetter.GetActiveCell(AxSpreadsheet1)) = App.ManifestKeyHolder.GetInt(59572) Then
                     If App.EnabledFlagReader.IsEnabled(App.ComObjectAccess.GetSheet(App.SheetAccessor.GetWorksheet(AxSpreadsheet1))) = False Then
-                        App.Handler.SetSheetFlag(App.ComObjectAccess.GetSheet(App.SheetAccessor.GetWorksheet(AxSpreadsheet1)), App.ManifestKeyHolder.GetInt(59576) <> 0)
+                        App.SheetProtectionToggler.SetSheetFlag(App.ComObjectAccess.GetSheet(App.SheetAccessor.GetWorksheet(AxSpreadsheet1)), App.ManifestKeyHolder.GetInt(59576) <> 0)
                     End If
-                    App.MessageDisplay.Sleep(App.ManifestKeyHolder.GetInt(59580))
+                    App.ThreadSleepHelper.Sleep(App.ManifestKeyHolder.GetInt(59580))
                     App.EventLog.Write(App.ManifestDataHolder.GetString2(58770))
                 Else
-                    App.Handler.SetSheetFlag(App.ComObjectAccess.GetSheet(App.SheetAccessor.GetWorksheet(AxSpreadsheet1)), App.ManifestKeyHolder.GetInt(59584) <> 0)
+                    App.SheetProtectionToggler.SetSheetFlag(App.ComObjectAccess.GetSheet(App.SheetAccessor.GetWorksheet(AxSpreadsheet1)), App.ManifestKeyHolder.GetInt(59584) <> 0)
                 End If
 
             End If

@@ -42,7 +42,7 @@ Partial Public Class FrmfixedassetsL2015
 
                             sql = AppHelpers.FilterBuilder.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(45985), AppHelpers.DoubleFormatter.Format(AppHelpers.DoubleConverter.ToDouble(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(row, AppHelpers.ManifestDataHolder.GetString2(26016))))))
 
-                            If Not AppHelpers.BoolConverter2.ToBoolean(AppHelpers.BoolConverter.AndValues(AppHelpers.Coalesce.AreEqual(WriteServer.ExecuteNonQueryNew(AppHelpers.AppSettings.Connection, sql, AppHelpers.AppSettings.ConnectionStatus, Nothing), AppHelpers.EnumLookup.GetInt(52612), AppHelpers.EnumLookup.GetInt(52616) <> 0), AppHelpers.StringComparer.CompareString(AppHelpers.StringConverter2.AsString(AppHelpers.AppSettings.ConnectionStatus), "", AppHelpers.EnumLookup.GetInt(52620) <> 0) = AppHelpers.EnumLookup.GetInt(52624))) Then
+                            If Not AppHelpers.BoolConverter2.ToBoolean(AppHelpers.BoolConverter.AndValues(AppHelpers.OperatorEqualityComparer.AreEqual(WriteServer.ExecuteNonQueryNew(AppHelpers.AppSettings.Connection, sql, AppHelpers.AppSettings.ConnectionStatus, Nothing), AppHelpers.EnumLookup.GetInt(52612), AppHelpers.EnumLookup.GetInt(52616) <> 0), AppHelpers.StringComparer.CompareString(AppHelpers.StringConverter2.AsString(AppHelpers.AppSettings.ConnectionStatus), "", AppHelpers.EnumLookup.GetInt(52620) <> 0) = AppHelpers.EnumLookup.GetInt(52624))) Then
                                 Dim answer As Windows.Forms.DialogResult = AppHelpers.MessageDisplayer.Show(AppHelpers.AppSettings.ConnectionStatus)
                             End If
 
@@ -60,7 +60,7 @@ Partial Public Class FrmfixedassetsL2015
 
                             ' A failed statement only shows ConnectionStatus, and the loop does
                             ' not stop. The reload below runs either way.
-                            If Not AppHelpers.BoolConverter2.ToBoolean(AppHelpers.BoolConverter.AndValues(AppHelpers.Coalesce.AreEqual(WriteServer.ExecuteNonQueryNew(AppHelpers.AppSettings.Connection, sql, AppHelpers.AppSettings.ConnectionStatus, Nothing), AppHelpers.EnumLookup.GetInt(52612), AppHelpers.EnumLookup.GetInt(52616) <> 0), AppHelpers.StringComparer.CompareString(AppHelpers.StringConverter2.AsString(AppHelpers.AppSettings.ConnectionStatus), "", AppHelpers.EnumLookup.GetInt(52620) <> 0) = AppHelpers.EnumLookup.GetInt(52624))) Then
+                            If Not AppHelpers.BoolConverter2.ToBoolean(AppHelpers.BoolConverter.AndValues(AppHelpers.OperatorEqualityComparer.AreEqual(WriteServer.ExecuteNonQueryNew(AppHelpers.AppSettings.Connection, sql, AppHelpers.AppSettings.ConnectionStatus, Nothing), AppHelpers.EnumLookup.GetInt(52612), AppHelpers.EnumLookup.GetInt(52616) <> 0), AppHelpers.StringComparer.CompareString(AppHelpers.StringConverter2.AsString(AppHelpers.AppSettings.ConnectionStatus), "", AppHelpers.EnumLookup.GetInt(52620) <> 0) = AppHelpers.EnumLookup.GetInt(52624))) Then
                                 Dim answer As Windows.Forms.DialogResult = AppHelpers.MessageDisplayer.Show(AppHelpers.AppSettings.ConnectionStatus)
                             End If
 
@@ -81,7 +81,7 @@ Partial Public Class FrmfixedassetsL2015
 
                             ' Even if the id-keyed statement fails, the write of amount below
                             ' still runs.
-                            If Not AppHelpers.BoolConverter2.ToBoolean(AppHelpers.BoolConverter.AndValues(AppHelpers.Coalesce.AreEqual(WriteServer.ExecuteNonQueryNew(AppHelpers.AppSettings.Connection, sql, AppHelpers.AppSettings.ConnectionStatus, Nothing), AppHelpers.EnumLookup.GetInt(52632), AppHelpers.EnumLookup.GetInt(52636) <> 0), AppHelpers.StringComparer.CompareString(AppHelpers.StringConverter2.AsString(AppHelpers.AppSettings.ConnectionStatus), "", AppHelpers.EnumLookup.GetInt(52640) <> 0) = AppHelpers.EnumLookup.GetInt(52644))) Then
+                            If Not AppHelpers.BoolConverter2.ToBoolean(AppHelpers.BoolConverter.AndValues(AppHelpers.OperatorEqualityComparer.AreEqual(WriteServer.ExecuteNonQueryNew(AppHelpers.AppSettings.Connection, sql, AppHelpers.AppSettings.ConnectionStatus, Nothing), AppHelpers.EnumLookup.GetInt(52632), AppHelpers.EnumLookup.GetInt(52636) <> 0), AppHelpers.StringComparer.CompareString(AppHelpers.StringConverter2.AsString(AppHelpers.AppSettings.ConnectionStatus), "", AppHelpers.EnumLookup.GetInt(52640) <> 0) = AppHelpers.EnumLookup.GetInt(52644))) Then
                                 Dim answer As Windows.Forms.DialogResult = AppHelpers.MessageDisplayer.Show(AppHelpers.AppSettings.ConnectionStatus)
                             End If
 
@@ -100,7 +100,7 @@ Partial Public Class FrmfixedassetsL2015
                             sql = AppHelpers.ArrayJoiner.JoinValues(parts)
 
 
-                            If Not AppHelpers.BoolConverter2.ToBoolean(AppHelpers.BoolConverter.AndValues(AppHelpers.Coalesce.AreEqual(WriteServer.ExecuteNonQueryNew(AppHelpers.AppSettings.Connection, sql, AppHelpers.AppSettings.ConnectionStatus, Nothing), AppHelpers.EnumLookup.GetInt(52676), AppHelpers.EnumLookup.GetInt(52680) <> 0), AppHelpers.StringComparer.CompareString(AppHelpers.StringConverter2.AsString(AppHelpers.AppSettings.ConnectionStatus), "", AppHelpers.EnumLookup.GetInt(52684) <> 0) = AppHelpers.EnumLookup.GetInt(52688))) Then
+                            If Not AppHelpers.BoolConverter2.ToBoolean(AppHelpers.BoolConverter.AndValues(AppHelpers.OperatorEqualityComparer.AreEqual(WriteServer.ExecuteNonQueryNew(AppHelpers.AppSettings.Connection, sql, AppHelpers.AppSettings.ConnectionStatus, Nothing), AppHelpers.EnumLookup.GetInt(52676), AppHelpers.EnumLookup.GetInt(52680) <> 0), AppHelpers.StringComparer.CompareString(AppHelpers.StringConverter2.AsString(AppHelpers.AppSettings.ConnectionStatus), "", AppHelpers.EnumLookup.GetInt(52684) <> 0) = AppHelpers.EnumLookup.GetInt(52688))) Then
                                 Dim answer As Windows.Forms.DialogResult = AppHelpers.MessageDisplayer.Show(AppHelpers.AppSettings.ConnectionStatus)
                             End If
 
@@ -126,7 +126,7 @@ Partial Public Class FrmfixedassetsL2015
 
                             ' The id-keyed statement runs before the connection is initialised
                             ' again and before amount is written.
-                            If Not AppHelpers.BoolConverter2.ToBoolean(AppHelpers.BoolConverter.AndValues(AppHelpers.Coalesce.AreEqual(WriteServer.ExecuteNonQueryNew(AppHelpers.AppSettings.Connection, sql, AppHelpers.AppSettings.ConnectionStatus, Nothing), AppHelpers.EnumLookup.GetInt(52712), AppHelpers.EnumLookup.GetInt(52716) <> 0), AppHelpers.StringComparer.CompareString(AppHelpers.StringConverter2.AsString(AppHelpers.AppSettings.ConnectionStatus), "", AppHelpers.EnumLookup.GetInt(52720) <> 0) = AppHelpers.EnumLookup.GetInt(52724))) Then
+                            If Not AppHelpers.BoolConverter2.ToBoolean(AppHelpers.BoolConverter.AndValues(AppHelpers.OperatorEqualityComparer.AreEqual(WriteServer.ExecuteNonQueryNew(AppHelpers.AppSettings.Connection, sql, AppHelpers.AppSettings.ConnectionStatus, Nothing), AppHelpers.EnumLookup.GetInt(52712), AppHelpers.EnumLookup.GetInt(52716) <> 0), AppHelpers.StringComparer.CompareString(AppHelpers.StringConverter2.AsString(AppHelpers.AppSettings.ConnectionStatus), "", AppHelpers.EnumLookup.GetInt(52720) <> 0) = AppHelpers.EnumLookup.GetInt(52724))) Then
                                 Dim answer As Windows.Forms.DialogResult = AppHelpers.MessageDisplayer.Show(AppHelpers.AppSettings.ConnectionStatus)
                             End If
 
@@ -141,7 +141,7 @@ Partial Public Class FrmfixedassetsL2015
 
 
                             WriteServer.InitialiseConn(AppHelpers.AppSettings.Connection, AppHelpers.FilterBuilder3.BuildFilter(AppHelpers.AppSettings.ConnectionString, AppHelpers.AppSettings.CompanyId, AppHelpers.ManifestDataHolder.GetString2(45517)), AppHelpers.AppPaths2.GetSecurityKey(), AppHelpers.EnumLookup.GetInt(52752))
-                            If Not AppHelpers.BoolConverter2.ToBoolean(AppHelpers.BoolConverter.AndValues(AppHelpers.Coalesce.AreEqual(WriteServer.ExecuteNonQueryNew(AppHelpers.AppSettings.Connection, sql, AppHelpers.AppSettings.ConnectionStatus, Nothing), AppHelpers.EnumLookup.GetInt(52756), AppHelpers.EnumLookup.GetInt(52760) <> 0), AppHelpers.StringComparer.CompareString(AppHelpers.StringConverter2.AsString(AppHelpers.AppSettings.ConnectionStatus), "", AppHelpers.EnumLookup.GetInt(52764) <> 0) = AppHelpers.EnumLookup.GetInt(52768))) Then
+                            If Not AppHelpers.BoolConverter2.ToBoolean(AppHelpers.BoolConverter.AndValues(AppHelpers.OperatorEqualityComparer.AreEqual(WriteServer.ExecuteNonQueryNew(AppHelpers.AppSettings.Connection, sql, AppHelpers.AppSettings.ConnectionStatus, Nothing), AppHelpers.EnumLookup.GetInt(52756), AppHelpers.EnumLookup.GetInt(52760) <> 0), AppHelpers.StringComparer.CompareString(AppHelpers.StringConverter2.AsString(AppHelpers.AppSettings.ConnectionStatus), "", AppHelpers.EnumLookup.GetInt(52764) <> 0) = AppHelpers.EnumLookup.GetInt(52768))) Then
                                 Dim answer As Windows.Forms.DialogResult = AppHelpers.MessageDisplayer.Show(AppHelpers.AppSettings.ConnectionStatus)
                             End If
 
@@ -208,7 +208,7 @@ Partial Public Class FrmfixedassetsL2015
 
         ' Only two level values do any work. Any other level returns right after setting up the
         ' connection.
-        If level = AppHelpers.CommandTypeLookup.ToInt(AppHelpers.AppSettings.Original) Then
+        If level = AppHelpers.TextNumberParser.ToInt(AppHelpers.AppSettings.Original) Then
 
             Dim isConsolidated As Boolean = AppHelpers.StringMatcher.Contains(AppHelpers.TextNormalizer.Normalize(assetKey), AppHelpers.ManifestDataHolder.GetString2(46461))
             Try
@@ -300,7 +300,7 @@ Partial Public Class FrmfixedassetsL2015
                             sql = AppHelpers.FilterBuilder3.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(45611), AppHelpers.IndexFormatter.ToText(childId), AppHelpers.ManifestDataHolder.GetString2(43345))
 
 
-                            If Not AppHelpers.BoolConverter2.ToBoolean(AppHelpers.BoolConverter.AndValues(AppHelpers.Coalesce.AreEqual(WriteServer.ExecuteNonQueryNew(AppHelpers.AppSettings.Connection, sql, AppHelpers.AppSettings.ConnectionStatus, Nothing), AppHelpers.EnumLookup.GetInt(52920), AppHelpers.EnumLookup.GetInt(52924) <> 0), AppHelpers.StringComparer.CompareString(AppHelpers.StringConverter2.AsString(AppHelpers.AppSettings.ConnectionStatus), "", AppHelpers.EnumLookup.GetInt(52928) <> 0) = AppHelpers.EnumLookup.GetInt(52932))) Then
+                            If Not AppHelpers.BoolConverter2.ToBoolean(AppHelpers.BoolConverter.AndValues(AppHelpers.OperatorEqualityComparer.AreEqual(WriteServer.ExecuteNonQueryNew(AppHelpers.AppSettings.Connection, sql, AppHelpers.AppSettings.ConnectionStatus, Nothing), AppHelpers.EnumLookup.GetInt(52920), AppHelpers.EnumLookup.GetInt(52924) <> 0), AppHelpers.StringComparer.CompareString(AppHelpers.StringConverter2.AsString(AppHelpers.AppSettings.ConnectionStatus), "", AppHelpers.EnumLookup.GetInt(52928) <> 0) = AppHelpers.EnumLookup.GetInt(52932))) Then
                                 Dim answer As Windows.Forms.DialogResult = AppHelpers.MessageDisplayer.Show(AppHelpers.AppSettings.ConnectionStatus)
                             End If
 
@@ -316,7 +316,7 @@ Partial Public Class FrmfixedassetsL2015
                             sql = AppHelpers.ArrayJoiner.JoinValues(parts)
 
 
-                            If Not AppHelpers.BoolConverter2.ToBoolean(AppHelpers.BoolConverter.AndValues(AppHelpers.Coalesce.AreEqual(WriteServer.ExecuteNonQueryNew(AppHelpers.AppSettings.Connection, sql, AppHelpers.AppSettings.ConnectionStatus, Nothing), AppHelpers.EnumLookup.GetInt(52964), AppHelpers.EnumLookup.GetInt(52968) <> 0), AppHelpers.StringComparer.CompareString(AppHelpers.StringConverter2.AsString(AppHelpers.AppSettings.ConnectionStatus), "", AppHelpers.EnumLookup.GetInt(52972) <> 0) = AppHelpers.EnumLookup.GetInt(52976))) Then
+                            If Not AppHelpers.BoolConverter2.ToBoolean(AppHelpers.BoolConverter.AndValues(AppHelpers.OperatorEqualityComparer.AreEqual(WriteServer.ExecuteNonQueryNew(AppHelpers.AppSettings.Connection, sql, AppHelpers.AppSettings.ConnectionStatus, Nothing), AppHelpers.EnumLookup.GetInt(52964), AppHelpers.EnumLookup.GetInt(52968) <> 0), AppHelpers.StringComparer.CompareString(AppHelpers.StringConverter2.AsString(AppHelpers.AppSettings.ConnectionStatus), "", AppHelpers.EnumLookup.GetInt(52972) <> 0) = AppHelpers.EnumLookup.GetInt(52976))) Then
                                 Dim answer As Windows.Forms.DialogResult = AppHelpers.MessageDisplayer.Show(AppHelpers.AppSettings.ConnectionStatus)
                             End If
 
@@ -341,7 +341,7 @@ Partial Public Class FrmfixedassetsL2015
 
                             sql = AppHelpers.FilterBuilder3.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(45526), AppHelpers.IndexFormatter.ToText(childId), AppHelpers.ManifestDataHolder.GetString2(43345))
 
-                            If Not AppHelpers.BoolConverter2.ToBoolean(AppHelpers.BoolConverter.AndValues(AppHelpers.Coalesce.AreEqual(WriteServer.ExecuteNonQueryNew(AppHelpers.AppSettings.Connection, sql, AppHelpers.AppSettings.ConnectionStatus, Nothing), AppHelpers.EnumLookup.GetInt(52984), AppHelpers.EnumLookup.GetInt(52988) <> 0), AppHelpers.StringComparer.CompareString(AppHelpers.StringConverter2.AsString(AppHelpers.AppSettings.ConnectionStatus), "", AppHelpers.EnumLookup.GetInt(52992) <> 0) = AppHelpers.EnumLookup.GetInt(52996))) Then
+                            If Not AppHelpers.BoolConverter2.ToBoolean(AppHelpers.BoolConverter.AndValues(AppHelpers.OperatorEqualityComparer.AreEqual(WriteServer.ExecuteNonQueryNew(AppHelpers.AppSettings.Connection, sql, AppHelpers.AppSettings.ConnectionStatus, Nothing), AppHelpers.EnumLookup.GetInt(52984), AppHelpers.EnumLookup.GetInt(52988) <> 0), AppHelpers.StringComparer.CompareString(AppHelpers.StringConverter2.AsString(AppHelpers.AppSettings.ConnectionStatus), "", AppHelpers.EnumLookup.GetInt(52992) <> 0) = AppHelpers.EnumLookup.GetInt(52996))) Then
                                 Dim answer As Windows.Forms.DialogResult = AppHelpers.MessageDisplayer.Show(AppHelpers.AppSettings.ConnectionStatus)
                             End If
 
@@ -357,7 +357,7 @@ Partial Public Class FrmfixedassetsL2015
 
                             sql = AppHelpers.ArrayJoiner.JoinValues(parts)
 
-                            If Not AppHelpers.BoolConverter2.ToBoolean(AppHelpers.BoolConverter.AndValues(AppHelpers.Coalesce.AreEqual(WriteServer.ExecuteNonQueryNew(AppHelpers.AppSettings.Connection, sql, AppHelpers.AppSettings.ConnectionStatus, Nothing), AppHelpers.EnumLookup.GetInt(53028), AppHelpers.EnumLookup.GetInt(53032) <> 0), AppHelpers.StringComparer.CompareString(AppHelpers.StringConverter2.AsString(AppHelpers.AppSettings.ConnectionStatus), "", AppHelpers.EnumLookup.GetInt(53036) <> 0) = AppHelpers.EnumLookup.GetInt(53040))) Then
+                            If Not AppHelpers.BoolConverter2.ToBoolean(AppHelpers.BoolConverter.AndValues(AppHelpers.OperatorEqualityComparer.AreEqual(WriteServer.ExecuteNonQueryNew(AppHelpers.AppSettings.Connection, sql, AppHelpers.AppSettings.ConnectionStatus, Nothing), AppHelpers.EnumLookup.GetInt(53028), AppHelpers.EnumLookup.GetInt(53032) <> 0), AppHelpers.StringComparer.CompareString(AppHelpers.StringConverter2.AsString(AppHelpers.AppSettings.ConnectionStatus), "", AppHelpers.EnumLookup.GetInt(53036) <> 0) = AppHelpers.EnumLookup.GetInt(53040))) Then
                                 Dim answer As Windows.Forms.DialogResult = AppHelpers.MessageDisplayer.Show(AppHelpers.AppSettings.ConnectionStatus)
                             End If
 
@@ -388,7 +388,7 @@ Partial Public Class FrmfixedassetsL2015
                 AppHelpers.ErrorHandler.Recover()
             End Try
 
-        ElseIf level = AppHelpers.CommandTypeLookup.ToInt(AppHelpers.AppSettings.Current) Then
+        ElseIf level = AppHelpers.TextNumberParser.ToInt(AppHelpers.AppSettings.Current) Then
 
             Try
                 ' This is the same walk as the Original branch, but it sums and writes only for
@@ -446,7 +446,7 @@ Partial Public Class FrmfixedassetsL2015
                             sql = AppHelpers.FilterBuilder3.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(45611), AppHelpers.IndexFormatter.ToText(childId), AppHelpers.ManifestDataHolder.GetString2(43345))
 
 
-                            If Not AppHelpers.BoolConverter2.ToBoolean(AppHelpers.BoolConverter.AndValues(AppHelpers.Coalesce.AreEqual(WriteServer.ExecuteNonQueryNew(AppHelpers.AppSettings.Connection, sql, AppHelpers.AppSettings.ConnectionStatus, Nothing), AppHelpers.EnumLookup.GetInt(53144), AppHelpers.EnumLookup.GetInt(53148) <> 0), AppHelpers.StringComparer.CompareString(AppHelpers.StringConverter2.AsString(AppHelpers.AppSettings.ConnectionStatus), "", AppHelpers.EnumLookup.GetInt(53152) <> 0) = AppHelpers.EnumLookup.GetInt(53156))) Then
+                            If Not AppHelpers.BoolConverter2.ToBoolean(AppHelpers.BoolConverter.AndValues(AppHelpers.OperatorEqualityComparer.AreEqual(WriteServer.ExecuteNonQueryNew(AppHelpers.AppSettings.Connection, sql, AppHelpers.AppSettings.ConnectionStatus, Nothing), AppHelpers.EnumLookup.GetInt(53144), AppHelpers.EnumLookup.GetInt(53148) <> 0), AppHelpers.StringComparer.CompareString(AppHelpers.StringConverter2.AsString(AppHelpers.AppSettings.ConnectionStatus), "", AppHelpers.EnumLookup.GetInt(53152) <> 0) = AppHelpers.EnumLookup.GetInt(53156))) Then
                                 Dim answer As Windows.Forms.DialogResult = AppHelpers.MessageDisplayer.Show(AppHelpers.AppSettings.ConnectionStatus)
                             End If
 
@@ -462,7 +462,7 @@ Partial Public Class FrmfixedassetsL2015
 
                             sql = AppHelpers.ArrayJoiner.JoinValues(parts)
 
-                            If Not AppHelpers.BoolConverter2.ToBoolean(AppHelpers.BoolConverter.AndValues(AppHelpers.Coalesce.AreEqual(WriteServer.ExecuteNonQueryNew(AppHelpers.AppSettings.Connection, sql, AppHelpers.AppSettings.ConnectionStatus, Nothing), AppHelpers.EnumLookup.GetInt(53188), AppHelpers.EnumLookup.GetInt(53192) <> 0), AppHelpers.StringComparer.CompareString(AppHelpers.StringConverter2.AsString(AppHelpers.AppSettings.ConnectionStatus), "", AppHelpers.EnumLookup.GetInt(53196) <> 0) = AppHelpers.EnumLookup.GetInt(53200))) Then
+                            If Not AppHelpers.BoolConverter2.ToBoolean(AppHelpers.BoolConverter.AndValues(AppHelpers.OperatorEqualityComparer.AreEqual(WriteServer.ExecuteNonQueryNew(AppHelpers.AppSettings.Connection, sql, AppHelpers.AppSettings.ConnectionStatus, Nothing), AppHelpers.EnumLookup.GetInt(53188), AppHelpers.EnumLookup.GetInt(53192) <> 0), AppHelpers.StringComparer.CompareString(AppHelpers.StringConverter2.AsString(AppHelpers.AppSettings.ConnectionStatus), "", AppHelpers.EnumLookup.GetInt(53196) <> 0) = AppHelpers.EnumLookup.GetInt(53200))) Then
                                 Dim answer As Windows.Forms.DialogResult = AppHelpers.MessageDisplayer.Show(AppHelpers.AppSettings.ConnectionStatus)
                             End If
 

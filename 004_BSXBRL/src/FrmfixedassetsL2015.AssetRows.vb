@@ -99,7 +99,7 @@ Partial Public Class FrmfixedassetsL2015
                             SqlString = AppHelpers.FilterBuilder.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(46176), AppHelpers.DoubleFormatter.ToText(AppHelpers.DoubleConverter.ToDouble(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(Row, AppHelpers.ManifestDataHolder.GetString2(26016))))))
                             ' A failed statement only shows ConnectionStatus. The loop goes on and
                             ' the next statement still runs.
-                            If Not AppHelpers.BoolConverter2.ToBoolean(AppHelpers.BoolConverter.AndObjects(AppHelpers.Coalesce.CompareObjects(WriteServer.ExecuteNonQueryNew(AppHelpers.AppSettings.Connection, SqlString, AppHelpers.AppSettings.ConnectionStatus, Nothing), AppHelpers.EnumLookup.GetInt(53384), AppHelpers.EnumLookup.GetInt(53388) <> 0),
+                            If Not AppHelpers.BoolConverter2.ToBoolean(AppHelpers.BoolConverter.AndObjects(AppHelpers.OperatorEqualityComparer.CompareObjects(WriteServer.ExecuteNonQueryNew(AppHelpers.AppSettings.Connection, SqlString, AppHelpers.AppSettings.ConnectionStatus, Nothing), AppHelpers.EnumLookup.GetInt(53384), AppHelpers.EnumLookup.GetInt(53388) <> 0),
                                                                                                             AppHelpers.StringComparer.CompareString(AppHelpers.StringConverter2.AsString(AppHelpers.AppSettings.ConnectionStatus), "", AppHelpers.EnumLookup.GetInt(53392) <> 0) = AppHelpers.EnumLookup.GetInt(53396))) Then
                                 AppHelpers.MessageDisplayer.Show(AppHelpers.AppSettings.ConnectionStatus)
                             End If
@@ -115,7 +115,7 @@ Partial Public Class FrmfixedassetsL2015
                             queryParts(AppHelpers.EnumLookup.GetInt(53420)) = AppHelpers.DoubleFormatter.ToText(Property_name)
                             queryParts(AppHelpers.EnumLookup.GetInt(53424)) = AppHelpers.ManifestDataHolder.GetString2(46171)
                             SqlString = AppHelpers.ArrayJoiner.JoinValues(queryParts)
-                            If Not AppHelpers.BoolConverter2.ToBoolean(AppHelpers.BoolConverter.AndObjects(AppHelpers.Coalesce.CompareObjects(WriteServer.ExecuteNonQueryNew(AppHelpers.AppSettings.Connection, SqlString, AppHelpers.AppSettings.ConnectionStatus, Nothing), AppHelpers.EnumLookup.GetInt(53428), AppHelpers.EnumLookup.GetInt(53432) <> 0),
+                            If Not AppHelpers.BoolConverter2.ToBoolean(AppHelpers.BoolConverter.AndObjects(AppHelpers.OperatorEqualityComparer.CompareObjects(WriteServer.ExecuteNonQueryNew(AppHelpers.AppSettings.Connection, SqlString, AppHelpers.AppSettings.ConnectionStatus, Nothing), AppHelpers.EnumLookup.GetInt(53428), AppHelpers.EnumLookup.GetInt(53432) <> 0),
                                                                                                             AppHelpers.StringComparer.CompareString(AppHelpers.StringConverter2.AsString(AppHelpers.AppSettings.ConnectionStatus), "", AppHelpers.EnumLookup.GetInt(53436) <> 0) = AppHelpers.EnumLookup.GetInt(53440))) Then
                                 AppHelpers.MessageDisplayer.Show(AppHelpers.AppSettings.ConnectionStatus)
                             End If
@@ -133,7 +133,7 @@ Partial Public Class FrmfixedassetsL2015
                         ' by at most one branch.
                         If Not AppHelpers.StringMatcher.Contains(AppHelpers.KeyConverter.ToKey(AppHelpers.RowFieldReader.GetColumnValue(Row, AppHelpers.ManifestDataHolder.GetString2(45964))), AppHelpers.ManifestDataHolder.GetString2(45917)) Then
                             SqlString = AppHelpers.FilterBuilder.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(46176), AppHelpers.DoubleFormatter.ToText(AppHelpers.DoubleConverter.ToDouble(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(Row, AppHelpers.ManifestDataHolder.GetString2(26016))))))
-                            If Not AppHelpers.BoolConverter2.ToBoolean(AppHelpers.BoolConverter.AndObjects(AppHelpers.Coalesce.CompareObjects(WriteServer.ExecuteNonQueryNew(AppHelpers.AppSettings.Connection, SqlString, AppHelpers.AppSettings.ConnectionStatus, Nothing), AppHelpers.EnumLookup.GetInt(53464), AppHelpers.EnumLookup.GetInt(53468) <> 0),
+                            If Not AppHelpers.BoolConverter2.ToBoolean(AppHelpers.BoolConverter.AndObjects(AppHelpers.OperatorEqualityComparer.CompareObjects(WriteServer.ExecuteNonQueryNew(AppHelpers.AppSettings.Connection, SqlString, AppHelpers.AppSettings.ConnectionStatus, Nothing), AppHelpers.EnumLookup.GetInt(53464), AppHelpers.EnumLookup.GetInt(53468) <> 0),
                                                                                                             AppHelpers.StringComparer.CompareString(AppHelpers.StringConverter2.AsString(AppHelpers.AppSettings.ConnectionStatus), "", AppHelpers.EnumLookup.GetInt(53472) <> 0) = AppHelpers.EnumLookup.GetInt(53476))) Then
                                 AppHelpers.MessageDisplayer.Show(AppHelpers.AppSettings.ConnectionStatus)
                             End If
@@ -148,7 +148,7 @@ Partial Public Class FrmfixedassetsL2015
                             ' statement and before the second. In the marker branch this happens
                             ' before the statement text is built.
                             WriteServer.InitialiseConn(AppHelpers.AppSettings.Connection, AppHelpers.FilterBuilder3.BuildFilter(AppHelpers.AppSettings.ConnectionString, AppHelpers.AppSettings.CompanyId, AppHelpers.ManifestDataHolder.GetString2(45517)), AppHelpers.AppPaths2.GetDbPassword(), AppHelpers.EnumLookup.GetInt(53504))
-                            If Not AppHelpers.BoolConverter2.ToBoolean(AppHelpers.BoolConverter.AndObjects(AppHelpers.Coalesce.CompareObjects(WriteServer.ExecuteNonQueryNew(AppHelpers.AppSettings.Connection, SqlString, AppHelpers.AppSettings.ConnectionStatus, Nothing), AppHelpers.EnumLookup.GetInt(53508), AppHelpers.EnumLookup.GetInt(53512) <> 0),
+                            If Not AppHelpers.BoolConverter2.ToBoolean(AppHelpers.BoolConverter.AndObjects(AppHelpers.OperatorEqualityComparer.CompareObjects(WriteServer.ExecuteNonQueryNew(AppHelpers.AppSettings.Connection, SqlString, AppHelpers.AppSettings.ConnectionStatus, Nothing), AppHelpers.EnumLookup.GetInt(53508), AppHelpers.EnumLookup.GetInt(53512) <> 0),
                                                                                                             AppHelpers.StringComparer.CompareString(AppHelpers.StringConverter2.AsString(AppHelpers.AppSettings.ConnectionStatus), "", AppHelpers.EnumLookup.GetInt(53516) <> 0) = AppHelpers.EnumLookup.GetInt(53520))) Then
                                 AppHelpers.MessageDisplayer.Show(AppHelpers.AppSettings.ConnectionStatus)
                             End If

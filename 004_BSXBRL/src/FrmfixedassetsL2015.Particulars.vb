@@ -127,7 +127,7 @@ Partial Public Class FrmfixedassetsL2015
             ' The worksheet flag changes before the active cell is written, and only when the
             ' sheet reports it as set.
             If EnabledFlagReader.IsSet(ComObjectAccess.GetTarget(SheetAccessor.GetWorksheet(ExcelObj))) Then
-                Handler.SetSheetFlag(ComObjectAccess.GetTarget(SheetAccessor.GetWorksheet(ExcelObj)), ManifestKeyHolder.GetInt(58672) <> 0)
+                SheetProtectionToggler.SetSheetFlag(ComObjectAccess.GetTarget(SheetAccessor.GetWorksheet(ExcelObj)), ManifestKeyHolder.GetInt(58672) <> 0)
             End If
             RangeWriter.SetCellValue(ActiveRangeGetter.GetActiveRange(ExcelObj), ValueUnwrapper.GetObject(System.Reflection.Missing.Value), AppSettings.SelectedName)
 
@@ -136,7 +136,7 @@ Partial Public Class FrmfixedassetsL2015
             ' keeps the text before it. rowNumber picks the row that the colouring below paints.
             Dim cellAddress As String = StringSlicer.Substring(RangeAddressReader.GetAddress(ActiveRangeGetter.GetActiveRange(ExcelObj), ValueUnwrapper.GetObject(System.Reflection.Missing.Value), ValueUnwrapper.GetObject(System.Reflection.Missing.Value), ManifestKeyHolder.GetInt(58680), ValueUnwrapper.GetObject(System.Reflection.Missing.Value), ValueUnwrapper.GetObject(System.Reflection.Missing.Value)), ManifestKeyHolder.GetInt(58684))
             Dim rowNumber As Integer = CodeConverter.ToInt(StringSlicer.Substring(cellAddress, CharIndexFinder.Find(cellAddress, ManifestDataHolder.GetString2(58819)) + ManifestKeyHolder.GetInt(58688)))
-            cellAddress = StringReplacer2.Extract(cellAddress, ManifestKeyHolder.GetInt(58692), IndexFinder.IndexOf(cellAddress, ManifestDataHolder.GetString2(58819)))
+            cellAddress = SubstringExtractor.Extract(cellAddress, ManifestKeyHolder.GetInt(58692), IndexFinder.IndexOf(cellAddress, ManifestDataHolder.GetString2(58819)))
 
             ' FieldLabel chooses which group of names gets special treatment. Any other label
             ' leaves the row colour unchanged. This rule must match ApplyStateFormatting, or a
@@ -233,9 +233,9 @@ Partial Public Class FrmfixedassetsL2015
             ' position to the end of the address goes into _matchedIndex. If no slice passes,
             ' _matchedIndex keeps whatever value it held before this call.
             For position = ManifestKeyHolder.GetInt(58820) To CountChecker.GetLength(address) - ManifestKeyHolder.GetInt(58816) Step ManifestKeyHolder.GetInt(58828)
-                Dim part As String = StringConverter.ToText(StringReplacer2.Extract(address, position, ManifestKeyHolder.GetInt(58824)))
+                Dim part As String = StringConverter.ToText(SubstringExtractor.Extract(address, position, ManifestKeyHolder.GetInt(58824)))
                 If IsNumeric(part) Then
-                    Dim tail As String = StringReplacer2.Extract(address, position, CountChecker.GetLength(address) - position)
+                    Dim tail As String = SubstringExtractor.Extract(address, position, CountChecker.GetLength(address) - position)
                     _matchedIndex = CodeConverter.ToInt(tail)
                     Exit Sub
                 End If
@@ -302,7 +302,7 @@ Partial Public Class FrmfixedassetsL2015
             ' The same flag change as in RunAssetReport, made before any cell on this sheet is
             ' rewritten.
             If EnabledFlagReader.IsSet(ComObjectAccess.GetTarget(SheetAccessor.GetWorksheet(AxSpreadsheet1))) Then
-                Handler.SetSheetFlag(ComObjectAccess.GetTarget(SheetAccessor.GetWorksheet(AxSpreadsheet1)), ManifestKeyHolder.GetInt(58840) <> 0)
+                SheetProtectionToggler.SetSheetFlag(ComObjectAccess.GetTarget(SheetAccessor.GetWorksheet(AxSpreadsheet1)), ManifestKeyHolder.GetInt(58840) <> 0)
             End If
             Dim counter As Integer
             Dim columnIndex As Integer = ManifestKeyHolder.GetInt(58844)

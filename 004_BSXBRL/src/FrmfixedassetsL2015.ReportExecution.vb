@@ -10,7 +10,7 @@ Partial Public Class FrmfixedassetsL2015
             Return App.ManifestKeyHolder.GetInt(55568) <> 0
         End If
         Try
-            Dim RemoveChar As String() : Dim RegexMobile1 As Regex = App.ResourceLookup2.CreateRegex(App.ManifestDataHolder.GetString2(49896))
+            Dim RemoveChar As String() : Dim RegexMobile1 As Regex = App.RegexFactory.CreateRegex(App.ManifestDataHolder.GetString2(49896))
             If App.StringMatcher.Contains(fov, App.ManifestDataHolder.GetString2(4555)) Then
                 Dim separators(App.ManifestKeyHolder.GetInt(55572) - 1) As Char
                 separators(App.ManifestKeyHolder.GetInt(55576)) = ChrW(App.ManifestKeyHolder.GetInt(55580))
@@ -38,7 +38,7 @@ Partial Public Class FrmfixedassetsL2015
             Return App.ManifestKeyHolder.GetInt(55624) <> 0
         End If
         Try
-            Dim RemoveChar As String() : Dim RegexMobile1 As Regex = App.ResourceLookup2.CreateRegex(App.ManifestDataHolder.GetString2(49915)) : If App.StringMatcher.Contains(fov, App.ManifestDataHolder.GetString2(4555)) Then
+            Dim RemoveChar As String() : Dim RegexMobile1 As Regex = App.RegexFactory.CreateRegex(App.ManifestDataHolder.GetString2(49915)) : If App.StringMatcher.Contains(fov, App.ManifestDataHolder.GetString2(4555)) Then
                 Dim separators(App.ManifestKeyHolder.GetInt(55628) - 1) As Char
                 separators(App.ManifestKeyHolder.GetInt(55632)) = ChrW(App.ManifestKeyHolder.GetInt(55636))
                 RemoveChar = App.StringSplitter2.Split(fov, separators)
@@ -61,11 +61,11 @@ Partial Public Class FrmfixedassetsL2015
     End Function
 
     Private Function MatchesCodePatternA(ByVal fov As String) As Boolean
-        Return App.BoolParser.Parse(App.StringOps.IsMatch(App.ResourceLookup2.CreateRegex(App.ManifestDataHolder.GetString2(49936)), fov))
+        Return App.BoolParser.Parse(App.StringOps.IsMatch(App.RegexFactory.CreateRegex(App.ManifestDataHolder.GetString2(49936)), fov))
     End Function
 
     Private Function MatchesCodePatternB(ByVal fov As String) As Boolean
-        Return App.BoolParser.Parse(App.StringOps.IsMatch(App.ResourceLookup2.CreateRegex(App.ManifestDataHolder.GetString2(50092)), fov))
+        Return App.BoolParser.Parse(App.StringOps.IsMatch(App.RegexFactory.CreateRegex(App.ManifestDataHolder.GetString2(50092)), fov))
     End Function
 
     Private Function ExecuteFixedAssetReport(ByVal ct As RemoteClass.RemoteServer, ByVal gal As ArrayList) As Integer
@@ -131,7 +131,7 @@ Partial Public Class FrmfixedassetsL2015
             AddCommandParameter(Command, App.ManifestDataHolder.GetString2(53963), App.ValueUnwrapper.GetObject(App.IndexedItemReader.GetItem(gal, App.ManifestKeyHolder.GetInt(56032))), CType(App.ManifestKeyHolder.GetInt(56036), OleDbType), CType(App.ManifestKeyHolder.GetInt(56040), ParameterDirection))
             AddCommandParameter(Command, App.ManifestDataHolder.GetString2(53974), App.NumberConverter.Format(App.KeyConverter.ToKey(App.IndexedItemReader.GetItem(gal, App.ManifestKeyHolder.GetInt(56044)))), CType(App.ManifestKeyHolder.GetInt(56048), OleDbType), CType(App.ManifestKeyHolder.GetInt(56052), ParameterDirection))
             AddCommandParameter(Command, App.ManifestDataHolder.GetString2(54003), App.NumberConverter.Format(App.KeyConverter.ToKey(App.IndexedItemReader.GetItem(gal, App.ManifestKeyHolder.GetInt(56056)))), CType(App.ManifestKeyHolder.GetInt(56060), OleDbType), CType(App.ManifestKeyHolder.GetInt(56064), ParameterDirection))
-            If Not App.BoolConverter2.ToBoolean(App.BoolConverter.Combine(App.Coalesce.Compare(ct.ExecuteNonQueryNew(App.AppSettings.ReportSubtitle, oq, App.AppSettings.LastMessage, App.SessionState.GetParameterArray(Command)), App.ManifestKeyHolder.GetInt(56068), App.ManifestKeyHolder.GetInt(56072) <> 0), App.StringComparer.CompareString(App.StringConverter2.AsString(App.AppSettings.LastMessage), "", App.ManifestKeyHolder.GetInt(56076) <> 0) = App.ManifestKeyHolder.GetInt(56080))) Then
+            If Not App.BoolConverter2.ToBoolean(App.BoolConverter.Combine(App.OperatorEqualityComparer.Compare(ct.ExecuteNonQueryNew(App.AppSettings.ReportSubtitle, oq, App.AppSettings.LastMessage, App.SessionState.GetParameterArray(Command)), App.ManifestKeyHolder.GetInt(56068), App.ManifestKeyHolder.GetInt(56072) <> 0), App.StringComparer.CompareString(App.StringConverter2.AsString(App.AppSettings.LastMessage), "", App.ManifestKeyHolder.GetInt(56076) <> 0) = App.ManifestKeyHolder.GetInt(56080))) Then
                 Dim ar As DialogResult = App.MessageDisplayer.Show(App.AppSettings.LastMessage)
             End If
             Dim sd As Integer = App.ListIndexer.IndexOf(RowList, App.NumberConverter.Format(App.KeyConverter.ToKey(App.IndexedItemReader.GetItem(gal, App.ManifestKeyHolder.GetInt(56084)))))
@@ -223,7 +223,7 @@ Partial Public Class FrmfixedassetsL2015
             sb(App.ManifestKeyHolder.GetInt(56304)) = App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RangeValueReader.GetValue(App.RangeAccessor.GetRange(wq, App.ManifestDataHolder.GetString2(55136), App.ValueUnwrapper.GetObject(Missing.Value)), App.ValueUnwrapper.GetObject(Missing.Value))))
             sb(App.ManifestKeyHolder.GetInt(56308)) = App.ManifestDataHolder.GetString2(43345)
             oq = App.ArrayJoiner.JoinValues(sb)
-            If Not App.BoolConverter2.ToBoolean(App.BoolConverter.Combine(App.Coalesce.Compare(ct.ExecuteNonQueryNew(App.AppSettings.ReportSubtitle, oq, App.AppSettings.LastMessage, Nothing), App.ManifestKeyHolder.GetInt(56312), App.ManifestKeyHolder.GetInt(56316) <> 0), App.StringComparer.CompareString(App.StringConverter2.AsString(App.AppSettings.LastMessage), "", App.ManifestKeyHolder.GetInt(56320) <> 0) = App.ManifestKeyHolder.GetInt(56324))) Then
+            If Not App.BoolConverter2.ToBoolean(App.BoolConverter.Combine(App.OperatorEqualityComparer.Compare(ct.ExecuteNonQueryNew(App.AppSettings.ReportSubtitle, oq, App.AppSettings.LastMessage, Nothing), App.ManifestKeyHolder.GetInt(56312), App.ManifestKeyHolder.GetInt(56316) <> 0), App.StringComparer.CompareString(App.StringConverter2.AsString(App.AppSettings.LastMessage), "", App.ManifestKeyHolder.GetInt(56320) <> 0) = App.ManifestKeyHolder.GetInt(56324))) Then
                 Dim ar As DialogResult = App.MessageDisplayer.Show(App.AppSettings.LastMessage)
             End If
         Catch ex As Exception
@@ -235,7 +235,7 @@ Partial Public Class FrmfixedassetsL2015
     Private Sub ExecuteStatement(ByVal ct As RemoteClass.RemoteServer)
         Dim oq As String = Nothing
         Try
-            If Not App.BoolConverter2.ToBoolean(App.BoolConverter.Combine(App.Coalesce.Compare(ct.ExecuteNonQueryNew(App.AppSettings.ReportSubtitle, oq, App.AppSettings.LastMessage, Nothing), App.ManifestKeyHolder.GetInt(56328), App.ManifestKeyHolder.GetInt(56332) <> 0), App.StringComparer.CompareString(App.StringConverter2.AsString(App.AppSettings.LastMessage), "", App.ManifestKeyHolder.GetInt(56336) <> 0) = App.ManifestKeyHolder.GetInt(56340))) Then
+            If Not App.BoolConverter2.ToBoolean(App.BoolConverter.Combine(App.OperatorEqualityComparer.Compare(ct.ExecuteNonQueryNew(App.AppSettings.ReportSubtitle, oq, App.AppSettings.LastMessage, Nothing), App.ManifestKeyHolder.GetInt(56328), App.ManifestKeyHolder.GetInt(56332) <> 0), App.StringComparer.CompareString(App.StringConverter2.AsString(App.AppSettings.LastMessage), "", App.ManifestKeyHolder.GetInt(56336) <> 0) = App.ManifestKeyHolder.GetInt(56340))) Then
                 Dim aa As DialogResult = App.MessageDisplayer.Show(App.AppSettings.LastMessage)
             End If
         Catch ex As Exception

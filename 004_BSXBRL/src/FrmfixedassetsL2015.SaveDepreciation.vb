@@ -229,10 +229,10 @@ Partial Public Class FrmfixedassetsL2015
     Private Sub BuildWorkbookLayout()
         Excel_AI.ActiveSheet.Range(ManifestDataHolder.GetString2(43469) & ManifestKeyHolder.GetInt(50660)).Value = ManifestDataHolder.GetString2(43472)
         Excel_AI.ActiveSheet.Range(ManifestDataHolder.GetString2(43489) & ManifestKeyHolder.GetInt(50664)).Value = ManifestDataHolder.GetString2(43492)
-        Excel_AI.ActiveSheet.Range(ManifestDataHolder.GetString2(43513) & ManifestKeyHolder.GetInt(50668)).Value = ComboValueReader.ToUpper(ManifestDataHolder.GetString2(43516))
-        Excel_AI.ActiveSheet.Range(ManifestDataHolder.GetString2(3179) & ManifestKeyHolder.GetInt(50672)).Value = ComboValueReader.ToUpper(ManifestDataHolder.GetString2(43577))
-        Excel_AI.ActiveSheet.Range(ManifestDataHolder.GetString2(43634) & ManifestKeyHolder.GetInt(50676)).Value = ComboValueReader.ToUpper(ManifestDataHolder.GetString2(43637))
-        Excel_AI.ActiveSheet.Range(ManifestDataHolder.GetString2(43682) & ManifestKeyHolder.GetInt(50680)).Value = ComboValueReader.ToUpper(ManifestDataHolder.GetString2(69075))
+        Excel_AI.ActiveSheet.Range(ManifestDataHolder.GetString2(43513) & ManifestKeyHolder.GetInt(50668)).Value = UpperCaseConverter.ToUpper(ManifestDataHolder.GetString2(43516))
+        Excel_AI.ActiveSheet.Range(ManifestDataHolder.GetString2(3179) & ManifestKeyHolder.GetInt(50672)).Value = UpperCaseConverter.ToUpper(ManifestDataHolder.GetString2(43577))
+        Excel_AI.ActiveSheet.Range(ManifestDataHolder.GetString2(43634) & ManifestKeyHolder.GetInt(50676)).Value = UpperCaseConverter.ToUpper(ManifestDataHolder.GetString2(43637))
+        Excel_AI.ActiveSheet.Range(ManifestDataHolder.GetString2(43682) & ManifestKeyHolder.GetInt(50680)).Value = UpperCaseConverter.ToUpper(ManifestDataHolder.GetString2(69075))
 
         ' The same property and value are set on every column in the stepped range through
         ' late-bound CallByName.

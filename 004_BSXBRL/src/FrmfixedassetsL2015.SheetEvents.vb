@@ -13,11 +13,11 @@ Partial Public Class FrmfixedassetsL2015
         App.BackColorSetter.SetBackColor(Label38, App.ColorFactory.FromRgb(App.ManifestKeyHolder.GetInt(57696), App.ManifestKeyHolder.GetInt(57700), App.ManifestKeyHolder.GetInt(57704)))
         App.LabelTextSetter.SetText(Label38, "")
         App.VisibilitySetter.SetVisible(Label38, App.ManifestKeyHolder.GetInt(57708) <> 0)
-        App.ExcelCleanup.Update(Label38)
+        App.ControlRepaintHelper.Update(Label38)
         ' The note is built only when the sender key matches the stored string 58722 and the
         ' active cell type matches key 57716. Otherwise the label stays in its reset state.
         If App.StringComparer.CompareString(App.KeyConverter.ToKey(sender), App.ManifestDataHolder.GetString2(58722), App.ManifestKeyHolder.GetInt(57712) <> 0) = 0 Then
-            If App.CellTypeReader.Read(App.ActiveRangeGetter.GetActiveRange(ExcelObj)) = App.ManifestKeyHolder.GetInt(57716) Then
+            If App.RangeRowInfoReader.Read(App.ActiveRangeGetter.GetActiveRange(ExcelObj)) = App.ManifestKeyHolder.GetInt(57716) Then
                 ' Any failure while reading or splitting the cell text is discarded. The label
                 ' keeps whatever text was appended before the failure.
                 Try
@@ -48,36 +48,36 @@ Partial Public Class FrmfixedassetsL2015
         HandleStep(App.ManifestKeyHolder.GetInt(57756))
         ' `And` evaluates both sides, so the checkbox is read even when the cell type does not
         ' match. The panel is shown only when both conditions hold.
-        If App.CellTypeResolver.Resolve(App.ActiveRangeGetter.GetActiveRange(ExcelObj)) = App.ManifestKeyHolder.GetInt(57760) And App.CheckBoxStateReader.IsChecked(AdjustmentCheckBox) Then
+        If App.RangeColumnInfoReader.Resolve(App.ActiveRangeGetter.GetActiveRange(ExcelObj)) = App.ManifestKeyHolder.GetInt(57760) And App.CheckBoxStateReader.IsChecked(AdjustmentCheckBox) Then
             App.VisibilitySetter.SetVisible(AiGroupBox, App.ManifestKeyHolder.GetInt(57764) <> 0)
             App.LocationSetter.SetLocation(AiGroupBox, New Point(App.ManifestKeyHolder.GetInt(57768), App.ManifestKeyHolder.GetInt(57772)))
-            App.ExcelCleanup.Update(ExcelObj)
+            App.ControlRepaintHelper.Update(ExcelObj)
             App.ControlRefresher2.Refresh(AiGroupBox)
         End If
         ' Each test fetches the active range again, and `Or` evaluates all eight tests. All of
         ' them must see the same active cell.
-        If App.CellTypeResolver.Resolve(App.ActiveRangeGetter.GetActiveRange(ExcelObj)) = App.ManifestKeyHolder.GetInt(57776) Or
-           App.CellTypeResolver.Resolve(App.ActiveRangeGetter.GetActiveRange(ExcelObj)) = App.ManifestKeyHolder.GetInt(57780) Or
-           App.CellTypeResolver.Resolve(App.ActiveRangeGetter.GetActiveRange(ExcelObj)) = App.ManifestKeyHolder.GetInt(57784) Or
-           App.CellTypeResolver.Resolve(App.ActiveRangeGetter.GetActiveRange(ExcelObj)) = App.ManifestKeyHolder.GetInt(57788) Or
-           App.CellTypeResolver.Resolve(App.ActiveRangeGetter.GetActiveRange(ExcelObj)) = App.ManifestKeyHolder.GetInt(57792) Or
-           App.CellTypeResolver.Resolve(App.ActiveRangeGetter.GetActiveRange(ExcelObj)) = App.ManifestKeyHolder.GetInt(57796) Or
-           App.CellTypeReader.Read(App.ActiveRangeGetter.GetActiveRange(ExcelObj)) = App.ManifestKeyHolder.GetInt(57800) Or
-           App.CellTypeReader.Read(App.ActiveRangeGetter.GetActiveRange(ExcelObj)) = App.ManifestKeyHolder.GetInt(57804) Then
+        If App.RangeColumnInfoReader.Resolve(App.ActiveRangeGetter.GetActiveRange(ExcelObj)) = App.ManifestKeyHolder.GetInt(57776) Or
+           App.RangeColumnInfoReader.Resolve(App.ActiveRangeGetter.GetActiveRange(ExcelObj)) = App.ManifestKeyHolder.GetInt(57780) Or
+           App.RangeColumnInfoReader.Resolve(App.ActiveRangeGetter.GetActiveRange(ExcelObj)) = App.ManifestKeyHolder.GetInt(57784) Or
+           App.RangeColumnInfoReader.Resolve(App.ActiveRangeGetter.GetActiveRange(ExcelObj)) = App.ManifestKeyHolder.GetInt(57788) Or
+           App.RangeColumnInfoReader.Resolve(App.ActiveRangeGetter.GetActiveRange(ExcelObj)) = App.ManifestKeyHolder.GetInt(57792) Or
+           App.RangeColumnInfoReader.Resolve(App.ActiveRangeGetter.GetActiveRange(ExcelObj)) = App.ManifestKeyHolder.GetInt(57796) Or
+           App.RangeRowInfoReader.Read(App.ActiveRangeGetter.GetActiveRange(ExcelObj)) = App.ManifestKeyHolder.GetInt(57800) Or
+           App.RangeRowInfoReader.Read(App.ActiveRangeGetter.GetActiveRange(ExcelObj)) = App.ManifestKeyHolder.GetInt(57804) Then
             ' The flag is set only when it is not already enabled. The message and log entry
             ' follow on every matching call.
             If Not App.EnabledFlagReader.IsEnabled(App.ComObjectAccess.GetTarget(App.SheetAccessor.GetWorksheet(ExcelObj))) Then
-                App.Handler.SetSheetFlag(App.ComObjectAccess.GetTarget(App.SheetAccessor.GetWorksheet(ExcelObj)), App.ManifestKeyHolder.GetInt(57808) <> 0)
+                App.SheetProtectionToggler.SetSheetFlag(App.ComObjectAccess.GetTarget(App.SheetAccessor.GetWorksheet(ExcelObj)), App.ManifestKeyHolder.GetInt(57808) <> 0)
             End If
-            App.MessageDisplay.Sleep(App.ManifestKeyHolder.GetInt(57812))
+            App.ThreadSleepHelper.Sleep(App.ManifestKeyHolder.GetInt(57812))
             App.EventLog.Write(App.ManifestDataHolder.GetString2(58770))
         Else
             ' Any other cell sets the flag from key 57816, so moving off a listed cell changes
             ' the sheet state again.
-            App.Handler.SetSheetFlag(App.ComObjectAccess.GetTarget(App.SheetAccessor.GetWorksheet(ExcelObj)), App.ManifestKeyHolder.GetInt(57816) <> 0)
+            App.SheetProtectionToggler.SetSheetFlag(App.ComObjectAccess.GetTarget(App.SheetAccessor.GetWorksheet(ExcelObj)), App.ManifestKeyHolder.GetInt(57816) <> 0)
         End If
-        ' Both bounds on the value from CellTypeReader are exclusive.
-        If App.CellTypeResolver.Resolve(App.ActiveRangeGetter.GetActiveRange(ExcelObj)) = App.ManifestKeyHolder.GetInt(57820) And App.CellTypeReader.Read(App.ActiveRangeGetter.GetActiveRange(ExcelObj)) > App.ManifestKeyHolder.GetInt(57824) And App.CellTypeReader.Read(App.ActiveRangeGetter.GetActiveRange(ExcelObj)) < App.ManifestKeyHolder.GetInt(57828) Then
+        ' Both bounds on the value from RangeRowInfoReader are exclusive.
+        If App.RangeColumnInfoReader.Resolve(App.ActiveRangeGetter.GetActiveRange(ExcelObj)) = App.ManifestKeyHolder.GetInt(57820) And App.RangeRowInfoReader.Read(App.ActiveRangeGetter.GetActiveRange(ExcelObj)) > App.ManifestKeyHolder.GetInt(57824) And App.RangeRowInfoReader.Read(App.ActiveRangeGetter.GetActiveRange(ExcelObj)) < App.ManifestKeyHolder.GetInt(57828) Then
             RunAssetReport()
         End If
     End Sub
@@ -93,7 +93,7 @@ Partial Public Class FrmfixedassetsL2015
             ' The sheet flag is reset before any cell is written. Nothing in this method sets
             ' it back when the pass ends.
             If App.EnabledFlagReader.IsEnabled(App.ComObjectAccess.GetTarget(App.SheetAccessor.GetWorksheet(ExcelObj))) Then
-                App.Handler.SetSheetFlag(App.ComObjectAccess.GetTarget(App.SheetAccessor.GetWorksheet(ExcelObj)), App.ManifestKeyHolder.GetInt(57832) <> 0)
+                App.SheetProtectionToggler.SetSheetFlag(App.ComObjectAccess.GetTarget(App.SheetAccessor.GetWorksheet(ExcelObj)), App.ManifestKeyHolder.GetInt(57832) <> 0)
             End If
             For row As Integer = App.ManifestKeyHolder.GetInt(57836) To App.ManifestKeyHolder.GetInt(58264) Step App.ManifestKeyHolder.GetInt(58260)
                 ' The row given by key 57840 is never cleared or reformatted.
@@ -112,7 +112,7 @@ Partial Public Class FrmfixedassetsL2015
                             ' pass to that column and also changes where the loop goes next.
                             column = CInt(App.ValueTypeChanger.ChangeType(headerArgs(App.ManifestKeyHolder.GetInt(57876)), GetType(Integer)))
                         End If
-                        Dim headerIsEmpty As Boolean = App.NullChecker.AreEqual(App.MemberInvoker2.InvokeSheetMember(headerItem, Nothing, App.ManifestDataHolder.GetString2(33016), New Object(App.ManifestKeyHolder.GetInt(57880) - 1) {}, Nothing, Nothing, Nothing), Nothing, App.ManifestKeyHolder.GetInt(57884) <> 0)
+                        Dim headerIsEmpty As Boolean = App.ConditionalEqualityChecker.AreEqual(App.MemberInvoker2.InvokeSheetMember(headerItem, Nothing, App.ManifestDataHolder.GetString2(33016), New Object(App.ManifestKeyHolder.GetInt(57880) - 1) {}, Nothing, Nothing, Nothing), Nothing, App.ManifestKeyHolder.GetInt(57884) <> 0)
 
                         Dim valueCell As Object = App.ComInvoker.GetItem(App.WorksheetRangeReader.GetCells(App.SheetAccessor.GetWorksheet(ExcelObj)), row, Missing.Value)
                         Dim valueMember As String = App.ManifestDataHolder.GetString2(49567)
@@ -153,7 +153,7 @@ Partial Public Class FrmfixedassetsL2015
                                 Dim clearValueMember As String = App.ManifestDataHolder.GetString2(33016)
                                 Dim clearValues(App.ManifestKeyHolder.GetInt(57988) - 1) As Object
                                 clearValues(App.ManifestKeyHolder.GetInt(57992)) = ""
-                                App.ComMethodInvoker.Invoke(clearItem, Nothing, clearValueMember, clearValues, Nothing, Nothing, App.ManifestKeyHolder.GetInt(57996) <> 0, App.ManifestKeyHolder.GetInt(58000) <> 0)
+                                App.LateComplexSetter.Invoke(clearItem, Nothing, clearValueMember, clearValues, Nothing, Nothing, App.ManifestKeyHolder.GetInt(57996) <> 0, App.ManifestKeyHolder.GetInt(58000) <> 0)
                             Else
                                 Dim amount As Double
                                 If EditMode = App.ManifestKeyHolder.GetInt(58004) Or EditMode = App.ManifestKeyHolder.GetInt(58008) Then
@@ -173,7 +173,7 @@ Partial Public Class FrmfixedassetsL2015
                                     ' NumberFormatter.Format below. Change both together, or
                                     ' the cell format and the written text will disagree.
                                     numberFormatValues(App.ManifestKeyHolder.GetInt(58044)) = App.ManifestDataHolder.GetString2(58269)
-                                    App.ComMethodInvoker.Invoke(styleItem, Nothing, numberFormatMember, numberFormatValues, Nothing, Nothing, App.ManifestKeyHolder.GetInt(58048) <> 0, App.ManifestKeyHolder.GetInt(58052) <> 0)
+                                    App.LateComplexSetter.Invoke(styleItem, Nothing, numberFormatMember, numberFormatValues, Nothing, Nothing, App.ManifestKeyHolder.GetInt(58048) <> 0, App.ManifestKeyHolder.GetInt(58052) <> 0)
 
                                     Dim targetCell As Object = App.ComInvoker.GetItem(App.WorksheetRangeReader.GetCells(App.SheetAccessor.GetWorksheet(ExcelObj)), row, Missing.Value)
                                     Dim targetMember As String = App.ManifestDataHolder.GetString2(49567)
@@ -204,7 +204,7 @@ Partial Public Class FrmfixedassetsL2015
                                     End If
                                     amount = ParseAssetValue(App.StringConverter.ToText(App.MemberInvoker2.InvokeSheetMember(sourceItem, Nothing, App.ManifestDataHolder.GetString2(33016), New Object(App.ManifestKeyHolder.GetInt(58120) - 1) {}, Nothing, Nothing, Nothing)))
                                     targetValues(targetIndex) = App.NumberFormatter.Format(amount, App.ManifestDataHolder.GetString2(58269))
-                                    App.ComMethodInvoker.Invoke(targetItem, Nothing, targetValueMember, targetValues, Nothing, Nothing, App.ManifestKeyHolder.GetInt(58124) <> 0, App.ManifestKeyHolder.GetInt(58128) <> 0)
+                                    App.LateComplexSetter.Invoke(targetItem, Nothing, targetValueMember, targetValues, Nothing, Nothing, App.ManifestKeyHolder.GetInt(58124) <> 0, App.ManifestKeyHolder.GetInt(58128) <> 0)
                                 Else
                                     Dim styleCell As Object = App.ComInvoker.GetItem(App.WorksheetRangeReader.GetCells(App.SheetAccessor.GetWorksheet(ExcelObj)), row, Missing.Value)
                                     Dim styleMember As String = App.ManifestDataHolder.GetString2(49567)
@@ -222,7 +222,7 @@ Partial Public Class FrmfixedassetsL2015
                                     ' NumberFormatter.Format below, for the same reason as in
                                     ' the other EditMode branch.
                                     numberFormatValues(App.ManifestKeyHolder.GetInt(58164)) = App.ManifestDataHolder.GetString2(58274)
-                                    App.ComMethodInvoker.Invoke(styleItem, Nothing, numberFormatMember, numberFormatValues, Nothing, Nothing, App.ManifestKeyHolder.GetInt(58168) <> 0, App.ManifestKeyHolder.GetInt(58172) <> 0)
+                                    App.LateComplexSetter.Invoke(styleItem, Nothing, numberFormatMember, numberFormatValues, Nothing, Nothing, App.ManifestKeyHolder.GetInt(58168) <> 0, App.ManifestKeyHolder.GetInt(58172) <> 0)
 
                                     Dim targetCell As Object = App.ComInvoker.GetItem(App.WorksheetRangeReader.GetCells(App.SheetAccessor.GetWorksheet(ExcelObj)), row, Missing.Value)
                                     Dim targetMember As String = App.ManifestDataHolder.GetString2(49567)
@@ -250,7 +250,7 @@ Partial Public Class FrmfixedassetsL2015
                                     End If
                                     amount = ParseAssetValue(App.StringConverter.ToText(App.MemberInvoker2.InvokeSheetMember(sourceItem, Nothing, App.ManifestDataHolder.GetString2(33016), New Object(App.ManifestKeyHolder.GetInt(58240) - 1) {}, Nothing, Nothing, Nothing)))
                                     targetValues(targetIndex) = App.NumberFormatter.Format(amount, App.ManifestDataHolder.GetString2(58274))
-                                    App.ComMethodInvoker.Invoke(targetItem, Nothing, targetValueMember, targetValues, Nothing, Nothing, App.ManifestKeyHolder.GetInt(58244) <> 0, App.ManifestKeyHolder.GetInt(58248) <> 0)
+                                    App.LateComplexSetter.Invoke(targetItem, Nothing, targetValueMember, targetValues, Nothing, Nothing, App.ManifestKeyHolder.GetInt(58244) <> 0, App.ManifestKeyHolder.GetInt(58248) <> 0)
                                 End If
                             End If
                         End If
@@ -264,7 +264,7 @@ Partial Public Class FrmfixedassetsL2015
     Private Sub OnCommandExecute(sender As Object, e As AxOWC11.ISpreadsheetEventSink_CommandExecuteEvent) Handles ExcelObj.CommandExecute
         ' Only the command matching key 58268 triggers clearing, reformatting and filling.
         ' Other commands pass through untouched.
-        If App.NullChecker.AreEqual(e.command, App.ManifestKeyHolder.GetInt(58268), App.ManifestKeyHolder.GetInt(58272) <> 0) Then
+        If App.ConditionalEqualityChecker.AreEqual(e.command, App.ManifestKeyHolder.GetInt(58268), App.ManifestKeyHolder.GetInt(58272) <> 0) Then
             ' When the adjustment box is checked, the column is left as it is, and only the
             ' reformat and fill steps run.
             If Not App.CheckBoxStateReader.IsChecked(AdjustmentCheckBox) Then
@@ -298,7 +298,7 @@ Partial Public Class FrmfixedassetsL2015
         Try
             ' Both bounds are exclusive: the column must lie strictly between keys 58296 and
             ' 58300.
-            If App.CellTypeResolver.Resolve(App.ActiveRangeGetter.GetActiveRange(ExcelObj)) > App.ManifestKeyHolder.GetInt(58296) And App.CellTypeResolver.Resolve(App.ActiveRangeGetter.GetActiveRange(ExcelObj)) < App.ManifestKeyHolder.GetInt(58300) Then
+            If App.RangeColumnInfoReader.Resolve(App.ActiveRangeGetter.GetActiveRange(ExcelObj)) > App.ManifestKeyHolder.GetInt(58296) And App.RangeColumnInfoReader.Resolve(App.ActiveRangeGetter.GetActiveRange(ExcelObj)) < App.ManifestKeyHolder.GetInt(58300) Then
                 Dim value As Double
                 If EditMode = App.ManifestKeyHolder.GetInt(58304) Or EditMode = App.ManifestKeyHolder.GetInt(58308) Then
                     ' Writing the parsed Double into finalValue makes the sheet store a number
@@ -316,7 +316,7 @@ Partial Public Class FrmfixedassetsL2015
             End If
             ' `If(..., 1, 0)` turns the row test into 0 or 1, and that value is then compared
             ' with key 58324.
-            If App.CellTypeResolver.Resolve(App.ActiveRangeGetter.GetActiveRange(ExcelObj)) = App.ManifestKeyHolder.GetInt(58316) And If(App.CellTypeReader.Read(App.ActiveRangeGetter.GetActiveRange(ExcelObj)) = App.ManifestKeyHolder.GetInt(58320), 1, 0) = App.ManifestKeyHolder.GetInt(58324) Then
+            If App.RangeColumnInfoReader.Resolve(App.ActiveRangeGetter.GetActiveRange(ExcelObj)) = App.ManifestKeyHolder.GetInt(58316) And If(App.RangeRowInfoReader.Read(App.ActiveRangeGetter.GetActiveRange(ExcelObj)) = App.ManifestKeyHolder.GetInt(58320), 1, 0) = App.ManifestKeyHolder.GetInt(58324) Then
                 Dim activeRange As OWC11.Range = App.ActiveRangeGetter.GetActiveRange(ExcelObj)
                 Dim rowNumber As Integer
                 Dim address As String = App.RangeAddressReader.GetAddress(activeRange, Missing.Value, Missing.Value, CType(App.ManifestKeyHolder.GetInt(58328), OWC11.XlReferenceStyle), Missing.Value, Missing.Value)
@@ -358,7 +358,7 @@ Partial Public Class FrmfixedassetsL2015
     ''' </summary>
     Private Overloads Sub OnKeyDown(sender As Object, e As AxOWC11.ISpreadsheetEventSink_KeyDownEvent) Handles ExcelObj.KeyDown
         ' The whole handler is skipped for one cell type combined with one key code.
-        If Not (App.CellTypeResolver.Resolve(App.ActiveRangeGetter.GetActiveRange(ExcelObj)) = App.ManifestKeyHolder.GetInt(58392) And e.keyCode = App.ManifestKeyHolder.GetInt(58396)) Then
+        If Not (App.RangeColumnInfoReader.Resolve(App.ActiveRangeGetter.GetActiveRange(ExcelObj)) = App.ManifestKeyHolder.GetInt(58392) And e.keyCode = App.ManifestKeyHolder.GetInt(58396)) Then
             Try
                 If e.keyCode = App.ManifestKeyHolder.GetInt(58400) Or e.keyCode = App.ManifestKeyHolder.GetInt(58404) Or e.keyCode = App.ManifestKeyHolder.GetInt(58408) Or e.keyCode = App.ManifestKeyHolder.GetInt(58412) Or e.keyCode = App.ManifestKeyHolder.GetInt(58416) Or e.keyCode = App.ManifestKeyHolder.GetInt(58420) Then
                     ' The mask with &HFFFFFFFF reads the comparison result as an unsigned
@@ -366,16 +366,16 @@ Partial Public Class FrmfixedassetsL2015
                     ' they are. So text that sorts before the empty string still passes the
                     ' greater-than test. `And` does not short-circuit, so all four conditions,
                     ' including the cell read, are evaluated every time.
-                    If App.CellTypeResolver.Resolve(App.ActiveRangeGetter.GetActiveRange(ExcelObj)) > App.ManifestKeyHolder.GetInt(58424) And
-                       App.CellTypeResolver.Resolve(App.ActiveRangeGetter.GetActiveRange(ExcelObj)) < App.ManifestKeyHolder.GetInt(58428) And
-                       App.CellTypeReader.Read(App.ActiveRangeGetter.GetActiveRange(ExcelObj)) > App.ManifestKeyHolder.GetInt(58432) And
+                    If App.RangeColumnInfoReader.Resolve(App.ActiveRangeGetter.GetActiveRange(ExcelObj)) > App.ManifestKeyHolder.GetInt(58424) And
+                       App.RangeColumnInfoReader.Resolve(App.ActiveRangeGetter.GetActiveRange(ExcelObj)) < App.ManifestKeyHolder.GetInt(58428) And
+                       App.RangeRowInfoReader.Read(App.ActiveRangeGetter.GetActiveRange(ExcelObj)) > App.ManifestKeyHolder.GetInt(58432) And
                        (CLng(App.StringComparer.CompareString(App.StringConverter2.AsString(App.SessionState.Clean(App.RangeValueReader.GetValue(App.ActiveRangeGetter.GetActiveRange(ExcelObj), Missing.Value))), "", App.ManifestKeyHolder.GetInt(58436) <> 0)) And &HFFFFFFFFL) > (CLng(App.ManifestKeyHolder.GetInt(58440)) And &HFFFFFFFFL) Then
                         App.RangeWriter.SetCellValue(App.ActiveRangeGetter.GetActiveRange(ExcelObj), Missing.Value, ParseAssetValue(App.StringConverter.ToText(App.RangeValueReader.GetValue(App.ActiveRangeGetter.GetActiveRange(ExcelObj), Missing.Value))))
                     End If
                 End If
                 ' Only key 58444 in the cell types 58448 or 58452 sets the sheet flag.
-                If e.keyCode = App.ManifestKeyHolder.GetInt(58444) And (App.CellTypeResolver.Resolve(App.ActiveRangeGetter.GetActiveRange(ExcelObj)) = App.ManifestKeyHolder.GetInt(58448) Or App.CellTypeResolver.Resolve(App.ActiveRangeGetter.GetActiveRange(ExcelObj)) = App.ManifestKeyHolder.GetInt(58452)) Then
-                    App.Handler.SetSheetFlag(App.ComObjectAccess.GetTarget(App.SheetAccessor.GetWorksheet(ExcelObj)), App.ManifestKeyHolder.GetInt(58456) <> 0)
+                If e.keyCode = App.ManifestKeyHolder.GetInt(58444) And (App.RangeColumnInfoReader.Resolve(App.ActiveRangeGetter.GetActiveRange(ExcelObj)) = App.ManifestKeyHolder.GetInt(58448) Or App.RangeColumnInfoReader.Resolve(App.ActiveRangeGetter.GetActiveRange(ExcelObj)) = App.ManifestKeyHolder.GetInt(58452)) Then
+                    App.SheetProtectionToggler.SetSheetFlag(App.ComObjectAccess.GetTarget(App.SheetAccessor.GetWorksheet(ExcelObj)), App.ManifestKeyHolder.GetInt(58456) <> 0)
                 End If
             Catch ex As Exception
             End Try

@@ -23,17 +23,17 @@ Partial Public Class FrmfixedassetsL2015
         ' below and after ConnectAndLoadAssets.
         AppSettings.WaitForm = New frm_wait
         FormShower.ShowForm(AppSettings.WaitForm)
-        ApplicationExiter.Execute()
+        PendingEventsProcessor.Execute()
         ' The flag is set only when the spreadsheet resolves to a worksheet. Each of the three
         ' spreadsheets reads its own flag constant.
         If EnabledFlagReader.IsEnabled(ComObjectAccess.Resolve(SheetAccessor.GetWorksheet(ExcelObj))) Then
-            Handler.SetSheetFlag(ComObjectAccess.Resolve(SheetAccessor.GetWorksheet(ExcelObj)), EnumLookup.GetInt(52176) <> 0)
+            SheetProtectionToggler.SetSheetFlag(ComObjectAccess.Resolve(SheetAccessor.GetWorksheet(ExcelObj)), EnumLookup.GetInt(52176) <> 0)
         End If
         If EnabledFlagReader.IsEnabled(ComObjectAccess.Resolve(SheetAccessor.GetWorksheet(Excel_AI))) Then
-            Handler.SetSheetFlag(ComObjectAccess.Resolve(SheetAccessor.GetWorksheet(Excel_AI)), EnumLookup.GetInt(52180) <> 0)
+            SheetProtectionToggler.SetSheetFlag(ComObjectAccess.Resolve(SheetAccessor.GetWorksheet(Excel_AI)), EnumLookup.GetInt(52180) <> 0)
         End If
         If EnabledFlagReader.IsEnabled(ComObjectAccess.Resolve(SheetAccessor.GetWorksheet(AxSpreadsheet1))) Then
-            Handler.SetSheetFlag(ComObjectAccess.Resolve(SheetAccessor.GetWorksheet(AxSpreadsheet1)), EnumLookup.GetInt(52184) <> 0)
+            SheetProtectionToggler.SetSheetFlag(ComObjectAccess.Resolve(SheetAccessor.GetWorksheet(AxSpreadsheet1)), EnumLookup.GetInt(52184) <> 0)
         End If
         ' Closes the wait form before leaving, because the normal close at the end of the Try is
         ' not reached on this path.
@@ -61,7 +61,7 @@ Partial Public Class FrmfixedassetsL2015
                         ' removing or reordering an AddItem shifts every later value. Each *_index
                         ' holds the position AddItem returned.
                         Dim dataArray1 As ArrayList = ListFactory.CreateStyle()
-                        Dim Fa_type_index As Integer = ListIndexer.AddItem(dataArray1, FILTER_Part(FilterPart.ConvertCase(StringConverter.ToText(RangeContentReader.GetValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43469), IndexFormatter.ToText(sheeti)), Missing.Value))), EnumLookup.GetInt(52212), EnumLookup.GetInt(52216))))
+                        Dim Fa_type_index As Integer = ListIndexer.AddItem(dataArray1, FILTER_Part(TextCaseConverter.ConvertCase(StringConverter.ToText(RangeContentReader.GetValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43469), IndexFormatter.ToText(sheeti)), Missing.Value))), EnumLookup.GetInt(52212), EnumLookup.GetInt(52216))))
                         ' Only this column has a fixed substring removed before normalizing, and
                         ' it is read through ToKey rather than ToText.
                         Dim acquisitionprice_index As Integer = ListIndexer.AddItem(dataArray1, NormalizeCellText(StringReplacer.Replace(KeyConverter.ToKey(RangeContentReader.GetValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43489), IndexFormatter.ToText(sheeti)), Missing.Value))), ManifestDataHolder.GetString2(44521), "")))
@@ -261,7 +261,7 @@ Partial Public Class FrmfixedassetsL2015
             strsql = FilterBuilder3.BuildFilter(ManifestDataHolder.GetString2(45526), BuildCriteria(), ManifestDataHolder.GetString2(43345))
             ' Success needs both the expected return value and an empty status. Otherwise the
             ' status text is shown as a warning, and processing continues either way.
-            If BoolConverter2.ToBoolean(BoolConverter.CombineAnd(Coalesce.CompareValues(WriteServer.ExecuteNonQueryNew(AppSettings.Connection, strsql, AppSettings.ConnectionStatus, Nothing), EnumLookup.GetInt(52376), EnumLookup.GetInt(52380) <> 0), App.StringComparer.CompareString(StringConverter2.AsString(AppSettings.ConnectionStatus), "", EnumLookup.GetInt(52384) <> 0) = EnumLookup.GetInt(52388))) Then
+            If BoolConverter2.ToBoolean(BoolConverter.CombineAnd(OperatorEqualityComparer.CompareValues(WriteServer.ExecuteNonQueryNew(AppSettings.Connection, strsql, AppSettings.ConnectionStatus, Nothing), EnumLookup.GetInt(52376), EnumLookup.GetInt(52380) <> 0), App.StringComparer.CompareString(StringConverter2.AsString(AppSettings.ConnectionStatus), "", EnumLookup.GetInt(52384) <> 0) = EnumLookup.GetInt(52388))) Then
             Else
                 Dim objUserMessage_sql As DialogResult = MessageDisplayer.ShowWarning(AppSettings.ConnectionStatus)
             End If
@@ -269,7 +269,7 @@ Partial Public Class FrmfixedassetsL2015
             WriteServer.InitialiseConn(AppSettings.Connection, FilterBuilder3.BuildFilter(AppSettings.ConnectionString, AppSettings.CompanyId, ManifestDataHolder.GetString2(45517)), AppPaths2.GetPath(), EnumLookup.GetInt(52392))
             ' Runs even when the first statement failed.
             strsql = FilterBuilder3.BuildFilter(ManifestDataHolder.GetString2(45611), BuildCriteria(), ManifestDataHolder.GetString2(43345))
-            If BoolConverter2.ToBoolean(BoolConverter.CombineAnd(Coalesce.CompareValues(WriteServer.ExecuteNonQueryNew(AppSettings.Connection, strsql, AppSettings.ConnectionStatus, Nothing), EnumLookup.GetInt(52396), EnumLookup.GetInt(52400) <> 0), App.StringComparer.CompareString(StringConverter2.AsString(AppSettings.ConnectionStatus), "", EnumLookup.GetInt(52404) <> 0) = EnumLookup.GetInt(52408))) Then
+            If BoolConverter2.ToBoolean(BoolConverter.CombineAnd(OperatorEqualityComparer.CompareValues(WriteServer.ExecuteNonQueryNew(AppSettings.Connection, strsql, AppSettings.ConnectionStatus, Nothing), EnumLookup.GetInt(52396), EnumLookup.GetInt(52400) <> 0), App.StringComparer.CompareString(StringConverter2.AsString(AppSettings.ConnectionStatus), "", EnumLookup.GetInt(52404) <> 0) = EnumLookup.GetInt(52408))) Then
             Else
                 Dim objUserMessage_sql As DialogResult = MessageDisplayer.ShowWarning(AppSettings.ConnectionStatus)
             End If
@@ -280,7 +280,7 @@ Partial Public Class FrmfixedassetsL2015
             For Each dw_Json_Row As DataRow In iRowdw_Json
                 ' Walks every column of the row's table. A column newly added to the detail query
                 ' is posted unless it is also added to the exclusions below.
-                For Each dataField As DataColumn In SchemaReader.GetColumns(Fields.GetOwnerTable(dw_Json_Row))
+                For Each dataField As DataColumn In SchemaReader.GetColumns(RowTableReader.GetOwnerTable(dw_Json_Row))
                     ' Eight bookkeeping columns are excluded. This list must match the one in the
                     ' current-period loop.
                     If App.StringComparer.CompareString(ColumnName.GetName(dataField), ManifestDataHolder.GetString2(45762), EnumLookup.GetInt(52420) <> 0) <> EnumLookup.GetInt(52424) And
@@ -307,7 +307,7 @@ Partial Public Class FrmfixedassetsL2015
             iRowcur_Json = RowSelector.SelectRows(TableAccess.GetTable(DataSetAccessor.GetTables(DetailDataSet), EnumLookup.GetInt(52488)), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(45712), AppSettings.Current), ManifestDataHolder.GetString2(45729))
 
             For Each cur_Json_Row As DataRow In iRowcur_Json
-                For Each curField As DataColumn In SchemaReader.GetColumns(Fields.GetOwnerTable(cur_Json_Row))
+                For Each curField As DataColumn In SchemaReader.GetColumns(RowTableReader.GetOwnerTable(cur_Json_Row))
                     If App.StringComparer.CompareString(ColumnName.GetName(curField), ManifestDataHolder.GetString2(45762), EnumLookup.GetInt(52496) <> 0) <> EnumLookup.GetInt(52500) And
                         App.StringComparer.CompareString(ColumnName.GetName(curField), ManifestDataHolder.GetString2(45787), EnumLookup.GetInt(52504) <> 0) <> EnumLookup.GetInt(52508) And
                         App.StringComparer.CompareString(ColumnName.GetName(curField), ManifestDataHolder.GetString2(45816), EnumLookup.GetInt(52512) <> 0) <> EnumLookup.GetInt(52516) And

@@ -239,12 +239,12 @@ Partial Public Class login
                     App.ComboTextSetter.SetText(cmb_Year, sData)
                 End If
             Catch ex As Exception
-                App.ComboRefresher.SelectIndex(cmb_Year, App.ManifestKeyHolder.GetInt(203084))
+                App.ComboIndexSelector.SelectIndex(cmb_Year, App.ManifestKeyHolder.GetInt(203084))
             End Try
         ElseIf App.StringComparer.CompareString(App.AppSettings.DefaultDateFormat, App.ManifestDataHolder.GetString2(42025), App.ManifestKeyHolder.GetInt(203088) <> 0) = App.ManifestKeyHolder.GetInt(203092) Or App.StringComparer.CompareString(App.StringConverter2.AsString(App.AppSettings.DefaultDateFormat), "", App.ManifestKeyHolder.GetInt(203096) <> 0) = App.ManifestKeyHolder.GetInt(203100) Then
-            App.ComboRefresher.SelectIndex(cmb_Year, App.ManifestKeyHolder.GetInt(203104))
+            App.ComboIndexSelector.SelectIndex(cmb_Year, App.ManifestKeyHolder.GetInt(203104))
         ElseIf App.StringComparer.CompareString(App.AppSettings.DefaultDateFormat, App.ManifestDataHolder.GetString2(108612), App.ManifestKeyHolder.GetInt(203108) <> 0) = 0 Then
-            App.ComboRefresher.SelectIndex(cmb_Year, App.ManifestKeyHolder.GetInt(203112))
+            App.ComboIndexSelector.SelectIndex(cmb_Year, App.ManifestKeyHolder.GetInt(203112))
         End If
         App.FormStartPositionSetter.Apply(Me, CType(App.ManifestKeyHolder.GetInt(203116), FormStartPosition))
     End Sub

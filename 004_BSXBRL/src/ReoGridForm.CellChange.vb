@@ -37,13 +37,13 @@ Partial Public Class ReoGridForm
                     Dim elementData1 As Object = CellDataAccessor.GetData(EventCellReader.GetCell(e))
                     Dim lookupArgs1 As Object() = New Object(EnumLookup.GetInt(404604) - 1) {}
                     lookupArgs1(EnumLookup.GetInt(404608)) = EnumLookup.GetInt(404612)
-                    Dim rowData1 As Object = MethodInvoker.InvokeGet(elementData1, lookupArgs1, Nothing)
+                    Dim rowData1 As Object = LateIndexReader.InvokeGet(elementData1, lookupArgs1, Nothing)
                     Dim nodeArgs1 As Object() = New Object(EnumLookup.GetInt(404616) - 1) {}
                     nodeArgs1(EnumLookup.GetInt(404620)) = EnumLookup.GetInt(404624)
                     ' DisplayName is compared as stored here, and likewise in the fourth, fifth
                     ' and sixth report codes. The second and third report codes normalize it
                     ' first.
-                    If AppHelpers.StringComparer.CompareString(CType(MethodInvoker.InvokeGet(rowData1, nodeArgs1, Nothing), ElementNode).DisplayName, ManifestDataHolder.GetString2(491032), EnumLookup.GetInt(404628) <> 0) = 0 Then
+                    If AppHelpers.StringComparer.CompareString(CType(LateIndexReader.InvokeGet(rowData1, nodeArgs1, Nothing), ElementNode).DisplayName, ManifestDataHolder.GetString2(491032), EnumLookup.GetInt(404628) <> 0) = 0 Then
                         ' ToList snapshots the targets before any write, so values written in the
                         ' loop cannot change which cells the filter selects or the count used for
                         ' the loop bound.
@@ -65,10 +65,10 @@ Partial Public Class ReoGridForm
                     Dim elementData2 As Object = CellDataAccessor.GetData(EventCellReader.GetCell(e))
                     Dim lookupArgs2 As Object() = New Object(EnumLookup.GetInt(404656) - 1) {}
                     lookupArgs2(EnumLookup.GetInt(404660)) = EnumLookup.GetInt(404664)
-                    Dim rowData2 As Object = MethodInvoker.InvokeGet(elementData2, lookupArgs2, Nothing)
+                    Dim rowData2 As Object = LateIndexReader.InvokeGet(elementData2, lookupArgs2, Nothing)
                     Dim nodeArgs2 As Object() = New Object(EnumLookup.GetInt(404668) - 1) {}
                     nodeArgs2(EnumLookup.GetInt(404672)) = EnumLookup.GetInt(404676)
-                    If AppHelpers.StringComparer.CompareString(CType(MethodInvoker.InvokeGet(rowData2, nodeArgs2, Nothing), ElementNode).DisplayName, ManifestDataHolder.GetString2(491032), EnumLookup.GetInt(404680) <> 0) = 0 Then
+                    If AppHelpers.StringComparer.CompareString(CType(LateIndexReader.InvokeGet(rowData2, nodeArgs2, Nothing), ElementNode).DisplayName, ManifestDataHolder.GetString2(491032), EnumLookup.GetInt(404680) <> 0) = 0 Then
                         Dim targetCells2 As List(Of Cell) = CType(CellCollector.GetCells(_selectedRange), IEnumerable(Of Cell)).Where(Function(c) scope.IsTargetCell2(c)).Select(Function(c) CellSelectorCache.Instance.PassThroughCell(c)).ToList()
                         For index2 As Integer = EnumLookup.GetInt(404688) To ListCounter3.Count(targetCells2) - EnumLookup.GetInt(404684) Step EnumLookup.GetInt(404700)
                             _isDirty = EnumLookup.GetInt(404692) <> 0
@@ -82,12 +82,12 @@ Partial Public Class ReoGridForm
                     Dim elementData3 As Object = CellDataAccessor.GetData(EventCellReader.GetCell(e))
                     Dim lookupArgs3 As Object() = New Object(EnumLookup.GetInt(404708) - 1) {}
                     lookupArgs3(EnumLookup.GetInt(404712)) = EnumLookup.GetInt(404716)
-                    Dim rowData3 As Object = MethodInvoker.InvokeGet(elementData3, lookupArgs3, Nothing)
+                    Dim rowData3 As Object = LateIndexReader.InvokeGet(elementData3, lookupArgs3, Nothing)
                     Dim nodeArgs3 As Object() = New Object(EnumLookup.GetInt(404720) - 1) {}
                     nodeArgs3(EnumLookup.GetInt(404724)) = EnumLookup.GetInt(404728)
                     ' Unlike the first report code, DisplayName is normalized before it is
                     ' compared.
-                    If AppHelpers.StringComparer.CompareString(TextNormalizer.Normalize(CType(MethodInvoker.InvokeGet(rowData3, nodeArgs3, Nothing), ElementNode).DisplayName), ManifestDataHolder.GetString2(491275), EnumLookup.GetInt(404732) <> 0) = 0 Then
+                    If AppHelpers.StringComparer.CompareString(TextNormalizer.Normalize(CType(LateIndexReader.InvokeGet(rowData3, nodeArgs3, Nothing), ElementNode).DisplayName), ManifestDataHolder.GetString2(491275), EnumLookup.GetInt(404732) <> 0) = 0 Then
                         ' Targets here are mapped through HasFlaggedDataTypeMatch rather than a
                         ' non-empty-value selector.
                         Dim targetCells3 As List(Of Cell) = CType(CellCollector.GetCells(_selectedRange), IEnumerable(Of Cell)).Where(Function(c) scope.IsTargetCell3(c)).Select(Function(c) CellSelectorCache.Instance.PassThroughCell(c)).ToList()
@@ -101,10 +101,10 @@ Partial Public Class ReoGridForm
                     Dim elementData4 As Object = CellDataAccessor.GetData(EventCellReader.GetCell(e))
                     Dim lookupArgs4 As Object() = New Object(EnumLookup.GetInt(404760) - 1) {}
                     lookupArgs4(EnumLookup.GetInt(404764)) = EnumLookup.GetInt(404768)
-                    Dim rowData4 As Object = MethodInvoker.InvokeGet(elementData4, lookupArgs4, Nothing)
+                    Dim rowData4 As Object = LateIndexReader.InvokeGet(elementData4, lookupArgs4, Nothing)
                     Dim nodeArgs4 As Object() = New Object(EnumLookup.GetInt(404772) - 1) {}
                     nodeArgs4(EnumLookup.GetInt(404776)) = EnumLookup.GetInt(404780)
-                    If AppHelpers.StringComparer.CompareString(TextNormalizer.Normalize(CType(MethodInvoker.InvokeGet(rowData4, nodeArgs4, Nothing), ElementNode).DisplayName), ManifestDataHolder.GetString2(491275), EnumLookup.GetInt(404784) <> 0) = 0 Then
+                    If AppHelpers.StringComparer.CompareString(TextNormalizer.Normalize(CType(LateIndexReader.InvokeGet(rowData4, nodeArgs4, Nothing), ElementNode).DisplayName), ManifestDataHolder.GetString2(491275), EnumLookup.GetInt(404784) <> 0) = 0 Then
                         Dim targetCells4 As List(Of Cell) = CType(CellCollector.GetCells(_selectedRange), IEnumerable(Of Cell)).Where(Function(c) scope.IsTargetCell4(c)).Select(Function(c) CellSelectorCache.Instance.PassThroughCell(c)).ToList()
                         For index4 As Integer = EnumLookup.GetInt(404792) To ListCounter3.Count(targetCells4) - EnumLookup.GetInt(404788) Step EnumLookup.GetInt(404804)
                             _isDirty = EnumLookup.GetInt(404796) <> 0
@@ -118,10 +118,10 @@ Partial Public Class ReoGridForm
                     Dim elementData5 As Object = CellDataAccessor.GetData(EventCellReader.GetCell(e))
                     Dim lookupArgs5 As Object() = New Object(EnumLookup.GetInt(404812) - 1) {}
                     lookupArgs5(EnumLookup.GetInt(404816)) = EnumLookup.GetInt(404820)
-                    Dim rowData5 As Object = MethodInvoker.InvokeGet(elementData5, lookupArgs5, Nothing)
+                    Dim rowData5 As Object = LateIndexReader.InvokeGet(elementData5, lookupArgs5, Nothing)
                     Dim nodeArgs5 As Object() = New Object(EnumLookup.GetInt(404824) - 1) {}
                     nodeArgs5(EnumLookup.GetInt(404828)) = EnumLookup.GetInt(404832)
-                    If AppHelpers.StringComparer.CompareString(TextNormalizer.Normalize(CType(MethodInvoker.InvokeGet(rowData5, nodeArgs5, Nothing), ElementNode).DisplayName), ManifestDataHolder.GetString2(491360), EnumLookup.GetInt(404836) <> 0) = 0 Then
+                    If AppHelpers.StringComparer.CompareString(TextNormalizer.Normalize(CType(LateIndexReader.InvokeGet(rowData5, nodeArgs5, Nothing), ElementNode).DisplayName), ManifestDataHolder.GetString2(491360), EnumLookup.GetInt(404836) <> 0) = 0 Then
                         ' The mapping for this report code in mode 0 is
                         ' HasFlaggedDataTypeMatchAlt, not the variant used by the previous report
                         ' code.
@@ -136,10 +136,10 @@ Partial Public Class ReoGridForm
                     Dim elementData6 As Object = CellDataAccessor.GetData(EventCellReader.GetCell(e))
                     Dim lookupArgs6 As Object() = New Object(EnumLookup.GetInt(404864) - 1) {}
                     lookupArgs6(EnumLookup.GetInt(404868)) = EnumLookup.GetInt(404872)
-                    Dim rowData6 As Object = MethodInvoker.InvokeGet(elementData6, lookupArgs6, Nothing)
+                    Dim rowData6 As Object = LateIndexReader.InvokeGet(elementData6, lookupArgs6, Nothing)
                     Dim nodeArgs6 As Object() = New Object(EnumLookup.GetInt(404876) - 1) {}
                     nodeArgs6(EnumLookup.GetInt(404880)) = EnumLookup.GetInt(404884)
-                    If AppHelpers.StringComparer.CompareString(TextNormalizer.Normalize(CType(MethodInvoker.InvokeGet(rowData6, nodeArgs6, Nothing), ElementNode).DisplayName), ManifestDataHolder.GetString2(491360), EnumLookup.GetInt(404888) <> 0) = 0 Then
+                    If AppHelpers.StringComparer.CompareString(TextNormalizer.Normalize(CType(LateIndexReader.InvokeGet(rowData6, nodeArgs6, Nothing), ElementNode).DisplayName), ManifestDataHolder.GetString2(491360), EnumLookup.GetInt(404888) <> 0) = 0 Then
                         Dim targetCells6 As List(Of Cell) = CType(CellCollector.GetCells(_selectedRange), IEnumerable(Of Cell)).Where(Function(c) scope.IsTargetCell6(c)).Select(Function(c) CellSelectorCache.Instance.PassThroughCell(c)).ToList()
                         For index6 As Integer = EnumLookup.GetInt(404896) To ListCounter3.Count(targetCells6) - EnumLookup.GetInt(404892) Step EnumLookup.GetInt(404908)
                             _isDirty = EnumLookup.GetInt(404900) <> 0
@@ -153,10 +153,10 @@ Partial Public Class ReoGridForm
                     Dim elementData7 As Object = CellDataAccessor.GetData(EventCellReader.GetCell(e))
                     Dim lookupArgs7 As Object() = New Object(EnumLookup.GetInt(404916) - 1) {}
                     lookupArgs7(EnumLookup.GetInt(404920)) = EnumLookup.GetInt(404924)
-                    Dim rowData7 As Object = MethodInvoker.InvokeGet(elementData7, lookupArgs7, Nothing)
+                    Dim rowData7 As Object = LateIndexReader.InvokeGet(elementData7, lookupArgs7, Nothing)
                     Dim nodeArgs7 As Object() = New Object(EnumLookup.GetInt(404928) - 1) {}
                     nodeArgs7(EnumLookup.GetInt(404932)) = EnumLookup.GetInt(404936)
-                    If AppHelpers.StringComparer.CompareString(CType(MethodInvoker.InvokeGet(rowData7, nodeArgs7, Nothing), ElementNode).DisplayName, ManifestDataHolder.GetString2(491449), EnumLookup.GetInt(404940) <> 0) = 0 Then
+                    If AppHelpers.StringComparer.CompareString(CType(LateIndexReader.InvokeGet(rowData7, nodeArgs7, Nothing), ElementNode).DisplayName, ManifestDataHolder.GetString2(491449), EnumLookup.GetInt(404940) <> 0) = 0 Then
                         Dim targetCells7 As List(Of Cell) = CType(CellCollector.GetCells(_selectedRange), IEnumerable(Of Cell)).Where(Function(c) scope.IsTargetCell7(c)).Select(Function(c) CellSelectorCache.Instance.PassThroughCell(c)).ToList()
                         For index7 As Integer = EnumLookup.GetInt(404948) To ListCounter3.Count(targetCells7) - EnumLookup.GetInt(404944) Step EnumLookup.GetInt(404960)
                             _isDirty = EnumLookup.GetInt(404952) <> 0
@@ -168,10 +168,10 @@ Partial Public Class ReoGridForm
                     Dim elementData8 As Object = CellDataAccessor.GetData(EventCellReader.GetCell(e))
                     Dim lookupArgs8 As Object() = New Object(EnumLookup.GetInt(404968) - 1) {}
                     lookupArgs8(EnumLookup.GetInt(404972)) = EnumLookup.GetInt(404976)
-                    Dim rowData8 As Object = MethodInvoker.InvokeGet(elementData8, lookupArgs8, Nothing)
+                    Dim rowData8 As Object = LateIndexReader.InvokeGet(elementData8, lookupArgs8, Nothing)
                     Dim nodeArgs8 As Object() = New Object(EnumLookup.GetInt(404980) - 1) {}
                     nodeArgs8(EnumLookup.GetInt(404984)) = EnumLookup.GetInt(404988)
-                    If AppHelpers.StringComparer.CompareString(CType(MethodInvoker.InvokeGet(rowData8, nodeArgs8, Nothing), ElementNode).DisplayName, ManifestDataHolder.GetString2(491449), EnumLookup.GetInt(404992) <> 0) = 0 Then
+                    If AppHelpers.StringComparer.CompareString(CType(LateIndexReader.InvokeGet(rowData8, nodeArgs8, Nothing), ElementNode).DisplayName, ManifestDataHolder.GetString2(491449), EnumLookup.GetInt(404992) <> 0) = 0 Then
                         ' The mode-specific mapping here is HasMatchingElementAndValue; each
                         ' report code and mode pair has its own filter and mapping, so editing one
                         ' pair leaves the others unchanged.
@@ -188,10 +188,10 @@ Partial Public Class ReoGridForm
                     Dim elementData9 As Object = CellDataAccessor.GetData(EventCellReader.GetCell(e))
                     Dim lookupArgs9 As Object() = New Object(EnumLookup.GetInt(405020) - 1) {}
                     lookupArgs9(EnumLookup.GetInt(405024)) = EnumLookup.GetInt(405028)
-                    Dim rowData9 As Object = MethodInvoker.InvokeGet(elementData9, lookupArgs9, Nothing)
+                    Dim rowData9 As Object = LateIndexReader.InvokeGet(elementData9, lookupArgs9, Nothing)
                     Dim nodeArgs9 As Object() = New Object(EnumLookup.GetInt(405032) - 1) {}
                     nodeArgs9(EnumLookup.GetInt(405036)) = EnumLookup.GetInt(405040)
-                    If AppHelpers.StringComparer.CompareString(CType(MethodInvoker.InvokeGet(rowData9, nodeArgs9, Nothing), ElementNode).DisplayName, ManifestDataHolder.GetString2(491530), EnumLookup.GetInt(405044) <> 0) = 0 Then
+                    If AppHelpers.StringComparer.CompareString(CType(LateIndexReader.InvokeGet(rowData9, nodeArgs9, Nothing), ElementNode).DisplayName, ManifestDataHolder.GetString2(491530), EnumLookup.GetInt(405044) <> 0) = 0 Then
                         Dim targetCells9 As List(Of Cell) = CType(CellCollector.GetCells(_selectedRange), IEnumerable(Of Cell)).Where(Function(c) scope.IsTargetCell9(c)).Select(Function(c) CellSelectorCache.Instance.PassThroughCell(c)).ToList()
                         For index9 As Integer = EnumLookup.GetInt(405052) To ListCounter3.Count(targetCells9) - EnumLookup.GetInt(405048) Step EnumLookup.GetInt(405064)
                             _isDirty = EnumLookup.GetInt(405056) <> 0
@@ -203,10 +203,10 @@ Partial Public Class ReoGridForm
                     Dim elementData10 As Object = CellDataAccessor.GetData(EventCellReader.GetCell(e))
                     Dim lookupArgs10 As Object() = New Object(EnumLookup.GetInt(405072) - 1) {}
                     lookupArgs10(EnumLookup.GetInt(405076)) = EnumLookup.GetInt(405080)
-                    Dim rowData10 As Object = MethodInvoker.InvokeGet(elementData10, lookupArgs10, Nothing)
+                    Dim rowData10 As Object = LateIndexReader.InvokeGet(elementData10, lookupArgs10, Nothing)
                     Dim nodeArgs10 As Object() = New Object(EnumLookup.GetInt(405084) - 1) {}
                     nodeArgs10(EnumLookup.GetInt(405088)) = EnumLookup.GetInt(405092)
-                    If AppHelpers.StringComparer.CompareString(CType(MethodInvoker.InvokeGet(rowData10, nodeArgs10, Nothing), ElementNode).DisplayName, ManifestDataHolder.GetString2(491530), EnumLookup.GetInt(405096) <> 0) = 0 Then
+                    If AppHelpers.StringComparer.CompareString(CType(LateIndexReader.InvokeGet(rowData10, nodeArgs10, Nothing), ElementNode).DisplayName, ManifestDataHolder.GetString2(491530), EnumLookup.GetInt(405096) <> 0) = 0 Then
                         Dim targetCells10 As List(Of Cell) = CType(CellCollector.GetCells(_selectedRange), IEnumerable(Of Cell)).Where(Function(c) scope.IsTargetCell10(c)).Select(Function(c) CellSelectorCache.Instance.PassThroughCell(c)).ToList()
                         For index10 As Integer = EnumLookup.GetInt(405104) To ListCounter3.Count(targetCells10) - EnumLookup.GetInt(405100) Step EnumLookup.GetInt(405116)
                             _isDirty = EnumLookup.GetInt(405108) <> 0
@@ -220,10 +220,10 @@ Partial Public Class ReoGridForm
                     Dim elementData11 As Object = CellDataAccessor.GetData(EventCellReader.GetCell(e))
                     Dim lookupArgs11 As Object() = New Object(EnumLookup.GetInt(405124) - 1) {}
                     lookupArgs11(EnumLookup.GetInt(405128)) = EnumLookup.GetInt(405132)
-                    Dim rowData11 As Object = MethodInvoker.InvokeGet(elementData11, lookupArgs11, Nothing)
+                    Dim rowData11 As Object = LateIndexReader.InvokeGet(elementData11, lookupArgs11, Nothing)
                     Dim nodeArgs11 As Object() = New Object(EnumLookup.GetInt(405136) - 1) {}
                     nodeArgs11(EnumLookup.GetInt(405140)) = EnumLookup.GetInt(405144)
-                    If AppHelpers.StringComparer.CompareString(CType(MethodInvoker.InvokeGet(rowData11, nodeArgs11, Nothing), ElementNode).DisplayName, ManifestDataHolder.GetString2(491593), EnumLookup.GetInt(405148) <> 0) = 0 Then
+                    If AppHelpers.StringComparer.CompareString(CType(LateIndexReader.InvokeGet(rowData11, nodeArgs11, Nothing), ElementNode).DisplayName, ManifestDataHolder.GetString2(491593), EnumLookup.GetInt(405148) <> 0) = 0 Then
                         Dim targetCells11 As List(Of Cell) = CType(CellCollector.GetCells(_selectedRange), IEnumerable(Of Cell)).Where(Function(c) scope.IsTargetCell11(c)).Select(Function(c) CellSelectorCache.Instance.PassThroughCell(c)).ToList()
                         For index11 As Integer = EnumLookup.GetInt(405156) To ListCounter3.Count(targetCells11) - EnumLookup.GetInt(405152) Step EnumLookup.GetInt(405168)
                             _isDirty = EnumLookup.GetInt(405160) <> 0
@@ -235,10 +235,10 @@ Partial Public Class ReoGridForm
                     Dim elementData12 As Object = CellDataAccessor.GetData(EventCellReader.GetCell(e))
                     Dim lookupArgs12 As Object() = New Object(EnumLookup.GetInt(405176) - 1) {}
                     lookupArgs12(EnumLookup.GetInt(405180)) = EnumLookup.GetInt(405184)
-                    Dim rowData12 As Object = MethodInvoker.InvokeGet(elementData12, lookupArgs12, Nothing)
+                    Dim rowData12 As Object = LateIndexReader.InvokeGet(elementData12, lookupArgs12, Nothing)
                     Dim nodeArgs12 As Object() = New Object(EnumLookup.GetInt(405188) - 1) {}
                     nodeArgs12(EnumLookup.GetInt(405192)) = EnumLookup.GetInt(405196)
-                    If AppHelpers.StringComparer.CompareString(CType(MethodInvoker.InvokeGet(rowData12, nodeArgs12, Nothing), ElementNode).DisplayName, ManifestDataHolder.GetString2(491593), EnumLookup.GetInt(405200) <> 0) = 0 Then
+                    If AppHelpers.StringComparer.CompareString(CType(LateIndexReader.InvokeGet(rowData12, nodeArgs12, Nothing), ElementNode).DisplayName, ManifestDataHolder.GetString2(491593), EnumLookup.GetInt(405200) <> 0) = 0 Then
                         Dim targetCells12 As List(Of Cell) = CType(CellCollector.GetCells(_selectedRange), IEnumerable(Of Cell)).Where(Function(c) scope.IsTargetCell12(c)).Select(Function(c) CellSelectorCache.Instance.PassThroughCell(c)).ToList()
                         For index12 As Integer = EnumLookup.GetInt(405208) To ListCounter3.Count(targetCells12) - EnumLookup.GetInt(405204) Step EnumLookup.GetInt(405220)
                             _isDirty = EnumLookup.GetInt(405212) <> 0
@@ -284,54 +284,54 @@ Partial Public Class ReoGridForm
                 Dim typeData1 As Object = CellDataAccessor.GetData(EventCellReader.GetCell(e))
                 Dim typeLookupArgs1 As Object() = New Object(EnumLookup.GetInt(405284) - 1) {}
                 typeLookupArgs1(EnumLookup.GetInt(405288)) = EnumLookup.GetInt(405292)
-                Dim typeRow1 As Object = MethodInvoker.InvokeGet(typeData1, typeLookupArgs1, Nothing)
+                Dim typeRow1 As Object = LateIndexReader.InvokeGet(typeData1, typeLookupArgs1, Nothing)
                 Dim typeNodeArgs1 As Object() = New Object(EnumLookup.GetInt(405296) - 1) {}
                 typeNodeArgs1(EnumLookup.GetInt(405300)) = EnumLookup.GetInt(405304)
-                Dim isType1 As Boolean = AppHelpers.StringComparer.CompareString(CType(MethodInvoker.InvokeGet(typeRow1, typeNodeArgs1, Nothing), ElementNode).DataType, ManifestDataHolder.GetString2(134871), EnumLookup.GetInt(405308) <> 0) = EnumLookup.GetInt(405312)
+                Dim isType1 As Boolean = AppHelpers.StringComparer.CompareString(CType(LateIndexReader.InvokeGet(typeRow1, typeNodeArgs1, Nothing), ElementNode).DataType, ManifestDataHolder.GetString2(134871), EnumLookup.GetInt(405308) <> 0) = EnumLookup.GetInt(405312)
 
                 Dim typeData2 As Object = CellDataAccessor.GetData(EventCellReader.GetCell(e))
                 Dim typeLookupArgs2 As Object() = New Object(EnumLookup.GetInt(405316) - 1) {}
                 typeLookupArgs2(EnumLookup.GetInt(405320)) = EnumLookup.GetInt(405324)
-                Dim typeRow2 As Object = MethodInvoker.InvokeGet(typeData2, typeLookupArgs2, Nothing)
+                Dim typeRow2 As Object = LateIndexReader.InvokeGet(typeData2, typeLookupArgs2, Nothing)
                 Dim typeNodeArgs2 As Object() = New Object(EnumLookup.GetInt(405328) - 1) {}
                 typeNodeArgs2(EnumLookup.GetInt(405332)) = EnumLookup.GetInt(405336)
-                Dim isType2 As Boolean = isType1 Or AppHelpers.StringComparer.CompareString(CType(MethodInvoker.InvokeGet(typeRow2, typeNodeArgs2, Nothing), ElementNode).DataType, ManifestDataHolder.GetString2(135410), EnumLookup.GetInt(405340) <> 0) = EnumLookup.GetInt(405344)
+                Dim isType2 As Boolean = isType1 Or AppHelpers.StringComparer.CompareString(CType(LateIndexReader.InvokeGet(typeRow2, typeNodeArgs2, Nothing), ElementNode).DataType, ManifestDataHolder.GetString2(135410), EnumLookup.GetInt(405340) <> 0) = EnumLookup.GetInt(405344)
 
                 Dim typeData3 As Object = CellDataAccessor.GetData(EventCellReader.GetCell(e))
                 Dim typeLookupArgs3 As Object() = New Object(EnumLookup.GetInt(405348) - 1) {}
                 typeLookupArgs3(EnumLookup.GetInt(405352)) = EnumLookup.GetInt(405356)
-                Dim typeRow3 As Object = MethodInvoker.InvokeGet(typeData3, typeLookupArgs3, Nothing)
+                Dim typeRow3 As Object = LateIndexReader.InvokeGet(typeData3, typeLookupArgs3, Nothing)
                 Dim typeNodeArgs3 As Object() = New Object(EnumLookup.GetInt(405360) - 1) {}
                 typeNodeArgs3(EnumLookup.GetInt(405364)) = EnumLookup.GetInt(405368)
-                Dim isType3 As Boolean = isType2 Or AppHelpers.StringComparer.CompareString(CType(MethodInvoker.InvokeGet(typeRow3, typeNodeArgs3, Nothing), ElementNode).DataType, ManifestDataHolder.GetString2(135176), EnumLookup.GetInt(405372) <> 0) = EnumLookup.GetInt(405376)
+                Dim isType3 As Boolean = isType2 Or AppHelpers.StringComparer.CompareString(CType(LateIndexReader.InvokeGet(typeRow3, typeNodeArgs3, Nothing), ElementNode).DataType, ManifestDataHolder.GetString2(135176), EnumLookup.GetInt(405372) <> 0) = EnumLookup.GetInt(405376)
 
                 Dim typeData4 As Object = CellDataAccessor.GetData(EventCellReader.GetCell(e))
                 Dim typeLookupArgs4 As Object() = New Object(EnumLookup.GetInt(405380) - 1) {}
                 typeLookupArgs4(EnumLookup.GetInt(405384)) = EnumLookup.GetInt(405388)
-                Dim typeRow4 As Object = MethodInvoker.InvokeGet(typeData4, typeLookupArgs4, Nothing)
+                Dim typeRow4 As Object = LateIndexReader.InvokeGet(typeData4, typeLookupArgs4, Nothing)
                 Dim typeNodeArgs4 As Object() = New Object(EnumLookup.GetInt(405392) - 1) {}
                 typeNodeArgs4(EnumLookup.GetInt(405396)) = EnumLookup.GetInt(405400)
-                Dim isType4 As Boolean = isType3 Or AppHelpers.StringComparer.CompareString(CType(MethodInvoker.InvokeGet(typeRow4, typeNodeArgs4, Nothing), ElementNode).DataType, ManifestDataHolder.GetString2(133761), EnumLookup.GetInt(405404) <> 0) = EnumLookup.GetInt(405408)
+                Dim isType4 As Boolean = isType3 Or AppHelpers.StringComparer.CompareString(CType(LateIndexReader.InvokeGet(typeRow4, typeNodeArgs4, Nothing), ElementNode).DataType, ManifestDataHolder.GetString2(133761), EnumLookup.GetInt(405404) <> 0) = EnumLookup.GetInt(405408)
 
                 Dim typeData5 As Object = CellDataAccessor.GetData(EventCellReader.GetCell(e))
                 Dim typeLookupArgs5 As Object() = New Object(EnumLookup.GetInt(405412) - 1) {}
                 typeLookupArgs5(EnumLookup.GetInt(405416)) = EnumLookup.GetInt(405420)
-                Dim typeRow5 As Object = MethodInvoker.InvokeGet(typeData5, typeLookupArgs5, Nothing)
+                Dim typeRow5 As Object = LateIndexReader.InvokeGet(typeData5, typeLookupArgs5, Nothing)
                 Dim typeNodeArgs5 As Object() = New Object(EnumLookup.GetInt(405424) - 1) {}
                 typeNodeArgs5(EnumLookup.GetInt(405428)) = EnumLookup.GetInt(405432)
                 ' A matching data type goes to row totals; any other type goes to ProcessCell
                 ' instead.
-                If isType4 Or AppHelpers.StringComparer.CompareString(CType(MethodInvoker.InvokeGet(typeRow5, typeNodeArgs5, Nothing), ElementNode).DataType, ManifestDataHolder.GetString2(135336), EnumLookup.GetInt(405436) <> 0) = EnumLookup.GetInt(405440) Then
+                If isType4 Or AppHelpers.StringComparer.CompareString(CType(LateIndexReader.InvokeGet(typeRow5, typeNodeArgs5, Nothing), ElementNode).DataType, ManifestDataHolder.GetString2(135336), EnumLookup.GetInt(405436) <> 0) = EnumLookup.GetInt(405440) Then
                     Dim nameData As Object = CellDataAccessor.GetData(EventCellReader.GetCell(e))
                     Dim nameLookupArgs As Object() = New Object(EnumLookup.GetInt(405444) - 1) {}
                     nameLookupArgs(EnumLookup.GetInt(405448)) = EnumLookup.GetInt(405452)
-                    Dim nameRow As Object = MethodInvoker.InvokeGet(nameData, nameLookupArgs, Nothing)
+                    Dim nameRow As Object = LateIndexReader.InvokeGet(nameData, nameLookupArgs, Nothing)
                     Dim nameNodeArgs As Object() = New Object(EnumLookup.GetInt(405456) - 1) {}
                     nameNodeArgs(EnumLookup.GetInt(405460)) = EnumLookup.GetInt(405464)
                     ' For this one element name the handler returns here. Neither the range fill
                     ' nor the summary refresh below runs for it, although HasChanges may already
                     ' have been set.
-                    If AppHelpers.StringComparer.CompareString(CType(MethodInvoker.InvokeGet(nameRow, nameNodeArgs, Nothing), ElementNode).ElementName, ManifestDataHolder.GetString2(105699), EnumLookup.GetInt(405468) <> 0) = 0 Then
+                    If AppHelpers.StringComparer.CompareString(CType(LateIndexReader.InvokeGet(nameRow, nameNodeArgs, Nothing), ElementNode).ElementName, ManifestDataHolder.GetString2(105699), EnumLookup.GetInt(405468) <> 0) = 0 Then
                         Exit Sub
                     End If
                     ' Totals use the value extracted from the cell, unlike the fixed string used

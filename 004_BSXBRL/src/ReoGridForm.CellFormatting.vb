@@ -28,7 +28,7 @@ Partial Public Class ReoGridForm
                 ' Column layout: the active cell comes from _columnCount and _currentColumn.
                 ' The range runs from a fixed address to that cell.
                 _activeCell = IndexedCellReader.GetCell(SheetAccessor2.GetCells(GridAccessor.GetWorksheet(ReoGridControl1)), _columnCount - ManifestKeyHolder.GetInt(407596), _currentColumn - ManifestKeyHolder.GetInt(407600))
-                _selectedRange = SpanRangeResolver.GetRange(RangeFactory.GetRanges(GridAccessor.GetWorksheet(ReoGridControl1)),
+                _selectedRange = SpanRangeResolver.GetRange(SheetRangesReader.GetRanges(GridAccessor.GetWorksheet(ReoGridControl1)),
                     CellAddressor.GetPosition(AddressedCellReader.GetCellByAddress(SheetAccessor2.GetCells(GridAccessor.GetWorksheet(ReoGridControl1)), ManifestDataHolder.GetString2(57809))),
                     CellAddressor.GetPosition(IndexedCellReader.GetCell(SheetAccessor2.GetCells(GridAccessor.GetWorksheet(ReoGridControl1)), _columnCount - ManifestKeyHolder.GetInt(407604), _currentColumn - ManifestKeyHolder.GetInt(407608))))
                 ' The whole range is painted first, so the per-column colours set below must
@@ -61,8 +61,8 @@ Partial Public Class ReoGridForm
                         ' The column range address is built from the column name, a fixed
                         ' fragment, the column name again and _columnCount. Every branch
                         ' rebuilds it the same way, so change them together.
-                        RangeAlignSetter.SetHorizontalAlign(RangeStyleGetter.GetStyle(AddressRangeResolver.GetRangeByAddress(RangeFactory.GetRanges(GridAccessor.GetWorksheet(ReoGridControl1)), FilterBuilder2.Concat4(columnName, ManifestDataHolder.GetString2(44509), columnName, IndexBoxer.Box(_columnCount)))), CType(ManifestKeyHolder.GetInt(407692), ReoGridHorAlign))
-                        RangeVerticalAligner.SetVerticalAlign(RangeStyleGetter.GetStyle(AddressRangeResolver.GetRangeByAddress(RangeFactory.GetRanges(GridAccessor.GetWorksheet(ReoGridControl1)), FilterBuilder2.Concat4(columnName, ManifestDataHolder.GetString2(44509), columnName, IndexBoxer.Box(_columnCount)))), CType(ManifestKeyHolder.GetInt(407696), ReoGridVerAlign))
+                        RangeAlignSetter.SetHorizontalAlign(RangeStyleGetter.GetStyle(AddressRangeResolver.GetRangeByAddress(SheetRangesReader.GetRanges(GridAccessor.GetWorksheet(ReoGridControl1)), FilterBuilder2.Concat4(columnName, ManifestDataHolder.GetString2(44509), columnName, IndexBoxer.Box(_columnCount)))), CType(ManifestKeyHolder.GetInt(407692), ReoGridHorAlign))
+                        RangeVerticalAligner.SetVerticalAlign(RangeStyleGetter.GetStyle(AddressRangeResolver.GetRangeByAddress(SheetRangesReader.GetRanges(GridAccessor.GetWorksheet(ReoGridControl1)), FilterBuilder2.Concat4(columnName, ManifestDataHolder.GetString2(44509), columnName, IndexBoxer.Box(_columnCount)))), CType(ManifestKeyHolder.GetInt(407696), ReoGridVerAlign))
 
                         ' Stays empty unless one of the colouring branches below picks a
                         ' column.
@@ -85,14 +85,14 @@ Partial Public Class ReoGridForm
                             ' The coloured column is offset from the loop column, not the
                             ' header column itself.
                             targetColumn = ToColumnName(column + ManifestKeyHolder.GetInt(407740))
-                            BackColorSetter.SetBackColor(RangeStyleGetter.GetStyle(AddressRangeResolver.GetRangeByAddress(RangeFactory.GetRanges(GridAccessor.GetWorksheet(ReoGridControl1)), FilterBuilder2.Concat4(targetColumn, ManifestDataHolder.GetString2(44509), targetColumn, IndexBoxer.Box(_columnCount)))), _autoColour)
+                            BackColorSetter.SetBackColor(RangeStyleGetter.GetStyle(AddressRangeResolver.GetRangeByAddress(SheetRangesReader.GetRanges(GridAccessor.GetWorksheet(ReoGridControl1)), FilterBuilder2.Concat4(targetColumn, ManifestDataHolder.GetString2(44509), targetColumn, IndexBoxer.Box(_columnCount)))), _autoColour)
                         Else
                             ' Only for two fixed values of _parentKey, and Or evaluates both
                             ' comparisons.
                             If App.StringComparer.CompareString(_parentKey, ManifestDataHolder.GetString2(493595), ManifestKeyHolder.GetInt(407744) <> 0) = ManifestKeyHolder.GetInt(407748) Or App.StringComparer.CompareString(_parentKey, ManifestDataHolder.GetString2(493670), ManifestKeyHolder.GetInt(407752) <> 0) = ManifestKeyHolder.GetInt(407756) Then
                                 If IsDetailCode(StringConverter.ToText(MemberInvoker2.InvokeSheetMember(CellDataAccessor.GetTag(headerCell), Nothing, ManifestDataHolder.GetString2(135666), New Object(ManifestKeyHolder.GetInt(407760) - 1) {}, Nothing, Nothing, Nothing))) And AppSettings.ExportFormat = ManifestKeyHolder.GetInt(407764) Then
                                     targetColumn = ToColumnName(column + ManifestKeyHolder.GetInt(407768))
-                                    BackColorSetter.SetBackColor(RangeStyleGetter.GetStyle(AddressRangeResolver.GetRangeByAddress(RangeFactory.GetRanges(GridAccessor.GetWorksheet(ReoGridControl1)), FilterBuilder2.Concat4(targetColumn, ManifestDataHolder.GetString2(44509), targetColumn, IndexBoxer.Box(_columnCount)))), _highlightColor)
+                                    BackColorSetter.SetBackColor(RangeStyleGetter.GetStyle(AddressRangeResolver.GetRangeByAddress(SheetRangesReader.GetRanges(GridAccessor.GetWorksheet(ReoGridControl1)), FilterBuilder2.Concat4(targetColumn, ManifestDataHolder.GetString2(44509), targetColumn, IndexBoxer.Box(_columnCount)))), _highlightColor)
                                 End If
                             End If
 
@@ -101,20 +101,20 @@ Partial Public Class ReoGridForm
                             ' _autoColour replaces the _highlightColor set just before.
                             If RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(AppSettings.ImportData), ManifestDataHolder.GetString2(307736)), FilterBuilder3.BuildFilter(ManifestDataHolder.GetString2(12669), SessionState.ToStr(ValueUnwrapper.GetObject(MemberInvoker2.InvokeSheetMember(CellDataAccessor.GetTag(headerCell), Nothing, ManifestDataHolder.GetString2(21113), New Object(ManifestKeyHolder.GetInt(407772) - 1) {}, Nothing, Nothing, Nothing))), ManifestDataHolder.GetString2(12688))).Length > ManifestKeyHolder.GetInt(407776) Then
                                 targetColumn = ToColumnName(column + ManifestKeyHolder.GetInt(407740))
-                                BackColorSetter.SetBackColor(RangeStyleGetter.GetStyle(AddressRangeResolver.GetRangeByAddress(RangeFactory.GetRanges(GridAccessor.GetWorksheet(ReoGridControl1)), FilterBuilder2.Concat4(targetColumn, ManifestDataHolder.GetString2(44509), targetColumn, IndexBoxer.Box(_columnCount)))), _autoColour)
+                                BackColorSetter.SetBackColor(RangeStyleGetter.GetStyle(AddressRangeResolver.GetRangeByAddress(SheetRangesReader.GetRanges(GridAccessor.GetWorksheet(ReoGridControl1)), FilterBuilder2.Concat4(targetColumn, ManifestDataHolder.GetString2(44509), targetColumn, IndexBoxer.Box(_columnCount)))), _autoColour)
                             End If
                         End If
                     Else
                         ' Columns whose type is none of the five get the other alignment pair.
-                        RangeAlignSetter.SetHorizontalAlign(RangeStyleGetter.GetStyle(AddressRangeResolver.GetRangeByAddress(RangeFactory.GetRanges(GridAccessor.GetWorksheet(ReoGridControl1)), FilterBuilder2.Concat4(columnName, ManifestDataHolder.GetString2(44509), columnName, IndexBoxer.Box(_columnCount)))), CType(ManifestKeyHolder.GetInt(407780), ReoGridHorAlign))
-                        RangeVerticalAligner.SetVerticalAlign(RangeStyleGetter.GetStyle(AddressRangeResolver.GetRangeByAddress(RangeFactory.GetRanges(GridAccessor.GetWorksheet(ReoGridControl1)), FilterBuilder2.Concat4(columnName, ManifestDataHolder.GetString2(44509), columnName, IndexBoxer.Box(_columnCount)))), CType(ManifestKeyHolder.GetInt(407784), ReoGridVerAlign))
+                        RangeAlignSetter.SetHorizontalAlign(RangeStyleGetter.GetStyle(AddressRangeResolver.GetRangeByAddress(SheetRangesReader.GetRanges(GridAccessor.GetWorksheet(ReoGridControl1)), FilterBuilder2.Concat4(columnName, ManifestDataHolder.GetString2(44509), columnName, IndexBoxer.Box(_columnCount)))), CType(ManifestKeyHolder.GetInt(407780), ReoGridHorAlign))
+                        RangeVerticalAligner.SetVerticalAlign(RangeStyleGetter.GetStyle(AddressRangeResolver.GetRangeByAddress(SheetRangesReader.GetRanges(GridAccessor.GetWorksheet(ReoGridControl1)), FilterBuilder2.Concat4(columnName, ManifestDataHolder.GetString2(44509), columnName, IndexBoxer.Box(_columnCount)))), CType(ManifestKeyHolder.GetInt(407784), ReoGridVerAlign))
                     End If
                 Next
             Else
                 ' Row layout: the active cell comes from _currentRow2 and _currentColumn. The
                 ' range starts at an offset from _anchorCell.
                 _activeCell = IndexedCellReader.GetCell(SheetAccessor2.GetCells(GridAccessor.GetWorksheet(ReoGridControl1)), _currentRow2 - ManifestKeyHolder.GetInt(407792), _currentColumn - ManifestKeyHolder.GetInt(407796))
-                _selectedRange = SpanRangeResolver.GetRange(RangeFactory.GetRanges(GridAccessor.GetWorksheet(ReoGridControl1)),
+                _selectedRange = SpanRangeResolver.GetRange(SheetRangesReader.GetRanges(GridAccessor.GetWorksheet(ReoGridControl1)),
                     CellAddressor.GetPosition(IndexedCellReader.GetCell(SheetAccessor2.GetCells(GridAccessor.GetWorksheet(ReoGridControl1)), RowIndexer2.GetRow(_anchorCell) + ManifestKeyHolder.GetInt(407800), CellColumnIndexReader.GetColumn(_anchorCell) + ManifestKeyHolder.GetInt(407804))),
                     CellAddressor.GetPosition(_activeCell))
                 BackColorSetter.SetBackColor(RangeStyleGetter.GetStyle(_selectedRange), New SolidColor(ManifestKeyHolder.GetInt(407808), ManifestKeyHolder.GetInt(407812), ManifestKeyHolder.GetInt(407816), ManifestKeyHolder.GetInt(407820)))
@@ -354,7 +354,7 @@ Partial Public Class ReoGridForm
                 ' The starting value is overwritten on the first pass. An empty range leaves
                 ' it unused.
                 rowHeight = ManifestKeyHolder.GetInt(408208)
-                Dim rangePosition As CellPosition = CellPositionFactory.GetStartPosition(_selectedRange)
+                Dim rangePosition As CellPosition = RangeStartPositionReader.GetStartPosition(_selectedRange)
                 Dim firstRow As Integer = PositionRowReader.GetRow(rangePosition)
                 rangePosition = RangeCornerReader.GetEndPosition(_selectedRange)
                 For headerRow As Integer = firstRow To PositionRowReader.GetRow(rangePosition) Step ManifestKeyHolder.GetInt(408216)
@@ -371,7 +371,7 @@ Partial Public Class ReoGridForm
             RangeDataFormatSetter.SetRangeDataFormat(GridAccessor.GetWorksheet(ReoGridControl1), RangePositionReader.GetPosition(_selectedRange), CType(ManifestKeyHolder.GetInt(408220), CellDataFormatFlag), Nothing)
             StyleTextWrapSetter.SetTextWrap(RangeStyleGetter.GetStyle(_selectedRange), CType(ManifestKeyHolder.GetInt(408224), TextWrapMode))
             ' Borders cover the sheet's used range, not just the selection.
-            AllBordersSetter.SetAllBorders(RangeBorderReader.GetBorder(PositionRangeResolver.GetRangeByPosition(RangeFactory.GetRanges(GridAccessor.GetWorksheet(ReoGridControl1)), UsedRangeReader.GetUsedRange(GridAccessor.GetWorksheet(ReoGridControl1)))), RangeBorderStyle.GraySolid)
+            AllBordersSetter.SetAllBorders(RangeBorderReader.GetBorder(PositionRangeResolver.GetRangeByPosition(SheetRangesReader.GetRanges(GridAccessor.GetWorksheet(ReoGridControl1)), UsedRangeReader.GetUsedRange(GridAccessor.GetWorksheet(ReoGridControl1)))), RangeBorderStyle.GraySolid)
             _isDirty = ManifestKeyHolder.GetInt(408228) <> 0
 
         Catch ex As Exception

@@ -69,7 +69,7 @@ Partial Public Class ReoGridForm
                             ColStyleEnabled = App.ManifestKeyHolder.GetInt(410780) <> 0
                             Dim tagIndex As Object() = New Object(App.ManifestKeyHolder.GetInt(410784) - 1) {}
                             tagIndex(App.ManifestKeyHolder.GetInt(410788)) = App.ManifestKeyHolder.GetInt(410792)
-                            Dim tagItem As Object = App.MethodInvoker.InvokeGet(App.CellDataAccessor.GetTag(SblngCll), tagIndex, Nothing)
+                            Dim tagItem As Object = App.LateIndexReader.InvokeGet(App.CellDataAccessor.GetTag(SblngCll), tagIndex, Nothing)
                             Dim nodeIndex As Object() = New Object(App.ManifestKeyHolder.GetInt(410796) - 1) {}
                             nodeIndex(App.ManifestKeyHolder.GetInt(410800)) = App.ManifestKeyHolder.GetInt(410804)
                             ' The sibling's ElementNode is read from its cell Tag through indexed
@@ -77,7 +77,7 @@ Partial Public Class ReoGridForm
                             ' other adds it. Siblings with any other weight are left out of the
                             ' total. The CType cast throws if the tag item is not an ElementNode,
                             ' and nothing here catches that.
-                            If CType(App.MethodInvoker.InvokeGet(tagItem, nodeIndex, Nothing), ElementNode).TagWeight = App.ManifestKeyHolder.GetInt(410808) Then
+                            If CType(App.LateIndexReader.InvokeGet(tagItem, nodeIndex, Nothing), ElementNode).TagWeight = App.ManifestKeyHolder.GetInt(410808) Then
                                 ' The running total goes through Double on each step and back to
                                 ' Decimal with CDec, so it has Double precision rather than
                                 ' Decimal precision.
@@ -85,10 +85,10 @@ Partial Public Class ReoGridForm
                             Else
                                 Dim otherTagIndex As Object() = New Object(App.ManifestKeyHolder.GetInt(410812) - 1) {}
                                 otherTagIndex(App.ManifestKeyHolder.GetInt(410816)) = App.ManifestKeyHolder.GetInt(410820)
-                                Dim otherTagItem As Object = App.MethodInvoker.InvokeGet(App.CellDataAccessor.GetTag(SblngCll), otherTagIndex, Nothing)
+                                Dim otherTagItem As Object = App.LateIndexReader.InvokeGet(App.CellDataAccessor.GetTag(SblngCll), otherTagIndex, Nothing)
                                 Dim otherNodeIndex As Object() = New Object(App.ManifestKeyHolder.GetInt(410824) - 1) {}
                                 otherNodeIndex(App.ManifestKeyHolder.GetInt(410828)) = App.ManifestKeyHolder.GetInt(410832)
-                                If CType(App.MethodInvoker.InvokeGet(otherTagItem, otherNodeIndex, Nothing), ElementNode).TagWeight = App.ManifestKeyHolder.GetInt(410836) Then
+                                If CType(App.LateIndexReader.InvokeGet(otherTagItem, otherNodeIndex, Nothing), ElementNode).TagWeight = App.ManifestKeyHolder.GetInt(410836) Then
                                     TotalValue = CDec(App.DecimalAccessor.ToDouble(TotalValue) + App.NumberConverter.Format(SiblingCellValue))
                                 End If
                             End If
@@ -192,8 +192,8 @@ Partial Public Class ReoGridForm
                     For col As Integer = App.ManifestKeyHolder.GetInt(411124) To lastCol Step App.ManifestKeyHolder.GetInt(411168)
                         If App.StringMatcher.Contains(App.TextNormalizer.Normalize(App.KeyConverter.ToKey(App.GridCellDataReader.GetData(App.AddressedCellReader.GetCell(App.SheetAccessor2.GetCells(App.GridAccessor.GetWorksheet(ReoGridControl1)), App.FilterBuilder.BuildFilter(ToColumnLetters(firstCol + col), App.TextConverter.Normalize(App.ManifestDataHolder.GetString2(12221))))))), App.TextNormalizer.NormalizeKey(App.ManifestDataHolder.GetString2(134480))) Then
                             Dim firstValue As String = ""
-                            If App.CommandTypeLookup.Lookup(App.SessionState.Clean(App.CountChecker.Check(App.KeyConverter.ToKey(App.GridCellDataReader.GetData(App.AddressedCellReader.GetCell(App.SheetAccessor2.GetCells(App.GridAccessor.GetWorksheet(ReoGridControl1)), App.FilterBuilder.BuildFilter(ToColumnLetters(firstCol + col), App.IndexBoxer.Box(row)))))))) = App.ManifestKeyHolder.GetConstant(411128) Then
-                                firstValue = App.StringReplacer2.Extract(App.KeyConverter.ToKey(App.GridCellDataReader.GetData(App.AddressedCellReader.GetCell(App.SheetAccessor2.GetCells(App.GridAccessor.GetWorksheet(ReoGridControl1)), App.FilterBuilder.BuildFilter(ToColumnLetters(firstCol + col), App.IndexBoxer.Box(row))))), App.ManifestKeyHolder.GetInt(411136), App.ManifestKeyHolder.GetInt(411140))
+                            If App.TextNumberParser.Lookup(App.SessionState.Clean(App.CountChecker.Check(App.KeyConverter.ToKey(App.GridCellDataReader.GetData(App.AddressedCellReader.GetCell(App.SheetAccessor2.GetCells(App.GridAccessor.GetWorksheet(ReoGridControl1)), App.FilterBuilder.BuildFilter(ToColumnLetters(firstCol + col), App.IndexBoxer.Box(row)))))))) = App.ManifestKeyHolder.GetConstant(411128) Then
+                                firstValue = App.SubstringExtractor.Extract(App.KeyConverter.ToKey(App.GridCellDataReader.GetData(App.AddressedCellReader.GetCell(App.SheetAccessor2.GetCells(App.GridAccessor.GetWorksheet(ReoGridControl1)), App.FilterBuilder.BuildFilter(ToColumnLetters(firstCol + col), App.IndexBoxer.Box(row))))), App.ManifestKeyHolder.GetInt(411136), App.ManifestKeyHolder.GetInt(411140))
                             Else
                                 matched = App.ManifestKeyHolder.GetInt(411144) <> 0
                                 ' Every early Return hands back result, which is still False at
@@ -237,7 +237,7 @@ Partial Public Class ReoGridForm
             result = App.ManifestKeyHolder.GetInt(411180) <> 0
             ' The list is cleared on each call, so it only ever holds keys from the current
             ' selection.
-            App.ItemRecorder.Clear(_cellList)
+            App.ListClearer.Clear(_cellList)
             ' Only the low byte of the setting decides checkAll, and in the view mode tested below
             ' it is replaced by a second setting.
             checkAll = (App.ManifestKeyHolder.GetInt(411184) And &HFF) <> 0
@@ -256,13 +256,13 @@ Partial Public Class ReoGridForm
                         If Not checkAll Then
                             Dim tagIndex As Object() = New Object(App.ManifestKeyHolder.GetInt(411200) - 1) {}
                             tagIndex(App.ManifestKeyHolder.GetInt(411204)) = App.ManifestKeyHolder.GetInt(411208)
-                            Dim tagItem As Object = App.MethodInvoker.InvokeGet(App.CellDataAccessor.GetTag(currentCell), tagIndex, Nothing)
+                            Dim tagItem As Object = App.LateIndexReader.InvokeGet(App.CellDataAccessor.GetTag(currentCell), tagIndex, Nothing)
                             Dim nodeIndex As Object() = New Object(App.ManifestKeyHolder.GetInt(411212) - 1) {}
                             nodeIndex(App.ManifestKeyHolder.GetInt(411216)) = App.ManifestKeyHolder.GetInt(411220)
                             ' When checkAll is off, cells whose tag node has this ElementName are
                             ' skipped completely. With checkAll on, they are treated like any
                             ' other cell.
-                            If App.StringComparer.CompareString(CType(App.MethodInvoker.InvokeGet(tagItem, nodeIndex, Nothing), ElementNode).ElementName, App.ManifestDataHolder.GetString2(105699), App.ManifestKeyHolder.GetInt(411224) <> 0) <> 0 Then
+                            If App.StringComparer.CompareString(CType(App.LateIndexReader.InvokeGet(tagItem, nodeIndex, Nothing), ElementNode).ElementName, App.ManifestDataHolder.GetString2(105699), App.ManifestKeyHolder.GetInt(411224) <> 0) <> 0 Then
                                 If App.NumberConverter.Format(App.CellDataReader.ReadContent(currentCell)) > App.ManifestKeyHolder.GetConstant(411228) Then
                                     App.ListIndexer.Add(_cellList, App.ItemKeyResolver.GetKey(currentCell))
                                 Else
@@ -303,7 +303,7 @@ Partial Public Class ReoGridForm
                     setterArgs(App.ManifestKeyHolder.GetInt(411292)) = App.AlertStyle.GetColor()
                     ' Sets the alert colour on the cell's style by late binding, so every recorded
                     ' cell ends up marked.
-                    App.ComMethodInvoker.Invoke(styleObject, Nothing, setterName, setterArgs, Nothing, Nothing, App.ManifestKeyHolder.GetInt(411296) <> 0, App.ManifestKeyHolder.GetInt(411300) <> 0)
+                    App.LateComplexSetter.Invoke(styleObject, Nothing, setterName, setterArgs, Nothing, Nothing, App.ManifestKeyHolder.GetInt(411296) <> 0, App.ManifestKeyHolder.GetInt(411300) <> 0)
                 Next
                 result = App.ManifestKeyHolder.GetInt(411308) <> 0
             End If

@@ -44,7 +44,7 @@ Partial Public Class ReoGridForm
         Dim columnIndex As Integer
         Try
             ' The list is cleared on each run, so only cells failing this run are highlighted.
-            ItemRecorder.Clear(_collectedItems)
+            ListClearer.Clear(_collectedItems)
             result = ManifestKeyHolder.GetInt(413076) <> 0
             columnName = ""
             lastRow = ManifestKeyHolder.GetInt(413080)
@@ -52,7 +52,7 @@ Partial Public Class ReoGridForm
             ' both formula branches.
             formulaTable = TableLookup.GetTable(DataSetAccessor.GetTables(AppSettings.ArchiveData), ManifestDataHolder.GetString2(119540))
             If _viewMode = ManifestKeyHolder.GetInt(413084) Or _viewMode = ManifestKeyHolder.GetInt(413088) Then
-                position = CellPositionFactory.GetStartPosition(_selectedRange)
+                position = RangeStartPositionReader.GetStartPosition(_selectedRange)
                 Dim startColumn As Integer = GridPositionReader.GetColumn(position) + ManifestKeyHolder.GetInt(413092)
                 position = RangeCornerReader.GetEndPosition(_selectedRange)
                 ' Columns are scanned from just after the selection start to the end column of the
@@ -75,7 +75,7 @@ Partial Public Class ReoGridForm
                             ' In the list branch the last row is a fixed value. It does not come
                             ' from the selected range.
                             lastRow = ManifestKeyHolder.GetInt(413104)
-                            position = CellPositionFactory.GetStartPosition(_selectedRange)
+                            position = RangeStartPositionReader.GetStartPosition(_selectedRange)
                             Dim startRow As Integer = PositionRowReader.GetRow(position) + ManifestKeyHolder.GetInt(413108)
                             For rowIndex As Integer = startRow To lastRow Step ManifestKeyHolder.GetInt(413140)
                                 ' Cells already painted in _autoColour are skipped entirely, so
@@ -116,7 +116,7 @@ Partial Public Class ReoGridForm
                             Else
                                 lastRow = ManifestKeyHolder.GetInt(413144)
                             End If
-                            position = CellPositionFactory.GetStartPosition(_selectedRange)
+                            position = RangeStartPositionReader.GetStartPosition(_selectedRange)
                             Dim firstRow As Integer = PositionRowReader.GetRow(position) + ManifestKeyHolder.GetInt(413148)
                             For rowIndex As Integer = firstRow To lastRow Step ManifestKeyHolder.GetInt(413168)
                                 If Not BackColorMatcher.AreEqual(CellStyleColorReader.GetBackColor(CellStyleReader.GetStyle(AddressedCellReader.GetCell(SheetAccessor2.GetCells(GridAccessor.GetCurrentWorksheet(ReoGridControl1)), FilterBuilder.BuildFilter(columnName, IndexFormatter.ToText(rowIndex))))), SolidColorConverter.ToStyleColor(ArgbColorFactory.GetColor(_autoColour))) Then
@@ -146,7 +146,7 @@ Partial Public Class ReoGridForm
                 position = RangeCornerReader.GetEndPosition(_selectedRange)
                 lastColumn = GridPositionReader.GetColumn(position) - ManifestKeyHolder.GetInt(413180)
                 lastColumnName = ToColumnName(RangeEndColumnReader.GetEndColumn(_selectedRange) + ManifestKeyHolder.GetInt(413184))
-                position = CellPositionFactory.GetStartPosition(_selectedRange)
+                position = RangeStartPositionReader.GetStartPosition(_selectedRange)
                 Dim startRow As Integer = PositionRowReader.GetRow(position) + ManifestKeyHolder.GetInt(413188)
                 position = RangeCornerReader.GetEndPosition(_selectedRange)
                 ' Each row whose cell in the fixed column contains the marker overwrites
@@ -208,7 +208,7 @@ Partial Public Class ReoGridForm
                     Dim methodName As String = ManifestDataHolder.GetString2(497473)
                     Dim styleArguments As Object() = New Object(ManifestKeyHolder.GetInt(413276) - 1) {}
                     styleArguments(ManifestKeyHolder.GetInt(413280)) = AlertStyle.Create()
-                    ComMethodInvoker.Invoke(style, Nothing, methodName, styleArguments, Nothing, Nothing, ManifestKeyHolder.GetInt(413284) <> 0, ManifestKeyHolder.GetInt(413288) <> 0)
+                    LateComplexSetter.Invoke(style, Nothing, methodName, styleArguments, Nothing, Nothing, ManifestKeyHolder.GetInt(413284) <> 0, ManifestKeyHolder.GetInt(413288) <> 0)
                 Next
                 ' Once any cell is collected and highlighted, result is set here and overrides the
                 ' outcome of the last cell checked.
@@ -241,10 +241,10 @@ Partial Public Class ReoGridForm
                 Dim tag As Object = CellDataAccessor.GetTag(cell)
                 Dim firstArguments As Object() = New Object(ManifestKeyHolder.GetInt(413320) - 1) {}
                 firstArguments(ManifestKeyHolder.GetInt(413324)) = ManifestKeyHolder.GetInt(413328)
-                Dim firstItem As Object = App.MethodInvoker.InvokeGet(tag, firstArguments, Nothing)
+                Dim firstItem As Object = App.LateIndexReader.InvokeGet(tag, firstArguments, Nothing)
                 Dim secondArguments As Object() = New Object(ManifestKeyHolder.GetInt(413332) - 1) {}
                 secondArguments(ManifestKeyHolder.GetInt(413336)) = ManifestKeyHolder.GetInt(413340)
-                node = CType(App.MethodInvoker.InvokeGet(firstItem, secondArguments, Nothing), ElementNode)
+                node = CType(App.LateIndexReader.InvokeGet(firstItem, secondArguments, Nothing), ElementNode)
             End If
             ' A tag list whose count equals startIndex has no part items, and gives a result
             ' without any summing.
@@ -260,7 +260,7 @@ Partial Public Class ReoGridForm
                         Dim arguments As Object() = New Object(ManifestKeyHolder.GetInt(413384) - 1) {}
                         arguments(ManifestKeyHolder.GetInt(413388)) = index
                         ' Only tag items whose text contains the marker count toward the total.
-                        If StringMatcher.Contains(KeyConverter.ToKey(App.MethodInvoker.InvokeGet(tag, arguments, Nothing)), ManifestDataHolder.GetString2(498974)) Then
+                        If StringMatcher.Contains(KeyConverter.ToKey(App.LateIndexReader.InvokeGet(tag, arguments, Nothing)), ManifestDataHolder.GetString2(498974)) Then
                             ' The running total is stored as text and converted again on each
                             ' step. For example, parts 100 and 50 leave total at 150, which must
                             ' equal the cell's cleaned value.

@@ -62,8 +62,8 @@ Partial Public Class ReoGridForm
             ' once the items are rebuilt.
             Dim HeadSg As Object = ComboSelectionReader.GetSelectedValue(ComboBox2)
             DataSourceSetter.SetDataSource(ComboBox2, Nothing)
-            ComboBinder.ClearItems(ComboItemsProvider.GetItems(ComboBox2))
-            ItemRecorder.ClearItems(ComboBox2.ItemData)
+            ComboItemsClearer.ClearItems(ComboItemsProvider.GetItems(ComboBox2))
+            ListClearer.ClearItems(ComboBox2.ItemData)
             ' With text in AmountText, items are added directly with no DataSource, so no value
             ' column exists and callers must work from the selected index.
             If StringConverter2.AsString(AmountText) <> "" Then
@@ -167,7 +167,7 @@ Partial Public Class ReoGridForm
 
                     ValueMemberSetter.SetValueMember(ComboBox2, ManifestDataHolder.GetString2(75992))
 
-                    ComboRefresher.SetSelectedIndex(ComboBox2, ManifestKeyHolder.GetInt(417356))
+                    ComboIndexSelector.SetSelectedIndex(ComboBox2, ManifestKeyHolder.GetInt(417356))
 
                     ' Lowered only after binding and refresh, so user selections fire the handler
                     ' again.

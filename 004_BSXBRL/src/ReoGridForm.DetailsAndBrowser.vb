@@ -20,14 +20,14 @@ Partial Public Class ReoGridForm
                     ' the marker onwards. Only when both pass is the cut part raised.
                     If App.NumberConverter.Format(amount) >= App.ManifestKeyHolder.GetConstant(419672) Then
                         If App.NumberConverter.Format(App.StringSlicer.Substring(amount, App.CharIndexFinder.IndexOf(amount, App.ManifestDataHolder.GetString2(3022)))) >= App.ManifestKeyHolder.GetConstant(419680) Then
-                            result = App.NumberConverter.Format(App.StringReplacer2.Extract(amount, App.ManifestKeyHolder.GetInt(419688), App.CharIndexFinder.IndexOf(amount, App.ManifestDataHolder.GetString2(3022)))) + App.ManifestKeyHolder.GetConstant(419692)
+                            result = App.NumberConverter.Format(App.SubstringExtractor.Extract(amount, App.ManifestKeyHolder.GetInt(419688), App.CharIndexFinder.IndexOf(amount, App.ManifestDataHolder.GetString2(3022)))) + App.ManifestKeyHolder.GetConstant(419692)
                         Else
-                            result = App.NumberConverter.Format(App.StringReplacer2.Extract(amount, App.ManifestKeyHolder.GetInt(419700), App.CharIndexFinder.IndexOf(amount, App.ManifestDataHolder.GetString2(3022))))
+                            result = App.NumberConverter.Format(App.SubstringExtractor.Extract(amount, App.ManifestKeyHolder.GetInt(419700), App.CharIndexFinder.IndexOf(amount, App.ManifestDataHolder.GetString2(3022))))
                         End If
                     ElseIf App.NumberConverter.Format(App.StringSlicer.Substring(amount, App.CharIndexFinder.IndexOf(amount, App.ManifestDataHolder.GetString2(3022)))) >= App.ManifestKeyHolder.GetConstant(419704) Then
-                        result = App.NumberConverter.Format(App.StringReplacer2.Extract(amount, App.ManifestKeyHolder.GetInt(419712), App.CharIndexFinder.IndexOf(amount, App.ManifestDataHolder.GetString2(3022)))) - App.ManifestKeyHolder.GetConstant(419716)
+                        result = App.NumberConverter.Format(App.SubstringExtractor.Extract(amount, App.ManifestKeyHolder.GetInt(419712), App.CharIndexFinder.IndexOf(amount, App.ManifestDataHolder.GetString2(3022)))) - App.ManifestKeyHolder.GetConstant(419716)
                     Else
-                        result = App.NumberConverter.Format(App.StringReplacer2.Extract(amount, App.ManifestKeyHolder.GetInt(419724), App.CharIndexFinder.IndexOf(amount, App.ManifestDataHolder.GetString2(3022))))
+                        result = App.NumberConverter.Format(App.SubstringExtractor.Extract(amount, App.ManifestKeyHolder.GetInt(419724), App.CharIndexFinder.IndexOf(amount, App.ManifestDataHolder.GetString2(3022))))
                     End If
                 Else
                     result = App.NumberConverter.Format(amount)
@@ -40,14 +40,14 @@ Partial Public Class ReoGridForm
                 If App.StringMatcher.Contains(amount, App.ManifestDataHolder.GetString2(3022)) Then
                     If App.NumberConverter.Format(amount) >= App.ManifestKeyHolder.GetConstant(419736) Then
                         If App.NumberConverter.Format(App.StringSlicer.Substring(amount, App.CharIndexFinder.IndexOf(amount, App.ManifestDataHolder.GetString2(3022)))) >= App.ManifestKeyHolder.GetConstant(419744) Then
-                            result = (App.NumberConverter.Format(App.StringReplacer2.Extract(amount, App.ManifestKeyHolder.GetInt(419752), App.CharIndexFinder.IndexOf(amount, App.ManifestDataHolder.GetString2(3022)))) + App.ManifestKeyHolder.GetConstant(419756)) / App.ManifestKeyHolder.GetConstant(419764)
+                            result = (App.NumberConverter.Format(App.SubstringExtractor.Extract(amount, App.ManifestKeyHolder.GetInt(419752), App.CharIndexFinder.IndexOf(amount, App.ManifestDataHolder.GetString2(3022)))) + App.ManifestKeyHolder.GetConstant(419756)) / App.ManifestKeyHolder.GetConstant(419764)
                         Else
-                            result = App.NumberConverter.Format(App.StringReplacer2.Extract(amount, App.ManifestKeyHolder.GetInt(419772), App.CharIndexFinder.IndexOf(amount, App.ManifestDataHolder.GetString2(3022)))) / App.ManifestKeyHolder.GetConstant(419776)
+                            result = App.NumberConverter.Format(App.SubstringExtractor.Extract(amount, App.ManifestKeyHolder.GetInt(419772), App.CharIndexFinder.IndexOf(amount, App.ManifestDataHolder.GetString2(3022)))) / App.ManifestKeyHolder.GetConstant(419776)
                         End If
                     ElseIf App.NumberConverter.Format(App.StringSlicer.Substring(amount, App.CharIndexFinder.IndexOf(amount, App.ManifestDataHolder.GetString2(3022)))) >= App.ManifestKeyHolder.GetConstant(419784) Then
-                        result = (App.NumberConverter.Format(App.StringReplacer2.Extract(amount, App.ManifestKeyHolder.GetInt(419792), App.CharIndexFinder.IndexOf(amount, App.ManifestDataHolder.GetString2(3022)))) - App.ManifestKeyHolder.GetConstant(419796)) / App.ManifestKeyHolder.GetConstant(419804)
+                        result = (App.NumberConverter.Format(App.SubstringExtractor.Extract(amount, App.ManifestKeyHolder.GetInt(419792), App.CharIndexFinder.IndexOf(amount, App.ManifestDataHolder.GetString2(3022)))) - App.ManifestKeyHolder.GetConstant(419796)) / App.ManifestKeyHolder.GetConstant(419804)
                     Else
-                        result = App.NumberConverter.Format(App.StringReplacer2.Extract(amount, App.ManifestKeyHolder.GetInt(419812), App.CharIndexFinder.IndexOf(amount, App.ManifestDataHolder.GetString2(3022)))) / App.ManifestKeyHolder.GetConstant(419816)
+                        result = App.NumberConverter.Format(App.SubstringExtractor.Extract(amount, App.ManifestKeyHolder.GetInt(419812), App.CharIndexFinder.IndexOf(amount, App.ManifestDataHolder.GetString2(3022)))) / App.ManifestKeyHolder.GetConstant(419816)
                     End If
                 Else
                     result = App.NumberConverter.Format(amount) / App.ManifestKeyHolder.GetConstant(419824)
@@ -57,14 +57,14 @@ Partial Public Class ReoGridForm
             If App.StringMatcher.Contains(amount, App.ManifestDataHolder.GetString2(3022)) Then
                 If App.NumberConverter.Format(amount) >= App.ManifestKeyHolder.GetConstant(419840) Then
                     If App.NumberConverter.Format(App.StringSlicer.Substring(amount, App.CharIndexFinder.IndexOf(amount, App.ManifestDataHolder.GetString2(3022)))) >= App.ManifestKeyHolder.GetConstant(419848) Then
-                        result = App.NumberConverter.Format(App.StringReplacer2.Extract(amount, App.ManifestKeyHolder.GetInt(419856), App.CharIndexFinder.IndexOf(amount, App.ManifestDataHolder.GetString2(3022)))) + App.ManifestKeyHolder.GetConstant(419860)
+                        result = App.NumberConverter.Format(App.SubstringExtractor.Extract(amount, App.ManifestKeyHolder.GetInt(419856), App.CharIndexFinder.IndexOf(amount, App.ManifestDataHolder.GetString2(3022)))) + App.ManifestKeyHolder.GetConstant(419860)
                     Else
-                        result = App.NumberConverter.Format(App.StringReplacer2.Extract(amount, App.ManifestKeyHolder.GetInt(419868), App.CharIndexFinder.IndexOf(amount, App.ManifestDataHolder.GetString2(3022))))
+                        result = App.NumberConverter.Format(App.SubstringExtractor.Extract(amount, App.ManifestKeyHolder.GetInt(419868), App.CharIndexFinder.IndexOf(amount, App.ManifestDataHolder.GetString2(3022))))
                     End If
                 ElseIf App.NumberConverter.Format(App.StringSlicer.Substring(amount, App.CharIndexFinder.IndexOf(amount, App.ManifestDataHolder.GetString2(3022)))) >= App.ManifestKeyHolder.GetConstant(419872) Then
-                    result = App.NumberConverter.Format(App.StringReplacer2.Extract(amount, App.ManifestKeyHolder.GetInt(419880), App.CharIndexFinder.IndexOf(amount, App.ManifestDataHolder.GetString2(3022)))) - App.ManifestKeyHolder.GetConstant(419884)
+                    result = App.NumberConverter.Format(App.SubstringExtractor.Extract(amount, App.ManifestKeyHolder.GetInt(419880), App.CharIndexFinder.IndexOf(amount, App.ManifestDataHolder.GetString2(3022)))) - App.ManifestKeyHolder.GetConstant(419884)
                 Else
-                    result = App.NumberConverter.Format(App.StringReplacer2.Extract(amount, App.ManifestKeyHolder.GetInt(419892), App.CharIndexFinder.IndexOf(amount, App.ManifestDataHolder.GetString2(3022))))
+                    result = App.NumberConverter.Format(App.SubstringExtractor.Extract(amount, App.ManifestKeyHolder.GetInt(419892), App.CharIndexFinder.IndexOf(amount, App.ManifestDataHolder.GetString2(3022))))
                 End If
             Else
                 result = App.NumberConverter.Format(amount)
@@ -76,14 +76,14 @@ Partial Public Class ReoGridForm
             If App.StringMatcher.Contains(amount, App.ManifestDataHolder.GetString2(3022)) Then
                 If App.NumberConverter.Format(amount) >= App.ManifestKeyHolder.GetConstant(419904) Then
                     If App.NumberConverter.Format(App.StringSlicer.Substring(amount, App.CharIndexFinder.IndexOf(amount, App.ManifestDataHolder.GetString2(3022)))) >= App.ManifestKeyHolder.GetConstant(419912) Then
-                        result = (App.NumberConverter.Format(App.StringReplacer2.Extract(amount, App.ManifestKeyHolder.GetInt(419920), App.CharIndexFinder.IndexOf(amount, App.ManifestDataHolder.GetString2(3022)))) + App.ManifestKeyHolder.GetConstant(419924)) / App.ManifestKeyHolder.GetConstant(419932)
+                        result = (App.NumberConverter.Format(App.SubstringExtractor.Extract(amount, App.ManifestKeyHolder.GetInt(419920), App.CharIndexFinder.IndexOf(amount, App.ManifestDataHolder.GetString2(3022)))) + App.ManifestKeyHolder.GetConstant(419924)) / App.ManifestKeyHolder.GetConstant(419932)
                     Else
-                        result = App.NumberConverter.Format(App.StringReplacer2.Extract(amount, App.ManifestKeyHolder.GetInt(419940), App.CharIndexFinder.IndexOf(amount, App.ManifestDataHolder.GetString2(3022)))) / App.ManifestKeyHolder.GetConstant(419944)
+                        result = App.NumberConverter.Format(App.SubstringExtractor.Extract(amount, App.ManifestKeyHolder.GetInt(419940), App.CharIndexFinder.IndexOf(amount, App.ManifestDataHolder.GetString2(3022)))) / App.ManifestKeyHolder.GetConstant(419944)
                     End If
                 ElseIf App.NumberConverter.Format(App.StringSlicer.Substring(amount, App.CharIndexFinder.IndexOf(amount, App.ManifestDataHolder.GetString2(3022)))) >= App.ManifestKeyHolder.GetConstant(419952) Then
-                    result = (App.NumberConverter.Format(App.StringReplacer2.Extract(amount, App.ManifestKeyHolder.GetInt(419960), App.CharIndexFinder.IndexOf(amount, App.ManifestDataHolder.GetString2(3022)))) - App.ManifestKeyHolder.GetConstant(419964)) / App.ManifestKeyHolder.GetConstant(419972)
+                    result = (App.NumberConverter.Format(App.SubstringExtractor.Extract(amount, App.ManifestKeyHolder.GetInt(419960), App.CharIndexFinder.IndexOf(amount, App.ManifestDataHolder.GetString2(3022)))) - App.ManifestKeyHolder.GetConstant(419964)) / App.ManifestKeyHolder.GetConstant(419972)
                 Else
-                    result = App.NumberConverter.Format(App.StringReplacer2.Extract(amount, App.ManifestKeyHolder.GetInt(419980), App.CharIndexFinder.IndexOf(amount, App.ManifestDataHolder.GetString2(3022)))) / App.ManifestKeyHolder.GetConstant(419984)
+                    result = App.NumberConverter.Format(App.SubstringExtractor.Extract(amount, App.ManifestKeyHolder.GetInt(419980), App.CharIndexFinder.IndexOf(amount, App.ManifestDataHolder.GetString2(3022)))) / App.ManifestKeyHolder.GetConstant(419984)
                 End If
             Else
                 result = App.NumberConverter.Format(amount) / App.ManifestKeyHolder.GetConstant(419992)
@@ -114,7 +114,7 @@ Partial Public Class ReoGridForm
                     args(App.ManifestKeyHolder.GetInt(420024)) = index
                     ' Only entries whose key text contains the marker are cast to CellDetails.
                     ' Other entries are passed over.
-                    If App.StringMatcher.Contains(App.KeyConverter.ToKey(App.MethodInvoker.InvokeGet(details, args, Nothing)), App.ManifestDataHolder.GetString2(498974)) Then
+                    If App.StringMatcher.Contains(App.KeyConverter.ToKey(App.LateIndexReader.InvokeGet(details, args, Nothing)), App.ManifestDataHolder.GetString2(498974)) Then
                         Dim detailRef As String = App.SessionState.Clean(CType(App.IndexedItemReader.ItemAt(App.CellDataAccessor.GetDetails(cell), index), CellDetails).CellRef)
                         ' Highlight removal needs both a non-empty reference and an open DocForm.
                         If App.StringComparer.CompareString(detailRef, "", App.ManifestKeyHolder.GetInt(420028) <> 0) <> 0 AndAlso App.FormRegistry.DocForm IsNot Nothing Then
@@ -130,7 +130,7 @@ Partial Public Class ReoGridForm
                         ' threshold.
                         If App.ListCounter.Count(App.CellDataAccessor.GetDetails(cell)) > App.ManifestKeyHolder.GetInt(420040) Then
                             App.CellTagSetter.SetTag(cell, App.ListFactory.CreateStyle())
-                            ClearRangeFill(App.PositionRangeResolver.GetRange(App.RangeFactory.GetRanges(App.GridAccessor.GetWorksheet(ReoGridControl1)), App.CellLocationReader.GetPosition(cell)))
+                            ClearRangeFill(App.PositionRangeResolver.GetRange(App.SheetRangesReader.GetRanges(App.GridAccessor.GetWorksheet(ReoGridControl1)), App.CellLocationReader.GetPosition(cell)))
                         End If
                     Else
                         App.CellTagSetter.SetTag(cell, App.ListFactory.CreateStyle())
@@ -142,7 +142,7 @@ Partial Public Class ReoGridForm
                         Dim details As Object = App.CellDataAccessor.GetDetails(cell)
                         Dim args As Object() = New Object(App.ManifestKeyHolder.GetInt(420048) - 1) {}
                         args(App.ManifestKeyHolder.GetInt(420052)) = index
-                        If App.StringMatcher.Contains(App.KeyConverter.ToKey(App.MethodInvoker.InvokeGet(details, args, Nothing)), App.ManifestDataHolder.GetString2(498974)) Then
+                        If App.StringMatcher.Contains(App.KeyConverter.ToKey(App.LateIndexReader.InvokeGet(details, args, Nothing)), App.ManifestDataHolder.GetString2(498974)) Then
                             App.ListItemRemover.RemoveAt(App.CellDataAccessor.GetDetails(cell), index)
                         End If
                     Next
@@ -172,14 +172,14 @@ Partial Public Class ReoGridForm
     ''' </summary>
     Private Sub OnSelectionChanged(ByVal sender As Object, ByVal e As EventArgs)
         Try
-            Dim ranges As Worksheet.ReoGridRangeCollection = App.RangeFactory.GetRanges(App.GridAccessor.GetWorksheet(ReoGridControl1))
+            Dim ranges As Worksheet.ReoGridRangeCollection = App.SheetRangesReader.GetRanges(App.GridAccessor.GetWorksheet(ReoGridControl1))
             Dim keyCell As Cell
             Dim selection As RangePosition = App.SheetSelectionRangeReader.GetSelection(App.GridAccessor.GetWorksheet(ReoGridControl1))
             ' The selection is resolved to its named range, and the key cell is taken at a fixed
             ' index. A multi-cell selection therefore maps to the same key cell wherever the click
             ' landed.
             keyCell = App.CellListReader.ElementAt(CType(App.CellCollector.GetCells(App.AddressRangeResolver.Lookup(ranges, App.RangeAddressFormatter.ToAddress(selection))), IEnumerable(Of Cell)).ToList(), App.ManifestKeyHolder.GetInt(420060))
-            If App.ContainsChecker.AreEqual(App.CellStyleColorReader.GetBackColor(App.CellStyleReader.GetStyle(keyCell)), _highlightColor) And App.AppSettings.ExportFormat = App.ManifestKeyHolder.GetInt(420064) Then
+            If App.ValueEqualsChecker.AreEqual(App.CellStyleColorReader.GetBackColor(App.CellStyleReader.GetStyle(keyCell)), _highlightColor) And App.AppSettings.ExportFormat = App.ManifestKeyHolder.GetInt(420064) Then
                 Exit Sub
             End If
             App.EnabledStateSetter.SetPanel1Collapsed(SplitContainer1, App.ManifestKeyHolder.GetInt(420068) <> 0)
@@ -195,13 +195,13 @@ Partial Public Class ReoGridForm
     ''' cell carries _highlightColor2. Unlike OnSelectionChanged, exceptions here are not caught.
     ''' </summary>
     Private Sub OnCellActivated(ByVal sender As Object, ByVal e As EventArgs)
-        Dim ranges As Worksheet.ReoGridRangeCollection = App.RangeFactory.GetRanges(App.GridAccessor.GetWorksheet(ReoGridControl1))
+        Dim ranges As Worksheet.ReoGridRangeCollection = App.SheetRangesReader.GetRanges(App.GridAccessor.GetWorksheet(ReoGridControl1))
         Dim keyCell As Cell
         Dim selection As RangePosition = App.SheetSelectionRangeReader.GetSelection(App.GridAccessor.GetWorksheet(ReoGridControl1))
         keyCell = App.CellListReader.ElementAt(CType(App.CellCollector.GetCells(App.AddressRangeResolver.Lookup(ranges, App.RangeAddressFormatter.ToAddress(selection))), IEnumerable(Of Cell)).ToList(), App.ManifestKeyHolder.GetInt(420080))
         FillCellDetails(keyCell)
-        If App.ContainsChecker.AreEqual(App.CellStyleColorReader.GetBackColor(App.CellStyleReader.GetStyle(keyCell)), _highlightColor2) Then
-            ClearRangeFill(App.PositionRangeResolver.GetRange(App.RangeFactory.GetRanges(App.GridAccessor.GetWorksheet(ReoGridControl1)), App.CellLocationReader.GetPosition(keyCell)))
+        If App.ValueEqualsChecker.AreEqual(App.CellStyleColorReader.GetBackColor(App.CellStyleReader.GetStyle(keyCell)), _highlightColor2) Then
+            ClearRangeFill(App.PositionRangeResolver.GetRange(App.SheetRangesReader.GetRanges(App.GridAccessor.GetWorksheet(ReoGridControl1)), App.CellLocationReader.GetPosition(keyCell)))
         End If
     End Sub
 
@@ -249,7 +249,7 @@ Partial Public Class ReoGridForm
     End Sub
 
     Private Sub OnSaveClick(ByVal sender As Object, ByVal e As EventArgs) Handles Button6.Click
-        Dim ranges As Worksheet.ReoGridRangeCollection = App.RangeFactory.GetRanges(App.GridAccessor.GetWorksheet(ReoGridControl1))
+        Dim ranges As Worksheet.ReoGridRangeCollection = App.SheetRangesReader.GetRanges(App.GridAccessor.GetWorksheet(ReoGridControl1))
         Dim keyCell As Cell
         Dim selection As RangePosition = App.SheetSelectionRangeReader.GetSelection(App.GridAccessor.GetWorksheet(ReoGridControl1))
         keyCell = App.CellListReader.ElementAt(CType(App.CellCollector.GetCells(App.AddressRangeResolver.Lookup(ranges, App.RangeAddressFormatter.ToAddress(selection))), IEnumerable(Of Cell)).ToList(), App.ManifestKeyHolder.GetInt(420136))
@@ -258,7 +258,7 @@ Partial Public Class ReoGridForm
         FillCellDetails(keyCell)
         If _viewMode = App.ManifestKeyHolder.GetInt(420140) Then
             If App.StringComparer.CompareString(App.StringConverter2.AsString(_loginToken), "", App.ManifestKeyHolder.GetInt(420144) <> 0) <> 0 Then
-                Dim selectionText As String = BuildSelectionText(App.PositionRangeResolver.GetRange(App.RangeFactory.GetRanges(App.GridAccessor.GetWorksheet(ReoGridControl1)), App.CellLocationReader.GetPosition(keyCell)))
+                Dim selectionText As String = BuildSelectionText(App.PositionRangeResolver.GetRange(App.SheetRangesReader.GetRanges(App.GridAccessor.GetWorksheet(ReoGridControl1)), App.CellLocationReader.GetPosition(keyCell)))
                 ' The joined entry is selection text, marker, token, marker, token, in that order,
                 ' so the token appears twice.
                 Dim parts As String() = New String(App.ManifestKeyHolder.GetInt(420148) - 1) {}
@@ -272,7 +272,7 @@ Partial Public Class ReoGridForm
                 ' elsewhere cast to CellDetails only after testing an entry's key text for the
                 ' marker.
                 Dim added As Integer = App.ListIndexer.Add(App.CellDataAccessor.GetDetails(keyCell), joined)
-                ApplyRangeFill(App.PositionRangeResolver.GetRange(App.RangeFactory.GetRanges(App.GridAccessor.GetWorksheet(ReoGridControl1)), App.CellLocationReader.GetPosition(keyCell)))
+                ApplyRangeFill(App.PositionRangeResolver.GetRange(App.SheetRangesReader.GetRanges(App.GridAccessor.GetWorksheet(ReoGridControl1)), App.CellLocationReader.GetPosition(keyCell)))
                 ' Exits without touching the database, so in this view mode the entry exists only
                 ' in the cell's detail list.
                 Exit Sub
@@ -291,7 +291,7 @@ Partial Public Class ReoGridForm
             ' If FillCellDetails added no text to _loginToken, nothing is saved and no message is
             ' shown.
             If App.StringComparer.CompareString(App.StringConverter2.AsString(_loginToken), "", App.ManifestKeyHolder.GetInt(420180) <> 0) <> 0 Then
-                Dim selectionText As String = BuildSelectionText(App.PositionRangeResolver.GetRange(App.RangeFactory.GetRanges(App.GridAccessor.GetWorksheet(ReoGridControl1)), App.CellLocationReader.GetPosition(keyCell)))
+                Dim selectionText As String = BuildSelectionText(App.PositionRangeResolver.GetRange(App.SheetRangesReader.GetRanges(App.GridAccessor.GetWorksheet(ReoGridControl1)), App.CellLocationReader.GetPosition(keyCell)))
                 ' newValue and previousValue carry the same _loginToken, so the statement receives
                 ' identical text for both.
                 Dim newValue As String = _loginToken
@@ -305,19 +305,19 @@ Partial Public Class ReoGridForm
                 ' command text. Renaming a parameter changes nothing; reordering the calls feeds
                 ' values into the wrong columns.
                 App.CommandTextSetter.SetText(command, App.ManifestDataHolder.GetString2(140027))
-                Dim selectionParameter As OleDbParameter = App.ParameterFactory2.AddParameter(App.CommandAccessor.GetParameters(command), App.ManifestDataHolder.GetString2(37901), selectionText)
-                Dim newValueParameter As OleDbParameter = App.ParameterFactory2.AddParameter(App.CommandAccessor.GetParameters(command), App.ManifestDataHolder.GetString2(140516), newValue)
-                Dim dateParameter As OleDbParameter = App.ParameterFactory2.AddParameter(App.CommandAccessor.GetParameters(command), App.ManifestDataHolder.GetString2(140543), instanceDate)
-                Dim statusParameter As OleDbParameter = App.ParameterFactory2.AddParameter(App.CommandAccessor.GetParameters(command), App.ManifestDataHolder.GetString2(140556), App.ManifestKeyHolder.GetInt(420188))
-                Dim originalParameter As OleDbParameter = App.ParameterFactory2.AddParameter(App.CommandAccessor.GetParameters(command), App.ManifestDataHolder.GetString2(140573), App.AppSettings.Original)
-                Dim currentParameter As OleDbParameter = App.ParameterFactory2.AddParameter(App.CommandAccessor.GetParameters(command), App.ManifestDataHolder.GetString2(140625), App.AppSettings.Current)
-                Dim previousParameter As OleDbParameter = App.ParameterFactory2.AddParameter(App.CommandAccessor.GetParameters(command), App.ManifestDataHolder.GetString2(140673), previousValue)
+                Dim selectionParameter As OleDbParameter = App.ParameterValueAdder.AddParameter(App.CommandAccessor.GetParameters(command), App.ManifestDataHolder.GetString2(37901), selectionText)
+                Dim newValueParameter As OleDbParameter = App.ParameterValueAdder.AddParameter(App.CommandAccessor.GetParameters(command), App.ManifestDataHolder.GetString2(140516), newValue)
+                Dim dateParameter As OleDbParameter = App.ParameterValueAdder.AddParameter(App.CommandAccessor.GetParameters(command), App.ManifestDataHolder.GetString2(140543), instanceDate)
+                Dim statusParameter As OleDbParameter = App.ParameterValueAdder.AddParameter(App.CommandAccessor.GetParameters(command), App.ManifestDataHolder.GetString2(140556), App.ManifestKeyHolder.GetInt(420188))
+                Dim originalParameter As OleDbParameter = App.ParameterValueAdder.AddParameter(App.CommandAccessor.GetParameters(command), App.ManifestDataHolder.GetString2(140573), App.AppSettings.Original)
+                Dim currentParameter As OleDbParameter = App.ParameterValueAdder.AddParameter(App.CommandAccessor.GetParameters(command), App.ManifestDataHolder.GetString2(140625), App.AppSettings.Current)
+                Dim previousParameter As OleDbParameter = App.ParameterValueAdder.AddParameter(App.CommandAccessor.GetParameters(command), App.ManifestDataHolder.GetString2(140673), previousValue)
                 ' Success means either an affected count above the threshold or a ConnectionStatus
                 ' comparison matching the expected result. Only then is the range filled and the
                 ' sheet reloaded. Otherwise ConnectionStatus is shown as the error and the fill
                 ' stays as it was.
-                If App.IntConverter.ToInteger(_remoteServer.ExecuteNonQueryNew(App.AppSettings.Connection, App.CommandArgs.GetText(command), App.AppSettings.ConnectionStatus, App.SessionState.SerializeCommand(command))) > App.ManifestKeyHolder.GetInt(420192) Or App.StringComparer.CompareString(App.StringConverter2.AsString(App.AppSettings.ConnectionStatus), "", App.ManifestKeyHolder.GetInt(420196) <> 0) = App.ManifestKeyHolder.GetInt(420200) Then
-                    ApplyRangeFill(App.PositionRangeResolver.GetRange(App.RangeFactory.GetRanges(App.GridAccessor.GetWorksheet(ReoGridControl1)), App.CellLocationReader.GetPosition(keyCell)))
+                If App.IntConverter.ToInteger(_remoteServer.ExecuteNonQueryNew(App.AppSettings.Connection, App.CommandTextReader.GetText(command), App.AppSettings.ConnectionStatus, App.SessionState.SerializeCommand(command))) > App.ManifestKeyHolder.GetInt(420192) Or App.StringComparer.CompareString(App.StringConverter2.AsString(App.AppSettings.ConnectionStatus), "", App.ManifestKeyHolder.GetInt(420196) <> 0) = App.ManifestKeyHolder.GetInt(420200) Then
+                    ApplyRangeFill(App.PositionRangeResolver.GetRange(App.SheetRangesReader.GetRanges(App.GridAccessor.GetWorksheet(ReoGridControl1)), App.CellLocationReader.GetPosition(keyCell)))
                     LoadData()
                     Exit Sub
                 End If
@@ -352,9 +352,9 @@ Partial Public Class ReoGridForm
                 Dim details As Object = App.CellDataAccessor.GetDetails(cell)
                 Dim args As Object() = New Object(App.ManifestKeyHolder.GetInt(420228) - 1) {}
                 args(App.ManifestKeyHolder.GetInt(420232)) = index
-                If App.StringMatcher.Contains(App.KeyConverter.ToKey(App.MethodInvoker.InvokeGet(details, args, Nothing)), App.ManifestDataHolder.GetString2(498974)) Then
+                If App.StringMatcher.Contains(App.KeyConverter.ToKey(App.LateIndexReader.InvokeGet(details, args, Nothing)), App.ManifestDataHolder.GetString2(498974)) Then
                     Dim detail As CellDetails = CType(App.IndexedItemReader.ItemAt(App.CellDataAccessor.GetDetails(cell), index), CellDetails)
-                    Dim currentIndex As Integer = App.GridRowCounter2.AddRow(App.GridAccessor2.GetRows(_dataGrid))
+                    Dim currentIndex As Integer = App.GridRowAppender.AddRow(App.GridAccessor2.GetRows(_dataGrid))
                     ' Each entry is written into the row near the end of the grid. AccountName and
                     ' CellData each fill two columns.
                     Dim row As DataGridViewRow = App.GridRowGetter.GetRow(App.GridAccessor2.GetRows(_dataGrid), App.GridRowCounter.Count(App.GridAccessor2.GetRows(_dataGrid)) - App.ManifestKeyHolder.GetInt(420236))
@@ -376,8 +376,8 @@ Partial Public Class ReoGridForm
     ''' </summary>
     Private Sub HandleCellClick(ByVal sender As Object, ByVal e As DataGridViewCellEventArgs) Handles _dataGrid.CellClick
         If App.CellEventHelper.GetColumnIndex(e) = App.ManifestKeyHolder.GetInt(420264) Then
-            If (If(App.NumberConverter.Format(App.SessionState.Clean(App.CellValueReader.GetCellValue(App.CellCollectionAccessor.GetCell(App.RowCellsAccessor.GetCells(App.GridRowGetter.GetRow(App.GridAccessor2.GetRows(_dataGrid), App.ColumnIndexGetter.GetRowIndex(e))), App.CellEventHelper.GetColumnIndex(e))))) = App.NumberConverter.Format(App.SessionState.Clean(App.CellValueReader.GetCellValue(App.CellCollectionAccessor.GetCell(App.RowCellsAccessor.GetCells(App.GridRowGetter.GetRow(App.GridAccessor2.GetRows(_dataGrid), App.ColumnIndexGetter.GetRowIndex(e))), App.ManifestKeyHolder.GetInt(420268))))), 1, 0) = App.ManifestKeyHolder.GetInt(420272)) And (If(App.NumberConverter.Format(App.SessionState.Clean(App.CellValueReader.GetCellValue(App.CellCollectionAccessor.GetCell(App.RowCellsAccessor.GetCells(App.GridRowGetter.GetRow(App.GridAccessor2.GetRows(_dataGrid), App.ColumnIndexGetter.GetRowIndex(e))), App.CellEventHelper.GetColumnIndex(e))))) = App.NumberConverter.Format(App.SessionState.Clean(App.CellValueReader.GetCellValue(App.CellCollectionAccessor.GetCell(App.RowCellsAccessor.GetCells(App.GridRowGetter.GetRow(App.GridAccessor2.GetRows(_dataGrid), App.ColumnIndexGetter.GetRowIndex(e))), App.ManifestKeyHolder.GetInt(420276))))) * App.ManifestKeyHolder.GetConstant(420280), 1, 0) = App.ManifestKeyHolder.GetInt(420288)) Then
-                App.CellWriter.SetValue(App.CellCollectionAccessor.GetCell(App.RowCellsAccessor.GetCells(App.GridRowGetter.GetRow(App.GridAccessor2.GetRows(_dataGrid), App.ColumnIndexGetter.GetRowIndex(e))), App.ManifestKeyHolder.GetInt(420292)), "")
+            If (If(App.NumberConverter.Format(App.SessionState.Clean(App.CellValueReader.GetCellValue(App.CellCollectionAccessor.GetCell(App.RowCellsAccessor.GetCells(App.GridRowGetter.GetRow(App.GridAccessor2.GetRows(_dataGrid), App.EventRowIndexReader.GetRowIndex(e))), App.CellEventHelper.GetColumnIndex(e))))) = App.NumberConverter.Format(App.SessionState.Clean(App.CellValueReader.GetCellValue(App.CellCollectionAccessor.GetCell(App.RowCellsAccessor.GetCells(App.GridRowGetter.GetRow(App.GridAccessor2.GetRows(_dataGrid), App.EventRowIndexReader.GetRowIndex(e))), App.ManifestKeyHolder.GetInt(420268))))), 1, 0) = App.ManifestKeyHolder.GetInt(420272)) And (If(App.NumberConverter.Format(App.SessionState.Clean(App.CellValueReader.GetCellValue(App.CellCollectionAccessor.GetCell(App.RowCellsAccessor.GetCells(App.GridRowGetter.GetRow(App.GridAccessor2.GetRows(_dataGrid), App.EventRowIndexReader.GetRowIndex(e))), App.CellEventHelper.GetColumnIndex(e))))) = App.NumberConverter.Format(App.SessionState.Clean(App.CellValueReader.GetCellValue(App.CellCollectionAccessor.GetCell(App.RowCellsAccessor.GetCells(App.GridRowGetter.GetRow(App.GridAccessor2.GetRows(_dataGrid), App.EventRowIndexReader.GetRowIndex(e))), App.ManifestKeyHolder.GetInt(420276))))) * App.ManifestKeyHolder.GetConstant(420280), 1, 0) = App.ManifestKeyHolder.GetInt(420288)) Then
+                App.CellWriter.SetValue(App.CellCollectionAccessor.GetCell(App.RowCellsAccessor.GetCells(App.GridRowGetter.GetRow(App.GridAccessor2.GetRows(_dataGrid), App.EventRowIndexReader.GetRowIndex(e))), App.ManifestKeyHolder.GetInt(420292)), "")
             End If
         End If
     End Sub
@@ -402,21 +402,21 @@ Partial Public Class ReoGridForm
                         Dim details As Object = App.CellDataAccessor.GetDetails(current)
                         Dim outerArgs As Object() = New Object(App.ManifestKeyHolder.GetInt(420312) - 1) {}
                         outerArgs(App.ManifestKeyHolder.GetInt(420316)) = App.ManifestKeyHolder.GetInt(420320)
-                        Dim entry As Object = App.MethodInvoker.InvokeGet(details, outerArgs, Nothing)
+                        Dim entry As Object = App.LateIndexReader.InvokeGet(details, outerArgs, Nothing)
                         Dim innerArgs As Object() = New Object(App.ManifestKeyHolder.GetInt(420324) - 1) {}
                         innerArgs(App.ManifestKeyHolder.GetInt(420328)) = App.ManifestKeyHolder.GetInt(420332)
-                        App.SessionState.ToStr(App.FilterBuilder3.BuildFilter(messageFormat, CType(App.MethodInvoker.InvokeGet(entry, innerArgs, Nothing), ElementNode).ElementName, App.ManifestDataHolder.GetString2(26516)), App.ManifestKeyHolder.GetInt(420336), App.ManifestKeyHolder.GetInt(420340))
+                        App.SessionState.ToStr(App.FilterBuilder3.BuildFilter(messageFormat, CType(App.LateIndexReader.InvokeGet(entry, innerArgs, Nothing), ElementNode).ElementName, App.ManifestDataHolder.GetString2(26516)), App.ManifestKeyHolder.GetInt(420336), App.ManifestKeyHolder.GetInt(420340))
                     End If
                     Dim nodeDetails As Object = App.CellDataAccessor.GetDetails(current)
                     Dim nodeOuterArgs As Object() = New Object(App.ManifestKeyHolder.GetInt(420344) - 1) {}
                     nodeOuterArgs(App.ManifestKeyHolder.GetInt(420348)) = App.ManifestKeyHolder.GetInt(420352)
-                    Dim nodeEntry As Object = App.MethodInvoker.InvokeGet(nodeDetails, nodeOuterArgs, Nothing)
+                    Dim nodeEntry As Object = App.LateIndexReader.InvokeGet(nodeDetails, nodeOuterArgs, Nothing)
                     Dim nodeInnerArgs As Object() = New Object(App.ManifestKeyHolder.GetInt(420356) - 1) {}
                     nodeInnerArgs(App.ManifestKeyHolder.GetInt(420360)) = App.ManifestKeyHolder.GetInt(420364)
                     ' Cells whose first detail entry names the marker element are skipped. The
                     ' late-bound details(i)(j) read needs that entry to exist; an empty list
                     ' throws and ends the pass.
-                    If App.StringComparer.CompareString(CType(App.MethodInvoker.InvokeGet(nodeEntry, nodeInnerArgs, Nothing), ElementNode).ElementName, App.ManifestDataHolder.GetString2(105699), App.ManifestKeyHolder.GetInt(420368) <> 0) <> 0 Then
+                    If App.StringComparer.CompareString(CType(App.LateIndexReader.InvokeGet(nodeEntry, nodeInnerArgs, Nothing), ElementNode).ElementName, App.ManifestDataHolder.GetString2(105699), App.ManifestKeyHolder.GetInt(420368) <> 0) <> 0 Then
                         UpdateRowTotals(current, ExtractCellValue(current))
                         ' SumMatchingCells runs only with _autoHighlight set, and always after
                         ' UpdateRowTotals for the same cell.
@@ -436,7 +436,7 @@ Partial Public Class ReoGridForm
 
     Private Sub OnGridLoaded(ByVal sender As Object, ByVal e As EventArgs)
         Try
-            Dim selected As Boolean = App.ComboValueReader2.Focus(ReoGridControl1)
+            Dim selected As Boolean = App.ControlFocuser.Focus(ReoGridControl1)
         Catch ex As Exception
         End Try
     End Sub
@@ -471,7 +471,7 @@ Partial Public Class ReoGridForm
         Try
             App.BrowserNavigator.Navigate(AxWebBrowser1, App.ManifestDataHolder.GetString2(533310))
             While App.BrowserBusyChecker.IsBusy(AxWebBrowser1) Or (If(App.ReadyStateReader.GetReadyState(AxWebBrowser1) = App.ManifestKeyHolder.GetInt(420380), 1, 0) = App.ManifestKeyHolder.GetInt(420384))
-                App.ApplicationExiter.DoEvents()
+                App.PendingEventsProcessor.DoEvents()
             End While
         Catch ex As Exception
             Dim answer As MsgBoxResult = App.MessageBoxHelper.Show(App.ExceptionFormatter.FormatMessage(ex), App.ManifestKeyHolder.GetInt(420388), Nothing)
@@ -481,7 +481,7 @@ Partial Public Class ReoGridForm
 
     ''' <summary>
     ''' The Do...Loop Until body runs at least once, so messages are pumped before the first state
-    ''' check. Exceptions end the wait silently. delay is passed to MessageDisplay.Wait only when
+    ''' check. Exceptions end the wait silently. delay is passed to ThreadSleepHelper.Wait only when
     ''' waitAfter is set.
     ''' </summary>
     Private Sub WaitForBrowserReady(ByVal waitAfter As Boolean, Optional ByVal delay As Integer = 500)
@@ -489,12 +489,12 @@ Partial Public Class ReoGridForm
             Dim notBusy As Boolean
             Dim state As WebBrowserReadyState
             Do
-                App.ApplicationExiter.DoEvents()
+                App.PendingEventsProcessor.DoEvents()
                 notBusy = If(App.BrowserBusyChecker.IsBusy(AxWebBrowser1), 1, 0) = App.ManifestKeyHolder.GetInt(420392)
                 state = App.ReadyStateReader.GetReadyState(AxWebBrowser1)
             Loop Until notBusy And state = App.ManifestKeyHolder.GetInt(420396)
             If waitAfter Then
-                App.MessageDisplay.Wait(delay)
+                App.ThreadSleepHelper.Wait(delay)
             End If
         Catch ex As Exception
         End Try
@@ -518,9 +518,9 @@ Partial Public Class ReoGridForm
         Dim invokeResult As Object = App.ElementInvoker.InvokeMember(_htmlElement, App.ManifestDataHolder.GetString2(533387))
         ' One DoEvents before the loop gives the invoked action a chance to start before the busy
         ' state is checked.
-        App.ApplicationExiter.DoEvents()
+        App.PendingEventsProcessor.DoEvents()
         While App.BrowserBusyChecker.IsBusy(AxWebBrowser1) Or (If(App.ReadyStateReader.GetReadyState(AxWebBrowser1) = App.ManifestKeyHolder.GetInt(420416), 1, 0) = App.ManifestKeyHolder.GetInt(420420))
-            App.ApplicationExiter.DoEvents()
+            App.PendingEventsProcessor.DoEvents()
         End While
         Dim cellText As String = App.TextConverter.Normalize(App.ElementTextReader.GetInnerText(App.HtmlElementIndexer.ElementAt(App.TagElementsReader.GetElementsByTagName(App.BrowserDocumentReader.GetDocument(AxWebBrowser1), App.ManifestDataHolder.GetString2(533398)), App.ManifestKeyHolder.GetInt(420424))))
         Dim separators As Char() = New Char(App.ManifestKeyHolder.GetInt(420428) - 1) {}

@@ -8,8 +8,8 @@ Partial Class ReoGridForm
             If AppHelpers.StringComparer.CompareString(_reportCode, AppHelpers.ManifestDataHolder.GetString2(445205), AppHelpers.EnumLookup.GetInt(420456) <> 0) = 0 Then
                 Dim ds As DataSet = AppHelpers.DataSetFactory.Create()
                 Dim rowOffset As Integer = AppHelpers.EnumLookup.GetInt(420460)
-                AppHelpers.ItemRecorder.Clear(_cachedItems)
-                Dim ranges As Worksheet.ReoGridRangeCollection = AppHelpers.RangeFactory.GetRanges(AppHelpers.GridAccessor.GetSheet(ReoGridControl1))
+                AppHelpers.ListClearer.Clear(_cachedItems)
+                Dim ranges As Worksheet.ReoGridRangeCollection = AppHelpers.SheetRangesReader.GetRanges(AppHelpers.GridAccessor.GetSheet(ReoGridControl1))
                 Dim rowIndex As Integer
                 Dim columnLetter, lastColumn As String
                 Dim selection As RangePosition = AppHelpers.SheetSelectionRangeReader.GetSelection(AppHelpers.GridAccessor.GetSheet(ReoGridControl1))
@@ -93,9 +93,9 @@ Partial Class ReoGridForm
                 If AppHelpers.IntConverter.ToInteger(_remoteServer.ExecuteNonQueryNew(AppHelpers.AppSettings.Connection, AppHelpers.FilterBuilder3.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(533848), AppHelpers.SessionState.ToStr(reportCode), AppHelpers.ManifestDataHolder.GetString2(322526)), AppHelpers.AppSettings.ConnectionStatus, Nothing)) > AppHelpers.EnumLookup.GetInt(420680) Then
                     If AppHelpers.AppSettings.ExportData IsNot Nothing Then
                         Dim newTable As DataTable = _remoteServer.GetDataTableNew1(AppHelpers.AppSettings.Connection, AppHelpers.ManifestDataHolder.GetString2(382093), AppHelpers.AppSettings.ConnectionStatus)
-                        AppHelpers.ColumnTagger.Tag(newTable, AppHelpers.ManifestDataHolder.GetString2(381899))
-                        If AppHelpers.TableHasColumn.Check(AppHelpers.DataSetAccessor.GetTables(AppHelpers.AppSettings.ExportData), AppHelpers.ManifestDataHolder.GetString2(381899)) Then
-                            AppHelpers.ColumnRemover.Remove(AppHelpers.DataSetAccessor.GetTables(AppHelpers.AppSettings.ExportData), AppHelpers.ManifestDataHolder.GetString2(381899))
+                        AppHelpers.DataTableNameSetter.Tag(newTable, AppHelpers.ManifestDataHolder.GetString2(381899))
+                        If AppHelpers.TableExistenceChecker.Check(AppHelpers.DataSetAccessor.GetTables(AppHelpers.AppSettings.ExportData), AppHelpers.ManifestDataHolder.GetString2(381899)) Then
+                            AppHelpers.DataTableRemover.Remove(AppHelpers.DataSetAccessor.GetTables(AppHelpers.AppSettings.ExportData), AppHelpers.ManifestDataHolder.GetString2(381899))
                             AppHelpers.TableCleaner.Clean(AppHelpers.AppSettings.ExportData)
                         End If
                         AppHelpers.TableAdder.Add(AppHelpers.DataSetAccessor.GetTables(AppHelpers.AppSettings.ExportData), newTable)
@@ -309,7 +309,7 @@ Partial Class ReoGridForm
             AppHelpers.DialogRunner.ShowModal(AppHelpers.FormRegistry.WorddocForm)
             Return
         End If
-        AppHelpers.ComboValueReader2.Activate(AppHelpers.FormRegistry.WorddocForm)
+        AppHelpers.ControlFocuser.Activate(AppHelpers.FormRegistry.WorddocForm)
     End Sub
 
     Private Function HasRecord(code As String) As Boolean

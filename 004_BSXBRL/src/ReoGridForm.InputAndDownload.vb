@@ -31,7 +31,7 @@ Partial Public Class ReoGridForm
                     ' The last column is derived from the selection's column plus an offset.
                     ' Both column loops stop when the generated name equals it.
                     Dim lastColumn As String = ToColumnName(RangeEndColumnReader.GetColumn(_selectedRange) + EnumLookup.GetInt(418352))
-                    position = CellPositionFactory.GetStartPosition(_selectedRange)
+                    position = RangeStartPositionReader.GetStartPosition(_selectedRange)
                     Dim startRow As Integer = PositionRowReader.GetRow(position) + EnumLookup.GetInt(418356)
                     position = RangeCornerReader.GetEndPosition(_selectedRange)
                     For row As Integer = startRow To PositionRowReader.GetRow(position) + EnumLookup.GetInt(418360) Step EnumLookup.GetInt(418372)
@@ -48,7 +48,7 @@ Partial Public Class ReoGridForm
                         ' A column address equal to the fixed marker string is not checked.
                         If AppHelpers.StringComparer.CompareString(firstColumn, ManifestDataHolder.GetString2(45514), EnumLookup.GetInt(418384) <> 0) <> 0 Then
                             If AppHelpers.StringComparer.CompareString(StringConverter2.AsString(SessionState.Clean(CellDataReader.ReadContent(AddressedCellReader.GetCell(SheetAccessor2.GetCells(GridAccessor.GetWorksheet(ReoGridControl1)), FilterBuilder.BuildFilter(columnName, firstColumn))))), "", EnumLookup.GetInt(418388) <> 0) <> 0 Then
-                                If CommandTypeLookup.ToNumber(StringConverter2.AsString(SessionState.Clean(CellDataReader.ReadContent(AddressedCellReader.GetCell(SheetAccessor2.GetCells(GridAccessor.GetWorksheet(ReoGridControl1)), FilterBuilder.BuildFilter(columnName, firstColumn)))))) < EnumLookup.GetConstant(418392) Then
+                                If TextNumberParser.ToNumber(StringConverter2.AsString(SessionState.Clean(CellDataReader.ReadContent(AddressedCellReader.GetCell(SheetAccessor2.GetCells(GridAccessor.GetWorksheet(ReoGridControl1)), FilterBuilder.BuildFilter(columnName, firstColumn)))))) < EnumLookup.GetConstant(418392) Then
                                     StyleBackColorSetter.SetBackColor(CellStyleReader.GetStyle(AddressedCellReader.GetCell(SheetAccessor2.GetCells(GridAccessor.GetWorksheet(ReoGridControl1)), FilterBuilder.BuildFilter(columnName, firstColumn))), GridSolidColorMaker.ToSolidColor(AlertStyle.GetColor()))
                                     result = EnumLookup.GetInt(418400) <> 0
                                     ' Leaves the column loop after the first highlighted cell.
@@ -60,7 +60,7 @@ Partial Public Class ReoGridForm
                         End If
                         If AppHelpers.StringComparer.CompareString(secondColumn, ManifestDataHolder.GetString2(45514), EnumLookup.GetInt(418404) <> 0) <> 0 Then
                             If AppHelpers.StringComparer.CompareString(StringConverter2.AsString(SessionState.Clean(CellDataReader.ReadContent(AddressedCellReader.GetCell(SheetAccessor2.GetCells(GridAccessor.GetWorksheet(ReoGridControl1)), FilterBuilder.BuildFilter(columnName, secondColumn))))), "", EnumLookup.GetInt(418408) <> 0) <> 0 Then
-                                If CommandTypeLookup.ToNumber(StringConverter2.AsString(SessionState.Clean(CellDataReader.ReadContent(AddressedCellReader.GetCell(SheetAccessor2.GetCells(GridAccessor.GetWorksheet(ReoGridControl1)), FilterBuilder.BuildFilter(columnName, secondColumn)))))) < EnumLookup.GetConstant(418412) Then
+                                If TextNumberParser.ToNumber(StringConverter2.AsString(SessionState.Clean(CellDataReader.ReadContent(AddressedCellReader.GetCell(SheetAccessor2.GetCells(GridAccessor.GetWorksheet(ReoGridControl1)), FilterBuilder.BuildFilter(columnName, secondColumn)))))) < EnumLookup.GetConstant(418412) Then
                                     StyleBackColorSetter.SetBackColor(CellStyleReader.GetStyle(AddressedCellReader.GetCell(SheetAccessor2.GetCells(GridAccessor.GetWorksheet(ReoGridControl1)), FilterBuilder.BuildFilter(columnName, secondColumn))), GridSolidColorMaker.ToSolidColor(AlertStyle.GetColor()))
                                     result = EnumLookup.GetInt(418420) <> 0
                                     Exit For
@@ -74,7 +74,7 @@ Partial Public Class ReoGridForm
                     Next
                 Else
                     Dim lastColumn As String = ToColumnName(RangeEndColumnReader.GetColumn(_selectedRange) + EnumLookup.GetInt(418436))
-                    position = CellPositionFactory.GetStartPosition(_selectedRange)
+                    position = RangeStartPositionReader.GetStartPosition(_selectedRange)
                     Dim startRow As Integer = PositionRowReader.GetRow(position) + EnumLookup.GetInt(418440)
                     position = RangeCornerReader.GetEndPosition(_selectedRange)
                     For row As Integer = startRow To PositionRowReader.GetRow(position) + EnumLookup.GetInt(418444) Step EnumLookup.GetInt(418472)
@@ -117,7 +117,7 @@ Partial Public Class ReoGridForm
                                 ' Only a non-empty value shorter than the configured length is
                                 ' flagged. An empty cell passes, so a blank field is never
                                 ' highlighted by this check.
-                                If CommandTypeLookup.ToNumber(StringConverter2.AsString(SessionState.Clean(ValueUnwrapper.GetObject(MemberInvoker2.InvokeSheetMember(MemberInvoker2.InvokeSheetMember(lengthCells, Nothing, lengthMember, lengthArguments, Nothing, Nothing, Nothing), Nothing, ManifestDataHolder.GetString2(501448), New Object(EnumLookup.GetInt(418532) - 1) {}, Nothing, Nothing, Nothing))))) < EnumLookup.GetConstant(418536) Then
+                                If TextNumberParser.ToNumber(StringConverter2.AsString(SessionState.Clean(ValueUnwrapper.GetObject(MemberInvoker2.InvokeSheetMember(MemberInvoker2.InvokeSheetMember(lengthCells, Nothing, lengthMember, lengthArguments, Nothing, Nothing, Nothing), Nothing, ManifestDataHolder.GetString2(501448), New Object(EnumLookup.GetInt(418532) - 1) {}, Nothing, Nothing, Nothing))))) < EnumLookup.GetConstant(418536) Then
                                     Dim targetCells As unvell.ReoGrid.Worksheet.CellCollection = SheetAccessor2.GetCells(GridAccessor.GetWorksheet(ReoGridControl1))
                                     Dim targetMember As String = ManifestDataHolder.GetString2(334167)
                                     Dim targetArguments(EnumLookup.GetInt(418544) - 1) As Object
@@ -129,7 +129,7 @@ Partial Public Class ReoGridForm
                                     ' The colour is set on the cell object through a
                                     ' late-bound method call, using the same alert colour as
                                     ' the direct style path above.
-                                    ComMethodInvoker.Invoke(targetCell, Nothing, colorMember, colorArguments, Nothing, Nothing, EnumLookup.GetInt(418564) <> 0, EnumLookup.GetInt(418568) <> 0)
+                                    LateComplexSetter.Invoke(targetCell, Nothing, colorMember, colorArguments, Nothing, Nothing, EnumLookup.GetInt(418564) <> 0, EnumLookup.GetInt(418568) <> 0)
                                     result = EnumLookup.GetInt(418572) <> 0
                                     ' Returns on the first failing cell. Later rows and
                                     ' columns in this branch are neither checked nor
@@ -171,7 +171,7 @@ Partial Public Class ReoGridForm
                             Dim lengthMember As String = ManifestDataHolder.GetString2(334167)
                             Dim lengthArguments(EnumLookup.GetInt(418664) - 1) As Object
                             lengthArguments(EnumLookup.GetInt(418668)) = StringJoiner2.Join(ManifestDataHolder.GetString2(43634), IndexedItemReader.GetItem(rowNumbers, item))
-                            If CommandTypeLookup.ToNumber(StringConverter2.AsString(SessionState.Clean(ValueUnwrapper.GetObject(MemberInvoker2.InvokeSheetMember(MemberInvoker2.InvokeSheetMember(lengthCells, Nothing, lengthMember, lengthArguments, Nothing, Nothing, Nothing), Nothing, ManifestDataHolder.GetString2(501448), New Object(EnumLookup.GetInt(418672) - 1) {}, Nothing, Nothing, Nothing))))) < EnumLookup.GetConstant(418676) Then
+                            If TextNumberParser.ToNumber(StringConverter2.AsString(SessionState.Clean(ValueUnwrapper.GetObject(MemberInvoker2.InvokeSheetMember(MemberInvoker2.InvokeSheetMember(lengthCells, Nothing, lengthMember, lengthArguments, Nothing, Nothing, Nothing), Nothing, ManifestDataHolder.GetString2(501448), New Object(EnumLookup.GetInt(418672) - 1) {}, Nothing, Nothing, Nothing))))) < EnumLookup.GetConstant(418676) Then
                                 Dim targetCells As unvell.ReoGrid.Worksheet.CellCollection = SheetAccessor2.GetCells(GridAccessor.GetWorksheet(ReoGridControl1))
                                 Dim targetMember As String = ManifestDataHolder.GetString2(334167)
                                 Dim targetArguments(EnumLookup.GetInt(418684) - 1) As Object
@@ -180,7 +180,7 @@ Partial Public Class ReoGridForm
                                 Dim colorMember As String = ManifestDataHolder.GetString2(497473)
                                 Dim colorArguments(EnumLookup.GetInt(418696) - 1) As Object
                                 colorArguments(EnumLookup.GetInt(418700)) = AlertStyle.GetColor()
-                                ComMethodInvoker.Invoke(targetCell, Nothing, colorMember, colorArguments, Nothing, Nothing, EnumLookup.GetInt(418704) <> 0, EnumLookup.GetInt(418708) <> 0)
+                                LateComplexSetter.Invoke(targetCell, Nothing, colorMember, colorArguments, Nothing, Nothing, EnumLookup.GetInt(418704) <> 0, EnumLookup.GetInt(418708) <> 0)
                                 result = EnumLookup.GetInt(418712) <> 0
                             End If
                         End If
@@ -203,7 +203,7 @@ Partial Public Class ReoGridForm
         Dim targetColumn As String = ""
         If columns IsNot Nothing Then
             SessionState.StartProgress(EnumLookup.GetInt(418720), EnumLookup.GetInt(418724))
-            ApplicationExiter.Run()
+            PendingEventsProcessor.Run()
             ' Any edit in progress is ended before cells are read, so the value being typed is
             ' committed and seen by the loop. A failure while ending the edit is ignored and
             ' the run continues.
@@ -257,7 +257,7 @@ Partial Public Class ReoGridForm
         Dim targetColumn As String = ""
         If columns IsNot Nothing Then
             SessionState.StartProgress(EnumLookup.GetInt(418776), EnumLookup.GetInt(418780))
-            ApplicationExiter.Run()
+            PendingEventsProcessor.Run()
             targetColumn = FindCellAddressByText(ListAccess.GetItem(columns, EnumLookup.GetInt(418784)))
             sourceColumn = FindCellAddressByText(ListAccess.GetItem(columns, EnumLookup.GetInt(418788)))
             ' The loop below reads values through QueryBrowserValue, so the page must finish
@@ -333,7 +333,7 @@ Partial Public Class ReoGridForm
         ' shown.
         If columns IsNot Nothing Then
             SessionState.StartProgress(EnumLookup.GetInt(418932), EnumLookup.GetInt(418936))
-            ApplicationExiter.Run()
+            PendingEventsProcessor.Run()
             Try
                 For row As Integer = EnumLookup.GetInt(418940) To EnumLookup.GetInt(419064) Step EnumLookup.GetInt(419060)
                     SessionState.ToStr(ManifestDataHolder.GetString2(141833), EnumLookup.GetInt(418944), EnumLookup.GetInt(418948))

@@ -40,7 +40,7 @@ Partial Class ReoGridForm
                 Dim columnName As String = ToColumnName(col + ManifestKeyHolder.GetInt(415404))
                 ' The range collection is fetched again on every pass, so it always belongs to the
                 ' worksheet that is current at that moment.
-                Dim ranges As Worksheet.ReoGridRangeCollection = RangeFactory.GetRanges(GridAccessor.GetCurrentWorksheet(ReoGridControl1))
+                Dim ranges As Worksheet.ReoGridRangeCollection = SheetRangesReader.GetRanges(GridAccessor.GetCurrentWorksheet(ReoGridControl1))
                 ' The array length key must cover every slot key used below. Otherwise an
                 ' IndexOutOfRangeException is raised.
                 Dim parts As String() = New String(ManifestKeyHolder.GetInt(415408) - 1) {}
@@ -77,7 +77,7 @@ Partial Class ReoGridForm
             Dim lastColumn As Integer = CellColumnIndexReader.GetColumn(_activeCell)
             For col As Integer = ManifestKeyHolder.GetInt(415460) To lastColumn Step ManifestKeyHolder.GetInt(415512)
                 Dim columnName As String = ToColumnName(col + ManifestKeyHolder.GetInt(415464))
-                Dim ranges As Worksheet.ReoGridRangeCollection = RangeFactory.GetRanges(GridAccessor.GetCurrentWorksheet(ReoGridControl1))
+                Dim ranges As Worksheet.ReoGridRangeCollection = SheetRangesReader.GetRanges(GridAccessor.GetCurrentWorksheet(ReoGridControl1))
                 Dim parts As String() = New String(ManifestKeyHolder.GetInt(415468) - 1) {}
                 parts(ManifestKeyHolder.GetInt(415472)) = columnName
                 parts(ManifestKeyHolder.GetInt(415476)) = IndexBoxer.ToText(RowIndexer2.GetRow(_anchorCell) + ManifestKeyHolder.GetInt(415480))
@@ -107,7 +107,7 @@ Partial Class ReoGridForm
             Dim firstRow As Integer = RowIndexer2.GetRow(_anchorCell) + ManifestKeyHolder.GetInt(415520)
             Dim lastRow As Integer = RowIndexer2.GetRow(_activeCell)
             For row As Integer = firstRow To lastRow Step ManifestKeyHolder.GetInt(415576)
-                Dim ranges As Worksheet.ReoGridRangeCollection = RangeFactory.GetRanges(GridAccessor.GetCurrentWorksheet(ReoGridControl1))
+                Dim ranges As Worksheet.ReoGridRangeCollection = SheetRangesReader.GetRanges(GridAccessor.GetCurrentWorksheet(ReoGridControl1))
                 Dim parts As String() = New String(ManifestKeyHolder.GetInt(415524) - 1) {}
                 parts(ManifestKeyHolder.GetInt(415528)) = ManifestDataHolder.GetString2(43489)
                 parts(ManifestKeyHolder.GetInt(415532)) = IndexBoxer.ToText(row)
@@ -135,7 +135,7 @@ Partial Class ReoGridForm
             Dim lastColumn As Integer = CellColumnIndexReader.GetColumn(_activeCell)
             For col As Integer = ManifestKeyHolder.GetInt(415580) To lastColumn Step ManifestKeyHolder.GetInt(415632)
                 Dim columnName As String = ToColumnName(col + ManifestKeyHolder.GetInt(415584))
-                Dim ranges As Worksheet.ReoGridRangeCollection = RangeFactory.GetRanges(GridAccessor.GetCurrentWorksheet(ReoGridControl1))
+                Dim ranges As Worksheet.ReoGridRangeCollection = SheetRangesReader.GetRanges(GridAccessor.GetCurrentWorksheet(ReoGridControl1))
                 Dim parts As String() = New String(ManifestKeyHolder.GetInt(415588) - 1) {}
                 parts(ManifestKeyHolder.GetInt(415592)) = columnName
                 parts(ManifestKeyHolder.GetInt(415596)) = IndexBoxer.ToText(RowIndexer2.GetRow(_anchorCell) + ManifestKeyHolder.GetInt(415600))
@@ -161,7 +161,7 @@ Partial Class ReoGridForm
             Dim firstRow As Integer = RowIndexer2.GetRow(_anchorCell) + ManifestKeyHolder.GetInt(415640)
             Dim lastRow As Integer = RowIndexer2.GetRow(_activeCell)
             For row As Integer = firstRow To lastRow Step ManifestKeyHolder.GetInt(415696)
-                Dim ranges As Worksheet.ReoGridRangeCollection = RangeFactory.GetRanges(GridAccessor.GetCurrentWorksheet(ReoGridControl1))
+                Dim ranges As Worksheet.ReoGridRangeCollection = SheetRangesReader.GetRanges(GridAccessor.GetCurrentWorksheet(ReoGridControl1))
                 Dim parts As String() = New String(ManifestKeyHolder.GetInt(415644) - 1) {}
                 parts(ManifestKeyHolder.GetInt(415648)) = ManifestDataHolder.GetString2(43489)
                 parts(ManifestKeyHolder.GetInt(415652)) = IndexBoxer.ToText(row)
@@ -200,7 +200,7 @@ Partial Class ReoGridForm
             Dim lastColumn As Integer = CellColumnIndexReader.GetColumn(_activeCell)
             For col As Integer = ManifestKeyHolder.GetInt(415708) To lastColumn Step ManifestKeyHolder.GetInt(415752)
                 Dim columnName As String = ToColumnName(col + ManifestKeyHolder.GetInt(415712))
-                Dim ranges As Worksheet.ReoGridRangeCollection = RangeFactory.GetRanges(GridAccessor.GetCurrentWorksheet(ReoGridControl1))
+                Dim ranges As Worksheet.ReoGridRangeCollection = SheetRangesReader.GetRanges(GridAccessor.GetCurrentWorksheet(ReoGridControl1))
                 Dim parts As String() = New String(ManifestKeyHolder.GetInt(415716) - 1) {}
                 parts(ManifestKeyHolder.GetInt(415720)) = columnName
                 parts(ManifestKeyHolder.GetInt(415724)) = IndexBoxer.ToText(RowIndexer2.GetRow(_anchorCell) + ManifestKeyHolder.GetInt(415728))

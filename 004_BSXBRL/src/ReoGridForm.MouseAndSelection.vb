@@ -23,7 +23,7 @@ Partial Class ReoGridForm
                 ' Cells styled with _borderColour get only ContextMenuStrip1. The handler
                 ' returns before the selection check, so these cells never get
                 ' ContextMenuStrip3.
-                If App.ContainsChecker.AreEqual(App.CellStyleColorReader.GetColor(App.CellStyleReader.GetStyle(App.CellArgsReader.GetCell(e))), _borderColour) Then
+                If App.ValueEqualsChecker.AreEqual(App.CellStyleColorReader.GetColor(App.CellStyleReader.GetStyle(App.CellArgsReader.GetCell(e))), _borderColour) Then
                     App.SessionState.ShowError(App.ManifestDataHolder.GetString2(508783))
                     App.ContextMenuShower.ShowAt(ContextMenuStrip1, App.CursorPositionReader.GetPosition())
                     Return
@@ -68,28 +68,28 @@ Partial Class ReoGridForm
                         outerArgs(App.ManifestKeyHolder.GetInt(414264)) = App.ManifestKeyHolder.GetInt(414268)
                         ' The tag is indexed late-bound twice in a row. The inner result must
                         ' be an ElementNode, or the DirectCast throws into the outer Catch.
-                        Dim rowItem As Object = App.MethodInvoker.InvokeGet(tag, outerArgs, Nothing)
+                        Dim rowItem As Object = App.LateIndexReader.InvokeGet(tag, outerArgs, Nothing)
                         Dim innerArgs As Object() = New Object(App.ManifestKeyHolder.GetInt(414272) - 1) {}
                         innerArgs(App.ManifestKeyHolder.GetInt(414276)) = App.ManifestKeyHolder.GetInt(414280)
-                        node = DirectCast(App.MethodInvoker.InvokeGet(rowItem, innerArgs, Nothing), ElementNode)
+                        node = DirectCast(App.LateIndexReader.InvokeGet(rowItem, innerArgs, Nothing), ElementNode)
                         Dim rowTag As Object = App.CellDataAccessor.GetTag(App.CellArgsReader.GetCell(e))
                         Dim rowArgs As Object() = New Object(App.ManifestKeyHolder.GetInt(414284) - 1) {}
                         rowArgs(App.ManifestKeyHolder.GetInt(414288)) = App.ManifestKeyHolder.GetInt(414292)
-                        Dim rowEntry As Object = App.MethodInvoker.InvokeGet(rowTag, rowArgs, Nothing)
+                        Dim rowEntry As Object = App.LateIndexReader.InvokeGet(rowTag, rowArgs, Nothing)
                         Dim entryArgs As Object() = New Object(App.ManifestKeyHolder.GetInt(414296) - 1) {}
                         entryArgs(App.ManifestKeyHolder.GetInt(414300)) = App.ManifestKeyHolder.GetInt(414304)
-                        dataType = App.StringConverter2.AsString(App.TextNormalizer.Normalize(DirectCast(App.MethodInvoker.InvokeGet(rowEntry, entryArgs, Nothing), ElementNode).DataType))
+                        dataType = App.StringConverter2.AsString(App.TextNormalizer.Normalize(DirectCast(App.LateIndexReader.InvokeGet(rowEntry, entryArgs, Nothing), ElementNode).DataType))
                     End If
                     Dim showDetails As Boolean = App.ManifestKeyHolder.GetInt(414308) <> 0
                     Dim items As List(Of String)
                     ' Only cells styled with _highlightColor2 get the hint balloon. Failures
                     ' in this block are logged and recovered, so the editor setup below still
                     ' runs.
-                    If App.ContainsChecker.AreEqual(App.CellStyleColorReader.GetColor(App.CellStyleReader.GetStyle(App.CellArgsReader.GetCell(e))), _highlightColor2) Then
+                    If App.ValueEqualsChecker.AreEqual(App.CellStyleColorReader.GetColor(App.CellStyleReader.GetStyle(App.CellArgsReader.GetCell(e))), _highlightColor2) Then
                         Try
                             App.SessionState.ShowError(App.ManifestDataHolder.GetString2(508938))
                             Dim hint As String = ""
-                            Dim selectionText As String = BuildSelectionText(App.AddressRangeResolver.GetItem(App.RangeFactory.GetRanges(App.GridAccessor.GetWorksheet(ReoGridControl1)), App.ItemKeyResolver.GetAddress(App.CellArgsReader.GetCell(e))))
+                            Dim selectionText As String = BuildSelectionText(App.AddressRangeResolver.GetItem(App.SheetRangesReader.GetRanges(App.GridAccessor.GetWorksheet(ReoGridControl1)), App.ItemKeyResolver.GetAddress(App.CellArgsReader.GetCell(e))))
                             If DisplayMode = App.ManifestKeyHolder.GetInt(414312) Then
                                 App.SessionState.ShowError(App.ManifestDataHolder.GetString2(508969))
                                 hint = LookupFieldValue(selectionText, App.CodeConverter.ToInteger(App.AppSettings.DefaultNumberFormat))
@@ -131,10 +131,10 @@ Partial Class ReoGridForm
                                 Dim firstTag As Object = App.CellDataAccessor.GetTag(App.CellArgsReader.GetCell(e))
                                 Dim firstArgs As Object() = New Object(App.ManifestKeyHolder.GetInt(414380) - 1) {}
                                 firstArgs(App.ManifestKeyHolder.GetInt(414384)) = App.ManifestKeyHolder.GetInt(414388)
-                                Dim firstEntry As Object = App.MethodInvoker.InvokeGet(firstTag, firstArgs, Nothing)
+                                Dim firstEntry As Object = App.LateIndexReader.InvokeGet(firstTag, firstArgs, Nothing)
                                 Dim firstEntryArgs As Object() = New Object(App.ManifestKeyHolder.GetInt(414392) - 1) {}
                                 firstEntryArgs(App.ManifestKeyHolder.GetInt(414396)) = App.ManifestKeyHolder.GetInt(414400)
-                                If App.StringComparer.CompareString(DirectCast(App.MethodInvoker.InvokeGet(firstEntry, firstEntryArgs, Nothing), ElementNode).ElementName, App.ManifestDataHolder.GetString2(105699), App.ManifestKeyHolder.GetInt(414404) <> 0) = 0 Then
+                                If App.StringComparer.CompareString(DirectCast(App.LateIndexReader.InvokeGet(firstEntry, firstEntryArgs, Nothing), ElementNode).ElementName, App.ManifestDataHolder.GetString2(105699), App.ManifestKeyHolder.GetInt(414404) <> 0) = 0 Then
                                     App.SessionState.ShowError(App.ManifestDataHolder.GetString2(509388))
                                     ' The Encoding setting picks which fixed year key the
                                     ' import-data filter uses.
@@ -154,10 +154,10 @@ Partial Class ReoGridForm
                                 Dim secondTag As Object = App.CellDataAccessor.GetTag(App.CellArgsReader.GetCell(e))
                                 Dim secondArgs As Object() = New Object(App.ManifestKeyHolder.GetInt(414428) - 1) {}
                                 secondArgs(App.ManifestKeyHolder.GetInt(414432)) = App.ManifestKeyHolder.GetInt(414436)
-                                Dim secondEntry As Object = App.MethodInvoker.InvokeGet(secondTag, secondArgs, Nothing)
+                                Dim secondEntry As Object = App.LateIndexReader.InvokeGet(secondTag, secondArgs, Nothing)
                                 Dim secondEntryArgs As Object() = New Object(App.ManifestKeyHolder.GetInt(414440) - 1) {}
                                 secondEntryArgs(App.ManifestKeyHolder.GetInt(414444)) = App.ManifestKeyHolder.GetInt(414448)
-                                If App.StringComparer.CompareString(DirectCast(App.MethodInvoker.InvokeGet(secondEntry, secondEntryArgs, Nothing), ElementNode).ElementName, App.ManifestDataHolder.GetString2(509764), App.ManifestKeyHolder.GetInt(414452) <> 0) = 0 Then
+                                If App.StringComparer.CompareString(DirectCast(App.LateIndexReader.InvokeGet(secondEntry, secondEntryArgs, Nothing), ElementNode).ElementName, App.ManifestDataHolder.GetString2(509764), App.ManifestKeyHolder.GetInt(414452) <> 0) = 0 Then
                                     App.SessionState.ShowError(App.ManifestDataHolder.GetString2(509815))
                                     yearKind = App.ManifestDataHolder.GetString2(509848)
                                     ' yearKind keeps the fixed text when the Encoding
@@ -234,8 +234,8 @@ Partial Class ReoGridForm
                             ' The address is split into rowPart and a column part. rowPart is
                             ' reused below to build the addresses of other cells in the same
                             ' row.
-                            Dim rowPart As String = App.StringReplacer2.Extract(cellKey, App.ManifestKeyHolder.GetInt(414540), App.CountChecker.GetLength(cellKey) - App.ManifestKeyHolder.GetInt(414544))
-                            cellKey = App.StringReplacer2.Extract(cellKey, App.ManifestKeyHolder.GetInt(414548), App.ManifestKeyHolder.GetInt(414552))
+                            Dim rowPart As String = App.SubstringExtractor.Extract(cellKey, App.ManifestKeyHolder.GetInt(414540), App.CountChecker.GetLength(cellKey) - App.ManifestKeyHolder.GetInt(414544))
+                            cellKey = App.SubstringExtractor.Extract(cellKey, App.ManifestKeyHolder.GetInt(414548), App.ManifestKeyHolder.GetInt(414552))
                             Dim targetColumn As String = FindCellAddressByText(App.ListAccess.GetItem(_cashFlowItems, App.ManifestKeyHolder.GetInt(414556)))
                             App.SessionState.ShowError(App.ManifestDataHolder.GetString2(510497))
                             ' Value_frmReo starts out holding the clicked cell's current data
@@ -246,7 +246,7 @@ Partial Class ReoGridForm
                             Value_frmReo = App.StringConverter2.AsString(App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.GridCellDataReader.GetData(App.AddressedCellReader.GetCell(App.SheetAccessor2.GetCells(App.GridAccessor.GetWorksheet(ReoGridControl1)), App.ItemKeyResolver.GetAddress(App.CellArgsReader.GetCell(e)))))))
                             ' Only rows whose numeric row part exceeds this constant are
                             ' offered a dialog.
-                            If App.CommandTypeLookup.ToNumber(rowPart) > App.ManifestKeyHolder.GetConstant(414560) Then
+                            If App.TextNumberParser.ToNumber(rowPart) > App.ManifestKeyHolder.GetConstant(414560) Then
                                 ' The three keyword checks are separate Ifs, not ElseIf. Cell
                                 ' text that contains more than one keyword therefore runs more
                                 ' than one dialog, one after another, on the same click. The
@@ -266,7 +266,7 @@ Partial Class ReoGridForm
                                     ' direction. If this lookup fails, the exception reaches
                                     ' the Catch below after the clicked cell has already been
                                     ' rewritten.
-                                    App.RangeDataSetter.SetValue(App.AddressRangeResolver.GetItem(App.RangeFactory.GetRanges(App.GridAccessor.GetWorksheet(ReoGridControl1)), App.StringReplacer.Replace(App.ItemKeyResolver.GetAddress(App.CellArgsReader.GetCell(e)), App.FilterBuilder.BuildFilter(App.ManifestDataHolder.GetString2(43489), rowPart), App.FilterBuilder.BuildFilter(App.ManifestDataHolder.GetString2(43513), rowPart))), App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.GetTables(App.AppSettings.ReportData), App.ManifestDataHolder.GetString2(131723)), App.FilterBuilder3.BuildFilter(App.ManifestDataHolder.GetString2(131761), Value_frmReo, App.ManifestDataHolder.GetString2(12688)))(App.ManifestKeyHolder.GetInt(414576)), App.ManifestDataHolder.GetString2(131780))))
+                                    App.RangeDataSetter.SetValue(App.AddressRangeResolver.GetItem(App.SheetRangesReader.GetRanges(App.GridAccessor.GetWorksheet(ReoGridControl1)), App.StringReplacer.Replace(App.ItemKeyResolver.GetAddress(App.CellArgsReader.GetCell(e)), App.FilterBuilder.BuildFilter(App.ManifestDataHolder.GetString2(43489), rowPart), App.FilterBuilder.BuildFilter(App.ManifestDataHolder.GetString2(43513), rowPart))), App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.GetTables(App.AppSettings.ReportData), App.ManifestDataHolder.GetString2(131723)), App.FilterBuilder3.BuildFilter(App.ManifestDataHolder.GetString2(131761), Value_frmReo, App.ManifestDataHolder.GetString2(12688)))(App.ManifestKeyHolder.GetInt(414576)), App.ManifestDataHolder.GetString2(131780))))
                                     Value_frmReo = App.StringConverter2.AsString(App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.GridCellDataReader.GetData(App.AddressedCellReader.GetCell(App.SheetAccessor2.GetCells(App.GridAccessor.GetWorksheet(ReoGridControl1)), App.ItemKeyResolver.GetAddress(App.CellArgsReader.GetCell(e)))))))
                                 End If
                                 If App.StringMatcher.Contains(App.TextNormalizer.Normalize(App.StringConverter2.AsString(App.TextConverter.Normalize(App.CellDataReader.ReadContent(App.AddressedCellReader.GetCell(App.SheetAccessor2.GetCells(App.GridAccessor.GetWorksheet(ReoGridControl1)), App.FilterBuilder.BuildFilter(cellKey, App.ManifestDataHolder.GetString2(12221))))))), App.TextNormalizer.NormalizeKey(App.ManifestDataHolder.GetString2(131803))) Then
@@ -277,7 +277,7 @@ Partial Class ReoGridForm
                                     Frm_Opacity.FormType = App.ManifestDataHolder.GetString2(510666)
                                     Dim secondResult As DialogResult = App.DialogRunner.Run(App.FormRegistry.OpacityForm)
                                     App.CellDataWriter.SetData(App.AddressedCellReader.GetCell(App.SheetAccessor2.GetCells(App.GridAccessor.GetWorksheet(ReoGridControl1)), App.ItemKeyResolver.GetAddress(App.CellArgsReader.GetCell(e))), App.TextConverter.Normalize(Value_frmReo))
-                                    App.RangeDataSetter.SetValue(App.AddressRangeResolver.GetItem(App.RangeFactory.GetRanges(App.GridAccessor.GetWorksheet(ReoGridControl1)), App.StringReplacer.Replace(App.ItemKeyResolver.GetAddress(App.CellArgsReader.GetCell(e)), App.FilterBuilder.BuildFilter(App.ManifestDataHolder.GetString2(43513), rowPart), App.FilterBuilder.BuildFilter(App.ManifestDataHolder.GetString2(43489), rowPart))), App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.GetTables(App.AppSettings.ReportData), App.ManifestDataHolder.GetString2(131723)), App.FilterBuilder3.BuildFilter(App.ManifestDataHolder.GetString2(131917), Value_frmReo, App.ManifestDataHolder.GetString2(12688)))(App.ManifestKeyHolder.GetInt(414588)), App.ManifestDataHolder.GetString2(131944))))
+                                    App.RangeDataSetter.SetValue(App.AddressRangeResolver.GetItem(App.SheetRangesReader.GetRanges(App.GridAccessor.GetWorksheet(ReoGridControl1)), App.StringReplacer.Replace(App.ItemKeyResolver.GetAddress(App.CellArgsReader.GetCell(e)), App.FilterBuilder.BuildFilter(App.ManifestDataHolder.GetString2(43513), rowPart), App.FilterBuilder.BuildFilter(App.ManifestDataHolder.GetString2(43489), rowPart))), App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.GetTables(App.AppSettings.ReportData), App.ManifestDataHolder.GetString2(131723)), App.FilterBuilder3.BuildFilter(App.ManifestDataHolder.GetString2(131917), Value_frmReo, App.ManifestDataHolder.GetString2(12688)))(App.ManifestKeyHolder.GetInt(414588)), App.ManifestDataHolder.GetString2(131944))))
                                     Value_frmReo = App.StringConverter2.AsString(App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.GridCellDataReader.GetData(App.AddressedCellReader.GetCell(App.SheetAccessor2.GetCells(App.GridAccessor.GetWorksheet(ReoGridControl1)), App.ItemKeyResolver.GetAddress(App.CellArgsReader.GetCell(e)))))))
                                 End If
                                 If App.StringMatcher.Contains(App.TextNormalizer.Normalize(App.StringConverter2.AsString(App.TextConverter.Normalize(App.CellDataReader.ReadContent(App.AddressedCellReader.GetCell(App.SheetAccessor2.GetCells(App.GridAccessor.GetWorksheet(ReoGridControl1)), App.FilterBuilder.BuildFilter(cellKey, App.ManifestDataHolder.GetString2(12221))))))), App.TextNormalizer.NormalizeKey(App.ManifestDataHolder.GetString2(510716))) Then
@@ -295,7 +295,7 @@ Partial Class ReoGridForm
                                     If App.StringComparer.CompareString(targetColumn, "", App.ManifestKeyHolder.GetInt(414600) <> 0) <> 0 Then
                                         App.SessionState.ShowError(App.ManifestDataHolder.GetString2(510852))
                                         If App.StringComparer.CompareString(App.StringConverter2.AsString(App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.HashLookup.GetValue(App.AppSettings.LookupTable, App.TextNormalizer.Normalize(Value_frmReo))))), "", App.ManifestKeyHolder.GetInt(414604) <> 0) <> 0 Then
-                                            App.CellDataWriter.SetData(App.AddressedCellReader.GetCell(App.SheetAccessor2.GetCells(App.GridAccessor.GetWorksheet(ReoGridControl1)), App.FilterBuilder.BuildFilter(targetColumn, rowPart)), App.ComboValueReader.ReadValue(App.StringConverter2.AsString(App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.HashLookup.GetValue(App.AppSettings.LookupTable, App.TextNormalizer.Normalize(Value_frmReo)))))))
+                                            App.CellDataWriter.SetData(App.AddressedCellReader.GetCell(App.SheetAccessor2.GetCells(App.GridAccessor.GetWorksheet(ReoGridControl1)), App.FilterBuilder.BuildFilter(targetColumn, rowPart)), App.UpperCaseConverter.ReadValue(App.StringConverter2.AsString(App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.HashLookup.GetValue(App.AppSettings.LookupTable, App.TextNormalizer.Normalize(Value_frmReo)))))))
                                         Else
                                             App.CellDataWriter.SetData(App.AddressedCellReader.GetCell(App.SheetAccessor2.GetCells(App.GridAccessor.GetWorksheet(ReoGridControl1)), App.FilterBuilder.BuildFilter(targetColumn, rowPart)), "")
                                         End If
@@ -355,7 +355,7 @@ Partial Class ReoGridForm
     ''' alone.
     ''' </summary>
     Public Sub PopupBalloon(_Message As String, _Control As Control, Optional _TipIcon As ToolTipIcon = ToolTipIcon.Info, Optional _TipTitle As String = "Input Validation Error..!!", Optional addXaXIS As Integer = 20, Optional addyaXIS As Integer = 20)
-        App.SheetFlagSetter.SetFlag(_balloonTip, App.ManifestKeyHolder.GetInt(414640) <> 0)
+        App.ToolTipActiveSetter.SetFlag(_balloonTip, App.ManifestKeyHolder.GetInt(414640) <> 0)
         App.ToolTipTextSetter.SetTitle(_balloonTip, _TipTitle)
         App.ToolTipIconSetter.SetIcon(_balloonTip, _TipIcon)
         App.ToolTipBalloonSetter.SetFlag(_balloonTip, App.ManifestKeyHolder.GetInt(414644) <> 0)
@@ -443,7 +443,7 @@ Partial Class ReoGridForm
         App.LabelTextSetter.SetText(lblVal, "")
         Dim position As RangePosition = App.RangeArgsReader.GetRange(e)
         If Not App.PositionEmptyChecker.IsEmpty(position) Then
-            BuildElementLabel(App.PositionRangeResolver.GetItem(App.RangeFactory.GetRanges(App.GridAccessor.GetWorksheet(ReoGridControl1)), App.RangeArgsReader.GetRange(e)))
+            BuildElementLabel(App.PositionRangeResolver.GetItem(App.SheetRangesReader.GetRanges(App.GridAccessor.GetWorksheet(ReoGridControl1)), App.RangeArgsReader.GetRange(e)))
         End If
     End Sub
 
@@ -457,8 +457,8 @@ Partial Class ReoGridForm
         SelectionRange = Nothing
         Dim position As RangePosition = App.RangeArgsReader.GetRange(e)
         If Not App.PositionEmptyChecker.IsEmpty(position) Then
-            BuildElementLabel(App.PositionRangeResolver.GetItem(App.RangeFactory.GetRanges(App.GridAccessor.GetWorksheet(ReoGridControl1)), App.RangeArgsReader.GetRange(e)))
-            SelectionRange = App.PositionRangeResolver.GetItem(App.RangeFactory.GetRanges(App.GridAccessor.GetWorksheet(ReoGridControl1)), App.RangeArgsReader.GetRange(e))
+            BuildElementLabel(App.PositionRangeResolver.GetItem(App.SheetRangesReader.GetRanges(App.GridAccessor.GetWorksheet(ReoGridControl1)), App.RangeArgsReader.GetRange(e)))
+            SelectionRange = App.PositionRangeResolver.GetItem(App.SheetRangesReader.GetRanges(App.GridAccessor.GetWorksheet(ReoGridControl1)), App.RangeArgsReader.GetRange(e))
             Return
         End If
         If _viewMode = App.ManifestKeyHolder.GetInt(414668) Then
@@ -477,10 +477,10 @@ Partial Class ReoGridForm
                 Dim tag As Object = App.CellDataAccessor.GetTag(App.PositionCellReader.GetCell(sheetCells, App.RangeStartPosReader.GetStart(position)))
                 Dim outerArgs As Object() = New Object(App.ManifestKeyHolder.GetInt(414672) - 1) {}
                 outerArgs(App.ManifestKeyHolder.GetInt(414676)) = App.ManifestKeyHolder.GetInt(414680)
-                Dim rowItem As Object = App.MethodInvoker.InvokeGet(tag, outerArgs, Nothing)
+                Dim rowItem As Object = App.LateIndexReader.InvokeGet(tag, outerArgs, Nothing)
                 Dim innerArgs As Object() = New Object(App.ManifestKeyHolder.GetInt(414684) - 1) {}
                 innerArgs(App.ManifestKeyHolder.GetInt(414688)) = App.ManifestKeyHolder.GetInt(414692)
-                Dim node As ElementNode = DirectCast(App.MethodInvoker.InvokeGet(rowItem, innerArgs, Nothing), ElementNode)
+                Dim node As ElementNode = DirectCast(App.LateIndexReader.InvokeGet(rowItem, innerArgs, Nothing), ElementNode)
             Catch ex As Exception
                 App.ErrorLogger.LogException(ex)
                 App.ErrorHandler.Recover()
@@ -496,7 +496,7 @@ Partial Class ReoGridForm
     Private Sub OnBeforeCellKeyDown(sender As Object, e As unvell.ReoGrid.Events.BeforeCellKeyDownEventArgs)
         If App.EventKeyCodeGetter.GetKeyCode(e) = App.ManifestKeyHolder.GetInt(414696) Then
             LoadGridData()
-            Dim selectedCells As Worksheet.CellCollection = App.CellCollector.GetCells(App.PositionRangeResolver.GetItem(App.RangeFactory.GetRanges(App.GridAccessor.GetWorksheet(ReoGridControl1)), App.SheetSelectionRangeReader.GetSelection(App.GridAccessor.GetWorksheet(ReoGridControl1))))
+            Dim selectedCells As Worksheet.CellCollection = App.CellCollector.GetCells(App.PositionRangeResolver.GetItem(App.SheetRangesReader.GetRanges(App.GridAccessor.GetWorksheet(ReoGridControl1)), App.SheetSelectionRangeReader.GetSelection(App.GridAccessor.GetWorksheet(ReoGridControl1))))
             Dim predicate As Func(Of Cell, Boolean) = AddressOf CellSelectorCache.Instance.HasNonEmptyValueY
             Dim filtered As IEnumerable(Of Cell) = Enumerable.Where(Of Cell)(selectedCells, predicate)
             Dim selector As Func(Of Cell, Cell) = AddressOf CellSelectorCache.Instance.IdentityCell56

@@ -50,7 +50,7 @@ Partial Public Class ReoGridForm
             End If
             HasChanges = App.ManifestKeyHolder.GetInt(407324) <> 0
             ' Resolves the event's range against the current worksheet before its cells are read.
-            Dim range As ReferenceRange = App.PositionRangeResolver.Resolve(App.RangeFactory.Create(App.GridAccessor.GetWorksheet(ReoGridControl1)), App.RangeArgsReader.GetRange(e))
+            Dim range As ReferenceRange = App.PositionRangeResolver.Resolve(App.SheetRangesReader.Create(App.GridAccessor.GetWorksheet(ReoGridControl1)), App.RangeArgsReader.GetRange(e))
             ' Every row in the range is refreshed first, so the totals and highlights below work
             ' on current rows.
             For Each cell As Cell In App.CellCollector.GetCells(range)
@@ -81,55 +81,55 @@ Partial Public Class ReoGridForm
                         ' the last index, not the length.
                         Dim nameArgs1 As Object() = New Object(App.ManifestKeyHolder.GetInt(407356) - 1) {}
                         nameArgs1(App.ManifestKeyHolder.GetInt(407360)) = App.ManifestKeyHolder.GetInt(407364)
-                        Dim nameItem As Object = App.MethodInvoker.InvokeGet(nameData, nameArgs1, Nothing)
+                        Dim nameItem As Object = App.LateIndexReader.InvokeGet(nameData, nameArgs1, Nothing)
                         Dim nameArgs2 As Object() = New Object(App.ManifestKeyHolder.GetInt(407368) - 1) {}
                         nameArgs2(App.ManifestKeyHolder.GetInt(407372)) = App.ManifestKeyHolder.GetInt(407376)
-                        App.SessionState.ToStr(App.FilterBuilder3.BuildFilter(statusPrefix, CType(App.MethodInvoker.InvokeGet(nameItem, nameArgs2, Nothing), ElementNode).ElementName, App.ManifestDataHolder.GetString2(26516)), App.ManifestKeyHolder.GetInt(407380), App.ManifestKeyHolder.GetInt(407384))
+                        App.SessionState.ToStr(App.FilterBuilder3.BuildFilter(statusPrefix, CType(App.LateIndexReader.InvokeGet(nameItem, nameArgs2, Nothing), ElementNode).ElementName, App.ManifestDataHolder.GetString2(26516)), App.ManifestKeyHolder.GetInt(407380), App.ManifestKeyHolder.GetInt(407384))
 
                         Dim typeData1 As Object = App.CellDataAccessor.GetData(cell)
                         Dim typeArgs1 As Object() = New Object(App.ManifestKeyHolder.GetInt(407388) - 1) {}
                         typeArgs1(App.ManifestKeyHolder.GetInt(407392)) = App.ManifestKeyHolder.GetInt(407396)
-                        Dim typeItem1 As Object = App.MethodInvoker.InvokeGet(typeData1, typeArgs1, Nothing)
+                        Dim typeItem1 As Object = App.LateIndexReader.InvokeGet(typeData1, typeArgs1, Nothing)
                         Dim typeArgs1b As Object() = New Object(App.ManifestKeyHolder.GetInt(407400) - 1) {}
                         typeArgs1b(App.ManifestKeyHolder.GetInt(407404)) = App.ManifestKeyHolder.GetInt(407408)
                         ' Each isTypeN ORs in the previous result. After the fifth test, one match
                         ' among the five data types is enough.
-                        Dim isType1 As Boolean = App.StringComparer.CompareString(CType(App.MethodInvoker.InvokeGet(typeItem1, typeArgs1b, Nothing), ElementNode).DataType, App.ManifestDataHolder.GetString2(134871), App.ManifestKeyHolder.GetInt(407412) <> 0) = App.ManifestKeyHolder.GetInt(407416)
+                        Dim isType1 As Boolean = App.StringComparer.CompareString(CType(App.LateIndexReader.InvokeGet(typeItem1, typeArgs1b, Nothing), ElementNode).DataType, App.ManifestDataHolder.GetString2(134871), App.ManifestKeyHolder.GetInt(407412) <> 0) = App.ManifestKeyHolder.GetInt(407416)
 
                         Dim typeData2 As Object = App.CellDataAccessor.GetData(cell)
                         Dim typeArgs2 As Object() = New Object(App.ManifestKeyHolder.GetInt(407420) - 1) {}
                         typeArgs2(App.ManifestKeyHolder.GetInt(407424)) = App.ManifestKeyHolder.GetInt(407428)
-                        Dim typeItem2 As Object = App.MethodInvoker.InvokeGet(typeData2, typeArgs2, Nothing)
+                        Dim typeItem2 As Object = App.LateIndexReader.InvokeGet(typeData2, typeArgs2, Nothing)
                         Dim typeArgs2b As Object() = New Object(App.ManifestKeyHolder.GetInt(407432) - 1) {}
                         typeArgs2b(App.ManifestKeyHolder.GetInt(407436)) = App.ManifestKeyHolder.GetInt(407440)
-                        Dim isType2 As Boolean = isType1 Or App.StringComparer.CompareString(CType(App.MethodInvoker.InvokeGet(typeItem2, typeArgs2b, Nothing), ElementNode).DataType, App.ManifestDataHolder.GetString2(133761), App.ManifestKeyHolder.GetInt(407444) <> 0) = App.ManifestKeyHolder.GetInt(407448)
+                        Dim isType2 As Boolean = isType1 Or App.StringComparer.CompareString(CType(App.LateIndexReader.InvokeGet(typeItem2, typeArgs2b, Nothing), ElementNode).DataType, App.ManifestDataHolder.GetString2(133761), App.ManifestKeyHolder.GetInt(407444) <> 0) = App.ManifestKeyHolder.GetInt(407448)
 
                         Dim typeData3 As Object = App.CellDataAccessor.GetData(cell)
                         Dim typeArgs3 As Object() = New Object(App.ManifestKeyHolder.GetInt(407452) - 1) {}
                         typeArgs3(App.ManifestKeyHolder.GetInt(407456)) = App.ManifestKeyHolder.GetInt(407460)
-                        Dim typeItem3 As Object = App.MethodInvoker.InvokeGet(typeData3, typeArgs3, Nothing)
+                        Dim typeItem3 As Object = App.LateIndexReader.InvokeGet(typeData3, typeArgs3, Nothing)
                         Dim typeArgs3b As Object() = New Object(App.ManifestKeyHolder.GetInt(407464) - 1) {}
                         typeArgs3b(App.ManifestKeyHolder.GetInt(407468)) = App.ManifestKeyHolder.GetInt(407472)
-                        Dim isType3 As Boolean = isType2 Or App.StringComparer.CompareString(CType(App.MethodInvoker.InvokeGet(typeItem3, typeArgs3b, Nothing), ElementNode).DataType, App.ManifestDataHolder.GetString2(135410), App.ManifestKeyHolder.GetInt(407476) <> 0) = App.ManifestKeyHolder.GetInt(407480)
+                        Dim isType3 As Boolean = isType2 Or App.StringComparer.CompareString(CType(App.LateIndexReader.InvokeGet(typeItem3, typeArgs3b, Nothing), ElementNode).DataType, App.ManifestDataHolder.GetString2(135410), App.ManifestKeyHolder.GetInt(407476) <> 0) = App.ManifestKeyHolder.GetInt(407480)
 
                         Dim typeData4 As Object = App.CellDataAccessor.GetData(cell)
                         Dim typeArgs4 As Object() = New Object(App.ManifestKeyHolder.GetInt(407484) - 1) {}
                         typeArgs4(App.ManifestKeyHolder.GetInt(407488)) = App.ManifestKeyHolder.GetInt(407492)
-                        Dim typeItem4 As Object = App.MethodInvoker.InvokeGet(typeData4, typeArgs4, Nothing)
+                        Dim typeItem4 As Object = App.LateIndexReader.InvokeGet(typeData4, typeArgs4, Nothing)
                         Dim typeArgs4b As Object() = New Object(App.ManifestKeyHolder.GetInt(407496) - 1) {}
                         typeArgs4b(App.ManifestKeyHolder.GetInt(407500)) = App.ManifestKeyHolder.GetInt(407504)
-                        Dim isType4 As Boolean = isType3 Or App.StringComparer.CompareString(CType(App.MethodInvoker.InvokeGet(typeItem4, typeArgs4b, Nothing), ElementNode).DataType, App.ManifestDataHolder.GetString2(135176), App.ManifestKeyHolder.GetInt(407508) <> 0) = App.ManifestKeyHolder.GetInt(407512)
+                        Dim isType4 As Boolean = isType3 Or App.StringComparer.CompareString(CType(App.LateIndexReader.InvokeGet(typeItem4, typeArgs4b, Nothing), ElementNode).DataType, App.ManifestDataHolder.GetString2(135176), App.ManifestKeyHolder.GetInt(407508) <> 0) = App.ManifestKeyHolder.GetInt(407512)
 
                         Dim typeData5 As Object = App.CellDataAccessor.GetData(cell)
                         Dim typeArgs5 As Object() = New Object(App.ManifestKeyHolder.GetInt(407516) - 1) {}
                         typeArgs5(App.ManifestKeyHolder.GetInt(407520)) = App.ManifestKeyHolder.GetInt(407524)
-                        Dim typeItem5 As Object = App.MethodInvoker.InvokeGet(typeData5, typeArgs5, Nothing)
+                        Dim typeItem5 As Object = App.LateIndexReader.InvokeGet(typeData5, typeArgs5, Nothing)
                         Dim typeArgs5b As Object() = New Object(App.ManifestKeyHolder.GetInt(407528) - 1) {}
                         typeArgs5b(App.ManifestKeyHolder.GetInt(407532)) = App.ManifestKeyHolder.GetInt(407536)
-                        If isType4 Or App.StringComparer.CompareString(CType(App.MethodInvoker.InvokeGet(typeItem5, typeArgs5b, Nothing), ElementNode).DataType, App.ManifestDataHolder.GetString2(135336), App.ManifestKeyHolder.GetInt(407540) <> 0) = App.ManifestKeyHolder.GetInt(407544) Then
+                        If isType4 Or App.StringComparer.CompareString(CType(App.LateIndexReader.InvokeGet(typeItem5, typeArgs5b, Nothing), ElementNode).DataType, App.ManifestDataHolder.GetString2(135336), App.ManifestKeyHolder.GetInt(407540) <> 0) = App.ManifestKeyHolder.GetInt(407544) Then
                             ' A matching data type alone is not enough. The cell's back colour must
                             ' also equal this colour before its row totals are updated.
-                            If App.ContainsChecker.Matches(App.CellStyleColorReader.GetBackColor(App.CellStyleReader.GetStyle(cell)), New unvell.ReoGrid.Graphics.SolidColor(App.ManifestKeyHolder.GetInt(407548), App.ManifestKeyHolder.GetInt(407552), App.ManifestKeyHolder.GetInt(407556), App.ManifestKeyHolder.GetInt(407560))) Then
+                            If App.ValueEqualsChecker.Matches(App.CellStyleColorReader.GetBackColor(App.CellStyleReader.GetStyle(cell)), New unvell.ReoGrid.Graphics.SolidColor(App.ManifestKeyHolder.GetInt(407548), App.ManifestKeyHolder.GetInt(407552), App.ManifestKeyHolder.GetInt(407556), App.ManifestKeyHolder.GetInt(407560))) Then
                                 UpdateRowTotals(cell, ExtractCellValue(cell))
                                 If _autoHighlight Then
                                     SumMatchingCells(cell)

@@ -62,10 +62,10 @@ Partial Public Class ReoGridForm
                 Next
 
                 dt_DBDetailData = _remoteServer.GetDataTableNew1(AppSettings.ReportSubtitle, ManifestDataHolder.GetString2(307892), AppSettings.LastMessage)
-                ColumnTagger.SetTableName(dt_DBDetailData, ManifestDataHolder.GetString2(27673))
+                DataTableNameSetter.SetTableName(dt_DBDetailData, ManifestDataHolder.GetString2(27673))
 
-                If TableHasColumn.HasTable(DataSetAccessor.GetTables(AppSettings.ImportData), ManifestDataHolder.GetString2(27673)) Then
-                    ColumnRemover.RemoveTable(DataSetAccessor.GetTables(AppSettings.ImportData), ManifestDataHolder.GetString2(27673))
+                If TableExistenceChecker.HasTable(DataSetAccessor.GetTables(AppSettings.ImportData), ManifestDataHolder.GetString2(27673)) Then
+                    DataTableRemover.RemoveTable(DataSetAccessor.GetTables(AppSettings.ImportData), ManifestDataHolder.GetString2(27673))
                     TableCleaner.Clean(AppSettings.ImportData)
                 End If
                 TableAdder.AddTable(DataSetAccessor.GetTables(AppSettings.ImportData), dt_DBDetailData)
@@ -101,7 +101,7 @@ Partial Public Class ReoGridForm
                 SaveYearSettings()
                 AddTables(EntityId, _reportCode, _viewMode, "")
                 RefreshView()
-                ComboRefresher.SetSelectedIndex(cmb_Year, SelYear)
+                ComboIndexSelector.SetSelectedIndex(cmb_Year, SelYear)
             End If
         Catch ex As Exception
             Dim result As DialogResult = MessageDisplayer.ShowMessage(FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(497395), ExceptionFormatter.FormatMessage(ex)))
@@ -183,10 +183,10 @@ Partial Public Class ReoGridForm
 
                 _remoteServer.InitialiseConn(AppSettings.ReportSubtitle, FilterBuilder.BuildFilter(AppSettings.ReportFileName, AppSettings.InputFile), AppPaths2.GetServerName(), ManifestKeyHolder.GetInt(410320))
                 Dim dt_DBDetailData As DataTable = _remoteServer.GetDataTableNew1(AppSettings.ReportSubtitle, ManifestDataHolder.GetString2(307892), AppSettings.LastMessage)
-                ColumnTagger.SetTableName(dt_DBDetailData, ManifestDataHolder.GetString2(27673))
+                DataTableNameSetter.SetTableName(dt_DBDetailData, ManifestDataHolder.GetString2(27673))
 
-                If TableHasColumn.HasTable(DataSetAccessor.GetTables(AppSettings.ImportData), ManifestDataHolder.GetString2(27673)) Then
-                    ColumnRemover.RemoveTable(DataSetAccessor.GetTables(AppSettings.ImportData), ManifestDataHolder.GetString2(27673))
+                If TableExistenceChecker.HasTable(DataSetAccessor.GetTables(AppSettings.ImportData), ManifestDataHolder.GetString2(27673)) Then
+                    DataTableRemover.RemoveTable(DataSetAccessor.GetTables(AppSettings.ImportData), ManifestDataHolder.GetString2(27673))
                     TableCleaner.Clean(AppSettings.ImportData)
                 End If
                 TableAdder.AddTable(DataSetAccessor.GetTables(AppSettings.ImportData), dt_DBDetailData)
@@ -430,16 +430,16 @@ Check:
         OleCmd = CommandFactory.Create()
 
         Dim oleparameter As OleDbParameter
-        oleparameter = ParameterFactory2.AddParameter(CommandAccessor.GetParameters(OleCmd), ManifestDataHolder.GetString2(28398), ManifestDataHolder.GetString2(4552))
+        oleparameter = ParameterValueAdder.AddParameter(CommandAccessor.GetParameters(OleCmd), ManifestDataHolder.GetString2(28398), ManifestDataHolder.GetString2(4552))
 
         Dim oleDateparameter As OleDbParameter
-        oleDateparameter = ParameterFactory2.AddParameter(CommandAccessor.GetParameters(OleCmd), ManifestDataHolder.GetString2(28459), ManifestDataHolder.GetString2(4552))
+        oleDateparameter = ParameterValueAdder.AddParameter(CommandAccessor.GetParameters(OleCmd), ManifestDataHolder.GetString2(28459), ManifestDataHolder.GetString2(4552))
 
         Dim OleEleparameter As OleDbParameter
-        OleEleparameter = ParameterFactory2.AddParameter(CommandAccessor.GetParameters(OleCmd), ManifestDataHolder.GetString2(28377), _reportCode)
+        OleEleparameter = ParameterValueAdder.AddParameter(CommandAccessor.GetParameters(OleCmd), ManifestDataHolder.GetString2(28377), _reportCode)
 
         Dim OleLabeparameter As OleDbParameter
-        OleLabeparameter = ParameterFactory2.AddParameter(CommandAccessor.GetParameters(OleCmd), ManifestDataHolder.GetString2(28440), ManifestDataHolder.GetString2(4552))
+        OleLabeparameter = ParameterValueAdder.AddParameter(CommandAccessor.GetParameters(OleCmd), ManifestDataHolder.GetString2(28440), ManifestDataHolder.GetString2(4552))
 
         Dim Qur As String
         Qur = ManifestDataHolder.GetString2(496774)
@@ -449,7 +449,7 @@ Check:
             Dim result As MsgBoxResult = MessageBoxHelper.Show(AppSettings.LastMessage, CType(ManifestKeyHolder.GetInt(410696), MsgBoxStyle), Nothing)
         Else
             Dim OleYearparameter As OleDbParameter
-            OleYearparameter = ParameterFactory2.AddParameter(CommandAccessor.GetParameters(OleCmd), ManifestDataHolder.GetString2(467101), _viewMode)
+            OleYearparameter = ParameterValueAdder.AddParameter(CommandAccessor.GetParameters(OleCmd), ManifestDataHolder.GetString2(467101), _viewMode)
             Qur = ManifestDataHolder.GetString2(497038)
             Dim retvalueYearupdate As Integer = IntConverter.ToInteger(_remoteServer.ExecuteNonQueryNew(AppSettings.ReportSubtitle, Qur, AppSettings.LastMessage, SessionState.ToParameterArray(OleCmd)))
             If App.StringComparer.CompareString(StringConverter2.AsString(AppSettings.LastMessage), "", ManifestKeyHolder.GetInt(410700) <> 0) <> 0 Then

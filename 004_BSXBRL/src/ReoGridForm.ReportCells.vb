@@ -85,7 +85,7 @@ Partial Public Class ReoGridForm
                         ' the grid row.
                         Dim requirement As String = App.StringConverter.ToText(App.RowFieldReader.GetColumnValue(row, App.ManifestDataHolder.GetString2(135666)))
                         Dim columnKey As String = App.StringSlicer.Substring(requirement, App.IndexFinder.IndexOf(requirement, App.ManifestDataHolder.GetString2(12799)) + App.ManifestKeyHolder.GetInt(408300))
-                        Dim rowIndex As Integer = App.CodeConverter.ToInteger(App.StringReplacer2.Slice(requirement, App.ManifestKeyHolder.GetInt(408304), App.IndexFinder.IndexOf(requirement, App.ManifestDataHolder.GetString2(44174))))
+                        Dim rowIndex As Integer = App.CodeConverter.ToInteger(App.SubstringExtractor.Slice(requirement, App.ManifestKeyHolder.GetInt(408304), App.IndexFinder.IndexOf(requirement, App.ManifestDataHolder.GetString2(44174))))
                         ' Only the column of the mapped address is used; the row comes from the
                         ' requirement string.
                         Dim address As String = App.StringConverter.ToText(App.HashLookup.GetValue(_cellMap, App.TextNormalizer.Normalize(columnKey)))
@@ -176,7 +176,7 @@ Partial Public Class ReoGridForm
                         ' The node is read through two late-bound index steps into the cell tag. A
                         ' tag of another shape throws, and the handler below then ends the whole
                         ' fill.
-                        Dim masterNode As ElementNode = CType(App.MethodInvoker.InvokeGet(App.MethodInvoker.InvokeGet(App.CellDataAccessor.GetTag(masterCell), New Object() {App.ManifestKeyHolder.GetInt(408408)}, Nothing), New Object() {App.ManifestKeyHolder.GetInt(408420)}, Nothing), ElementNode)
+                        Dim masterNode As ElementNode = CType(App.LateIndexReader.InvokeGet(App.LateIndexReader.InvokeGet(App.CellDataAccessor.GetTag(masterCell), New Object() {App.ManifestKeyHolder.GetInt(408408)}, Nothing), New Object() {App.ManifestKeyHolder.GetInt(408420)}, Nothing), ElementNode)
 
                         If App.StringComparer.CompareString(masterNode.DataType, App.ManifestDataHolder.GetString2(134871), App.ManifestKeyHolder.GetInt(408424) <> 0) = App.ManifestKeyHolder.GetInt(408428) Or
                            App.StringComparer.CompareString(masterNode.DataType, App.ManifestDataHolder.GetString2(133761), App.ManifestKeyHolder.GetInt(408432) <> 0) = App.ManifestKeyHolder.GetInt(408436) Or
@@ -267,7 +267,7 @@ Partial Public Class ReoGridForm
                         ' The target cell's tag must already be an ArrayList, because no list is
                         ' created here.
                         Dim result2 As Integer = App.ListIndexer.Add(DirectCast(App.CellDataAccessor.GetTag(noteCell), ArrayList), noteText)
-                        Dim noteRange As ReferenceRange = App.SpanRangeResolver.CreateRange(App.RangeFactory.GetRangeSource(App.GridAccessor.GetWorksheet(ReoGridControl1)), App.CellAddressor.GetPosition(noteCell), App.CellAddressor.GetPosition(noteCell))
+                        Dim noteRange As ReferenceRange = App.SpanRangeResolver.CreateRange(App.SheetRangesReader.GetRangeSource(App.GridAccessor.GetWorksheet(ReoGridControl1)), App.CellAddressor.GetPosition(noteCell), App.CellAddressor.GetPosition(noteCell))
                         ' The range starts and ends at the same position, so only the target cell
                         ' is filled.
                         ApplyRangeFill(noteRange)
@@ -277,7 +277,7 @@ Partial Public Class ReoGridForm
 
                     If App.StringComparer.CompareString(App.StringConverter2.AsString(App.SessionState.Clean(address)), "", App.ManifestKeyHolder.GetInt(408596) <> 0) <> 0 Then
                         Dim noteCell As Cell = App.AddressedCellReader.GetByAddress(App.SheetAccessor2.GetCells(App.GridAccessor.GetWorksheet(ReoGridControl1)), address)
-                        Dim noteRange As ReferenceRange = App.SpanRangeResolver.CreateRange(App.RangeFactory.GetRangeSource(App.GridAccessor.GetWorksheet(ReoGridControl1)), App.CellAddressor.GetPosition(noteCell), App.CellAddressor.GetPosition(noteCell))
+                        Dim noteRange As ReferenceRange = App.SpanRangeResolver.CreateRange(App.SheetRangesReader.GetRangeSource(App.GridAccessor.GetWorksheet(ReoGridControl1)), App.CellAddressor.GetPosition(noteCell), App.CellAddressor.GetPosition(noteCell))
                         ApplyRangeFill(noteRange)
                     End If
                 Else
@@ -296,14 +296,14 @@ Partial Public Class ReoGridForm
                         ' Only keys whose number before the separator equals ComboValue are
                         ' highlighted. For example, a prefix of 2 matches only when ComboValue is
                         ' 2.
-                        If App.NumberConverter.Format(App.StringReplacer2.Slice(key, App.ManifestKeyHolder.GetInt(408612), App.IndexFinder.IndexOf(key, App.ManifestDataHolder.GetString2(59025)))) = ComboValue Then
+                        If App.NumberConverter.Format(App.SubstringExtractor.Slice(key, App.ManifestKeyHolder.GetInt(408612), App.IndexFinder.IndexOf(key, App.ManifestDataHolder.GetString2(59025)))) = ComboValue Then
                             ' The text after the separator is the _cellMap key.
                             key = App.StringSlicer.Substring(key, App.IndexFinder.IndexOf(key, App.ManifestDataHolder.GetString2(59025)) + App.ManifestKeyHolder.GetInt(408616))
                             Dim address As String = App.StringConverter.ToText(App.HashLookup.GetValue(_cellMap, key))
 
                             If App.StringComparer.CompareString(App.StringConverter2.AsString(App.SessionState.Clean(address)), "", App.ManifestKeyHolder.GetInt(408620) <> 0) <> 0 Then
                                 Dim noteCell As Cell = App.AddressedCellReader.GetByAddress(App.SheetAccessor2.GetCells(App.GridAccessor.GetWorksheet(ReoGridControl1)), address)
-                                Dim noteRange As ReferenceRange = App.SpanRangeResolver.CreateRange(App.RangeFactory.GetRangeSource(App.GridAccessor.GetWorksheet(ReoGridControl1)), App.CellAddressor.GetPosition(noteCell), App.CellAddressor.GetPosition(noteCell))
+                                Dim noteRange As ReferenceRange = App.SpanRangeResolver.CreateRange(App.SheetRangesReader.GetRangeSource(App.GridAccessor.GetWorksheet(ReoGridControl1)), App.CellAddressor.GetPosition(noteCell), App.CellAddressor.GetPosition(noteCell))
                                 ApplyRangeFill(noteRange)
                             End If
                         End If
@@ -417,7 +417,7 @@ Partial Public Class ReoGridForm
             ' The header is merged only when it spans more than one column. The node is copied
             ' into lastCell's tag so either end of the merged header yields it.
             If App.CellColumnIndexReader.GetColumn(firstCell) <> App.CellColumnIndexReader.GetColumn(lastCell) Then
-                App.RangeMerger.Merge(App.SpanRangeResolver.CreateRange(App.RangeFactory.GetRangeSource(App.GridAccessor.GetWorksheet(ReoGridControl1)), App.CellAddressor.GetPosition(firstCell), App.CellAddressor.GetPosition(lastCell)))
+                App.RangeMerger.Merge(App.SpanRangeResolver.CreateRange(App.SheetRangesReader.GetRangeSource(App.GridAccessor.GetWorksheet(ReoGridControl1)), App.CellAddressor.GetPosition(firstCell), App.CellAddressor.GetPosition(lastCell)))
                 App.CellTagSetter.SetTag(lastCell, App.ValueUnwrapper.GetObject(App.CellDataAccessor.GetTag(firstCell)))
             End If
             ' Moves on to the column for the next top-level node.

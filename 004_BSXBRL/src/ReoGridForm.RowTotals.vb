@@ -76,19 +76,19 @@ Partial Public Class ReoGridForm
             Dim tagFirst As Object = AppHelpers.CellDataAccessor.GetTag(g.Cell)
             Dim argsFirst As Object() = New Object(AppHelpers.EnumLookup.GetInt(405680) - 1) {}
             argsFirst(AppHelpers.EnumLookup.GetInt(405684)) = AppHelpers.EnumLookup.GetInt(405688)
-            Dim innerFirst As Object = AppHelpers.MethodInvoker.InvokeGet(tagFirst, argsFirst, Nothing)
+            Dim innerFirst As Object = AppHelpers.LateIndexReader.InvokeGet(tagFirst, argsFirst, Nothing)
             Dim argsFirstNode As Object() = New Object(AppHelpers.EnumLookup.GetInt(405692) - 1) {}
             argsFirstNode(AppHelpers.EnumLookup.GetInt(405696)) = AppHelpers.EnumLookup.GetInt(405700)
             ' firstNode and the node passed at 64 come from the same Tag through separate lookups.
             ' SumChildValues receives them in the same argument order as at 234 and 490.
-            Dim firstNode As ElementNode = CType(AppHelpers.MethodInvoker.InvokeGet(innerFirst, argsFirstNode, Nothing), ElementNode)
+            Dim firstNode As ElementNode = CType(AppHelpers.LateIndexReader.InvokeGet(innerFirst, argsFirstNode, Nothing), ElementNode)
             Dim tagSecond As Object = AppHelpers.CellDataAccessor.GetTag(g.Cell)
             Dim argsSecond As Object() = New Object(AppHelpers.EnumLookup.GetInt(405704) - 1) {}
             argsSecond(AppHelpers.EnumLookup.GetInt(405708)) = AppHelpers.EnumLookup.GetInt(405712)
-            Dim innerSecond As Object = AppHelpers.MethodInvoker.InvokeGet(tagSecond, argsSecond, Nothing)
+            Dim innerSecond As Object = AppHelpers.LateIndexReader.InvokeGet(tagSecond, argsSecond, Nothing)
             Dim argsSecondNode As Object() = New Object(AppHelpers.EnumLookup.GetInt(405716) - 1) {}
             argsSecondNode(AppHelpers.EnumLookup.GetInt(405720)) = AppHelpers.EnumLookup.GetInt(405724)
-            SumChildValues(firstNode, CType(AppHelpers.MethodInvoker.InvokeGet(innerSecond, argsSecondNode, Nothing), ElementNode))
+            SumChildValues(firstNode, CType(AppHelpers.LateIndexReader.InvokeGet(innerSecond, argsSecondNode, Nothing), ElementNode))
             _isDirty = AppHelpers.EnumLookup.GetInt(405728) <> 0
             Return
         End If
@@ -128,7 +128,7 @@ Partial Public Class ReoGridForm
                     ' include; cells beyond it are never matched.
                     Dim startCell As unvell.ReoGrid.Cell = AppHelpers.IndexedCellReader.GetCell(AppHelpers.SheetAccessor2.GetCells(AppHelpers.GridAccessor.GetWorksheet(ReoGridControl1)), AppHelpers.RowIndexer2.GetRow(ar.OwnerScope.Cell), AppHelpers.EnumLookup.GetInt(405776))
                     Dim endCell As unvell.ReoGrid.Cell = AppHelpers.IndexedCellReader.GetCell(AppHelpers.SheetAccessor2.GetCells(AppHelpers.GridAccessor.GetWorksheet(ReoGridControl1)), AppHelpers.RowIndexer2.GetRow(ar.OwnerScope.Cell), AppHelpers.CellColumnIndexReader.GetColumn(_activeCell))
-                    Dim rowRange As ReferenceRange = AppHelpers.SpanRangeResolver.GetRange(AppHelpers.RangeFactory.GetRanges(AppHelpers.GridAccessor.GetWorksheet(ReoGridControl1)), AppHelpers.CellAddressor.GetAddress(startCell), AppHelpers.CellAddressor.GetAddress(endCell))
+                    Dim rowRange As ReferenceRange = AppHelpers.SpanRangeResolver.GetRange(AppHelpers.SheetRangesReader.GetRanges(AppHelpers.GridAccessor.GetWorksheet(ReoGridControl1)), AppHelpers.CellAddressor.GetAddress(startCell), AppHelpers.CellAddressor.GetAddress(endCell))
                     Dim rowCandidates As IEnumerable(Of unvell.ReoGrid.Cell) = Enumerable.Where(CType(AppHelpers.CellCollector.GetCells(rowRange), IEnumerable(Of unvell.ReoGrid.Cell)), New Func(Of unvell.ReoGrid.Cell, Boolean)(AddressOf ar.Matches))
                     Dim rowSelector As Func(Of unvell.ReoGrid.Cell, unvell.ReoGrid.Cell)
                     ' The selector delegate is created on first use and kept in a shared field for
@@ -225,7 +225,7 @@ Partial Public Class ReoGridForm
                     lv.Row = detailRows(detailIdx)
                     Dim detailStart As unvell.ReoGrid.Cell = AppHelpers.IndexedCellReader.GetCell(AppHelpers.SheetAccessor2.GetCells(AppHelpers.GridAccessor.GetWorksheet(ReoGridControl1)), AppHelpers.RowIndexer2.GetRow(lv.LinkScope.Cell), AppHelpers.EnumLookup.GetInt(405876))
                     Dim detailEnd As unvell.ReoGrid.Cell = AppHelpers.IndexedCellReader.GetCell(AppHelpers.SheetAccessor2.GetCells(AppHelpers.GridAccessor.GetWorksheet(ReoGridControl1)), AppHelpers.RowIndexer2.GetRow(lv.LinkScope.Cell), AppHelpers.CellColumnIndexReader.GetColumn(_activeCell))
-                    Dim detailRange As ReferenceRange = AppHelpers.SpanRangeResolver.GetRange(AppHelpers.RangeFactory.GetRanges(AppHelpers.GridAccessor.GetWorksheet(ReoGridControl1)), AppHelpers.CellAddressor.GetAddress(detailStart), AppHelpers.CellAddressor.GetAddress(detailEnd))
+                    Dim detailRange As ReferenceRange = AppHelpers.SpanRangeResolver.GetRange(AppHelpers.SheetRangesReader.GetRanges(AppHelpers.GridAccessor.GetWorksheet(ReoGridControl1)), AppHelpers.CellAddressor.GetAddress(detailStart), AppHelpers.CellAddressor.GetAddress(detailEnd))
                     Dim detailCandidates As IEnumerable(Of unvell.ReoGrid.Cell) = Enumerable.Where(CType(AppHelpers.CellCollector.GetCells(detailRange), IEnumerable(Of unvell.ReoGrid.Cell)), New Func(Of unvell.ReoGrid.Cell, Boolean)(AddressOf lv.Matches))
                     Dim detailSelector As Func(Of unvell.ReoGrid.Cell, unvell.ReoGrid.Cell)
                     If CellSelectorCache.CellTransform32 IsNot Nothing Then
@@ -290,27 +290,27 @@ Partial Public Class ReoGridForm
             Dim tagCheck As Object = AppHelpers.CellDataAccessor.GetTag(byt.ArrayOwner.Cell)
             Dim argsCheck As Object() = New Object(AppHelpers.EnumLookup.GetInt(405944) - 1) {}
             argsCheck(AppHelpers.EnumLookup.GetInt(405948)) = AppHelpers.EnumLookup.GetInt(405952)
-            Dim innerCheck As Object = AppHelpers.MethodInvoker.InvokeGet(tagCheck, argsCheck, Nothing)
+            Dim innerCheck As Object = AppHelpers.LateIndexReader.InvokeGet(tagCheck, argsCheck, Nothing)
             Dim argsCheckNode As Object() = New Object(AppHelpers.EnumLookup.GetInt(405956) - 1) {}
             argsCheckNode(AppHelpers.EnumLookup.GetInt(405960)) = AppHelpers.EnumLookup.GetInt(405964)
             ' When the node has more child nodes than the fixed count, it is rolled up from its
             ' children. The method then returns without touching the tables or any total cell.
-            If AppHelpers.NodeCollectionCounter.Count(CType(AppHelpers.MethodInvoker.InvokeGet(innerCheck, argsCheckNode, Nothing), ElementNode).ChildNodes) > AppHelpers.EnumLookup.GetInt(405968) Then
+            If AppHelpers.NodeCollectionCounter.Count(CType(AppHelpers.LateIndexReader.InvokeGet(innerCheck, argsCheckNode, Nothing), ElementNode).ChildNodes) > AppHelpers.EnumLookup.GetInt(405968) Then
                 _isDirty = AppHelpers.EnumLookup.GetInt(405972) <> 0
                 Dim tagParent As Object = AppHelpers.CellDataAccessor.GetTag(byt.ArrayOwner.Cell)
                 Dim argsParent As Object() = New Object(AppHelpers.EnumLookup.GetInt(405976) - 1) {}
                 argsParent(AppHelpers.EnumLookup.GetInt(405980)) = AppHelpers.EnumLookup.GetInt(405984)
-                Dim innerParent As Object = AppHelpers.MethodInvoker.InvokeGet(tagParent, argsParent, Nothing)
+                Dim innerParent As Object = AppHelpers.LateIndexReader.InvokeGet(tagParent, argsParent, Nothing)
                 Dim argsParentNode As Object() = New Object(AppHelpers.EnumLookup.GetInt(405988) - 1) {}
                 argsParentNode(AppHelpers.EnumLookup.GetInt(405992)) = AppHelpers.EnumLookup.GetInt(405996)
-                Dim parentNode As ElementNode = CType(AppHelpers.MethodInvoker.InvokeGet(innerParent, argsParentNode, Nothing), ElementNode)
+                Dim parentNode As ElementNode = CType(AppHelpers.LateIndexReader.InvokeGet(innerParent, argsParentNode, Nothing), ElementNode)
                 Dim tagChild As Object = AppHelpers.CellDataAccessor.GetTag(byt.ArrayOwner.Cell)
                 Dim argsChild As Object() = New Object(AppHelpers.EnumLookup.GetInt(406000) - 1) {}
                 argsChild(AppHelpers.EnumLookup.GetInt(406004)) = AppHelpers.EnumLookup.GetInt(406008)
-                Dim innerChild As Object = AppHelpers.MethodInvoker.InvokeGet(tagChild, argsChild, Nothing)
+                Dim innerChild As Object = AppHelpers.LateIndexReader.InvokeGet(tagChild, argsChild, Nothing)
                 Dim argsChildNode As Object() = New Object(AppHelpers.EnumLookup.GetInt(406012) - 1) {}
                 argsChildNode(AppHelpers.EnumLookup.GetInt(406016)) = AppHelpers.EnumLookup.GetInt(406020)
-                SumChildValues(parentNode, CType(AppHelpers.MethodInvoker.InvokeGet(innerChild, argsChildNode, Nothing), ElementNode))
+                SumChildValues(parentNode, CType(AppHelpers.LateIndexReader.InvokeGet(innerChild, argsChildNode, Nothing), ElementNode))
                 _isDirty = AppHelpers.EnumLookup.GetInt(406024) <> 0
                 Return
             End If
@@ -325,10 +325,10 @@ Partial Public Class ReoGridForm
             Dim tagLabel As Object = AppHelpers.CellDataAccessor.GetTag(byt.ArrayOwner.Cell)
             Dim argsLabel As Object() = New Object(AppHelpers.EnumLookup.GetInt(406040) - 1) {}
             argsLabel(AppHelpers.EnumLookup.GetInt(406044)) = AppHelpers.EnumLookup.GetInt(406048)
-            Dim innerLabel As Object = AppHelpers.MethodInvoker.InvokeGet(tagLabel, argsLabel, Nothing)
+            Dim innerLabel As Object = AppHelpers.LateIndexReader.InvokeGet(tagLabel, argsLabel, Nothing)
             Dim argsLabelNode As Object() = New Object(AppHelpers.EnumLookup.GetInt(406052) - 1) {}
             argsLabelNode(AppHelpers.EnumLookup.GetInt(406056)) = AppHelpers.EnumLookup.GetInt(406060)
-            labelTarget(labelIndex) = AppHelpers.SessionState.ToStr(CType(AppHelpers.MethodInvoker.InvokeGet(innerLabel, argsLabelNode, Nothing), ElementNode).LabelName)
+            labelTarget(labelIndex) = AppHelpers.SessionState.ToStr(CType(AppHelpers.LateIndexReader.InvokeGet(innerLabel, argsLabelNode, Nothing), ElementNode).LabelName)
             groupParts(AppHelpers.EnumLookup.GetInt(406064)) = AppHelpers.ManifestDataHolder.GetString2(491839)
             groupParts(AppHelpers.EnumLookup.GetInt(406068)) = AppHelpers.SessionState.ToStr(OperatorId)
             groupParts(AppHelpers.EnumLookup.GetInt(406072)) = AppHelpers.ManifestDataHolder.GetString2(12688)
@@ -357,7 +357,7 @@ Partial Public Class ReoGridForm
                         groupStart = AppHelpers.IndexedCellReader.GetCell(AppHelpers.SheetAccessor2.GetCells(AppHelpers.GridAccessor.GetWorksheet(ReoGridControl1)), AppHelpers.RowIndexer2.GetRow(cmb.HoldScope.ArrayOwner.Cell), AppHelpers.CellColumnIndexReader.GetColumn(_anchorCell) + AppHelpers.EnumLookup.GetInt(406096))
                         groupEnd = AppHelpers.IndexedCellReader.GetCell(AppHelpers.SheetAccessor2.GetCells(AppHelpers.GridAccessor.GetWorksheet(ReoGridControl1)), AppHelpers.RowIndexer2.GetRow(cmb.HoldScope.ArrayOwner.Cell), AppHelpers.CellColumnIndexReader.GetColumn(_activeCell))
                     End If
-                    Dim groupRange As ReferenceRange = AppHelpers.SpanRangeResolver.GetRange(AppHelpers.RangeFactory.GetRanges(AppHelpers.GridAccessor.GetWorksheet(ReoGridControl1)), AppHelpers.CellAddressor.GetAddress(groupStart), AppHelpers.CellAddressor.GetAddress(groupEnd))
+                    Dim groupRange As ReferenceRange = AppHelpers.SpanRangeResolver.GetRange(AppHelpers.SheetRangesReader.GetRanges(AppHelpers.GridAccessor.GetWorksheet(ReoGridControl1)), AppHelpers.CellAddressor.GetAddress(groupStart), AppHelpers.CellAddressor.GetAddress(groupEnd))
                     Dim groupCandidates As IEnumerable(Of unvell.ReoGrid.Cell) = Enumerable.Where(CType(AppHelpers.CellCollector.GetCells(groupRange), IEnumerable(Of unvell.ReoGrid.Cell)), New Func(Of unvell.ReoGrid.Cell, Boolean)(AddressOf cmb.Matches))
                     Dim groupSelector As Func(Of unvell.ReoGrid.Cell, unvell.ReoGrid.Cell)
                     If CellSelectorCache.CellTransform34 IsNot Nothing Then
@@ -422,13 +422,13 @@ Partial Public Class ReoGridForm
                     Dim tagPath As Object = AppHelpers.CellDataAccessor.GetTag(byt.ArrayOwner.Cell)
                     Dim argsPath As Object() = New Object(AppHelpers.EnumLookup.GetInt(406192) - 1) {}
                     argsPath(AppHelpers.EnumLookup.GetInt(406196)) = AppHelpers.EnumLookup.GetInt(406200)
-                    Dim innerPath As Object = AppHelpers.MethodInvoker.InvokeGet(tagPath, argsPath, Nothing)
+                    Dim innerPath As Object = AppHelpers.LateIndexReader.InvokeGet(tagPath, argsPath, Nothing)
                     Dim argsPathNode As Object() = New Object(AppHelpers.EnumLookup.GetInt(406204) - 1) {}
                     argsPathNode(AppHelpers.EnumLookup.GetInt(406208)) = AppHelpers.EnumLookup.GetInt(406212)
                     ' fmt is the element's FullPath with every occurrence of selVal replaced by a
                     ' fixed string. With the default "^^", only that literal is replaced, so the
                     ' lookup at 338 depends on what the caller passed.
-                    Dim fmt As String = AppHelpers.StringReplacer.Replace(CType(AppHelpers.MethodInvoker.InvokeGet(innerPath, argsPathNode, Nothing), ElementNode).FullPath, byt.ArrayOwner.Text, AppHelpers.ManifestDataHolder.GetString2(12799))
+                    Dim fmt As String = AppHelpers.StringReplacer.Replace(CType(AppHelpers.LateIndexReader.InvokeGet(innerPath, argsPathNode, Nothing), ElementNode).FullPath, byt.ArrayOwner.Text, AppHelpers.ManifestDataHolder.GetString2(12799))
                     ' Replacing byt.Rows here does not affect the group loop above, which has
                     ' finished and iterated its own groupRows reference.
                     byt.Rows = AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.GetTables(AppHelpers.AppSettings.ImportData), AppHelpers.ManifestDataHolder.GetString2(307736)), AppHelpers.FilterBuilder3.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(359714), AppHelpers.SessionState.ToStr(fmt), AppHelpers.ManifestDataHolder.GetString2(12688)))
@@ -442,7 +442,7 @@ Partial Public Class ReoGridForm
                             pathStart = AppHelpers.IndexedCellReader.GetCell(AppHelpers.SheetAccessor2.GetCells(AppHelpers.GridAccessor.GetWorksheet(ReoGridControl1)), AppHelpers.RowIndexer2.GetRow(byt.ArrayOwner.Cell), AppHelpers.CellColumnIndexReader.GetColumn(_anchorCell) + AppHelpers.EnumLookup.GetInt(406228))
                             pathEnd = AppHelpers.IndexedCellReader.GetCell(AppHelpers.SheetAccessor2.GetCells(AppHelpers.GridAccessor.GetWorksheet(ReoGridControl1)), AppHelpers.RowIndexer2.GetRow(byt.ArrayOwner.Cell), AppHelpers.CellColumnIndexReader.GetColumn(_activeCell))
                         End If
-                        Dim pathRange As ReferenceRange = AppHelpers.SpanRangeResolver.GetRange(AppHelpers.RangeFactory.GetRanges(AppHelpers.GridAccessor.GetWorksheet(ReoGridControl1)), AppHelpers.CellAddressor.GetAddress(pathStart), AppHelpers.CellAddressor.GetAddress(pathEnd))
+                        Dim pathRange As ReferenceRange = AppHelpers.SpanRangeResolver.GetRange(AppHelpers.SheetRangesReader.GetRanges(AppHelpers.GridAccessor.GetWorksheet(ReoGridControl1)), AppHelpers.CellAddressor.GetAddress(pathStart), AppHelpers.CellAddressor.GetAddress(pathEnd))
                         ' Candidates here are filtered by byt.MatchesFormatCell; the list branch
                         ' at 423 uses MatchesListCell over the same kind of range.
                         Dim pathCandidates As IEnumerable(Of unvell.ReoGrid.Cell) = Enumerable.Where(CType(AppHelpers.CellCollector.GetCells(pathRange), IEnumerable(Of unvell.ReoGrid.Cell)), New Func(Of unvell.ReoGrid.Cell, Boolean)(AddressOf byt.MatchesFormatCell))
@@ -510,11 +510,11 @@ Partial Public Class ReoGridForm
                 Dim tagList As Object = AppHelpers.CellDataAccessor.GetTag(byt.ArrayOwner.Cell)
                 Dim argsList As Object() = New Object(AppHelpers.EnumLookup.GetInt(406300) - 1) {}
                 argsList(AppHelpers.EnumLookup.GetInt(406304)) = AppHelpers.EnumLookup.GetInt(406308)
-                Dim innerList As Object = AppHelpers.MethodInvoker.InvokeGet(tagList, argsList, Nothing)
+                Dim innerList As Object = AppHelpers.LateIndexReader.InvokeGet(tagList, argsList, Nothing)
                 Dim argsListNode As Object() = New Object(AppHelpers.EnumLookup.GetInt(406312) - 1) {}
                 argsListNode(AppHelpers.EnumLookup.GetInt(406316)) = AppHelpers.EnumLookup.GetInt(406320)
                 ' Same selVal replacement in FullPath as at 337.
-                Dim lst As String = AppHelpers.StringReplacer.Replace(CType(AppHelpers.MethodInvoker.InvokeGet(innerList, argsListNode, Nothing), ElementNode).FullPath, byt.ArrayOwner.Text, AppHelpers.ManifestDataHolder.GetString2(12799))
+                Dim lst As String = AppHelpers.StringReplacer.Replace(CType(AppHelpers.LateIndexReader.InvokeGet(innerList, argsListNode, Nothing), ElementNode).FullPath, byt.ArrayOwner.Text, AppHelpers.ManifestDataHolder.GetString2(12799))
                 byt.Rows = AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.GetTables(AppHelpers.AppSettings.ImportData), AppHelpers.ManifestDataHolder.GetString2(307736)), AppHelpers.FilterBuilder3.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(359714), AppHelpers.SessionState.ToStr(lst), AppHelpers.ManifestDataHolder.GetString2(12688)))
                 If byt.Rows.Length > AppHelpers.EnumLookup.GetInt(406324) Then
                     Dim listStart As unvell.ReoGrid.Cell
@@ -526,7 +526,7 @@ Partial Public Class ReoGridForm
                         listStart = AppHelpers.IndexedCellReader.GetCell(AppHelpers.SheetAccessor2.GetCells(AppHelpers.GridAccessor.GetWorksheet(ReoGridControl1)), AppHelpers.RowIndexer2.GetRow(byt.ArrayOwner.Cell), AppHelpers.CellColumnIndexReader.GetColumn(_anchorCell) + AppHelpers.EnumLookup.GetInt(406336))
                         listEnd = AppHelpers.IndexedCellReader.GetCell(AppHelpers.SheetAccessor2.GetCells(AppHelpers.GridAccessor.GetWorksheet(ReoGridControl1)), AppHelpers.RowIndexer2.GetRow(byt.ArrayOwner.Cell), AppHelpers.CellColumnIndexReader.GetColumn(_activeCell))
                     End If
-                    Dim listRange As ReferenceRange = AppHelpers.SpanRangeResolver.GetRange(AppHelpers.RangeFactory.GetRanges(AppHelpers.GridAccessor.GetWorksheet(ReoGridControl1)), AppHelpers.CellAddressor.GetAddress(listStart), AppHelpers.CellAddressor.GetAddress(listEnd))
+                    Dim listRange As ReferenceRange = AppHelpers.SpanRangeResolver.GetRange(AppHelpers.SheetRangesReader.GetRanges(AppHelpers.GridAccessor.GetWorksheet(ReoGridControl1)), AppHelpers.CellAddressor.GetAddress(listStart), AppHelpers.CellAddressor.GetAddress(listEnd))
                     Dim listCandidates As IEnumerable(Of unvell.ReoGrid.Cell) = Enumerable.Where(CType(AppHelpers.CellCollector.GetCells(listRange), IEnumerable(Of unvell.ReoGrid.Cell)), New Func(Of unvell.ReoGrid.Cell, Boolean)(AddressOf byt.MatchesListCell))
                     Dim listSelector As Func(Of unvell.ReoGrid.Cell, unvell.ReoGrid.Cell)
                     If CellSelectorCache.CellTransform38 IsNot Nothing Then
@@ -588,17 +588,17 @@ Partial Public Class ReoGridForm
             Dim tagRollParent As Object = AppHelpers.CellDataAccessor.GetTag(byt.ArrayOwner.Cell)
             Dim argsRollParent As Object() = New Object(AppHelpers.EnumLookup.GetInt(406412) - 1) {}
             argsRollParent(AppHelpers.EnumLookup.GetInt(406416)) = AppHelpers.EnumLookup.GetInt(406420)
-            Dim innerRollParent As Object = AppHelpers.MethodInvoker.InvokeGet(tagRollParent, argsRollParent, Nothing)
+            Dim innerRollParent As Object = AppHelpers.LateIndexReader.InvokeGet(tagRollParent, argsRollParent, Nothing)
             Dim argsRollParentNode As Object() = New Object(AppHelpers.EnumLookup.GetInt(406424) - 1) {}
             argsRollParentNode(AppHelpers.EnumLookup.GetInt(406428)) = AppHelpers.EnumLookup.GetInt(406432)
-            Dim rollParent As ElementNode = CType(AppHelpers.MethodInvoker.InvokeGet(innerRollParent, argsRollParentNode, Nothing), ElementNode)
+            Dim rollParent As ElementNode = CType(AppHelpers.LateIndexReader.InvokeGet(innerRollParent, argsRollParentNode, Nothing), ElementNode)
             Dim tagRollChild As Object = AppHelpers.CellDataAccessor.GetTag(byt.ArrayOwner.Cell)
             Dim argsRollChild As Object() = New Object(AppHelpers.EnumLookup.GetInt(406436) - 1) {}
             argsRollChild(AppHelpers.EnumLookup.GetInt(406440)) = AppHelpers.EnumLookup.GetInt(406444)
-            Dim innerRollChild As Object = AppHelpers.MethodInvoker.InvokeGet(tagRollChild, argsRollChild, Nothing)
+            Dim innerRollChild As Object = AppHelpers.LateIndexReader.InvokeGet(tagRollChild, argsRollChild, Nothing)
             Dim argsRollChildNode As Object() = New Object(AppHelpers.EnumLookup.GetInt(406448) - 1) {}
             argsRollChildNode(AppHelpers.EnumLookup.GetInt(406452)) = AppHelpers.EnumLookup.GetInt(406456)
-            SumChildValues(rollParent, CType(AppHelpers.MethodInvoker.InvokeGet(innerRollChild, argsRollChildNode, Nothing), ElementNode))
+            SumChildValues(rollParent, CType(AppHelpers.LateIndexReader.InvokeGet(innerRollChild, argsRollChildNode, Nothing), ElementNode))
             _isDirty = AppHelpers.EnumLookup.GetInt(406460) <> 0
         End If
     End Sub

@@ -45,7 +45,7 @@ Partial Public Class ReoGridForm
                     lastCell = App.AddressedCellReader.GetCell(App.SheetAccessor2.GetCells(App.GridAccessor.GetWorksheet(ReoGridControl1)), App.FilterBuilder.BuildFilter(endLetter, App.IndexFormatter.ToText(endRow)))
                 End If
 
-                Dim headerCells As Worksheet.CellCollection = App.CellCollector.GetCells(App.SpanRangeResolver.GetRange(App.RangeFactory.GetRanges(App.GridAccessor.GetWorksheet(ReoGridControl1)), App.CellAddressor.GetPosition(firstCell), App.CellAddressor.GetPosition(lastCell)))
+                Dim headerCells As Worksheet.CellCollection = App.CellCollector.GetCells(App.SpanRangeResolver.GetRange(App.SheetRangesReader.GetRanges(App.GridAccessor.GetWorksheet(ReoGridControl1)), App.CellAddressor.GetPosition(firstCell), App.CellAddressor.GetPosition(lastCell)))
 
                 ' Only header cells whose display text is not blank after trimming are counted.
                 ' This count is the divisor for the average below.

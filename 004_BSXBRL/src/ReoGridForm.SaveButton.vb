@@ -222,7 +222,7 @@ Partial Public Class ReoGridForm
                 ' a number. With start n and step s, the qualifying rows get n, n+s, n+2s and
                 ' so on.
                 Dim nextNumber As Integer = ManifestKeyHolder.GetInt(411500)
-                Dim position As CellPosition = CellPositionFactory.GetStartPosition(_selectedRange)
+                Dim position As CellPosition = RangeStartPositionReader.GetStartPosition(_selectedRange)
                 Dim firstRow = PositionRowReader.GetRow(position) + ManifestKeyHolder.GetInt(411504)
                 position = RangeCornerReader.GetEndPosition(_selectedRange)
                 Dim lastRow = PositionRowReader.GetRow(position) + ManifestKeyHolder.GetInt(411508)
@@ -253,7 +253,7 @@ Partial Public Class ReoGridForm
                 If App.StringComparer.CompareString(TextNormalizer.Normalize(_reportCode),
                           TextNormalizer.NormalizeKey(
                               ManifestDataHolder.GetString2(498653)), ManifestKeyHolder.GetInt(411528) <> 0) = 0 Then
-                    position = CellPositionFactory.GetStartPosition(_selectedRange)
+                    position = RangeStartPositionReader.GetStartPosition(_selectedRange)
                     Dim firstDataRow = PositionRowReader.GetRow(position) + ManifestKeyHolder.GetInt(411532)
                     position = RangeCornerReader.GetEndPosition(_selectedRange)
                     Dim lastDataRow = PositionRowReader.GetRow(position) + ManifestKeyHolder.GetInt(411536)
@@ -358,7 +358,7 @@ Partial Public Class ReoGridForm
                             ' cell.
                             For detailIndex As Integer = ManifestKeyHolder.GetInt(411584) To ListCounter.GetCount(
                                 CellDataAccessor.GetTag(sourceCell)) - ManifestKeyHolder.GetInt(411580)
-                                If StringMatcher.Contains(KeyConverter.ToKey(App.MethodInvoker.InvokeGet(CellDataAccessor.GetTag(sourceCell), New Object() {detailIndex}, Nothing)), ManifestDataHolder.GetString2(498974)) Then
+                                If StringMatcher.Contains(KeyConverter.ToKey(App.LateIndexReader.InvokeGet(CellDataAccessor.GetTag(sourceCell), New Object() {detailIndex}, Nothing)), ManifestDataHolder.GetString2(498974)) Then
                                     Dim sourceRow3 As DataRow = DataRowFactory.NewRow(SourceTable)
                                     RowValueWriter.SetRowValue(sourceRow3,
                                     ManifestDataHolder.GetString2(362122), ResolveElementNode(sourceCell).ElementName)
@@ -388,9 +388,9 @@ Partial Public Class ReoGridForm
                         ' reports it and abandons the save.
                         For partIndex As Integer = ManifestKeyHolder.GetInt(411604) To ListCounter.GetCount(
                             CellDataAccessor.GetTag(sourceCell)) - ManifestKeyHolder.GetInt(411600)
-                            If Not StringMatcher.Contains(KeyConverter.ToKey(App.MethodInvoker.InvokeGet(CellDataAccessor.GetTag(sourceCell), New Object() {partIndex}, Nothing)), ManifestDataHolder.GetString2(498974)) Then
+                            If Not StringMatcher.Contains(KeyConverter.ToKey(App.LateIndexReader.InvokeGet(CellDataAccessor.GetTag(sourceCell), New Object() {partIndex}, Nothing)), ManifestDataHolder.GetString2(498974)) Then
                                 Dim parts() As String = MemberInvoker2.InvokeSheetMember(
-                                                            App.MethodInvoker.InvokeGet(CellDataAccessor.GetTag(sourceCell), New Object() {partIndex}, Nothing), Nothing,
+                                                            App.LateIndexReader.InvokeGet(CellDataAccessor.GetTag(sourceCell), New Object() {partIndex}, Nothing), Nothing,
                                                             ManifestDataHolder.GetString2(59201), New Object() {
                                                                            New String() {
                                                                                ManifestDataHolder.GetString2(495188)},
@@ -440,7 +440,7 @@ Partial Public Class ReoGridForm
                             Dim answer As DialogResult = MessageService.ShowMessage(ManifestDataHolder.GetString2(499012),
                                                                            ManifestDataHolder.GetString2(99458))
 
-                            Dim comboFocused As Boolean = ComboValueReader2.Focus(ComboBox2)
+                            Dim comboFocused As Boolean = ControlFocuser.Focus(ComboBox2)
                             GoTo EnableSave
                         End If
                     End If
@@ -478,7 +478,7 @@ Partial Public Class ReoGridForm
                                                              Select d
                                                              ).ToList()
                         For Each flaggedCell As Cell In flaggedCells
-                            If NullChecker.IsEqual(GridCellDataReader.GetData(flaggedCell), ManifestDataHolder.GetString2(45514),
+                            If ConditionalEqualityChecker.IsEqual(GridCellDataReader.GetData(flaggedCell), ManifestDataHolder.GetString2(45514),
                                                ManifestKeyHolder.GetInt(411728) <> 0) Then
                                 Dim answer As DialogResult = MessageService.ShowMessage(ManifestDataHolder.GetString2(499070),
                                                                                ManifestDataHolder.GetString2(39993))
@@ -513,7 +513,7 @@ Partial Public Class ReoGridForm
                         ' The flag field records whether the element node taken from the
                         ' cell's data has no parent node. One constant is stored for a missing
                         ' parent, another otherwise.
-                        If DirectCast(App.MethodInvoker.InvokeGet(App.MethodInvoker.InvokeGet(CellDataAccessor.GetTag(resultCell), New Object() {ManifestKeyHolder.GetInt(411760)}, Nothing),
+                        If DirectCast(App.LateIndexReader.InvokeGet(App.LateIndexReader.InvokeGet(CellDataAccessor.GetTag(resultCell), New Object() {ManifestKeyHolder.GetInt(411760)}, Nothing),
                                                                   New Object() {ManifestKeyHolder.GetInt(411772)}, Nothing), ElementNode).ParentNode Is Nothing Then
                             RowValueWriter.SetRowValue(resultRow, ManifestDataHolder.GetString2(362086), ManifestKeyHolder.GetInt(411776))
                         Else
@@ -554,7 +554,7 @@ Partial Public Class ReoGridForm
                             ManifestDataHolder.GetString2(219197), SessionState.Clean(DirectCast(
                                   IndexedItemReader.GetItem(
                                     CellDataAccessor.GetTag(resultCell), detailIndex), CellDetails).CellRef))
-                            If DirectCast(App.MethodInvoker.InvokeGet(App.MethodInvoker.InvokeGet(CellDataAccessor.GetTag(resultCell), New Object() {ManifestKeyHolder.GetInt(411812)}, Nothing),
+                            If DirectCast(App.LateIndexReader.InvokeGet(App.LateIndexReader.InvokeGet(CellDataAccessor.GetTag(resultCell), New Object() {ManifestKeyHolder.GetInt(411812)}, Nothing),
                                                                       New Object() {ManifestKeyHolder.GetInt(411824)}, Nothing), ElementNode).ParentNode Is Nothing Then
                                 RowValueWriter.SetRowValue(resultRow2, ManifestDataHolder.GetString2(362086), ManifestKeyHolder.GetInt(411828))
                             Else
@@ -613,7 +613,7 @@ Partial Public Class ReoGridForm
                                                                                  ManifestDataHolder.GetString2(377285),
                                                                                  New Object() {}, Nothing, Nothing,
                                                                                  Nothing)
-                    ComMethodInvoker.InvokeSet(styleTarget, Nothing,
+                    LateComplexSetter.InvokeSet(styleTarget, Nothing,
                                          ManifestDataHolder.GetString2(497473),
                                          New Object() {
                                              AlertStyle.GetColor()

@@ -77,7 +77,7 @@ Partial Public Class ReoGridForm
                     End If
                     If App.AppSettings.EmptyText = "" Then
                         Dim r As MsgBoxResult = MsgBox(App.ManifestDataHolder.GetString2(265497), CType(App.EnumLookup.GetInt(413644), MsgBoxStyle), App.ManifestDataHolder.GetString2(99458))
-                        App.ItemRecorder.Clear(SelectedKeys)
+                        App.ListClearer.Clear(SelectedKeys)
                     End If
                 End If
             End If

@@ -79,7 +79,7 @@ Partial Public Class ReoGridForm
     End Function
 
     Private Function MatchesSelectedCompany(ByVal e As Cell) As Boolean
-        Return CommandTypeLookup.Lookup(IndexBoxer.ToText(ResolveElementNode(e).Id)) = DecimalPlaces
+        Return TextNumberParser.Lookup(IndexBoxer.ToText(ResolveElementNode(e).Id)) = DecimalPlaces
     End Function
 
 End Class

@@ -22,7 +22,7 @@ Partial Public Class ReoGridForm
             Dim year As Integer
             Dim columnLetter As String = ""
             Dim ds As DataSet = DataSetFactory.Create()
-            ItemRecorder.Clear(_collectedItems)
+            ListClearer.Clear(_collectedItems)
             Dim creditRows As List(Of Integer) = IntListFactory.CreateIntList()
             Dim debitRows As List(Of Integer) = IntListFactory.CreateIntList()
             Dim balanceRows As List(Of Integer) = IntListFactory.CreateIntList()
@@ -100,7 +100,7 @@ Partial Public Class ReoGridForm
                             ' A report row whose code has no entry in _cellMap gives no key
                             ' and is skipped by the check below.
                             Dim key As String = StringConverter.ToText(HashLookup.GetValue(_cellMap, ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(reportRow, ManifestDataHolder.GetString2(135666)))))
-                            position = CellPositionFactory.GetStart(_selectedRange)
+                            position = RangeStartPositionReader.GetStart(_selectedRange)
                             Dim firstRow As Integer = PositionRowReader.GetRow(position) + ManifestKeyHolder.GetInt(412164)
                             position = RangeCornerReader.GetEnd(_selectedRange)
                             ' The upper bound reaches past the last selected row by a
@@ -146,7 +146,7 @@ Partial Public Class ReoGridForm
                         Dim yearRows As DataRow() = RowSelector.SelectRows(TableLookup.GetTable(DataSetAccessor.GetTables(ds), ManifestDataHolder.GetString2(19943)), FilterBuilder3.BuildFilter(ManifestDataHolder.GetString2(494995), SessionState.ToStr(OperatorId), ManifestDataHolder.GetString2(12688)), ManifestDataHolder.GetString2(27591))
                         For Each reportRow As DataRow In yearRows
                             Dim key As String = StringConverter.ToText(HashLookup.GetValue(_cellMap, ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(reportRow, ManifestDataHolder.GetString2(135666)))))
-                            position = CellPositionFactory.GetStart(_selectedRange)
+                            position = RangeStartPositionReader.GetStart(_selectedRange)
                             Dim firstRow As Integer = PositionRowReader.GetRow(position) + ManifestKeyHolder.GetInt(412244)
                             position = RangeCornerReader.GetEnd(_selectedRange)
                             For rowNumber As Integer = firstRow To PositionRowReader.GetRow(position) + ManifestKeyHolder.GetInt(412248) Step ManifestKeyHolder.GetInt(412268)
@@ -174,7 +174,7 @@ Partial Public Class ReoGridForm
 
                 If ComboSelectedIndexReader.GetSelectedIndex(cmb_Year) = 0 Then
                     For itemIndex As Integer = ManifestKeyHolder.GetInt(412284) To KeyListCounter.Count(highlightedKeys) - ManifestKeyHolder.GetInt(412280) Step ManifestKeyHolder.GetInt(412304)
-                        position = CellPositionFactory.GetStart(_selectedRange)
+                        position = RangeStartPositionReader.GetStart(_selectedRange)
                         Dim firstRow As Integer = PositionRowReader.GetRow(position) + ManifestKeyHolder.GetInt(412288)
                         position = RangeCornerReader.GetEnd(_selectedRange)
                         ' Rows are scanned from the configured offset below the range start
@@ -215,7 +215,7 @@ Partial Public Class ReoGridForm
                     Next
                 ElseIf ComboSelectedIndexReader.GetSelectedIndex(cmb_Year) = ManifestKeyHolder.GetInt(412308) Then
                     For itemIndex As Integer = ManifestKeyHolder.GetInt(412316) To KeyListCounter.Count(editedKeys) - ManifestKeyHolder.GetInt(412312) Step ManifestKeyHolder.GetInt(412336)
-                        position = CellPositionFactory.GetStart(_selectedRange)
+                        position = RangeStartPositionReader.GetStart(_selectedRange)
                         Dim firstRow As Integer = PositionRowReader.GetRow(position) + ManifestKeyHolder.GetInt(412320)
                         position = RangeCornerReader.GetEnd(_selectedRange)
                         For rowNumber As Integer = firstRow To PositionRowReader.GetRow(position) Step ManifestKeyHolder.GetInt(412332)
@@ -253,7 +253,7 @@ Partial Public Class ReoGridForm
                     parts(ManifestKeyHolder.GetInt(412368)) = IndexBoxer.ToText(year)
                     _remoteServer.GetDataSet(AppSettings.ReportSubtitle, ArrayJoiner.JoinValues(parts), AppSettings.LastMessage, ds, ManifestDataHolder.GetString2(19943))
 
-                    position = CellPositionFactory.GetStart(_selectedRange)
+                    position = RangeStartPositionReader.GetStart(_selectedRange)
                     Dim firstRow As Integer = PositionRowReader.GetRow(position) + ManifestKeyHolder.GetInt(412372)
                     position = RangeCornerReader.GetEnd(_selectedRange)
                     For rowNumber As Integer = firstRow To PositionRowReader.GetRow(position) + ManifestKeyHolder.GetInt(412376) Step ManifestKeyHolder.GetInt(412456)
@@ -293,7 +293,7 @@ Partial Public Class ReoGridForm
                     parts(ManifestKeyHolder.GetInt(412488)) = IndexBoxer.ToText(year)
                     _remoteServer.GetDataSet(AppSettings.ReportSubtitle, ArrayJoiner.JoinValues(parts), AppSettings.LastMessage, ds, ManifestDataHolder.GetString2(19943))
 
-                    position = CellPositionFactory.GetStart(_selectedRange)
+                    position = RangeStartPositionReader.GetStart(_selectedRange)
                     Dim firstRow As Integer = PositionRowReader.GetRow(position) + ManifestKeyHolder.GetInt(412492)
                     position = RangeCornerReader.GetEnd(_selectedRange)
                     For rowNumber As Integer = firstRow To PositionRowReader.GetRow(position) + ManifestKeyHolder.GetInt(412496) Step ManifestKeyHolder.GetInt(412576)
@@ -477,7 +477,7 @@ Partial Public Class ReoGridForm
                         ' number before the second separator gives the row offset used in the
                         ' map key.
                         Dim suffix As String = StringSlicer.Substring(address, IndexFinder.IndexOf(address, ManifestDataHolder.GetString2(12799)) + ManifestKeyHolder.GetInt(412796))
-                        Dim offsetIndex As Integer = CodeConverter.ToInteger(StringReplacer2.Substring(address, ManifestKeyHolder.GetInt(412800), IndexFinder.IndexOf(address, ManifestDataHolder.GetString2(44174))))
+                        Dim offsetIndex As Integer = CodeConverter.ToInteger(SubstringExtractor.Substring(address, ManifestKeyHolder.GetInt(412800), IndexFinder.IndexOf(address, ManifestDataHolder.GetString2(44174))))
                         Dim mappedKey As String = StringConverter.ToText(HashLookup.GetValue(_cellMap, TextNormalizer.Normalize(suffix)))
                         ' Addresses whose suffix has no entry in _cellMap are ignored.
                         If mappedKey IsNot Nothing Then
@@ -513,7 +513,7 @@ Partial Public Class ReoGridForm
                         If ComboSelectedIndexReader.GetSelectedIndex(cmb_Year) = 0 Then
                             ' For each index, only the map key equal to this address member is
                             ' used; all other keys fall through.
-                            If NullChecker.IsEqual(MemberInvoker2.InvokeSheetMember(StringJoiner2.Join(secondAddress, setIndex), Nothing, ManifestDataHolder.GetString2(131201), New Object(ManifestKeyHolder.GetInt(412864) - 1) {}, Nothing, Nothing, Nothing), StringConverter2.AsString(mapKey), ManifestKeyHolder.GetInt(412868) <> 0) Then
+                            If ConditionalEqualityChecker.IsEqual(MemberInvoker2.InvokeSheetMember(StringJoiner2.Join(secondAddress, setIndex), Nothing, ManifestDataHolder.GetString2(131201), New Object(ManifestKeyHolder.GetInt(412864) - 1) {}, Nothing, Nothing, Nothing), StringConverter2.AsString(mapKey), ManifestKeyHolder.GetInt(412868) <> 0) Then
                                 Dim contentArgs As Object() = New Object(ManifestKeyHolder.GetInt(412872) - 1) {}
                                 contentArgs(ManifestKeyHolder.GetInt(412876)) = StringJoiner2.Join(firstAddress, setIndex)
                                 ' Empty cells are neither compared nor collected, so a blank
@@ -527,7 +527,7 @@ Partial Public Class ReoGridForm
                                         Dim cellStyle As Object = MemberInvoker2.InvokeSheetMember(MemberInvoker2.InvokeSheetMember(SheetAccessor2.GetCells(GridAccessor.GetCurrentWorksheet(ReoGridControl1)), Nothing, ManifestDataHolder.GetString2(334167), styleArgs, Nothing, Nothing, Nothing), Nothing, ManifestDataHolder.GetString2(377285), New Object(ManifestKeyHolder.GetInt(412908) - 1) {}, Nothing, Nothing, Nothing)
                                         Dim colorArgs As Object() = New Object(ManifestKeyHolder.GetInt(412912) - 1) {}
                                         colorArgs(ManifestKeyHolder.GetInt(412916)) = ColorFactory3.CreateDefault()
-                                        ComMethodInvoker.Invoke(cellStyle, Nothing, ManifestDataHolder.GetString2(497473), colorArgs, Nothing, Nothing, ManifestKeyHolder.GetInt(412920) <> 0, ManifestKeyHolder.GetInt(412924) <> 0)
+                                        LateComplexSetter.Invoke(cellStyle, Nothing, ManifestDataHolder.GetString2(497473), colorArgs, Nothing, Nothing, ManifestKeyHolder.GetInt(412920) <> 0, ManifestKeyHolder.GetInt(412924) <> 0)
                                         ' This Exit For leaves the map-key loop on a match and
                                         ' skips the Add below, so only differing values are
                                         ' collected.
@@ -541,7 +541,7 @@ Partial Public Class ReoGridForm
                         ElseIf ComboSelectedIndexReader.GetSelectedIndex(cmb_Year) = ManifestKeyHolder.GetInt(412928) Then
                             ' The second year tests firstAddress against the key and reads and
                             ' recolours cells in secondAddress.
-                            If NullChecker.IsEqual(MemberInvoker2.InvokeSheetMember(StringJoiner2.Join(firstAddress, setIndex), Nothing, ManifestDataHolder.GetString2(131201), New Object(ManifestKeyHolder.GetInt(412932) - 1) {}, Nothing, Nothing, Nothing), StringConverter2.AsString(mapKey), ManifestKeyHolder.GetInt(412936) <> 0) Then
+                            If ConditionalEqualityChecker.IsEqual(MemberInvoker2.InvokeSheetMember(StringJoiner2.Join(firstAddress, setIndex), Nothing, ManifestDataHolder.GetString2(131201), New Object(ManifestKeyHolder.GetInt(412932) - 1) {}, Nothing, Nothing, Nothing), StringConverter2.AsString(mapKey), ManifestKeyHolder.GetInt(412936) <> 0) Then
                                 Dim contentArgs As Object() = New Object(ManifestKeyHolder.GetInt(412940) - 1) {}
                                 contentArgs(ManifestKeyHolder.GetInt(412944)) = StringJoiner2.Join(secondAddress, setIndex)
                                 If App.StringComparer.CompareString(StringConverter2.AsString(SessionState.Clean(ValueUnwrapper.GetObject(MemberInvoker2.InvokeSheetMember(MemberInvoker2.InvokeSheetMember(SheetAccessor2.GetCells(GridAccessor.GetCurrentWorksheet(ReoGridControl1)), Nothing, ManifestDataHolder.GetString2(334167), contentArgs, Nothing, Nothing, Nothing), Nothing, ManifestDataHolder.GetString2(501448), New Object(ManifestKeyHolder.GetInt(412948) - 1) {}, Nothing, Nothing, Nothing)))), "", ManifestKeyHolder.GetInt(412952) <> 0) <> 0 Then
@@ -555,7 +555,7 @@ Partial Public Class ReoGridForm
                                         ' A matching cell in the second year is set to the
                                         ' auto colour, not the default colour.
                                         colorArgs(ManifestKeyHolder.GetInt(412984)) = SolidColorConverter.ToGraphicsColor(ArgbColorFactory.GetColour(_autoColour))
-                                        ComMethodInvoker.Invoke(cellStyle, Nothing, ManifestDataHolder.GetString2(497473), colorArgs, Nothing, Nothing, ManifestKeyHolder.GetInt(412988) <> 0, ManifestKeyHolder.GetInt(412992) <> 0)
+                                        LateComplexSetter.Invoke(cellStyle, Nothing, ManifestDataHolder.GetString2(497473), colorArgs, Nothing, Nothing, ManifestKeyHolder.GetInt(412988) <> 0, ManifestKeyHolder.GetInt(412992) <> 0)
                                         Exit For
                                     End If
                                     ' The differing cell in secondAddress is queued for the
@@ -591,7 +591,7 @@ Partial Public Class ReoGridForm
                     ' Every collected cell receives the alert colour, whichever mode or year
                     ' collected it.
                     colorArgs(ManifestKeyHolder.GetInt(413052)) = AlertStyle.GetColor()
-                    ComMethodInvoker.Invoke(cellStyle, Nothing, ManifestDataHolder.GetString2(497473), colorArgs, Nothing, Nothing, ManifestKeyHolder.GetInt(413056) <> 0, ManifestKeyHolder.GetInt(413060) <> 0)
+                    LateComplexSetter.Invoke(cellStyle, Nothing, ManifestDataHolder.GetString2(497473), colorArgs, Nothing, Nothing, ManifestKeyHolder.GetInt(413056) <> 0, ManifestKeyHolder.GetInt(413060) <> 0)
                 Next
                 result = ManifestKeyHolder.GetInt(413068) <> 0
             End If

@@ -30,7 +30,7 @@ Partial Public Class ReoGridForm
         ElseIf AppHelpers.IntConverter.ToInteger(_remoteServer.ExecuteNonQueryNew(AppHelpers.AppSettings.Connection, If(AppHelpers.FilterBuilder.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(512756), ReferenceCode), ""), AppHelpers.AppSettings.ConnectionStatus, Nothing)) > AppHelpers.EnumLookup.GetInt(416444) Or AppHelpers.StringComparer.CompareString(AppHelpers.StringConverter2.AsString(AppHelpers.AppSettings.ConnectionStatus), "", AppHelpers.EnumLookup.GetInt(416448) <> 0) = AppHelpers.EnumLookup.GetInt(416452) Then
             ' The selection text spans the worksheet from its start position to its end position,
             ' not the user's current selection.
-            Dim selectionText As String = BuildSelectionText(AppHelpers.PositionRangeResolver.CreateRange(AppHelpers.RangeFactory.GetStartPosition(AppHelpers.GridAccessor.GetWorksheet(ReoGridControl1)), AppHelpers.SheetSelectionRangeReader.GetEndPosition(AppHelpers.GridAccessor.GetWorksheet(ReoGridControl1))))
+            Dim selectionText As String = BuildSelectionText(AppHelpers.PositionRangeResolver.CreateRange(AppHelpers.SheetRangesReader.GetStartPosition(AppHelpers.GridAccessor.GetWorksheet(ReoGridControl1)), AppHelpers.SheetSelectionRangeReader.GetEndPosition(AppHelpers.GridAccessor.GetWorksheet(ReoGridControl1))))
             Dim ret As Integer = AppHelpers.IntConverter.ToInteger(_remoteServer.ExecuteNonQueryNew(AppHelpers.AppSettings.Connection, AppHelpers.FilterBuilder2.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(140433), AppHelpers.SessionState.ToStr(selectionText), AppHelpers.ManifestDataHolder.GetString2(21329), AppHelpers.IndexFormatter.ToText(yearIndex)), AppHelpers.AppSettings.ConnectionStatus, Nothing))
         Else
             Dim x As MsgBoxResult = AppHelpers.MessageBoxHelper.Show(AppHelpers.AppSettings.ConnectionStatus, CType(AppHelpers.EnumLookup.GetInt(416456), MsgBoxStyle), Nothing)
@@ -71,7 +71,7 @@ Partial Public Class ReoGridForm
                 Dim x As MsgBoxResult = AppHelpers.MessageBoxHelper.Show(AppHelpers.AppSettings.ConnectionStatus, CType(AppHelpers.EnumLookup.GetInt(416492), MsgBoxStyle), Nothing)
             End If
         ElseIf AppHelpers.IntConverter.ToInteger(_remoteServer.ExecuteNonQueryNew(AppHelpers.AppSettings.Connection, AppHelpers.FilterBuilder2.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(512756), ReferenceCode, AppHelpers.ManifestDataHolder.GetString2(512809), AppHelpers.IndexFormatter.ToText(yearIndex)), AppHelpers.AppSettings.ConnectionStatus, Nothing)) > AppHelpers.EnumLookup.GetInt(416496) Or AppHelpers.StringComparer.CompareString(AppHelpers.StringConverter2.AsString(AppHelpers.AppSettings.ConnectionStatus), "", AppHelpers.EnumLookup.GetInt(416500) <> 0) = AppHelpers.EnumLookup.GetInt(416504) Then
-            Dim selectionText As String = BuildSelectionText(AppHelpers.PositionRangeResolver.CreateRange(AppHelpers.RangeFactory.GetStartPosition(AppHelpers.GridAccessor.GetWorksheet(ReoGridControl1)), AppHelpers.SheetSelectionRangeReader.GetEndPosition(AppHelpers.GridAccessor.GetWorksheet(ReoGridControl1))))
+            Dim selectionText As String = BuildSelectionText(AppHelpers.PositionRangeResolver.CreateRange(AppHelpers.SheetRangesReader.GetStartPosition(AppHelpers.GridAccessor.GetWorksheet(ReoGridControl1)), AppHelpers.SheetSelectionRangeReader.GetEndPosition(AppHelpers.GridAccessor.GetWorksheet(ReoGridControl1))))
             Dim ret As Integer = AppHelpers.IntConverter.ToInteger(_remoteServer.ExecuteNonQueryNew(AppHelpers.AppSettings.Connection, AppHelpers.FilterBuilder2.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(140433), AppHelpers.SessionState.ToStr(selectionText), AppHelpers.ManifestDataHolder.GetString2(21329), AppHelpers.IndexFormatter.ToText(yearIndex)), AppHelpers.AppSettings.ConnectionStatus, Nothing))
         Else
             Dim x As MsgBoxResult = AppHelpers.MessageBoxHelper.Show(AppHelpers.AppSettings.ConnectionStatus, CType(AppHelpers.EnumLookup.GetInt(416508), MsgBoxStyle), Nothing)
@@ -90,8 +90,8 @@ Partial Public Class ReoGridForm
         Try
             ' Both lists are cleared on each load, so cached items and selected keys never carry
             ' over from a previous load.
-            AppHelpers.ItemRecorder.Clear(_cachedItems)
-            AppHelpers.ItemRecorder.Clear(SelectedKeys)
+            AppHelpers.ListClearer.Clear(_cachedItems)
+            AppHelpers.ListClearer.Clear(SelectedKeys)
             _filterItems = AppHelpers.ListFactory.CreateStyle()
             Dim index1 As Integer = AppHelpers.ListIndexer.Add(_filterItems, AppHelpers.ManifestDataHolder.GetString2(126669))
             Dim index2 As Integer = AppHelpers.ListIndexer.Add(_filterItems, AppHelpers.ManifestDataHolder.GetString2(126992))
@@ -111,18 +111,18 @@ Partial Public Class ReoGridForm
             Dim indexSet As Boolean = False
             If AppHelpers.StringComparer.CompareString(AppHelpers.AppSettings.OutputFolder, AppHelpers.ManifestDataHolder.GetString2(77933), AppHelpers.EnumLookup.GetInt(416528) <> 0) = 0 Then
                 If AppHelpers.ControlStateChecker.HasSelection(cmb_Year) Then
-                    AppHelpers.ComboRefresher.SetIndex(cmb_Year, AppHelpers.EnumLookup.GetInt(416532))
+                    AppHelpers.ComboIndexSelector.SetIndex(cmb_Year, AppHelpers.EnumLookup.GetInt(416532))
                     indexSet = True
                 End If
             ElseIf AppHelpers.StringComparer.CompareString(AppHelpers.AppSettings.OutputFolder, AppHelpers.ManifestDataHolder.GetString2(80673), AppHelpers.EnumLookup.GetInt(416536) <> 0) = 0 Then
                 If AppHelpers.ControlStateChecker.HasSelection(cmb_Year) And AppHelpers.ItemCountReader.Count(AppHelpers.ComboItemsProvider.GetItems(cmb_Year)) > AppHelpers.EnumLookup.GetInt(416540) Then
-                    AppHelpers.ComboRefresher.SetIndex(cmb_Year, AppHelpers.EnumLookup.GetInt(416544))
+                    AppHelpers.ComboIndexSelector.SetIndex(cmb_Year, AppHelpers.EnumLookup.GetInt(416544))
                     indexSet = True
                 End If
             End If
             If Not indexSet Then
                 If AppHelpers.ItemCountReader.Count(AppHelpers.ComboItemsProvider.GetItems(cmb_Year)) > AppHelpers.EnumLookup.GetInt(416548) Then
-                    AppHelpers.ComboRefresher.SetIndex(cmb_Year, AppHelpers.EnumLookup.GetInt(416552))
+                    AppHelpers.ComboIndexSelector.SetIndex(cmb_Year, AppHelpers.EnumLookup.GetInt(416552))
                 End If
             End If
 
@@ -159,7 +159,7 @@ Partial Public Class ReoGridForm
                     AppHelpers.ButtonTextSetter.SetText(Button5, AppHelpers.ManifestDataHolder.GetString2(513274))
                     AppHelpers.VisibilitySetter.SetVisible(Button5, AppHelpers.EnumLookup.GetInt(416616) <> 0)
                 ElseIf AppHelpers.StringComparer.CompareString(AppHelpers.TextNormalizer.Normalize(_reportCode), AppHelpers.TextNormalizer.NormalizeKey(AppHelpers.ManifestDataHolder.GetString2(127061)), AppHelpers.EnumLookup.GetInt(416620) <> 0) = 0 Then
-                    AppHelpers.ExcelCleanup.Refresh(Button5)
+                    AppHelpers.ControlRepaintHelper.Refresh(Button5)
                     AppHelpers.VisibilitySetter.SetVisible(Button5, AppHelpers.EnumLookup.GetInt(416624) <> 0)
                 Else
                     AppHelpers.ControlRefresher2.Refresh(Button5)

@@ -20,12 +20,12 @@ Partial Public Class ReoGridForm
             SessionState.BeginTrace(GetInt(403348), GetInt(403352))
             ' Creates a new MDI form when none exists or the guard rejects the current one;
             ' otherwise only reads from the existing one.
-            If FormRegistry.MdiForm Is Nothing OrElse Not TaggingGuard.IsAvailable(FormRegistry.MdiForm) Then
+            If FormRegistry.MdiForm Is Nothing OrElse Not FormShownChecker.IsAvailable(FormRegistry.MdiForm) Then
                 FormRegistry.MdiForm = New frm_MDI()
                 WindowStateSetter.Apply(FormRegistry.MdiForm, CType(GetInt(403356), FormWindowState))
                 FormDisplayer.Apply(FormRegistry.MdiForm)
             Else
-                Dim lv As Boolean = ComboValueReader2.Focus(FormRegistry.MdiForm)
+                Dim lv As Boolean = ControlFocuser.Focus(FormRegistry.MdiForm)
             End If
         End If
         _isDirty2 = GetInt(403360) <> 0
@@ -37,7 +37,7 @@ Partial Public Class ReoGridForm
         LabelTextSetter.SetText(lbl_Monetory, FilterBuilder3.BuildFilter(GetString2(490305), unit, GetString2(368099)))
         ApplyColourScheme()
         Try
-            ComboBinder.Clear(ComboItemsProvider.GetItems(cmb_Year))
+            ComboItemsClearer.Clear(ComboItemsProvider.GetItems(cmb_Year))
             VisibilitySetter.Apply(GroupBox1, GetInt(403376) <> 0)
             VisibilitySetter.Apply(ComboBox2, GetInt(403380) <> 0)
             VisibilitySetter.Apply(Button1, GetInt(403384) <> 0)
@@ -98,7 +98,7 @@ Partial Public Class ReoGridForm
                 ' and report. If there is no such row, the unit itself is selected.
                 If CompareString(unit, GetString2(78515), GetInt(403464) <> 0) <> 0 Then
                     VisibilitySetter.Apply(cmb_Round, GetInt(403468) <> 0)
-                    ComboBinder.Clear(ComboItemsProvider.GetItems(cmb_Round))
+                    ComboItemsClearer.Clear(ComboItemsProvider.GetItems(cmb_Round))
                     Dim def_round As Integer = CodeIndexer.Add(ComboItemsProvider.GetItems(cmb_Round), GetString2(78515))
                     Dim round As Integer = CodeIndexer.Add(ComboItemsProvider.GetItems(cmb_Round), unit)
                     Dim templateTable As DataTable = TableLookup.GetTable(DataSetAccessor.GetTables(AppSettings.ImportData), GetString2(12130))
@@ -117,7 +117,7 @@ Partial Public Class ReoGridForm
                         ComboTextAssigner.Apply(cmb_Round, unit)
                     End If
                 Else
-                    ComboBinder.Clear(ComboItemsProvider.GetItems(cmb_Round))
+                    ComboItemsClearer.Clear(ComboItemsProvider.GetItems(cmb_Round))
                     Dim def_round As Integer = CodeIndexer.Add(ComboItemsProvider.GetItems(cmb_Round), GetString2(78515))
                     VisibilitySetter.Apply(cmb_Round, GetInt(403504) <> 0)
                     ComboTextAssigner.Apply(cmb_Round, GetString2(78515))
@@ -243,15 +243,15 @@ Partial Public Class ReoGridForm
 
                 ' Each styling call below rebuilds the same range from firstCell and lastCell.
                 ' If one address changes, all of them must change.
-                RangeMerger.Apply(SpanRangeResolver.GetRange(RangeFactory.GetRanges(GridAccessor.GetSheet(ReoGridControl1)), CellAddressor.GetAddress(firstCell), CellAddressor.GetAddress(lastCell)))
-                RangeDataSetter.SetValue(AddressRangeResolver.GetItem(RangeFactory.GetRanges(GridAccessor.GetSheet(ReoGridControl1)), GetString2(43747)), _reportCode)
-                StyleBoldSetter.Apply(RangeStyleGetter.GetStyle(SpanRangeResolver.GetRange(RangeFactory.GetRanges(GridAccessor.GetSheet(ReoGridControl1)), CellAddressor.GetAddress(firstCell), CellAddressor.GetAddress(lastCell))), GetInt(403672) <> 0)
-                StyleTextWrapSetter.Apply(RangeStyleGetter.GetStyle(SpanRangeResolver.GetRange(RangeFactory.GetRanges(GridAccessor.GetSheet(ReoGridControl1)), CellAddressor.GetAddress(firstCell), CellAddressor.GetAddress(lastCell))), CType(GetInt(403676), TextWrapMode))
-                AlignmentSetter.Apply(RangeStyleGetter.GetStyle(SpanRangeResolver.GetRange(RangeFactory.GetRanges(GridAccessor.GetSheet(ReoGridControl1)), CellAddressor.GetAddress(firstCell), CellAddressor.GetAddress(lastCell))), CType(GetInt(403680), ReoGridHorAlign))
-                RangeVerticalAligner.Apply(RangeStyleGetter.GetStyle(SpanRangeResolver.GetRange(RangeFactory.GetRanges(GridAccessor.GetSheet(ReoGridControl1)), CellAddressor.GetAddress(firstCell), CellAddressor.GetAddress(lastCell))), CType(GetInt(403684), ReoGridVerAlign))
-                FontSizeSetter.Apply(RangeStyleGetter.GetStyle(SpanRangeResolver.GetRange(RangeFactory.GetRanges(GridAccessor.GetSheet(ReoGridControl1)), CellAddressor.GetAddress(firstCell), CellAddressor.GetAddress(lastCell))), DecodeFloat(403688))
-                ColorSetter.Apply(RangeStyleGetter.GetStyle(SpanRangeResolver.GetRange(RangeFactory.GetRanges(GridAccessor.GetSheet(ReoGridControl1)), CellAddressor.GetAddress(firstCell), CellAddressor.GetAddress(lastCell))), _borderColor)
-                RangeMergeSetter.Apply(SpanRangeResolver.GetRange(RangeFactory.GetRanges(GridAccessor.GetSheet(ReoGridControl1)), CellAddressor.GetAddress(firstCell), CellAddressor.GetAddress(lastCell)), GetInt(403692) <> 0)
+                RangeMerger.Apply(SpanRangeResolver.GetRange(SheetRangesReader.GetRanges(GridAccessor.GetSheet(ReoGridControl1)), CellAddressor.GetAddress(firstCell), CellAddressor.GetAddress(lastCell)))
+                RangeDataSetter.SetValue(AddressRangeResolver.GetItem(SheetRangesReader.GetRanges(GridAccessor.GetSheet(ReoGridControl1)), GetString2(43747)), _reportCode)
+                StyleBoldSetter.Apply(RangeStyleGetter.GetStyle(SpanRangeResolver.GetRange(SheetRangesReader.GetRanges(GridAccessor.GetSheet(ReoGridControl1)), CellAddressor.GetAddress(firstCell), CellAddressor.GetAddress(lastCell))), GetInt(403672) <> 0)
+                StyleTextWrapSetter.Apply(RangeStyleGetter.GetStyle(SpanRangeResolver.GetRange(SheetRangesReader.GetRanges(GridAccessor.GetSheet(ReoGridControl1)), CellAddressor.GetAddress(firstCell), CellAddressor.GetAddress(lastCell))), CType(GetInt(403676), TextWrapMode))
+                AlignmentSetter.Apply(RangeStyleGetter.GetStyle(SpanRangeResolver.GetRange(SheetRangesReader.GetRanges(GridAccessor.GetSheet(ReoGridControl1)), CellAddressor.GetAddress(firstCell), CellAddressor.GetAddress(lastCell))), CType(GetInt(403680), ReoGridHorAlign))
+                RangeVerticalAligner.Apply(RangeStyleGetter.GetStyle(SpanRangeResolver.GetRange(SheetRangesReader.GetRanges(GridAccessor.GetSheet(ReoGridControl1)), CellAddressor.GetAddress(firstCell), CellAddressor.GetAddress(lastCell))), CType(GetInt(403684), ReoGridVerAlign))
+                FontSizeSetter.Apply(RangeStyleGetter.GetStyle(SpanRangeResolver.GetRange(SheetRangesReader.GetRanges(GridAccessor.GetSheet(ReoGridControl1)), CellAddressor.GetAddress(firstCell), CellAddressor.GetAddress(lastCell))), DecodeFloat(403688))
+                ColorSetter.Apply(RangeStyleGetter.GetStyle(SpanRangeResolver.GetRange(SheetRangesReader.GetRanges(GridAccessor.GetSheet(ReoGridControl1)), CellAddressor.GetAddress(firstCell), CellAddressor.GetAddress(lastCell))), _borderColor)
+                RangeMergeSetter.Apply(SpanRangeResolver.GetRange(SheetRangesReader.GetRanges(GridAccessor.GetSheet(ReoGridControl1)), CellAddressor.GetAddress(firstCell), CellAddressor.GetAddress(lastCell)), GetInt(403692) <> 0)
                 GridCellSelector.Apply(GridAccessor.GetSheet(ReoGridControl1), _currentRow2, GetInt(403696))
 
                 If CompareString(AppSettings.EmptyText, "", GetInt(403700) <> 0) = 0 Then
@@ -290,7 +290,7 @@ Partial Public Class ReoGridForm
 
                 AlignColumnHeaders()
                 RowCountSetter.Apply(GridAccessor.GetSheet(ReoGridControl1), _currentColumn)
-                RangeDataSetter.SetValue(AddressRangeResolver.GetItem(RangeFactory.GetRanges(GridAccessor.GetSheet(ReoGridControl1)), GetString2(43747)), GetString2(490951))
+                RangeDataSetter.SetValue(AddressRangeResolver.GetItem(SheetRangesReader.GetRanges(GridAccessor.GetSheet(ReoGridControl1)), GetString2(43747)), GetString2(490951))
                 ' Placeholder node for the header cell. It has no parent, no path and an empty
                 ' child list, so code reading the cell tag still finds a node.
                 Dim chldSL As New ElementNode

@@ -13,7 +13,7 @@ Partial Public Class ReoGridForm
     Private Sub LoadTables()
 
 
-        ResultTable = App.ConnectionFactory.CreateTable()
+        ResultTable = App.DataTableFactory.CreateTable()
 
         ' Every ResultTable column takes its name and type from a key lookup; the first seven keys
         ' match SourceTable's, so those columns carry the same names in both tables.
@@ -30,9 +30,9 @@ Partial Public Class ReoGridForm
 
 
 
-        App.TableRefresher.AcceptChanges(ResultTable)
+        App.TableChangesAccepter.AcceptChanges(ResultTable)
 
-        SourceTable = App.ConnectionFactory.CreateTable()
+        SourceTable = App.DataTableFactory.CreateTable()
 
         ' These columns reuse ResultTable's name and type keys one-for-one, so values can be
         ' copied column by column between the two tables.
@@ -43,10 +43,10 @@ Partial Public Class ReoGridForm
         Dim dcRoleDetail As DataColumn = App.ColumnFactory.AddColumn(App.SchemaReader.GetColumns(SourceTable), App.ManifestDataHolder.GetString2(28060), App.TypeResolver2.ResolveType(App.ManifestDataHolder.GetString2(12530)))
         Dim dcSCDetail As DataColumn = App.ColumnFactory.AddColumn(App.SchemaReader.GetColumns(SourceTable), App.ManifestDataHolder.GetString2(21383), App.TypeResolver2.ResolveType(App.ManifestDataHolder.GetString2(12530)))
         Dim dcaddDetail As DataColumn = App.ColumnFactory.AddColumn(App.SchemaReader.GetColumns(SourceTable), App.ManifestDataHolder.GetString2(45848), App.TypeResolver2.ResolveType(App.ManifestDataHolder.GetString2(76066)))
-        App.TableRefresher.AcceptChanges(SourceTable)
+        App.TableChangesAccepter.AcceptChanges(SourceTable)
 
 
-        DetailTable = App.ConnectionFactory.CreateTable()
+        DetailTable = App.DataTableFactory.CreateTable()
         ' DetailTable shares only this one column name key with the other two tables.
         Dim dcDetCik As DataColumn = App.ColumnFactory.AddColumn(App.SchemaReader.GetColumns(DetailTable), App.ManifestDataHolder.GetString2(135666), App.TypeResolver2.ResolveType(App.ManifestDataHolder.GetString2(12530)))
         Dim dcDetA As DataColumn = App.ColumnFactory.AddColumn(App.SchemaReader.GetColumns(DetailTable), App.ManifestDataHolder.GetString2(42269), App.TypeResolver2.ResolveType(App.ManifestDataHolder.GetString2(12530)))
@@ -55,7 +55,7 @@ Partial Public Class ReoGridForm
         Dim dcDetD As DataColumn = App.ColumnFactory.AddColumn(App.SchemaReader.GetColumns(DetailTable), App.ManifestDataHolder.GetString2(140600), App.TypeResolver2.ResolveType(App.ManifestDataHolder.GetString2(76066)))
         Dim dcDetE As DataColumn = App.ColumnFactory.AddColumn(App.SchemaReader.GetColumns(DetailTable), App.ManifestDataHolder.GetString2(140650), App.TypeResolver2.ResolveType(App.ManifestDataHolder.GetString2(76066)))
         Dim dcDetF As DataColumn = App.ColumnFactory.AddColumn(App.SchemaReader.GetColumns(DetailTable), App.ManifestDataHolder.GetString2(42294), App.TypeResolver2.ResolveType(App.ManifestDataHolder.GetString2(12530)))
-        App.TableRefresher.AcceptChanges(DetailTable)
+        App.TableChangesAccepter.AcceptChanges(DetailTable)
     End Sub
     ''' <summary>
     ''' Closes the form, first asking what to do when HasChanges is set.
@@ -141,18 +141,18 @@ Partial Public Class ReoGridForm
                 Dim cEnd As Cell = App.AddressedCellReader.GetCell(App.SheetAccessor2.GetCells(App.GridAccessor.CurrentWorksheet(ReoGridControl1)), sRowEnd)
                 ' Only cells in the span that are currently selected are merged; unselected cells
                 ' in between are left alone.
-                Dim dvCell = App.CellCollector.ToCells(App.SpanRangeResolver.GetRange(App.RangeFactory.GetRanges(App.GridAccessor.CurrentWorksheet(ReoGridControl1)), App.CellAddressor.GetPosition(cBegin), App.CellAddressor.GetPosition(cEnd))).Where(Function(rp) rp.Selected).Select(Function(rn) rn).ToList()
+                Dim dvCell = App.CellCollector.ToCells(App.SpanRangeResolver.GetRange(App.SheetRangesReader.GetRanges(App.GridAccessor.CurrentWorksheet(ReoGridControl1)), App.CellAddressor.GetPosition(cBegin), App.CellAddressor.GetPosition(cEnd))).Where(Function(rp) rp.Selected).Select(Function(rn) rn).ToList()
 
                 ' Merging runs only when the selected count is at most the width; with more
                 ' selected cells nothing is merged and div is not touched.
                 If App.ListCounter3.Count(dvCell) < intNumberColumn Then
                     For iChild As Integer = App.ManifestKeyHolder.GetInt(413976) To App.ListCounter3.Count(dvCell) - App.ManifestKeyHolder.GetInt(413972) Step App.ManifestKeyHolder.GetInt(413988)
-                        App.RangeMergeSetter.SetMerge(App.PositionRangeResolver.GetRangeAt(App.RangeFactory.GetRanges(App.GridAccessor.CurrentWorksheet(ReoGridControl1)), App.CellLocationReader.GetAddress(App.CellListReader.ItemAt(dvCell, iChild))), App.ManifestKeyHolder.GetInt(413980) <> 0)
+                        App.RangeMergeSetter.SetMerge(App.PositionRangeResolver.GetRangeAt(App.SheetRangesReader.GetRanges(App.GridAccessor.CurrentWorksheet(ReoGridControl1)), App.CellLocationReader.GetAddress(App.CellListReader.ItemAt(dvCell, iChild))), App.ManifestKeyHolder.GetInt(413980) <> 0)
                         div = App.ManifestKeyHolder.GetInt(413984) <> 0
                     Next
                 ElseIf App.ListCounter3.Count(dvCell) = intNumberColumn Then
                     For iChild As Integer = App.ManifestKeyHolder.GetInt(413996) To App.ListCounter3.Count(dvCell) - App.ManifestKeyHolder.GetInt(413992) Step App.ManifestKeyHolder.GetInt(414008)
-                        App.RangeMergeSetter.SetMerge(App.PositionRangeResolver.GetRangeAt(App.RangeFactory.GetRanges(App.GridAccessor.CurrentWorksheet(ReoGridControl1)), App.CellLocationReader.GetAddress(App.CellListReader.ItemAt(dvCell, iChild))), App.ManifestKeyHolder.GetInt(414000) <> 0)
+                        App.RangeMergeSetter.SetMerge(App.PositionRangeResolver.GetRangeAt(App.SheetRangesReader.GetRanges(App.GridAccessor.CurrentWorksheet(ReoGridControl1)), App.CellLocationReader.GetAddress(App.CellListReader.ItemAt(dvCell, iChild))), App.ManifestKeyHolder.GetInt(414000) <> 0)
                         div = App.ManifestKeyHolder.GetInt(414004) <> 0
                     Next
                 End If
@@ -160,7 +160,7 @@ Partial Public Class ReoGridForm
                 ' nothing.
                 If div Then
 
-                    Dim rgeRow = App.CellCollector.ToCells(App.SpanRangeResolver.GetRange(App.RangeFactory.GetRanges(App.GridAccessor.CurrentWorksheet(ReoGridControl1)), App.CellAddressor.GetPosition(cBegin), App.CellAddressor.GetPosition(cEnd)))
+                    Dim rgeRow = App.CellCollector.ToCells(App.SpanRangeResolver.GetRange(App.SheetRangesReader.GetRanges(App.GridAccessor.CurrentWorksheet(ReoGridControl1)), App.CellAddressor.GetPosition(cBegin), App.CellAddressor.GetPosition(cEnd)))
 
                     Dim spCellRow = rgeRow.Where(Function(rp) rp.Selected).Select(Function(rn) rn).ToList()
 
@@ -173,11 +173,11 @@ Partial Public Class ReoGridForm
                         Dim cellData As Object = App.CellDataAccessor.GetData(App.CellListReader.ItemAt(spCellRow, App.ManifestKeyHolder.GetInt(414016)))
                         Dim args1 As Object() = New Object(App.ManifestKeyHolder.GetInt(414020) - 1) {}
                         args1(App.ManifestKeyHolder.GetInt(414024)) = App.ManifestKeyHolder.GetInt(414028)
-                        Dim nodeData As Object = App.MethodInvoker.InvokeGet(cellData, args1, Nothing)
+                        Dim nodeData As Object = App.LateIndexReader.InvokeGet(cellData, args1, Nothing)
                         Dim args2 As Object() = New Object(App.ManifestKeyHolder.GetInt(414032) - 1) {}
                         args2(App.ManifestKeyHolder.GetInt(414036)) = App.ManifestKeyHolder.GetInt(414040)
 
-                        Dim el As ElementNode = CType(App.MethodInvoker.InvokeGet(nodeData, args2, Nothing), ElementNode)
+                        Dim el As ElementNode = CType(App.LateIndexReader.InvokeGet(nodeData, args2, Nothing), ElementNode)
                         Dim msg As String = App.FilterBuilder3.BuildFilter(msgEx, el.ElementName, App.ManifestDataHolder.GetString2(3022))
 
                         Dim ms As DialogResult = App.MessageService.ShowMessage(msg, App.ManifestDataHolder.GetString2(99458))
@@ -191,7 +191,7 @@ Partial Public Class ReoGridForm
 
             Dim sRow As Char = App.CharConverter.ToChar(App.ManifestKeyHolder.GetInt(414052) + intNumberColumn)
             Dim sRowText As String = App.CharToString.FromChar(sRow)
-            Dim startPos As CellPosition = App.CellPositionFactory.GetStartPosition(_selectedRange)
+            Dim startPos As CellPosition = App.RangeStartPositionReader.GetStartPosition(_selectedRange)
 
             ' The span starts at the selection's start row plus a fixed offset, not at irow, which
             ' this path ignores.
@@ -207,7 +207,7 @@ Partial Public Class ReoGridForm
             Dim _begin As Cell = App.AddressedCellReader.GetCell(App.SheetAccessor2.GetCells(App.GridAccessor.CurrentWorksheet(ReoGridControl1)), sBegin)
             Dim _end As Cell = App.AddressedCellReader.GetCell(App.SheetAccessor2.GetCells(App.GridAccessor.CurrentWorksheet(ReoGridControl1)), sEnd)
 
-            Dim listCell = App.CellCollector.ToCells(App.SpanRangeResolver.GetRange(App.RangeFactory.GetRanges(App.GridAccessor.CurrentWorksheet(ReoGridControl1)), App.CellAddressor.GetPosition(_begin), App.CellAddressor.GetPosition(_end)))
+            Dim listCell = App.CellCollector.ToCells(App.SpanRangeResolver.GetRange(App.SheetRangesReader.GetRanges(App.GridAccessor.CurrentWorksheet(ReoGridControl1)), App.CellAddressor.GetPosition(_begin), App.CellAddressor.GetPosition(_end)))
 
             Dim rngRow = listCell.Where(Function(rp) rp.Selected).Select(Function(rn) rn).ToList()
 
@@ -215,18 +215,18 @@ Partial Public Class ReoGridForm
             ' width.
             If App.ListCounter3.Count(rngRow) < intNumberColumn Then
                 For iChild As Integer = App.ManifestKeyHolder.GetInt(414068) To App.ListCounter3.Count(rngRow) - App.ManifestKeyHolder.GetInt(414064) Step App.ManifestKeyHolder.GetInt(414080)
-                    App.RangeMergeSetter.SetMerge(App.PositionRangeResolver.GetRangeAt(App.RangeFactory.GetRanges(App.GridAccessor.CurrentWorksheet(ReoGridControl1)), App.CellLocationReader.GetAddress(App.CellListReader.ItemAt(rngRow, iChild))), App.ManifestKeyHolder.GetInt(414072) <> 0)
+                    App.RangeMergeSetter.SetMerge(App.PositionRangeResolver.GetRangeAt(App.SheetRangesReader.GetRanges(App.GridAccessor.CurrentWorksheet(ReoGridControl1)), App.CellLocationReader.GetAddress(App.CellListReader.ItemAt(rngRow, iChild))), App.ManifestKeyHolder.GetInt(414072) <> 0)
                     div = App.ManifestKeyHolder.GetInt(414076) <> 0
                 Next
             ElseIf App.ListCounter3.Count(rngRow) = intNumberColumn Then
                 For iChild As Integer = App.ManifestKeyHolder.GetInt(414088) To App.ListCounter3.Count(rngRow) - App.ManifestKeyHolder.GetInt(414084) Step App.ManifestKeyHolder.GetInt(414100)
-                    App.RangeMergeSetter.SetMerge(App.PositionRangeResolver.GetRangeAt(App.RangeFactory.GetRanges(App.GridAccessor.CurrentWorksheet(ReoGridControl1)), App.CellLocationReader.GetAddress(App.CellListReader.ItemAt(rngRow, iChild))), App.ManifestKeyHolder.GetInt(414092) <> 0)
+                    App.RangeMergeSetter.SetMerge(App.PositionRangeResolver.GetRangeAt(App.SheetRangesReader.GetRanges(App.GridAccessor.CurrentWorksheet(ReoGridControl1)), App.CellLocationReader.GetAddress(App.CellListReader.ItemAt(rngRow, iChild))), App.ManifestKeyHolder.GetInt(414092) <> 0)
                     div = App.ManifestKeyHolder.GetInt(414096) <> 0
                 Next
             End If
             If div Then
 
-                Dim rgeRow = App.CellCollector.ToCells(App.SpanRangeResolver.GetRange(App.RangeFactory.GetRanges(App.GridAccessor.CurrentWorksheet(ReoGridControl1)), App.CellAddressor.GetPosition(_begin), App.CellAddressor.GetPosition(_end)))
+                Dim rgeRow = App.CellCollector.ToCells(App.SpanRangeResolver.GetRange(App.SheetRangesReader.GetRanges(App.GridAccessor.CurrentWorksheet(ReoGridControl1)), App.CellAddressor.GetPosition(_begin), App.CellAddressor.GetPosition(_end)))
                 Dim spCellRow = rgeRow.Where(Function(rp) rp.Selected).Select(Function(rn) rn).ToList()
 
                 ' As above, only an empty strscope produces the message.
@@ -235,11 +235,11 @@ Partial Public Class ReoGridForm
                     Dim cellData As Object = App.CellDataAccessor.GetData(App.CellListReader.ItemAt(spCellRow, App.ManifestKeyHolder.GetInt(414108)))
                     Dim args1 As Object() = New Object(App.ManifestKeyHolder.GetInt(414112) - 1) {}
                     args1(App.ManifestKeyHolder.GetInt(414116)) = App.ManifestKeyHolder.GetInt(414120)
-                    Dim nodeData As Object = App.MethodInvoker.InvokeGet(cellData, args1, Nothing)
+                    Dim nodeData As Object = App.LateIndexReader.InvokeGet(cellData, args1, Nothing)
                     Dim args2 As Object() = New Object(App.ManifestKeyHolder.GetInt(414124) - 1) {}
                     args2(App.ManifestKeyHolder.GetInt(414128)) = App.ManifestKeyHolder.GetInt(414132)
 
-                    Dim el As ElementNode = CType(App.MethodInvoker.InvokeGet(nodeData, args2, Nothing), ElementNode)
+                    Dim el As ElementNode = CType(App.LateIndexReader.InvokeGet(nodeData, args2, Nothing), ElementNode)
                     Dim msg As String = App.FilterBuilder3.BuildFilter(s, el.ElementName, App.ManifestDataHolder.GetString2(3022))
 
                     Dim ms As DialogResult = App.MessageService.ShowMessage(msg, App.ManifestDataHolder.GetString2(99458))

@@ -145,7 +145,7 @@ Partial Class frm_AppMoney
         '
         Me.Label1.AutoSize = AppHelpers.EnumLookup.GetInt(141920) <> 0
         Me.Label1.Font = New System.Drawing.Font(AppHelpers.ManifestDataHolder.GetString2(33193), AppHelpers.EnumLookup.DecodeFloat(141924), CType(AppHelpers.EnumLookup.GetInt(141928), System.Drawing.FontStyle), CType(AppHelpers.EnumLookup.GetInt(141932), System.Drawing.GraphicsUnit), CType(AppHelpers.EnumLookup.GetInt(141936), Byte))
-        Me.Label1.ForeColor = AppHelpers.DefaultFontHelper.GetColor()
+        Me.Label1.ForeColor = AppHelpers.DefaultTextColorProvider.GetColor()
         Me.Label1.Location = New System.Drawing.Point(AppHelpers.EnumLookup.GetInt(141940), AppHelpers.EnumLookup.GetInt(141944))
         Me.Label1.Name = AppHelpers.ManifestDataHolder.GetString2(8805)
         Me.Label1.Size = New System.Drawing.Size(AppHelpers.EnumLookup.GetInt(141948), AppHelpers.EnumLookup.GetInt(141952))

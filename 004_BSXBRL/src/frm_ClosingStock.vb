@@ -117,7 +117,7 @@ Public Class frm_ClosingStock
 
             If TrialDt.Select("Guid = 'STADJ' and Year = " & year).Length > 0 Then
 
-                Dim diff As Double = Val(SessionState.Clean(ColumnFilter.ComputeSum(TrialDt, "debit", "Guid = 'STO' and Year = " & year))) - Val(SessionState.Clean(ColumnFilter.ComputeSum(TrialDt, "debit", "Guid = 'CLSTADJ' and Year = " & year)))
+                Dim diff As Double = Val(SessionState.Clean(ColumnSumCalculator.ComputeSum(TrialDt, "debit", "Guid = 'STO' and Year = " & year))) - Val(SessionState.Clean(ColumnSumCalculator.ComputeSum(TrialDt, "debit", "Guid = 'CLSTADJ' and Year = " & year)))
 
                 Dim dataRow As DataRow = TrialDt.Select("Guid = 'STADJ' and Year = " & year)(0)
 

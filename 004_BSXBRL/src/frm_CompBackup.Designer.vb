@@ -174,7 +174,7 @@ Partial Class frm_CompBackup
         '
         Me.Label1.AutoSize = ManifestKeyHolder.GetInt(500496) <> 0
         Me.Label1.Font = New System.Drawing.Font(ManifestDataHolder.GetString2(33193), ManifestKeyHolder.DecodeFloat(500500), CType(ManifestKeyHolder.GetInt(500504), System.Drawing.FontStyle), CType(ManifestKeyHolder.GetInt(500508), System.Drawing.GraphicsUnit), CType(ManifestKeyHolder.GetInt(500512), Byte))
-        Me.Label1.ForeColor = DefaultFontHelper.GetColor()
+        Me.Label1.ForeColor = DefaultTextColorProvider.GetColor()
         Me.Label1.Location = New System.Drawing.Point(ManifestKeyHolder.GetInt(500516), ManifestKeyHolder.GetInt(500520))
         Me.Label1.Name = ManifestDataHolder.GetString2(8805)
         Me.Label1.Size = New System.Drawing.Size(ManifestKeyHolder.GetInt(500524), ManifestKeyHolder.GetInt(500528))

@@ -120,7 +120,7 @@ Partial Public Class Frm_CompanyMas
 
             ' This runs after either branch, including after a failed save, whenever the numeric
             ' format value reaches the ConsoVer threshold.
-            If NumberConverter.Format(AppSettings.DefaultDateFormat) >= CommandTypeLookup.NumConvInt(GlobalVar.ConsoVer) Then
+            If NumberConverter.Format(AppSettings.DefaultDateFormat) >= TextNumberParser.NumConvInt(GlobalVar.ConsoVer) Then
                 LoadConnectionData()
             End If
             If Chk_YrOfOp.Checked Then
@@ -307,13 +307,13 @@ Partial Public Class Frm_CompanyMas
                     If TextNormalizer.Normalize(CStr(TextConverter.Normalize(GenCapWS.Data2.companyData.country))) = "Standard Textboxes" Then
                         objComp.Country = "Standard Textboxes"
                     Else
-                        objComp.Country = ComboValueReader.ToUpper(CStr(TextConverter.Normalize(GenCapWS.Data2.companyData.country)))
+                        objComp.Country = UpperCaseConverter.ToUpper(CStr(TextConverter.Normalize(GenCapWS.Data2.companyData.country)))
                     End If
                     objComp.Pan = ""
                     objComp.PinCode = CStr(TextConverter.Normalize(GenCapWS.Data2.companyData.postalCode))
                     ' Capital text is converted with NumConvInt before it is stored.
-                    objComp.Authorised_Capital = CommandTypeLookup.NumConvInt(CStr(TextConverter.Normalize(GenCapWS.Data2.companyData.authorisedCapital)))
-                    objComp.Paid_up_Capital = CommandTypeLookup.NumConvInt(CStr(TextConverter.Normalize(GenCapWS.Data2.companyData.paidUpCapital)))
+                    objComp.Authorised_Capital = TextNumberParser.NumConvInt(CStr(TextConverter.Normalize(GenCapWS.Data2.companyData.authorisedCapital)))
+                    objComp.Paid_up_Capital = TextNumberParser.NumConvInt(CStr(TextConverter.Normalize(GenCapWS.Data2.companyData.paidUpCapital)))
                 End If
 
             End If

@@ -37,7 +37,7 @@ Public Class frm_EditContent
             Dim tmpParaELE_DES As OleDbParameter = tmpcmd.Parameters.AddWithValue(AppHelpers.ManifestDataHolder.GetString2(37901), tmpELE_CODE)
             Dim tmpParaValue As OleDbParameter = tmpcmd.Parameters.AddWithValue(AppHelpers.ManifestDataHolder.GetString2(37926), CStr(HtmlEditor1.BodyHtml))
             tmpcmd.Parameters.Add(AppHelpers.ManifestDataHolder.GetString2(37937), CType(AppHelpers.EnumLookup.GetInt(22828), OleDbType)).Value = tmpYEAR_GAAP_ID
-            tmp = ws.ExecuteNonQueryNew(AppHelpers.AppSettings.Connection, AppHelpers.CommandArgs.Build(tmpcmd), AppHelpers.AppSettings.ConnectionStatus, AppHelpers.SessionState.SerializeParameters(tmpcmd))
+            tmp = ws.ExecuteNonQueryNew(AppHelpers.AppSettings.Connection, AppHelpers.CommandTextReader.Build(tmpcmd), AppHelpers.AppSettings.ConnectionStatus, AppHelpers.SessionState.SerializeParameters(tmpcmd))
             If tmp Is Nothing Or (CLng(AppHelpers.StringComparer.CompareString(CStr(AppHelpers.AppSettings.ConnectionStatus), "", AppHelpers.EnumLookup.GetInt(22832) <> 0)) And &HFFFFFFFFL) > (CLng(AppHelpers.EnumLookup.GetInt(22836)) And &HFFFFFFFFL) Then
                 Dim tmpres As System.Windows.Forms.DialogResult = MessageBox.Show(AppHelpers.ManifestDataHolder.GetString2(37950) & AppHelpers.AppSettings.ConnectionStatus)
                 AppHelpers.AppSettings.ViewName = AppHelpers.ManifestDataHolder.GetString2(37706)

@@ -101,7 +101,7 @@ Partial Public Class Frm_Excel
                             cells = NodeAccessor.GetCells(ancestor)
                             args = New Object(ManifestKeyHolder.GetInt(221392) - 1) {}
                             args(ManifestKeyHolder.GetInt(221396)) = ManifestKeyHolder.GetInt(221400)
-                            If Not StringMatcher.Contains(TextNormalizer.Normalize(StringConverter2.AsString(SessionState.Clean(ValueUnwrapper.GetObject(App.MethodInvoker.InvokeGet(cells, args, Nothing))))), ManifestDataHolder.GetString2(158472)) Then
+                            If Not StringMatcher.Contains(TextNormalizer.Normalize(StringConverter2.AsString(SessionState.Clean(ValueUnwrapper.GetObject(App.LateIndexReader.InvokeGet(cells, args, Nothing))))), ManifestDataHolder.GetString2(158472)) Then
                                 Exit Do
                             End If
                             ancestor = ancestor.Parent
@@ -114,27 +114,27 @@ Partial Public Class Frm_Excel
                         cells = NodeAccessor.GetCells(ancestor)
                         args = New Object(ManifestKeyHolder.GetInt(221404) - 1) {}
                         args(ManifestKeyHolder.GetInt(221408)) = ManifestKeyHolder.GetInt(221412)
-                        Dim ancestorMatches As Boolean = (If(StringMatcher.Contains(TextNormalizer.Normalize(StringConverter2.AsString(SessionState.Clean(ValueUnwrapper.GetObject(App.MethodInvoker.InvokeGet(cells, args, Nothing))))), ManifestDataHolder.GetString2(129509)), 1, 0) = ManifestKeyHolder.GetInt(221416))
+                        Dim ancestorMatches As Boolean = (If(StringMatcher.Contains(TextNormalizer.Normalize(StringConverter2.AsString(SessionState.Clean(ValueUnwrapper.GetObject(App.LateIndexReader.InvokeGet(cells, args, Nothing))))), ManifestDataHolder.GetString2(129509)), 1, 0) = ManifestKeyHolder.GetInt(221416))
                         cells = NodeAccessor.GetCells(ancestor)
                         args = New Object(ManifestKeyHolder.GetInt(221420) - 1) {}
                         args(ManifestKeyHolder.GetInt(221424)) = ManifestKeyHolder.GetInt(221428)
-                        ancestorMatches = ancestorMatches And (If(StringMatcher.Contains(TextNormalizer.Normalize(StringConverter2.AsString(SessionState.Clean(ValueUnwrapper.GetObject(App.MethodInvoker.InvokeGet(cells, args, Nothing))))), ManifestDataHolder.GetString2(158501)), 1, 0) = ManifestKeyHolder.GetInt(221432))
+                        ancestorMatches = ancestorMatches And (If(StringMatcher.Contains(TextNormalizer.Normalize(StringConverter2.AsString(SessionState.Clean(ValueUnwrapper.GetObject(App.LateIndexReader.InvokeGet(cells, args, Nothing))))), ManifestDataHolder.GetString2(158501)), 1, 0) = ManifestKeyHolder.GetInt(221432))
                         cells = NodeAccessor.GetCells(ancestor)
                         args = New Object(ManifestKeyHolder.GetInt(221436) - 1) {}
                         args(ManifestKeyHolder.GetInt(221440)) = ManifestKeyHolder.GetInt(221444)
-                        ancestorMatches = ancestorMatches And (If(StringMatcher.Contains(TextNormalizer.Normalize(StringConverter2.AsString(SessionState.Clean(ValueUnwrapper.GetObject(App.MethodInvoker.InvokeGet(cells, args, Nothing))))), TextNormalizer.NormalizeKey(ManifestDataHolder.GetString2(135311))), 1, 0) = ManifestKeyHolder.GetInt(221448))
+                        ancestorMatches = ancestorMatches And (If(StringMatcher.Contains(TextNormalizer.Normalize(StringConverter2.AsString(SessionState.Clean(ValueUnwrapper.GetObject(App.LateIndexReader.InvokeGet(cells, args, Nothing))))), TextNormalizer.NormalizeKey(ManifestDataHolder.GetString2(135311))), 1, 0) = ManifestKeyHolder.GetInt(221448))
                         cells = NodeAccessor.GetCells(ancestor)
                         args = New Object(ManifestKeyHolder.GetInt(221452) - 1) {}
                         args(ManifestKeyHolder.GetInt(221456)) = ManifestKeyHolder.GetInt(221460)
-                        ancestorMatches = ancestorMatches And (If(StringMatcher.Contains(TextNormalizer.Normalize(StringConverter2.AsString(SessionState.Clean(ValueUnwrapper.GetObject(App.MethodInvoker.InvokeGet(cells, args, Nothing))))), TextNormalizer.NormalizeKey(ManifestDataHolder.GetString2(135176))), 1, 0) = ManifestKeyHolder.GetInt(221464))
+                        ancestorMatches = ancestorMatches And (If(StringMatcher.Contains(TextNormalizer.Normalize(StringConverter2.AsString(SessionState.Clean(ValueUnwrapper.GetObject(App.LateIndexReader.InvokeGet(cells, args, Nothing))))), TextNormalizer.NormalizeKey(ManifestDataHolder.GetString2(135176))), 1, 0) = ManifestKeyHolder.GetInt(221464))
                         cells = NodeAccessor.GetCells(ancestor)
                         args = New Object(ManifestKeyHolder.GetInt(221468) - 1) {}
                         args(ManifestKeyHolder.GetInt(221472)) = ManifestKeyHolder.GetInt(221476)
-                        ancestorMatches = ancestorMatches And (If(StringMatcher.Contains(TextNormalizer.Normalize(StringConverter2.AsString(SessionState.Clean(ValueUnwrapper.GetObject(App.MethodInvoker.InvokeGet(cells, args, Nothing))))), TextNormalizer.NormalizeKey(ManifestDataHolder.GetString2(158534))), 1, 0) = ManifestKeyHolder.GetInt(221480))
+                        ancestorMatches = ancestorMatches And (If(StringMatcher.Contains(TextNormalizer.Normalize(StringConverter2.AsString(SessionState.Clean(ValueUnwrapper.GetObject(App.LateIndexReader.InvokeGet(cells, args, Nothing))))), TextNormalizer.NormalizeKey(ManifestDataHolder.GetString2(158534))), 1, 0) = ManifestKeyHolder.GetInt(221480))
                         cells = NodeAccessor.GetCells(ancestor)
                         args = New Object(ManifestKeyHolder.GetInt(221484) - 1) {}
                         args(ManifestKeyHolder.GetInt(221488)) = ManifestKeyHolder.GetInt(221492)
-                        If ancestorMatches And (If(StringMatcher.Contains(TextNormalizer.Normalize(StringConverter2.AsString(SessionState.Clean(ValueUnwrapper.GetObject(App.MethodInvoker.InvokeGet(cells, args, Nothing))))), TextNormalizer.NormalizeKey(ManifestDataHolder.GetString2(158565))), 1, 0) = ManifestKeyHolder.GetInt(221496)) Then
+                        If ancestorMatches And (If(StringMatcher.Contains(TextNormalizer.Normalize(StringConverter2.AsString(SessionState.Clean(ValueUnwrapper.GetObject(App.LateIndexReader.InvokeGet(cells, args, Nothing))))), TextNormalizer.NormalizeKey(ManifestDataHolder.GetString2(158565))), 1, 0) = ManifestKeyHolder.GetInt(221496)) Then
                             removeWhenEmpty = (ManifestKeyHolder.GetInt(221500) And &HFF) <> 0
                         End If
                     End If
@@ -163,7 +163,7 @@ Partial Public Class Frm_Excel
                     End If
                     CellWriter.SetValue(CellCollectionAccessor.GetCell(node.Cells, ManifestKeyHolder.GetInt(221520)), nodeText)
 
-                    NodeStyler.SetTag(node, ListFactory.CreateStyle())
+                    NodeTagSetter.SetTag(node, ListFactory.CreateStyle())
 
                     Dim sourceRow As DataRow
                     Dim callArgs() As Object
@@ -391,7 +391,7 @@ Partial Public Class Frm_Excel
                             ' Each matching total row adds its amount to the cell: rows with 10,
                             ' 20 and 5 leave 35. With no match, the cell keeps the empty text
                             ' written above.
-                            Dim firstTotals() As DataRow = RowSelector2.Select(totalsTable, FilterBuilder2.BuildFilter(totalsFilter, SessionState.ToStr(ValueUnwrapper.GetObject(App.MethodInvoker.InvokeGet(cells, args, Nothing))), ManifestDataHolder.GetString2(21329), AppSettings.DefaultDateFormat))
+                            Dim firstTotals() As DataRow = RowSelector2.Select(totalsTable, FilterBuilder2.BuildFilter(totalsFilter, SessionState.ToStr(ValueUnwrapper.GetObject(App.LateIndexReader.InvokeGet(cells, args, Nothing))), ManifestDataHolder.GetString2(21329), AppSettings.DefaultDateFormat))
                             For totalIndex As Integer = ManifestKeyHolder.GetInt(222036) To firstTotals.Length - 1 Step ManifestKeyHolder.GetInt(222048)
                                 Dim totalRow As DataRow = firstTotals(totalIndex)
                                 CellWriter.SetValue(CellCollectionAccessor.GetCell(node.Cells, ManifestKeyHolder.GetInt(222040)), DoubleConverter.ToDouble(ValueUnwrapper.GetObject(CellValueReader.GetCellValue(CellCollectionAccessor.GetCell(node.Cells, ManifestKeyHolder.GetInt(222044))))) + DoubleConverter.ToDouble(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(totalRow, ManifestDataHolder.GetString2(21383)))))
@@ -406,7 +406,7 @@ Partial Public Class Frm_Excel
                             ' The second pass uses the same table and filter template but a
                             ' different column name and the default number format instead of the
                             ' date format. It accumulates into its own cell.
-                            Dim secondTotals() As DataRow = RowSelector2.Select(totalsTable, FilterBuilder2.BuildFilter(totalsFilter, SessionState.ToStr(ValueUnwrapper.GetObject(App.MethodInvoker.InvokeGet(cells, args, Nothing))), ManifestDataHolder.GetString2(372121), AppSettings.DefaultNumberFormat))
+                            Dim secondTotals() As DataRow = RowSelector2.Select(totalsTable, FilterBuilder2.BuildFilter(totalsFilter, SessionState.ToStr(ValueUnwrapper.GetObject(App.LateIndexReader.InvokeGet(cells, args, Nothing))), ManifestDataHolder.GetString2(372121), AppSettings.DefaultNumberFormat))
                             For totalIndex As Integer = ManifestKeyHolder.GetInt(222064) To secondTotals.Length - 1 Step ManifestKeyHolder.GetInt(222076)
                                 Dim totalRow As DataRow = secondTotals(totalIndex)
                                 CellWriter.SetValue(CellCollectionAccessor.GetCell(node.Cells, ManifestKeyHolder.GetInt(222068)), DoubleConverter.ToDouble(ValueUnwrapper.GetObject(CellValueReader.GetCellValue(CellCollectionAccessor.GetCell(node.Cells, ManifestKeyHolder.GetInt(222072))))) + DoubleConverter.ToDouble(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(totalRow, ManifestDataHolder.GetString2(21383)))))
@@ -442,7 +442,7 @@ Partial Public Class Frm_Excel
                         cells = NodeAccessor.GetCells(node)
                         args = New Object(ManifestKeyHolder.GetInt(222124) - 1) {}
                         args(ManifestKeyHolder.GetInt(222128)) = ManifestKeyHolder.GetInt(222132)
-                        rowValues(valueIndex) = App.MethodInvoker.InvokeGet(cells, args, Nothing)
+                        rowValues(valueIndex) = App.LateIndexReader.InvokeGet(cells, args, Nothing)
                         rowValues(ManifestKeyHolder.GetInt(222136)) = RowFieldReader.GetColumnValue(row, ManifestDataHolder.GetString2(81708))
                         rowValues(ManifestKeyHolder.GetInt(222140)) = RowFieldReader.GetColumnValue(row, ManifestDataHolder.GetString2(81691))
                         rowValues(ManifestKeyHolder.GetInt(222144)) = SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(row, ManifestDataHolder.GetString2(81672))))
@@ -459,7 +459,7 @@ Partial Public Class Frm_Excel
                         BuildTreeNodes(row, node, source, "", _rowCounter)
                         If node.HasChildren Then
 
-                            NodeExpander.AddNode(DefaultCellStyleReader.GetDefaultCellStyle(node), NodeStyleColorProvider.CreateDefault())
+                            ChildNodeAdder.AddNode(DefaultCellStyleReader.GetDefaultCellStyle(node), NodeStyleColorProvider.CreateDefault())
 
                             cells = NodeAccessor.GetCells(node)
                             args = New Object(ManifestKeyHolder.GetInt(222160) - 1) {}
@@ -467,20 +467,20 @@ Partial Public Class Frm_Excel
                             ' Entries are added only when the key is absent. For a duplicate key,
                             ' the first node built keeps its index path and the _keyPrefix current
                             ' at that time.
-                            If HashLookup.GetValue(_fullPathTable, KeyConverter.ToKey(App.MethodInvoker.InvokeGet(cells, args, Nothing))) Is Nothing Then
+                            If HashLookup.GetValue(_fullPathTable, KeyConverter.ToKey(App.LateIndexReader.InvokeGet(cells, args, Nothing))) Is Nothing Then
                                 cells = NodeAccessor.GetCells(node)
                                 args = New Object(ManifestKeyHolder.GetInt(222172) - 1) {}
                                 args(ManifestKeyHolder.GetInt(222176)) = ManifestKeyHolder.GetInt(222180)
-                                HashAdder.AddEntry(_fullPathTable, KeyConverter.ToKey(App.MethodInvoker.InvokeGet(cells, args, Nothing)), tgv_Taxonomy.FullIndexPath(node))
+                                HashAdder.AddEntry(_fullPathTable, KeyConverter.ToKey(App.LateIndexReader.InvokeGet(cells, args, Nothing)), tgv_Taxonomy.FullIndexPath(node))
                             End If
                             cells = NodeAccessor.GetCells(node)
                             args = New Object(ManifestKeyHolder.GetInt(222184) - 1) {}
                             args(ManifestKeyHolder.GetInt(222188)) = ManifestKeyHolder.GetInt(222192)
-                            If HashLookup.GetValue(_expandedNodes, KeyConverter.ToKey(App.MethodInvoker.InvokeGet(cells, args, Nothing))) Is Nothing Then
+                            If HashLookup.GetValue(_expandedNodes, KeyConverter.ToKey(App.LateIndexReader.InvokeGet(cells, args, Nothing))) Is Nothing Then
                                 cells = NodeAccessor.GetCells(node)
                                 args = New Object(ManifestKeyHolder.GetInt(222196) - 1) {}
                                 args(ManifestKeyHolder.GetInt(222200)) = ManifestKeyHolder.GetInt(222204)
-                                HashAdder.AddEntry(_expandedNodes, KeyConverter.ToKey(App.MethodInvoker.InvokeGet(cells, args, Nothing)), _keyPrefix)
+                                HashAdder.AddEntry(_expandedNodes, KeyConverter.ToKey(App.LateIndexReader.InvokeGet(cells, args, Nothing)), _keyPrefix)
                             End If
                         ElseIf removeWhenEmpty Then
 
@@ -493,20 +493,20 @@ Partial Public Class Frm_Excel
                             cells = NodeAccessor.GetCells(node)
                             args = New Object(ManifestKeyHolder.GetInt(222208) - 1) {}
                             args(ManifestKeyHolder.GetInt(222212)) = ManifestKeyHolder.GetInt(222216)
-                            If HashLookup.GetValue(_fullPathTable, KeyConverter.ToKey(App.MethodInvoker.InvokeGet(cells, args, Nothing))) Is Nothing Then
+                            If HashLookup.GetValue(_fullPathTable, KeyConverter.ToKey(App.LateIndexReader.InvokeGet(cells, args, Nothing))) Is Nothing Then
                                 cells = NodeAccessor.GetCells(node)
                                 args = New Object(ManifestKeyHolder.GetInt(222220) - 1) {}
                                 args(ManifestKeyHolder.GetInt(222224)) = ManifestKeyHolder.GetInt(222228)
-                                HashAdder.AddEntry(_fullPathTable, KeyConverter.ToKey(App.MethodInvoker.InvokeGet(cells, args, Nothing)), tgv_Taxonomy.FullIndexPath(node))
+                                HashAdder.AddEntry(_fullPathTable, KeyConverter.ToKey(App.LateIndexReader.InvokeGet(cells, args, Nothing)), tgv_Taxonomy.FullIndexPath(node))
                             End If
                             cells = NodeAccessor.GetCells(node)
                             args = New Object(ManifestKeyHolder.GetInt(222232) - 1) {}
                             args(ManifestKeyHolder.GetInt(222236)) = ManifestKeyHolder.GetInt(222240)
-                            If HashLookup.GetValue(_expandedNodes, KeyConverter.ToKey(App.MethodInvoker.InvokeGet(cells, args, Nothing))) Is Nothing Then
+                            If HashLookup.GetValue(_expandedNodes, KeyConverter.ToKey(App.LateIndexReader.InvokeGet(cells, args, Nothing))) Is Nothing Then
                                 cells = NodeAccessor.GetCells(node)
                                 args = New Object(ManifestKeyHolder.GetInt(222244) - 1) {}
                                 args(ManifestKeyHolder.GetInt(222248)) = ManifestKeyHolder.GetInt(222252)
-                                HashAdder.AddEntry(_expandedNodes, KeyConverter.ToKey(App.MethodInvoker.InvokeGet(cells, args, Nothing)), _keyPrefix)
+                                HashAdder.AddEntry(_expandedNodes, KeyConverter.ToKey(App.LateIndexReader.InvokeGet(cells, args, Nothing)), _keyPrefix)
                             End If
                         End If
 

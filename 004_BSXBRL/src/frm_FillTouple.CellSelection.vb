@@ -17,13 +17,13 @@ Partial Public Class frm_FillTouple
             AppHelpers.BackColorSetter.SetBackColor(Label2, AppHelpers.ColorFactory.FromRgb(AppHelpers.EnumLookup.GetInt(282160), AppHelpers.EnumLookup.GetInt(282164), AppHelpers.EnumLookup.GetInt(282168)))
             AppHelpers.LabelTextSetter.SetText(Label2, "")
             AppHelpers.VisibilitySetter.SetVisible(Label2, AppHelpers.EnumLookup.GetInt(282172) <> 0)
-            AppHelpers.ExcelCleanup.Refresh(Label2)
+            AppHelpers.ControlRepaintHelper.Refresh(Label2)
 
             ' Only a sender whose key matches this stored string gets the list, mode checks and
             ' tooltip. ProcessRangeAddress runs for every sender.
             If AppHelpers.StringComparer.CompareString(AppHelpers.KeyConverter.ToKey(sender), AppHelpers.ManifestDataHolder.GetString2(58722), AppHelpers.EnumLookup.GetInt(282176) <> 0) = 0 Then
 
-                If AppHelpers.CellTypeReader.GetRow(AppHelpers.ActiveRangeGetter.GetActiveCell(Me.ExcelObj)) = AppHelpers.EnumLookup.GetInt(282180) Then
+                If AppHelpers.RangeRowInfoReader.GetRow(AppHelpers.ActiveRangeGetter.GetActiveCell(Me.ExcelObj)) = AppHelpers.EnumLookup.GetInt(282180) Then
                     ' This inner Try keeps a failed read or split from skipping the mode checks
                     ' that follow.
                     Try
@@ -59,56 +59,56 @@ Partial Public Class frm_FillTouple
 
                     ' Or does not short-circuit, so all five reads of the active cell run even
                     ' after one matches. An exception from any of them goes to the outer Catch.
-                    If (AppHelpers.CellTypeResolver.Resolve(AppHelpers.ActiveRangeGetter.GetActiveCell(Me.ExcelObj)) = AppHelpers.EnumLookup.GetInt(282220)) Or
-                        (AppHelpers.CellTypeResolver.Resolve(AppHelpers.ActiveRangeGetter.GetActiveCell(Me.ExcelObj)) = AppHelpers.EnumLookup.GetInt(282224)) Or
-                        (AppHelpers.CellTypeResolver.Resolve(AppHelpers.ActiveRangeGetter.GetActiveCell(Me.ExcelObj)) = AppHelpers.EnumLookup.GetInt(282228)) Or
-                        (AppHelpers.CellTypeResolver.Resolve(AppHelpers.ActiveRangeGetter.GetActiveCell(Me.ExcelObj)) = AppHelpers.EnumLookup.GetInt(282232)) Or
-                        (AppHelpers.CellTypeReader.GetRow(AppHelpers.ActiveRangeGetter.GetActiveCell(Me.ExcelObj)) = AppHelpers.EnumLookup.GetInt(282236)) Then
+                    If (AppHelpers.RangeColumnInfoReader.Resolve(AppHelpers.ActiveRangeGetter.GetActiveCell(Me.ExcelObj)) = AppHelpers.EnumLookup.GetInt(282220)) Or
+                        (AppHelpers.RangeColumnInfoReader.Resolve(AppHelpers.ActiveRangeGetter.GetActiveCell(Me.ExcelObj)) = AppHelpers.EnumLookup.GetInt(282224)) Or
+                        (AppHelpers.RangeColumnInfoReader.Resolve(AppHelpers.ActiveRangeGetter.GetActiveCell(Me.ExcelObj)) = AppHelpers.EnumLookup.GetInt(282228)) Or
+                        (AppHelpers.RangeColumnInfoReader.Resolve(AppHelpers.ActiveRangeGetter.GetActiveCell(Me.ExcelObj)) = AppHelpers.EnumLookup.GetInt(282232)) Or
+                        (AppHelpers.RangeRowInfoReader.GetRow(AppHelpers.ActiveRangeGetter.GetActiveCell(Me.ExcelObj)) = AppHelpers.EnumLookup.GetInt(282236)) Then
                         ' The sheet flag is set before the message is shown and the handler
                         ' returns. The non-blocked path sets it again from its own lookup value.
-                        AppHelpers.Handler.SetSheetFlag(AppHelpers.ComObjectAccess.GetSheet(AppHelpers.SheetAccessor.GetWorksheet(Me.ExcelObj)), AppHelpers.EnumLookup.GetInt(282240) <> 0)
-                        AppHelpers.MessageDisplay.Sleep(AppHelpers.EnumLookup.GetInt(282244))
+                        AppHelpers.SheetProtectionToggler.SetSheetFlag(AppHelpers.ComObjectAccess.GetSheet(AppHelpers.SheetAccessor.GetWorksheet(Me.ExcelObj)), AppHelpers.EnumLookup.GetInt(282240) <> 0)
+                        AppHelpers.ThreadSleepHelper.Sleep(AppHelpers.EnumLookup.GetInt(282244))
                         AppHelpers.EventLog.Write(AppHelpers.ManifestDataHolder.GetString2(58770))
                         Return
                     End If
-                    AppHelpers.Handler.SetSheetFlag(AppHelpers.ComObjectAccess.GetSheet(AppHelpers.SheetAccessor.GetWorksheet(Me.ExcelObj)), AppHelpers.EnumLookup.GetInt(282248) <> 0)
+                    AppHelpers.SheetProtectionToggler.SetSheetFlag(AppHelpers.ComObjectAccess.GetSheet(AppHelpers.SheetAccessor.GetWorksheet(Me.ExcelObj)), AppHelpers.EnumLookup.GetInt(282248) <> 0)
 
                 ElseIf _hasSummaryRows Then
 
                     WriteReportRows()
 
-                    If (AppHelpers.CellTypeResolver.Resolve(AppHelpers.ActiveRangeGetter.GetActiveCell(Me.ExcelObj)) = AppHelpers.EnumLookup.GetInt(282252)) Or
-                        (AppHelpers.CellTypeReader.GetRow(AppHelpers.ActiveRangeGetter.GetActiveCell(Me.ExcelObj)) = AppHelpers.EnumLookup.GetInt(282256)) Then
-                        AppHelpers.Handler.SetSheetFlag(AppHelpers.ComObjectAccess.GetSheet(AppHelpers.SheetAccessor.GetWorksheet(Me.ExcelObj)), AppHelpers.EnumLookup.GetInt(282260) <> 0)
-                        AppHelpers.MessageDisplay.Sleep(AppHelpers.EnumLookup.GetInt(282264))
+                    If (AppHelpers.RangeColumnInfoReader.Resolve(AppHelpers.ActiveRangeGetter.GetActiveCell(Me.ExcelObj)) = AppHelpers.EnumLookup.GetInt(282252)) Or
+                        (AppHelpers.RangeRowInfoReader.GetRow(AppHelpers.ActiveRangeGetter.GetActiveCell(Me.ExcelObj)) = AppHelpers.EnumLookup.GetInt(282256)) Then
+                        AppHelpers.SheetProtectionToggler.SetSheetFlag(AppHelpers.ComObjectAccess.GetSheet(AppHelpers.SheetAccessor.GetWorksheet(Me.ExcelObj)), AppHelpers.EnumLookup.GetInt(282260) <> 0)
+                        AppHelpers.ThreadSleepHelper.Sleep(AppHelpers.EnumLookup.GetInt(282264))
                         AppHelpers.EventLog.Write(AppHelpers.ManifestDataHolder.GetString2(58770))
                         Return
                     End If
-                    AppHelpers.Handler.SetSheetFlag(AppHelpers.ComObjectAccess.GetSheet(AppHelpers.SheetAccessor.GetWorksheet(Me.ExcelObj)), AppHelpers.EnumLookup.GetInt(282268) <> 0)
+                    AppHelpers.SheetProtectionToggler.SetSheetFlag(AppHelpers.ComObjectAccess.GetSheet(AppHelpers.SheetAccessor.GetWorksheet(Me.ExcelObj)), AppHelpers.EnumLookup.GetInt(282268) <> 0)
 
                 ElseIf _hasTotalRows Then
 
                     FillSheetRows()
 
-                    If (AppHelpers.CellTypeResolver.Resolve(AppHelpers.ActiveRangeGetter.GetActiveCell(Me.ExcelObj)) = AppHelpers.EnumLookup.GetInt(282272)) Or
-                        (AppHelpers.CellTypeReader.GetRow(AppHelpers.ActiveRangeGetter.GetActiveCell(Me.ExcelObj)) = AppHelpers.EnumLookup.GetInt(282276)) Then
-                        AppHelpers.Handler.SetSheetFlag(AppHelpers.ComObjectAccess.GetSheet(AppHelpers.SheetAccessor.GetWorksheet(Me.ExcelObj)), AppHelpers.EnumLookup.GetInt(282280) <> 0)
-                        AppHelpers.MessageDisplay.Sleep(AppHelpers.EnumLookup.GetInt(282284))
+                    If (AppHelpers.RangeColumnInfoReader.Resolve(AppHelpers.ActiveRangeGetter.GetActiveCell(Me.ExcelObj)) = AppHelpers.EnumLookup.GetInt(282272)) Or
+                        (AppHelpers.RangeRowInfoReader.GetRow(AppHelpers.ActiveRangeGetter.GetActiveCell(Me.ExcelObj)) = AppHelpers.EnumLookup.GetInt(282276)) Then
+                        AppHelpers.SheetProtectionToggler.SetSheetFlag(AppHelpers.ComObjectAccess.GetSheet(AppHelpers.SheetAccessor.GetWorksheet(Me.ExcelObj)), AppHelpers.EnumLookup.GetInt(282280) <> 0)
+                        AppHelpers.ThreadSleepHelper.Sleep(AppHelpers.EnumLookup.GetInt(282284))
                         AppHelpers.EventLog.Write(AppHelpers.ManifestDataHolder.GetString2(58770))
                         Return
                     End If
-                    AppHelpers.Handler.SetSheetFlag(AppHelpers.ComObjectAccess.GetSheet(AppHelpers.SheetAccessor.GetWorksheet(Me.ExcelObj)), AppHelpers.EnumLookup.GetInt(282288) <> 0)
+                    AppHelpers.SheetProtectionToggler.SetSheetFlag(AppHelpers.ComObjectAccess.GetSheet(AppHelpers.SheetAccessor.GetWorksheet(Me.ExcelObj)), AppHelpers.EnumLookup.GetInt(282288) <> 0)
                 End If
 
                 ' This row check runs whichever mode branch ran, including when none of the three
                 ' flags is set.
-                If AppHelpers.CellTypeReader.GetRow(AppHelpers.ActiveRangeGetter.GetActiveCell(Me.ExcelObj)) = AppHelpers.EnumLookup.GetInt(282292) Then
-                    AppHelpers.Handler.SetSheetFlag(AppHelpers.ComObjectAccess.GetSheet(AppHelpers.SheetAccessor.GetWorksheet(Me.ExcelObj)), AppHelpers.EnumLookup.GetInt(282296) <> 0)
-                    AppHelpers.MessageDisplay.Sleep(AppHelpers.EnumLookup.GetInt(282300))
+                If AppHelpers.RangeRowInfoReader.GetRow(AppHelpers.ActiveRangeGetter.GetActiveCell(Me.ExcelObj)) = AppHelpers.EnumLookup.GetInt(282292) Then
+                    AppHelpers.SheetProtectionToggler.SetSheetFlag(AppHelpers.ComObjectAccess.GetSheet(AppHelpers.SheetAccessor.GetWorksheet(Me.ExcelObj)), AppHelpers.EnumLookup.GetInt(282296) <> 0)
+                    AppHelpers.ThreadSleepHelper.Sleep(AppHelpers.EnumLookup.GetInt(282300))
                     AppHelpers.EventLog.Write(AppHelpers.ManifestDataHolder.GetString2(58770))
                     Return
                 End If
-                AppHelpers.Handler.SetSheetFlag(AppHelpers.ComObjectAccess.GetSheet(AppHelpers.SheetAccessor.GetWorksheet(Me.ExcelObj)), AppHelpers.EnumLookup.GetInt(282304) <> 0)
+                AppHelpers.SheetProtectionToggler.SetSheetFlag(AppHelpers.ComObjectAccess.GetSheet(AppHelpers.SheetAccessor.GetWorksheet(Me.ExcelObj)), AppHelpers.EnumLookup.GetInt(282304) <> 0)
 
                 Dim activeCell As OWC11.Range = CType(AppHelpers.ActiveRangeGetter.GetActiveCell(Me.ExcelObj), OWC11.Range)
                 ' Missing.Value leaves these optional COM arguments to their defaults, so only the
@@ -121,7 +121,7 @@ Partial Public Class frm_FillTouple
                 Dim address As String = AppHelpers.StringSlicer.Substring(AppHelpers.RangeAddressReader.GetAddress(activeCell, rowAbsolute, columnAbsolute, CType(referenceStyle, OWC11.XlReferenceStyle), external, relativeTo), AppHelpers.EnumLookup.GetInt(282312))
                 ' The address is cut down to the text before the first occurrence of this marker.
                 ' If the marker is absent, IndexOf's result decides the cut.
-                address = AppHelpers.StringReplacer2.Slice(address, AppHelpers.EnumLookup.GetInt(282316), AppHelpers.IndexFinder.IndexOf(address, AppHelpers.ManifestDataHolder.GetString2(58819)))
+                address = AppHelpers.SubstringExtractor.Slice(address, AppHelpers.EnumLookup.GetInt(282316), AppHelpers.IndexFinder.IndexOf(address, AppHelpers.ManifestDataHolder.GetString2(58819)))
 
                 ' The cursor position is captured before ComputeTupleValue runs, so the tooltip
                 ' appears where the selection was made.
@@ -132,8 +132,8 @@ Partial Public Class frm_FillTouple
                 ' An empty reference text shows no tooltip. The tooltip settings and the looked-up
                 ' cell are touched only when there is text to show.
                 If AppHelpers.StringComparer.CompareString(referenceText, "", AppHelpers.EnumLookup.GetInt(282320) <> 0) <> 0 Then
-                    AppHelpers.ToolTipTitleSetter.Apply(TT_Sheet, AppHelpers.EnumLookup.GetInt(282324) <> 0)
-                    AppHelpers.SheetFlagSetter.Apply(TT_Sheet, AppHelpers.EnumLookup.GetInt(282328) <> 0)
+                    AppHelpers.ToolTipBalloonToggler.Apply(TT_Sheet, AppHelpers.EnumLookup.GetInt(282324) <> 0)
+                    AppHelpers.ToolTipActiveSetter.Apply(TT_Sheet, AppHelpers.EnumLookup.GetInt(282328) <> 0)
                     AppHelpers.ToolTipIconSetter.SetIcon(TT_Sheet, CType(AppHelpers.EnumLookup.GetInt(282332), ToolTipIcon))
                     ' The tooltip body is the value of the cell at the trimmed address joined with
                     ' a fixed suffix.
@@ -210,13 +210,13 @@ Partial Public Class frm_FillTouple
                     ' When the table value for key is empty, the branch is skipped and the fixed
                     ' string below is written instead.
                     If AppHelpers.StringComparer.CompareString(AppHelpers.StringConverter2.AsString(AppHelpers.SessionState.Clean(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.HashLookup.GetValue(AppHelpers.AppSettings.LookupTable, key)))), "", AppHelpers.EnumLookup.GetInt(282388) <> 0) <> 0 Then
-                        Dim targetCell As Object = AppHelpers.ComInvoker.GetItem(AppHelpers.ActiveSheetReader.GetCells(ExcelObj), AppHelpers.CellTypeReader.GetRow(AppHelpers.ActiveRangeGetter.GetActiveCell(ExcelObj)), column)
+                        Dim targetCell As Object = AppHelpers.ComInvoker.GetItem(AppHelpers.ActiveSheetReader.GetCells(ExcelObj), AppHelpers.RangeRowInfoReader.GetRow(AppHelpers.ActiveRangeGetter.GetActiveCell(ExcelObj)), column)
                         Dim memberName As String = AppHelpers.ManifestDataHolder.GetString2(33016)
                         Dim arguments As Object() = New Object(AppHelpers.EnumLookup.GetInt(282392) - 1) {}
                         ' The table is read again here rather than reusing the value tested above.
-                        ' ComboValueReader turns that text into the value written.
-                        arguments(AppHelpers.EnumLookup.GetInt(282396)) = AppHelpers.ComboValueReader.ToUpper(AppHelpers.StringConverter2.AsString(AppHelpers.SessionState.Clean(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.HashLookup.GetValue(AppHelpers.AppSettings.LookupTable, key)))))
-                        AppHelpers.ComMethodInvoker.Invoke(targetCell, Nothing, memberName, arguments, Nothing, Nothing, AppHelpers.EnumLookup.GetInt(282400) <> 0, AppHelpers.EnumLookup.GetInt(282404) <> 0)
+                        ' UpperCaseConverter turns that text into the value written.
+                        arguments(AppHelpers.EnumLookup.GetInt(282396)) = AppHelpers.UpperCaseConverter.ToUpper(AppHelpers.StringConverter2.AsString(AppHelpers.SessionState.Clean(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.HashLookup.GetValue(AppHelpers.AppSettings.LookupTable, key)))))
+                        AppHelpers.LateComplexSetter.Invoke(targetCell, Nothing, memberName, arguments, Nothing, Nothing, AppHelpers.EnumLookup.GetInt(282400) <> 0, AppHelpers.EnumLookup.GetInt(282404) <> 0)
                         ' Exit For stops at the first matching column, so a duplicate header
                         ' further right is never written.
                         Exit For
@@ -224,11 +224,11 @@ Partial Public Class frm_FillTouple
 
                     ' Reached only when the header matched but the looked-up value was empty. The
                     ' same active-row cell then receives this fixed string.
-                    Dim clearCell As Object = AppHelpers.ComInvoker.GetItem(AppHelpers.ActiveSheetReader.GetCells(ExcelObj), AppHelpers.CellTypeReader.GetRow(AppHelpers.ActiveRangeGetter.GetActiveCell(ExcelObj)), column)
+                    Dim clearCell As Object = AppHelpers.ComInvoker.GetItem(AppHelpers.ActiveSheetReader.GetCells(ExcelObj), AppHelpers.RangeRowInfoReader.GetRow(AppHelpers.ActiveRangeGetter.GetActiveCell(ExcelObj)), column)
                     Dim clearMember As String = AppHelpers.ManifestDataHolder.GetString2(33016)
                     Dim clearArguments As Object() = New Object(AppHelpers.EnumLookup.GetInt(282408) - 1) {}
                     clearArguments(AppHelpers.EnumLookup.GetInt(282412)) = AppHelpers.ManifestDataHolder.GetString2(317176)
-                    AppHelpers.ComMethodInvoker.Invoke(clearCell, Nothing, clearMember, clearArguments, Nothing, Nothing, AppHelpers.EnumLookup.GetInt(282416) <> 0, AppHelpers.EnumLookup.GetInt(282420) <> 0)
+                    AppHelpers.LateComplexSetter.Invoke(clearCell, Nothing, clearMember, clearArguments, Nothing, Nothing, AppHelpers.EnumLookup.GetInt(282416) <> 0, AppHelpers.EnumLookup.GetInt(282420) <> 0)
                     Exit For
                 End If
             Next

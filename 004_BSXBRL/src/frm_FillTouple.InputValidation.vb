@@ -47,7 +47,7 @@ Partial Public Class frm_FillTouple
                                 Dim errorFont As OWC11.Font = AppHelpers.FontAccessor.GetFont(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(43489), AppHelpers.IndexFormatter.ToText(o)), AppHelpers.ValueUnwrapper.GetObject(System.Reflection.Missing.Value)))
                                 x = AppHelpers.ColorFactory4.MakeColor(AppHelpers.EnumLookup.GetInt(280616), AppHelpers.EnumLookup.GetInt(280620), AppHelpers.EnumLookup.GetInt(280624))
                                 AppHelpers.FontApplier.SetColor(errorFont, x)
-                                AppHelpers.ComReleaser.SelectRange(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(43489), AppHelpers.IndexFormatter.ToText(o)), AppHelpers.ValueUnwrapper.GetObject(System.Reflection.Missing.Value)))
+                                AppHelpers.ComRangeSelector.SelectRange(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(43489), AppHelpers.IndexFormatter.ToText(o)), AppHelpers.ValueUnwrapper.GetObject(System.Reflection.Missing.Value)))
                                 AppHelpers.RangeFormatter.SetBold(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(43489), AppHelpers.IndexFormatter.ToText(o)), AppHelpers.ValueUnwrapper.GetObject(System.Reflection.Missing.Value)))
                                 ValidateFillInput = AppHelpers.EnumLookup.GetInt(280628) <> 0
                                 Exit Function
@@ -92,7 +92,7 @@ Partial Public Class frm_FillTouple
                         Dim errorFont As OWC11.Font = AppHelpers.FontAccessor.GetFont(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(columnName, AppHelpers.IndexFormatter.ToText(rowNo)), AppHelpers.ValueUnwrapper.GetObject(System.Reflection.Missing.Value)))
                         x = AppHelpers.ColorFactory4.MakeColor(AppHelpers.EnumLookup.GetInt(280684), AppHelpers.EnumLookup.GetInt(280688), AppHelpers.EnumLookup.GetInt(280692))
                         AppHelpers.FontApplier.SetColor(errorFont, x)
-                        AppHelpers.ComReleaser.SelectRange(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(columnName, AppHelpers.IndexFormatter.ToText(rowNo)), AppHelpers.ValueUnwrapper.GetObject(System.Reflection.Missing.Value)))
+                        AppHelpers.ComRangeSelector.SelectRange(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(columnName, AppHelpers.IndexFormatter.ToText(rowNo)), AppHelpers.ValueUnwrapper.GetObject(System.Reflection.Missing.Value)))
                         AppHelpers.RangeFormatter.SetBold(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(columnName, AppHelpers.IndexFormatter.ToText(rowNo)), AppHelpers.ValueUnwrapper.GetObject(System.Reflection.Missing.Value)))
                         ValidateFillInput = AppHelpers.EnumLookup.GetInt(280696) <> 0
                         Exit Function
@@ -102,7 +102,7 @@ Partial Public Class frm_FillTouple
                     Dim errorFont As OWC11.Font = AppHelpers.FontAccessor.GetFont(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(columnName, AppHelpers.IndexFormatter.ToText(rowNo)), AppHelpers.ValueUnwrapper.GetObject(System.Reflection.Missing.Value)))
                     x = AppHelpers.ColorFactory4.MakeColor(AppHelpers.EnumLookup.GetInt(280708), AppHelpers.EnumLookup.GetInt(280712), AppHelpers.EnumLookup.GetInt(280716))
                     AppHelpers.FontApplier.SetColor(errorFont, x)
-                    AppHelpers.ComReleaser.SelectRange(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(columnName, AppHelpers.IndexFormatter.ToText(rowNo)), AppHelpers.ValueUnwrapper.GetObject(System.Reflection.Missing.Value)))
+                    AppHelpers.ComRangeSelector.SelectRange(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(columnName, AppHelpers.IndexFormatter.ToText(rowNo)), AppHelpers.ValueUnwrapper.GetObject(System.Reflection.Missing.Value)))
                     AppHelpers.RangeFormatter.SetBold(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(columnName, AppHelpers.IndexFormatter.ToText(rowNo)), AppHelpers.ValueUnwrapper.GetObject(System.Reflection.Missing.Value)))
                     ValidateFillInput = AppHelpers.EnumLookup.GetInt(280720) <> 0
                     Exit Function
@@ -115,7 +115,7 @@ Partial Public Class frm_FillTouple
                     Dim errorFont As OWC11.Font = AppHelpers.FontAccessor.GetFont(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(columnName, AppHelpers.IndexFormatter.ToText(rowNo)), AppHelpers.ValueUnwrapper.GetObject(System.Reflection.Missing.Value)))
                     x = AppHelpers.ColorFactory4.MakeColor(AppHelpers.EnumLookup.GetInt(280756), AppHelpers.EnumLookup.GetInt(280760), AppHelpers.EnumLookup.GetInt(280764))
                     AppHelpers.FontApplier.SetColor(errorFont, x)
-                    AppHelpers.ComReleaser.SelectRange(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(columnName, AppHelpers.IndexFormatter.ToText(rowNo)), AppHelpers.ValueUnwrapper.GetObject(System.Reflection.Missing.Value)))
+                    AppHelpers.ComRangeSelector.SelectRange(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(columnName, AppHelpers.IndexFormatter.ToText(rowNo)), AppHelpers.ValueUnwrapper.GetObject(System.Reflection.Missing.Value)))
                     AppHelpers.RangeFormatter.SetBold(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(columnName, AppHelpers.IndexFormatter.ToText(rowNo)), AppHelpers.ValueUnwrapper.GetObject(System.Reflection.Missing.Value)))
                     ValidateFillInput = AppHelpers.EnumLookup.GetInt(280768) <> 0
                     Exit Function
@@ -126,7 +126,7 @@ Partial Public Class frm_FillTouple
                     Dim errorFont As OWC11.Font = AppHelpers.FontAccessor.GetFont(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(columnName, AppHelpers.IndexFormatter.ToText(rowNo)), AppHelpers.ValueUnwrapper.GetObject(System.Reflection.Missing.Value)))
                     x = AppHelpers.ColorFactory4.MakeColor(AppHelpers.EnumLookup.GetInt(280804), AppHelpers.EnumLookup.GetInt(280808), AppHelpers.EnumLookup.GetInt(280812))
                     AppHelpers.FontApplier.SetColor(errorFont, x)
-                    AppHelpers.ComReleaser.SelectRange(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(columnName, AppHelpers.IndexFormatter.ToText(rowNo)), AppHelpers.ValueUnwrapper.GetObject(System.Reflection.Missing.Value)))
+                    AppHelpers.ComRangeSelector.SelectRange(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(columnName, AppHelpers.IndexFormatter.ToText(rowNo)), AppHelpers.ValueUnwrapper.GetObject(System.Reflection.Missing.Value)))
                     AppHelpers.RangeFormatter.SetBold(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(columnName, AppHelpers.IndexFormatter.ToText(rowNo)), AppHelpers.ValueUnwrapper.GetObject(System.Reflection.Missing.Value)))
                     ValidateFillInput = AppHelpers.EnumLookup.GetInt(280816) <> 0
                     Exit Function
@@ -135,7 +135,7 @@ Partial Public Class frm_FillTouple
                     Dim errorFont As OWC11.Font = AppHelpers.FontAccessor.GetFont(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(columnName, AppHelpers.IndexFormatter.ToText(rowNo)), AppHelpers.ValueUnwrapper.GetObject(System.Reflection.Missing.Value)))
                     x = AppHelpers.ColorFactory4.MakeColor(AppHelpers.EnumLookup.GetInt(280836), AppHelpers.EnumLookup.GetInt(280840), AppHelpers.EnumLookup.GetInt(280844))
                     AppHelpers.FontApplier.SetColor(errorFont, x)
-                    AppHelpers.ComReleaser.SelectRange(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(columnName, AppHelpers.IndexFormatter.ToText(rowNo)), AppHelpers.ValueUnwrapper.GetObject(System.Reflection.Missing.Value)))
+                    AppHelpers.ComRangeSelector.SelectRange(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(columnName, AppHelpers.IndexFormatter.ToText(rowNo)), AppHelpers.ValueUnwrapper.GetObject(System.Reflection.Missing.Value)))
                     AppHelpers.RangeFormatter.SetBold(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(columnName, AppHelpers.IndexFormatter.ToText(rowNo)), AppHelpers.ValueUnwrapper.GetObject(System.Reflection.Missing.Value)))
                     ValidateFillInput = AppHelpers.EnumLookup.GetInt(280848) <> 0
                     Exit Function
@@ -147,7 +147,7 @@ Partial Public Class frm_FillTouple
                     Dim errorFont As OWC11.Font = AppHelpers.FontAccessor.GetFont(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(columnName, AppHelpers.IndexFormatter.ToText(rowNo)), AppHelpers.ValueUnwrapper.GetObject(System.Reflection.Missing.Value)))
                     x = AppHelpers.ColorFactory4.MakeColor(AppHelpers.EnumLookup.GetInt(280868), AppHelpers.EnumLookup.GetInt(280872), AppHelpers.EnumLookup.GetInt(280876))
                     AppHelpers.FontApplier.SetColor(errorFont, x)
-                    AppHelpers.ComReleaser.SelectRange(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(columnName, AppHelpers.IndexFormatter.ToText(rowNo)), AppHelpers.ValueUnwrapper.GetObject(System.Reflection.Missing.Value)))
+                    AppHelpers.ComRangeSelector.SelectRange(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(columnName, AppHelpers.IndexFormatter.ToText(rowNo)), AppHelpers.ValueUnwrapper.GetObject(System.Reflection.Missing.Value)))
                     AppHelpers.RangeFormatter.SetBold(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(columnName, AppHelpers.IndexFormatter.ToText(rowNo)), AppHelpers.ValueUnwrapper.GetObject(System.Reflection.Missing.Value)))
                     ValidateFillInput = AppHelpers.EnumLookup.GetInt(280880) <> 0
                     Exit Function
@@ -161,7 +161,7 @@ Partial Public Class frm_FillTouple
                         Dim errorFont As OWC11.Font = AppHelpers.FontAccessor.GetFont(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(columnName, AppHelpers.IndexFormatter.ToText(rowNo)), AppHelpers.ValueUnwrapper.GetObject(System.Reflection.Missing.Value)))
                         x = AppHelpers.ColorFactory4.MakeColor(AppHelpers.EnumLookup.GetInt(280904), AppHelpers.EnumLookup.GetInt(280908), AppHelpers.EnumLookup.GetInt(280912))
                         AppHelpers.FontApplier.SetColor(errorFont, x)
-                        AppHelpers.ComReleaser.SelectRange(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(columnName, AppHelpers.IndexFormatter.ToText(rowNo)), AppHelpers.ValueUnwrapper.GetObject(System.Reflection.Missing.Value)))
+                        AppHelpers.ComRangeSelector.SelectRange(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(columnName, AppHelpers.IndexFormatter.ToText(rowNo)), AppHelpers.ValueUnwrapper.GetObject(System.Reflection.Missing.Value)))
                         AppHelpers.RangeFormatter.SetBold(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(columnName, AppHelpers.IndexFormatter.ToText(rowNo)), AppHelpers.ValueUnwrapper.GetObject(System.Reflection.Missing.Value)))
                         ValidateFillInput = AppHelpers.EnumLookup.GetInt(280916) <> 0
                         Exit Function
@@ -171,7 +171,7 @@ Partial Public Class frm_FillTouple
                     Dim errorFont As OWC11.Font = AppHelpers.FontAccessor.GetFont(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(columnName, AppHelpers.IndexFormatter.ToText(rowNo)), AppHelpers.ValueUnwrapper.GetObject(System.Reflection.Missing.Value)))
                     x = AppHelpers.ColorFactory4.MakeColor(AppHelpers.EnumLookup.GetInt(280928), AppHelpers.EnumLookup.GetInt(280932), AppHelpers.EnumLookup.GetInt(280936))
                     AppHelpers.FontApplier.SetColor(errorFont, x)
-                    AppHelpers.ComReleaser.SelectRange(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(columnName, AppHelpers.IndexFormatter.ToText(rowNo)), AppHelpers.ValueUnwrapper.GetObject(System.Reflection.Missing.Value)))
+                    AppHelpers.ComRangeSelector.SelectRange(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(columnName, AppHelpers.IndexFormatter.ToText(rowNo)), AppHelpers.ValueUnwrapper.GetObject(System.Reflection.Missing.Value)))
                     AppHelpers.RangeFormatter.SetBold(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(columnName, AppHelpers.IndexFormatter.ToText(rowNo)), AppHelpers.ValueUnwrapper.GetObject(System.Reflection.Missing.Value)))
                     ValidateFillInput = AppHelpers.EnumLookup.GetInt(280940) <> 0
                     Exit Function
@@ -184,7 +184,7 @@ Partial Public Class frm_FillTouple
                     Dim errorFont As OWC11.Font = AppHelpers.FontAccessor.GetFont(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(columnName, AppHelpers.IndexFormatter.ToText(rowNo)), AppHelpers.ValueUnwrapper.GetObject(System.Reflection.Missing.Value)))
                     x = AppHelpers.ColorFactory4.MakeColor(AppHelpers.EnumLookup.GetInt(280960), AppHelpers.EnumLookup.GetInt(280964), AppHelpers.EnumLookup.GetInt(280968))
                     AppHelpers.FontApplier.SetColor(errorFont, x)
-                    AppHelpers.ComReleaser.SelectRange(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(columnName, AppHelpers.IndexFormatter.ToText(rowNo)), AppHelpers.ValueUnwrapper.GetObject(System.Reflection.Missing.Value)))
+                    AppHelpers.ComRangeSelector.SelectRange(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(columnName, AppHelpers.IndexFormatter.ToText(rowNo)), AppHelpers.ValueUnwrapper.GetObject(System.Reflection.Missing.Value)))
                     AppHelpers.RangeFormatter.SetBold(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(columnName, AppHelpers.IndexFormatter.ToText(rowNo)), AppHelpers.ValueUnwrapper.GetObject(System.Reflection.Missing.Value)))
                     ValidateFillInput = AppHelpers.EnumLookup.GetInt(280972) <> 0
                     Exit Function
@@ -203,7 +203,7 @@ Partial Public Class frm_FillTouple
                         Dim errorFont As OWC11.Font = AppHelpers.FontAccessor.GetFont(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(columnName, AppHelpers.IndexFormatter.ToText(rowNo)), AppHelpers.ValueUnwrapper.GetObject(System.Reflection.Missing.Value)))
                         x = AppHelpers.ColorFactory4.MakeColor(AppHelpers.EnumLookup.GetInt(280992), AppHelpers.EnumLookup.GetInt(280996), AppHelpers.EnumLookup.GetInt(281000))
                         AppHelpers.FontApplier.SetColor(errorFont, x)
-                        AppHelpers.ComReleaser.SelectRange(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(columnName, AppHelpers.IndexFormatter.ToText(rowNo)), AppHelpers.ValueUnwrapper.GetObject(System.Reflection.Missing.Value)))
+                        AppHelpers.ComRangeSelector.SelectRange(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(columnName, AppHelpers.IndexFormatter.ToText(rowNo)), AppHelpers.ValueUnwrapper.GetObject(System.Reflection.Missing.Value)))
                         AppHelpers.RangeFormatter.SetBold(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(columnName, AppHelpers.IndexFormatter.ToText(rowNo)), AppHelpers.ValueUnwrapper.GetObject(System.Reflection.Missing.Value)))
                         ValidateFillInput = AppHelpers.EnumLookup.GetInt(281004) <> 0
                         Exit Function
@@ -223,20 +223,20 @@ Partial Public Class frm_FillTouple
                     Dim errorFont As OWC11.Font = AppHelpers.FontAccessor.GetFont(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(columnName, AppHelpers.IndexFormatter.ToText(rowNo)), AppHelpers.ValueUnwrapper.GetObject(System.Reflection.Missing.Value)))
                     x = AppHelpers.ColorFactory4.MakeColor(AppHelpers.EnumLookup.GetInt(281032), AppHelpers.EnumLookup.GetInt(281036), AppHelpers.EnumLookup.GetInt(281040))
                     AppHelpers.FontApplier.SetColor(errorFont, x)
-                    AppHelpers.ComReleaser.SelectRange(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(columnName, AppHelpers.IndexFormatter.ToText(rowNo)), AppHelpers.ValueUnwrapper.GetObject(System.Reflection.Missing.Value)))
+                    AppHelpers.ComRangeSelector.SelectRange(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(columnName, AppHelpers.IndexFormatter.ToText(rowNo)), AppHelpers.ValueUnwrapper.GetObject(System.Reflection.Missing.Value)))
                     AppHelpers.RangeFormatter.SetBold(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(columnName, AppHelpers.IndexFormatter.ToText(rowNo)), AppHelpers.ValueUnwrapper.GetObject(System.Reflection.Missing.Value)))
                     ValidateFillInput = AppHelpers.EnumLookup.GetInt(281044) <> 0
                     Exit Function
                 End If
                 Dim pattern As String = AppHelpers.ManifestDataHolder.GetString2(130265)
                 ' The length check above counts the raw cellValue. The pattern is applied to what
-                ' ComboValueReader returns for it, so the two checks can see different text.
-                If Not AppHelpers.LikePatternMatcher.IsMatch(AppHelpers.ComboValueReader.ReadValue(cellValue), pattern) Then
+                ' UpperCaseConverter returns for it, so the two checks can see different text.
+                If Not AppHelpers.LikePatternMatcher.IsMatch(AppHelpers.UpperCaseConverter.ReadValue(cellValue), pattern) Then
                     Dim answer As DialogResult = AppHelpers.MessageBoxPresenter.ShowMessage(AppHelpers.ManifestDataHolder.GetString2(130226), AppHelpers.ManifestDataHolder.GetString2(49885), AppHelpers.EnumLookup.GetInt(281048), AppHelpers.EnumLookup.GetInt(281052))
                     Dim errorFont As OWC11.Font = AppHelpers.FontAccessor.GetFont(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(columnName, AppHelpers.IndexFormatter.ToText(rowNo)), AppHelpers.ValueUnwrapper.GetObject(System.Reflection.Missing.Value)))
                     x = AppHelpers.ColorFactory4.MakeColor(AppHelpers.EnumLookup.GetInt(281056), AppHelpers.EnumLookup.GetInt(281060), AppHelpers.EnumLookup.GetInt(281064))
                     AppHelpers.FontApplier.SetColor(errorFont, x)
-                    AppHelpers.ComReleaser.SelectRange(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(columnName, AppHelpers.IndexFormatter.ToText(rowNo)), AppHelpers.ValueUnwrapper.GetObject(System.Reflection.Missing.Value)))
+                    AppHelpers.ComRangeSelector.SelectRange(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(columnName, AppHelpers.IndexFormatter.ToText(rowNo)), AppHelpers.ValueUnwrapper.GetObject(System.Reflection.Missing.Value)))
                     AppHelpers.RangeFormatter.SetBold(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(columnName, AppHelpers.IndexFormatter.ToText(rowNo)), AppHelpers.ValueUnwrapper.GetObject(System.Reflection.Missing.Value)))
                     ValidateFillInput = AppHelpers.EnumLookup.GetInt(281068) <> 0
                     Exit Function
@@ -246,12 +246,12 @@ Partial Public Class frm_FillTouple
                 ' matches the built filter. Any match count above zero is accepted, so repeated
                 ' entries in the table do no harm. A table with no matching rows rejects the
                 ' value.
-                If AppHelpers.RowSelector2.Select(AppHelpers.TableAccess.GetTable(AppHelpers.DataSetAccessor.GetTables(_resultDataSet), AppHelpers.EnumLookup.GetInt(281080)), AppHelpers.FilterBuilder3.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(130395), AppHelpers.ComboValueReader.ReadValue(AppHelpers.SessionState.ToStr(cellValue)), AppHelpers.ManifestDataHolder.GetString2(12688))).Length = 0 Then
+                If AppHelpers.RowSelector2.Select(AppHelpers.TableAccess.GetTable(AppHelpers.DataSetAccessor.GetTables(_resultDataSet), AppHelpers.EnumLookup.GetInt(281080)), AppHelpers.FilterBuilder3.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(130395), AppHelpers.UpperCaseConverter.ReadValue(AppHelpers.SessionState.ToStr(cellValue)), AppHelpers.ManifestDataHolder.GetString2(12688))).Length = 0 Then
                     Dim answer As DialogResult = AppHelpers.MessageBoxPresenter.ShowMessage(AppHelpers.ManifestDataHolder.GetString2(130422), AppHelpers.ManifestDataHolder.GetString2(49885), AppHelpers.EnumLookup.GetInt(281084), AppHelpers.EnumLookup.GetInt(281088))
                     Dim errorFont As OWC11.Font = AppHelpers.FontAccessor.GetFont(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(columnName, AppHelpers.IndexFormatter.ToText(rowNo)), AppHelpers.ValueUnwrapper.GetObject(System.Reflection.Missing.Value)))
                     x = AppHelpers.ColorFactory4.MakeColor(AppHelpers.EnumLookup.GetInt(281092), AppHelpers.EnumLookup.GetInt(281096), AppHelpers.EnumLookup.GetInt(281100))
                     AppHelpers.FontApplier.SetColor(errorFont, x)
-                    AppHelpers.ComReleaser.SelectRange(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(columnName, AppHelpers.IndexFormatter.ToText(rowNo)), AppHelpers.ValueUnwrapper.GetObject(System.Reflection.Missing.Value)))
+                    AppHelpers.ComRangeSelector.SelectRange(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(columnName, AppHelpers.IndexFormatter.ToText(rowNo)), AppHelpers.ValueUnwrapper.GetObject(System.Reflection.Missing.Value)))
                     AppHelpers.RangeFormatter.SetBold(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(columnName, AppHelpers.IndexFormatter.ToText(rowNo)), AppHelpers.ValueUnwrapper.GetObject(System.Reflection.Missing.Value)))
                     ValidateFillInput = AppHelpers.EnumLookup.GetInt(281104) <> 0
                     Exit Function
@@ -260,22 +260,22 @@ Partial Public Class frm_FillTouple
                 Dim pattern As String = AppHelpers.ManifestDataHolder.GetString2(130482)
                 ' An exact length is required first, and the pattern runs only once the length is
                 ' right. The length is taken from the raw cellValue, while the pattern sees the
-                ' value returned by ComboValueReader.
+                ' value returned by UpperCaseConverter.
                 If AppHelpers.CountChecker.GetLength(cellValue) <> AppHelpers.EnumLookup.GetInt(281112) Then
                     Dim answer As DialogResult = AppHelpers.MessageBoxPresenter.ShowMessage(AppHelpers.ManifestDataHolder.GetString2(130513), AppHelpers.ManifestDataHolder.GetString2(49885), AppHelpers.EnumLookup.GetInt(281116), AppHelpers.EnumLookup.GetInt(281120))
                     Dim errorFont As OWC11.Font = AppHelpers.FontAccessor.GetFont(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(columnName, AppHelpers.IndexFormatter.ToText(rowNo)), AppHelpers.ValueUnwrapper.GetObject(System.Reflection.Missing.Value)))
                     x = AppHelpers.ColorFactory4.MakeColor(AppHelpers.EnumLookup.GetInt(281124), AppHelpers.EnumLookup.GetInt(281128), AppHelpers.EnumLookup.GetInt(281132))
                     AppHelpers.FontApplier.SetColor(errorFont, x)
-                    AppHelpers.ComReleaser.SelectRange(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(columnName, AppHelpers.IndexFormatter.ToText(rowNo)), AppHelpers.ValueUnwrapper.GetObject(System.Reflection.Missing.Value)))
+                    AppHelpers.ComRangeSelector.SelectRange(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(columnName, AppHelpers.IndexFormatter.ToText(rowNo)), AppHelpers.ValueUnwrapper.GetObject(System.Reflection.Missing.Value)))
                     AppHelpers.RangeFormatter.SetBold(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(columnName, AppHelpers.IndexFormatter.ToText(rowNo)), AppHelpers.ValueUnwrapper.GetObject(System.Reflection.Missing.Value)))
                     ValidateFillInput = AppHelpers.EnumLookup.GetInt(281136) <> 0
                     Exit Function
-                ElseIf Not AppHelpers.LikePatternMatcher.IsMatch(AppHelpers.ComboValueReader.ReadValue(cellValue), pattern) Then
+                ElseIf Not AppHelpers.LikePatternMatcher.IsMatch(AppHelpers.UpperCaseConverter.ReadValue(cellValue), pattern) Then
                     Dim answer As DialogResult = AppHelpers.MessageBoxPresenter.ShowMessage(AppHelpers.ManifestDataHolder.GetString2(130513), AppHelpers.ManifestDataHolder.GetString2(49885), AppHelpers.EnumLookup.GetInt(281140), AppHelpers.EnumLookup.GetInt(281144))
                     Dim errorFont As OWC11.Font = AppHelpers.FontAccessor.GetFont(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(columnName, AppHelpers.IndexFormatter.ToText(rowNo)), AppHelpers.ValueUnwrapper.GetObject(System.Reflection.Missing.Value)))
                     x = AppHelpers.ColorFactory4.MakeColor(AppHelpers.EnumLookup.GetInt(281148), AppHelpers.EnumLookup.GetInt(281152), AppHelpers.EnumLookup.GetInt(281156))
                     AppHelpers.FontApplier.SetColor(errorFont, x)
-                    AppHelpers.ComReleaser.SelectRange(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(columnName, AppHelpers.IndexFormatter.ToText(rowNo)), AppHelpers.ValueUnwrapper.GetObject(System.Reflection.Missing.Value)))
+                    AppHelpers.ComRangeSelector.SelectRange(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(columnName, AppHelpers.IndexFormatter.ToText(rowNo)), AppHelpers.ValueUnwrapper.GetObject(System.Reflection.Missing.Value)))
                     AppHelpers.RangeFormatter.SetBold(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(columnName, AppHelpers.IndexFormatter.ToText(rowNo)), AppHelpers.ValueUnwrapper.GetObject(System.Reflection.Missing.Value)))
                     ValidateFillInput = AppHelpers.EnumLookup.GetInt(281160) <> 0
                     Exit Function
@@ -287,18 +287,18 @@ Partial Public Class frm_FillTouple
                     Dim errorFont As OWC11.Font = AppHelpers.FontAccessor.GetFont(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(columnName, AppHelpers.IndexFormatter.ToText(rowNo)), AppHelpers.ValueUnwrapper.GetObject(System.Reflection.Missing.Value)))
                     x = AppHelpers.ColorFactory4.MakeColor(AppHelpers.EnumLookup.GetInt(281180), AppHelpers.EnumLookup.GetInt(281184), AppHelpers.EnumLookup.GetInt(281188))
                     AppHelpers.FontApplier.SetColor(errorFont, x)
-                    AppHelpers.ComReleaser.SelectRange(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(columnName, AppHelpers.IndexFormatter.ToText(rowNo)), AppHelpers.ValueUnwrapper.GetObject(System.Reflection.Missing.Value)))
+                    AppHelpers.ComRangeSelector.SelectRange(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(columnName, AppHelpers.IndexFormatter.ToText(rowNo)), AppHelpers.ValueUnwrapper.GetObject(System.Reflection.Missing.Value)))
                     AppHelpers.RangeFormatter.SetBold(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(columnName, AppHelpers.IndexFormatter.ToText(rowNo)), AppHelpers.ValueUnwrapper.GetObject(System.Reflection.Missing.Value)))
                     ' The returned value comes from the lookup table, like every other result
                     ' here, so what a rejection returns follows that table entry.
                     ValidateFillInput = AppHelpers.EnumLookup.GetInt(281192) <> 0
                     Exit Function
-                ElseIf Not AppHelpers.LikePatternMatcher.IsMatch(AppHelpers.ComboValueReader.ReadValue(cellValue), pattern) Then
+                ElseIf Not AppHelpers.LikePatternMatcher.IsMatch(AppHelpers.UpperCaseConverter.ReadValue(cellValue), pattern) Then
                     Dim answer As DialogResult = AppHelpers.MessageBoxPresenter.ShowMessage(AppHelpers.ManifestDataHolder.GetString2(130582), AppHelpers.ManifestDataHolder.GetString2(49885), AppHelpers.EnumLookup.GetInt(281196), AppHelpers.EnumLookup.GetInt(281200))
                     Dim errorFont As OWC11.Font = AppHelpers.FontAccessor.GetFont(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(columnName, AppHelpers.IndexFormatter.ToText(rowNo)), AppHelpers.ValueUnwrapper.GetObject(System.Reflection.Missing.Value)))
                     x = AppHelpers.ColorFactory4.MakeColor(AppHelpers.EnumLookup.GetInt(281204), AppHelpers.EnumLookup.GetInt(281208), AppHelpers.EnumLookup.GetInt(281212))
                     AppHelpers.FontApplier.SetColor(errorFont, x)
-                    AppHelpers.ComReleaser.SelectRange(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(columnName, AppHelpers.IndexFormatter.ToText(rowNo)), AppHelpers.ValueUnwrapper.GetObject(System.Reflection.Missing.Value)))
+                    AppHelpers.ComRangeSelector.SelectRange(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(columnName, AppHelpers.IndexFormatter.ToText(rowNo)), AppHelpers.ValueUnwrapper.GetObject(System.Reflection.Missing.Value)))
                     AppHelpers.RangeFormatter.SetBold(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(columnName, AppHelpers.IndexFormatter.ToText(rowNo)), AppHelpers.ValueUnwrapper.GetObject(System.Reflection.Missing.Value)))
                     ValidateFillInput = AppHelpers.EnumLookup.GetInt(281216) <> 0
                     Exit Function
@@ -313,17 +313,17 @@ Partial Public Class frm_FillTouple
                     Dim errorFont As OWC11.Font = AppHelpers.FontAccessor.GetFont(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(columnName, AppHelpers.IndexFormatter.ToText(rowNo)), AppHelpers.ValueUnwrapper.GetObject(System.Reflection.Missing.Value)))
                     x = AppHelpers.ColorFactory4.MakeColor(AppHelpers.EnumLookup.GetInt(281236), AppHelpers.EnumLookup.GetInt(281240), AppHelpers.EnumLookup.GetInt(281244))
                     AppHelpers.FontApplier.SetColor(errorFont, x)
-                    AppHelpers.ComReleaser.SelectRange(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(columnName, AppHelpers.IndexFormatter.ToText(rowNo)), AppHelpers.ValueUnwrapper.GetObject(System.Reflection.Missing.Value)))
+                    AppHelpers.ComRangeSelector.SelectRange(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(columnName, AppHelpers.IndexFormatter.ToText(rowNo)), AppHelpers.ValueUnwrapper.GetObject(System.Reflection.Missing.Value)))
                     AppHelpers.RangeFormatter.SetBold(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(columnName, AppHelpers.IndexFormatter.ToText(rowNo)), AppHelpers.ValueUnwrapper.GetObject(System.Reflection.Missing.Value)))
                     ValidateFillInput = AppHelpers.EnumLookup.GetInt(281248) <> 0
                     Exit Function
                 End If
-                If Not AppHelpers.LikePatternMatcher.IsMatch(AppHelpers.ComboValueReader.ReadValue(cellValue), pattern) Then
+                If Not AppHelpers.LikePatternMatcher.IsMatch(AppHelpers.UpperCaseConverter.ReadValue(cellValue), pattern) Then
                     Dim answer As DialogResult = AppHelpers.MessageBoxPresenter.ShowMessage(AppHelpers.ManifestDataHolder.GetString2(130668), AppHelpers.ManifestDataHolder.GetString2(49885), AppHelpers.EnumLookup.GetInt(281252), AppHelpers.EnumLookup.GetInt(281256))
                     Dim errorFont As OWC11.Font = AppHelpers.FontAccessor.GetFont(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(columnName, AppHelpers.IndexFormatter.ToText(rowNo)), AppHelpers.ValueUnwrapper.GetObject(System.Reflection.Missing.Value)))
                     x = AppHelpers.ColorFactory4.MakeColor(AppHelpers.EnumLookup.GetInt(281260), AppHelpers.EnumLookup.GetInt(281264), AppHelpers.EnumLookup.GetInt(281268))
                     AppHelpers.FontApplier.SetColor(errorFont, x)
-                    AppHelpers.ComReleaser.SelectRange(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(columnName, AppHelpers.IndexFormatter.ToText(rowNo)), AppHelpers.ValueUnwrapper.GetObject(System.Reflection.Missing.Value)))
+                    AppHelpers.ComRangeSelector.SelectRange(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(columnName, AppHelpers.IndexFormatter.ToText(rowNo)), AppHelpers.ValueUnwrapper.GetObject(System.Reflection.Missing.Value)))
                     AppHelpers.RangeFormatter.SetBold(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(columnName, AppHelpers.IndexFormatter.ToText(rowNo)), AppHelpers.ValueUnwrapper.GetObject(System.Reflection.Missing.Value)))
                     ValidateFillInput = AppHelpers.EnumLookup.GetInt(281272) <> 0
                     Exit Function

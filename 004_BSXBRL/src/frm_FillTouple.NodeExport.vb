@@ -197,19 +197,19 @@ Partial Public Class frm_FillTouple
     Private Sub LoadFilterIndexes()
         _allowedCodes = App.ListFactory.CreateStyle()
 
-        Dim index_empty As Integer = App.ListIndexer.AddItem(_allowedCodes, App.ComboValueReader.ToUpper(App.ManifestDataHolder.GetString2(323597)))
-        Dim index_StorageUnit As Integer = App.ListIndexer.AddItem(_allowedCodes, App.ComboValueReader.ToUpper(App.ManifestDataHolder.GetString2(323522)))
-        Dim index_page As Integer = App.ListIndexer.AddItem(_allowedCodes, App.ComboValueReader.ToUpper(App.ManifestDataHolder.GetString2(323449)))
+        Dim index_empty As Integer = App.ListIndexer.AddItem(_allowedCodes, App.UpperCaseConverter.ToUpper(App.ManifestDataHolder.GetString2(323597)))
+        Dim index_StorageUnit As Integer = App.ListIndexer.AddItem(_allowedCodes, App.UpperCaseConverter.ToUpper(App.ManifestDataHolder.GetString2(323522)))
+        Dim index_page As Integer = App.ListIndexer.AddItem(_allowedCodes, App.UpperCaseConverter.ToUpper(App.ManifestDataHolder.GetString2(323449)))
 
-        Dim index_default As Integer = App.ListIndexer.AddItem(_allowedCodes, App.ComboValueReader.ToUpper(App.ManifestDataHolder.GetString2(410074)))
-        Dim index_Errcode As Integer = App.ListIndexer.AddItem(_allowedCodes, App.ComboValueReader.ToUpper(App.ManifestDataHolder.GetString2(400083)))
-        Dim index_Ermsg As Integer = App.ListIndexer.AddItem(_allowedCodes, App.ComboValueReader.ToUpper(App.ManifestDataHolder.GetString2(400168)))
-        Dim index_hms As Integer = App.ListIndexer.AddItem(_allowedCodes, App.ComboValueReader.ToUpper(App.ManifestDataHolder.GetString2(399735)))
-        Dim index_Del As Integer = App.ListIndexer.AddItem(_allowedCodes, App.ComboValueReader.ToUpper(App.ManifestDataHolder.GetString2(410111)))
-        Dim index_and As Integer = App.ListIndexer.AddItem(_allowedCodes, App.ComboValueReader.ToUpper(App.ManifestDataHolder.GetString2(328227)))
-        Dim index_color As Integer = App.ListIndexer.AddItem(_allowedCodes, App.ComboValueReader.ToUpper(App.ManifestDataHolder.GetString2(410154)))
-        Dim index_colspan As Integer = App.ListIndexer.AddItem(_allowedCodes, App.ComboValueReader.ToUpper(App.ManifestDataHolder.GetString2(410219)))
-        Dim index_does As Integer = App.ListIndexer.AddItem(_allowedCodes, App.ComboValueReader.ToUpper(App.ManifestDataHolder.GetString2(328339)))
+        Dim index_default As Integer = App.ListIndexer.AddItem(_allowedCodes, App.UpperCaseConverter.ToUpper(App.ManifestDataHolder.GetString2(410074)))
+        Dim index_Errcode As Integer = App.ListIndexer.AddItem(_allowedCodes, App.UpperCaseConverter.ToUpper(App.ManifestDataHolder.GetString2(400083)))
+        Dim index_Ermsg As Integer = App.ListIndexer.AddItem(_allowedCodes, App.UpperCaseConverter.ToUpper(App.ManifestDataHolder.GetString2(400168)))
+        Dim index_hms As Integer = App.ListIndexer.AddItem(_allowedCodes, App.UpperCaseConverter.ToUpper(App.ManifestDataHolder.GetString2(399735)))
+        Dim index_Del As Integer = App.ListIndexer.AddItem(_allowedCodes, App.UpperCaseConverter.ToUpper(App.ManifestDataHolder.GetString2(410111)))
+        Dim index_and As Integer = App.ListIndexer.AddItem(_allowedCodes, App.UpperCaseConverter.ToUpper(App.ManifestDataHolder.GetString2(328227)))
+        Dim index_color As Integer = App.ListIndexer.AddItem(_allowedCodes, App.UpperCaseConverter.ToUpper(App.ManifestDataHolder.GetString2(410154)))
+        Dim index_colspan As Integer = App.ListIndexer.AddItem(_allowedCodes, App.UpperCaseConverter.ToUpper(App.ManifestDataHolder.GetString2(410219)))
+        Dim index_does As Integer = App.ListIndexer.AddItem(_allowedCodes, App.UpperCaseConverter.ToUpper(App.ManifestDataHolder.GetString2(328339)))
 
     End Sub
 
@@ -249,12 +249,12 @@ Partial Public Class frm_FillTouple
             _remoteServer.InitialiseConn(App.AppSettings.Connection, App.FilterBuilder3.BuildFilter(App.AppSettings.ConnectionString, App.AppSettings.CompanyId, App.ManifestDataHolder.GetString2(45517)), App.AppPaths2.GetPath(), App.EnumLookup.GetInt(279788))
 
             IsActiveMontern = CBool(App.EnumLookup.GetInt(279792))
-            Dim dtAllCashFlowsresults As DataTable = App.ConnectionFactory.CreateTable()
+            Dim dtAllCashFlowsresults As DataTable = App.DataTableFactory.CreateTable()
 
             _remoteServer.GetDataTable(App.AppSettings.Connection, strq, App.AppSettings.ConnectionStatus, dtAllCashFlowsresults, App.ManifestDataHolder.GetString2(5448))
             ' The list is cleared before refilling so entries from a previous period do not
             ' remain.
-            App.ComboBinder.ClearItems(App.ComboItemsProvider.GetItems(CategoryCombo))
+            App.ComboItemsClearer.ClearItems(App.ComboItemsProvider.GetItems(CategoryCombo))
             ' The filler entry goes in before the rows. With three result rows the list holds four
             ' entries, and every row sits one position after its result index.
             Dim fillerIndex As Integer = App.CodeIndexer.AddItem(App.ComboItemsProvider.GetItems(CategoryCombo), App.ManifestDataHolder.GetString2(410777))
@@ -279,10 +279,10 @@ Partial Public Class frm_FillTouple
                 If App.StringComparer.CompareString(App.StringConverter2.AsString(App.SessionState.Clean(App.ValueUnwrapper.GetObject(_currentValue))), "", CBool(App.EnumLookup.GetInt(279816))) <> 0 Then
                     App.ComboTextSetter.SelectValue(CategoryCombo, App.ValueUnwrapper.GetObject(_currentValue))
                 Else
-                    App.ComboRefresher.SetSelectedIndex(CategoryCombo, App.EnumLookup.GetInt(279820))
+                    App.ComboIndexSelector.SetSelectedIndex(CategoryCombo, App.EnumLookup.GetInt(279820))
                 End If
             Catch ex As Exception
-                App.ComboRefresher.SetSelectedIndex(CategoryCombo, App.EnumLookup.GetInt(279824))
+                App.ComboIndexSelector.SetSelectedIndex(CategoryCombo, App.EnumLookup.GetInt(279824))
             End Try
         Catch ex As Exception
             App.MessageDisplayer.Show(App.ExceptionFormatter.FormatMessage(ex))
@@ -304,7 +304,7 @@ Partial Public Class frm_FillTouple
             cellArgs(App.EnumLookup.GetInt(279832)) = App.EnumLookup.GetInt(279836)
             ' ExistsInDatabase returns False when its query fails, so a failed check leads to the
             ' node being written.
-            If ExistsInDatabase(App.NumberConverter.Format(App.KeyConverter.ToKey(App.MethodInvoker.InvokeGet(cells, cellArgs, Nothing)))) Then
+            If ExistsInDatabase(App.NumberConverter.Format(App.KeyConverter.ToKey(App.LateIndexReader.InvokeGet(cells, cellArgs, Nothing)))) Then
 
             Else
                 If e.HasChildren = True Then
@@ -354,32 +354,32 @@ Partial Public Class frm_FillTouple
             Dim memberName As String = App.ManifestDataHolder.GetString2(43724)
             Dim rowArgs As Object() = New Object(App.EnumLookup.GetInt(279856) - 1) {}
             rowArgs(App.EnumLookup.GetInt(279860)) = App.EnumLookup.GetInt(279864)
-            App.ComMethodInvoker.Invoke(rowTarget, Nothing, memberName, rowArgs, Nothing, Nothing, CBool(App.EnumLookup.GetInt(279868)), CBool(App.EnumLookup.GetInt(279872)))
+            App.LateComplexSetter.Invoke(rowTarget, Nothing, memberName, rowArgs, Nothing, Nothing, CBool(App.EnumLookup.GetInt(279868)), CBool(App.EnumLookup.GetInt(279872)))
 
             ' The label is converted with VbStrConv before writing, and a conversion is applied
             ' again before the _columnList test below.
-            App.RangeWriter.SetCellValue(App.RangeAccessor.GetRange(App.SheetAccessor.GetWorksheet(ExcelObj), App.FilterBuilder.BuildFilter(columnLetter, App.ManifestDataHolder.GetString2(12221)), App.ValueUnwrapper.GetObject(Missing.Value)), App.ValueUnwrapper.GetObject(Missing.Value), App.FilterPart.Convert(App.StringConverter.ToText(App.CellValueReader.GetCellValue(App.CellCollectionAccessor.GetCell(e.Cells, App.EnumLookup.GetInt(279876)))), CType(App.EnumLookup.GetInt(279880), VbStrConv), App.EnumLookup.GetInt(279884)))
+            App.RangeWriter.SetCellValue(App.RangeAccessor.GetRange(App.SheetAccessor.GetWorksheet(ExcelObj), App.FilterBuilder.BuildFilter(columnLetter, App.ManifestDataHolder.GetString2(12221)), App.ValueUnwrapper.GetObject(Missing.Value)), App.ValueUnwrapper.GetObject(Missing.Value), App.TextCaseConverter.Convert(App.StringConverter.ToText(App.CellValueReader.GetCellValue(App.CellCollectionAccessor.GetCell(e.Cells, App.EnumLookup.GetInt(279876)))), CType(App.EnumLookup.GetInt(279880), VbStrConv), App.EnumLookup.GetInt(279884)))
             Dim valueArgs As Object() = New Object(App.EnumLookup.GetInt(279888) - 1) {}
             valueArgs(App.EnumLookup.GetInt(279892)) = App.EnumLookup.GetInt(279896)
-            App.RangeWriter.SetCellValue(App.RangeAccessor.GetRange(App.SheetAccessor.GetWorksheet(ExcelObj), App.FilterBuilder.BuildFilter(columnLetter, App.ManifestDataHolder.GetString2(77933)), App.ValueUnwrapper.GetObject(Missing.Value)), App.ValueUnwrapper.GetObject(Missing.Value), App.KeyConverter.ToKey(App.MethodInvoker.InvokeGet(App.NodeAccessor.GetCells(e), valueArgs, Nothing)))
+            App.RangeWriter.SetCellValue(App.RangeAccessor.GetRange(App.SheetAccessor.GetWorksheet(ExcelObj), App.FilterBuilder.BuildFilter(columnLetter, App.ManifestDataHolder.GetString2(77933)), App.ValueUnwrapper.GetObject(Missing.Value)), App.ValueUnwrapper.GetObject(Missing.Value), App.KeyConverter.ToKey(App.LateIndexReader.InvokeGet(App.NodeAccessor.GetCells(e), valueArgs, Nothing)))
             App.RangeWriter.SetCellValue(App.RangeAccessor.GetRange(App.SheetAccessor.GetWorksheet(ExcelObj), App.FilterBuilder.BuildFilter(columnLetter, App.ManifestDataHolder.GetString2(80673)), App.ValueUnwrapper.GetObject(Missing.Value)), App.ValueUnwrapper.GetObject(Missing.Value), App.KeyConverter.ToKey(App.CellValueReader.GetCellValue(App.CellCollectionAccessor.GetCell(e.Cells, _columnIndex2))))
             Dim codeArgs As Object() = New Object(App.EnumLookup.GetInt(279900) - 1) {}
             codeArgs(App.EnumLookup.GetInt(279904)) = App.EnumLookup.GetInt(279908)
             ' The code value is rounded and converted with CInt. A value outside Integer range
             ' throws, and the catch then skips the rest of this node, including the counter
             ' updates.
-            App.RangeWriter.SetCellValue(App.RangeAccessor.GetRange(App.SheetAccessor.GetWorksheet(ExcelObj), App.FilterBuilder.BuildFilter(columnLetter, App.ManifestDataHolder.GetString2(128674)), App.ValueUnwrapper.GetObject(Missing.Value)), App.ValueUnwrapper.GetObject(Missing.Value), GetColumnText(CInt(App.IntegerConverter.Round(App.NumberConverter.Format(App.KeyConverter.ToKey(App.MethodInvoker.InvokeGet(App.NodeAccessor.GetCells(e), codeArgs, Nothing)))))))
-            App.FontStyleSetter.SetSize(App.FontAccessor.GetFont(App.RangeAccessor.GetRange(App.SheetAccessor.GetWorksheet(ExcelObj), App.FilterBuilder.BuildFilter(columnLetter, App.ManifestDataHolder.GetString2(12221)), App.ValueUnwrapper.GetObject(Missing.Value))), App.EnumLookup.GetConstant(279912))
+            App.RangeWriter.SetCellValue(App.RangeAccessor.GetRange(App.SheetAccessor.GetWorksheet(ExcelObj), App.FilterBuilder.BuildFilter(columnLetter, App.ManifestDataHolder.GetString2(128674)), App.ValueUnwrapper.GetObject(Missing.Value)), App.ValueUnwrapper.GetObject(Missing.Value), GetColumnText(CInt(App.IntegerConverter.Round(App.NumberConverter.Format(App.KeyConverter.ToKey(App.LateIndexReader.InvokeGet(App.NodeAccessor.GetCells(e), codeArgs, Nothing)))))))
+            App.RangeFontSizeSetter.SetSize(App.FontAccessor.GetFont(App.RangeAccessor.GetRange(App.SheetAccessor.GetWorksheet(ExcelObj), App.FilterBuilder.BuildFilter(columnLetter, App.ManifestDataHolder.GetString2(12221)), App.ValueUnwrapper.GetObject(Missing.Value))), App.EnumLookup.GetConstant(279912))
             App.FontColorSetter.SetColor(App.FontAccessor.GetFont(App.RangeAccessor.GetRange(App.SheetAccessor.GetWorksheet(ExcelObj), App.FilterBuilder.BuildFilter(columnLetter, App.ManifestDataHolder.GetString2(12221)), App.ValueUnwrapper.GetObject(Missing.Value))), App.ManifestDataHolder.GetString2(25327))
             ' Labels found in _columnList get one font name and all others get the other.
-            If App.ListContainsChecker.Contains(_columnList, App.FilterPart.Convert(App.StringConverter.ToText(App.CellValueReader.GetCellValue(App.CellCollectionAccessor.GetCell(e.Cells, App.EnumLookup.GetInt(279920)))), CType(App.EnumLookup.GetInt(279924), VbStrConv), App.EnumLookup.GetInt(279928))) Then
+            If App.ListContainsChecker.Contains(_columnList, App.TextCaseConverter.Convert(App.StringConverter.ToText(App.CellValueReader.GetCellValue(App.CellCollectionAccessor.GetCell(e.Cells, App.EnumLookup.GetInt(279920)))), CType(App.EnumLookup.GetInt(279924), VbStrConv), App.EnumLookup.GetInt(279928))) Then
                 App.FontApplier.SetName(App.FontAccessor.GetFont(App.RangeAccessor.GetRange(App.SheetAccessor.GetWorksheet(ExcelObj), App.FilterBuilder.BuildFilter(columnLetter, App.ManifestDataHolder.GetString2(12221)), App.ValueUnwrapper.GetObject(Missing.Value))), App.ManifestDataHolder.GetString2(128697))
             Else
                 App.FontApplier.SetName(App.FontAccessor.GetFont(App.RangeAccessor.GetRange(App.SheetAccessor.GetWorksheet(ExcelObj), App.FilterBuilder.BuildFilter(columnLetter, App.ManifestDataHolder.GetString2(12221)), App.ValueUnwrapper.GetObject(Missing.Value))), App.ManifestDataHolder.GetString2(128682))
             End If
             App.InteriorStyleSetter.SetPattern(App.InteriorGetter.GetInterior(App.RangeAccessor.GetRange(App.SheetAccessor.GetWorksheet(ExcelObj), App.FilterBuilder.BuildFilter(columnLetter, App.ManifestDataHolder.GetString2(12221)), App.ValueUnwrapper.GetObject(Missing.Value))), App.ManifestDataHolder.GetString2(43757))
             App.VerticalAlignSetter.SetAlignment(App.AlignmentProvider.GetTarget(App.RangeAccessor.GetRange(App.SheetAccessor.GetWorksheet(ExcelObj), App.FilterBuilder.BuildFilter(columnLetter, App.ManifestDataHolder.GetString2(12221)), App.ValueUnwrapper.GetObject(Missing.Value))), CType(App.EnumLookup.GetInt(279932), OWC11.XlVAlign))
-            App.BorderStyleSetter2.SetColor(App.BordersProvider.GetBorders(App.RangeAccessor.GetRange(App.SheetAccessor.GetWorksheet(ExcelObj), App.FilterBuilder.BuildFilter(columnLetter, App.ManifestDataHolder.GetString2(12221)), App.ValueUnwrapper.GetObject(Missing.Value))), App.ColorFactory4.FromRgb(App.EnumLookup.GetInt(279936), App.EnumLookup.GetInt(279940), App.EnumLookup.GetInt(279944)))
+            App.BorderColorSetter.SetColor(App.BordersProvider.GetBorders(App.RangeAccessor.GetRange(App.SheetAccessor.GetWorksheet(ExcelObj), App.FilterBuilder.BuildFilter(columnLetter, App.ManifestDataHolder.GetString2(12221)), App.ValueUnwrapper.GetObject(Missing.Value))), App.ColorFactory4.FromRgb(App.EnumLookup.GetInt(279936), App.EnumLookup.GetInt(279940), App.EnumLookup.GetInt(279944)))
             ' The counters advance only after every write above, so the next node goes to the next
             ' column and row.
             _columnIndex = _columnIndex + App.EnumLookup.GetInt(279948)
@@ -445,7 +445,7 @@ Partial Public Class frm_FillTouple
                 Dim memberName As String = App.ManifestDataHolder.GetString2(6338)
                 Dim rowArgs As Object() = New Object(App.EnumLookup.GetInt(279996) - 1) {}
                 rowArgs(App.EnumLookup.GetInt(280000)) = ""
-                App.ComMethodInvoker.Invoke(rowTarget, Nothing, memberName, rowArgs, Nothing, Nothing, CBool(App.EnumLookup.GetInt(280004)), CBool(App.EnumLookup.GetInt(280008)))
+                App.LateComplexSetter.Invoke(rowTarget, Nothing, memberName, rowArgs, Nothing, Nothing, CBool(App.EnumLookup.GetInt(280004)), CBool(App.EnumLookup.GetInt(280008)))
             Next
 
         Catch ex As Exception

@@ -146,7 +146,7 @@ Partial Public Class frm_FillTouple
         _columnIndex2 = ColIndx
         AppSettings.WaitForm = New frm_wait
         FormShower.ShowForm(AppSettings.WaitForm)
-        ApplicationExiter.Run()
+        PendingEventsProcessor.Run()
         ' The column and filter indexes are loaded before the connection is opened and before any
         ' node cell is read.
         LoadColumnIndexes()
@@ -158,10 +158,10 @@ Partial Public Class frm_FillTouple
         idArgs(ManifestKeyHolder.GetInt(279428)) = ManifestKeyHolder.GetInt(279432)
         ' IdLabel must hold the node id before the later LoadFilteredData call, which reads it
         ' back from the label text.
-        LabelTextSetter.SetText(IdLabel, KeyConverter.ToKey(App.MethodInvoker.InvokeGet(nodeCells, idArgs, Nothing)))
+        LabelTextSetter.SetText(IdLabel, KeyConverter.ToKey(App.LateIndexReader.InvokeGet(nodeCells, idArgs, Nothing)))
         ' The year combo is built only for codes not excluded by _allowedCodes. For excluded
         ' codes, the year group's visibility is set from a key instead.
-        If Not ListContainsChecker.Contains(_allowedCodes, ComboValueReader.ReadValue(KeyConverter.ToKey(CellValueReader.GetCellValue(CellCollectionAccessor.GetCell(Node.Cells, ManifestKeyHolder.GetInt(279436)))))) Then
+        If Not ListContainsChecker.Contains(_allowedCodes, UpperCaseConverter.ReadValue(KeyConverter.ToKey(CellValueReader.GetCellValue(CellCollectionAccessor.GetCell(Node.Cells, ManifestKeyHolder.GetInt(279436)))))) Then
             InitializeYearCombo()
         Else
             VisibilitySetter.SetState(grp_year, ManifestKeyHolder.GetInt(279440) <> 0)
@@ -191,7 +191,7 @@ Partial Public Class frm_FillTouple
         Dim yearLocation As Point
         ' Both the lookup and RefreshCategories read cells of Node.Parent, each with its own
         ' argument key.
-        If ExistsInDatabase(NumberConverter.Format(KeyConverter.ToKey(App.MethodInvoker.InvokeGet(parentCells, parentArgs, Nothing)))) Then
+        If ExistsInDatabase(NumberConverter.Format(KeyConverter.ToKey(App.LateIndexReader.InvokeGet(parentCells, parentArgs, Nothing)))) Then
             ' This is the only place in this method that sets _isDirty. Its value decides further
             ' down whether saved data is loaded and sheet values are reset.
             _isDirty = ManifestKeyHolder.GetInt(279484) <> 0
@@ -206,7 +206,7 @@ Partial Public Class frm_FillTouple
             Dim documentCells As Object = NodeAccessor.GetCells(Node.Parent)
             Dim documentArgs As Object() = New Object(ManifestKeyHolder.GetInt(279504) - 1) {}
             documentArgs(ManifestKeyHolder.GetInt(279508)) = ManifestKeyHolder.GetInt(279512)
-            RefreshCategories(NumberConverter.Format(KeyConverter.ToKey(App.MethodInvoker.InvokeGet(documentCells, documentArgs, Nothing))))
+            RefreshCategories(NumberConverter.Format(KeyConverter.ToKey(App.LateIndexReader.InvokeGet(documentCells, documentArgs, Nothing))))
         End If
         Dim chield As AdvancedDataGridView.TreeGridNode
         Dim styleValue As Object
@@ -219,12 +219,12 @@ Partial Public Class frm_FillTouple
             Dim methodName As String = ManifestDataHolder.GetString2(43724)
             Dim callArgs As Object() = New Object(ManifestKeyHolder.GetInt(279524) - 1) {}
             callArgs(ManifestKeyHolder.GetInt(279528)) = ManifestKeyHolder.GetInt(279532)
-            ComMethodInvoker.InvokeSet(columnsItem, Nothing, methodName, callArgs, Nothing, Nothing, ManifestKeyHolder.GetInt(279536) <> 0, ManifestKeyHolder.GetInt(279540) <> 0)
+            LateComplexSetter.InvokeSet(columnsItem, Nothing, methodName, callArgs, Nothing, Nothing, ManifestKeyHolder.GetInt(279536) <> 0, ManifestKeyHolder.GetInt(279540) <> 0)
             ' The header cells all sit in headerColumn. The row of each header cell comes from its
             ' own key, so the text, font, colour, fill, height, borders and alignment may target
             ' different rows.
             RangeWriter.SetCellValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ColumnLetterConverter.ToLetter(ColumnIndexConverter.ToColumnChar(headerColumn)), IndexFormatter.ToText(ManifestKeyHolder.GetInt(279544))), ValueUnwrapper.GetObject(Missing.Value)), ValueUnwrapper.GetObject(Missing.Value), ManifestDataHolder.GetString2(128631))
-            FontStyleSetter.SetSize(FontAccessor.GetFont(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ColumnLetterConverter.ToLetter(ColumnIndexConverter.ToColumnChar(headerColumn)), IndexFormatter.ToText(ManifestKeyHolder.GetInt(279548))), ValueUnwrapper.GetObject(Missing.Value))), ManifestKeyHolder.GetConstant(279552))
+            RangeFontSizeSetter.SetSize(FontAccessor.GetFont(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ColumnLetterConverter.ToLetter(ColumnIndexConverter.ToColumnChar(headerColumn)), IndexFormatter.ToText(ManifestKeyHolder.GetInt(279548))), ValueUnwrapper.GetObject(Missing.Value))), ManifestKeyHolder.GetConstant(279552))
             FontColorSetter.SetColor(FontAccessor.GetFont(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ColumnLetterConverter.ToLetter(ColumnIndexConverter.ToColumnChar(headerColumn)), IndexFormatter.ToText(ManifestKeyHolder.GetInt(279560))), ValueUnwrapper.GetObject(Missing.Value))), ManifestDataHolder.GetString2(25327))
             Dim headerFont As OWC11.Font = FontAccessor.GetFont(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ColumnLetterConverter.ToLetter(ColumnIndexConverter.ToColumnChar(headerColumn)), IndexFormatter.ToText(ManifestKeyHolder.GetInt(279564))), ValueUnwrapper.GetObject(Missing.Value)))
             styleValue = ManifestDataHolder.GetString2(43772)
@@ -235,7 +235,7 @@ Partial Public Class frm_FillTouple
             RowHeightSetter.SetHeight(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ColumnLetterConverter.ToLetter(ColumnIndexConverter.ToColumnChar(headerColumn)), IndexFormatter.ToText(ManifestKeyHolder.GetInt(279572))), ValueUnwrapper.GetObject(Missing.Value)), ManifestKeyHolder.GetConstant(279576))
             Dim headerBorders As OWC11.Borders = BordersProvider.GetBorders(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ColumnLetterConverter.ToLetter(ColumnIndexConverter.ToColumnChar(headerColumn)), IndexFormatter.ToText(ManifestKeyHolder.GetInt(279584))), ValueUnwrapper.GetObject(Missing.Value)))
             styleValue = ColorFactory4.FromRgb(ManifestKeyHolder.GetInt(279588), ManifestKeyHolder.GetInt(279592), ManifestKeyHolder.GetInt(279596))
-            BorderStyleSetter2.Apply(headerBorders, styleValue)
+            BorderColorSetter.Apply(headerBorders, styleValue)
             VerticalAlignSetter.SetAlignment(AlignmentProvider.GetTarget(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ColumnLetterConverter.ToLetter(ColumnIndexConverter.ToColumnChar(headerColumn)), IndexFormatter.ToText(ManifestKeyHolder.GetInt(279600))), ValueUnwrapper.GetObject(Missing.Value))), CType(ManifestKeyHolder.GetInt(279604), OWC11.XlVAlign))
             ' The same text is written into three header rows.
             RangeWriter.SetCellValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ColumnLetterConverter.ToLetter(ColumnIndexConverter.ToColumnChar(headerColumn)), IndexFormatter.ToText(ManifestKeyHolder.GetInt(279608))), ValueUnwrapper.GetObject(Missing.Value)), ValueUnwrapper.GetObject(Missing.Value), ManifestDataHolder.GetString2(6934))
@@ -267,7 +267,7 @@ Partial Public Class frm_FillTouple
             ' it as their loop variable.
             currentRow = _rowIndex
             _columnCount = currentRow - ManifestKeyHolder.GetInt(279628)
-            RangeWrapAction.Apply(ComObjectReleaser.Resolve(WorksheetRangeReader.Resolve(SheetAccessor.GetWorksheet(ExcelObj))), ManifestKeyHolder.GetInt(279632) <> 0)
+            RangeWrapAction.Apply(ComObjectPassThrough.Resolve(WorksheetRangeReader.Resolve(SheetAccessor.GetWorksheet(ExcelObj))), ManifestKeyHolder.GetInt(279632) <> 0)
             ' The end column of the wrapped range depends on the threshold. At or above it, the
             ' column comes from currentRow less a key; below it, it comes from _columnCount.
             ' Either way the range runs down to AppSettings.ScrollOffsetY.
@@ -275,11 +275,11 @@ Partial Public Class frm_FillTouple
                 ' For example, if currentRow is 15 and the subtracted key yields 3, lastDataRow is
                 ' 12 before its own offset is added.
                 Dim lastDataRow As Integer = currentRow - ManifestKeyHolder.GetInt(279640)
-                RangeWrapAction.Apply(ComObjectReleaser.Resolve(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), ManifestDataHolder.GetString2(43747), FilterBuilder3.BuildFilter(ManifestDataHolder.GetString2(43469), ColumnLetterConverter.ToLetter(ColumnIndexConverter.ToColumnChar(lastDataRow + ManifestKeyHolder.GetInt(279644))), IndexBoxer.Box(AppSettings.ScrollOffsetY)))), ManifestKeyHolder.GetInt(279648) <> 0)
+                RangeWrapAction.Apply(ComObjectPassThrough.Resolve(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), ManifestDataHolder.GetString2(43747), FilterBuilder3.BuildFilter(ManifestDataHolder.GetString2(43469), ColumnLetterConverter.ToLetter(ColumnIndexConverter.ToColumnChar(lastDataRow + ManifestKeyHolder.GetInt(279644))), IndexBoxer.Box(AppSettings.ScrollOffsetY)))), ManifestKeyHolder.GetInt(279648) <> 0)
             Else
-                RangeWrapAction.Apply(ComObjectReleaser.Resolve(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), ManifestDataHolder.GetString2(43747), FilterBuilder.BuildFilter(ColumnLetterConverter.ToLetter(ColumnIndexConverter.ToColumnChar(_columnCount + ManifestKeyHolder.GetInt(279652))), IndexBoxer.Box(AppSettings.ScrollOffsetY)))), ManifestKeyHolder.GetInt(279656) <> 0)
+                RangeWrapAction.Apply(ComObjectPassThrough.Resolve(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), ManifestDataHolder.GetString2(43747), FilterBuilder.BuildFilter(ColumnLetterConverter.ToLetter(ColumnIndexConverter.ToColumnChar(_columnCount + ManifestKeyHolder.GetInt(279652))), IndexBoxer.Box(AppSettings.ScrollOffsetY)))), ManifestKeyHolder.GetInt(279656) <> 0)
             End If
-            ComReleaser.SelectRange(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), ManifestDataHolder.GetString2(43747), ValueUnwrapper.GetObject(Missing.Value)))
+            ComRangeSelector.SelectRange(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), ManifestDataHolder.GetString2(43747), ValueUnwrapper.GetObject(Missing.Value)))
             ' Gridlines, headers and the freeze pane are set on the sheet's window, so they apply
             ' to the whole view, not a range.
             GridlinesToggle.SetValue(ComObjectAccess.GetSheet(SheetAccessor.GetWorksheet(ExcelObj)), ManifestKeyHolder.GetInt(279660) <> 0)
@@ -336,7 +336,7 @@ Partial Public Class frm_FillTouple
             End If
             ' This last range spans every row up to AppSettings.ScrollOffsetY, starting from a
             ' fixed column.
-            RangeLockSetter.Apply(ComObjectReleaser.Resolve(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), ManifestDataHolder.GetString2(43747), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43469), IndexBoxer.Box(AppSettings.ScrollOffsetY)))), ManifestKeyHolder.GetInt(279744) <> 0)
+            RangeLockSetter.Apply(ComObjectPassThrough.Resolve(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), ManifestDataHolder.GetString2(43747), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43469), IndexBoxer.Box(AppSettings.ScrollOffsetY)))), ManifestKeyHolder.GetInt(279744) <> 0)
         Catch ex As Exception
             ErrorLogger.LogException(ex)
             ' The error text is shown to the user, and the dialog result is not used afterwards.

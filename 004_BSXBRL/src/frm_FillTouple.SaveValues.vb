@@ -15,7 +15,7 @@ Partial Public Class frm_FillTouple
         Try
 
             If (EnabledFlagReader.IsProtected(ExcelObj.ActiveSheet.Name)) Then
-                Handler.SetSheetFlag(ExcelObj.ActiveSheet.Name, EnumLookup.GetInt(280036) <> 0)
+                SheetProtectionToggler.SetSheetFlag(ExcelObj.ActiveSheet.Name, EnumLookup.GetInt(280036) <> 0)
             End If
 
             If (_adjustedValue = EnumLookup.GetConstant(280040)) Then
@@ -75,7 +75,7 @@ Partial Public Class frm_FillTouple
                                         If copyBack(EnumLookup.GetInt(280184)) Then
                                             currentRow(ManifestDataHolder.GetString2(19943)) = callArgs(EnumLookup.GetInt(280188))
                                         End If
-                                        targetRange.Value = StringReplacer.Replace(StringReplacer2.Slice(KeyConverter.ToKey(callResult), EnumLookup.GetInt(280192), EnumLookup.GetInt(280196)), ManifestDataHolder.GetString2(134306), ManifestDataHolder.GetString2(3022))
+                                        targetRange.Value = StringReplacer.Replace(SubstringExtractor.Slice(KeyConverter.ToKey(callResult), EnumLookup.GetInt(280192), EnumLookup.GetInt(280196)), ManifestDataHolder.GetString2(134306), ManifestDataHolder.GetString2(3022))
                                     Else
                                         ExcelObj.ActiveSheet.Range(columnString & (columnRepeated + EnumLookup.GetInt(280200))).Value = foundRows(rowCount)(ManifestDataHolder.GetString2(19943))
                                     End If
@@ -162,7 +162,7 @@ Partial Public Class frm_FillTouple
         Try
             _columnTable = New Hashtable
             If EnabledFlagReader.IsProtected(ExcelObj.ActiveSheet.Name) Then
-                Handler.SetSheetFlag(ExcelObj.ActiveSheet.Name, EnumLookup.GetInt(280292) <> 0)
+                SheetProtectionToggler.SetSheetFlag(ExcelObj.ActiveSheet.Name, EnumLookup.GetInt(280292) <> 0)
             End If
             If GroupBox1.Visible Then
                 If CategoryCombo.SelectedIndex = 0 Then
@@ -245,7 +245,7 @@ Partial Public Class frm_FillTouple
             If _hasDetailRows Then
                 WriteSummaryRows(_remoteServer)
                 If FormRegistry.TagNotesForm IsNot Nothing Then
-                    If TaggingGuard.IsOpen(FormRegistry.TagNotesForm) Then
+                    If FormShownChecker.IsOpen(FormRegistry.TagNotesForm) Then
                         FormRegistry.TagNotesForm.refreshData()
                     End If
                 End If
@@ -260,7 +260,7 @@ Partial Public Class frm_FillTouple
             End If
             If _isDirty And GroupBox1.Visible Then
                 _cachedText = StringConverter.ToText(_cellTable(ComboSelectedValueReader.GetSelection(CategoryCombo)))
-                Dim categoryValue As Double = QueryResultValue(CommandTypeLookup.ToNumber(_cachedText))
+                Dim categoryValue As Double = QueryResultValue(TextNumberParser.ToNumber(_cachedText))
                 _adjustedValue = categoryValue
                 If categoryValue > EnumLookup.GetConstant(280484) Then
                     AppSettings.ScrollOffsetY = CInt(categoryValue + EnumLookup.GetConstant(280492))
@@ -270,7 +270,7 @@ Partial Public Class frm_FillTouple
                 If _hasDetailRows Then
                     WriteReportRows()
                 End If
-                LoadFilteredData(CommandTypeLookup.ToNumber(_cachedText))
+                LoadFilteredData(TextNumberParser.ToNumber(_cachedText))
                 ResetSheetValues()
             Else
                 Dim idValue As Double = QueryResultValue(NumberConverter.Format(IdLabel.Text))
@@ -283,7 +283,7 @@ Partial Public Class frm_FillTouple
                 If _hasDetailRows Then
                     WriteReportRows()
                 End If
-                LoadFilteredData(CommandTypeLookup.ToNumber(IdLabel.Text))
+                LoadFilteredData(TextNumberParser.ToNumber(IdLabel.Text))
             End If
         Catch ex As Exception
             Dim reVal As DialogResult = MessageBox.Show(ex.Message)

@@ -62,7 +62,7 @@ Partial Public Class frm_FillTouple
                 LabelTextSetter.SetText(lbl_Monetory, ManifestDataHolder.GetString2(413652))
             End If
             ' Btn_FillDir is enabled or disabled depending on whether a fixed cell holds a value.
-            If NullChecker.IsEqual(RangeContentReader.GetValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), ManifestDataHolder.GetString2(134363), ValueUnwrapper.GetObject(Missing.Value))), Nothing, ManifestKeyHolder.GetInt(282720) <> 0) Then
+            If ConditionalEqualityChecker.IsEqual(RangeContentReader.GetValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), ManifestDataHolder.GetString2(134363), ValueUnwrapper.GetObject(Missing.Value))), Nothing, ManifestKeyHolder.GetInt(282720) <> 0) Then
                 EnabledStateSetter.SetEnabled(Btn_FillDir, ManifestKeyHolder.GetInt(282724) <> 0)
             Else
                 EnabledStateSetter.SetEnabled(Btn_FillDir, ManifestKeyHolder.GetInt(282728) <> 0)
@@ -90,7 +90,7 @@ Partial Public Class frm_FillTouple
     Private Sub OnSheetCommandExecute(sender As Object, e As ISpreadsheetEventSink_CommandExecuteEvent) Handles ExcelObj.CommandExecute
         Try
             ' Only one command id triggers the reset; other commands are left to the control.
-            If NullChecker.IsEqual(CObj(e.command), CObj(ManifestKeyHolder.GetInt(282752)), ManifestKeyHolder.GetInt(282756) <> 0) Then
+            If ConditionalEqualityChecker.IsEqual(CObj(e.command), CObj(ManifestKeyHolder.GetInt(282752)), ManifestKeyHolder.GetInt(282756) <> 0) Then
                 ResetSheetValues()
             End If
         Catch ex As Exception
@@ -102,7 +102,7 @@ Partial Public Class frm_FillTouple
     Private Sub ResetSheetValues()
         Try
             If EnabledFlagReader.IsEnabled(ComObjectAccess.GetSheetObject(SheetAccessor.GetWorksheet(ExcelObj))) Then
-                Handler.SetSheetFlag(ComObjectAccess.GetSheetObject(SheetAccessor.GetWorksheet(ExcelObj)), ManifestKeyHolder.GetInt(282760) <> 0)
+                SheetProtectionToggler.SetSheetFlag(ComObjectAccess.GetSheetObject(SheetAccessor.GetWorksheet(ExcelObj)), ManifestKeyHolder.GetInt(282760) <> 0)
             End If
             Dim Y, X As Integer
             Dim coldid As String = ""
@@ -130,7 +130,7 @@ Partial Public Class frm_FillTouple
 
                     ' Combines a header-row test with a condition on the active cell's position,
                     ' so the result depends on where the cursor is.
-                    If BoolConverter2.ToBoolean(BoolPairOperator.AndValues(ValueEqualityChecker.AreEqual(RangeContentReader.GetValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(coldid, ManifestDataHolder.GetString2(128674)), ValueUnwrapper.GetObject(Missing.Value))), ManifestDataHolder.GetString2(129509), ManifestKeyHolder.GetInt(282804) <> 0), CObj(CellTypeResolver.GetColumn(ActiveRangeGetter.GetActiveCell(ExcelObj)) > ManifestKeyHolder.GetInt(282808)))) Then
+                    If BoolConverter2.ToBoolean(BoolPairOperator.AndValues(ValueEqualityChecker.AreEqual(RangeContentReader.GetValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(coldid, ManifestDataHolder.GetString2(128674)), ValueUnwrapper.GetObject(Missing.Value))), ManifestDataHolder.GetString2(129509), ManifestKeyHolder.GetInt(282804) <> 0), CObj(RangeColumnInfoReader.GetColumn(ActiveRangeGetter.GetActiveCell(ExcelObj)) > ManifestKeyHolder.GetInt(282808)))) Then
 
                         ' Empty cells are left alone; only cells holding text are cleared or
                         ' rewritten.
@@ -149,15 +149,15 @@ Partial Public Class frm_FillTouple
                             End If
                         End If
 
-                    ElseIf NullChecker.IsEqual(RangeContentReader.GetValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(coldid, ManifestDataHolder.GetString2(128674)), ValueUnwrapper.GetObject(Missing.Value))), ManifestDataHolder.GetString2(129925), ManifestKeyHolder.GetInt(282828) <> 0) Then
+                    ElseIf ConditionalEqualityChecker.IsEqual(RangeContentReader.GetValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(coldid, ManifestDataHolder.GetString2(128674)), ValueUnwrapper.GetObject(Missing.Value))), ManifestDataHolder.GetString2(129925), ManifestKeyHolder.GetInt(282828) <> 0) Then
                         NumberFormatSetter.SetNumberFormat(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(coldid, IndexFormatter.ToText(X)), ValueUnwrapper.GetObject(Missing.Value)), ManifestDataHolder.GetString2(134339))
                     ElseIf BoolConverter2.ToBoolean(BoolConverter.AndValues(BoolConverter.AndValues(ValueEqualityChecker.AreEqual(RangeContentReader.GetValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(coldid, ManifestDataHolder.GetString2(128674)), ValueUnwrapper.GetObject(Missing.Value))), ManifestDataHolder.GetString2(129776), ManifestKeyHolder.GetInt(282832) <> 0), ValueEqualityChecker.AreEqual(RangeContentReader.GetValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(coldid, ManifestDataHolder.GetString2(128674)), ValueUnwrapper.GetObject(Missing.Value))), ManifestDataHolder.GetString2(129925), ManifestKeyHolder.GetInt(282836) <> 0)), ValueEqualityChecker.AreEqual(RangeContentReader.GetValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(coldid, ManifestDataHolder.GetString2(128674)), ValueUnwrapper.GetObject(Missing.Value))), ManifestDataHolder.GetString2(129799), ManifestKeyHolder.GetInt(282840) <> 0))) Then
                         NumberFormatSetter.SetNumberFormat(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(coldid, IndexFormatter.ToText(X)), ValueUnwrapper.GetObject(Missing.Value)), ManifestDataHolder.GetString2(413737))
-                    ElseIf NullChecker.IsEqual(RangeContentReader.GetValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(coldid, ManifestDataHolder.GetString2(128674)), ValueUnwrapper.GetObject(Missing.Value))), ManifestDataHolder.GetString2(134400), ManifestKeyHolder.GetInt(282844) <> 0) Then
+                    ElseIf ConditionalEqualityChecker.IsEqual(RangeContentReader.GetValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(coldid, ManifestDataHolder.GetString2(128674)), ValueUnwrapper.GetObject(Missing.Value))), ManifestDataHolder.GetString2(134400), ManifestKeyHolder.GetInt(282844) <> 0) Then
                         NumberFormatSetter.SetNumberFormat(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(coldid, IndexFormatter.ToText(X)), ValueUnwrapper.GetObject(Missing.Value)), ManifestDataHolder.GetString2(6098))
-                    ElseIf NullChecker.IsEqual(RangeContentReader.GetValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(coldid, ManifestDataHolder.GetString2(128674)), ValueUnwrapper.GetObject(Missing.Value))), ManifestDataHolder.GetString2(134616), ManifestKeyHolder.GetInt(282848) <> 0) Then
+                    ElseIf ConditionalEqualityChecker.IsEqual(RangeContentReader.GetValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(coldid, ManifestDataHolder.GetString2(128674)), ValueUnwrapper.GetObject(Missing.Value))), ManifestDataHolder.GetString2(134616), ManifestKeyHolder.GetInt(282848) <> 0) Then
                         NumberFormatSetter.SetNumberFormat(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(coldid, IndexFormatter.ToText(X)), ValueUnwrapper.GetObject(Missing.Value)), ManifestDataHolder.GetString2(134339))
-                    ElseIf NullChecker.IsEqual(RangeContentReader.GetValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(coldid, ManifestDataHolder.GetString2(128674)), ValueUnwrapper.GetObject(Missing.Value))), ManifestDataHolder.GetString2(129912), ManifestKeyHolder.GetInt(282852) <> 0) Then
+                    ElseIf ConditionalEqualityChecker.IsEqual(RangeContentReader.GetValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(coldid, ManifestDataHolder.GetString2(128674)), ValueUnwrapper.GetObject(Missing.Value))), ManifestDataHolder.GetString2(129912), ManifestKeyHolder.GetInt(282852) <> 0) Then
                         ' This branch formats the active cell rather than the cell at row X, with
                         ' the format chosen by AppSettings.WindowY.
                         If AppSettings.WindowY = ManifestKeyHolder.GetInt(282856) Then
@@ -191,15 +191,15 @@ Partial Public Class frm_FillTouple
                     ' Only the text after the separator is compared against the threshold; the
                     ' integer part comes from the replace call on the next line.
                     If NumberConverter.Format(StringSlicer.Substring(value, CharIndexFinder.IndexOf(value, ManifestDataHolder.GetString2(3022)))) >= ManifestKeyHolder.GetConstant(282884) Then
-                        ParseTimeValue = NumberConverter.Format(StringReplacer2.Substring(value, ManifestKeyHolder.GetInt(282892), CharIndexFinder.IndexOf(value, ManifestDataHolder.GetString2(3022)))) + ManifestKeyHolder.GetConstant(282896)
+                        ParseTimeValue = NumberConverter.Format(SubstringExtractor.Substring(value, ManifestKeyHolder.GetInt(282892), CharIndexFinder.IndexOf(value, ManifestDataHolder.GetString2(3022)))) + ManifestKeyHolder.GetConstant(282896)
                     Else
-                        ParseTimeValue = NumberConverter.Format(StringReplacer2.Substring(value, ManifestKeyHolder.GetInt(282904), CharIndexFinder.IndexOf(value, ManifestDataHolder.GetString2(3022))))
+                        ParseTimeValue = NumberConverter.Format(SubstringExtractor.Substring(value, ManifestKeyHolder.GetInt(282904), CharIndexFinder.IndexOf(value, ManifestDataHolder.GetString2(3022))))
                     End If
                 Else
                     If NumberConverter.Format(StringSlicer.Substring(value, CharIndexFinder.IndexOf(value, ManifestDataHolder.GetString2(3022)))) >= ManifestKeyHolder.GetConstant(282908) Then
-                        ParseTimeValue = NumberConverter.Format(StringReplacer2.Substring(value, ManifestKeyHolder.GetInt(282916), CharIndexFinder.IndexOf(value, ManifestDataHolder.GetString2(3022)))) - ManifestKeyHolder.GetConstant(282920)
+                        ParseTimeValue = NumberConverter.Format(SubstringExtractor.Substring(value, ManifestKeyHolder.GetInt(282916), CharIndexFinder.IndexOf(value, ManifestDataHolder.GetString2(3022)))) - ManifestKeyHolder.GetConstant(282920)
                     Else
-                        ParseTimeValue = NumberConverter.Format(StringReplacer2.Substring(value, ManifestKeyHolder.GetInt(282928), CharIndexFinder.IndexOf(value, ManifestDataHolder.GetString2(3022))))
+                        ParseTimeValue = NumberConverter.Format(SubstringExtractor.Substring(value, ManifestKeyHolder.GetInt(282928), CharIndexFinder.IndexOf(value, ManifestDataHolder.GetString2(3022))))
                     End If
 
                 End If
@@ -218,16 +218,16 @@ Partial Public Class frm_FillTouple
                 If NumberConverter.Format(value) >= ManifestKeyHolder.GetConstant(282940) Then
 
                     If NumberConverter.Format(StringSlicer.Substring(value, CharIndexFinder.IndexOf(value, ManifestDataHolder.GetString2(3022)))) >= ManifestKeyHolder.GetConstant(282948) Then
-                        ParseTimeValue = (NumberConverter.Format(StringReplacer2.Substring(value, ManifestKeyHolder.GetInt(282956), CharIndexFinder.IndexOf(value, ManifestDataHolder.GetString2(3022)))) + ManifestKeyHolder.GetConstant(282960)) / ManifestKeyHolder.GetConstant(282968)
+                        ParseTimeValue = (NumberConverter.Format(SubstringExtractor.Substring(value, ManifestKeyHolder.GetInt(282956), CharIndexFinder.IndexOf(value, ManifestDataHolder.GetString2(3022)))) + ManifestKeyHolder.GetConstant(282960)) / ManifestKeyHolder.GetConstant(282968)
                     Else
-                        ParseTimeValue = NumberConverter.Format(StringReplacer2.Substring(value, ManifestKeyHolder.GetInt(282976), CharIndexFinder.IndexOf(value, ManifestDataHolder.GetString2(3022)))) / ManifestKeyHolder.GetConstant(282980)
+                        ParseTimeValue = NumberConverter.Format(SubstringExtractor.Substring(value, ManifestKeyHolder.GetInt(282976), CharIndexFinder.IndexOf(value, ManifestDataHolder.GetString2(3022)))) / ManifestKeyHolder.GetConstant(282980)
                     End If
 
                 Else
                     If NumberConverter.Format(StringSlicer.Substring(value, CharIndexFinder.IndexOf(value, ManifestDataHolder.GetString2(3022)))) >= ManifestKeyHolder.GetConstant(282988) Then
-                        ParseTimeValue = (NumberConverter.Format(StringReplacer2.Substring(value, ManifestKeyHolder.GetInt(282996), CharIndexFinder.IndexOf(value, ManifestDataHolder.GetString2(3022)))) - ManifestKeyHolder.GetConstant(283000)) / ManifestKeyHolder.GetConstant(283008)
+                        ParseTimeValue = (NumberConverter.Format(SubstringExtractor.Substring(value, ManifestKeyHolder.GetInt(282996), CharIndexFinder.IndexOf(value, ManifestDataHolder.GetString2(3022)))) - ManifestKeyHolder.GetConstant(283000)) / ManifestKeyHolder.GetConstant(283008)
                     Else
-                        ParseTimeValue = NumberConverter.Format(StringReplacer2.Substring(value, ManifestKeyHolder.GetInt(283016), CharIndexFinder.IndexOf(value, ManifestDataHolder.GetString2(3022)))) / ManifestKeyHolder.GetConstant(283020)
+                        ParseTimeValue = NumberConverter.Format(SubstringExtractor.Substring(value, ManifestKeyHolder.GetInt(283016), CharIndexFinder.IndexOf(value, ManifestDataHolder.GetString2(3022)))) / ManifestKeyHolder.GetConstant(283020)
                     End If
                 End If
             Else
@@ -249,42 +249,42 @@ Partial Public Class frm_FillTouple
                 ' Four column positions and one row position are locked for detail rows. The sheet
                 ' flag is set before the message so the cell is already locked when the user sees
                 ' it.
-                If CellTypeResolver.GetColumn(ActiveRangeGetter.GetActiveCell(ExcelObj)) = ManifestKeyHolder.GetInt(283036) Or CellTypeResolver.GetColumn(ActiveRangeGetter.GetActiveCell(ExcelObj)) = ManifestKeyHolder.GetInt(283040) Or CellTypeResolver.GetColumn(ActiveRangeGetter.GetActiveCell(ExcelObj)) = ManifestKeyHolder.GetInt(283044) Or CellTypeResolver.GetColumn(ActiveRangeGetter.GetActiveCell(ExcelObj)) = ManifestKeyHolder.GetInt(283048) Or CellTypeReader.GetRow(ActiveRangeGetter.GetActiveCell(ExcelObj)) = ManifestKeyHolder.GetInt(283052) Then
-                    Handler.SetSheetFlag(ComObjectAccess.GetSheetObject(SheetAccessor.GetWorksheet(ExcelObj)), ManifestKeyHolder.GetInt(283056) <> 0)
-                    MessageDisplay.Wait(ManifestKeyHolder.GetInt(283060))
+                If RangeColumnInfoReader.GetColumn(ActiveRangeGetter.GetActiveCell(ExcelObj)) = ManifestKeyHolder.GetInt(283036) Or RangeColumnInfoReader.GetColumn(ActiveRangeGetter.GetActiveCell(ExcelObj)) = ManifestKeyHolder.GetInt(283040) Or RangeColumnInfoReader.GetColumn(ActiveRangeGetter.GetActiveCell(ExcelObj)) = ManifestKeyHolder.GetInt(283044) Or RangeColumnInfoReader.GetColumn(ActiveRangeGetter.GetActiveCell(ExcelObj)) = ManifestKeyHolder.GetInt(283048) Or RangeRowInfoReader.GetRow(ActiveRangeGetter.GetActiveCell(ExcelObj)) = ManifestKeyHolder.GetInt(283052) Then
+                    SheetProtectionToggler.SetSheetFlag(ComObjectAccess.GetSheetObject(SheetAccessor.GetWorksheet(ExcelObj)), ManifestKeyHolder.GetInt(283056) <> 0)
+                    ThreadSleepHelper.Wait(ManifestKeyHolder.GetInt(283060))
                     App.EventLog.Write(ManifestDataHolder.GetString2(58770))
                     Exit Sub
                 End If
-                Handler.SetSheetFlag(ComObjectAccess.GetSheetObject(SheetAccessor.GetWorksheet(ExcelObj)), ManifestKeyHolder.GetInt(283064) <> 0)
+                SheetProtectionToggler.SetSheetFlag(ComObjectAccess.GetSheetObject(SheetAccessor.GetWorksheet(ExcelObj)), ManifestKeyHolder.GetInt(283064) <> 0)
             ElseIf _hasSummaryRows = True Then
-                If CellTypeResolver.GetColumn(ActiveRangeGetter.GetActiveCell(ExcelObj)) = ManifestKeyHolder.GetInt(283068) Or CellTypeReader.GetRow(ActiveRangeGetter.GetActiveCell(ExcelObj)) = ManifestKeyHolder.GetInt(283072) Then
-                    Handler.SetSheetFlag(ComObjectAccess.GetSheetObject(SheetAccessor.GetWorksheet(ExcelObj)), ManifestKeyHolder.GetInt(283076) <> 0)
-                    MessageDisplay.Wait(ManifestKeyHolder.GetInt(283080))
+                If RangeColumnInfoReader.GetColumn(ActiveRangeGetter.GetActiveCell(ExcelObj)) = ManifestKeyHolder.GetInt(283068) Or RangeRowInfoReader.GetRow(ActiveRangeGetter.GetActiveCell(ExcelObj)) = ManifestKeyHolder.GetInt(283072) Then
+                    SheetProtectionToggler.SetSheetFlag(ComObjectAccess.GetSheetObject(SheetAccessor.GetWorksheet(ExcelObj)), ManifestKeyHolder.GetInt(283076) <> 0)
+                    ThreadSleepHelper.Wait(ManifestKeyHolder.GetInt(283080))
                     App.EventLog.Write(ManifestDataHolder.GetString2(58770))
                     Exit Sub
                 End If
-                Handler.SetSheetFlag(ComObjectAccess.GetSheetObject(SheetAccessor.GetWorksheet(ExcelObj)), ManifestKeyHolder.GetInt(283084) <> 0)
+                SheetProtectionToggler.SetSheetFlag(ComObjectAccess.GetSheetObject(SheetAccessor.GetWorksheet(ExcelObj)), ManifestKeyHolder.GetInt(283084) <> 0)
             ElseIf _hasTotalRows = True Then
-                If CellTypeResolver.GetColumn(ActiveRangeGetter.GetActiveCell(ExcelObj)) = ManifestKeyHolder.GetInt(283088) Or CellTypeReader.GetRow(ActiveRangeGetter.GetActiveCell(ExcelObj)) = ManifestKeyHolder.GetInt(283092) Then
-                    Handler.SetSheetFlag(ComObjectAccess.GetSheetObject(SheetAccessor.GetWorksheet(ExcelObj)), ManifestKeyHolder.GetInt(283096) <> 0)
-                    MessageDisplay.Wait(ManifestKeyHolder.GetInt(283100))
+                If RangeColumnInfoReader.GetColumn(ActiveRangeGetter.GetActiveCell(ExcelObj)) = ManifestKeyHolder.GetInt(283088) Or RangeRowInfoReader.GetRow(ActiveRangeGetter.GetActiveCell(ExcelObj)) = ManifestKeyHolder.GetInt(283092) Then
+                    SheetProtectionToggler.SetSheetFlag(ComObjectAccess.GetSheetObject(SheetAccessor.GetWorksheet(ExcelObj)), ManifestKeyHolder.GetInt(283096) <> 0)
+                    ThreadSleepHelper.Wait(ManifestKeyHolder.GetInt(283100))
                     App.EventLog.Write(ManifestDataHolder.GetString2(58770))
                     Exit Sub
                 End If
-                Handler.SetSheetFlag(ComObjectAccess.GetSheetObject(SheetAccessor.GetWorksheet(ExcelObj)), ManifestKeyHolder.GetInt(283104) <> 0)
+                SheetProtectionToggler.SetSheetFlag(ComObjectAccess.GetSheetObject(SheetAccessor.GetWorksheet(ExcelObj)), ManifestKeyHolder.GetInt(283104) <> 0)
             End If
 
             ' This column is guarded twice: by the sheet flag and, until a key-down has set
             ' _isReady, by a message that stops the edit.
-            If CellTypeReader.GetRow(ActiveRangeGetter.GetActiveCell(ExcelObj)) = ManifestKeyHolder.GetInt(283108) Then
-                Handler.SetSheetFlag(ComObjectAccess.GetSheetObject(SheetAccessor.GetWorksheet(ExcelObj)), ManifestKeyHolder.GetInt(283112) <> 0)
+            If RangeRowInfoReader.GetRow(ActiveRangeGetter.GetActiveCell(ExcelObj)) = ManifestKeyHolder.GetInt(283108) Then
+                SheetProtectionToggler.SetSheetFlag(ComObjectAccess.GetSheetObject(SheetAccessor.GetWorksheet(ExcelObj)), ManifestKeyHolder.GetInt(283112) <> 0)
                 If _isReady = False Then
-                    MessageDisplay.Wait(ManifestKeyHolder.GetInt(283116))
+                    ThreadSleepHelper.Wait(ManifestKeyHolder.GetInt(283116))
                     App.EventLog.Write(ManifestDataHolder.GetString2(58770))
                     Exit Sub
                 End If
             Else
-                Handler.SetSheetFlag(ComObjectAccess.GetSheetObject(SheetAccessor.GetWorksheet(ExcelObj)), ManifestKeyHolder.GetInt(283120) <> 0)
+                SheetProtectionToggler.SetSheetFlag(ComObjectAccess.GetSheetObject(SheetAccessor.GetWorksheet(ExcelObj)), ManifestKeyHolder.GetInt(283120) <> 0)
             End If
             ' Reached only when no branch above exited early.
             WriteReportRows()
@@ -300,18 +300,18 @@ Partial Public Class frm_FillTouple
     ''' </summary>
     Private Sub OnSheetEndEdit(sender As Object, e As ISpreadsheetEventSink_EndEditEvent) Handles ExcelObj.EndEdit
         Try
-            If CellTypeResolver.GetColumn(ActiveRangeGetter.GetActiveCell(ExcelObj)) > ManifestKeyHolder.GetInt(283124) And CellTypeReader.GetRow(ActiveRangeGetter.GetActiveCell(ExcelObj)) > ManifestKeyHolder.GetInt(283128) Then
+            If RangeColumnInfoReader.GetColumn(ActiveRangeGetter.GetActiveCell(ExcelObj)) > ManifestKeyHolder.GetInt(283124) And RangeRowInfoReader.GetRow(ActiveRangeGetter.GetActiveCell(ExcelObj)) > ManifestKeyHolder.GetInt(283128) Then
                 ' Strips the row digits from the active cell's address, leaving just the column id
                 ' used to find the header cell.
                 Dim cellAddress As String = RangeAddressReader.GetAddress(ActiveRangeGetter.GetActiveCell(ExcelObj), ValueUnwrapper.GetObject(Missing.Value), ValueUnwrapper.GetObject(Missing.Value), CType(ManifestKeyHolder.GetInt(283132), XlReferenceStyle), ValueUnwrapper.GetObject(Missing.Value), ValueUnwrapper.GetObject(Missing.Value))
-                Dim coldid As String = StringReplacer2.Substring(cellAddress, ManifestKeyHolder.GetInt(283136), ManifestKeyHolder.GetInt(283140))
+                Dim coldid As String = SubstringExtractor.Substring(cellAddress, ManifestKeyHolder.GetInt(283136), ManifestKeyHolder.GetInt(283140))
                 ' A column id of two letters runs past the fixed cut, so the letters that follow
                 ' it are kept too.
                 For Each ch As Char In cellAddress.Substring(ManifestKeyHolder.GetInt(283136) + ManifestKeyHolder.GetInt(283140))
                     If Not Char.IsLetter(ch) Then Exit For
                     coldid &= ch
                 Next
-                If NullChecker.IsEqual(RangeContentReader.GetValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(coldid, ManifestDataHolder.GetString2(128674)), ValueUnwrapper.GetObject(Missing.Value))), ManifestDataHolder.GetString2(129509), ManifestKeyHolder.GetInt(283144) <> 0) = True Then
+                If ConditionalEqualityChecker.IsEqual(RangeContentReader.GetValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(coldid, ManifestDataHolder.GetString2(128674)), ValueUnwrapper.GetObject(Missing.Value))), ManifestDataHolder.GetString2(129509), ManifestKeyHolder.GetInt(283144) <> 0) = True Then
 
                     If _errorCount = ManifestKeyHolder.GetInt(283148) Or _errorCount = ManifestKeyHolder.GetInt(283152) Then
                         NumberFormatSetter.SetNumberFormat(ActiveRangeGetter.GetActiveCell(ExcelObj), ManifestDataHolder.GetString2(45514))
@@ -325,15 +325,15 @@ Partial Public Class frm_FillTouple
                     End If
                     SpreadsheetRefresher.Refresh(ExcelObj)
 
-                ElseIf NullChecker.IsEqual(RangeContentReader.GetValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(coldid, ManifestDataHolder.GetString2(128674)), ValueUnwrapper.GetObject(Missing.Value))), ManifestDataHolder.GetString2(129925), ManifestKeyHolder.GetInt(283156) <> 0) Then
+                ElseIf ConditionalEqualityChecker.IsEqual(RangeContentReader.GetValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(coldid, ManifestDataHolder.GetString2(128674)), ValueUnwrapper.GetObject(Missing.Value))), ManifestDataHolder.GetString2(129925), ManifestKeyHolder.GetInt(283156) <> 0) Then
                     NumberFormatSetter.SetNumberFormat(ActiveRangeGetter.GetActiveCell(ExcelObj), ManifestDataHolder.GetString2(134339))
                 ElseIf BoolConverter2.ToBoolean(BoolConverter.AndValues(ValueEqualityChecker.AreEqual(RangeContentReader.GetValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(coldid, ManifestDataHolder.GetString2(128674)), ValueUnwrapper.GetObject(Missing.Value))), ManifestDataHolder.GetString2(129776), ManifestKeyHolder.GetInt(283160) <> 0), ValueEqualityChecker.AreEqual(RangeContentReader.GetValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(coldid, ManifestDataHolder.GetString2(128674)), ValueUnwrapper.GetObject(Missing.Value))), ManifestDataHolder.GetString2(129799), ManifestKeyHolder.GetInt(283164) <> 0))) Then
                     NumberFormatSetter.SetNumberFormat(ActiveRangeGetter.GetActiveCell(ExcelObj), ManifestDataHolder.GetString2(413737))
-                ElseIf NullChecker.IsEqual(RangeContentReader.GetValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(coldid, ManifestDataHolder.GetString2(128674)), ValueUnwrapper.GetObject(Missing.Value))), ManifestDataHolder.GetString2(134400), ManifestKeyHolder.GetInt(283168) <> 0) Then
+                ElseIf ConditionalEqualityChecker.IsEqual(RangeContentReader.GetValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(coldid, ManifestDataHolder.GetString2(128674)), ValueUnwrapper.GetObject(Missing.Value))), ManifestDataHolder.GetString2(134400), ManifestKeyHolder.GetInt(283168) <> 0) Then
                     NumberFormatSetter.SetNumberFormat(ActiveRangeGetter.GetActiveCell(ExcelObj), ManifestDataHolder.GetString2(6098))
-                ElseIf NullChecker.IsEqual(RangeContentReader.GetValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(coldid, ManifestDataHolder.GetString2(128674)), ValueUnwrapper.GetObject(Missing.Value))), ManifestDataHolder.GetString2(134616), ManifestKeyHolder.GetInt(283172) <> 0) Then
+                ElseIf ConditionalEqualityChecker.IsEqual(RangeContentReader.GetValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(coldid, ManifestDataHolder.GetString2(128674)), ValueUnwrapper.GetObject(Missing.Value))), ManifestDataHolder.GetString2(134616), ManifestKeyHolder.GetInt(283172) <> 0) Then
                     NumberFormatSetter.SetNumberFormat(ActiveRangeGetter.GetActiveCell(ExcelObj), ManifestDataHolder.GetString2(134339))
-                ElseIf NullChecker.IsEqual(RangeContentReader.GetValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(coldid, ManifestDataHolder.GetString2(128674)), ValueUnwrapper.GetObject(Missing.Value))), ManifestDataHolder.GetString2(129912), ManifestKeyHolder.GetInt(283176) <> 0) Then
+                ElseIf ConditionalEqualityChecker.IsEqual(RangeContentReader.GetValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(coldid, ManifestDataHolder.GetString2(128674)), ValueUnwrapper.GetObject(Missing.Value))), ManifestDataHolder.GetString2(129912), ManifestKeyHolder.GetInt(283176) <> 0) Then
                     If AppSettings.WindowY = ManifestKeyHolder.GetInt(283180) Then
                         NumberFormatSetter.SetNumberFormat(ActiveRangeGetter.GetActiveCell(ExcelObj), ManifestDataHolder.GetString2(134339))
                     Else
@@ -362,7 +362,7 @@ Partial Public Class frm_FillTouple
                     ' Cuts the address down to its column part: first by a fixed offset, then up
                     ' to a separator.
                     Dim coldid As String = StringSlicer.Substring(RangeAddressReader.GetAddress(ActiveRangeGetter.GetActiveCell(ExcelObj), ValueUnwrapper.GetObject(Missing.Value), ValueUnwrapper.GetObject(Missing.Value), CType(ManifestKeyHolder.GetInt(283212), XlReferenceStyle), ValueUnwrapper.GetObject(Missing.Value), ValueUnwrapper.GetObject(Missing.Value)), ManifestKeyHolder.GetInt(283216))
-                    coldid = StringReplacer2.Substring(coldid, ManifestKeyHolder.GetInt(283220), IndexFinder.IndexOf(coldid, ManifestDataHolder.GetString2(58819)))
+                    coldid = SubstringExtractor.Substring(coldid, ManifestKeyHolder.GetInt(283220), IndexFinder.IndexOf(coldid, ManifestDataHolder.GetString2(58819)))
                     Dim cursorPoint As Point = New Point(XCoordinateReader.GetX(PointFactory.GetCursorPosition()), YCoordinateReader.GetY(PointFactory.GetCursorPosition()))
                     Dim tipText As String = ComputeTupleValue()
                     ' An empty result from ComputeTupleValue means no tip, so the range address is
@@ -370,8 +370,8 @@ Partial Public Class frm_FillTouple
                     If App.StringComparer.CompareString(tipText, "", ManifestKeyHolder.GetInt(283224) <> 0) = 0 Then
                         ProcessRangeAddress()
                     Else
-                        ToolTipTitleSetter.SetFlag(TT_Sheet, ManifestKeyHolder.GetInt(283228) <> 0)
-                        SheetFlagSetter.SetActive(TT_Sheet, ManifestKeyHolder.GetInt(283232) <> 0)
+                        ToolTipBalloonToggler.SetFlag(TT_Sheet, ManifestKeyHolder.GetInt(283228) <> 0)
+                        ToolTipActiveSetter.SetActive(TT_Sheet, ManifestKeyHolder.GetInt(283232) <> 0)
                         ToolTipIconSetter.SetIcon(TT_Sheet, CType(ManifestKeyHolder.GetInt(283236), ToolTipIcon))
                         ToolTipTextSetter.SetTitle(TT_Sheet, StringConverter.ToText(RangeValueReader.GetValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(coldid, ManifestDataHolder.GetString2(128674)), ValueUnwrapper.GetObject(Missing.Value)), ValueUnwrapper.GetObject(Missing.Value))))
                         ToolTipSheetBinder.Bind(TT_Sheet, ExcelObj, tipText)
@@ -386,15 +386,15 @@ Partial Public Class frm_FillTouple
             Else
                 ' In the guarded column the flag is set and the warning shown only when the sheet
                 ' check fails; in any other column the flag is simply set.
-                If CellTypeReader.GetRow(ActiveRangeGetter.GetActiveCell(ExcelObj)) = ManifestKeyHolder.GetInt(283240) Then
+                If RangeRowInfoReader.GetRow(ActiveRangeGetter.GetActiveCell(ExcelObj)) = ManifestKeyHolder.GetInt(283240) Then
 
                     If Not EnabledFlagReader.IsEnabled(ComObjectAccess.GetSheetObject(SheetAccessor.GetWorksheet(ExcelObj))) Then
-                        Handler.SetSheetFlag(ComObjectAccess.GetSheetObject(SheetAccessor.GetWorksheet(ExcelObj)), ManifestKeyHolder.GetInt(283244) <> 0)
-                        MessageDisplay.Wait(ManifestKeyHolder.GetInt(283248))
+                        SheetProtectionToggler.SetSheetFlag(ComObjectAccess.GetSheetObject(SheetAccessor.GetWorksheet(ExcelObj)), ManifestKeyHolder.GetInt(283244) <> 0)
+                        ThreadSleepHelper.Wait(ManifestKeyHolder.GetInt(283248))
                         App.EventLog.Write(ManifestDataHolder.GetString2(58770))
                     End If
                 Else
-                    Handler.SetSheetFlag(ComObjectAccess.GetSheetObject(SheetAccessor.GetWorksheet(ExcelObj)), ManifestKeyHolder.GetInt(283252) <> 0)
+                    SheetProtectionToggler.SetSheetFlag(ComObjectAccess.GetSheetObject(SheetAccessor.GetWorksheet(ExcelObj)), ManifestKeyHolder.GetInt(283252) <> 0)
                 End If
 
             End If
@@ -415,7 +415,7 @@ Partial Public Class frm_FillTouple
         TopMostSetter.SetTopMost(AppSettings.WaitForm, ManifestKeyHolder.GetInt(283256) <> 0)
         FormShower.ShowForm(AppSettings.WaitForm)
 
-        ApplicationExiter.DoEvents()
+        PendingEventsProcessor.DoEvents()
         Dim m As Integer = ManifestKeyHolder.GetInt(283260)
 
         ' A selection at or below the threshold only clears the sheets; the wait form is
@@ -429,9 +429,9 @@ Partial Public Class frm_FillTouple
         ClearWorksheets()
 
         If ComboSelectedIndexReader.GetSelectedIndex(cmb_year) = ManifestKeyHolder.GetInt(283268) Then
-            _scaleFactor = CommandTypeLookup.ToNumber(AppSettings.DefaultDateFormat)
+            _scaleFactor = TextNumberParser.ToNumber(AppSettings.DefaultDateFormat)
         ElseIf ComboSelectedIndexReader.GetSelectedIndex(cmb_year) = ManifestKeyHolder.GetInt(283272) Then
-            _scaleFactor = CommandTypeLookup.ToNumber(AppSettings.DefaultNumberFormat)
+            _scaleFactor = TextNumberParser.ToNumber(AppSettings.DefaultNumberFormat)
         End If
 
         ' The queried value sets the row bound that the reset loop in ResetSheetValues walks.
@@ -454,7 +454,7 @@ Partial Public Class frm_FillTouple
 
             Try
 
-                LoadFilteredData(CommandTypeLookup.ToNumber(LabelTextReader.GetText(IdLabel)))
+                LoadFilteredData(TextNumberParser.ToNumber(LabelTextReader.GetText(IdLabel)))
 
                 ' With no rows in the first table the sheet is not cleared again, but rows are
                 ' still written and reformatted below.
@@ -476,7 +476,7 @@ Partial Public Class frm_FillTouple
                             ' Finds the first row whose key matches the column's header cell. Exit
                             ' For writes at most one value per column per period.
                             For Z As Integer = ManifestKeyHolder.GetInt(283340) To Rowse.Length - ManifestKeyHolder.GetInt(283336) Step ManifestKeyHolder.GetInt(283368)
-                                If NullChecker.IsEqual(RangeValueReader.GetValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(colid, ManifestDataHolder.GetString2(77933)), ValueUnwrapper.GetObject(Missing.Value)), ValueUnwrapper.GetObject(Missing.Value)), RowFieldReader.GetColumnValue(Rowse(Z), ManifestDataHolder.GetString2(411423)), ManifestKeyHolder.GetInt(283344) <> 0) Then
+                                If ConditionalEqualityChecker.IsEqual(RangeValueReader.GetValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(colid, ManifestDataHolder.GetString2(77933)), ValueUnwrapper.GetObject(Missing.Value)), ValueUnwrapper.GetObject(Missing.Value)), RowFieldReader.GetColumnValue(Rowse(Z), ManifestDataHolder.GetString2(411423)), ManifestKeyHolder.GetInt(283344) <> 0) Then
                                     ' The running row number m is written to the row-number column
                                     ' and advanced only when the first column finds a match. The
                                     ' other columns then write on the row m points to.

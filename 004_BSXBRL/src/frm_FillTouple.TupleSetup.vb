@@ -18,7 +18,7 @@ Partial Public Class frm_FillTouple
         LoadFilterIndexes()
         ' The year combo is built only when the code read for TupleName is not excluded by
         ' _allowedCodes. Otherwise grp_year only gets its visibility set.
-        If Not AppHelpers.ListContainsChecker.Contains(_allowedCodes, AppHelpers.ComboValueReader.ReadValue(TupleName)) Then
+        If Not AppHelpers.ListContainsChecker.Contains(_allowedCodes, AppHelpers.UpperCaseConverter.ReadValue(TupleName)) Then
             InitializeYearCombo()
         Else
             AppHelpers.VisibilitySetter.SetVisible(grp_year, AppHelpers.EnumLookup.GetInt(278632) <> 0)
@@ -55,7 +55,7 @@ Partial Public Class frm_FillTouple
         'Metto una form di caricamento visto che la procedura è lunga
         AppHelpers.AppSettings.WaitForm = New frm_wait()
         AppHelpers.FormShower.ShowForm(AppHelpers.AppSettings.WaitForm)
-        AppHelpers.ApplicationExiter.Execute()
+        AppHelpers.PendingEventsProcessor.Execute()
         LoadColumnIndexes()
         _remoteServer.InitialiseConn(AppHelpers.AppSettings.Connection, AppHelpers.FilterBuilder3.BuildFilter(AppHelpers.AppSettings.ConnectionString, AppHelpers.AppSettings.CompanyId, AppHelpers.ManifestDataHolder.GetString2(45517)), AppHelpers.AppPaths2.GetPath(), AppHelpers.EnumLookup.GetInt(278692))
 
@@ -84,16 +84,16 @@ Partial Public Class frm_FillTouple
             strQ = AppHelpers.ManifestDataHolder.GetString2(400022)
             _remoteServer.GetDataSet(AppHelpers.AppSettings.Connection, strQ, AppHelpers.AppSettings.ConnectionStatus, ds, AppHelpers.ManifestDataHolder.GetString2(44861))
 
-            dtr_ele = AppHelpers.ConnectionFactory.CreateTable()
+            dtr_ele = AppHelpers.DataTableFactory.CreateTable()
             ' Takes the columns of one result table and then empties its rows. _fillTable
             ' therefore starts with that table's columns and no rows, and rows imported into
             ' it keep the same columns.
-            dtr_ele = AppHelpers.ColumnCollector.Copy(AppHelpers.TableAccess.GetTable(AppHelpers.DataSetAccessor.GetTables(ds), AppHelpers.EnumLookup.GetInt(278704)))
+            dtr_ele = AppHelpers.DataTableDuplicator.Copy(AppHelpers.TableAccess.GetTable(AppHelpers.DataSetAccessor.GetTables(ds), AppHelpers.EnumLookup.GetInt(278704)))
             AppHelpers.DataTableClearer.Clear(AppHelpers.RowCollectionProvider.GetRows(dtr_ele))
 
             'Riempio la tabella degli elementi
-            _fillTable = AppHelpers.ConnectionFactory.CreateTable()
-            _fillTable = AppHelpers.ColumnCollector.Copy(dtr_ele)
+            _fillTable = AppHelpers.DataTableFactory.CreateTable()
+            _fillTable = AppHelpers.DataTableDuplicator.Copy(dtr_ele)
 
             ' Read from a fixed row of one result table. If that access throws, the outer
             ' Catch takes over and no columns are written. The wait form is still closed after
@@ -123,7 +123,7 @@ Partial Public Class frm_FillTouple
 
             ' dtr_ele is rebuilt from the collected rows, so the column loop works only on
             ' items kept by CopyRowTree, in the order they were imported.
-            dtr_ele = AppHelpers.ColumnCollector.Copy(_fillTable)
+            dtr_ele = AppHelpers.DataTableDuplicator.Copy(_fillTable)
 
             ' The ID is read back from this label's text when saved values are loaded, so the
             ' label must keep this formatted ID.
@@ -165,15 +165,15 @@ Partial Public Class frm_FillTouple
             Dim headerMethod As String = AppHelpers.ManifestDataHolder.GetString2(43724)
             Dim headerArgs As Object() = New Object(AppHelpers.EnumLookup.GetInt(278780) - 1) {}
             headerArgs(AppHelpers.EnumLookup.GetInt(278784)) = AppHelpers.EnumLookup.GetInt(278788)
-            AppHelpers.ComMethodInvoker.Invoke(headerRow, Nothing, headerMethod, headerArgs, Nothing, Nothing, AppHelpers.EnumLookup.GetInt(278792) <> 0, AppHelpers.EnumLookup.GetInt(278796) <> 0)
+            AppHelpers.LateComplexSetter.Invoke(headerRow, Nothing, headerMethod, headerArgs, Nothing, Nothing, AppHelpers.EnumLookup.GetInt(278792) <> 0, AppHelpers.EnumLookup.GetInt(278796) <> 0)
 
             AppHelpers.RangeWriter.SetCellValue(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(AppHelpers.ColumnLetterConverter.ToLetter(AppHelpers.ColumnIndexConverter.ToColumn(r)), AppHelpers.IndexFormatter.ToText(AppHelpers.EnumLookup.GetInt(278800))), AppHelpers.ValueUnwrapper.GetObject(System.Reflection.Missing.Value)), AppHelpers.ValueUnwrapper.GetObject(System.Reflection.Missing.Value), AppHelpers.ManifestDataHolder.GetString2(128631))
-            AppHelpers.FontStyleSetter.SetSize(AppHelpers.FontAccessor.GetFont(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(AppHelpers.ColumnLetterConverter.ToLetter(AppHelpers.ColumnIndexConverter.ToColumn(r)), AppHelpers.IndexFormatter.ToText(AppHelpers.EnumLookup.GetInt(278804))), AppHelpers.ValueUnwrapper.GetObject(System.Reflection.Missing.Value))), AppHelpers.EnumLookup.GetConstant(278808))
+            AppHelpers.RangeFontSizeSetter.SetSize(AppHelpers.FontAccessor.GetFont(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(AppHelpers.ColumnLetterConverter.ToLetter(AppHelpers.ColumnIndexConverter.ToColumn(r)), AppHelpers.IndexFormatter.ToText(AppHelpers.EnumLookup.GetInt(278804))), AppHelpers.ValueUnwrapper.GetObject(System.Reflection.Missing.Value))), AppHelpers.EnumLookup.GetConstant(278808))
             AppHelpers.FontColorSetter.SetColor(AppHelpers.FontAccessor.GetFont(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(AppHelpers.ColumnLetterConverter.ToLetter(AppHelpers.ColumnIndexConverter.ToColumn(r)), AppHelpers.IndexFormatter.ToText(AppHelpers.EnumLookup.GetInt(278816))), AppHelpers.ValueUnwrapper.GetObject(System.Reflection.Missing.Value))), AppHelpers.ManifestDataHolder.GetString2(25327))
             AppHelpers.FontApplier.Apply(AppHelpers.FontAccessor.GetFont(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(AppHelpers.ColumnLetterConverter.ToLetter(AppHelpers.ColumnIndexConverter.ToColumn(r)), AppHelpers.IndexFormatter.ToText(AppHelpers.EnumLookup.GetInt(278820))), AppHelpers.ValueUnwrapper.GetObject(System.Reflection.Missing.Value))), AppHelpers.ManifestDataHolder.GetString2(43772))
             AppHelpers.InteriorStyleSetter.SetColor(AppHelpers.InteriorGetter.GetInterior(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(AppHelpers.ColumnLetterConverter.ToLetter(AppHelpers.ColumnIndexConverter.ToColumn(r)), AppHelpers.IndexFormatter.ToText(AppHelpers.EnumLookup.GetInt(278824))), AppHelpers.ValueUnwrapper.GetObject(System.Reflection.Missing.Value))), AppHelpers.ManifestDataHolder.GetString2(43757))
             AppHelpers.RowHeightSetter.SetHeight(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(AppHelpers.ColumnLetterConverter.ToLetter(AppHelpers.ColumnIndexConverter.ToColumn(r)), AppHelpers.IndexFormatter.ToText(AppHelpers.EnumLookup.GetInt(278828))), AppHelpers.ValueUnwrapper.GetObject(System.Reflection.Missing.Value)), AppHelpers.EnumLookup.GetConstant(278832))
-            AppHelpers.BorderStyleSetter2.SetColor(AppHelpers.BordersProvider.GetBorders(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(AppHelpers.ColumnLetterConverter.ToLetter(AppHelpers.ColumnIndexConverter.ToColumn(r)), AppHelpers.IndexFormatter.ToText(AppHelpers.EnumLookup.GetInt(278840))), AppHelpers.ValueUnwrapper.GetObject(System.Reflection.Missing.Value))), AppHelpers.ColorFactory4.FromRgb(AppHelpers.EnumLookup.GetInt(278844), AppHelpers.EnumLookup.GetInt(278848), AppHelpers.EnumLookup.GetInt(278852)))
+            AppHelpers.BorderColorSetter.SetColor(AppHelpers.BordersProvider.GetBorders(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(AppHelpers.ColumnLetterConverter.ToLetter(AppHelpers.ColumnIndexConverter.ToColumn(r)), AppHelpers.IndexFormatter.ToText(AppHelpers.EnumLookup.GetInt(278840))), AppHelpers.ValueUnwrapper.GetObject(System.Reflection.Missing.Value))), AppHelpers.ColorFactory4.FromRgb(AppHelpers.EnumLookup.GetInt(278844), AppHelpers.EnumLookup.GetInt(278848), AppHelpers.EnumLookup.GetInt(278852)))
             AppHelpers.VerticalAlignSetter.SetAlignment(AppHelpers.AlignmentProvider.GetTarget(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(AppHelpers.ColumnLetterConverter.ToLetter(AppHelpers.ColumnIndexConverter.ToColumn(r)), AppHelpers.IndexFormatter.ToText(AppHelpers.EnumLookup.GetInt(278856))), AppHelpers.ValueUnwrapper.GetObject(System.Reflection.Missing.Value))), CType(AppHelpers.EnumLookup.GetInt(278860), OWC11.XlVAlign))
 
             ' The same text goes into three header cells of column r.
@@ -217,21 +217,21 @@ Partial Public Class frm_FillTouple
                     Dim cellMethod As String = AppHelpers.ManifestDataHolder.GetString2(43724)
                     Dim cellArgs As Object() = New Object(AppHelpers.EnumLookup.GetInt(278908) - 1) {}
                     cellArgs(AppHelpers.EnumLookup.GetInt(278912)) = colDoubleDecimals
-                    AppHelpers.ComMethodInvoker.Invoke(cellRow, Nothing, cellMethod, cellArgs, Nothing, Nothing, AppHelpers.EnumLookup.GetInt(278916) <> 0, AppHelpers.EnumLookup.GetInt(278920) <> 0)
+                    AppHelpers.LateComplexSetter.Invoke(cellRow, Nothing, cellMethod, cellArgs, Nothing, Nothing, AppHelpers.EnumLookup.GetInt(278916) <> 0, AppHelpers.EnumLookup.GetInt(278920) <> 0)
 
                     ' Label, id, type and one more field go to fixed rows of this item's
                     ' column. Only the label is case-converted.
-                    AppHelpers.RangeWriter.SetCellValue(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(colColumn, AppHelpers.ManifestDataHolder.GetString2(12221)), AppHelpers.ValueUnwrapper.GetObject(System.Reflection.Missing.Value)), AppHelpers.ValueUnwrapper.GetObject(System.Reflection.Missing.Value), AppHelpers.FilterPart.ConvertCase(AppHelpers.StringConverter.ToText(AppHelpers.RowFieldReader.GetColumnValue(AppHelpers.DataRowAccessor.GetRow(AppHelpers.RowCollectionProvider.GetRows(dtr_ele), i), AppHelpers.ManifestDataHolder.GetString2(45964))), CType(AppHelpers.EnumLookup.GetInt(278924), VbStrConv), AppHelpers.EnumLookup.GetInt(278928)))
+                    AppHelpers.RangeWriter.SetCellValue(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(colColumn, AppHelpers.ManifestDataHolder.GetString2(12221)), AppHelpers.ValueUnwrapper.GetObject(System.Reflection.Missing.Value)), AppHelpers.ValueUnwrapper.GetObject(System.Reflection.Missing.Value), AppHelpers.TextCaseConverter.ConvertCase(AppHelpers.StringConverter.ToText(AppHelpers.RowFieldReader.GetColumnValue(AppHelpers.DataRowAccessor.GetRow(AppHelpers.RowCollectionProvider.GetRows(dtr_ele), i), AppHelpers.ManifestDataHolder.GetString2(45964))), CType(AppHelpers.EnumLookup.GetInt(278924), VbStrConv), AppHelpers.EnumLookup.GetInt(278928)))
                     AppHelpers.RangeWriter.SetCellValue(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(colColumn, AppHelpers.ManifestDataHolder.GetString2(77933)), AppHelpers.ValueUnwrapper.GetObject(System.Reflection.Missing.Value)), AppHelpers.ValueUnwrapper.GetObject(System.Reflection.Missing.Value), AppHelpers.DoubleConverter.ToDouble(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(AppHelpers.DataRowAccessor.GetRow(AppHelpers.RowCollectionProvider.GetRows(dtr_ele), i), AppHelpers.ManifestDataHolder.GetString2(75992)))))
                     AppHelpers.RangeWriter.SetCellValue(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(colColumn, AppHelpers.ManifestDataHolder.GetString2(80673)), AppHelpers.ValueUnwrapper.GetObject(System.Reflection.Missing.Value)), AppHelpers.ValueUnwrapper.GetObject(System.Reflection.Missing.Value), AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(AppHelpers.DataRowAccessor.GetRow(AppHelpers.RowCollectionProvider.GetRows(dtr_ele), i), AppHelpers.ManifestDataHolder.GetString2(25774))))
                     AppHelpers.RangeWriter.SetCellValue(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(colColumn, AppHelpers.ManifestDataHolder.GetString2(128674)), AppHelpers.ValueUnwrapper.GetObject(System.Reflection.Missing.Value)), AppHelpers.ValueUnwrapper.GetObject(System.Reflection.Missing.Value), AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(AppHelpers.DataRowAccessor.GetRow(AppHelpers.RowCollectionProvider.GetRows(dtr_ele), i), AppHelpers.ManifestDataHolder.GetString2(79519))))
 
-                    AppHelpers.FontStyleSetter.SetSize(AppHelpers.FontAccessor.GetFont(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(colColumn, AppHelpers.ManifestDataHolder.GetString2(12221)), AppHelpers.ValueUnwrapper.GetObject(System.Reflection.Missing.Value))), AppHelpers.EnumLookup.GetConstant(278932))
+                    AppHelpers.RangeFontSizeSetter.SetSize(AppHelpers.FontAccessor.GetFont(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(colColumn, AppHelpers.ManifestDataHolder.GetString2(12221)), AppHelpers.ValueUnwrapper.GetObject(System.Reflection.Missing.Value))), AppHelpers.EnumLookup.GetConstant(278932))
                     AppHelpers.FontColorSetter.SetColor(AppHelpers.FontAccessor.GetFont(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(colColumn, AppHelpers.ManifestDataHolder.GetString2(12221)), AppHelpers.ValueUnwrapper.GetObject(System.Reflection.Missing.Value))), AppHelpers.ManifestDataHolder.GetString2(25327))
 
                     ' Membership of the case-converted label in _columnList picks one of two
                     ' fonts for the label cell.
-                    If AppHelpers.ListContainsChecker.Contains(_columnList, AppHelpers.FilterPart.ConvertCase(AppHelpers.StringConverter.ToText(AppHelpers.RowFieldReader.GetColumnValue(AppHelpers.DataRowAccessor.GetRow(AppHelpers.RowCollectionProvider.GetRows(dtr_ele), i), AppHelpers.ManifestDataHolder.GetString2(45964))), CType(AppHelpers.EnumLookup.GetInt(278940), VbStrConv), AppHelpers.EnumLookup.GetInt(278944))) Then
+                    If AppHelpers.ListContainsChecker.Contains(_columnList, AppHelpers.TextCaseConverter.ConvertCase(AppHelpers.StringConverter.ToText(AppHelpers.RowFieldReader.GetColumnValue(AppHelpers.DataRowAccessor.GetRow(AppHelpers.RowCollectionProvider.GetRows(dtr_ele), i), AppHelpers.ManifestDataHolder.GetString2(45964))), CType(AppHelpers.EnumLookup.GetInt(278940), VbStrConv), AppHelpers.EnumLookup.GetInt(278944))) Then
                         AppHelpers.FontApplier.Apply(AppHelpers.FontAccessor.GetFont(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(colColumn, AppHelpers.ManifestDataHolder.GetString2(12221)), AppHelpers.ValueUnwrapper.GetObject(System.Reflection.Missing.Value))), AppHelpers.ManifestDataHolder.GetString2(128697))
                     Else
                         AppHelpers.FontApplier.Apply(AppHelpers.FontAccessor.GetFont(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(colColumn, AppHelpers.ManifestDataHolder.GetString2(12221)), AppHelpers.ValueUnwrapper.GetObject(System.Reflection.Missing.Value))), AppHelpers.ManifestDataHolder.GetString2(128682))
@@ -239,7 +239,7 @@ Partial Public Class frm_FillTouple
 
                     AppHelpers.InteriorStyleSetter.SetColor(AppHelpers.InteriorGetter.GetInterior(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(colColumn, AppHelpers.ManifestDataHolder.GetString2(12221)), AppHelpers.ValueUnwrapper.GetObject(System.Reflection.Missing.Value))), AppHelpers.ManifestDataHolder.GetString2(43757))
                     AppHelpers.VerticalAlignSetter.SetAlignment(AppHelpers.AlignmentProvider.GetTarget(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(colColumn, AppHelpers.ManifestDataHolder.GetString2(12221)), AppHelpers.ValueUnwrapper.GetObject(System.Reflection.Missing.Value))), CType(AppHelpers.EnumLookup.GetInt(278948), OWC11.XlVAlign))
-                    AppHelpers.BorderStyleSetter2.SetColor(AppHelpers.BordersProvider.GetBorders(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(colColumn, AppHelpers.ManifestDataHolder.GetString2(12221)), AppHelpers.ValueUnwrapper.GetObject(System.Reflection.Missing.Value))), AppHelpers.ColorFactory4.FromRgb(AppHelpers.EnumLookup.GetInt(278952), AppHelpers.EnumLookup.GetInt(278956), AppHelpers.EnumLookup.GetInt(278960)))
+                    AppHelpers.BorderColorSetter.SetColor(AppHelpers.BordersProvider.GetBorders(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.FilterBuilder.BuildFilter(colColumn, AppHelpers.ManifestDataHolder.GetString2(12221)), AppHelpers.ValueUnwrapper.GetObject(System.Reflection.Missing.Value))), AppHelpers.ColorFactory4.FromRgb(AppHelpers.EnumLookup.GetInt(278952), AppHelpers.EnumLookup.GetInt(278956), AppHelpers.EnumLookup.GetInt(278960)))
 
                     ' The counters move only after every write for this item has succeeded. If
                     ' a write throws, the next item reuses the same column and overwrites what
@@ -270,18 +270,18 @@ Partial Public Class frm_FillTouple
             i = _rowIndex
             _columnCount = i - AppHelpers.EnumLookup.GetInt(278992)
 
-            AppHelpers.RangeWrapAction.Apply(AppHelpers.ComObjectReleaser.Wrap(AppHelpers.WorksheetRangeReader.GetRows(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj))), AppHelpers.EnumLookup.GetInt(278996) <> 0)
+            AppHelpers.RangeWrapAction.Apply(AppHelpers.ComObjectPassThrough.Wrap(AppHelpers.WorksheetRangeReader.GetRows(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj))), AppHelpers.EnumLookup.GetInt(278996) <> 0)
             ' Chooses between prefixed and single-letter names for the last column, matching
             ' the split used when writing. The range runs from a fixed start cell down to
             ' ScrollOffsetY.
             If i >= AppHelpers.EnumLookup.GetInt(279000) Then
                 Dim lastCol As Integer = i - AppHelpers.EnumLookup.GetInt(279004)
-                AppHelpers.RangeWrapAction.Apply(AppHelpers.ComObjectReleaser.Wrap(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.ManifestDataHolder.GetString2(43747), AppHelpers.FilterBuilder3.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(43469), AppHelpers.ColumnLetterConverter.ToLetter(AppHelpers.ColumnIndexConverter.ToColumn(lastCol + AppHelpers.EnumLookup.GetInt(279008))), AppHelpers.IndexBoxer.Box(AppHelpers.AppSettings.ScrollOffsetY)))), AppHelpers.EnumLookup.GetInt(279012) <> 0)
+                AppHelpers.RangeWrapAction.Apply(AppHelpers.ComObjectPassThrough.Wrap(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.ManifestDataHolder.GetString2(43747), AppHelpers.FilterBuilder3.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(43469), AppHelpers.ColumnLetterConverter.ToLetter(AppHelpers.ColumnIndexConverter.ToColumn(lastCol + AppHelpers.EnumLookup.GetInt(279008))), AppHelpers.IndexBoxer.Box(AppHelpers.AppSettings.ScrollOffsetY)))), AppHelpers.EnumLookup.GetInt(279012) <> 0)
             Else
-                AppHelpers.RangeWrapAction.Apply(AppHelpers.ComObjectReleaser.Wrap(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.ManifestDataHolder.GetString2(43747), AppHelpers.FilterBuilder.BuildFilter(AppHelpers.ColumnLetterConverter.ToLetter(AppHelpers.ColumnIndexConverter.ToColumn(_columnCount + AppHelpers.EnumLookup.GetInt(279016))), AppHelpers.IndexBoxer.Box(AppHelpers.AppSettings.ScrollOffsetY)))), AppHelpers.EnumLookup.GetInt(279020) <> 0)
+                AppHelpers.RangeWrapAction.Apply(AppHelpers.ComObjectPassThrough.Wrap(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.ManifestDataHolder.GetString2(43747), AppHelpers.FilterBuilder.BuildFilter(AppHelpers.ColumnLetterConverter.ToLetter(AppHelpers.ColumnIndexConverter.ToColumn(_columnCount + AppHelpers.EnumLookup.GetInt(279016))), AppHelpers.IndexBoxer.Box(AppHelpers.AppSettings.ScrollOffsetY)))), AppHelpers.EnumLookup.GetInt(279020) <> 0)
             End If
 
-            AppHelpers.ComReleaser.SelectRange(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.ManifestDataHolder.GetString2(43747), AppHelpers.ValueUnwrapper.GetObject(System.Reflection.Missing.Value)))
+            AppHelpers.ComRangeSelector.SelectRange(AppHelpers.RangeAccessor.GetRange(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj), AppHelpers.ManifestDataHolder.GetString2(43747), AppHelpers.ValueUnwrapper.GetObject(System.Reflection.Missing.Value)))
 
             ' Window settings for every tuple. The detail-row branch below sets the same three
             ' again, and because it runs later its values win.

@@ -15,7 +15,7 @@ Partial Public Class frm_FillTouple
         Try
             ' Exit Function returns Nothing rather than "", so callers must handle both. The
             ' Finally block still runs and disposes both dialogs.
-            If AppHelpers.CellTypeReader.GetRow(ExcelObj.ActiveCell) = AppHelpers.EnumLookup.GetInt(282432) Then
+            If AppHelpers.RangeRowInfoReader.GetRow(ExcelObj.ActiveCell) = AppHelpers.EnumLookup.GetInt(282432) Then
                 Exit Function
             End If
 

@@ -18,14 +18,14 @@ Partial Public Class frm_FixedAssetsExcel
                     ' The tail of the text from the marker onward decides whether the constant is
                     ' added to the sliced leading part. Otherwise the leading part is used alone.
                     If App.NumberConverter.Format(App.StringSlicer.Substring(amount, App.CharIndexFinder.IndexOf(amount, App.ManifestDataHolder.GetString2(3022)))) >= App.ManifestKeyHolder.GetConstant(292452) Then
-                        ParseAmount = App.NumberConverter.Format(App.StringReplacer2.Slice(amount, App.ManifestKeyHolder.GetInt(292460), App.CharIndexFinder.IndexOf(amount, App.ManifestDataHolder.GetString2(3022)))) + App.ManifestKeyHolder.GetConstant(292464)
+                        ParseAmount = App.NumberConverter.Format(App.SubstringExtractor.Slice(amount, App.ManifestKeyHolder.GetInt(292460), App.CharIndexFinder.IndexOf(amount, App.ManifestDataHolder.GetString2(3022)))) + App.ManifestKeyHolder.GetConstant(292464)
                     Else
-                        ParseAmount = App.NumberConverter.Format(App.StringReplacer2.Slice(amount, App.ManifestKeyHolder.GetInt(292472), App.CharIndexFinder.IndexOf(amount, App.ManifestDataHolder.GetString2(3022))))
+                        ParseAmount = App.NumberConverter.Format(App.SubstringExtractor.Slice(amount, App.ManifestKeyHolder.GetInt(292472), App.CharIndexFinder.IndexOf(amount, App.ManifestDataHolder.GetString2(3022))))
                     End If
                 ElseIf App.NumberConverter.Format(App.StringSlicer.Substring(amount, App.CharIndexFinder.IndexOf(amount, App.ManifestDataHolder.GetString2(3022)))) >= App.ManifestKeyHolder.GetConstant(292476) Then
-                    ParseAmount = App.NumberConverter.Format(App.StringReplacer2.Slice(amount, App.ManifestKeyHolder.GetInt(292484), App.CharIndexFinder.IndexOf(amount, App.ManifestDataHolder.GetString2(3022)))) - App.ManifestKeyHolder.GetConstant(292488)
+                    ParseAmount = App.NumberConverter.Format(App.SubstringExtractor.Slice(amount, App.ManifestKeyHolder.GetInt(292484), App.CharIndexFinder.IndexOf(amount, App.ManifestDataHolder.GetString2(3022)))) - App.ManifestKeyHolder.GetConstant(292488)
                 Else
-                    ParseAmount = App.NumberConverter.Format(App.StringReplacer2.Slice(amount, App.ManifestKeyHolder.GetInt(292496), App.CharIndexFinder.IndexOf(amount, App.ManifestDataHolder.GetString2(3022))))
+                    ParseAmount = App.NumberConverter.Format(App.SubstringExtractor.Slice(amount, App.ManifestKeyHolder.GetInt(292496), App.CharIndexFinder.IndexOf(amount, App.ManifestDataHolder.GetString2(3022))))
                 End If
             Else
                 ' Without the marker the text converts directly and no adjustment applies.
@@ -39,14 +39,14 @@ Partial Public Class frm_FixedAssetsExcel
             If App.StringMatcher.Contains(amount, App.ManifestDataHolder.GetString2(3022)) Then
                 If App.NumberConverter.Format(amount) >= App.ManifestKeyHolder.GetConstant(292508) Then
                     If App.NumberConverter.Format(App.StringSlicer.Substring(amount, App.CharIndexFinder.IndexOf(amount, App.ManifestDataHolder.GetString2(3022)))) >= App.ManifestKeyHolder.GetConstant(292516) Then
-                        ParseAmount = (App.NumberConverter.Format(App.StringReplacer2.Slice(amount, App.ManifestKeyHolder.GetInt(292524), App.CharIndexFinder.IndexOf(amount, App.ManifestDataHolder.GetString2(3022)))) + App.ManifestKeyHolder.GetConstant(292528)) / App.ManifestKeyHolder.GetConstant(292536)
+                        ParseAmount = (App.NumberConverter.Format(App.SubstringExtractor.Slice(amount, App.ManifestKeyHolder.GetInt(292524), App.CharIndexFinder.IndexOf(amount, App.ManifestDataHolder.GetString2(3022)))) + App.ManifestKeyHolder.GetConstant(292528)) / App.ManifestKeyHolder.GetConstant(292536)
                     Else
-                        ParseAmount = App.NumberConverter.Format(App.StringReplacer2.Slice(amount, App.ManifestKeyHolder.GetInt(292544), App.CharIndexFinder.IndexOf(amount, App.ManifestDataHolder.GetString2(3022)))) / App.ManifestKeyHolder.GetConstant(292548)
+                        ParseAmount = App.NumberConverter.Format(App.SubstringExtractor.Slice(amount, App.ManifestKeyHolder.GetInt(292544), App.CharIndexFinder.IndexOf(amount, App.ManifestDataHolder.GetString2(3022)))) / App.ManifestKeyHolder.GetConstant(292548)
                     End If
                 ElseIf App.NumberConverter.Format(App.StringSlicer.Substring(amount, App.CharIndexFinder.IndexOf(amount, App.ManifestDataHolder.GetString2(3022)))) >= App.ManifestKeyHolder.GetConstant(292556) Then
-                    ParseAmount = (App.NumberConverter.Format(App.StringReplacer2.Slice(amount, App.ManifestKeyHolder.GetInt(292564), App.CharIndexFinder.IndexOf(amount, App.ManifestDataHolder.GetString2(3022)))) - App.ManifestKeyHolder.GetConstant(292568)) / App.ManifestKeyHolder.GetConstant(292576)
+                    ParseAmount = (App.NumberConverter.Format(App.SubstringExtractor.Slice(amount, App.ManifestKeyHolder.GetInt(292564), App.CharIndexFinder.IndexOf(amount, App.ManifestDataHolder.GetString2(3022)))) - App.ManifestKeyHolder.GetConstant(292568)) / App.ManifestKeyHolder.GetConstant(292576)
                 Else
-                    ParseAmount = App.NumberConverter.Format(App.StringReplacer2.Slice(amount, App.ManifestKeyHolder.GetInt(292584), App.CharIndexFinder.IndexOf(amount, App.ManifestDataHolder.GetString2(3022)))) / App.ManifestKeyHolder.GetConstant(292588)
+                    ParseAmount = App.NumberConverter.Format(App.SubstringExtractor.Slice(amount, App.ManifestKeyHolder.GetInt(292584), App.CharIndexFinder.IndexOf(amount, App.ManifestDataHolder.GetString2(3022)))) / App.ManifestKeyHolder.GetConstant(292588)
                 End If
             Else
                 ' Without the marker the amount is only scaled and divided back, with no
@@ -65,11 +65,11 @@ Partial Public Class frm_FixedAssetsExcel
     Private Sub UpdateSheetProtection(sender As Object, e As EventArgs) Handles AxSpreadsheet1.SelectionChange
         ' Every path sets the flag, so after any call it reflects the active cell's type. The
         ' Return keeps the second call from overriding the first.
-        If App.CellTypeResolver.Resolve(App.ActiveRangeGetter.GetActiveCell(AxSpreadsheet1)) = App.ManifestKeyHolder.GetInt(292608) Or App.CellTypeResolver.Resolve(App.ActiveRangeGetter.GetActiveCell(AxSpreadsheet1)) = App.ManifestKeyHolder.GetInt(292612) Or App.CellTypeResolver.Resolve(App.ActiveRangeGetter.GetActiveCell(AxSpreadsheet1)) = App.ManifestKeyHolder.GetInt(292616) Or App.CellTypeResolver.Resolve(App.ActiveRangeGetter.GetActiveCell(AxSpreadsheet1)) = App.ManifestKeyHolder.GetInt(292620) Then
-            App.Handler.SetSheetFlag(App.ComObjectAccess.Access(App.SheetAccessor.GetWorksheet(AxSpreadsheet1)), App.ManifestKeyHolder.GetInt(292624) <> 0)
+        If App.RangeColumnInfoReader.Resolve(App.ActiveRangeGetter.GetActiveCell(AxSpreadsheet1)) = App.ManifestKeyHolder.GetInt(292608) Or App.RangeColumnInfoReader.Resolve(App.ActiveRangeGetter.GetActiveCell(AxSpreadsheet1)) = App.ManifestKeyHolder.GetInt(292612) Or App.RangeColumnInfoReader.Resolve(App.ActiveRangeGetter.GetActiveCell(AxSpreadsheet1)) = App.ManifestKeyHolder.GetInt(292616) Or App.RangeColumnInfoReader.Resolve(App.ActiveRangeGetter.GetActiveCell(AxSpreadsheet1)) = App.ManifestKeyHolder.GetInt(292620) Then
+            App.SheetProtectionToggler.SetSheetFlag(App.ComObjectAccess.Access(App.SheetAccessor.GetWorksheet(AxSpreadsheet1)), App.ManifestKeyHolder.GetInt(292624) <> 0)
             Return
         End If
-        App.Handler.SetSheetFlag(App.ComObjectAccess.Access(App.SheetAccessor.GetWorksheet(AxSpreadsheet1)), App.ManifestKeyHolder.GetInt(292628) <> 0)
+        App.SheetProtectionToggler.SetSheetFlag(App.ComObjectAccess.Access(App.SheetAccessor.GetWorksheet(AxSpreadsheet1)), App.ManifestKeyHolder.GetInt(292628) <> 0)
     End Sub
 
     Private Sub LoadDataFromServer(sender As Object, e As EventArgs) Handles btn_LoadData.Click
@@ -110,7 +110,7 @@ Partial Public Class frm_FixedAssetsExcel
             ' The flag is cleared only if set, so the writes below reach the cells. It is left
             ' cleared after the copy.
             If App.EnabledFlagReader.GetFlag(App.ComObjectAccess.Access(App.SheetAccessor.GetWorksheet(ExcelObj))) Then
-                App.Handler.SetSheetFlag(App.ComObjectAccess.Access(App.SheetAccessor.GetWorksheet(ExcelObj)), App.ManifestKeyHolder.GetInt(292644) <> 0)
+                App.SheetProtectionToggler.SetSheetFlag(App.ComObjectAccess.Access(App.SheetAccessor.GetWorksheet(ExcelObj)), App.ManifestKeyHolder.GetInt(292644) <> 0)
             End If
             For i As Integer = App.ManifestKeyHolder.GetInt(292648) To App.ManifestKeyHolder.GetInt(292660) Step App.ManifestKeyHolder.GetInt(292656)
                 ' A row is copied only when its cell in the tested column is not empty, because
@@ -129,7 +129,7 @@ Partial Public Class frm_FixedAssetsExcel
         ' These lines run only after the copy completes, so the group stays visible when the copy
         ' fails part way.
         App.VisibilitySetter.SetVisible(grp_AI, App.ManifestKeyHolder.GetInt(292668) <> 0)
-        App.ExcelCleanup.Apply(grp_AI)
+        App.ControlRepaintHelper.Apply(grp_AI)
         App.ControlRefresher2.Refresh(ExcelObj)
     End Sub
 
@@ -140,7 +140,7 @@ Partial Public Class frm_FixedAssetsExcel
             If App.CheckBoxStateReader.IsChecked(chk_AI) Then
                 App.VisibilitySetter.SetVisible(grp_AI, App.ManifestKeyHolder.GetInt(292672) <> 0)
                 App.LocationSetter.SetLocation(grp_AI, New Point(App.ManifestKeyHolder.GetInt(292676), App.ManifestKeyHolder.GetInt(292680)))
-                App.ExcelCleanup.Apply(ExcelObj)
+                App.ControlRepaintHelper.Apply(ExcelObj)
                 App.ControlRefresher2.Refresh(grp_AI)
             ElseIf Not App.CheckBoxStateReader.IsChecked(chk_AI) Then
                 For i As Integer = App.ManifestKeyHolder.GetInt(292684) To App.ManifestKeyHolder.GetInt(292764) Step App.ManifestKeyHolder.GetInt(292760)
@@ -151,10 +151,10 @@ Partial Public Class frm_FixedAssetsExcel
                         ' cleared first, so the blanking writes below reach the cells.
                         If CInt(App.MessageBoxPresenter.Show(App.ManifestDataHolder.GetString2(58885), App.ManifestDataHolder.GetString2(58988), CType(App.ManifestKeyHolder.GetInt(292712), MessageBoxButtons), CType(App.ManifestKeyHolder.GetInt(292716), MessageBoxIcon))) = App.ManifestKeyHolder.GetInt(292720) Then
                             If App.EnabledFlagReader.GetFlag(App.ComObjectAccess.Access(App.SheetAccessor.GetWorksheet(Excel_AI))) Then
-                                App.Handler.SetSheetFlag(App.ComObjectAccess.Access(App.SheetAccessor.GetWorksheet(Excel_AI)), App.ManifestKeyHolder.GetInt(292724) <> 0)
+                                App.SheetProtectionToggler.SetSheetFlag(App.ComObjectAccess.Access(App.SheetAccessor.GetWorksheet(Excel_AI)), App.ManifestKeyHolder.GetInt(292724) <> 0)
                             End If
                             If App.EnabledFlagReader.GetFlag(App.ComObjectAccess.Access(App.SheetAccessor.GetWorksheet(ExcelObj))) Then
-                                App.Handler.SetSheetFlag(App.ComObjectAccess.Access(App.SheetAccessor.GetWorksheet(ExcelObj)), App.ManifestKeyHolder.GetInt(292728) <> 0)
+                                App.SheetProtectionToggler.SetSheetFlag(App.ComObjectAccess.Access(App.SheetAccessor.GetWorksheet(ExcelObj)), App.ManifestKeyHolder.GetInt(292728) <> 0)
                             End If
                             ' The extra sheet is blanked in four columns over its own row range.
                             For j As Integer = App.ManifestKeyHolder.GetInt(292732) To App.ManifestKeyHolder.GetInt(292740) Step App.ManifestKeyHolder.GetInt(292736)
@@ -184,7 +184,7 @@ Partial Public Class frm_FixedAssetsExcel
 
     Private Sub ResetAiOptions(sender As Object, e As EventArgs) Handles btn_HideGrp.Click
         App.VisibilitySetter.SetVisible(grp_AI, App.ManifestKeyHolder.GetInt(292768) <> 0)
-        App.ExcelCleanup.Apply(grp_AI)
+        App.ControlRepaintHelper.Apply(grp_AI)
         App.ControlRefresher2.Refresh(ExcelObj)
         ' The check box state is changed only when this one cell on the extra sheet is empty.
         If App.StringComparer.CompareString(App.StringConverter2.AsString(App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RangeValueReader.GetValue(App.RangeAccessor.GetRange(App.SheetAccessor.GetWorksheet(Excel_AI), App.ManifestDataHolder.GetString2(59013), App.ValueUnwrapper.GetObject(Missing.Value)), App.ValueUnwrapper.GetObject(Missing.Value))))), "", App.ManifestKeyHolder.GetInt(292772) <> 0) = 0 Then
@@ -204,8 +204,8 @@ Partial Public Class frm_FixedAssetsExcel
     Private Sub OnAiKeyDown(sender As Object, e As AxOWC11.ISpreadsheetEventSink_KeyDownEvent) Handles Excel_AI.KeyDown
         ' Only the matching key on one of three cell types sets the flag. Other keys and cells
         ' leave it as it was.
-        If e.keyCode = App.ManifestKeyHolder.GetInt(292780) And (App.CellTypeResolver.Resolve(App.ActiveRangeGetter.GetActiveCell(Excel_AI)) = App.ManifestKeyHolder.GetInt(292784) Or App.CellTypeResolver.Resolve(App.ActiveRangeGetter.GetActiveCell(Excel_AI)) = App.ManifestKeyHolder.GetInt(292788) Or App.CellTypeResolver.Resolve(App.ActiveRangeGetter.GetActiveCell(Excel_AI)) = App.ManifestKeyHolder.GetInt(292792)) Then
-            App.Handler.SetSheetFlag(App.ComObjectAccess.Access(App.SheetAccessor.GetWorksheet(Excel_AI)), App.ManifestKeyHolder.GetInt(292796) <> 0)
+        If e.keyCode = App.ManifestKeyHolder.GetInt(292780) And (App.RangeColumnInfoReader.Resolve(App.ActiveRangeGetter.GetActiveCell(Excel_AI)) = App.ManifestKeyHolder.GetInt(292784) Or App.RangeColumnInfoReader.Resolve(App.ActiveRangeGetter.GetActiveCell(Excel_AI)) = App.ManifestKeyHolder.GetInt(292788) Or App.RangeColumnInfoReader.Resolve(App.ActiveRangeGetter.GetActiveCell(Excel_AI)) = App.ManifestKeyHolder.GetInt(292792)) Then
+            App.SheetProtectionToggler.SetSheetFlag(App.ComObjectAccess.Access(App.SheetAccessor.GetWorksheet(Excel_AI)), App.ManifestKeyHolder.GetInt(292796) <> 0)
         End If
     End Sub
 

@@ -44,7 +44,7 @@ Partial Public Class frm_FixedAssetsExcel
                             ' First statement, keyed by the row id. Its outcome does not stop the
                             ' second one.
                             sSql = FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(45985), DoubleFormatter.ToText(DoubleConverter.ToDouble(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(dRow_Loop, ManifestDataHolder.GetString2(26016))))))
-                            If Not BoolConverter2.ToBoolean(BoolConverter.Combine(Coalesce.ObjectEquals(BackupServer.ExecuteNonQueryNew(AppSettings.ReportSubtitle, sSql, AppSettings.LastMessage, Nothing), ManifestKeyHolder.GetInt(286856), ManifestKeyHolder.GetInt(286860) <> 0), App.StringComparer.CompareString(StringConverter2.AsString(AppSettings.LastMessage), "", ManifestKeyHolder.GetInt(286864) <> 0) = ManifestKeyHolder.GetInt(286868))) Then
+                            If Not BoolConverter2.ToBoolean(BoolConverter.Combine(OperatorEqualityComparer.ObjectEquals(BackupServer.ExecuteNonQueryNew(AppSettings.ReportSubtitle, sSql, AppSettings.LastMessage, Nothing), ManifestKeyHolder.GetInt(286856), ManifestKeyHolder.GetInt(286860) <> 0), App.StringComparer.CompareString(StringConverter2.AsString(AppSettings.LastMessage), "", ManifestKeyHolder.GetInt(286864) <> 0) = ManifestKeyHolder.GetInt(286868))) Then
                                 MessageDisplayer.Show(AppSettings.LastMessage)
                             End If
                             BackupServer.InitialiseConn(AppSettings.ReportSubtitle, FilterBuilder3.BuildFilter(AppSettings.ReportFileName, AppSettings.UserName, ManifestDataHolder.GetString2(45517)), AppPaths2.GetCode(), ManifestKeyHolder.GetInt(286872))
@@ -58,7 +58,7 @@ Partial Public Class frm_FixedAssetsExcel
                             sParts(ManifestKeyHolder.GetInt(286892)) = dAmount.ToString(System.Globalization.CultureInfo.InvariantCulture)
                             sParts(ManifestKeyHolder.GetInt(286896)) = ManifestDataHolder.GetString2(46171)
                             sSql = ArrayJoiner.JoinValues(sParts)
-                            If Not BoolConverter2.ToBoolean(BoolConverter.Combine(Coalesce.ObjectEquals(BackupServer.ExecuteNonQueryNew(AppSettings.ReportSubtitle, sSql, AppSettings.LastMessage, Nothing), ManifestKeyHolder.GetInt(286900), ManifestKeyHolder.GetInt(286904) <> 0), App.StringComparer.CompareString(StringConverter2.AsString(AppSettings.LastMessage), "", ManifestKeyHolder.GetInt(286908) <> 0) = ManifestKeyHolder.GetInt(286912))) Then
+                            If Not BoolConverter2.ToBoolean(BoolConverter.Combine(OperatorEqualityComparer.ObjectEquals(BackupServer.ExecuteNonQueryNew(AppSettings.ReportSubtitle, sSql, AppSettings.LastMessage, Nothing), ManifestKeyHolder.GetInt(286900), ManifestKeyHolder.GetInt(286904) <> 0), App.StringComparer.CompareString(StringConverter2.AsString(AppSettings.LastMessage), "", ManifestKeyHolder.GetInt(286908) <> 0) = ManifestKeyHolder.GetInt(286912))) Then
                                 MessageDisplayer.Show(AppSettings.LastMessage)
                             End If
                             ' ReportData is replaced only after the write, so the roll-up reads
@@ -71,7 +71,7 @@ Partial Public Class frm_FixedAssetsExcel
                                 Err_No = ManifestKeyHolder.GetInt(286924)
                             End If
                             sSql = FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(46176), DoubleFormatter.ToText(DoubleConverter.ToDouble(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(dRow_Loop, ManifestDataHolder.GetString2(26016))))))
-                            If Not BoolConverter2.ToBoolean(BoolConverter.Combine(Coalesce.ObjectEquals(BackupServer.ExecuteNonQueryNew(AppSettings.ReportSubtitle, sSql, AppSettings.LastMessage, Nothing), ManifestKeyHolder.GetInt(286928), ManifestKeyHolder.GetInt(286932) <> 0), App.StringComparer.CompareString(StringConverter2.AsString(AppSettings.LastMessage), "", ManifestKeyHolder.GetInt(286936) <> 0) = ManifestKeyHolder.GetInt(286940))) Then
+                            If Not BoolConverter2.ToBoolean(BoolConverter.Combine(OperatorEqualityComparer.ObjectEquals(BackupServer.ExecuteNonQueryNew(AppSettings.ReportSubtitle, sSql, AppSettings.LastMessage, Nothing), ManifestKeyHolder.GetInt(286928), ManifestKeyHolder.GetInt(286932) <> 0), App.StringComparer.CompareString(StringConverter2.AsString(AppSettings.LastMessage), "", ManifestKeyHolder.GetInt(286936) <> 0) = ManifestKeyHolder.GetInt(286940))) Then
                                 MessageDisplayer.Show(AppSettings.LastMessage)
                             End If
                             BackupServer.InitialiseConn(AppSettings.ReportSubtitle, FilterBuilder3.BuildFilter(AppSettings.ReportFileName, AppSettings.UserName, ManifestDataHolder.GetString2(45517)), AppPaths2.GetCode(), ManifestKeyHolder.GetInt(286944))
@@ -82,7 +82,7 @@ Partial Public Class frm_FixedAssetsExcel
                             sParts(ManifestKeyHolder.GetInt(286964)) = dAmount.ToString(System.Globalization.CultureInfo.InvariantCulture)
                             sParts(ManifestKeyHolder.GetInt(286968)) = ManifestDataHolder.GetString2(46171)
                             sSql = ArrayJoiner.JoinValues(sParts)
-                            If Not BoolConverter2.ToBoolean(BoolConverter.Combine(Coalesce.ObjectEquals(BackupServer.ExecuteNonQueryNew(AppSettings.ReportSubtitle, sSql, AppSettings.LastMessage, Nothing), ManifestKeyHolder.GetInt(286972), ManifestKeyHolder.GetInt(286976) <> 0), App.StringComparer.CompareString(StringConverter2.AsString(AppSettings.LastMessage), "", ManifestKeyHolder.GetInt(286980) <> 0) = ManifestKeyHolder.GetInt(286984))) Then
+                            If Not BoolConverter2.ToBoolean(BoolConverter.Combine(OperatorEqualityComparer.ObjectEquals(BackupServer.ExecuteNonQueryNew(AppSettings.ReportSubtitle, sSql, AppSettings.LastMessage, Nothing), ManifestKeyHolder.GetInt(286972), ManifestKeyHolder.GetInt(286976) <> 0), App.StringComparer.CompareString(StringConverter2.AsString(AppSettings.LastMessage), "", ManifestKeyHolder.GetInt(286980) <> 0) = ManifestKeyHolder.GetInt(286984))) Then
                                 MessageDisplayer.Show(AppSettings.LastMessage)
                             End If
                             BackupServer.InitialiseConn(AppSettings.ReportSubtitle, FilterBuilder3.BuildFilter(AppSettings.ReportFileName, AppSettings.UserName, ManifestDataHolder.GetString2(45517)), AppPaths2.GetCode(), ManifestKeyHolder.GetInt(286988))
@@ -97,7 +97,7 @@ Partial Public Class frm_FixedAssetsExcel
                                 Err_No = ManifestKeyHolder.GetInt(287016)
                             End If
                             sSql = FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(45985), DoubleFormatter.ToText(DoubleConverter.ToDouble(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(dRow_Loop, ManifestDataHolder.GetString2(26016))))))
-                            If Not BoolConverter2.ToBoolean(BoolConverter.Combine(Coalesce.ObjectEquals(BackupServer.ExecuteNonQueryNew(AppSettings.ReportSubtitle, sSql, AppSettings.LastMessage, Nothing), ManifestKeyHolder.GetInt(287020), ManifestKeyHolder.GetInt(287024) <> 0), App.StringComparer.CompareString(StringConverter2.AsString(AppSettings.LastMessage), "", ManifestKeyHolder.GetInt(287028) <> 0) = ManifestKeyHolder.GetInt(287032))) Then
+                            If Not BoolConverter2.ToBoolean(BoolConverter.Combine(OperatorEqualityComparer.ObjectEquals(BackupServer.ExecuteNonQueryNew(AppSettings.ReportSubtitle, sSql, AppSettings.LastMessage, Nothing), ManifestKeyHolder.GetInt(287020), ManifestKeyHolder.GetInt(287024) <> 0), App.StringComparer.CompareString(StringConverter2.AsString(AppSettings.LastMessage), "", ManifestKeyHolder.GetInt(287028) <> 0) = ManifestKeyHolder.GetInt(287032))) Then
                                 MessageDisplayer.Show(AppSettings.LastMessage)
                             End If
                             BackupServer.InitialiseConn(AppSettings.ReportSubtitle, FilterBuilder3.BuildFilter(AppSettings.ReportFileName, AppSettings.UserName, ManifestDataHolder.GetString2(45517)), AppPaths2.GetCode(), ManifestKeyHolder.GetInt(287036))
@@ -108,7 +108,7 @@ Partial Public Class frm_FixedAssetsExcel
                             sParts(ManifestKeyHolder.GetInt(287056)) = dAmount.ToString(System.Globalization.CultureInfo.InvariantCulture)
                             sParts(ManifestKeyHolder.GetInt(287060)) = ManifestDataHolder.GetString2(46171)
                             sSql = ArrayJoiner.JoinValues(sParts)
-                            If Not BoolConverter2.ToBoolean(BoolConverter.Combine(Coalesce.ObjectEquals(BackupServer.ExecuteNonQueryNew(AppSettings.ReportSubtitle, sSql, AppSettings.LastMessage, Nothing), ManifestKeyHolder.GetInt(287064), ManifestKeyHolder.GetInt(287068) <> 0), App.StringComparer.CompareString(StringConverter2.AsString(AppSettings.LastMessage), "", ManifestKeyHolder.GetInt(287072) <> 0) = ManifestKeyHolder.GetInt(287076))) Then
+                            If Not BoolConverter2.ToBoolean(BoolConverter.Combine(OperatorEqualityComparer.ObjectEquals(BackupServer.ExecuteNonQueryNew(AppSettings.ReportSubtitle, sSql, AppSettings.LastMessage, Nothing), ManifestKeyHolder.GetInt(287064), ManifestKeyHolder.GetInt(287068) <> 0), App.StringComparer.CompareString(StringConverter2.AsString(AppSettings.LastMessage), "", ManifestKeyHolder.GetInt(287072) <> 0) = ManifestKeyHolder.GetInt(287076))) Then
                                 MessageDisplayer.Show(AppSettings.LastMessage)
                             End If
                             BackupServer.InitialiseConn(AppSettings.ReportSubtitle, FilterBuilder3.BuildFilter(AppSettings.ReportFileName, AppSettings.UserName, ManifestDataHolder.GetString2(45517)), AppPaths2.GetCode(), ManifestKeyHolder.GetInt(287080))
@@ -152,7 +152,7 @@ Partial Public Class frm_FixedAssetsExcel
     Private Sub ProcessAssetAdjustments(ByVal sl As String, ByRef xCmd As OleDbCommand, ByVal iLevel As Integer, Optional ByVal sReportingDate As String = "")
         Dim sumEnumerator As IEnumerator = Nothing
         Dim saveEnumerator As IEnumerator = Nothing
-        If iLevel = CommandTypeLookup.GetValue(AppSettings.DefaultDateFormat) Then
+        If iLevel = TextNumberParser.GetValue(AppSettings.DefaultDateFormat) Then
             Try
                 Dim drAccounts() As DataRow
                 ' In closing mode, links are selected by sl and EndColumn.
@@ -232,7 +232,7 @@ Partial Public Class frm_FixedAssetsExcel
                             ' level sums from these sets.
                             If App.StringComparer.CompareString(sReportingDate, ManifestDataHolder.GetString2(45917), ManifestKeyHolder.GetInt(287224) <> 0) = 0 Then
                                 sSql = FilterBuilder3.BuildFilter(ManifestDataHolder.GetString2(45611), IndexFormatter.ToText(iPeriod), ManifestDataHolder.GetString2(43345))
-                                If Not BoolConverter2.ToBoolean(BoolConverter.Combine(Coalesce.ObjectEquals(BackupServer.ExecuteNonQueryNew(AppSettings.ReportSubtitle, sSql, AppSettings.LastMessage, Nothing), ManifestKeyHolder.GetInt(287228), ManifestKeyHolder.GetInt(287232) <> 0), App.StringComparer.CompareString(StringConverter2.AsString(AppSettings.LastMessage), "", ManifestKeyHolder.GetInt(287236) <> 0) = ManifestKeyHolder.GetInt(287240))) Then
+                                If Not BoolConverter2.ToBoolean(BoolConverter.Combine(OperatorEqualityComparer.ObjectEquals(BackupServer.ExecuteNonQueryNew(AppSettings.ReportSubtitle, sSql, AppSettings.LastMessage, Nothing), ManifestKeyHolder.GetInt(287228), ManifestKeyHolder.GetInt(287232) <> 0), App.StringComparer.CompareString(StringConverter2.AsString(AppSettings.LastMessage), "", ManifestKeyHolder.GetInt(287236) <> 0) = ManifestKeyHolder.GetInt(287240))) Then
                                     MessageDisplayer.Show(AppSettings.LastMessage)
                                 End If
                                 BackupServer.InitialiseConn(AppSettings.ReportSubtitle, FilterBuilder3.BuildFilter(AppSettings.ReportFileName, AppSettings.UserName, ManifestDataHolder.GetString2(45517)), AppPaths2.GetCode(), ManifestKeyHolder.GetInt(287244))
@@ -243,7 +243,7 @@ Partial Public Class frm_FixedAssetsExcel
                                 sParts(ManifestKeyHolder.GetInt(287264)) = dClosingSum.ToString(System.Globalization.CultureInfo.InvariantCulture)
                                 sParts(ManifestKeyHolder.GetInt(287268)) = ManifestDataHolder.GetString2(46171)
                                 sSql = ArrayJoiner.JoinValues(sParts)
-                                If Not BoolConverter2.ToBoolean(BoolConverter.Combine(Coalesce.ObjectEquals(BackupServer.ExecuteNonQueryNew(AppSettings.ReportSubtitle, sSql, AppSettings.LastMessage, Nothing), ManifestKeyHolder.GetInt(287272), ManifestKeyHolder.GetInt(287276) <> 0), App.StringComparer.CompareString(StringConverter2.AsString(AppSettings.LastMessage), "", ManifestKeyHolder.GetInt(287280) <> 0) = ManifestKeyHolder.GetInt(287284))) Then
+                                If Not BoolConverter2.ToBoolean(BoolConverter.Combine(OperatorEqualityComparer.ObjectEquals(BackupServer.ExecuteNonQueryNew(AppSettings.ReportSubtitle, sSql, AppSettings.LastMessage, Nothing), ManifestKeyHolder.GetInt(287272), ManifestKeyHolder.GetInt(287276) <> 0), App.StringComparer.CompareString(StringConverter2.AsString(AppSettings.LastMessage), "", ManifestKeyHolder.GetInt(287280) <> 0) = ManifestKeyHolder.GetInt(287284))) Then
                                     MessageDisplayer.Show(AppSettings.LastMessage)
                                 End If
                                 BackupServer.InitialiseConn(AppSettings.ReportSubtitle, FilterBuilder3.BuildFilter(AppSettings.ReportFileName, AppSettings.UserName, ManifestDataHolder.GetString2(45517)), AppPaths2.GetCode(), ManifestKeyHolder.GetInt(287288))
@@ -255,7 +255,7 @@ Partial Public Class frm_FixedAssetsExcel
                                 ProcessAssetAdjustments(StringConverter.ToText(RowFieldReader.GetColumnValue(rst, ManifestDataHolder.GetString2(25774))), xCmd, iLevel, sReportingDate)
                             Else
                                 sSql = FilterBuilder3.BuildFilter(ManifestDataHolder.GetString2(45526), IndexFormatter.ToText(iPeriod), ManifestDataHolder.GetString2(43345))
-                                If Not BoolConverter2.ToBoolean(BoolConverter.Combine(Coalesce.ObjectEquals(BackupServer.ExecuteNonQueryNew(AppSettings.ReportSubtitle, sSql, AppSettings.LastMessage, Nothing), ManifestKeyHolder.GetInt(287292), ManifestKeyHolder.GetInt(287296) <> 0), App.StringComparer.CompareString(StringConverter2.AsString(AppSettings.LastMessage), "", ManifestKeyHolder.GetInt(287300) <> 0) = ManifestKeyHolder.GetInt(287304))) Then
+                                If Not BoolConverter2.ToBoolean(BoolConverter.Combine(OperatorEqualityComparer.ObjectEquals(BackupServer.ExecuteNonQueryNew(AppSettings.ReportSubtitle, sSql, AppSettings.LastMessage, Nothing), ManifestKeyHolder.GetInt(287292), ManifestKeyHolder.GetInt(287296) <> 0), App.StringComparer.CompareString(StringConverter2.AsString(AppSettings.LastMessage), "", ManifestKeyHolder.GetInt(287300) <> 0) = ManifestKeyHolder.GetInt(287304))) Then
                                     MessageDisplayer.Show(AppSettings.LastMessage)
                                 End If
                                 BackupServer.InitialiseConn(AppSettings.ReportSubtitle, FilterBuilder3.BuildFilter(AppSettings.ReportFileName, AppSettings.UserName, ManifestDataHolder.GetString2(45517)), AppPaths2.GetCode(), ManifestKeyHolder.GetInt(287308))
@@ -266,7 +266,7 @@ Partial Public Class frm_FixedAssetsExcel
                                 sParts(ManifestKeyHolder.GetInt(287328)) = dClosingSum.ToString(System.Globalization.CultureInfo.InvariantCulture)
                                 sParts(ManifestKeyHolder.GetInt(287332)) = ManifestDataHolder.GetString2(46171)
                                 sSql = ArrayJoiner.JoinValues(sParts)
-                                If Not BoolConverter2.ToBoolean(BoolConverter.Combine(Coalesce.ObjectEquals(BackupServer.ExecuteNonQueryNew(AppSettings.ReportSubtitle, sSql, AppSettings.LastMessage, Nothing), ManifestKeyHolder.GetInt(287336), ManifestKeyHolder.GetInt(287340) <> 0), App.StringComparer.CompareString(StringConverter2.AsString(AppSettings.LastMessage), "", ManifestKeyHolder.GetInt(287344) <> 0) = ManifestKeyHolder.GetInt(287348))) Then
+                                If Not BoolConverter2.ToBoolean(BoolConverter.Combine(OperatorEqualityComparer.ObjectEquals(BackupServer.ExecuteNonQueryNew(AppSettings.ReportSubtitle, sSql, AppSettings.LastMessage, Nothing), ManifestKeyHolder.GetInt(287336), ManifestKeyHolder.GetInt(287340) <> 0), App.StringComparer.CompareString(StringConverter2.AsString(AppSettings.LastMessage), "", ManifestKeyHolder.GetInt(287344) <> 0) = ManifestKeyHolder.GetInt(287348))) Then
                                     MessageDisplayer.Show(AppSettings.LastMessage)
                                 End If
                                 BackupServer.InitialiseConn(AppSettings.ReportSubtitle, FilterBuilder3.BuildFilter(AppSettings.ReportFileName, AppSettings.UserName, ManifestDataHolder.GetString2(45517)), AppPaths2.GetCode(), ManifestKeyHolder.GetInt(287352))
@@ -286,7 +286,7 @@ Partial Public Class frm_FixedAssetsExcel
                 ErrorLogger.LogException(Ex)
                 ErrorHandler.Recover()
             End Try
-        ElseIf iLevel = CommandTypeLookup.GetValue(AppSettings.DefaultNumberFormat) Then
+        ElseIf iLevel = TextNumberParser.GetValue(AppSettings.DefaultNumberFormat) Then
             Try
                 Dim drAccounts() As DataRow
                 ' In opening mode, links are selected by sl and fixed text instead of EndColumn.
@@ -343,7 +343,7 @@ Partial Public Class frm_FixedAssetsExcel
                             ' Opening totals always go through the TemplateData path and reload
                             ' TemplateData, which the sums above read.
                             sSql = FilterBuilder3.BuildFilter(ManifestDataHolder.GetString2(45611), IndexFormatter.ToText(iPeriod), ManifestDataHolder.GetString2(43345))
-                            If Not BoolConverter2.ToBoolean(BoolConverter.Combine(Coalesce.ObjectEquals(BackupServer.ExecuteNonQueryNew(AppSettings.ReportSubtitle, sSql, AppSettings.LastMessage, Nothing), ManifestKeyHolder.GetInt(287448), ManifestKeyHolder.GetInt(287452) <> 0), App.StringComparer.CompareString(StringConverter2.AsString(AppSettings.LastMessage), "", ManifestKeyHolder.GetInt(287456) <> 0) = ManifestKeyHolder.GetInt(287460))) Then
+                            If Not BoolConverter2.ToBoolean(BoolConverter.Combine(OperatorEqualityComparer.ObjectEquals(BackupServer.ExecuteNonQueryNew(AppSettings.ReportSubtitle, sSql, AppSettings.LastMessage, Nothing), ManifestKeyHolder.GetInt(287448), ManifestKeyHolder.GetInt(287452) <> 0), App.StringComparer.CompareString(StringConverter2.AsString(AppSettings.LastMessage), "", ManifestKeyHolder.GetInt(287456) <> 0) = ManifestKeyHolder.GetInt(287460))) Then
                                 MessageDisplayer.Show(AppSettings.LastMessage)
                             End If
                             BackupServer.InitialiseConn(AppSettings.ReportSubtitle, FilterBuilder3.BuildFilter(AppSettings.ReportFileName, AppSettings.UserName, ManifestDataHolder.GetString2(45517)), AppPaths2.GetCode(), ManifestKeyHolder.GetInt(287464))
@@ -354,7 +354,7 @@ Partial Public Class frm_FixedAssetsExcel
                             sParts(ManifestKeyHolder.GetInt(287484)) = dOpeningSum.ToString(System.Globalization.CultureInfo.InvariantCulture)
                             sParts(ManifestKeyHolder.GetInt(287488)) = ManifestDataHolder.GetString2(46171)
                             sSql = ArrayJoiner.JoinValues(sParts)
-                            If Not BoolConverter2.ToBoolean(BoolConverter.Combine(Coalesce.ObjectEquals(BackupServer.ExecuteNonQueryNew(AppSettings.ReportSubtitle, sSql, AppSettings.LastMessage, Nothing), ManifestKeyHolder.GetInt(287492), ManifestKeyHolder.GetInt(287496) <> 0), App.StringComparer.CompareString(StringConverter2.AsString(AppSettings.LastMessage), "", ManifestKeyHolder.GetInt(287500) <> 0) = ManifestKeyHolder.GetInt(287504))) Then
+                            If Not BoolConverter2.ToBoolean(BoolConverter.Combine(OperatorEqualityComparer.ObjectEquals(BackupServer.ExecuteNonQueryNew(AppSettings.ReportSubtitle, sSql, AppSettings.LastMessage, Nothing), ManifestKeyHolder.GetInt(287492), ManifestKeyHolder.GetInt(287496) <> 0), App.StringComparer.CompareString(StringConverter2.AsString(AppSettings.LastMessage), "", ManifestKeyHolder.GetInt(287500) <> 0) = ManifestKeyHolder.GetInt(287504))) Then
                                 MessageDisplayer.Show(AppSettings.LastMessage)
                             End If
                             BackupServer.InitialiseConn(AppSettings.ReportSubtitle, FilterBuilder3.BuildFilter(AppSettings.ReportFileName, AppSettings.UserName, ManifestDataHolder.GetString2(45517)), AppPaths2.GetCode(), ManifestKeyHolder.GetInt(287508))

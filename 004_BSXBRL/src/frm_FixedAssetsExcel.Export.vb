@@ -11,7 +11,7 @@ Partial Public Class frm_FixedAssetsExcel
         Else
             Try
                 Dim values() As String
-                Dim mPattern As Regex = AppHelpers.ResourceLookup2.CreateRegex(AppHelpers.ManifestDataHolder.GetString2(49896))
+                Dim mPattern As Regex = AppHelpers.RegexFactory.CreateRegex(AppHelpers.ManifestDataHolder.GetString2(49896))
                 If AppHelpers.StringMatcher.Contains(sValue, AppHelpers.ManifestDataHolder.GetString2(4555)) Then
                     Dim separators(AppHelpers.EnumLookup.GetInt(289632) - 1) As Char
                     separators(AppHelpers.EnumLookup.GetInt(289636)) = ChrW(AppHelpers.EnumLookup.GetInt(289640))
@@ -43,7 +43,7 @@ Partial Public Class frm_FixedAssetsExcel
         Else
             Try
                 Dim values() As String
-                Dim mPattern As Regex = AppHelpers.ResourceLookup2.CreateRegex(AppHelpers.ManifestDataHolder.GetString2(49915))
+                Dim mPattern As Regex = AppHelpers.RegexFactory.CreateRegex(AppHelpers.ManifestDataHolder.GetString2(49915))
                 If AppHelpers.StringMatcher.Contains(s, AppHelpers.ManifestDataHolder.GetString2(4555)) Then
                     Dim separators(AppHelpers.EnumLookup.GetInt(289688) - 1) As Char
                     separators(AppHelpers.EnumLookup.GetInt(289692)) = ChrW(AppHelpers.EnumLookup.GetInt(289696))
@@ -69,11 +69,11 @@ Partial Public Class frm_FixedAssetsExcel
     End Function
 
     Private Function MatchesSheetPattern(ByVal FromValue As String) As Boolean
-        Return AppHelpers.BoolParser.ToBoolean(AppHelpers.StringOps.IsMatch(AppHelpers.ResourceLookup2.CreateRegex(AppHelpers.ManifestDataHolder.GetString2(49936)), FromValue))
+        Return AppHelpers.BoolParser.ToBoolean(AppHelpers.StringOps.IsMatch(AppHelpers.RegexFactory.CreateRegex(AppHelpers.ManifestDataHolder.GetString2(49936)), FromValue))
     End Function
 
     Private Function MatchesSummaryPattern(ByVal FromValue As String) As Boolean
-        Return AppHelpers.BoolParser.ToBoolean(AppHelpers.StringOps.IsMatch(AppHelpers.ResourceLookup2.CreateRegex(AppHelpers.ManifestDataHolder.GetString2(50092)), FromValue))
+        Return AppHelpers.BoolParser.ToBoolean(AppHelpers.StringOps.IsMatch(AppHelpers.RegexFactory.CreateRegex(AppHelpers.ManifestDataHolder.GetString2(50092)), FromValue))
     End Function
 
     Private Function ExportFixedAssets(ByVal oRS As RemoteClass.RemoteServer, ByVal lList As ArrayList) As Integer
@@ -134,7 +134,7 @@ Partial Public Class frm_FixedAssetsExcel
             End If
 
             ' do the insert
-            If Not AppHelpers.BoolConverter2.ToBoolean(AppHelpers.BoolConverter.AndValues(AppHelpers.Coalesce.CompareValues(oRS.ExecuteNonQueryNew(AppHelpers.AppSettings.Connection, strSqlCmd, AppHelpers.AppSettings.ConnectionStatus, AppHelpers.SessionState.GetParameters(Command)), AppHelpers.EnumLookup.GetInt(289988), AppHelpers.EnumLookup.GetInt(289992) <> 0), AppHelpers.StringComparer.CompareString(AppHelpers.StringConverter2.AsString(AppHelpers.AppSettings.ConnectionStatus), "", AppHelpers.EnumLookup.GetInt(289996) <> 0) = AppHelpers.EnumLookup.GetInt(290000))) Then
+            If Not AppHelpers.BoolConverter2.ToBoolean(AppHelpers.BoolConverter.AndValues(AppHelpers.OperatorEqualityComparer.CompareValues(oRS.ExecuteNonQueryNew(AppHelpers.AppSettings.Connection, strSqlCmd, AppHelpers.AppSettings.ConnectionStatus, AppHelpers.SessionState.GetParameters(Command)), AppHelpers.EnumLookup.GetInt(289988), AppHelpers.EnumLookup.GetInt(289992) <> 0), AppHelpers.StringComparer.CompareString(AppHelpers.StringConverter2.AsString(AppHelpers.AppSettings.ConnectionStatus), "", AppHelpers.EnumLookup.GetInt(289996) <> 0) = AppHelpers.EnumLookup.GetInt(290000))) Then
                 Dim dResult As DialogResult
                 dResult = AppHelpers.MessageDisplayer.Show(AppHelpers.AppSettings.ConnectionStatus)
             End If
@@ -212,7 +212,7 @@ Partial Public Class frm_FixedAssetsExcel
             parts(AppHelpers.EnumLookup.GetInt(290156)) = AppHelpers.ManifestDataHolder.GetString2(43345)
             Dim strSqlCmd As String = AppHelpers.ArrayJoiner.JoinValues(parts)
 
-            If Not AppHelpers.BoolConverter2.ToBoolean(AppHelpers.BoolConverter.AndValues(AppHelpers.Coalesce.CompareValues(oRs.ExecuteNonQueryNew(AppHelpers.AppSettings.Connection, strSqlCmd, AppHelpers.AppSettings.ConnectionStatus, Nothing), AppHelpers.EnumLookup.GetInt(290160), AppHelpers.EnumLookup.GetInt(290164) <> 0), AppHelpers.StringComparer.CompareString(AppHelpers.StringConverter2.AsString(AppHelpers.AppSettings.ConnectionStatus), "", AppHelpers.EnumLookup.GetInt(290168) <> 0) = AppHelpers.EnumLookup.GetInt(290172))) Then
+            If Not AppHelpers.BoolConverter2.ToBoolean(AppHelpers.BoolConverter.AndValues(AppHelpers.OperatorEqualityComparer.CompareValues(oRs.ExecuteNonQueryNew(AppHelpers.AppSettings.Connection, strSqlCmd, AppHelpers.AppSettings.ConnectionStatus, Nothing), AppHelpers.EnumLookup.GetInt(290160), AppHelpers.EnumLookup.GetInt(290164) <> 0), AppHelpers.StringComparer.CompareString(AppHelpers.StringConverter2.AsString(AppHelpers.AppSettings.ConnectionStatus), "", AppHelpers.EnumLookup.GetInt(290168) <> 0) = AppHelpers.EnumLookup.GetInt(290172))) Then
                 Dim dResult As DialogResult
                 dResult = AppHelpers.MessageDisplayer.Show(AppHelpers.AppSettings.ConnectionStatus)
             End If
@@ -257,7 +257,7 @@ Partial Public Class frm_FixedAssetsExcel
             parts(AppHelpers.EnumLookup.GetInt(290292)) = AppHelpers.ManifestDataHolder.GetString2(46171)
             Dim strSqlCmd As String = AppHelpers.ArrayJoiner.JoinValues(parts)
 
-            If Not AppHelpers.BoolConverter2.ToBoolean(AppHelpers.BoolConverter.AndValues(AppHelpers.Coalesce.CompareValues(oRs.ExecuteNonQueryNew(AppHelpers.AppSettings.Connection, strSqlCmd, AppHelpers.AppSettings.ConnectionStatus, Nothing), AppHelpers.EnumLookup.GetInt(290296), AppHelpers.EnumLookup.GetInt(290300) <> 0), AppHelpers.StringComparer.CompareString(AppHelpers.StringConverter2.AsString(AppHelpers.AppSettings.ConnectionStatus), "", AppHelpers.EnumLookup.GetInt(290304) <> 0) = AppHelpers.EnumLookup.GetInt(290308))) Then
+            If Not AppHelpers.BoolConverter2.ToBoolean(AppHelpers.BoolConverter.AndValues(AppHelpers.OperatorEqualityComparer.CompareValues(oRs.ExecuteNonQueryNew(AppHelpers.AppSettings.Connection, strSqlCmd, AppHelpers.AppSettings.ConnectionStatus, Nothing), AppHelpers.EnumLookup.GetInt(290296), AppHelpers.EnumLookup.GetInt(290300) <> 0), AppHelpers.StringComparer.CompareString(AppHelpers.StringConverter2.AsString(AppHelpers.AppSettings.ConnectionStatus), "", AppHelpers.EnumLookup.GetInt(290304) <> 0) = AppHelpers.EnumLookup.GetInt(290308))) Then
                 Dim dResult As DialogResult
                 dResult = AppHelpers.MessageDisplayer.Show(AppHelpers.AppSettings.ConnectionStatus)
             End If

@@ -18,7 +18,7 @@ Partial Public Class frm_FixedAssetsExcel
             ' The entry panel is shown only when the looked-up value is nonzero. A value of
             ' zero hides it.
             Me.AiGroupBox.Visible = AppHelpers.EnumLookup.GetInt(285500) <> 0
-            AppHelpers.ExcelCleanup.Apply(Me.AiGroupBox)
+            AppHelpers.ControlRepaintHelper.Apply(Me.AiGroupBox)
             ' Runs after every sheet write, so the spreadsheet control repaints once with the
             ' finished content.
             ExcelObj.Refresh()

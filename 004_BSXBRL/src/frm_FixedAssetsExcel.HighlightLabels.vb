@@ -73,10 +73,10 @@ Partial Public Class frm_FixedAssetsExcel
     Private Sub LayoutFormLabels()
         Label131.Visible = False
         Label3.Location = New Point(144, 13)
-        AppHelpers.FontSetter3.SetWidth(Label3, AppHelpers.EnumLookup.GetInt(291068))
+        AppHelpers.ControlWidthSetter.SetWidth(Label3, AppHelpers.EnumLookup.GetInt(291068))
         ' Value labels start empty and are filled later by RefreshLabelValues.
         Label23.Location = New Point(144 + 341, 37) : Label23.Text = ""
-        AppHelpers.FontSetter3.SetWidth(Label23, AppHelpers.EnumLookup.GetInt(291080))
+        AppHelpers.ControlWidthSetter.SetWidth(Label23, AppHelpers.EnumLookup.GetInt(291080))
         ' The left column of labels sits at x=5 and the right column at x=346. Rows are 25 px
         ' apart from y=37, so row 10 is at y=287. The rowGap term is multiplied by 0 and adds
         ' nothing.
@@ -85,55 +85,55 @@ Partial Public Class frm_FixedAssetsExcel
         Dim rowGap As Integer = AppHelpers.EnumLookup.GetInt(291092)
         '左面版面
         Label4.Location = New Point(leftX + rowGap * 0, 37 + 25 * 0)
-        AppHelpers.FontSetter3.SetWidth(Label4, AppHelpers.EnumLookup.GetInt(291104))
+        AppHelpers.ControlWidthSetter.SetWidth(Label4, AppHelpers.EnumLookup.GetInt(291104))
         Label22.Location = New Point(rightX + rowGap * 0, 37 + 25 * 0) : Label22.Text = ""
-        AppHelpers.FontSetter3.SetWidth(Label22, AppHelpers.EnumLookup.GetInt(291116))
+        AppHelpers.ControlWidthSetter.SetWidth(Label22, AppHelpers.EnumLookup.GetInt(291116))
         Label5.Location = New Point(leftX + rowGap * 0, 37 + 25 * 1)
-        AppHelpers.FontSetter3.SetWidth(Label5, AppHelpers.EnumLookup.GetInt(291128))
+        AppHelpers.ControlWidthSetter.SetWidth(Label5, AppHelpers.EnumLookup.GetInt(291128))
         Label21.Location = New Point(rightX + rowGap * 0, 37 + 25 * 1) : Label21.Text = ""
-        AppHelpers.FontSetter3.SetWidth(Label21, AppHelpers.EnumLookup.GetInt(291140))
+        AppHelpers.ControlWidthSetter.SetWidth(Label21, AppHelpers.EnumLookup.GetInt(291140))
 
         Label6.Location = New Point(leftX + rowGap * 0, 37 + 25 * 2)
-        AppHelpers.FontSetter3.SetWidth(Label6, AppHelpers.EnumLookup.GetInt(291152))
+        AppHelpers.ControlWidthSetter.SetWidth(Label6, AppHelpers.EnumLookup.GetInt(291152))
         Label20.Location = New Point(rightX + rowGap * 0, 37 + 25 * 2)
-        AppHelpers.FontSetter3.SetWidth(Label20, AppHelpers.EnumLookup.GetInt(291164))
+        AppHelpers.ControlWidthSetter.SetWidth(Label20, AppHelpers.EnumLookup.GetInt(291164))
         Label20.Text = ""
         Label7.Location = New Point(leftX + rowGap * 0, 37 + 25 * 3)
-        AppHelpers.FontSetter3.SetWidth(Label7, AppHelpers.EnumLookup.GetInt(291176))
+        AppHelpers.ControlWidthSetter.SetWidth(Label7, AppHelpers.EnumLookup.GetInt(291176))
         Label19.Location = New Point(rightX + rowGap * 0, 37 + 25 * 3) : Label19.Text = ""
-        AppHelpers.FontSetter3.SetWidth(Label19, AppHelpers.EnumLookup.GetInt(291188))
+        AppHelpers.ControlWidthSetter.SetWidth(Label19, AppHelpers.EnumLookup.GetInt(291188))
 
         Label8.Location = New Point(leftX + rowGap * 0, 37 + 25 * 4)
-        AppHelpers.FontSetter3.SetWidth(Label8, AppHelpers.EnumLookup.GetInt(291200))
+        AppHelpers.ControlWidthSetter.SetWidth(Label8, AppHelpers.EnumLookup.GetInt(291200))
         Label18.Location = New Point(rightX + rowGap * 0, 37 + 25 * 4) : Label18.Text = ""
-        AppHelpers.FontSetter3.SetWidth(Label18, AppHelpers.EnumLookup.GetInt(291212))
+        AppHelpers.ControlWidthSetter.SetWidth(Label18, AppHelpers.EnumLookup.GetInt(291212))
         Label9.Location = New Point(leftX + rowGap * 0, 37 + 25 * 5)
-        AppHelpers.FontSetter3.SetWidth(Label9, AppHelpers.EnumLookup.GetInt(291224))
+        AppHelpers.ControlWidthSetter.SetWidth(Label9, AppHelpers.EnumLookup.GetInt(291224))
         Label17.Location = New Point(rightX + rowGap * 0, 37 + 25 * 5) : Label17.Text = ""
-        AppHelpers.FontSetter3.SetWidth(Label17, AppHelpers.EnumLookup.GetInt(291236))
+        AppHelpers.ControlWidthSetter.SetWidth(Label17, AppHelpers.EnumLookup.GetInt(291236))
 
         Label10.Location = New Point(leftX + rowGap * 0, 37 + 25 * 6)
-        AppHelpers.FontSetter3.SetWidth(Label10, AppHelpers.EnumLookup.GetInt(291248))
+        AppHelpers.ControlWidthSetter.SetWidth(Label10, AppHelpers.EnumLookup.GetInt(291248))
         Label16.Location = New Point(rightX + rowGap * 0, 37 + 25 * 6) : Label16.Text = ""
-        AppHelpers.FontSetter3.SetWidth(Label16, AppHelpers.EnumLookup.GetInt(291260))
+        AppHelpers.ControlWidthSetter.SetWidth(Label16, AppHelpers.EnumLookup.GetInt(291260))
         Label11.Location = New Point(leftX + rowGap * 0, 37 + 25 * 7)
-        AppHelpers.FontSetter3.SetWidth(Label11, AppHelpers.EnumLookup.GetInt(291272))
+        AppHelpers.ControlWidthSetter.SetWidth(Label11, AppHelpers.EnumLookup.GetInt(291272))
         Label15.Location = New Point(rightX + rowGap * 0, 37 + 25 * 7) : Label15.Text = ""
-        AppHelpers.FontSetter3.SetWidth(Label15, AppHelpers.EnumLookup.GetInt(291284))
+        AppHelpers.ControlWidthSetter.SetWidth(Label15, AppHelpers.EnumLookup.GetInt(291284))
 
         Label12.Location = New Point(leftX + rowGap * 0, 37 + 25 * 8)
-        AppHelpers.FontSetter3.SetWidth(Label12, AppHelpers.EnumLookup.GetInt(291296))
+        AppHelpers.ControlWidthSetter.SetWidth(Label12, AppHelpers.EnumLookup.GetInt(291296))
         Label27.Location = New Point(rightX + rowGap * 0, 37 + 25 * 8) : Label27.Text = ""
-        AppHelpers.FontSetter3.SetWidth(Label27, AppHelpers.EnumLookup.GetInt(291308))
+        AppHelpers.ControlWidthSetter.SetWidth(Label27, AppHelpers.EnumLookup.GetInt(291308))
         Label13.Location = New Point(leftX + rowGap * 0, 37 + 25 * 9)
-        AppHelpers.FontSetter3.SetWidth(Label13, AppHelpers.EnumLookup.GetInt(291320))
+        AppHelpers.ControlWidthSetter.SetWidth(Label13, AppHelpers.EnumLookup.GetInt(291320))
         Label28.Location = New Point(rightX + rowGap * 0, 37 + 25 * 9) : Label28.Text = ""
-        AppHelpers.FontSetter3.SetWidth(Label28, AppHelpers.EnumLookup.GetInt(291332))
+        AppHelpers.ControlWidthSetter.SetWidth(Label28, AppHelpers.EnumLookup.GetInt(291332))
 
         Label14.Location = New Point(leftX + rowGap * 0, 37 + 25 * 10)
-        AppHelpers.FontSetter3.SetWidth(Label14, AppHelpers.EnumLookup.GetInt(291344))
+        AppHelpers.ControlWidthSetter.SetWidth(Label14, AppHelpers.EnumLookup.GetInt(291344))
         Label29.Location = New Point(rightX + rowGap * 0, 37 + 25 * 10) : Label29.Text = ""
-        AppHelpers.FontSetter3.SetWidth(Label29, AppHelpers.EnumLookup.GetInt(291356))
+        AppHelpers.ControlWidthSetter.SetWidth(Label29, AppHelpers.EnumLookup.GetInt(291356))
     End Sub
 
     Private Sub HandleSheetKeyDown(ByVal sender As Object, ByVal e As KeyEventArgs) Handles MyBase.KeyDown
@@ -265,10 +265,10 @@ Partial Public Class frm_FixedAssetsExcel
         ' Results 1 to 4, or a Sys_FunName of 14, set the sheet flag, unless isDKZ holds. Every
         ' other result clears it, so each activation re-decides the flag.
         If Sys_CheBan(ExcelObj.ActiveCell) = 1 Or Sys_CheBan(ExcelObj.ActiveCell) = 2 Or Sys_CheBan(ExcelObj.ActiveCell) = 3 Or Sys_CheBan(ExcelObj.ActiveCell) = 4 Or Sys_FunName(ExcelObj.ActiveCell) = 14 Then
-            If Not isDKZ(Ole(ExcelObj.ActiveSheet)) Then Call AppHelpers.Handler.SetSheetFlag(Ole(ExcelObj.ActiveSheet), True)
+            If Not isDKZ(Ole(ExcelObj.ActiveSheet)) Then Call AppHelpers.SheetProtectionToggler.SetSheetFlag(Ole(ExcelObj.ActiveSheet), True)
             drawOWCChart(0)
             AppHelpers.EventLog.Write("点击““查看报表错误””查看具体错误信息！")
-        Else : Call AppHelpers.Handler.SetSheetFlag(Ole(ExcelObj.ActiveSheet), False)
+        Else : Call AppHelpers.SheetProtectionToggler.SetSheetFlag(Ole(ExcelObj.ActiveSheet), False)
         End If
 
         ' Results 5 to 9 write the asset rows and return early, so the import check below never

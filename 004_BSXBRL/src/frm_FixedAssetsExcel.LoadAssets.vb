@@ -16,10 +16,10 @@ Partial Public Class frm_FixedAssetsExcel
             Try
                 ' Font failures are caught separately so the sizing and layout steps below still
                 ' run.
-                FontStyleSetter.Invoke(ControlHandleGetter.Invoke(ExcelObj.ActiveSheet).Font, EnumLookup.GetConstant(286276))
-                FontColorSetter.Invoke(ControlHandleGetter.Invoke(ExcelObj.ActiveSheet).Font, ManifestDataHolder.GetString2(69202))
-                FontStyleSetter.Invoke(ControlHandleGetter.Invoke(AxSpreadsheet1.ActiveSheet).Font, EnumLookup.GetConstant(286284))
-                FontColorSetter.Invoke(ControlHandleGetter.Invoke(AxSpreadsheet1.ActiveSheet).Font, ManifestDataHolder.GetString2(69202))
+                RangeFontSizeSetter.Invoke(SheetCellsGetter.Invoke(ExcelObj.ActiveSheet).Font, EnumLookup.GetConstant(286276))
+                FontColorSetter.Invoke(SheetCellsGetter.Invoke(ExcelObj.ActiveSheet).Font, ManifestDataHolder.GetString2(69202))
+                RangeFontSizeSetter.Invoke(SheetCellsGetter.Invoke(AxSpreadsheet1.ActiveSheet).Font, EnumLookup.GetConstant(286284))
+                FontColorSetter.Invoke(SheetCellsGetter.Invoke(AxSpreadsheet1.ActiveSheet).Font, ManifestDataHolder.GetString2(69202))
             Catch ex As Exception
             End Try
 
@@ -37,7 +37,7 @@ Partial Public Class frm_FixedAssetsExcel
             Next index
 
             ' This releases the COM reference to this range. It is not formatting.
-            ComReleaser.Invoke(ExcelObj.ActiveSheet.Range(ManifestDataHolder.GetString2(43747)))
+            ComRangeSelector.Invoke(ExcelObj.ActiveSheet.Range(ManifestDataHolder.GetString2(43747)))
             GridlinesToggle.Invoke(ComObjectAccess.Invoke(ExcelObj.ActiveSheet), EnumLookup.GetInt(286420) <> 0)
             HeadersToggle.Invoke(ComObjectAccess.Invoke(ExcelObj.ActiveSheet), EnumLookup.GetInt(286424) <> 0)
             FreezePaneToggle.Invoke(ComObjectAccess.Invoke(ExcelObj.ActiveSheet), EnumLookup.GetInt(286428) <> 0)
@@ -76,18 +76,18 @@ Partial Public Class frm_FixedAssetsExcel
         FormatRowHeaders()
         AppSettings.WaitForm = New frm_wait()
         FormShower.Invoke(AppSettings.WaitForm)
-        ApplicationExiter.Invoke()
+        PendingEventsProcessor.Invoke()
 
         ' The sheet flag is set only on sheets for which the check returns True. Other sheets keep
         ' their current setting.
         If EnabledFlagReader.Invoke(ComObjectAccess.Invoke(ExcelObj.ActiveSheet)) Then
-            Handler.SetSheetFlag(ComObjectAccess.Invoke(ExcelObj.ActiveSheet), EnumLookup.GetInt(286584) <> 0)
+            SheetProtectionToggler.SetSheetFlag(ComObjectAccess.Invoke(ExcelObj.ActiveSheet), EnumLookup.GetInt(286584) <> 0)
         End If
         If EnabledFlagReader.Invoke(ComObjectAccess.Invoke(Excel_AI.ActiveSheet)) Then
-            Handler.SetSheetFlag(ComObjectAccess.Invoke(Excel_AI.ActiveSheet), EnumLookup.GetInt(286588) <> 0)
+            SheetProtectionToggler.SetSheetFlag(ComObjectAccess.Invoke(Excel_AI.ActiveSheet), EnumLookup.GetInt(286588) <> 0)
         End If
         If EnabledFlagReader.Invoke(ComObjectAccess.Invoke(AxSpreadsheet1.ActiveSheet)) Then
-            Handler.SetSheetFlag(ComObjectAccess.Invoke(AxSpreadsheet1.ActiveSheet), EnumLookup.GetInt(286592) <> 0)
+            SheetProtectionToggler.SetSheetFlag(ComObjectAccess.Invoke(AxSpreadsheet1.ActiveSheet), EnumLookup.GetInt(286592) <> 0)
         End If
 
         If Not ApplyCellFormatting() Then

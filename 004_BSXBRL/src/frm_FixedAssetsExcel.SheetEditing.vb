@@ -10,7 +10,7 @@ Partial Public Class frm_FixedAssetsExcel
             ' The protection flag is written only when it is currently set. All the cell writes
             ' below go to this same worksheet.
             If AppHelpers.EnabledFlagReader.GetFlag(AppHelpers.ComObjectAccess.GetSheet(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj))) Then
-                AppHelpers.Handler.SetSheetFlag(AppHelpers.ComObjectAccess.GetSheet(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj)), AppHelpers.EnumLookup.GetInt(291640) <> 0)
+                AppHelpers.SheetProtectionToggler.SetSheetFlag(AppHelpers.ComObjectAccess.GetSheet(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj)), AppHelpers.EnumLookup.GetInt(291640) <> 0)
             End If
             Dim rowIndex As Integer = AppHelpers.EnumLookup.GetInt(291644)
             Do
@@ -36,7 +36,7 @@ Partial Public Class frm_FixedAssetsExcel
                         If copyBack(AppHelpers.EnumLookup.GetInt(291680)) Then
                             columnIndex = CInt(AppHelpers.ValueTypeChanger.ChangeType(AppHelpers.ValueUnwrapper.GetObject(args(AppHelpers.EnumLookup.GetInt(291684))), AppHelpers.TypeResolver.ResolveType(GetType(Integer).TypeHandle)))
                         End If
-                        Dim headerEmpty As Boolean = AppHelpers.NullChecker.IsEqual(AppHelpers.MemberInvoker2.InvokeSheetMember(headerCell, Nothing, AppHelpers.ManifestDataHolder.GetString2(33016), New Object(AppHelpers.EnumLookup.GetInt(291688) - 1) {}, Nothing, Nothing, Nothing), Nothing, AppHelpers.EnumLookup.GetInt(291692) <> 0)
+                        Dim headerEmpty As Boolean = AppHelpers.ConditionalEqualityChecker.IsEqual(AppHelpers.MemberInvoker2.InvokeSheetMember(headerCell, Nothing, AppHelpers.ManifestDataHolder.GetString2(33016), New Object(AppHelpers.EnumLookup.GetInt(291688) - 1) {}, Nothing, Nothing, Nothing), Nothing, AppHelpers.EnumLookup.GetInt(291692) <> 0)
                         Dim rowCells As Object = AppHelpers.ComInvoker.GetItem(AppHelpers.WorksheetRangeReader.GetCells(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj)), rowIndex, AppHelpers.ValueUnwrapper.GetObject(System.Reflection.Missing.Value))
                         Dim rowMember As String = AppHelpers.ManifestDataHolder.GetString2(49567)
                         Dim rowArgs As Object() = New Object(AppHelpers.EnumLookup.GetInt(291696) - 1) {}
@@ -82,7 +82,7 @@ Partial Public Class frm_FixedAssetsExcel
                                 Dim clearValueMember As String = AppHelpers.ManifestDataHolder.GetString2(33016)
                                 Dim clearValueArgs As Object() = New Object(AppHelpers.EnumLookup.GetInt(291796) - 1) {}
                                 clearValueArgs(AppHelpers.EnumLookup.GetInt(291800)) = ""
-                                AppHelpers.ComMethodInvoker.SetMember(clearCell, Nothing, clearValueMember, clearValueArgs, Nothing, Nothing, AppHelpers.EnumLookup.GetInt(291804) <> 0, AppHelpers.EnumLookup.GetInt(291808) <> 0)
+                                AppHelpers.LateComplexSetter.SetMember(clearCell, Nothing, clearValueMember, clearValueArgs, Nothing, Nothing, AppHelpers.EnumLookup.GetInt(291804) <> 0, AppHelpers.EnumLookup.GetInt(291808) <> 0)
                             Else
                                 Dim amount As Double
                                 ' ColumnCount picks one of two number formats: the two listed
@@ -106,7 +106,7 @@ Partial Public Class frm_FixedAssetsExcel
                                     Dim numberFormatMember As String = AppHelpers.ManifestDataHolder.GetString2(58794)
                                     Dim numberFormatArgs As Object() = New Object(AppHelpers.EnumLookup.GetInt(291848) - 1) {}
                                     numberFormatArgs(AppHelpers.EnumLookup.GetInt(291852)) = AppHelpers.ManifestDataHolder.GetString2(58269)
-                                    AppHelpers.ComMethodInvoker.SetMember(formatCell, Nothing, numberFormatMember, numberFormatArgs, Nothing, Nothing, AppHelpers.EnumLookup.GetInt(291856) <> 0, AppHelpers.EnumLookup.GetInt(291860) <> 0)
+                                    AppHelpers.LateComplexSetter.SetMember(formatCell, Nothing, numberFormatMember, numberFormatArgs, Nothing, Nothing, AppHelpers.EnumLookup.GetInt(291856) <> 0, AppHelpers.EnumLookup.GetInt(291860) <> 0)
                                     Dim valueRow As Object = AppHelpers.ComInvoker.GetItem(AppHelpers.WorksheetRangeReader.GetCells(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj)), rowIndex, AppHelpers.ValueUnwrapper.GetObject(System.Reflection.Missing.Value))
                                     Dim valueMember As String = AppHelpers.ManifestDataHolder.GetString2(49567)
                                     Dim valueArgs As Object() = New Object(AppHelpers.EnumLookup.GetInt(291864) - 1) {}
@@ -136,7 +136,7 @@ Partial Public Class frm_FixedAssetsExcel
                                     End If
                                     amount = ParseAmount(AppHelpers.StringConverter.ToText(AppHelpers.MemberInvoker2.InvokeSheetMember(sourceCell, Nothing, AppHelpers.ManifestDataHolder.GetString2(33016), New Object(AppHelpers.EnumLookup.GetInt(291928) - 1) {}, Nothing, Nothing, Nothing)))
                                     newValueArgs(newValueIndex) = AppHelpers.NumberFormatter.Format(amount, AppHelpers.ManifestDataHolder.GetString2(58269))
-                                    AppHelpers.ComMethodInvoker.SetMember(valueCell, Nothing, newValueMember, newValueArgs, Nothing, Nothing, AppHelpers.EnumLookup.GetInt(291932) <> 0, AppHelpers.EnumLookup.GetInt(291936) <> 0)
+                                    AppHelpers.LateComplexSetter.SetMember(valueCell, Nothing, newValueMember, newValueArgs, Nothing, Nothing, AppHelpers.EnumLookup.GetInt(291932) <> 0, AppHelpers.EnumLookup.GetInt(291936) <> 0)
                                 Else
                                     Dim formatRow As Object = AppHelpers.ComInvoker.GetItem(AppHelpers.WorksheetRangeReader.GetCells(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj)), rowIndex, AppHelpers.ValueUnwrapper.GetObject(System.Reflection.Missing.Value))
                                     Dim formatMember As String = AppHelpers.ManifestDataHolder.GetString2(49567)
@@ -153,7 +153,7 @@ Partial Public Class frm_FixedAssetsExcel
                                     Dim numberFormatMember As String = AppHelpers.ManifestDataHolder.GetString2(58794)
                                     Dim numberFormatArgs As Object() = New Object(AppHelpers.EnumLookup.GetInt(291968) - 1) {}
                                     numberFormatArgs(AppHelpers.EnumLookup.GetInt(291972)) = AppHelpers.ManifestDataHolder.GetString2(58274)
-                                    AppHelpers.ComMethodInvoker.SetMember(formatCell, Nothing, numberFormatMember, numberFormatArgs, Nothing, Nothing, AppHelpers.EnumLookup.GetInt(291976) <> 0, AppHelpers.EnumLookup.GetInt(291980) <> 0)
+                                    AppHelpers.LateComplexSetter.SetMember(formatCell, Nothing, numberFormatMember, numberFormatArgs, Nothing, Nothing, AppHelpers.EnumLookup.GetInt(291976) <> 0, AppHelpers.EnumLookup.GetInt(291980) <> 0)
                                     Dim valueRow As Object = AppHelpers.ComInvoker.GetItem(AppHelpers.WorksheetRangeReader.GetCells(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj)), rowIndex, AppHelpers.ValueUnwrapper.GetObject(System.Reflection.Missing.Value))
                                     Dim valueMember As String = AppHelpers.ManifestDataHolder.GetString2(49567)
                                     Dim valueArgs As Object() = New Object(AppHelpers.EnumLookup.GetInt(291984) - 1) {}
@@ -183,7 +183,7 @@ Partial Public Class frm_FixedAssetsExcel
                                     End If
                                     amount = ParseAmount(AppHelpers.StringConverter.ToText(AppHelpers.MemberInvoker2.InvokeSheetMember(sourceCell, Nothing, AppHelpers.ManifestDataHolder.GetString2(33016), New Object(AppHelpers.EnumLookup.GetInt(292048) - 1) {}, Nothing, Nothing, Nothing)))
                                     newValueArgs(newValueIndex) = AppHelpers.NumberFormatter.Format(amount, AppHelpers.ManifestDataHolder.GetString2(58274))
-                                    AppHelpers.ComMethodInvoker.SetMember(valueCell, Nothing, newValueMember, newValueArgs, Nothing, Nothing, AppHelpers.EnumLookup.GetInt(292052) <> 0, AppHelpers.EnumLookup.GetInt(292056) <> 0)
+                                    AppHelpers.LateComplexSetter.SetMember(valueCell, Nothing, newValueMember, newValueArgs, Nothing, Nothing, AppHelpers.EnumLookup.GetInt(292052) <> 0, AppHelpers.EnumLookup.GetInt(292056) <> 0)
                                 End If
                             End If
                         End If
@@ -206,7 +206,7 @@ Partial Public Class frm_FixedAssetsExcel
     ''' formatted, in that order.
     ''' </summary>
     Private Sub OnCommandExecute(ByVal sender As Object, ByVal e As AxOWC11.ISpreadsheetEventSink_CommandExecuteEvent) Handles ExcelObj.CommandExecute
-        If AppHelpers.NullChecker.IsEqual(e.command, AppHelpers.EnumLookup.GetInt(292076), AppHelpers.EnumLookup.GetInt(292080) <> 0) Then
+        If AppHelpers.ConditionalEqualityChecker.IsEqual(e.command, AppHelpers.EnumLookup.GetInt(292076), AppHelpers.EnumLookup.GetInt(292080) <> 0) Then
             If Not AppHelpers.CheckBoxStateReader.IsChecked(AiCheckBox) Then
                 Dim rowIndex As Integer = AppHelpers.EnumLookup.GetInt(292084)
                 Do
@@ -238,7 +238,7 @@ Partial Public Class frm_FixedAssetsExcel
         Try
             ' Only cells to the right of a fixed column are converted here. Cells at or left of
             ' that column commit their typed value unchanged.
-            If AppHelpers.CellTypeResolver.GetColumn(AppHelpers.ActiveRangeGetter.GetActiveCell(ExcelObj)) > AppHelpers.EnumLookup.GetInt(292104) Then
+            If AppHelpers.RangeColumnInfoReader.GetColumn(AppHelpers.ActiveRangeGetter.GetActiveCell(ExcelObj)) > AppHelpers.EnumLookup.GetInt(292104) Then
                 Dim amount As Double
                 If ColumnCount = AppHelpers.EnumLookup.GetInt(292108) Or ColumnCount = AppHelpers.EnumLookup.GetInt(292112) Then
                     ' The value is replaced through the ByRef finalValue, so the cell commits the
@@ -269,14 +269,14 @@ Partial Public Class frm_FixedAssetsExcel
     Private Sub OnSheetKeyDown(ByVal sender As Object, ByVal e As AxOWC11.ISpreadsheetEventSink_KeyDownEvent) Handles ExcelObj.KeyDown
         ' One key in one column does nothing at all. For the six listed key codes, labels and
         ' asset rows are refreshed before the active cell itself is rewritten.
-        If Not (AppHelpers.CellTypeResolver.GetColumn(AppHelpers.ActiveRangeGetter.GetActiveCell(ExcelObj)) = AppHelpers.EnumLookup.GetInt(292120) And e.keyCode = AppHelpers.EnumLookup.GetInt(292124)) Then
+        If Not (AppHelpers.RangeColumnInfoReader.GetColumn(AppHelpers.ActiveRangeGetter.GetActiveCell(ExcelObj)) = AppHelpers.EnumLookup.GetInt(292120) And e.keyCode = AppHelpers.EnumLookup.GetInt(292124)) Then
             If e.keyCode = AppHelpers.EnumLookup.GetInt(292128) Or e.keyCode = AppHelpers.EnumLookup.GetInt(292132) Or e.keyCode = AppHelpers.EnumLookup.GetInt(292136) Or e.keyCode = AppHelpers.EnumLookup.GetInt(292140) Or e.keyCode = AppHelpers.EnumLookup.GetInt(292144) Or e.keyCode = AppHelpers.EnumLookup.GetInt(292148) Then
                 RefreshLabelValues(AppHelpers.EnumLookup.GetInt(292152))
                 WriteAssetRows(AppHelpers.EnumLookup.GetInt(292156))
                 ' The mask reads the comparison result as an unsigned 32-bit value. -1 becomes
                 ' 4294967295 and 1 stays 1, so a text that sorts before "" counts as the largest
                 ' result, not the smallest.
-                If AppHelpers.CellTypeResolver.GetColumn(AppHelpers.ActiveRangeGetter.GetActiveCell(ExcelObj)) > AppHelpers.EnumLookup.GetInt(292160) And AppHelpers.CellTypeReader.GetRow(AppHelpers.ActiveRangeGetter.GetActiveCell(ExcelObj)) > AppHelpers.EnumLookup.GetInt(292164) And (CLng(AppHelpers.StringComparer.CompareString(AppHelpers.StringConverter2.AsString(AppHelpers.SessionState.Clean(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RangeValueReader.GetValue(AppHelpers.ActiveRangeGetter.GetActiveCell(ExcelObj), AppHelpers.ValueUnwrapper.GetObject(System.Reflection.Missing.Value))))), "", AppHelpers.EnumLookup.GetInt(292168) <> 0)) And &HFFFFFFFFL) > (CLng(AppHelpers.EnumLookup.GetInt(292172)) And &HFFFFFFFFL) Then
+                If AppHelpers.RangeColumnInfoReader.GetColumn(AppHelpers.ActiveRangeGetter.GetActiveCell(ExcelObj)) > AppHelpers.EnumLookup.GetInt(292160) And AppHelpers.RangeRowInfoReader.GetRow(AppHelpers.ActiveRangeGetter.GetActiveCell(ExcelObj)) > AppHelpers.EnumLookup.GetInt(292164) And (CLng(AppHelpers.StringComparer.CompareString(AppHelpers.StringConverter2.AsString(AppHelpers.SessionState.Clean(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RangeValueReader.GetValue(AppHelpers.ActiveRangeGetter.GetActiveCell(ExcelObj), AppHelpers.ValueUnwrapper.GetObject(System.Reflection.Missing.Value))))), "", AppHelpers.EnumLookup.GetInt(292168) <> 0)) And &HFFFFFFFFL) > (CLng(AppHelpers.EnumLookup.GetInt(292172)) And &HFFFFFFFFL) Then
                     ' The cell is rewritten with the ParseAmount result of its own current value.
                     ' This happens only past a fixed column and row, and only when the comparison
                     ' above passes.
@@ -285,8 +285,8 @@ Partial Public Class frm_FixedAssetsExcel
             End If
             ' One key in either of two columns writes the protection flag regardless of its
             ' current state.
-            If e.keyCode = AppHelpers.EnumLookup.GetInt(292176) And (AppHelpers.CellTypeResolver.GetColumn(AppHelpers.ActiveRangeGetter.GetActiveCell(ExcelObj)) = AppHelpers.EnumLookup.GetInt(292180) Or AppHelpers.CellTypeResolver.GetColumn(AppHelpers.ActiveRangeGetter.GetActiveCell(ExcelObj)) = AppHelpers.EnumLookup.GetInt(292184)) Then
-                AppHelpers.Handler.SetSheetFlag(AppHelpers.ComObjectAccess.GetSheet(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj)), AppHelpers.EnumLookup.GetInt(292188) <> 0)
+            If e.keyCode = AppHelpers.EnumLookup.GetInt(292176) And (AppHelpers.RangeColumnInfoReader.GetColumn(AppHelpers.ActiveRangeGetter.GetActiveCell(ExcelObj)) = AppHelpers.EnumLookup.GetInt(292180) Or AppHelpers.RangeColumnInfoReader.GetColumn(AppHelpers.ActiveRangeGetter.GetActiveCell(ExcelObj)) = AppHelpers.EnumLookup.GetInt(292184)) Then
+                AppHelpers.SheetProtectionToggler.SetSheetFlag(AppHelpers.ComObjectAccess.GetSheet(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj)), AppHelpers.EnumLookup.GetInt(292188) <> 0)
             End If
         End If
     End Sub
@@ -322,7 +322,7 @@ Partial Public Class frm_FixedAssetsExcel
             ' The protection flag is changed before the active cell is written, and only when it
             ' is currently set.
             If AppHelpers.EnabledFlagReader.GetFlag(AppHelpers.ComObjectAccess.GetSheet(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj))) Then
-                AppHelpers.Handler.SetSheetFlag(AppHelpers.ComObjectAccess.GetSheet(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj)), AppHelpers.EnumLookup.GetInt(292228) <> 0)
+                AppHelpers.SheetProtectionToggler.SetSheetFlag(AppHelpers.ComObjectAccess.GetSheet(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj)), AppHelpers.EnumLookup.GetInt(292228) <> 0)
             End If
             ' SelectedName is cleared after the write, so the next import starts empty.
             AppHelpers.RangeWriter.SetCellValue(AppHelpers.ActiveRangeGetter.GetActiveCell(ExcelObj), AppHelpers.ValueUnwrapper.GetObject(System.Reflection.Missing.Value), AppHelpers.AppSettings.SelectedName)
@@ -354,11 +354,11 @@ Partial Public Class frm_FixedAssetsExcel
             ' The For loop replaces the start value set above. The scan ends at the first accepted
             ' character.
             For position = AppHelpers.EnumLookup.GetInt(292244) To lastPosition Step AppHelpers.EnumLookup.GetInt(292252)
-                Dim candidate As String = AppHelpers.StringConverter.ToText(AppHelpers.StringReplacer2.Mid(address, position, AppHelpers.EnumLookup.GetInt(292248)))
+                Dim candidate As String = AppHelpers.StringConverter.ToText(AppHelpers.SubstringExtractor.Mid(address, position, AppHelpers.EnumLookup.GetInt(292248)))
                 If IsNumericCell(candidate) Then
                     ' The row text runs from the accepted position up to a length computed from
                     ' the address length.
-                    Dim rowText As String = AppHelpers.StringReplacer2.Mid(address, position, AppHelpers.CountChecker.Length(address) - position)
+                    Dim rowText As String = AppHelpers.SubstringExtractor.Mid(address, position, AppHelpers.CountChecker.Length(address) - position)
                     PageCount = AppHelpers.CodeConverter.ToInt(rowText)
                     Exit Sub
                 End If
@@ -404,42 +404,42 @@ Partial Public Class frm_FixedAssetsExcel
             If CInt(AppHelpers.KeyCodeReader.GetKeyCode(e)) = AppHelpers.EnumLookup.GetInt(292264) Then
                 Exit Sub
             End If
-            If AppHelpers.CellTypeResolver.GetColumn(AppHelpers.ActiveRangeGetter.GetActiveCell(ExcelObj)) = AppHelpers.EnumLookup.GetInt(292268) And CInt(AppHelpers.KeyCodeReader.GetKeyCode(e)) = AppHelpers.EnumLookup.GetInt(292272) Then
+            If AppHelpers.RangeColumnInfoReader.GetColumn(AppHelpers.ActiveRangeGetter.GetActiveCell(ExcelObj)) = AppHelpers.EnumLookup.GetInt(292268) And CInt(AppHelpers.KeyCodeReader.GetKeyCode(e)) = AppHelpers.EnumLookup.GetInt(292272) Then
                 Exit Sub
             End If
-            If AppHelpers.ControlValidity.IsFocused(Excel_AI) Then
+            If AppHelpers.ControlFocusChecker.IsFocused(Excel_AI) Then
                 ' Excel_AI checks three columns plus one row. ExcelObj below checks six columns
                 ' plus one row, and AxSpreadsheet1 checks four columns with no row.
-                If AppHelpers.CellTypeResolver.GetColumn(AppHelpers.ActiveRangeGetter.GetActiveCell(Excel_AI)) = AppHelpers.EnumLookup.GetInt(292276) Or AppHelpers.CellTypeResolver.GetColumn(AppHelpers.ActiveRangeGetter.GetActiveCell(Excel_AI)) = AppHelpers.EnumLookup.GetInt(292280) Or AppHelpers.CellTypeResolver.GetColumn(AppHelpers.ActiveRangeGetter.GetActiveCell(Excel_AI)) = AppHelpers.EnumLookup.GetInt(292284) Or AppHelpers.CellTypeReader.GetRow(AppHelpers.ActiveRangeGetter.GetActiveCell(Excel_AI)) = AppHelpers.EnumLookup.GetInt(292288) Then
+                If AppHelpers.RangeColumnInfoReader.GetColumn(AppHelpers.ActiveRangeGetter.GetActiveCell(Excel_AI)) = AppHelpers.EnumLookup.GetInt(292276) Or AppHelpers.RangeColumnInfoReader.GetColumn(AppHelpers.ActiveRangeGetter.GetActiveCell(Excel_AI)) = AppHelpers.EnumLookup.GetInt(292280) Or AppHelpers.RangeColumnInfoReader.GetColumn(AppHelpers.ActiveRangeGetter.GetActiveCell(Excel_AI)) = AppHelpers.EnumLookup.GetInt(292284) Or AppHelpers.RangeRowInfoReader.GetRow(AppHelpers.ActiveRangeGetter.GetActiveCell(Excel_AI)) = AppHelpers.EnumLookup.GetInt(292288) Then
                     If Not AppHelpers.EnabledFlagReader.GetFlag(AppHelpers.ComObjectAccess.GetSheet(AppHelpers.SheetAccessor.GetWorksheet(Excel_AI))) Then
-                        AppHelpers.Handler.SetSheetFlag(AppHelpers.ComObjectAccess.GetSheet(AppHelpers.SheetAccessor.GetWorksheet(Excel_AI)), AppHelpers.EnumLookup.GetInt(292292) <> 0)
+                        AppHelpers.SheetProtectionToggler.SetSheetFlag(AppHelpers.ComObjectAccess.GetSheet(AppHelpers.SheetAccessor.GetWorksheet(Excel_AI)), AppHelpers.EnumLookup.GetInt(292292) <> 0)
                     End If
-                    AppHelpers.MessageDisplay.Wait(AppHelpers.EnumLookup.GetInt(292296))
+                    AppHelpers.ThreadSleepHelper.Wait(AppHelpers.EnumLookup.GetInt(292296))
                     AppHelpers.EventLog.Write(AppHelpers.ManifestDataHolder.GetString2(58770))
                 Else
-                    AppHelpers.Handler.SetSheetFlag(AppHelpers.ComObjectAccess.GetSheet(AppHelpers.SheetAccessor.GetWorksheet(Excel_AI)), AppHelpers.EnumLookup.GetInt(292300) <> 0)
+                    AppHelpers.SheetProtectionToggler.SetSheetFlag(AppHelpers.ComObjectAccess.GetSheet(AppHelpers.SheetAccessor.GetWorksheet(Excel_AI)), AppHelpers.EnumLookup.GetInt(292300) <> 0)
                 End If
             End If
-            If AppHelpers.ControlValidity.IsFocused(ExcelObj) Then
-                If AppHelpers.CellTypeResolver.GetColumn(AppHelpers.ActiveRangeGetter.GetActiveCell(ExcelObj)) = AppHelpers.EnumLookup.GetInt(292304) Or AppHelpers.CellTypeResolver.GetColumn(AppHelpers.ActiveRangeGetter.GetActiveCell(ExcelObj)) = AppHelpers.EnumLookup.GetInt(292308) Or AppHelpers.CellTypeResolver.GetColumn(AppHelpers.ActiveRangeGetter.GetActiveCell(ExcelObj)) = AppHelpers.EnumLookup.GetInt(292312) Or AppHelpers.CellTypeResolver.GetColumn(AppHelpers.ActiveRangeGetter.GetActiveCell(ExcelObj)) = AppHelpers.EnumLookup.GetInt(292316) Or AppHelpers.CellTypeResolver.GetColumn(AppHelpers.ActiveRangeGetter.GetActiveCell(ExcelObj)) = AppHelpers.EnumLookup.GetInt(292320) Or AppHelpers.CellTypeResolver.GetColumn(AppHelpers.ActiveRangeGetter.GetActiveCell(ExcelObj)) = AppHelpers.EnumLookup.GetInt(292324) Or AppHelpers.CellTypeReader.GetRow(AppHelpers.ActiveRangeGetter.GetActiveCell(ExcelObj)) = AppHelpers.EnumLookup.GetInt(292328) Then
+            If AppHelpers.ControlFocusChecker.IsFocused(ExcelObj) Then
+                If AppHelpers.RangeColumnInfoReader.GetColumn(AppHelpers.ActiveRangeGetter.GetActiveCell(ExcelObj)) = AppHelpers.EnumLookup.GetInt(292304) Or AppHelpers.RangeColumnInfoReader.GetColumn(AppHelpers.ActiveRangeGetter.GetActiveCell(ExcelObj)) = AppHelpers.EnumLookup.GetInt(292308) Or AppHelpers.RangeColumnInfoReader.GetColumn(AppHelpers.ActiveRangeGetter.GetActiveCell(ExcelObj)) = AppHelpers.EnumLookup.GetInt(292312) Or AppHelpers.RangeColumnInfoReader.GetColumn(AppHelpers.ActiveRangeGetter.GetActiveCell(ExcelObj)) = AppHelpers.EnumLookup.GetInt(292316) Or AppHelpers.RangeColumnInfoReader.GetColumn(AppHelpers.ActiveRangeGetter.GetActiveCell(ExcelObj)) = AppHelpers.EnumLookup.GetInt(292320) Or AppHelpers.RangeColumnInfoReader.GetColumn(AppHelpers.ActiveRangeGetter.GetActiveCell(ExcelObj)) = AppHelpers.EnumLookup.GetInt(292324) Or AppHelpers.RangeRowInfoReader.GetRow(AppHelpers.ActiveRangeGetter.GetActiveCell(ExcelObj)) = AppHelpers.EnumLookup.GetInt(292328) Then
                     If Not AppHelpers.EnabledFlagReader.GetFlag(AppHelpers.ComObjectAccess.GetSheet(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj))) Then
-                        AppHelpers.Handler.SetSheetFlag(AppHelpers.ComObjectAccess.GetSheet(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj)), AppHelpers.EnumLookup.GetInt(292332) <> 0)
+                        AppHelpers.SheetProtectionToggler.SetSheetFlag(AppHelpers.ComObjectAccess.GetSheet(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj)), AppHelpers.EnumLookup.GetInt(292332) <> 0)
                     End If
-                    AppHelpers.MessageDisplay.Wait(AppHelpers.EnumLookup.GetInt(292336))
+                    AppHelpers.ThreadSleepHelper.Wait(AppHelpers.EnumLookup.GetInt(292336))
                     AppHelpers.EventLog.Write(AppHelpers.ManifestDataHolder.GetString2(58770))
                 Else
-                    AppHelpers.Handler.SetSheetFlag(AppHelpers.ComObjectAccess.GetSheet(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj)), AppHelpers.EnumLookup.GetInt(292340) <> 0)
+                    AppHelpers.SheetProtectionToggler.SetSheetFlag(AppHelpers.ComObjectAccess.GetSheet(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj)), AppHelpers.EnumLookup.GetInt(292340) <> 0)
                 End If
             End If
-            If AppHelpers.ControlValidity.IsFocused(AxSpreadsheet1) Then
-                If AppHelpers.CellTypeResolver.GetColumn(AppHelpers.ActiveRangeGetter.GetActiveCell(AxSpreadsheet1)) = AppHelpers.EnumLookup.GetInt(292344) Or AppHelpers.CellTypeResolver.GetColumn(AppHelpers.ActiveRangeGetter.GetActiveCell(AxSpreadsheet1)) = AppHelpers.EnumLookup.GetInt(292348) Or AppHelpers.CellTypeResolver.GetColumn(AppHelpers.ActiveRangeGetter.GetActiveCell(AxSpreadsheet1)) = AppHelpers.EnumLookup.GetInt(292352) Or AppHelpers.CellTypeResolver.GetColumn(AppHelpers.ActiveRangeGetter.GetActiveCell(AxSpreadsheet1)) = AppHelpers.EnumLookup.GetInt(292356) Then
+            If AppHelpers.ControlFocusChecker.IsFocused(AxSpreadsheet1) Then
+                If AppHelpers.RangeColumnInfoReader.GetColumn(AppHelpers.ActiveRangeGetter.GetActiveCell(AxSpreadsheet1)) = AppHelpers.EnumLookup.GetInt(292344) Or AppHelpers.RangeColumnInfoReader.GetColumn(AppHelpers.ActiveRangeGetter.GetActiveCell(AxSpreadsheet1)) = AppHelpers.EnumLookup.GetInt(292348) Or AppHelpers.RangeColumnInfoReader.GetColumn(AppHelpers.ActiveRangeGetter.GetActiveCell(AxSpreadsheet1)) = AppHelpers.EnumLookup.GetInt(292352) Or AppHelpers.RangeColumnInfoReader.GetColumn(AppHelpers.ActiveRangeGetter.GetActiveCell(AxSpreadsheet1)) = AppHelpers.EnumLookup.GetInt(292356) Then
                     If Not AppHelpers.EnabledFlagReader.GetFlag(AppHelpers.ComObjectAccess.GetSheet(AppHelpers.SheetAccessor.GetWorksheet(AxSpreadsheet1))) Then
-                        AppHelpers.Handler.SetSheetFlag(AppHelpers.ComObjectAccess.GetSheet(AppHelpers.SheetAccessor.GetWorksheet(AxSpreadsheet1)), AppHelpers.EnumLookup.GetInt(292360) <> 0)
+                        AppHelpers.SheetProtectionToggler.SetSheetFlag(AppHelpers.ComObjectAccess.GetSheet(AppHelpers.SheetAccessor.GetWorksheet(AxSpreadsheet1)), AppHelpers.EnumLookup.GetInt(292360) <> 0)
                     End If
-                    AppHelpers.MessageDisplay.Wait(AppHelpers.EnumLookup.GetInt(292364))
+                    AppHelpers.ThreadSleepHelper.Wait(AppHelpers.EnumLookup.GetInt(292364))
                     AppHelpers.EventLog.Write(AppHelpers.ManifestDataHolder.GetString2(58770))
                 Else
-                    AppHelpers.Handler.SetSheetFlag(AppHelpers.ComObjectAccess.GetSheet(AppHelpers.SheetAccessor.GetWorksheet(AxSpreadsheet1)), AppHelpers.EnumLookup.GetInt(292368) <> 0)
+                    AppHelpers.SheetProtectionToggler.SetSheetFlag(AppHelpers.ComObjectAccess.GetSheet(AppHelpers.SheetAccessor.GetWorksheet(AxSpreadsheet1)), AppHelpers.EnumLookup.GetInt(292368) <> 0)
                 End If
             End If
         Catch ex As Exception
@@ -462,7 +462,7 @@ Partial Public Class frm_FixedAssetsExcel
         ' The flag change comes before Save, so the saved workbook carries the changed protection
         ' state.
         If AppHelpers.EnabledFlagReader.GetFlag(AppHelpers.ComObjectAccess.GetSheet(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj))) Then
-            AppHelpers.Handler.SetSheetFlag(AppHelpers.ComObjectAccess.GetSheet(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj)), AppHelpers.EnumLookup.GetInt(292372) <> 0)
+            AppHelpers.SheetProtectionToggler.SetSheetFlag(AppHelpers.ComObjectAccess.GetSheet(AppHelpers.SheetAccessor.GetWorksheet(ExcelObj)), AppHelpers.EnumLookup.GetInt(292372) <> 0)
         End If
         AppHelpers.SpreadsheetActionRunner.Save(ExcelObj)
     End Sub
@@ -480,7 +480,7 @@ Partial Public Class frm_FixedAssetsExcel
             ' The protection flag is written only when it is currently set, before any cell in the
             ' row is changed.
             If AppHelpers.EnabledFlagReader.GetFlag(AppHelpers.ComObjectAccess.GetSheet(AppHelpers.SheetAccessor.GetWorksheet(AxSpreadsheet1))) Then
-                AppHelpers.Handler.SetSheetFlag(AppHelpers.ComObjectAccess.GetSheet(AppHelpers.SheetAccessor.GetWorksheet(AxSpreadsheet1)), AppHelpers.EnumLookup.GetInt(292380) <> 0)
+                AppHelpers.SheetProtectionToggler.SetSheetFlag(AppHelpers.ComObjectAccess.GetSheet(AppHelpers.SheetAccessor.GetWorksheet(AxSpreadsheet1)), AppHelpers.EnumLookup.GetInt(292380) <> 0)
             End If
             Dim loopIndex As Integer
             Dim cellIndex As Integer = AppHelpers.EnumLookup.GetInt(292384)

@@ -130,10 +130,10 @@ Partial Public Class frm_FixedAssetsExcel
 
         Excel_AI.ActiveSheet.Range("D" & 1).Value = "العام الحالي"
         Excel_AI.ActiveSheet.Range("E" & 1).Value = "عام المقارنة"
-        Excel_AI.ActiveSheet.Range(GetString2(43513) & GetInt(285912)).Value = ComboValueReader.ReadValue(GetString2(43516))
-        Excel_AI.ActiveSheet.Range(GetString2(3179) & GetInt(285916)).Value = ComboValueReader.ReadValue(GetString2(43577))
-        Excel_AI.ActiveSheet.Range(GetString2(43634) & GetInt(285920)).Value = ComboValueReader.ReadValue(GetString2(43637))
-        Excel_AI.ActiveSheet.Range(GetString2(43682) & GetInt(285924)).Value = ComboValueReader.ReadValue(GetString2(69075))
+        Excel_AI.ActiveSheet.Range(GetString2(43513) & GetInt(285912)).Value = UpperCaseConverter.ReadValue(GetString2(43516))
+        Excel_AI.ActiveSheet.Range(GetString2(3179) & GetInt(285916)).Value = UpperCaseConverter.ReadValue(GetString2(43577))
+        Excel_AI.ActiveSheet.Range(GetString2(43634) & GetInt(285920)).Value = UpperCaseConverter.ReadValue(GetString2(43637))
+        Excel_AI.ActiveSheet.Range(GetString2(43682) & GetInt(285924)).Value = UpperCaseConverter.ReadValue(GetString2(69075))
 
         For dcol As Integer = GetInt(285928) To GetInt(285956) Step GetInt(285952)
             ' CallByName resolves the property at run time on the column object returned by the

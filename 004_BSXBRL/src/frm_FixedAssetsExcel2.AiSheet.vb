@@ -24,16 +24,16 @@ Partial Public Class frm_FixedAssetsExcel2
                         ' This reads the text from the marker onward. It decides whether the part
                         ' before the marker is nudged or kept as it is.
                         If NumberConverter.Format(StringSlicer.Substring(strvalues, CharIndexFinder.IndexOf(strvalues, ManifestDataHolder.GetString2(3022)))) >= ManifestKeyHolder.GetConstant(303536) Then
-                            ComputeAdjustedValue = NumberConverter.Format(StringReplacer2.Slice(strvalues, ManifestKeyHolder.GetInt(303544), CharIndexFinder.IndexOf(strvalues, ManifestDataHolder.GetString2(3022)))) + ManifestKeyHolder.GetConstant(303548)
+                            ComputeAdjustedValue = NumberConverter.Format(SubstringExtractor.Slice(strvalues, ManifestKeyHolder.GetInt(303544), CharIndexFinder.IndexOf(strvalues, ManifestDataHolder.GetString2(3022)))) + ManifestKeyHolder.GetConstant(303548)
                         Else
-                            ComputeAdjustedValue = NumberConverter.Format(StringReplacer2.Slice(strvalues, ManifestKeyHolder.GetInt(303556), CharIndexFinder.IndexOf(strvalues, ManifestDataHolder.GetString2(3022))))
+                            ComputeAdjustedValue = NumberConverter.Format(SubstringExtractor.Slice(strvalues, ManifestKeyHolder.GetInt(303556), CharIndexFinder.IndexOf(strvalues, ManifestDataHolder.GetString2(3022))))
                         End If
 
                     Else
                         If NumberConverter.Format(StringSlicer.Substring(strvalues, CharIndexFinder.IndexOf(strvalues, ManifestDataHolder.GetString2(3022)))) >= ManifestKeyHolder.GetConstant(303560) Then
-                            ComputeAdjustedValue = NumberConverter.Format(StringReplacer2.Slice(strvalues, ManifestKeyHolder.GetInt(303568), CharIndexFinder.IndexOf(strvalues, ManifestDataHolder.GetString2(3022)))) - ManifestKeyHolder.GetConstant(303572)
+                            ComputeAdjustedValue = NumberConverter.Format(SubstringExtractor.Slice(strvalues, ManifestKeyHolder.GetInt(303568), CharIndexFinder.IndexOf(strvalues, ManifestDataHolder.GetString2(3022)))) - ManifestKeyHolder.GetConstant(303572)
                         Else
-                            ComputeAdjustedValue = NumberConverter.Format(StringReplacer2.Slice(strvalues, ManifestKeyHolder.GetInt(303580), CharIndexFinder.IndexOf(strvalues, ManifestDataHolder.GetString2(3022))))
+                            ComputeAdjustedValue = NumberConverter.Format(SubstringExtractor.Slice(strvalues, ManifestKeyHolder.GetInt(303580), CharIndexFinder.IndexOf(strvalues, ManifestDataHolder.GetString2(3022))))
                         End If
 
                     End If
@@ -50,16 +50,16 @@ Partial Public Class frm_FixedAssetsExcel2
                 If StringMatcher.Contains(strvalues, ManifestDataHolder.GetString2(3022)) Then
                     If NumberConverter.Format(strvalues) >= ManifestKeyHolder.GetConstant(303592) Then
                         If NumberConverter.Format(StringSlicer.Substring(strvalues, CharIndexFinder.IndexOf(strvalues, ManifestDataHolder.GetString2(3022)))) >= ManifestKeyHolder.GetConstant(303600) Then
-                            ComputeAdjustedValue = (NumberConverter.Format(StringReplacer2.Slice(strvalues, ManifestKeyHolder.GetInt(303608), CharIndexFinder.IndexOf(strvalues, ManifestDataHolder.GetString2(3022)))) + ManifestKeyHolder.GetConstant(303612)) / ManifestKeyHolder.GetConstant(303620)
+                            ComputeAdjustedValue = (NumberConverter.Format(SubstringExtractor.Slice(strvalues, ManifestKeyHolder.GetInt(303608), CharIndexFinder.IndexOf(strvalues, ManifestDataHolder.GetString2(3022)))) + ManifestKeyHolder.GetConstant(303612)) / ManifestKeyHolder.GetConstant(303620)
                         Else
-                            ComputeAdjustedValue = NumberConverter.Format(StringReplacer2.Slice(strvalues, ManifestKeyHolder.GetInt(303628), CharIndexFinder.IndexOf(strvalues, ManifestDataHolder.GetString2(3022)))) / ManifestKeyHolder.GetConstant(303632)
+                            ComputeAdjustedValue = NumberConverter.Format(SubstringExtractor.Slice(strvalues, ManifestKeyHolder.GetInt(303628), CharIndexFinder.IndexOf(strvalues, ManifestDataHolder.GetString2(3022)))) / ManifestKeyHolder.GetConstant(303632)
                         End If
 
                     Else
                         If NumberConverter.Format(StringSlicer.Substring(strvalues, CharIndexFinder.IndexOf(strvalues, ManifestDataHolder.GetString2(3022)))) >= ManifestKeyHolder.GetConstant(303640) Then
-                            ComputeAdjustedValue = (NumberConverter.Format(StringReplacer2.Slice(strvalues, ManifestKeyHolder.GetInt(303648), CharIndexFinder.IndexOf(strvalues, ManifestDataHolder.GetString2(3022)))) - ManifestKeyHolder.GetConstant(303652)) / ManifestKeyHolder.GetConstant(303660)
+                            ComputeAdjustedValue = (NumberConverter.Format(SubstringExtractor.Slice(strvalues, ManifestKeyHolder.GetInt(303648), CharIndexFinder.IndexOf(strvalues, ManifestDataHolder.GetString2(3022)))) - ManifestKeyHolder.GetConstant(303652)) / ManifestKeyHolder.GetConstant(303660)
                         Else
-                            ComputeAdjustedValue = NumberConverter.Format(StringReplacer2.Slice(strvalues, ManifestKeyHolder.GetInt(303668), CharIndexFinder.IndexOf(strvalues, ManifestDataHolder.GetString2(3022)))) / ManifestKeyHolder.GetConstant(303672)
+                            ComputeAdjustedValue = NumberConverter.Format(SubstringExtractor.Slice(strvalues, ManifestKeyHolder.GetInt(303668), CharIndexFinder.IndexOf(strvalues, ManifestDataHolder.GetString2(3022)))) / ManifestKeyHolder.GetConstant(303672)
                         End If
 
                     End If
@@ -75,16 +75,16 @@ Partial Public Class frm_FixedAssetsExcel2
                 If StringMatcher.Contains(strvalues, ManifestDataHolder.GetString2(3022)) Then
                     If NumberConverter.Format(strvalues) >= ManifestKeyHolder.GetConstant(303696) Then
                         If NumberConverter.Format(StringSlicer.Substring(strvalues, CharIndexFinder.IndexOf(strvalues, ManifestDataHolder.GetString2(3022)))) >= ManifestKeyHolder.GetConstant(303704) Then
-                            ComputeAdjustedValue = NumberConverter.Format(StringReplacer2.Slice(strvalues, ManifestKeyHolder.GetInt(303712), CharIndexFinder.IndexOf(strvalues, ManifestDataHolder.GetString2(3022)))) + ManifestKeyHolder.GetConstant(303716)
+                            ComputeAdjustedValue = NumberConverter.Format(SubstringExtractor.Slice(strvalues, ManifestKeyHolder.GetInt(303712), CharIndexFinder.IndexOf(strvalues, ManifestDataHolder.GetString2(3022)))) + ManifestKeyHolder.GetConstant(303716)
                         Else
-                            ComputeAdjustedValue = NumberConverter.Format(StringReplacer2.Slice(strvalues, ManifestKeyHolder.GetInt(303724), CharIndexFinder.IndexOf(strvalues, ManifestDataHolder.GetString2(3022))))
+                            ComputeAdjustedValue = NumberConverter.Format(SubstringExtractor.Slice(strvalues, ManifestKeyHolder.GetInt(303724), CharIndexFinder.IndexOf(strvalues, ManifestDataHolder.GetString2(3022))))
                         End If
 
                     Else
                         If NumberConverter.Format(StringSlicer.Substring(strvalues, CharIndexFinder.IndexOf(strvalues, ManifestDataHolder.GetString2(3022)))) >= ManifestKeyHolder.GetConstant(303728) Then
-                            ComputeAdjustedValue = NumberConverter.Format(StringReplacer2.Slice(strvalues, ManifestKeyHolder.GetInt(303736), CharIndexFinder.IndexOf(strvalues, ManifestDataHolder.GetString2(3022)))) - ManifestKeyHolder.GetConstant(303740)
+                            ComputeAdjustedValue = NumberConverter.Format(SubstringExtractor.Slice(strvalues, ManifestKeyHolder.GetInt(303736), CharIndexFinder.IndexOf(strvalues, ManifestDataHolder.GetString2(3022)))) - ManifestKeyHolder.GetConstant(303740)
                         Else
-                            ComputeAdjustedValue = NumberConverter.Format(StringReplacer2.Slice(strvalues, ManifestKeyHolder.GetInt(303748), CharIndexFinder.IndexOf(strvalues, ManifestDataHolder.GetString2(3022))))
+                            ComputeAdjustedValue = NumberConverter.Format(SubstringExtractor.Slice(strvalues, ManifestKeyHolder.GetInt(303748), CharIndexFinder.IndexOf(strvalues, ManifestDataHolder.GetString2(3022))))
                         End If
 
                     End If
@@ -100,16 +100,16 @@ Partial Public Class frm_FixedAssetsExcel2
                 If StringMatcher.Contains(strvalues, ManifestDataHolder.GetString2(3022)) Then
                     If NumberConverter.Format(strvalues) >= ManifestKeyHolder.GetConstant(303760) Then
                         If NumberConverter.Format(StringSlicer.Substring(strvalues, CharIndexFinder.IndexOf(strvalues, ManifestDataHolder.GetString2(3022)))) >= ManifestKeyHolder.GetConstant(303768) Then
-                            ComputeAdjustedValue = (NumberConverter.Format(StringReplacer2.Slice(strvalues, ManifestKeyHolder.GetInt(303776), CharIndexFinder.IndexOf(strvalues, ManifestDataHolder.GetString2(3022)))) + ManifestKeyHolder.GetConstant(303780)) / ManifestKeyHolder.GetConstant(303788)
+                            ComputeAdjustedValue = (NumberConverter.Format(SubstringExtractor.Slice(strvalues, ManifestKeyHolder.GetInt(303776), CharIndexFinder.IndexOf(strvalues, ManifestDataHolder.GetString2(3022)))) + ManifestKeyHolder.GetConstant(303780)) / ManifestKeyHolder.GetConstant(303788)
                         Else
-                            ComputeAdjustedValue = NumberConverter.Format(StringReplacer2.Slice(strvalues, ManifestKeyHolder.GetInt(303796), CharIndexFinder.IndexOf(strvalues, ManifestDataHolder.GetString2(3022)))) / ManifestKeyHolder.GetConstant(303800)
+                            ComputeAdjustedValue = NumberConverter.Format(SubstringExtractor.Slice(strvalues, ManifestKeyHolder.GetInt(303796), CharIndexFinder.IndexOf(strvalues, ManifestDataHolder.GetString2(3022)))) / ManifestKeyHolder.GetConstant(303800)
                         End If
 
                     Else
                         If NumberConverter.Format(StringSlicer.Substring(strvalues, CharIndexFinder.IndexOf(strvalues, ManifestDataHolder.GetString2(3022)))) >= ManifestKeyHolder.GetConstant(303808) Then
-                            ComputeAdjustedValue = (NumberConverter.Format(StringReplacer2.Slice(strvalues, ManifestKeyHolder.GetInt(303816), CharIndexFinder.IndexOf(strvalues, ManifestDataHolder.GetString2(3022)))) - ManifestKeyHolder.GetConstant(303820)) / ManifestKeyHolder.GetConstant(303828)
+                            ComputeAdjustedValue = (NumberConverter.Format(SubstringExtractor.Slice(strvalues, ManifestKeyHolder.GetInt(303816), CharIndexFinder.IndexOf(strvalues, ManifestDataHolder.GetString2(3022)))) - ManifestKeyHolder.GetConstant(303820)) / ManifestKeyHolder.GetConstant(303828)
                         Else
-                            ComputeAdjustedValue = NumberConverter.Format(StringReplacer2.Slice(strvalues, ManifestKeyHolder.GetInt(303836), CharIndexFinder.IndexOf(strvalues, ManifestDataHolder.GetString2(3022)))) / ManifestKeyHolder.GetConstant(303840)
+                            ComputeAdjustedValue = NumberConverter.Format(SubstringExtractor.Slice(strvalues, ManifestKeyHolder.GetInt(303836), CharIndexFinder.IndexOf(strvalues, ManifestDataHolder.GetString2(3022)))) / ManifestKeyHolder.GetConstant(303840)
                         End If
 
                     End If
@@ -134,10 +134,10 @@ Partial Public Class frm_FixedAssetsExcel2
     Private Sub UpdateSheetVisibility(ByVal sender As Object, ByVal e As System.EventArgs) Handles AxSpreadsheet1.SelectionChange
         ' The active cell's type is resolved anew for each of the four comparisons. One flag value
         ' is used for these types, the other for all the rest.
-        If CellTypeResolver.Resolve(ActiveRangeGetter.GetActiveRange(AxSpreadsheet1)) = ManifestKeyHolder.GetInt(303860) Or CellTypeResolver.Resolve(ActiveRangeGetter.GetActiveRange(AxSpreadsheet1)) = ManifestKeyHolder.GetInt(303864) Or CellTypeResolver.Resolve(ActiveRangeGetter.GetActiveRange(AxSpreadsheet1)) = ManifestKeyHolder.GetInt(303868) Or CellTypeResolver.Resolve(ActiveRangeGetter.GetActiveRange(AxSpreadsheet1)) = ManifestKeyHolder.GetInt(303872) Then
-            Handler.SetSheetFlag(ComObjectAccess.Unwrap(SheetAccessor.GetWorksheet(AxSpreadsheet1)), ManifestKeyHolder.GetInt(303876) <> 0)
+        If RangeColumnInfoReader.Resolve(ActiveRangeGetter.GetActiveRange(AxSpreadsheet1)) = ManifestKeyHolder.GetInt(303860) Or RangeColumnInfoReader.Resolve(ActiveRangeGetter.GetActiveRange(AxSpreadsheet1)) = ManifestKeyHolder.GetInt(303864) Or RangeColumnInfoReader.Resolve(ActiveRangeGetter.GetActiveRange(AxSpreadsheet1)) = ManifestKeyHolder.GetInt(303868) Or RangeColumnInfoReader.Resolve(ActiveRangeGetter.GetActiveRange(AxSpreadsheet1)) = ManifestKeyHolder.GetInt(303872) Then
+            SheetProtectionToggler.SetSheetFlag(ComObjectAccess.Unwrap(SheetAccessor.GetWorksheet(AxSpreadsheet1)), ManifestKeyHolder.GetInt(303876) <> 0)
         Else
-            Handler.SetSheetFlag(ComObjectAccess.Unwrap(SheetAccessor.GetWorksheet(AxSpreadsheet1)), ManifestKeyHolder.GetInt(303880) <> 0)
+            SheetProtectionToggler.SetSheetFlag(ComObjectAccess.Unwrap(SheetAccessor.GetWorksheet(AxSpreadsheet1)), ManifestKeyHolder.GetInt(303880) <> 0)
         End If
 
     End Sub
@@ -157,7 +157,7 @@ Partial Public Class frm_FixedAssetsExcel2
             ' The flag on ExcelObj is changed before the copy loop writes to it, and only when it
             ' reads as set.
             If EnabledFlagReader.GetFlag(ComObjectAccess.Unwrap(SheetAccessor.GetWorksheet(ExcelObj))) Then
-                Handler.SetSheetFlag(ComObjectAccess.Unwrap(SheetAccessor.GetWorksheet(ExcelObj)), ManifestKeyHolder.GetInt(303884) <> 0)
+                SheetProtectionToggler.SetSheetFlag(ComObjectAccess.Unwrap(SheetAccessor.GetWorksheet(ExcelObj)), ManifestKeyHolder.GetInt(303884) <> 0)
             End If
             ' Rows whose Excel_AI cell in the tested column is empty are skipped, so ExcelObj
             ' keeps its values on those rows. Each copied row fills two columns: one from the
@@ -175,7 +175,7 @@ Partial Public Class frm_FixedAssetsExcel2
         ' These lines sit outside the Try, so the group box is hidden and ExcelObj refreshed even
         ' when the copy throws partway.
         VisibilitySetter.SetVisible(AiGroupBox, ManifestKeyHolder.GetInt(303908) <> 0)
-        ExcelCleanup.Apply(AiGroupBox)
+        ControlRepaintHelper.Apply(AiGroupBox)
         ControlRefresher2.Refresh(ExcelObj)
     End Sub
 
@@ -189,7 +189,7 @@ Partial Public Class frm_FixedAssetsExcel2
             If CheckBoxStateReader.GetChecked(AiCheckBox) Then
                 VisibilitySetter.SetVisible(AiGroupBox, ManifestKeyHolder.GetInt(303912) <> 0)
                 LocationSetter.SetLocation(AiGroupBox, New Point(ManifestKeyHolder.GetInt(303916), ManifestKeyHolder.GetInt(303920)))
-                ExcelCleanup.Apply(ExcelObj)
+                ControlRepaintHelper.Apply(ExcelObj)
                 ControlRefresher2.Refresh(AiGroupBox)
             ElseIf Not CheckBoxStateReader.GetChecked(AiCheckBox) Then
                 For rows As Integer = ManifestKeyHolder.GetInt(303924) To ManifestKeyHolder.GetInt(304004) Step ManifestKeyHolder.GetInt(304000)
@@ -203,8 +203,8 @@ Partial Public Class frm_FixedAssetsExcel2
                         If MessageBoxPresenter.Show(ManifestDataHolder.GetString2(58885), ManifestDataHolder.GetString2(58988), CType(ManifestKeyHolder.GetInt(303952), MessageBoxButtons), CType(ManifestKeyHolder.GetInt(303956), MessageBoxIcon)) = ManifestKeyHolder.GetInt(303960) Then
                             ' Each sheet's flag is changed only when it reads as set, and before
                             ' any cell on that sheet is written.
-                            If EnabledFlagReader.GetFlag(ComObjectAccess.Unwrap(SheetAccessor.GetWorksheet(Excel_AI))) Then Handler.SetSheetFlag(ComObjectAccess.Unwrap(SheetAccessor.GetWorksheet(Excel_AI)), ManifestKeyHolder.GetInt(303964) <> 0)
-                            If EnabledFlagReader.GetFlag(ComObjectAccess.Unwrap(SheetAccessor.GetWorksheet(ExcelObj))) Then Handler.SetSheetFlag(ComObjectAccess.Unwrap(SheetAccessor.GetWorksheet(ExcelObj)), ManifestKeyHolder.GetInt(303968) <> 0)
+                            If EnabledFlagReader.GetFlag(ComObjectAccess.Unwrap(SheetAccessor.GetWorksheet(Excel_AI))) Then SheetProtectionToggler.SetSheetFlag(ComObjectAccess.Unwrap(SheetAccessor.GetWorksheet(Excel_AI)), ManifestKeyHolder.GetInt(303964) <> 0)
+                            If EnabledFlagReader.GetFlag(ComObjectAccess.Unwrap(SheetAccessor.GetWorksheet(ExcelObj))) Then SheetProtectionToggler.SetSheetFlag(ComObjectAccess.Unwrap(SheetAccessor.GetWorksheet(ExcelObj)), ManifestKeyHolder.GetInt(303968) <> 0)
                             For rows1 As Integer = ManifestKeyHolder.GetInt(303972) To ManifestKeyHolder.GetInt(303980) Step ManifestKeyHolder.GetInt(303976)
                                 RangeWriter.SetCellValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(Excel_AI), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43513), IndexFormatter.ToText(rows1)), ValueUnwrapper.GetObject(Missing.Value)), ValueUnwrapper.GetObject(Missing.Value), "")
                                 RangeWriter.SetCellValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(Excel_AI), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(3179), IndexFormatter.ToText(rows1)), ValueUnwrapper.GetObject(Missing.Value)), ValueUnwrapper.GetObject(Missing.Value), "")
@@ -235,7 +235,7 @@ Partial Public Class frm_FixedAssetsExcel2
     ''' </summary>
     Private Sub ApplyAiGroupState(ByVal sender As Object, ByVal e As System.EventArgs) Handles btn_HideGrp.Click
         VisibilitySetter.SetVisible(AiGroupBox, ManifestKeyHolder.GetInt(304008) <> 0)
-        ExcelCleanup.Apply(AiGroupBox)
+        ControlRepaintHelper.Apply(AiGroupBox)
         ControlRefresher2.Refresh(ExcelObj)
         ' The check state is set only when this single fixed cell of Excel_AI is empty. A value
         ' there leaves the state the user had.
@@ -255,8 +255,8 @@ Partial Public Class frm_FixedAssetsExcel2
     Private Sub OnAiKeyDown(ByVal sender As Object, ByVal e As AxOWC11.ISpreadsheetEventSink_KeyDownEvent) Handles Excel_AI.KeyDown
         ' Both conditions must hold: the configured key code, and an active Excel_AI cell of one
         ' of three resolved types.
-        If e.keyCode = ManifestKeyHolder.GetInt(304020) And (CellTypeResolver.Resolve(ActiveRangeGetter.GetActiveRange(Excel_AI)) = ManifestKeyHolder.GetInt(304024) Or CellTypeResolver.Resolve(ActiveRangeGetter.GetActiveRange(Excel_AI)) = ManifestKeyHolder.GetInt(304028) Or CellTypeResolver.Resolve(ActiveRangeGetter.GetActiveRange(Excel_AI)) = ManifestKeyHolder.GetInt(304032)) Then
-            Handler.SetSheetFlag(ComObjectAccess.Unwrap(SheetAccessor.GetWorksheet(Excel_AI)), ManifestKeyHolder.GetInt(304036) <> 0)
+        If e.keyCode = ManifestKeyHolder.GetInt(304020) And (RangeColumnInfoReader.Resolve(ActiveRangeGetter.GetActiveRange(Excel_AI)) = ManifestKeyHolder.GetInt(304024) Or RangeColumnInfoReader.Resolve(ActiveRangeGetter.GetActiveRange(Excel_AI)) = ManifestKeyHolder.GetInt(304028) Or RangeColumnInfoReader.Resolve(ActiveRangeGetter.GetActiveRange(Excel_AI)) = ManifestKeyHolder.GetInt(304032)) Then
+            SheetProtectionToggler.SetSheetFlag(ComObjectAccess.Unwrap(SheetAccessor.GetWorksheet(Excel_AI)), ManifestKeyHolder.GetInt(304036) <> 0)
         End If
     End Sub
 

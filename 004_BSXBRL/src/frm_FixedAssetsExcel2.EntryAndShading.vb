@@ -94,7 +94,7 @@ Partial Public Class frm_FixedAssetsExcel2
             ' The sheet flag is changed only when it is currently set, and this method never
             ' restores it.
             If App.EnabledFlagReader.GetSheetFlag(App.ComObjectAccess.GetSheet(App.SheetAccessor.GetWorksheet(ExcelObj))) Then
-                App.Handler.SetSheetFlag(App.ComObjectAccess.GetSheet(App.SheetAccessor.GetWorksheet(ExcelObj)), App.ManifestKeyHolder.GetInt(303176) <> 0)
+                App.SheetProtectionToggler.SetSheetFlag(App.ComObjectAccess.GetSheet(App.SheetAccessor.GetWorksheet(ExcelObj)), App.ManifestKeyHolder.GetInt(303176) <> 0)
             End If
             ' The entry is written only after every scanned row has passed both checks.
             App.RangeWriter.SetCellValue(App.ActiveRangeGetter.GetActiveRange(ExcelObj), Missing.Value, App.AppSettings.SelectedName)
@@ -106,7 +106,7 @@ Partial Public Class frm_FixedAssetsExcel2
             ' a whole number, ToInt throws, the Catch takes over, and the row stays unshaded.
             Dim rowNumber As Integer = App.CodeConverter.ToInt(App.StringSlicer.Substring(cellRef2, App.CharIndexFinder.Find(cellRef2, App.ManifestDataHolder.GetString2(58819)) + App.ManifestKeyHolder.GetInt(303192)))
             ' From here cellRef2 holds only the part before the separator.
-            cellRef2 = App.StringReplacer2.Extract(cellRef2, App.ManifestKeyHolder.GetInt(303196), App.IndexFinder.IndexOf(cellRef2, App.ManifestDataHolder.GetString2(58819)))
+            cellRef2 = App.SubstringExtractor.Extract(cellRef2, App.ManifestKeyHolder.GetInt(303196), App.IndexFinder.IndexOf(cellRef2, App.ManifestDataHolder.GetString2(58819)))
             ' The shading rule depends on ReportType. Each report type has its own list of
             ' names that are left unshaded; any other type shades nothing. These lists must
             ' match the ones in ShadeCells.
@@ -172,9 +172,9 @@ Partial Public Class frm_FixedAssetsExcel2
             ' The scan stops a manifest-set number of characters before the end of the
             ' address, so a digit in that tail is never found.
             For index = App.ManifestKeyHolder.GetInt(303324) To App.CountChecker.GetLength(cellRef) - App.ManifestKeyHolder.GetInt(303320) Step App.ManifestKeyHolder.GetInt(303332)
-                Dim rowIndex As String = App.StringConverter.ToText(App.StringReplacer2.Extract(cellRef, index, App.ManifestKeyHolder.GetInt(303328)))
+                Dim rowIndex As String = App.StringConverter.ToText(App.SubstringExtractor.Extract(cellRef, index, App.ManifestKeyHolder.GetInt(303328)))
                 If TryParseCell(CObj(rowIndex)) = True Then
-                    Dim cells As String = App.StringReplacer2.Extract(cellRef, index, App.CountChecker.GetLength(cellRef) - index)
+                    Dim cells As String = App.SubstringExtractor.Extract(cellRef, index, App.CountChecker.GetLength(cellRef) - index)
                     ' ToInt on the remaining text throws if a non-digit follows the first
                     ' digit. The Catch then leaves LastRow unchanged.
                     LastRow = App.CodeConverter.ToInt(cells)
@@ -218,44 +218,44 @@ Partial Public Class frm_FixedAssetsExcel2
                 Return
             End If
             ' This key is also ignored while the ExcelObj active cell has the given type.
-            If App.CellTypeResolver.GetColumn(App.ActiveRangeGetter.GetActiveRange(ExcelObj)) = App.ManifestKeyHolder.GetInt(303348) And App.KeyCodeReader.GetKeyCode(e) = App.ManifestKeyHolder.GetInt(303352) Then
+            If App.RangeColumnInfoReader.GetColumn(App.ActiveRangeGetter.GetActiveRange(ExcelObj)) = App.ManifestKeyHolder.GetInt(303348) And App.KeyCodeReader.GetKeyCode(e) = App.ManifestKeyHolder.GetInt(303352) Then
                 Return
             End If
-            If App.ControlValidity.IsFocused(Excel_AI) Then
-                ' The final test reads the type through CellTypeReader rather than
-                ' CellTypeResolver. Both readers must stay consistent with the listed values.
-                If App.CellTypeResolver.GetColumn(App.ActiveRangeGetter.GetActiveRange(Excel_AI)) = App.ManifestKeyHolder.GetInt(303356) Or App.CellTypeResolver.GetColumn(App.ActiveRangeGetter.GetActiveRange(Excel_AI)) = App.ManifestKeyHolder.GetInt(303360) Or App.CellTypeResolver.GetColumn(App.ActiveRangeGetter.GetActiveRange(Excel_AI)) = App.ManifestKeyHolder.GetInt(303364) Or App.CellTypeReader.GetRow(App.ActiveRangeGetter.GetActiveRange(Excel_AI)) = App.ManifestKeyHolder.GetInt(303368) Then
+            If App.ControlFocusChecker.IsFocused(Excel_AI) Then
+                ' The final test reads the type through RangeRowInfoReader rather than
+                ' RangeColumnInfoReader. Both readers must stay consistent with the listed values.
+                If App.RangeColumnInfoReader.GetColumn(App.ActiveRangeGetter.GetActiveRange(Excel_AI)) = App.ManifestKeyHolder.GetInt(303356) Or App.RangeColumnInfoReader.GetColumn(App.ActiveRangeGetter.GetActiveRange(Excel_AI)) = App.ManifestKeyHolder.GetInt(303360) Or App.RangeColumnInfoReader.GetColumn(App.ActiveRangeGetter.GetActiveRange(Excel_AI)) = App.ManifestKeyHolder.GetInt(303364) Or App.RangeRowInfoReader.GetRow(App.ActiveRangeGetter.GetActiveRange(Excel_AI)) = App.ManifestKeyHolder.GetInt(303368) Then
                     If Not App.EnabledFlagReader.GetSheetFlag(App.ComObjectAccess.GetSheet(App.SheetAccessor.GetWorksheet(Excel_AI))) Then
-                        App.Handler.SetSheetFlag(App.ComObjectAccess.GetSheet(App.SheetAccessor.GetWorksheet(Excel_AI)), App.ManifestKeyHolder.GetInt(303372) <> 0)
+                        App.SheetProtectionToggler.SetSheetFlag(App.ComObjectAccess.GetSheet(App.SheetAccessor.GetWorksheet(Excel_AI)), App.ManifestKeyHolder.GetInt(303372) <> 0)
                     End If
-                    App.MessageDisplay.Wait(App.ManifestKeyHolder.GetInt(303376))
+                    App.ThreadSleepHelper.Wait(App.ManifestKeyHolder.GetInt(303376))
                     App.EventLog.Write(App.ManifestDataHolder.GetString2(58770))
                 Else
-                    App.Handler.SetSheetFlag(App.ComObjectAccess.GetSheet(App.SheetAccessor.GetWorksheet(Excel_AI)), App.ManifestKeyHolder.GetInt(303380) <> 0)
+                    App.SheetProtectionToggler.SetSheetFlag(App.ComObjectAccess.GetSheet(App.SheetAccessor.GetWorksheet(Excel_AI)), App.ManifestKeyHolder.GetInt(303380) <> 0)
                 End If
             End If
-            If App.ControlValidity.IsFocused(ExcelObj) Then
+            If App.ControlFocusChecker.IsFocused(ExcelObj) Then
                 ' ExcelObj accepts more cell types than the other two sheets. The lists differ
                 ' per sheet and are not interchangeable.
-                If App.CellTypeResolver.GetColumn(App.ActiveRangeGetter.GetActiveRange(ExcelObj)) = App.ManifestKeyHolder.GetInt(303384) Or App.CellTypeResolver.GetColumn(App.ActiveRangeGetter.GetActiveRange(ExcelObj)) = App.ManifestKeyHolder.GetInt(303388) Or App.CellTypeResolver.GetColumn(App.ActiveRangeGetter.GetActiveRange(ExcelObj)) = App.ManifestKeyHolder.GetInt(303392) Or App.CellTypeResolver.GetColumn(App.ActiveRangeGetter.GetActiveRange(ExcelObj)) = App.ManifestKeyHolder.GetInt(303396) Or App.CellTypeResolver.GetColumn(App.ActiveRangeGetter.GetActiveRange(ExcelObj)) = App.ManifestKeyHolder.GetInt(303400) Or App.CellTypeResolver.GetColumn(App.ActiveRangeGetter.GetActiveRange(ExcelObj)) = App.ManifestKeyHolder.GetInt(303404) Or App.CellTypeReader.GetRow(App.ActiveRangeGetter.GetActiveRange(ExcelObj)) = App.ManifestKeyHolder.GetInt(303408) Then
+                If App.RangeColumnInfoReader.GetColumn(App.ActiveRangeGetter.GetActiveRange(ExcelObj)) = App.ManifestKeyHolder.GetInt(303384) Or App.RangeColumnInfoReader.GetColumn(App.ActiveRangeGetter.GetActiveRange(ExcelObj)) = App.ManifestKeyHolder.GetInt(303388) Or App.RangeColumnInfoReader.GetColumn(App.ActiveRangeGetter.GetActiveRange(ExcelObj)) = App.ManifestKeyHolder.GetInt(303392) Or App.RangeColumnInfoReader.GetColumn(App.ActiveRangeGetter.GetActiveRange(ExcelObj)) = App.ManifestKeyHolder.GetInt(303396) Or App.RangeColumnInfoReader.GetColumn(App.ActiveRangeGetter.GetActiveRange(ExcelObj)) = App.ManifestKeyHolder.GetInt(303400) Or App.RangeColumnInfoReader.GetColumn(App.ActiveRangeGetter.GetActiveRange(ExcelObj)) = App.ManifestKeyHolder.GetInt(303404) Or App.RangeRowInfoReader.GetRow(App.ActiveRangeGetter.GetActiveRange(ExcelObj)) = App.ManifestKeyHolder.GetInt(303408) Then
                     If Not App.EnabledFlagReader.GetSheetFlag(App.ComObjectAccess.GetSheet(App.SheetAccessor.GetWorksheet(ExcelObj))) Then
-                        App.Handler.SetSheetFlag(App.ComObjectAccess.GetSheet(App.SheetAccessor.GetWorksheet(ExcelObj)), App.ManifestKeyHolder.GetInt(303412) <> 0)
+                        App.SheetProtectionToggler.SetSheetFlag(App.ComObjectAccess.GetSheet(App.SheetAccessor.GetWorksheet(ExcelObj)), App.ManifestKeyHolder.GetInt(303412) <> 0)
                     End If
-                    App.MessageDisplay.Wait(App.ManifestKeyHolder.GetInt(303416))
+                    App.ThreadSleepHelper.Wait(App.ManifestKeyHolder.GetInt(303416))
                     App.EventLog.Write(App.ManifestDataHolder.GetString2(58770))
                 Else
-                    App.Handler.SetSheetFlag(App.ComObjectAccess.GetSheet(App.SheetAccessor.GetWorksheet(ExcelObj)), App.ManifestKeyHolder.GetInt(303420) <> 0)
+                    App.SheetProtectionToggler.SetSheetFlag(App.ComObjectAccess.GetSheet(App.SheetAccessor.GetWorksheet(ExcelObj)), App.ManifestKeyHolder.GetInt(303420) <> 0)
                 End If
             End If
-            If App.ControlValidity.IsFocused(AxSpreadsheet1) Then
-                If App.CellTypeResolver.GetColumn(App.ActiveRangeGetter.GetActiveRange(AxSpreadsheet1)) = App.ManifestKeyHolder.GetInt(303424) Or App.CellTypeResolver.GetColumn(App.ActiveRangeGetter.GetActiveRange(AxSpreadsheet1)) = App.ManifestKeyHolder.GetInt(303428) Or App.CellTypeResolver.GetColumn(App.ActiveRangeGetter.GetActiveRange(AxSpreadsheet1)) = App.ManifestKeyHolder.GetInt(303432) Or App.CellTypeResolver.GetColumn(App.ActiveRangeGetter.GetActiveRange(AxSpreadsheet1)) = App.ManifestKeyHolder.GetInt(303436) Then
+            If App.ControlFocusChecker.IsFocused(AxSpreadsheet1) Then
+                If App.RangeColumnInfoReader.GetColumn(App.ActiveRangeGetter.GetActiveRange(AxSpreadsheet1)) = App.ManifestKeyHolder.GetInt(303424) Or App.RangeColumnInfoReader.GetColumn(App.ActiveRangeGetter.GetActiveRange(AxSpreadsheet1)) = App.ManifestKeyHolder.GetInt(303428) Or App.RangeColumnInfoReader.GetColumn(App.ActiveRangeGetter.GetActiveRange(AxSpreadsheet1)) = App.ManifestKeyHolder.GetInt(303432) Or App.RangeColumnInfoReader.GetColumn(App.ActiveRangeGetter.GetActiveRange(AxSpreadsheet1)) = App.ManifestKeyHolder.GetInt(303436) Then
                     If Not App.EnabledFlagReader.GetSheetFlag(App.ComObjectAccess.GetSheet(App.SheetAccessor.GetWorksheet(AxSpreadsheet1))) Then
-                        App.Handler.SetSheetFlag(App.ComObjectAccess.GetSheet(App.SheetAccessor.GetWorksheet(AxSpreadsheet1)), App.ManifestKeyHolder.GetInt(303440) <> 0)
+                        App.SheetProtectionToggler.SetSheetFlag(App.ComObjectAccess.GetSheet(App.SheetAccessor.GetWorksheet(AxSpreadsheet1)), App.ManifestKeyHolder.GetInt(303440) <> 0)
                     End If
-                    App.MessageDisplay.Wait(App.ManifestKeyHolder.GetInt(303444))
+                    App.ThreadSleepHelper.Wait(App.ManifestKeyHolder.GetInt(303444))
                     App.EventLog.Write(App.ManifestDataHolder.GetString2(58770))
                 Else
-                    App.Handler.SetSheetFlag(App.ComObjectAccess.GetSheet(App.SheetAccessor.GetWorksheet(AxSpreadsheet1)), App.ManifestKeyHolder.GetInt(303448) <> 0)
+                    App.SheetProtectionToggler.SetSheetFlag(App.ComObjectAccess.GetSheet(App.SheetAccessor.GetWorksheet(AxSpreadsheet1)), App.ManifestKeyHolder.GetInt(303448) <> 0)
                 End If
             End If
         Catch ex As Exception
@@ -276,7 +276,7 @@ Partial Public Class frm_FixedAssetsExcel2
     Private Sub OnFormActivated(sender As Object, e As EventArgs) Handles MyBase.Activated
         ' The flag is reset before the sheet is shown each time the form gains focus.
         If App.EnabledFlagReader.GetSheetFlag(App.ComObjectAccess.GetSheet(App.SheetAccessor.GetWorksheet(ExcelObj))) Then
-            App.Handler.SetSheetFlag(App.ComObjectAccess.GetSheet(App.SheetAccessor.GetWorksheet(ExcelObj)), App.ManifestKeyHolder.GetInt(303452) <> 0)
+            App.SheetProtectionToggler.SetSheetFlag(App.ComObjectAccess.GetSheet(App.SheetAccessor.GetWorksheet(ExcelObj)), App.ManifestKeyHolder.GetInt(303452) <> 0)
         End If
         App.SpreadsheetActionRunner.ShowSheet(ExcelObj)
     End Sub
@@ -293,7 +293,7 @@ Partial Public Class frm_FixedAssetsExcel2
     Private Sub ApplyCommandFormatting(sender As Object, e As AxOWC11.ISpreadsheetEventSink_CommandExecuteEvent) Handles AxSpreadsheet1.CommandExecute
         Try
             If App.EnabledFlagReader.GetSheetFlag(App.ComObjectAccess.GetSheet(App.SheetAccessor.GetWorksheet(AxSpreadsheet1))) Then
-                App.Handler.SetSheetFlag(App.ComObjectAccess.GetSheet(App.SheetAccessor.GetWorksheet(AxSpreadsheet1)), App.ManifestKeyHolder.GetInt(303460) <> 0)
+                App.SheetProtectionToggler.SetSheetFlag(App.ComObjectAccess.GetSheet(App.SheetAccessor.GetWorksheet(AxSpreadsheet1)), App.ManifestKeyHolder.GetInt(303460) <> 0)
             End If
             Dim index As Integer
             Dim colIndex As Integer = App.ManifestKeyHolder.GetInt(303464)

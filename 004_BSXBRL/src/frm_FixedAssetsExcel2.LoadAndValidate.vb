@@ -25,8 +25,8 @@ Partial Public Class frm_FixedAssetsExcel2
                 Try
                     ' The table is renamed first because the lookup on the next line finds it by
                     ' that same name. Reversing the two calls would make the lookup miss.
-                    ColumnTagger.SetTableName(TableAccess.TableAt(DataSetAccessor.GetTables(RSYBINFO), ManifestKeyHolder.GetInt(301592)), ManifestDataHolder.GetString2(58431))
-                    TableAdder.AddTable(DataSetAccessor.GetTables(_cacheDataSet), ColumnCollector.CopyTable(TableLookup.GetTable(DataSetAccessor.GetTables(RSYBINFO), ManifestDataHolder.GetString2(58431))))
+                    DataTableNameSetter.SetTableName(TableAccess.TableAt(DataSetAccessor.GetTables(RSYBINFO), ManifestKeyHolder.GetInt(301592)), ManifestDataHolder.GetString2(58431))
+                    TableAdder.AddTable(DataSetAccessor.GetTables(_cacheDataSet), DataTableDuplicator.CopyTable(TableLookup.GetTable(DataSetAccessor.GetTables(RSYBINFO), ManifestDataHolder.GetString2(58431))))
                 Catch ex As Exception
                 End Try
 
@@ -208,82 +208,82 @@ Partial Public Class frm_FixedAssetsExcel2
             VisibilitySetter.SetVisible(Label131, ManifestKeyHolder.GetInt(301744) <> 0)
 
             LocationSetter.SetLocation(Label3, New Point(ManifestKeyHolder.GetInt(301748), ManifestKeyHolder.GetInt(301752)))
-            FontSetter3.Apply(Label3, ManifestKeyHolder.GetInt(301756))
+            ControlWidthSetter.Apply(Label3, ManifestKeyHolder.GetInt(301756))
 
             LocationSetter.SetLocation(Label23, New Point(ManifestKeyHolder.GetInt(301760), ManifestKeyHolder.GetInt(301764)))
             ' The value labels are blanked here and filled by UpdateLabelTexts. Running this
             ' layout after UpdateLabelTexts would clear the totals.
             LabelTextSetter.SetText(Label23, "")
-            FontSetter3.Apply(Label23, ManifestKeyHolder.GetInt(301768))
+            ControlWidthSetter.Apply(Label23, ManifestKeyHolder.GetInt(301768))
 
             ' Each header label below is positioned from headerLeft, and its paired value label
             ' from valueLeft, with both using the same spacing.
             Dim headerLeft As Integer = ManifestKeyHolder.GetInt(301772), valueLeft As Integer = ManifestKeyHolder.GetInt(301776), spacing As Integer = ManifestKeyHolder.GetInt(301780)
             LocationSetter.SetLocation(Label4, New Point(headerLeft + spacing * ManifestKeyHolder.GetInt(301784), ManifestKeyHolder.GetInt(301788)))
-            FontSetter3.Apply(Label4, ManifestKeyHolder.GetInt(301792))
+            ControlWidthSetter.Apply(Label4, ManifestKeyHolder.GetInt(301792))
             LocationSetter.SetLocation(Label22, New Point(valueLeft + spacing * ManifestKeyHolder.GetInt(301796), ManifestKeyHolder.GetInt(301800)))
             LabelTextSetter.SetText(Label22, "")
-            FontSetter3.Apply(Label22, ManifestKeyHolder.GetInt(301804))
+            ControlWidthSetter.Apply(Label22, ManifestKeyHolder.GetInt(301804))
 
             LocationSetter.SetLocation(Label5, New Point(headerLeft + spacing * ManifestKeyHolder.GetInt(301808), ManifestKeyHolder.GetInt(301812)))
-            FontSetter3.Apply(Label5, ManifestKeyHolder.GetInt(301816))
+            ControlWidthSetter.Apply(Label5, ManifestKeyHolder.GetInt(301816))
             LocationSetter.SetLocation(Label21, New Point(valueLeft + spacing * ManifestKeyHolder.GetInt(301820), ManifestKeyHolder.GetInt(301824)))
             LabelTextSetter.SetText(Label21, "")
-            FontSetter3.Apply(Label21, ManifestKeyHolder.GetInt(301828))
+            ControlWidthSetter.Apply(Label21, ManifestKeyHolder.GetInt(301828))
 
             LocationSetter.SetLocation(Label6, New Point(headerLeft + spacing * ManifestKeyHolder.GetInt(301832), ManifestKeyHolder.GetInt(301836)))
-            FontSetter3.Apply(Label6, ManifestKeyHolder.GetInt(301840))
+            ControlWidthSetter.Apply(Label6, ManifestKeyHolder.GetInt(301840))
             LocationSetter.SetLocation(Label20, New Point(valueLeft + spacing * ManifestKeyHolder.GetInt(301844), ManifestKeyHolder.GetInt(301848)))
-            FontSetter3.Apply(Label20, ManifestKeyHolder.GetInt(301852))
+            ControlWidthSetter.Apply(Label20, ManifestKeyHolder.GetInt(301852))
             LabelTextSetter.SetText(Label20, "")
 
             LocationSetter.SetLocation(Label7, New Point(headerLeft + spacing * ManifestKeyHolder.GetInt(301856), ManifestKeyHolder.GetInt(301860)))
-            FontSetter3.Apply(Label7, ManifestKeyHolder.GetInt(301864))
+            ControlWidthSetter.Apply(Label7, ManifestKeyHolder.GetInt(301864))
             LocationSetter.SetLocation(Label19, New Point(valueLeft + spacing * ManifestKeyHolder.GetInt(301868), ManifestKeyHolder.GetInt(301872)))
             LabelTextSetter.SetText(Label19, "")
-            FontSetter3.Apply(Label19, ManifestKeyHolder.GetInt(301876))
+            ControlWidthSetter.Apply(Label19, ManifestKeyHolder.GetInt(301876))
 
             LocationSetter.SetLocation(Label8, New Point(headerLeft + spacing * ManifestKeyHolder.GetInt(301880), ManifestKeyHolder.GetInt(301884)))
-            FontSetter3.Apply(Label8, ManifestKeyHolder.GetInt(301888))
+            ControlWidthSetter.Apply(Label8, ManifestKeyHolder.GetInt(301888))
             LocationSetter.SetLocation(Label18, New Point(valueLeft + spacing * ManifestKeyHolder.GetInt(301892), ManifestKeyHolder.GetInt(301896)))
             LabelTextSetter.SetText(Label18, "")
-            FontSetter3.Apply(Label18, ManifestKeyHolder.GetInt(301900))
+            ControlWidthSetter.Apply(Label18, ManifestKeyHolder.GetInt(301900))
 
             LocationSetter.SetLocation(Label9, New Point(headerLeft + spacing * ManifestKeyHolder.GetInt(301904), ManifestKeyHolder.GetInt(301908)))
-            FontSetter3.Apply(Label9, ManifestKeyHolder.GetInt(301912))
+            ControlWidthSetter.Apply(Label9, ManifestKeyHolder.GetInt(301912))
             LocationSetter.SetLocation(Label17, New Point(valueLeft + spacing * ManifestKeyHolder.GetInt(301916), ManifestKeyHolder.GetInt(301920)))
             LabelTextSetter.SetText(Label17, "")
-            FontSetter3.Apply(Label17, ManifestKeyHolder.GetInt(301924))
+            ControlWidthSetter.Apply(Label17, ManifestKeyHolder.GetInt(301924))
 
             LocationSetter.SetLocation(Label10, New Point(headerLeft + spacing * ManifestKeyHolder.GetInt(301928), ManifestKeyHolder.GetInt(301932)))
-            FontSetter3.Apply(Label10, ManifestKeyHolder.GetInt(301936))
+            ControlWidthSetter.Apply(Label10, ManifestKeyHolder.GetInt(301936))
             LocationSetter.SetLocation(Label16, New Point(valueLeft + spacing * ManifestKeyHolder.GetInt(301940), ManifestKeyHolder.GetInt(301944)))
             LabelTextSetter.SetText(Label16, "")
-            FontSetter3.Apply(Label16, ManifestKeyHolder.GetInt(301948))
+            ControlWidthSetter.Apply(Label16, ManifestKeyHolder.GetInt(301948))
 
             LocationSetter.SetLocation(Label11, New Point(headerLeft + spacing * ManifestKeyHolder.GetInt(301952), ManifestKeyHolder.GetInt(301956)))
-            FontSetter3.Apply(Label11, ManifestKeyHolder.GetInt(301960))
+            ControlWidthSetter.Apply(Label11, ManifestKeyHolder.GetInt(301960))
             LocationSetter.SetLocation(Label15, New Point(valueLeft + spacing * ManifestKeyHolder.GetInt(301964), ManifestKeyHolder.GetInt(301968)))
             LabelTextSetter.SetText(Label15, "")
-            FontSetter3.Apply(Label15, ManifestKeyHolder.GetInt(301972))
+            ControlWidthSetter.Apply(Label15, ManifestKeyHolder.GetInt(301972))
 
             LocationSetter.SetLocation(Label12, New Point(headerLeft + spacing * ManifestKeyHolder.GetInt(301976), ManifestKeyHolder.GetInt(301980)))
-            FontSetter3.Apply(Label12, ManifestKeyHolder.GetInt(301984))
+            ControlWidthSetter.Apply(Label12, ManifestKeyHolder.GetInt(301984))
             LocationSetter.SetLocation(Label27, New Point(valueLeft + spacing * ManifestKeyHolder.GetInt(301988), ManifestKeyHolder.GetInt(301992)))
             LabelTextSetter.SetText(Label27, "")
-            FontSetter3.Apply(Label27, ManifestKeyHolder.GetInt(301996))
+            ControlWidthSetter.Apply(Label27, ManifestKeyHolder.GetInt(301996))
 
             LocationSetter.SetLocation(Label13, New Point(headerLeft + spacing * ManifestKeyHolder.GetInt(302000), ManifestKeyHolder.GetInt(302004)))
-            FontSetter3.Apply(Label13, ManifestKeyHolder.GetInt(302008))
+            ControlWidthSetter.Apply(Label13, ManifestKeyHolder.GetInt(302008))
             LocationSetter.SetLocation(Label28, New Point(valueLeft + spacing * ManifestKeyHolder.GetInt(302012), ManifestKeyHolder.GetInt(302016)))
             LabelTextSetter.SetText(Label28, "")
-            FontSetter3.Apply(Label28, ManifestKeyHolder.GetInt(302020))
+            ControlWidthSetter.Apply(Label28, ManifestKeyHolder.GetInt(302020))
 
             LocationSetter.SetLocation(Label14, New Point(headerLeft + spacing * ManifestKeyHolder.GetInt(302024), ManifestKeyHolder.GetInt(302028)))
-            FontSetter3.Apply(Label14, ManifestKeyHolder.GetInt(302032))
+            ControlWidthSetter.Apply(Label14, ManifestKeyHolder.GetInt(302032))
             LocationSetter.SetLocation(Label29, New Point(valueLeft + spacing * ManifestKeyHolder.GetInt(302036), ManifestKeyHolder.GetInt(302040)))
             LabelTextSetter.SetText(Label29, "")
-            FontSetter3.Apply(Label29, ManifestKeyHolder.GetInt(302044))
+            ControlWidthSetter.Apply(Label29, ManifestKeyHolder.GetInt(302044))
 
         Catch ex As Exception
             ' When a call fails, the layout stops at that label. Labels placed before it keep
@@ -396,7 +396,7 @@ Partial Public Class frm_FixedAssetsExcel2
 
             LabelTextSetter.SetText(Label28, StringConverter.ToText(SumColumnValues(ManifestKeyHolder.GetInt(302172))))
             LabelTextSetter.SetText(Label29, StringConverter.ToText(SumColumnValues(ManifestKeyHolder.GetInt(302176))))
-            ApplicationExiter.Run()
+            PendingEventsProcessor.Run()
         Catch ex As Exception
             ' Errors are reported through SessionState.ShowError instead of being thrown. Any
             ' labels already set keep their new text.
@@ -419,7 +419,7 @@ Partial Public Class frm_FixedAssetsExcel2
             If CountChecker.GetLength(StringConverter2.AsString(KeyConverter.ToKey(RangeContentReader.GetValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43469), IndexFormatter.ToText(r)), ValueUnwrapper.GetObject(Missing.Value)))))) > ManifestKeyHolder.GetInt(302192) Then
                 ' The cell text is converted with a fixed VbStrConv mode and passed through
                 ' FILTER_Part before being parsed.
-                Dim x1 As String = StringConverter2.AsString(FILTER_Part(FilterPart.Convert(StringConverter.ToText(RangeContentReader.GetValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ColumnLetterConverter.ToLetter(ColumnIndexConverter.ToColumnChar(X)), IndexFormatter.ToText(r)), ValueUnwrapper.GetObject(Missing.Value)))), CType(ManifestKeyHolder.GetInt(302196), VbStrConv), ManifestKeyHolder.GetInt(302200))))
+                Dim x1 As String = StringConverter2.AsString(FILTER_Part(TextCaseConverter.Convert(StringConverter.ToText(RangeContentReader.GetValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ColumnLetterConverter.ToLetter(ColumnIndexConverter.ToColumnChar(X)), IndexFormatter.ToText(r)), ValueUnwrapper.GetObject(Missing.Value)))), CType(ManifestKeyHolder.GetInt(302196), VbStrConv), ManifestKeyHolder.GetInt(302200))))
                 ' Depending on the comparison of x1 with an empty string, either a fixed integer
                 ' or x1 itself is converted to Double.
                 Dim s1 As Double = DoubleValueConverter.ToDouble(ValueUnwrapper.GetObject(ConditionalText.Choose(App.StringComparer.CompareString(x1, "", ManifestKeyHolder.GetInt(302204) <> 0) = ManifestKeyHolder.GetInt(302208), ManifestKeyHolder.GetInt(302212), x1)))

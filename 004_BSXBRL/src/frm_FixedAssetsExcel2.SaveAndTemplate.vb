@@ -91,7 +91,7 @@ Partial Public Class frm_FixedAssetsExcel2
             ' Shows AppSettings.ConnectionStatus, as it stands after the call, whenever the
             ' combined check of the call's result and that status text fails. Execution then
             ' carries on to the next write, so one failed statement does not stop the others.
-            If Not BoolConverter2.ToBoolean(BoolConverter.Combine(Coalesce.AreEqual(_remoteServer.ExecuteNonQueryNew(AppSettings.Connection, query, AppSettings.ConnectionStatus, Nothing), ManifestKeyHolder.GetInt(295368), ManifestKeyHolder.GetInt(295372) <> 0), App.StringComparer.CompareString(StringConverter2.AsString(AppSettings.ConnectionStatus), "", ManifestKeyHolder.GetInt(295376) <> 0) = ManifestKeyHolder.GetInt(295380))) Then
+            If Not BoolConverter2.ToBoolean(BoolConverter.Combine(OperatorEqualityComparer.AreEqual(_remoteServer.ExecuteNonQueryNew(AppSettings.Connection, query, AppSettings.ConnectionStatus, Nothing), ManifestKeyHolder.GetInt(295368), ManifestKeyHolder.GetInt(295372) <> 0), App.StringComparer.CompareString(StringConverter2.AsString(AppSettings.ConnectionStatus), "", ManifestKeyHolder.GetInt(295376) <> 0) = ManifestKeyHolder.GetInt(295380))) Then
                 MessageDisplayer.Show(AppSettings.ConnectionStatus)
             End If
 
@@ -103,7 +103,7 @@ Partial Public Class frm_FixedAssetsExcel2
             queryParts2(ManifestKeyHolder.GetInt(295400)) = DoubleFormatter.Format(amount1 + amount2)
             queryParts2(ManifestKeyHolder.GetInt(295404)) = ManifestDataHolder.GetString2(43345)
             query = ArrayJoiner.JoinValues(queryParts2)
-            If Not BoolConverter2.ToBoolean(BoolConverter.Combine(Coalesce.AreEqual(_remoteServer.ExecuteNonQueryNew(AppSettings.Connection, query, AppSettings.ConnectionStatus, Nothing), ManifestKeyHolder.GetInt(295408), ManifestKeyHolder.GetInt(295412) <> 0), App.StringComparer.CompareString(StringConverter2.AsString(AppSettings.ConnectionStatus), "", ManifestKeyHolder.GetInt(295416) <> 0) = ManifestKeyHolder.GetInt(295420))) Then
+            If Not BoolConverter2.ToBoolean(BoolConverter.Combine(OperatorEqualityComparer.AreEqual(_remoteServer.ExecuteNonQueryNew(AppSettings.Connection, query, AppSettings.ConnectionStatus, Nothing), ManifestKeyHolder.GetInt(295408), ManifestKeyHolder.GetInt(295412) <> 0), App.StringComparer.CompareString(StringConverter2.AsString(AppSettings.ConnectionStatus), "", ManifestKeyHolder.GetInt(295416) <> 0) = ManifestKeyHolder.GetInt(295420))) Then
                 MessageDisplayer.Show(AppSettings.ConnectionStatus)
             End If
 
@@ -115,7 +115,7 @@ Partial Public Class frm_FixedAssetsExcel2
             queryParts3(ManifestKeyHolder.GetInt(295440)) = DoubleFormatter.Format(amount5 + amount6)
             queryParts3(ManifestKeyHolder.GetInt(295444)) = ManifestDataHolder.GetString2(43345)
             query = ArrayJoiner.JoinValues(queryParts3)
-            If Not BoolConverter2.ToBoolean(BoolConverter.Combine(Coalesce.AreEqual(_remoteServer.ExecuteNonQueryNew(AppSettings.Connection, query, AppSettings.ConnectionStatus, Nothing), ManifestKeyHolder.GetInt(295448), ManifestKeyHolder.GetInt(295452) <> 0), App.StringComparer.CompareString(StringConverter2.AsString(AppSettings.ConnectionStatus), "", ManifestKeyHolder.GetInt(295456) <> 0) = ManifestKeyHolder.GetInt(295460))) Then
+            If Not BoolConverter2.ToBoolean(BoolConverter.Combine(OperatorEqualityComparer.AreEqual(_remoteServer.ExecuteNonQueryNew(AppSettings.Connection, query, AppSettings.ConnectionStatus, Nothing), ManifestKeyHolder.GetInt(295448), ManifestKeyHolder.GetInt(295452) <> 0), App.StringComparer.CompareString(StringConverter2.AsString(AppSettings.ConnectionStatus), "", ManifestKeyHolder.GetInt(295456) <> 0) = ManifestKeyHolder.GetInt(295460))) Then
                 MessageDisplayer.Show(AppSettings.ConnectionStatus)
             End If
 
@@ -127,7 +127,7 @@ Partial Public Class frm_FixedAssetsExcel2
             queryParts4(ManifestKeyHolder.GetInt(295480)) = DoubleFormatter.Format(amount3 + amount4)
             queryParts4(ManifestKeyHolder.GetInt(295484)) = ManifestDataHolder.GetString2(43345)
             query = ArrayJoiner.JoinValues(queryParts4)
-            If Not BoolConverter2.ToBoolean(BoolConverter.Combine(Coalesce.AreEqual(_remoteServer.ExecuteNonQueryNew(AppSettings.Connection, query, AppSettings.ConnectionStatus, Nothing), ManifestKeyHolder.GetInt(295488), ManifestKeyHolder.GetInt(295492) <> 0), App.StringComparer.CompareString(StringConverter2.AsString(AppSettings.ConnectionStatus), "", ManifestKeyHolder.GetInt(295496) <> 0) = ManifestKeyHolder.GetInt(295500))) Then
+            If Not BoolConverter2.ToBoolean(BoolConverter.Combine(OperatorEqualityComparer.AreEqual(_remoteServer.ExecuteNonQueryNew(AppSettings.Connection, query, AppSettings.ConnectionStatus, Nothing), ManifestKeyHolder.GetInt(295488), ManifestKeyHolder.GetInt(295492) <> 0), App.StringComparer.CompareString(StringConverter2.AsString(AppSettings.ConnectionStatus), "", ManifestKeyHolder.GetInt(295496) <> 0) = ManifestKeyHolder.GetInt(295500))) Then
                 MessageDisplayer.Show(AppSettings.ConnectionStatus)
             End If
 
@@ -168,7 +168,7 @@ Partial Public Class frm_FixedAssetsExcel2
             queryParts5(ManifestKeyHolder.GetInt(295616)) = DoubleFormatter.Format(amount5 + amount6)
             queryParts5(ManifestKeyHolder.GetInt(295620)) = ManifestDataHolder.GetString2(43345)
             query = ArrayJoiner.JoinValues(queryParts5)
-            If Not BoolConverter2.ToBoolean(BoolConverter.Combine(Coalesce.AreEqual(_remoteServer.ExecuteNonQueryNew(AppSettings.Connection, query, AppSettings.ConnectionStatus, Nothing), ManifestKeyHolder.GetInt(295624), ManifestKeyHolder.GetInt(295628) <> 0), App.StringComparer.CompareString(StringConverter2.AsString(AppSettings.ConnectionStatus), "", ManifestKeyHolder.GetInt(295632) <> 0) = ManifestKeyHolder.GetInt(295636))) Then
+            If Not BoolConverter2.ToBoolean(BoolConverter.Combine(OperatorEqualityComparer.AreEqual(_remoteServer.ExecuteNonQueryNew(AppSettings.Connection, query, AppSettings.ConnectionStatus, Nothing), ManifestKeyHolder.GetInt(295624), ManifestKeyHolder.GetInt(295628) <> 0), App.StringComparer.CompareString(StringConverter2.AsString(AppSettings.ConnectionStatus), "", ManifestKeyHolder.GetInt(295632) <> 0) = ManifestKeyHolder.GetInt(295636))) Then
                 MessageDisplayer.Show(AppSettings.ConnectionStatus)
             End If
 
@@ -199,14 +199,14 @@ Partial Public Class frm_FixedAssetsExcel2
     Private Sub FormatReportSheet()
         Try
             ' The first two headings are fixed texts. The next four come from
-            ' ComboValueReader, so they follow whatever that reader returns for each key.
+            ' UpperCaseConverter, so they follow whatever that reader returns for each key.
             RangeWriter.SetCellValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(Excel_AI), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43469), IndexFormatter.ToText(ManifestKeyHolder.GetInt(295664))), System.Reflection.Missing.Value), System.Reflection.Missing.Value, ManifestDataHolder.GetString2(43472))
             RangeWriter.SetCellValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(Excel_AI), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43489), IndexFormatter.ToText(ManifestKeyHolder.GetInt(295668))), System.Reflection.Missing.Value), System.Reflection.Missing.Value, ManifestDataHolder.GetString2(43492))
             ' Each address is built by joining a column text and a row number.
-            RangeWriter.SetCellValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(Excel_AI), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43513), IndexFormatter.ToText(ManifestKeyHolder.GetInt(295672))), System.Reflection.Missing.Value), System.Reflection.Missing.Value, ComboValueReader.ReadValue(ManifestDataHolder.GetString2(43516)))
-            RangeWriter.SetCellValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(Excel_AI), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(3179), IndexFormatter.ToText(ManifestKeyHolder.GetInt(295676))), System.Reflection.Missing.Value), System.Reflection.Missing.Value, ComboValueReader.ReadValue(ManifestDataHolder.GetString2(43577)))
-            RangeWriter.SetCellValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(Excel_AI), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43634), IndexFormatter.ToText(ManifestKeyHolder.GetInt(295680))), System.Reflection.Missing.Value), System.Reflection.Missing.Value, ComboValueReader.ReadValue(ManifestDataHolder.GetString2(43637)))
-            RangeWriter.SetCellValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(Excel_AI), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43682), IndexFormatter.ToText(ManifestKeyHolder.GetInt(295684))), System.Reflection.Missing.Value), System.Reflection.Missing.Value, ComboValueReader.ReadValue(ManifestDataHolder.GetString2(69075)))
+            RangeWriter.SetCellValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(Excel_AI), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43513), IndexFormatter.ToText(ManifestKeyHolder.GetInt(295672))), System.Reflection.Missing.Value), System.Reflection.Missing.Value, UpperCaseConverter.ReadValue(ManifestDataHolder.GetString2(43516)))
+            RangeWriter.SetCellValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(Excel_AI), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(3179), IndexFormatter.ToText(ManifestKeyHolder.GetInt(295676))), System.Reflection.Missing.Value), System.Reflection.Missing.Value, UpperCaseConverter.ReadValue(ManifestDataHolder.GetString2(43577)))
+            RangeWriter.SetCellValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(Excel_AI), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43634), IndexFormatter.ToText(ManifestKeyHolder.GetInt(295680))), System.Reflection.Missing.Value), System.Reflection.Missing.Value, UpperCaseConverter.ReadValue(ManifestDataHolder.GetString2(43637)))
+            RangeWriter.SetCellValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(Excel_AI), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43682), IndexFormatter.ToText(ManifestKeyHolder.GetInt(295684))), System.Reflection.Missing.Value), System.Reflection.Missing.Value, UpperCaseConverter.ReadValue(ManifestDataHolder.GetString2(69075)))
 
             ' The loop test sits at the bottom, so at least one column is always processed.
             Dim columnIndex As Integer = ManifestKeyHolder.GetInt(295688)
@@ -220,7 +220,7 @@ Partial Public Class frm_FixedAssetsExcel2
                 arguments(ManifestKeyHolder.GetInt(295696)) = ManifestKeyHolder.GetInt(295700)
                 ' One argument is passed, in the slot set just above. The array length and
                 ' slot index both come from constants and must stay in step.
-                ComMethodInvoker.Invoke(column, Nothing, memberName, arguments, Nothing, Nothing, ManifestKeyHolder.GetInt(295704) <> 0, ManifestKeyHolder.GetInt(295708) <> 0)
+                LateComplexSetter.Invoke(column, Nothing, memberName, arguments, Nothing, Nothing, ManifestKeyHolder.GetInt(295704) <> 0, ManifestKeyHolder.GetInt(295708) <> 0)
                 columnIndex = columnIndex + ManifestKeyHolder.GetInt(295712)
             Loop While columnIndex <= ManifestKeyHolder.GetInt(295716)
 
@@ -232,14 +232,14 @@ Partial Public Class frm_FixedAssetsExcel2
             Dim headerFont As OWC11.Font = FontAccessor.GetFont(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(Excel_AI), ManifestDataHolder.GetString2(43747), ManifestDataHolder.GetString2(43752)))
             styleValue = ManifestDataHolder.GetString2(43772)
             FontApplier.Apply(headerFont, styleValue)
-            FontStyleSetter.SetSize(FontAccessor.GetFont(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(Excel_AI), ManifestDataHolder.GetString2(43747), ManifestDataHolder.GetString2(43752))), ManifestKeyHolder.GetConstant(295720))
+            RangeFontSizeSetter.SetSize(FontAccessor.GetFont(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(Excel_AI), ManifestDataHolder.GetString2(43747), ManifestDataHolder.GetString2(43752))), ManifestKeyHolder.GetConstant(295720))
             FontColorSetter.SetColor(FontAccessor.GetFont(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(Excel_AI), ManifestDataHolder.GetString2(43747), ManifestDataHolder.GetString2(43752))), ManifestDataHolder.GetString2(25327))
             RowHeightSetter.SetHeight(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(Excel_AI), ManifestDataHolder.GetString2(43747), ManifestDataHolder.GetString2(43752)), ManifestKeyHolder.GetConstant(295728))
             Dim headerBorders As OWC11.Borders = BordersProvider.GetBorders(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(Excel_AI), ManifestDataHolder.GetString2(43747), ManifestDataHolder.GetString2(43752)))
             ' Border colour comes from three RGB components, while the fill and font colours
             ' are given as text values.
             styleValue = ColorFactory4.FromRgb(ManifestKeyHolder.GetInt(295736), ManifestKeyHolder.GetInt(295740), ManifestKeyHolder.GetInt(295744))
-            BorderStyleSetter2.SetColor(headerBorders, styleValue)
+            BorderColorSetter.SetColor(headerBorders, styleValue)
             VerticalAlignSetter.SetAlignment(AlignmentProvider.GetTarget(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(Excel_AI), ManifestDataHolder.GetString2(43747), ManifestDataHolder.GetString2(43752))), CType(ManifestKeyHolder.GetInt(295748), OWC11.XlVAlign))
             ' The gridline, header and freeze settings apply to the window of Excel_AI's
             ' worksheet, not to a cell range.
@@ -314,7 +314,7 @@ Partial Public Class frm_FixedAssetsExcel2
             RangeWriter.SetCellValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(44542), IndexFormatter.ToText(ManifestKeyHolder.GetInt(295860))), System.Reflection.Missing.Value), System.Reflection.Missing.Value, ManifestDataHolder.GetString2(43836))
             ' Wrap is turned on for a cell in the same column as the heading written just
             ' above it.
-            RangeWrapAction.SetWrap(ComObjectReleaser.Resolve(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(44542), IndexFormatter.ToText(ManifestKeyHolder.GetInt(295864))), System.Reflection.Missing.Value)), ManifestKeyHolder.GetInt(295868) <> 0)
+            RangeWrapAction.SetWrap(ComObjectPassThrough.Resolve(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(44542), IndexFormatter.ToText(ManifestKeyHolder.GetInt(295864))), System.Reflection.Missing.Value)), ManifestKeyHolder.GetInt(295868) <> 0)
             RangeWriter.SetCellValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(44545), IndexFormatter.ToText(ManifestKeyHolder.GetInt(295872))), System.Reflection.Missing.Value), System.Reflection.Missing.Value, ManifestDataHolder.GetString2(419686))
             RangeWriter.SetCellValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(44548), IndexFormatter.ToText(ManifestKeyHolder.GetInt(295876))), System.Reflection.Missing.Value), System.Reflection.Missing.Value, ManifestDataHolder.GetString2(39722))
             RangeWriter.SetCellValue(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(44551), IndexFormatter.ToText(ManifestKeyHolder.GetInt(295880))), System.Reflection.Missing.Value), System.Reflection.Missing.Value, ManifestDataHolder.GetString2(419711))
@@ -327,12 +327,12 @@ Partial Public Class frm_FixedAssetsExcel2
             Dim headerFont As OWC11.Font = FontAccessor.GetFont(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), ManifestDataHolder.GetString2(43747), ManifestDataHolder.GetString2(1696)))
             styleValue = ManifestDataHolder.GetString2(43772)
             FontApplier.Apply(headerFont, styleValue)
-            FontStyleSetter.SetSize(FontAccessor.GetFont(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), ManifestDataHolder.GetString2(43747), ManifestDataHolder.GetString2(1696))), ManifestKeyHolder.GetConstant(295884))
+            RangeFontSizeSetter.SetSize(FontAccessor.GetFont(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), ManifestDataHolder.GetString2(43747), ManifestDataHolder.GetString2(1696))), ManifestKeyHolder.GetConstant(295884))
             FontColorSetter.SetColor(FontAccessor.GetFont(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), ManifestDataHolder.GetString2(43747), ManifestDataHolder.GetString2(1696))), ManifestDataHolder.GetString2(25327))
             RowHeightSetter.SetHeight(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), ManifestDataHolder.GetString2(43747), ManifestDataHolder.GetString2(1696)), ManifestKeyHolder.GetConstant(295892))
             Dim headerBorders As OWC11.Borders = BordersProvider.GetBorders(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), ManifestDataHolder.GetString2(43747), ManifestDataHolder.GetString2(1696)))
             styleValue = ColorFactory4.FromRgb(ManifestKeyHolder.GetInt(295900), ManifestKeyHolder.GetInt(295904), ManifestKeyHolder.GetInt(295908))
-            BorderStyleSetter2.SetColor(headerBorders, styleValue)
+            BorderColorSetter.SetColor(headerBorders, styleValue)
             ' Unlike Excel_AI, this sheet gets no column loop and no gridline, header or
             ' freeze-pane settings.
             VerticalAlignSetter.SetAlignment(AlignmentProvider.GetTarget(RangeAccessor.GetRange(SheetAccessor.GetWorksheet(ExcelObj), ManifestDataHolder.GetString2(43747), ManifestDataHolder.GetString2(1696))), CType(ManifestKeyHolder.GetInt(295912), OWC11.XlVAlign))

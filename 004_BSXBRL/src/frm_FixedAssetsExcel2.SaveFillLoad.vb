@@ -120,7 +120,7 @@ Partial Public Class frm_FixedAssetsExcel2
                                 updateQuery = ArrayJoiner.JoinValues(rowQueryParts)
                             End If
 
-                            If Not BoolConverter2.ToBoolean(BoolConverter.Combine(Coalesce.Compare(remoteObject.ExecuteNonQueryNew(AppSettings.Connection, updateQuery, AppSettings.ConnectionStatus, Nothing), ManifestKeyHolder.GetInt(301388), ManifestKeyHolder.GetInt(301392) <> 0), App.StringComparer.CompareString(StringConverter2.AsString(AppSettings.ConnectionStatus), "", ManifestKeyHolder.GetInt(301396) <> 0) = ManifestKeyHolder.GetInt(301400))) Then
+                            If Not BoolConverter2.ToBoolean(BoolConverter.Combine(OperatorEqualityComparer.Compare(remoteObject.ExecuteNonQueryNew(AppSettings.Connection, updateQuery, AppSettings.ConnectionStatus, Nothing), ManifestKeyHolder.GetInt(301388), ManifestKeyHolder.GetInt(301392) <> 0), App.StringComparer.CompareString(StringConverter2.AsString(AppSettings.ConnectionStatus), "", ManifestKeyHolder.GetInt(301396) <> 0) = ManifestKeyHolder.GetInt(301400))) Then
                                 Dim saveResult As DialogResult = MessageDisplayer.Show(AppSettings.ConnectionStatus)
                             End If
                         Catch rowError As Exception
@@ -142,7 +142,7 @@ Partial Public Class frm_FixedAssetsExcel2
 
                 StartRow = StartRow + ManifestKeyHolder.GetInt(301436)
                 query = FilterBuilder2.BuildFilter(ManifestDataHolder.GetString2(48987), ReportType, ManifestDataHolder.GetString2(422125), IndexFormatter.ToText(companyType))
-                If Not BoolConverter2.ToBoolean(BoolConverter.Combine(Coalesce.Compare(remoteObject.ExecuteNonQueryNew(AppSettings.Connection, query, AppSettings.ConnectionStatus, Nothing), ManifestKeyHolder.GetInt(301440), ManifestKeyHolder.GetInt(301444) <> 0), App.StringComparer.CompareString(StringConverter2.AsString(AppSettings.ConnectionStatus), "", ManifestKeyHolder.GetInt(301448) <> 0) = ManifestKeyHolder.GetInt(301452))) Then
+                If Not BoolConverter2.ToBoolean(BoolConverter.Combine(OperatorEqualityComparer.Compare(remoteObject.ExecuteNonQueryNew(AppSettings.Connection, query, AppSettings.ConnectionStatus, Nothing), ManifestKeyHolder.GetInt(301440), ManifestKeyHolder.GetInt(301444) <> 0), App.StringComparer.CompareString(StringConverter2.AsString(AppSettings.ConnectionStatus), "", ManifestKeyHolder.GetInt(301448) <> 0) = ManifestKeyHolder.GetInt(301452))) Then
                     Dim resetResult As DialogResult = MessageDisplayer.Show(AppSettings.ConnectionStatus)
                 End If
                 SaveAssetRows(remoteObject)
@@ -275,11 +275,11 @@ Partial Public Class frm_FixedAssetsExcel2
             End If
 
             If ExportMode = ManifestKeyHolder.GetInt(301580) Or ExportMode = ManifestKeyHolder.GetInt(301584) Then
-                NumberFormatSetter.Apply(ControlHandleGetter.GetCells(SheetAccessor.GetWorksheet(ExcelObj)), ManifestDataHolder.GetString2(58269))
-                NumberFormatSetter.Apply(ControlHandleGetter.GetCells(SheetAccessor.GetWorksheet(AxSpreadsheet1)), ManifestDataHolder.GetString2(58269))
+                NumberFormatSetter.Apply(SheetCellsGetter.GetCells(SheetAccessor.GetWorksheet(ExcelObj)), ManifestDataHolder.GetString2(58269))
+                NumberFormatSetter.Apply(SheetCellsGetter.GetCells(SheetAccessor.GetWorksheet(AxSpreadsheet1)), ManifestDataHolder.GetString2(58269))
             Else
-                NumberFormatSetter.Apply(ControlHandleGetter.GetCells(SheetAccessor.GetWorksheet(ExcelObj)), ManifestDataHolder.GetString2(58274))
-                NumberFormatSetter.Apply(ControlHandleGetter.GetCells(SheetAccessor.GetWorksheet(AxSpreadsheet1)), ManifestDataHolder.GetString2(58274))
+                NumberFormatSetter.Apply(SheetCellsGetter.GetCells(SheetAccessor.GetWorksheet(ExcelObj)), ManifestDataHolder.GetString2(58274))
+                NumberFormatSetter.Apply(SheetCellsGetter.GetCells(SheetAccessor.GetWorksheet(AxSpreadsheet1)), ManifestDataHolder.GetString2(58274))
             End If
 
             If _activeDataSet IsNot Nothing Then

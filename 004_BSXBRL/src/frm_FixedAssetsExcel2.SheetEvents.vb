@@ -8,35 +8,35 @@ Partial Public Class frm_FixedAssetsExcel2
         ' VB's And and Or always evaluate both sides, so each comparison here calls GetActiveCell
         ' again. The assistant panel is shown only when the active row matches and the checkbox is
         ' ticked.
-        If CellTypeResolver.GetRow(ActiveRangeGetter.GetActiveCell(ExcelObj)) = ManifestKeyHolder.GetInt(302244) And CheckBoxStateReader.IsChecked(AiCheckBox) Then
+        If RangeColumnInfoReader.GetRow(ActiveRangeGetter.GetActiveCell(ExcelObj)) = ManifestKeyHolder.GetInt(302244) And CheckBoxStateReader.IsChecked(AiCheckBox) Then
             VisibilitySetter.SetVisible(AiGroupBox, ManifestKeyHolder.GetInt(302248) <> 0)
             LocationSetter.SetLocation(AiGroupBox, New Point(ManifestKeyHolder.GetInt(302252), ManifestKeyHolder.GetInt(302256)))
-            ExcelCleanup.Refresh(ExcelObj)
+            ControlRepaintHelper.Refresh(ExcelObj)
             ControlRefresher2.Refresh(AiGroupBox)
         End If
         ' Four rows and one column take this branch, and every other cell takes the Else branch,
         ' so each selection change touches the protection flag. Here the flag is set only while
         ' protection is not enabled, but the message and the log entry follow on every such
         ' selection.
-        If CellTypeResolver.GetRow(ActiveRangeGetter.GetActiveCell(ExcelObj)) = ManifestKeyHolder.GetInt(302260) Or CellTypeResolver.GetRow(ActiveRangeGetter.GetActiveCell(ExcelObj)) = ManifestKeyHolder.GetInt(302264) Or CellTypeResolver.GetRow(ActiveRangeGetter.GetActiveCell(ExcelObj)) = ManifestKeyHolder.GetInt(302268) Or CellTypeResolver.GetRow(ActiveRangeGetter.GetActiveCell(ExcelObj)) = ManifestKeyHolder.GetInt(302272) Or CellTypeReader.GetColumn(ActiveRangeGetter.GetActiveCell(ExcelObj)) = ManifestKeyHolder.GetInt(302276) Then
+        If RangeColumnInfoReader.GetRow(ActiveRangeGetter.GetActiveCell(ExcelObj)) = ManifestKeyHolder.GetInt(302260) Or RangeColumnInfoReader.GetRow(ActiveRangeGetter.GetActiveCell(ExcelObj)) = ManifestKeyHolder.GetInt(302264) Or RangeColumnInfoReader.GetRow(ActiveRangeGetter.GetActiveCell(ExcelObj)) = ManifestKeyHolder.GetInt(302268) Or RangeColumnInfoReader.GetRow(ActiveRangeGetter.GetActiveCell(ExcelObj)) = ManifestKeyHolder.GetInt(302272) Or RangeRowInfoReader.GetColumn(ActiveRangeGetter.GetActiveCell(ExcelObj)) = ManifestKeyHolder.GetInt(302276) Then
             If Not EnabledFlagReader.IsEnabled(ComObjectAccess.GetSheet(SheetAccessor.GetWorksheet(ExcelObj))) Then
-                Handler.SetSheetFlag(ComObjectAccess.GetSheet(SheetAccessor.GetWorksheet(ExcelObj)), ManifestKeyHolder.GetInt(302280) <> 0)
+                SheetProtectionToggler.SetSheetFlag(ComObjectAccess.GetSheet(SheetAccessor.GetWorksheet(ExcelObj)), ManifestKeyHolder.GetInt(302280) <> 0)
             End If
-            MessageDisplay.Sleep(ManifestKeyHolder.GetInt(302284))
+            ThreadSleepHelper.Sleep(ManifestKeyHolder.GetInt(302284))
             App.EventLog.Write(ManifestDataHolder.GetString2(58770))
         Else
-            Handler.SetSheetFlag(ComObjectAccess.GetSheet(SheetAccessor.GetWorksheet(ExcelObj)), ManifestKeyHolder.GetInt(302288) <> 0)
+            SheetProtectionToggler.SetSheetFlag(ComObjectAccess.GetSheet(SheetAccessor.GetWorksheet(ExcelObj)), ManifestKeyHolder.GetInt(302288) <> 0)
         End If
         ' For these five rows the headers are rewritten and the handler returns, so the import
         ' check below never runs for them.
-        If CellTypeResolver.GetRow(ActiveRangeGetter.GetActiveCell(ExcelObj)) = ManifestKeyHolder.GetInt(302292) Or CellTypeResolver.GetRow(ActiveRangeGetter.GetActiveCell(ExcelObj)) = ManifestKeyHolder.GetInt(302296) Or CellTypeResolver.GetRow(ActiveRangeGetter.GetActiveCell(ExcelObj)) = ManifestKeyHolder.GetInt(302300) Or CellTypeResolver.GetRow(ActiveRangeGetter.GetActiveCell(ExcelObj)) = ManifestKeyHolder.GetInt(302304) Or CellTypeResolver.GetRow(ActiveRangeGetter.GetActiveCell(ExcelObj)) = ManifestKeyHolder.GetInt(302308) Then
+        If RangeColumnInfoReader.GetRow(ActiveRangeGetter.GetActiveCell(ExcelObj)) = ManifestKeyHolder.GetInt(302292) Or RangeColumnInfoReader.GetRow(ActiveRangeGetter.GetActiveCell(ExcelObj)) = ManifestKeyHolder.GetInt(302296) Or RangeColumnInfoReader.GetRow(ActiveRangeGetter.GetActiveCell(ExcelObj)) = ManifestKeyHolder.GetInt(302300) Or RangeColumnInfoReader.GetRow(ActiveRangeGetter.GetActiveCell(ExcelObj)) = ManifestKeyHolder.GetInt(302304) Or RangeColumnInfoReader.GetRow(ActiveRangeGetter.GetActiveCell(ExcelObj)) = ManifestKeyHolder.GetInt(302308) Then
             WriteHeaders(ManifestKeyHolder.GetInt(302312))
             Return
         End If
         ' If(...,1,0) turns the column test into 1 or 0 before it is compared with a
         ' ManifestKeyHolder value. Whether a matching or a non-matching column starts the import
         ' depends on that value.
-        If CellTypeResolver.GetRow(ActiveRangeGetter.GetActiveCell(ExcelObj)) = ManifestKeyHolder.GetInt(302316) And If(CellTypeReader.GetColumn(ActiveRangeGetter.GetActiveCell(ExcelObj)) = ManifestKeyHolder.GetInt(302320), 1, 0) = ManifestKeyHolder.GetInt(302324) Then
+        If RangeColumnInfoReader.GetRow(ActiveRangeGetter.GetActiveCell(ExcelObj)) = ManifestKeyHolder.GetInt(302316) And If(RangeRowInfoReader.GetColumn(ActiveRangeGetter.GetActiveCell(ExcelObj)) = ManifestKeyHolder.GetInt(302320), 1, 0) = ManifestKeyHolder.GetInt(302324) Then
             ImportAssetRows()
         End If
     End Sub
@@ -46,7 +46,7 @@ Partial Public Class frm_FixedAssetsExcel2
             ' Protection is switched only while it is enabled, and only before any cell is
             ' written. Nothing in this method switches it back, on success or on failure.
             If EnabledFlagReader.IsEnabled(ComObjectAccess.GetSheet(SheetAccessor.GetWorksheet(ExcelObj))) Then
-                Handler.SetSheetFlag(ComObjectAccess.GetSheet(SheetAccessor.GetWorksheet(ExcelObj)), ManifestKeyHolder.GetInt(302328) <> 0)
+                SheetProtectionToggler.SetSheetFlag(ComObjectAccess.GetSheet(SheetAccessor.GetWorksheet(ExcelObj)), ManifestKeyHolder.GetInt(302328) <> 0)
             End If
             Dim row As Integer = ManifestKeyHolder.GetInt(302332)
             ' Do...Loop While tests at the bottom, so the body runs once for the starting row even
@@ -71,7 +71,7 @@ Partial Public Class frm_FixedAssetsExcel2
                             ' lookup below.
                             column = DirectCast(ValueTypeChanger.ChangeType(ValueUnwrapper.GetObject(args(ManifestKeyHolder.GetInt(302372))), TypeResolver.ResolveType(GetType(Integer).TypeHandle)), Integer)
                         End If
-                        Dim headerEmpty As Boolean = NullChecker.AreEqual(MemberInvoker2.InvokeSheetMember(headerCell, Nothing, ManifestDataHolder.GetString2(33016), New Object(ManifestKeyHolder.GetInt(302376) - 1) {}, Nothing, Nothing, Nothing), Nothing, ManifestKeyHolder.GetInt(302380) <> 0)
+                        Dim headerEmpty As Boolean = ConditionalEqualityChecker.AreEqual(MemberInvoker2.InvokeSheetMember(headerCell, Nothing, ManifestDataHolder.GetString2(33016), New Object(ManifestKeyHolder.GetInt(302376) - 1) {}, Nothing, Nothing, Nothing), Nothing, ManifestKeyHolder.GetInt(302380) <> 0)
                         Dim rowItem As Object = ComInvoker.GetItem(WorksheetRangeReader.GetCells(SheetAccessor.GetWorksheet(ExcelObj)), row, ValueUnwrapper.GetObject(System.Reflection.Missing.Value))
                         Dim rowMember As String = ManifestDataHolder.GetString2(49567)
                         args = New Object(ManifestKeyHolder.GetInt(302384) - 1) {}
@@ -112,7 +112,7 @@ Partial Public Class frm_FixedAssetsExcel2
                                 Dim clearProperty As String = ManifestDataHolder.GetString2(33016)
                                 Dim clearArgs As Object() = New Object(ManifestKeyHolder.GetInt(302484) - 1) {}
                                 clearArgs(ManifestKeyHolder.GetInt(302488)) = ""
-                                ComMethodInvoker.SetMember(clearCell, Nothing, clearProperty, clearArgs, Nothing, Nothing, ManifestKeyHolder.GetInt(302492) <> 0, ManifestKeyHolder.GetInt(302496) <> 0)
+                                LateComplexSetter.SetMember(clearCell, Nothing, clearProperty, clearArgs, Nothing, Nothing, ManifestKeyHolder.GetInt(302492) <> 0, ManifestKeyHolder.GetInt(302496) <> 0)
                             Else
                                 Dim amount As Double
                                 ' ExportMode chooses between two format strings. Apart from that,
@@ -132,7 +132,7 @@ Partial Public Class frm_FixedAssetsExcel2
                                     Dim formatProperty As String = ManifestDataHolder.GetString2(58794)
                                     Dim formatArgs As Object() = New Object(ManifestKeyHolder.GetInt(302536) - 1) {}
                                     formatArgs(ManifestKeyHolder.GetInt(302540)) = ManifestDataHolder.GetString2(58269)
-                                    ComMethodInvoker.SetMember(formatCell, Nothing, formatProperty, formatArgs, Nothing, Nothing, ManifestKeyHolder.GetInt(302544) <> 0, ManifestKeyHolder.GetInt(302548) <> 0)
+                                    LateComplexSetter.SetMember(formatCell, Nothing, formatProperty, formatArgs, Nothing, Nothing, ManifestKeyHolder.GetInt(302544) <> 0, ManifestKeyHolder.GetInt(302548) <> 0)
                                     Dim valueItem As Object = ComInvoker.GetItem(WorksheetRangeReader.GetCells(SheetAccessor.GetWorksheet(ExcelObj)), row, ValueUnwrapper.GetObject(System.Reflection.Missing.Value))
                                     Dim valueMember As String = ManifestDataHolder.GetString2(49567)
                                     args = New Object(ManifestKeyHolder.GetInt(302552) - 1) {}
@@ -165,7 +165,7 @@ Partial Public Class frm_FixedAssetsExcel2
                                     ' number format just above, so the stored text and the cell's
                                     ' format agree.
                                     valueArgs(valueIndex) = NumberFormatter.Format(amount, ManifestDataHolder.GetString2(58269))
-                                    ComMethodInvoker.SetMember(valueCell, Nothing, valueProperty, valueArgs, Nothing, Nothing, ManifestKeyHolder.GetInt(302620) <> 0, ManifestKeyHolder.GetInt(302624) <> 0)
+                                    LateComplexSetter.SetMember(valueCell, Nothing, valueProperty, valueArgs, Nothing, Nothing, ManifestKeyHolder.GetInt(302620) <> 0, ManifestKeyHolder.GetInt(302624) <> 0)
                                 Else
                                     Dim formatItem As Object = ComInvoker.GetItem(WorksheetRangeReader.GetCells(SheetAccessor.GetWorksheet(ExcelObj)), row, ValueUnwrapper.GetObject(System.Reflection.Missing.Value))
                                     Dim formatMember As String = ManifestDataHolder.GetString2(49567)
@@ -180,7 +180,7 @@ Partial Public Class frm_FixedAssetsExcel2
                                     Dim formatProperty As String = ManifestDataHolder.GetString2(58794)
                                     Dim formatArgs As Object() = New Object(ManifestKeyHolder.GetInt(302656) - 1) {}
                                     formatArgs(ManifestKeyHolder.GetInt(302660)) = ManifestDataHolder.GetString2(58274)
-                                    ComMethodInvoker.SetMember(formatCell, Nothing, formatProperty, formatArgs, Nothing, Nothing, ManifestKeyHolder.GetInt(302664) <> 0, ManifestKeyHolder.GetInt(302668) <> 0)
+                                    LateComplexSetter.SetMember(formatCell, Nothing, formatProperty, formatArgs, Nothing, Nothing, ManifestKeyHolder.GetInt(302664) <> 0, ManifestKeyHolder.GetInt(302668) <> 0)
                                     Dim valueItem As Object = ComInvoker.GetItem(WorksheetRangeReader.GetCells(SheetAccessor.GetWorksheet(ExcelObj)), row, ValueUnwrapper.GetObject(System.Reflection.Missing.Value))
                                     Dim valueMember As String = ManifestDataHolder.GetString2(49567)
                                     args = New Object(ManifestKeyHolder.GetInt(302672) - 1) {}
@@ -208,7 +208,7 @@ Partial Public Class frm_FixedAssetsExcel2
                                     ' This is the format string set on the cell just above, so
                                     ' text and number format stay in step in this branch too.
                                     valueArgs(valueIndex) = NumberFormatter.Format(amount, ManifestDataHolder.GetString2(58274))
-                                    ComMethodInvoker.SetMember(valueCell, Nothing, valueProperty, valueArgs, Nothing, Nothing, ManifestKeyHolder.GetInt(302740) <> 0, ManifestKeyHolder.GetInt(302744) <> 0)
+                                    LateComplexSetter.SetMember(valueCell, Nothing, valueProperty, valueArgs, Nothing, Nothing, ManifestKeyHolder.GetInt(302740) <> 0, ManifestKeyHolder.GetInt(302744) <> 0)
                                 End If
                             End If
                         End If
@@ -228,7 +228,7 @@ Partial Public Class frm_FixedAssetsExcel2
     Private Sub HandleCommandExecute(sender As System.Object, e As AxOWC11.ISpreadsheetEventSink_CommandExecuteEvent) Handles ExcelObj.CommandExecute
         ' Only the one command equal to this value triggers the clearing and the reprocessing.
         ' Every other command passes through untouched.
-        If NullChecker.AreEqual(e.command, ManifestKeyHolder.GetInt(302764), ManifestKeyHolder.GetInt(302768) <> 0) Then
+        If ConditionalEqualityChecker.AreEqual(e.command, ManifestKeyHolder.GetInt(302764), ManifestKeyHolder.GetInt(302768) <> 0) Then
             ' With the checkbox clear, cells in one column are emptied row by row. This stops at
             ' the first row whose cell in the other column is empty, or at the upper bound,
             ' whichever comes first.
@@ -262,7 +262,7 @@ Partial Public Class frm_FixedAssetsExcel2
         Try
             ' Both bounds are exclusive. Only rows strictly between the two values have their
             ' entry adjusted.
-            If CellTypeResolver.GetRow(ActiveRangeGetter.GetActiveCell(ExcelObj)) > ManifestKeyHolder.GetInt(302792) And CellTypeResolver.GetRow(ActiveRangeGetter.GetActiveCell(ExcelObj)) < ManifestKeyHolder.GetInt(302796) Then
+            If RangeColumnInfoReader.GetRow(ActiveRangeGetter.GetActiveCell(ExcelObj)) > ManifestKeyHolder.GetInt(302792) And RangeColumnInfoReader.GetRow(ActiveRangeGetter.GetActiveCell(ExcelObj)) < ManifestKeyHolder.GetInt(302796) Then
                 Dim adjusted As Double
                 ' Both ExportMode branches run the same steps. e.finalValue is the value the
                 ' spreadsheet will commit, so setting it stores the adjusted number instead of the
@@ -281,7 +281,7 @@ Partial Public Class frm_FixedAssetsExcel2
             End If
             ' As in the selection handler, the column test becomes 1 or 0 and is compared with a
             ' ManifestKeyHolder value.
-            If CellTypeResolver.GetRow(ActiveRangeGetter.GetActiveCell(ExcelObj)) = ManifestKeyHolder.GetInt(302812) And If(CellTypeReader.GetColumn(ActiveRangeGetter.GetActiveCell(ExcelObj)) = ManifestKeyHolder.GetInt(302816), 1, 0) = ManifestKeyHolder.GetInt(302820) Then
+            If RangeColumnInfoReader.GetRow(ActiveRangeGetter.GetActiveCell(ExcelObj)) = ManifestKeyHolder.GetInt(302812) And If(RangeRowInfoReader.GetColumn(ActiveRangeGetter.GetActiveCell(ExcelObj)) = ManifestKeyHolder.GetInt(302816), 1, 0) = ManifestKeyHolder.GetInt(302820) Then
                 Dim activeCell As OWC11.Range = ActiveRangeGetter.GetActiveCell(ExcelObj)
                 Dim rowNumber As Integer
                 Dim missing1 As Object = ValueUnwrapper.GetObject(System.Reflection.Missing.Value)
@@ -333,7 +333,7 @@ Partial Public Class frm_FixedAssetsExcel2
     Private Sub HandleKeyDown(sender As System.Object, e As AxOWC11.ISpreadsheetEventSink_KeyDownEvent) Handles ExcelObj.KeyDown
         ' One key pressed on one row skips the whole handler, including the protection step at the
         ' end.
-        If Not (CellTypeResolver.GetRow(ActiveRangeGetter.GetActiveCell(ExcelObj)) = ManifestKeyHolder.GetInt(302888) And e.keyCode = ManifestKeyHolder.GetInt(302892)) Then
+        If Not (RangeColumnInfoReader.GetRow(ActiveRangeGetter.GetActiveCell(ExcelObj)) = ManifestKeyHolder.GetInt(302888) And e.keyCode = ManifestKeyHolder.GetInt(302892)) Then
             Try
                 ' Any of these six key codes refreshes labels and headers before the active cell
                 ' is checked.
@@ -343,14 +343,14 @@ Partial Public Class frm_FixedAssetsExcel2
                     ' Only cells inside the row band, right of the column bound and not empty are
                     ' rewritten. The value is adjusted from what the cell already holds, so
                     ' pressing such a key again adjusts the stored result once more.
-                    If CellTypeResolver.GetRow(ActiveRangeGetter.GetActiveCell(ExcelObj)) > ManifestKeyHolder.GetInt(302928) And CellTypeResolver.GetRow(ActiveRangeGetter.GetActiveCell(ExcelObj)) < ManifestKeyHolder.GetInt(302932) And CellTypeReader.GetColumn(ActiveRangeGetter.GetActiveCell(ExcelObj)) > ManifestKeyHolder.GetInt(302936) And App.StringComparer.CompareString(StringConverter2.AsString(SessionState.Clean(ValueUnwrapper.GetObject(RangeValueReader.GetValue(ActiveRangeGetter.GetActiveCell(ExcelObj), ValueUnwrapper.GetObject(System.Reflection.Missing.Value))))), "", ManifestKeyHolder.GetInt(302940) <> 0) <> ManifestKeyHolder.GetInt(302944) Then
+                    If RangeColumnInfoReader.GetRow(ActiveRangeGetter.GetActiveCell(ExcelObj)) > ManifestKeyHolder.GetInt(302928) And RangeColumnInfoReader.GetRow(ActiveRangeGetter.GetActiveCell(ExcelObj)) < ManifestKeyHolder.GetInt(302932) And RangeRowInfoReader.GetColumn(ActiveRangeGetter.GetActiveCell(ExcelObj)) > ManifestKeyHolder.GetInt(302936) And App.StringComparer.CompareString(StringConverter2.AsString(SessionState.Clean(ValueUnwrapper.GetObject(RangeValueReader.GetValue(ActiveRangeGetter.GetActiveCell(ExcelObj), ValueUnwrapper.GetObject(System.Reflection.Missing.Value))))), "", ManifestKeyHolder.GetInt(302940) <> 0) <> ManifestKeyHolder.GetInt(302944) Then
                         RangeWriter.SetCellValue(ActiveRangeGetter.GetActiveCell(ExcelObj), ValueUnwrapper.GetObject(System.Reflection.Missing.Value), ComputeAdjustedValue(StringConverter.ToText(RangeValueReader.GetValue(ActiveRangeGetter.GetActiveCell(ExcelObj), ValueUnwrapper.GetObject(System.Reflection.Missing.Value)))))
                     End If
                 End If
                 ' This key on either of two rows sets the protection flag without first checking
                 ' its current state, unlike the selection handler.
-                If e.keyCode = ManifestKeyHolder.GetInt(302948) And (CellTypeResolver.GetRow(ActiveRangeGetter.GetActiveCell(ExcelObj)) = ManifestKeyHolder.GetInt(302952) Or CellTypeResolver.GetRow(ActiveRangeGetter.GetActiveCell(ExcelObj)) = ManifestKeyHolder.GetInt(302956)) Then
-                    Handler.SetSheetFlag(ComObjectAccess.GetSheet(SheetAccessor.GetWorksheet(ExcelObj)), ManifestKeyHolder.GetInt(302960) <> 0)
+                If e.keyCode = ManifestKeyHolder.GetInt(302948) And (RangeColumnInfoReader.GetRow(ActiveRangeGetter.GetActiveCell(ExcelObj)) = ManifestKeyHolder.GetInt(302952) Or RangeColumnInfoReader.GetRow(ActiveRangeGetter.GetActiveCell(ExcelObj)) = ManifestKeyHolder.GetInt(302956)) Then
+                    SheetProtectionToggler.SetSheetFlag(ComObjectAccess.GetSheet(SheetAccessor.GetWorksheet(ExcelObj)), ManifestKeyHolder.GetInt(302960) <> 0)
                 End If
             Catch ex As Exception
                 ErrorLogger.LogException(ex)

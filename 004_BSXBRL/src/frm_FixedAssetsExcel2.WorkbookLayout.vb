@@ -42,10 +42,10 @@ Partial Public Class frm_FixedAssetsExcel2
             ' This inner Try keeps a failure in font setup from skipping the width, option and
             ' layout steps that follow.
             Try
-                FontStyleSetter.Apply(ControlHandleGetter.GetCells(ExcelObj.ActiveSheet).Font, GetConstant(296048))
-                FontColorSetter.Apply(ControlHandleGetter.GetCells(ExcelObj.ActiveSheet).Font, GetString2(69202))
-                FontStyleSetter.Apply(ControlHandleGetter.GetCells(AxSpreadsheet1.ActiveSheet).Font, GetConstant(296056))
-                FontColorSetter.Apply(ControlHandleGetter.GetCells(AxSpreadsheet1.ActiveSheet).Font, GetString2(69202))
+                RangeFontSizeSetter.Apply(SheetCellsGetter.GetCells(ExcelObj.ActiveSheet).Font, GetConstant(296048))
+                FontColorSetter.Apply(SheetCellsGetter.GetCells(ExcelObj.ActiveSheet).Font, GetString2(69202))
+                RangeFontSizeSetter.Apply(SheetCellsGetter.GetCells(AxSpreadsheet1.ActiveSheet).Font, GetConstant(296056))
+                FontColorSetter.Apply(SheetCellsGetter.GetCells(AxSpreadsheet1.ActiveSheet).Font, GetString2(69202))
             Catch ex As Exception
             End Try
 
@@ -61,7 +61,7 @@ Partial Public Class frm_FixedAssetsExcel2
                 CallByName(WorksheetRangeReader.GetItems(AxSpreadsheet1.ActiveSheet)(index), GetString2(43724), CallType.Let, GetConstant(296168) * ScaleFactor)
             Next
 
-            ComReleaser.SelectRange(ExcelObj.ActiveSheet.Range(GetString2(43747)))
+            ComRangeSelector.SelectRange(ExcelObj.ActiveSheet.Range(GetString2(43747)))
             GridlinesToggle.SetValue(ComObjectAccess.GetSheet(ExcelObj.ActiveSheet), GetInt(296192) <> 0)
             HeadersToggle.SetValue(ComObjectAccess.GetSheet(ExcelObj.ActiveSheet), GetInt(296196) <> 0)
             FreezePaneToggle.SetValue(ComObjectAccess.GetSheet(ExcelObj.ActiveSheet), GetInt(296200) <> 0)
@@ -109,17 +109,17 @@ Partial Public Class frm_FixedAssetsExcel2
 
         AppSettings.WaitForm = New frm_wait
         AppSettings.WaitForm.Show()
-        ApplicationExiter.Run()
+        PendingEventsProcessor.Run()
         ' The flag is only set on sheets whose options report as set, so sheets without them are
         ' left alone.
         If EnabledFlagReader.IsSet(ComObjectAccess.GetSheet(ExcelObj.ActiveSheet)) Then
-            Handler.SetSheetFlag(ComObjectAccess.GetSheet(ExcelObj.ActiveSheet), GetInt(296356) <> 0)
+            SheetProtectionToggler.SetSheetFlag(ComObjectAccess.GetSheet(ExcelObj.ActiveSheet), GetInt(296356) <> 0)
         End If
         If EnabledFlagReader.IsSet(ComObjectAccess.GetSheet(Excel_AI.ActiveSheet)) Then
-            Handler.SetSheetFlag(ComObjectAccess.GetSheet(Excel_AI.ActiveSheet), GetInt(296360) <> 0)
+            SheetProtectionToggler.SetSheetFlag(ComObjectAccess.GetSheet(Excel_AI.ActiveSheet), GetInt(296360) <> 0)
         End If
         If EnabledFlagReader.IsSet(ComObjectAccess.GetSheet(AxSpreadsheet1.ActiveSheet)) Then
-            Handler.SetSheetFlag(ComObjectAccess.GetSheet(AxSpreadsheet1.ActiveSheet), GetInt(296364) <> 0)
+            SheetProtectionToggler.SetSheetFlag(ComObjectAccess.GetSheet(AxSpreadsheet1.ActiveSheet), GetInt(296364) <> 0)
         End If
 
         ' If validation fails, the wait form is closed before returning. ResultList stays as it

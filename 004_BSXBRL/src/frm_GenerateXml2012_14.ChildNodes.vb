@@ -71,13 +71,13 @@ Partial Public Class frm_GenerateXml2012_14
                             ' Every member is attached under tn itself. It receives tn's cell
                             ' value, a fixed value, the incoming level and the element name from
                             ' row, so member nodes become siblings of any other children of tn.
-                            BuildTaxonomyNodes(tn, memberId, ts, AppHelpers.SessionState.Clean(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.MethodInvoker.InvokeGet(AppHelpers.NodeAccessor.GetCells(tn), levelArgs, Nothing))), AppHelpers.EnumLookup.GetInt(587048), level, "", AppHelpers.StringConverter.ToText(AppHelpers.RowFieldReader.GetColumnValue(row, AppHelpers.ManifestDataHolder.GetString2(21130))))
+                            BuildTaxonomyNodes(tn, memberId, ts, AppHelpers.SessionState.Clean(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.LateIndexReader.InvokeGet(AppHelpers.NodeAccessor.GetCells(tn), levelArgs, Nothing))), AppHelpers.EnumLookup.GetInt(587048), level, "", AppHelpers.StringConverter.ToText(AppHelpers.RowFieldReader.GetColumnValue(row, AppHelpers.ManifestDataHolder.GetString2(21130))))
                         Next
 
                         ' This runs after each axis, so with several axes it is applied to tn's
                         ' children once per axis.
                         If tn.HasChildren Then
-                            AppHelpers.NodeExpander.AddNode(AppHelpers.DefaultCellStyleReader.GetDefaultCellStyle(tn), AppHelpers.NodeStyleColorProvider.CreateDefault())
+                            AppHelpers.ChildNodeAdder.AddNode(AppHelpers.DefaultCellStyleReader.GetDefaultCellStyle(tn), AppHelpers.NodeStyleColorProvider.CreateDefault())
                         End If
                     Next
                     ' Leaves the outer Try. No element rows are added for this row, and _isLoading
@@ -104,7 +104,7 @@ Partial Public Class frm_GenerateXml2012_14
                             ' The node just added is fetched back by counting from the end of
                             ' tn.Nodes. Nothing may add to tn.Nodes between the Add and this read.
                             Dim childNode As AdvancedDataGridView.TreeGridNode = tn.Nodes(tn.Nodes.Count - AppHelpers.EnumLookup.GetInt(587080))
-                            AppHelpers.NodeStyler.SetTag(childNode, AppHelpers.ListFactory.CreateStyle())
+                            AppHelpers.NodeTagSetter.SetTag(childNode, AppHelpers.ListFactory.CreateStyle())
                             ' This is set from _rowCounter before the increment further down, so
                             ' it is computed from the count as it stood before this member was
                             ' recorded.
@@ -319,7 +319,7 @@ Partial Public Class frm_GenerateXml2012_14
                             ' the field is read and normalised three times. All three must give
                             ' the expected result for the call below to run.
                             If (If(AppHelpers.StringMatcher.Contains(AppHelpers.TextNormalizer.Normalize(AppHelpers.StringConverter2.AsString(AppHelpers.SessionState.Clean(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(memberRow, AppHelpers.ManifestDataHolder.GetString2(79519)))))), AppHelpers.ManifestDataHolder.GetString2(129509)), 1, 0) = AppHelpers.EnumLookup.GetInt(587628)) And (If(AppHelpers.StringMatcher.Contains(AppHelpers.TextNormalizer.Normalize(AppHelpers.StringConverter2.AsString(AppHelpers.SessionState.Clean(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(memberRow, AppHelpers.ManifestDataHolder.GetString2(79519)))))), AppHelpers.ManifestDataHolder.GetString2(158472)), 1, 0) = AppHelpers.EnumLookup.GetInt(587632)) And (If(AppHelpers.StringMatcher.Contains(AppHelpers.TextNormalizer.Normalize(AppHelpers.StringConverter2.AsString(AppHelpers.SessionState.Clean(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(memberRow, AppHelpers.ManifestDataHolder.GetString2(79519)))))), AppHelpers.ManifestDataHolder.GetString2(158501)), 1, 0) = AppHelpers.EnumLookup.GetInt(587636)) Then
-                                AppHelpers.NodeExpander.AddNode(AppHelpers.DefaultCellStyleReader.GetDefaultCellStyle(childNode), AppHelpers.NodeStyleColorProvider.CreateDefault())
+                                AppHelpers.ChildNodeAdder.AddNode(AppHelpers.DefaultCellStyleReader.GetDefaultCellStyle(childNode), AppHelpers.NodeStyleColorProvider.CreateDefault())
                             End If
 
                             Dim isHidden As Boolean = AppHelpers.StringMatcher.Contains(AppHelpers.TextNormalizer.Normalize(AppHelpers.KeyConverter.ToKey(AppHelpers.CellValueReader.GetCellValue(AppHelpers.CellCollectionAccessor.GetCell(childNode.Cells, AppHelpers.EnumLookup.GetInt(587640))))), AppHelpers.TextNormalizer.NormalizeKey(AppHelpers.ManifestDataHolder.GetString2(368631)))
@@ -329,10 +329,10 @@ Partial Public Class frm_GenerateXml2012_14
                             ' Only the first node seen for a given cell value is recorded in
                             ' _levelLookup. Later nodes with the same value keep pointing at the
                             ' first node's index path.
-                            If AppHelpers.HashLookup.GetValue(_levelLookup, AppHelpers.KeyConverter.ToKey(AppHelpers.MethodInvoker.InvokeGet(AppHelpers.NodeAccessor.GetCells(childNode), callArgs, Nothing))) Is Nothing Then
+                            If AppHelpers.HashLookup.GetValue(_levelLookup, AppHelpers.KeyConverter.ToKey(AppHelpers.LateIndexReader.InvokeGet(AppHelpers.NodeAccessor.GetCells(childNode), callArgs, Nothing))) Is Nothing Then
                                 callArgs = New Object(AppHelpers.EnumLookup.GetInt(587656) - 1) {}
                                 callArgs(AppHelpers.EnumLookup.GetInt(587660)) = AppHelpers.EnumLookup.GetInt(587664)
-                                AppHelpers.HashAdder.AddEntry(_levelLookup, AppHelpers.KeyConverter.ToKey(AppHelpers.MethodInvoker.InvokeGet(AppHelpers.NodeAccessor.GetCells(childNode), callArgs, Nothing)), tgv_Taxonomy.FullIndexPath(childNode))
+                                AppHelpers.HashAdder.AddEntry(_levelLookup, AppHelpers.KeyConverter.ToKey(AppHelpers.LateIndexReader.InvokeGet(AppHelpers.NodeAccessor.GetCells(childNode), callArgs, Nothing)), tgv_Taxonomy.FullIndexPath(childNode))
                             End If
 
                             ' The first node for a member key stores its index path. A repeated
@@ -355,10 +355,10 @@ Partial Public Class frm_GenerateXml2012_14
                                 callArgs(AppHelpers.EnumLookup.GetInt(587680)) = AppHelpers.EnumLookup.GetInt(587684)
                                 ' Only the row picked by index from the matches is shown, and any
                                 ' further matches are ignored.
-                                If AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.GetTables(ModelDataSet), AppHelpers.ManifestDataHolder.GetString2(19827)), AppHelpers.FilterBuilder2.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(12716), AppHelpers.SessionState.ToStr(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.MethodInvoker.InvokeGet(AppHelpers.NodeAccessor.GetCells(childNode), callArgs, Nothing))), AppHelpers.ManifestDataHolder.GetString2(21329), AppHelpers.AppSettings.Original)).Length > AppHelpers.EnumLookup.GetInt(587688) Then
+                                If AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.GetTables(ModelDataSet), AppHelpers.ManifestDataHolder.GetString2(19827)), AppHelpers.FilterBuilder2.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(12716), AppHelpers.SessionState.ToStr(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.LateIndexReader.InvokeGet(AppHelpers.NodeAccessor.GetCells(childNode), callArgs, Nothing))), AppHelpers.ManifestDataHolder.GetString2(21329), AppHelpers.AppSettings.Original)).Length > AppHelpers.EnumLookup.GetInt(587688) Then
                                     callArgs = New Object(AppHelpers.EnumLookup.GetInt(587692) - 1) {}
                                     callArgs(AppHelpers.EnumLookup.GetInt(587696)) = AppHelpers.EnumLookup.GetInt(587700)
-                                    Dim prevRow As DataRow = AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.GetTables(ModelDataSet), AppHelpers.ManifestDataHolder.GetString2(19827)), AppHelpers.FilterBuilder2.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(12716), AppHelpers.SessionState.ToStr(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.MethodInvoker.InvokeGet(AppHelpers.NodeAccessor.GetCells(childNode), callArgs, Nothing))), AppHelpers.ManifestDataHolder.GetString2(21329), AppHelpers.AppSettings.Original))(AppHelpers.EnumLookup.GetInt(587704))
+                                    Dim prevRow As DataRow = AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.GetTables(ModelDataSet), AppHelpers.ManifestDataHolder.GetString2(19827)), AppHelpers.FilterBuilder2.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(12716), AppHelpers.SessionState.ToStr(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.LateIndexReader.InvokeGet(AppHelpers.NodeAccessor.GetCells(childNode), callArgs, Nothing))), AppHelpers.ManifestDataHolder.GetString2(21329), AppHelpers.AppSettings.Original))(AppHelpers.EnumLookup.GetInt(587704))
                                     AppHelpers.CellWriter.SetValue(AppHelpers.CellCollectionAccessor.GetCell(childNode.Cells, AppHelpers.EnumLookup.GetInt(587708)), AppHelpers.StringConverter2.AsString(AppHelpers.SessionState.Clean(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(prevRow, AppHelpers.ManifestDataHolder.GetString2(19943))))))
                                 End If
                             Catch ex As Exception
@@ -368,10 +368,10 @@ Partial Public Class frm_GenerateXml2012_14
                                 AppHelpers.CellWriter.SetValue(AppHelpers.CellCollectionAccessor.GetCell(childNode.Cells, AppHelpers.EnumLookup.GetInt(587712)), "")
                                 callArgs = New Object(AppHelpers.EnumLookup.GetInt(587716) - 1) {}
                                 callArgs(AppHelpers.EnumLookup.GetInt(587720)) = AppHelpers.EnumLookup.GetInt(587724)
-                                If AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.GetTables(ModelDataSet), AppHelpers.ManifestDataHolder.GetString2(19827)), AppHelpers.FilterBuilder2.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(12716), AppHelpers.SessionState.ToStr(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.MethodInvoker.InvokeGet(AppHelpers.NodeAccessor.GetCells(childNode), callArgs, Nothing))), AppHelpers.ManifestDataHolder.GetString2(21329), AppHelpers.AppSettings.Current)).Length > AppHelpers.EnumLookup.GetInt(587728) Then
+                                If AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.GetTables(ModelDataSet), AppHelpers.ManifestDataHolder.GetString2(19827)), AppHelpers.FilterBuilder2.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(12716), AppHelpers.SessionState.ToStr(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.LateIndexReader.InvokeGet(AppHelpers.NodeAccessor.GetCells(childNode), callArgs, Nothing))), AppHelpers.ManifestDataHolder.GetString2(21329), AppHelpers.AppSettings.Current)).Length > AppHelpers.EnumLookup.GetInt(587728) Then
                                     callArgs = New Object(AppHelpers.EnumLookup.GetInt(587732) - 1) {}
                                     callArgs(AppHelpers.EnumLookup.GetInt(587736)) = AppHelpers.EnumLookup.GetInt(587740)
-                                    Dim currRow As DataRow = AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.GetTables(ModelDataSet), AppHelpers.ManifestDataHolder.GetString2(19827)), AppHelpers.FilterBuilder2.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(12716), AppHelpers.SessionState.ToStr(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.MethodInvoker.InvokeGet(AppHelpers.NodeAccessor.GetCells(childNode), callArgs, Nothing))), AppHelpers.ManifestDataHolder.GetString2(21329), AppHelpers.AppSettings.Current))(AppHelpers.EnumLookup.GetInt(587744))
+                                    Dim currRow As DataRow = AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.GetTables(ModelDataSet), AppHelpers.ManifestDataHolder.GetString2(19827)), AppHelpers.FilterBuilder2.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(12716), AppHelpers.SessionState.ToStr(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.LateIndexReader.InvokeGet(AppHelpers.NodeAccessor.GetCells(childNode), callArgs, Nothing))), AppHelpers.ManifestDataHolder.GetString2(21329), AppHelpers.AppSettings.Current))(AppHelpers.EnumLookup.GetInt(587744))
                                     AppHelpers.CellWriter.SetValue(AppHelpers.CellCollectionAccessor.GetCell(childNode.Cells, AppHelpers.EnumLookup.GetInt(587748)), AppHelpers.StringConverter2.AsString(AppHelpers.SessionState.Clean(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(currRow, AppHelpers.ManifestDataHolder.GetString2(19943))))))
                                 End If
                             Catch ex As Exception
@@ -386,7 +386,7 @@ Partial Public Class frm_GenerateXml2012_14
                             ' have no Try of their own, unlike the two lookups above. An exception
                             ' here leaves through the outer Catch and stops the whole method, not
                             ' just this member.
-                            For Each valueRow As DataRow In AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.GetTables(ModelDataSet), AppHelpers.ManifestDataHolder.GetString2(12130)), AppHelpers.FilterBuilder2.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(12716), AppHelpers.SessionState.ToStr(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.MethodInvoker.InvokeGet(AppHelpers.NodeAccessor.GetCells(childNode), callArgs, Nothing))), AppHelpers.ManifestDataHolder.GetString2(21329), AppHelpers.AppSettings.Original))
+                            For Each valueRow As DataRow In AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.GetTables(ModelDataSet), AppHelpers.ManifestDataHolder.GetString2(12130)), AppHelpers.FilterBuilder2.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(12716), AppHelpers.SessionState.ToStr(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.LateIndexReader.InvokeGet(AppHelpers.NodeAccessor.GetCells(childNode), callArgs, Nothing))), AppHelpers.ManifestDataHolder.GetString2(21329), AppHelpers.AppSettings.Original))
                                 AppHelpers.CellWriter.SetValue(AppHelpers.CellCollectionAccessor.GetCell(childNode.Cells, AppHelpers.EnumLookup.GetInt(587768)), AppHelpers.DoubleConverter.ToDouble(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.CellValueReader.GetCellValue(AppHelpers.CellCollectionAccessor.GetCell(childNode.Cells, AppHelpers.EnumLookup.GetInt(587772))))) + AppHelpers.DoubleConverter.ToDouble(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(valueRow, AppHelpers.ManifestDataHolder.GetString2(21383)))))
                             Next
 
@@ -394,7 +394,7 @@ Partial Public Class frm_GenerateXml2012_14
                             callArgs(AppHelpers.EnumLookup.GetInt(587784)) = AppHelpers.EnumLookup.GetInt(587788)
                             ' Same accumulation for the current period, with the same
                             ' starting-value rule.
-                            For Each valueRow As DataRow In AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.GetTables(ModelDataSet), AppHelpers.ManifestDataHolder.GetString2(12130)), AppHelpers.FilterBuilder2.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(12716), AppHelpers.SessionState.ToStr(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.MethodInvoker.InvokeGet(AppHelpers.NodeAccessor.GetCells(childNode), callArgs, Nothing))), AppHelpers.ManifestDataHolder.GetString2(21329), AppHelpers.AppSettings.Current))
+                            For Each valueRow As DataRow In AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.GetTables(ModelDataSet), AppHelpers.ManifestDataHolder.GetString2(12130)), AppHelpers.FilterBuilder2.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(12716), AppHelpers.SessionState.ToStr(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.LateIndexReader.InvokeGet(AppHelpers.NodeAccessor.GetCells(childNode), callArgs, Nothing))), AppHelpers.ManifestDataHolder.GetString2(21329), AppHelpers.AppSettings.Current))
                                 AppHelpers.CellWriter.SetValue(AppHelpers.CellCollectionAccessor.GetCell(childNode.Cells, AppHelpers.EnumLookup.GetInt(587796)), AppHelpers.DoubleConverter.ToDouble(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.CellValueReader.GetCellValue(AppHelpers.CellCollectionAccessor.GetCell(childNode.Cells, AppHelpers.EnumLookup.GetInt(587800))))) + AppHelpers.DoubleConverter.ToDouble(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(valueRow, AppHelpers.ManifestDataHolder.GetString2(21383)))))
                             Next
 
@@ -412,14 +412,14 @@ Partial Public Class frm_GenerateXml2012_14
                             callArgs(AppHelpers.EnumLookup.GetInt(587832)) = AppHelpers.EnumLookup.GetInt(587836)
                             ' Taken from the parent node's cells, that is tn, not from the member
                             ' itself.
-                            newRowValues(AppHelpers.EnumLookup.GetInt(587824)) = AppHelpers.MethodInvoker.InvokeGet(AppHelpers.NodeAccessor.GetCells(childNode.Parent), callArgs, Nothing)
+                            newRowValues(AppHelpers.EnumLookup.GetInt(587824)) = AppHelpers.LateIndexReader.InvokeGet(AppHelpers.NodeAccessor.GetCells(childNode.Parent), callArgs, Nothing)
                             newRowValues(AppHelpers.EnumLookup.GetInt(587840)) = AppHelpers.DoubleConverter.ToDouble(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(memberRow, AppHelpers.ManifestDataHolder.GetString2(128536))))
                             newRowValues(AppHelpers.EnumLookup.GetInt(587844)) = AppHelpers.RowFieldReader.GetColumnValue(memberRow, AppHelpers.ManifestDataHolder.GetString2(21130))
                             newRowValues(AppHelpers.EnumLookup.GetInt(587848)) = AppHelpers.CellValueReader.GetCellValue(AppHelpers.CellCollectionAccessor.GetCell(tn.Cells, AppHelpers.EnumLookup.GetInt(587852)))
                             newRowValues(AppHelpers.EnumLookup.GetInt(587856)) = AppHelpers.RowFieldReader.GetColumnValue(memberRow, AppHelpers.ManifestDataHolder.GetString2(28060))
                             callArgs = New Object(AppHelpers.EnumLookup.GetInt(587864) - 1) {}
                             callArgs(AppHelpers.EnumLookup.GetInt(587868)) = AppHelpers.EnumLookup.GetInt(587872)
-                            newRowValues(AppHelpers.EnumLookup.GetInt(587860)) = AppHelpers.MethodInvoker.InvokeGet(AppHelpers.NodeAccessor.GetCells(childNode), callArgs, Nothing)
+                            newRowValues(AppHelpers.EnumLookup.GetInt(587860)) = AppHelpers.LateIndexReader.InvokeGet(AppHelpers.NodeAccessor.GetCells(childNode), callArgs, Nothing)
                             ' Dimension members leave two slots blank and then store the element
                             ' name from row and the formatted mode cell. This layout differs from
                             ' the one used for element rows below.
@@ -433,14 +433,14 @@ Partial Public Class frm_GenerateXml2012_14
                             ' children are built, so a parent always precedes its children in
                             ' dt_taxonomy.
                             AppHelpers.RowAdder.AddRow(AppHelpers.RowCollectionProvider.GetRows(dt_taxonomy), newRowValues)
-                            AppHelpers.TableRefresher.AcceptChanges(dt_taxonomy)
+                            AppHelpers.TableChangesAccepter.AcceptChanges(dt_taxonomy)
 
                             ' Recurses with the member key and the table row's level.
                             ' BuildTaxonomyTree receives the counter value after this member was
                             ' recorded.
                             BuildTaxonomyTree(childNode, AppHelpers.IntConverter.ToInteger(AppHelpers.RowFieldReader.GetColumnValue(memberRow, AppHelpers.ManifestDataHolder.GetString2(26016))), ts, AppHelpers.IntConverter.ToInteger(AppHelpers.RowFieldReader.GetColumnValue(tableRow, AppHelpers.ManifestDataHolder.GetString2(128536))), _rowCounter, "", AppHelpers.StringConverter.ToText(AppHelpers.RowFieldReader.GetColumnValue(row, AppHelpers.ManifestDataHolder.GetString2(21130))))
                             If childNode.HasChildren Then
-                                AppHelpers.NodeExpander.AddNode(AppHelpers.DefaultCellStyleReader.GetDefaultCellStyle(childNode), AppHelpers.NodeStyleColorProvider.CreateDefault())
+                                AppHelpers.ChildNodeAdder.AddNode(AppHelpers.DefaultCellStyleReader.GetDefaultCellStyle(childNode), AppHelpers.NodeStyleColorProvider.CreateDefault())
                             End If
                         Next
                     Next
@@ -476,7 +476,7 @@ Partial Public Class frm_GenerateXml2012_14
                         nodeText = AppHelpers.StringConverter2.AsString(AppHelpers.StringSlicer.Substring(nodeText, AppHelpers.IndexFinder.IndexOf(nodeText, AppHelpers.ManifestDataHolder.GetString2(26361)) + AppHelpers.EnumLookup.GetInt(587952)))
                     End If
                     AppHelpers.CellWriter.SetValue(AppHelpers.CellCollectionAccessor.GetCell(newNode.Cells, AppHelpers.EnumLookup.GetInt(587956)), nodeText)
-                    AppHelpers.NodeStyler.SetTag(newNode, AppHelpers.ListFactory.CreateStyle())
+                    AppHelpers.NodeTagSetter.SetTag(newNode, AppHelpers.ListFactory.CreateStyle())
                     ' Computed from _rowCounter before this row's increment, as for dimension
                     ' members.
                     AppHelpers.CellSetter.SetCellValue(AppHelpers.CellCollectionAccessor.GetCell(newNode.Cells, AppHelpers.EnumLookup.GetInt(587960)), _rowCounter + AppHelpers.EnumLookup.GetInt(587964))
@@ -654,10 +654,10 @@ Partial Public Class frm_GenerateXml2012_14
                         callArgs = New Object(AppHelpers.EnumLookup.GetInt(588452) - 1) {}
                         callArgs(AppHelpers.EnumLookup.GetInt(588456)) = AppHelpers.EnumLookup.GetInt(588460)
                         ' First node per cell value wins, as for dimension members.
-                        If AppHelpers.HashLookup.GetValue(_levelLookup, AppHelpers.KeyConverter.ToKey(AppHelpers.MethodInvoker.InvokeGet(AppHelpers.NodeAccessor.GetCells(newNode), callArgs, Nothing))) Is Nothing Then
+                        If AppHelpers.HashLookup.GetValue(_levelLookup, AppHelpers.KeyConverter.ToKey(AppHelpers.LateIndexReader.InvokeGet(AppHelpers.NodeAccessor.GetCells(newNode), callArgs, Nothing))) Is Nothing Then
                             callArgs = New Object(AppHelpers.EnumLookup.GetInt(588464) - 1) {}
                             callArgs(AppHelpers.EnumLookup.GetInt(588468)) = AppHelpers.EnumLookup.GetInt(588472)
-                            AppHelpers.HashAdder.AddEntry(_levelLookup, AppHelpers.KeyConverter.ToKey(AppHelpers.MethodInvoker.InvokeGet(AppHelpers.NodeAccessor.GetCells(newNode), callArgs, Nothing)), tgv_Taxonomy.FullIndexPath(newNode))
+                            AppHelpers.HashAdder.AddEntry(_levelLookup, AppHelpers.KeyConverter.ToKey(AppHelpers.LateIndexReader.InvokeGet(AppHelpers.NodeAccessor.GetCells(newNode), callArgs, Nothing)), tgv_Taxonomy.FullIndexPath(newNode))
                         End If
 
                         ' The first path per member key is stored, and each later repeat is
@@ -722,10 +722,10 @@ Partial Public Class frm_GenerateXml2012_14
                                 AppHelpers.CellWriter.SetValue(AppHelpers.CellCollectionAccessor.GetCell(newNode.Cells, AppHelpers.EnumLookup.GetInt(588588)), "")
                                 callArgs = New Object(AppHelpers.EnumLookup.GetInt(588592) - 1) {}
                                 callArgs(AppHelpers.EnumLookup.GetInt(588596)) = AppHelpers.EnumLookup.GetInt(588600)
-                                If AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.GetTables(ModelDataSet), AppHelpers.ManifestDataHolder.GetString2(19827)), AppHelpers.FilterBuilder2.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(12716), AppHelpers.SessionState.ToStr(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.MethodInvoker.InvokeGet(AppHelpers.NodeAccessor.GetCells(newNode), callArgs, Nothing))), AppHelpers.ManifestDataHolder.GetString2(21329), AppHelpers.AppSettings.Original)).Length > AppHelpers.EnumLookup.GetInt(588604) Then
+                                If AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.GetTables(ModelDataSet), AppHelpers.ManifestDataHolder.GetString2(19827)), AppHelpers.FilterBuilder2.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(12716), AppHelpers.SessionState.ToStr(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.LateIndexReader.InvokeGet(AppHelpers.NodeAccessor.GetCells(newNode), callArgs, Nothing))), AppHelpers.ManifestDataHolder.GetString2(21329), AppHelpers.AppSettings.Original)).Length > AppHelpers.EnumLookup.GetInt(588604) Then
                                     callArgs = New Object(AppHelpers.EnumLookup.GetInt(588608) - 1) {}
                                     callArgs(AppHelpers.EnumLookup.GetInt(588612)) = AppHelpers.EnumLookup.GetInt(588616)
-                                    Dim prevRow As DataRow = AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.GetTables(ModelDataSet), AppHelpers.ManifestDataHolder.GetString2(19827)), AppHelpers.FilterBuilder2.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(12716), AppHelpers.SessionState.ToStr(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.MethodInvoker.InvokeGet(AppHelpers.NodeAccessor.GetCells(newNode), callArgs, Nothing))), AppHelpers.ManifestDataHolder.GetString2(21329), AppHelpers.AppSettings.Original))(AppHelpers.EnumLookup.GetInt(588620))
+                                    Dim prevRow As DataRow = AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.GetTables(ModelDataSet), AppHelpers.ManifestDataHolder.GetString2(19827)), AppHelpers.FilterBuilder2.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(12716), AppHelpers.SessionState.ToStr(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.LateIndexReader.InvokeGet(AppHelpers.NodeAccessor.GetCells(newNode), callArgs, Nothing))), AppHelpers.ManifestDataHolder.GetString2(21329), AppHelpers.AppSettings.Original))(AppHelpers.EnumLookup.GetInt(588620))
                                     AppHelpers.CellWriter.SetValue(AppHelpers.CellCollectionAccessor.GetCell(newNode.Cells, AppHelpers.EnumLookup.GetInt(588624)), AppHelpers.StringConverter2.AsString(AppHelpers.SessionState.Clean(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(prevRow, AppHelpers.ManifestDataHolder.GetString2(19943))))))
                                 End If
                             Catch ex As Exception
@@ -735,18 +735,18 @@ Partial Public Class frm_GenerateXml2012_14
                                 AppHelpers.CellWriter.SetValue(AppHelpers.CellCollectionAccessor.GetCell(newNode.Cells, AppHelpers.EnumLookup.GetInt(588628)), "")
                                 callArgs = New Object(AppHelpers.EnumLookup.GetInt(588632) - 1) {}
                                 callArgs(AppHelpers.EnumLookup.GetInt(588636)) = AppHelpers.EnumLookup.GetInt(588640)
-                                If AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.GetTables(ModelDataSet), AppHelpers.ManifestDataHolder.GetString2(19827)), AppHelpers.FilterBuilder2.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(12716), AppHelpers.SessionState.ToStr(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.MethodInvoker.InvokeGet(AppHelpers.NodeAccessor.GetCells(newNode), callArgs, Nothing))), AppHelpers.ManifestDataHolder.GetString2(21329), AppHelpers.AppSettings.Current)).Length > AppHelpers.EnumLookup.GetInt(588644) Then
+                                If AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.GetTables(ModelDataSet), AppHelpers.ManifestDataHolder.GetString2(19827)), AppHelpers.FilterBuilder2.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(12716), AppHelpers.SessionState.ToStr(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.LateIndexReader.InvokeGet(AppHelpers.NodeAccessor.GetCells(newNode), callArgs, Nothing))), AppHelpers.ManifestDataHolder.GetString2(21329), AppHelpers.AppSettings.Current)).Length > AppHelpers.EnumLookup.GetInt(588644) Then
                                     callArgs = New Object(AppHelpers.EnumLookup.GetInt(588648) - 1) {}
                                     callArgs(AppHelpers.EnumLookup.GetInt(588652)) = AppHelpers.EnumLookup.GetInt(588656)
-                                    Dim currRow As DataRow = AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.GetTables(ModelDataSet), AppHelpers.ManifestDataHolder.GetString2(19827)), AppHelpers.FilterBuilder2.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(12716), AppHelpers.SessionState.ToStr(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.MethodInvoker.InvokeGet(AppHelpers.NodeAccessor.GetCells(newNode), callArgs, Nothing))), AppHelpers.ManifestDataHolder.GetString2(21329), AppHelpers.AppSettings.Current))(AppHelpers.EnumLookup.GetInt(588660))
+                                    Dim currRow As DataRow = AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.GetTables(ModelDataSet), AppHelpers.ManifestDataHolder.GetString2(19827)), AppHelpers.FilterBuilder2.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(12716), AppHelpers.SessionState.ToStr(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.LateIndexReader.InvokeGet(AppHelpers.NodeAccessor.GetCells(newNode), callArgs, Nothing))), AppHelpers.ManifestDataHolder.GetString2(21329), AppHelpers.AppSettings.Current))(AppHelpers.EnumLookup.GetInt(588660))
                                     AppHelpers.CellWriter.SetValue(AppHelpers.CellCollectionAccessor.GetCell(newNode.Cells, AppHelpers.EnumLookup.GetInt(588664)), AppHelpers.StringConverter2.AsString(AppHelpers.SessionState.Clean(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(currRow, AppHelpers.ManifestDataHolder.GetString2(19943))))))
                                 End If
                             Catch ex As Exception
                             End Try
 
-                            AppHelpers.NodeExpander.AddNode(AppHelpers.DefaultCellStyleReader.GetDefaultCellStyle(newNode), AppHelpers.NodeStyleColorProvider.CreateDefault())
+                            AppHelpers.ChildNodeAdder.AddNode(AppHelpers.DefaultCellStyleReader.GetDefaultCellStyle(newNode), AppHelpers.NodeStyleColorProvider.CreateDefault())
                         Else
-                            AppHelpers.NodeExpander.AddNode(AppHelpers.DefaultCellStyleReader.GetDefaultCellStyle(newNode), AppHelpers.ForeColorProvider.GetColor())
+                            AppHelpers.ChildNodeAdder.AddNode(AppHelpers.DefaultCellStyleReader.GetDefaultCellStyle(newNode), AppHelpers.ForeColorProvider.GetColor())
                         End If
 
                         ' Accumulates onto the cell's existing content, as for dimension members.
@@ -754,13 +754,13 @@ Partial Public Class frm_GenerateXml2012_14
                         ' this node's setup.
                         callArgs = New Object(AppHelpers.EnumLookup.GetInt(588668) - 1) {}
                         callArgs(AppHelpers.EnumLookup.GetInt(588672)) = AppHelpers.EnumLookup.GetInt(588676)
-                        For Each valueRow As DataRow In AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.GetTables(ModelDataSet), AppHelpers.ManifestDataHolder.GetString2(12130)), AppHelpers.FilterBuilder2.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(12716), AppHelpers.SessionState.ToStr(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.MethodInvoker.InvokeGet(AppHelpers.NodeAccessor.GetCells(newNode), callArgs, Nothing))), AppHelpers.ManifestDataHolder.GetString2(21329), AppHelpers.AppSettings.Original))
+                        For Each valueRow As DataRow In AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.GetTables(ModelDataSet), AppHelpers.ManifestDataHolder.GetString2(12130)), AppHelpers.FilterBuilder2.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(12716), AppHelpers.SessionState.ToStr(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.LateIndexReader.InvokeGet(AppHelpers.NodeAccessor.GetCells(newNode), callArgs, Nothing))), AppHelpers.ManifestDataHolder.GetString2(21329), AppHelpers.AppSettings.Original))
                             AppHelpers.CellWriter.SetValue(AppHelpers.CellCollectionAccessor.GetCell(newNode.Cells, AppHelpers.EnumLookup.GetInt(588684)), AppHelpers.DoubleConverter.ToDouble(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.CellValueReader.GetCellValue(AppHelpers.CellCollectionAccessor.GetCell(newNode.Cells, AppHelpers.EnumLookup.GetInt(588688))))) + AppHelpers.DoubleConverter.ToDouble(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(valueRow, AppHelpers.ManifestDataHolder.GetString2(21383)))))
                         Next
 
                         callArgs = New Object(AppHelpers.EnumLookup.GetInt(588696) - 1) {}
                         callArgs(AppHelpers.EnumLookup.GetInt(588700)) = AppHelpers.EnumLookup.GetInt(588704)
-                        For Each valueRow As DataRow In AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.GetTables(ModelDataSet), AppHelpers.ManifestDataHolder.GetString2(12130)), AppHelpers.FilterBuilder2.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(12716), AppHelpers.SessionState.ToStr(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.MethodInvoker.InvokeGet(AppHelpers.NodeAccessor.GetCells(newNode), callArgs, Nothing))), AppHelpers.ManifestDataHolder.GetString2(21329), AppHelpers.AppSettings.Current))
+                        For Each valueRow As DataRow In AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.GetTables(ModelDataSet), AppHelpers.ManifestDataHolder.GetString2(12130)), AppHelpers.FilterBuilder2.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(12716), AppHelpers.SessionState.ToStr(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.LateIndexReader.InvokeGet(AppHelpers.NodeAccessor.GetCells(newNode), callArgs, Nothing))), AppHelpers.ManifestDataHolder.GetString2(21329), AppHelpers.AppSettings.Current))
                             AppHelpers.CellWriter.SetValue(AppHelpers.CellCollectionAccessor.GetCell(newNode.Cells, AppHelpers.EnumLookup.GetInt(588712)), AppHelpers.DoubleConverter.ToDouble(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.CellValueReader.GetCellValue(AppHelpers.CellCollectionAccessor.GetCell(newNode.Cells, AppHelpers.EnumLookup.GetInt(588716))))) + AppHelpers.DoubleConverter.ToDouble(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(valueRow, AppHelpers.ManifestDataHolder.GetString2(21383)))))
                         Next
                     Catch ex As Exception
@@ -776,14 +776,14 @@ Partial Public Class frm_GenerateXml2012_14
                     newRowValues(AppHelpers.EnumLookup.GetInt(588736)) = AppHelpers.DoubleConverter.ToDouble(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(sourceRow, AppHelpers.ManifestDataHolder.GetString2(26016))))
                     callArgs = New Object(AppHelpers.EnumLookup.GetInt(588744) - 1) {}
                     callArgs(AppHelpers.EnumLookup.GetInt(588748)) = AppHelpers.EnumLookup.GetInt(588752)
-                    newRowValues(AppHelpers.EnumLookup.GetInt(588740)) = AppHelpers.MethodInvoker.InvokeGet(AppHelpers.NodeAccessor.GetCells(newNode.Parent), callArgs, Nothing)
+                    newRowValues(AppHelpers.EnumLookup.GetInt(588740)) = AppHelpers.LateIndexReader.InvokeGet(AppHelpers.NodeAccessor.GetCells(newNode.Parent), callArgs, Nothing)
                     newRowValues(AppHelpers.EnumLookup.GetInt(588756)) = AppHelpers.DoubleConverter.ToDouble(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(sourceRow, AppHelpers.ManifestDataHolder.GetString2(128536))))
                     newRowValues(AppHelpers.EnumLookup.GetInt(588760)) = AppHelpers.RowFieldReader.GetColumnValue(sourceRow, AppHelpers.ManifestDataHolder.GetString2(21130))
                     newRowValues(AppHelpers.EnumLookup.GetInt(588764)) = AppHelpers.CellValueReader.GetCellValue(AppHelpers.CellCollectionAccessor.GetCell(tn.Cells, AppHelpers.EnumLookup.GetInt(588768)))
                     newRowValues(AppHelpers.EnumLookup.GetInt(588772)) = AppHelpers.RowFieldReader.GetColumnValue(sourceRow, AppHelpers.ManifestDataHolder.GetString2(28060))
                     callArgs = New Object(AppHelpers.EnumLookup.GetInt(588780) - 1) {}
                     callArgs(AppHelpers.EnumLookup.GetInt(588784)) = AppHelpers.EnumLookup.GetInt(588788)
-                    newRowValues(AppHelpers.EnumLookup.GetInt(588776)) = AppHelpers.MethodInvoker.InvokeGet(AppHelpers.NodeAccessor.GetCells(newNode), callArgs, Nothing)
+                    newRowValues(AppHelpers.EnumLookup.GetInt(588776)) = AppHelpers.LateIndexReader.InvokeGet(AppHelpers.NodeAccessor.GetCells(newNode), callArgs, Nothing)
                     newRowValues(AppHelpers.EnumLookup.GetInt(588792)) = ""
                     newRowValues(AppHelpers.EnumLookup.GetInt(588796)) = ""
                     ' Element rows leave three slots blank and put a fixed value in the next one.
@@ -795,7 +795,7 @@ Partial Public Class frm_GenerateXml2012_14
                     AppHelpers.RowAdder.AddRow(AppHelpers.RowCollectionProvider.GetRows(dt_taxonomy), newRowValues)
                     ' Saved before the recursion, so the parent's row precedes its children's
                     ' rows.
-                    AppHelpers.TableRefresher.AcceptChanges(dt_taxonomy)
+                    AppHelpers.TableChangesAccepter.AcceptChanges(dt_taxonomy)
 
                     ' level receives _rowCounter, the number just given to this node. A cycle in
                     ' the parent links of ts would recurse without end, and the resulting stack
@@ -803,7 +803,7 @@ Partial Public Class frm_GenerateXml2012_14
                     LoadTaxonomyTree(sourceRow, newNode, ts, "", _rowCounter)
                     ' Checked after the recursion, so it sees the children that call added.
                     If newNode.HasChildren Then
-                        AppHelpers.NodeExpander.AddNode(AppHelpers.DefaultCellStyleReader.GetDefaultCellStyle(newNode), AppHelpers.NodeStyleColorProvider.CreateDefault())
+                        AppHelpers.ChildNodeAdder.AddNode(AppHelpers.DefaultCellStyleReader.GetDefaultCellStyle(newNode), AppHelpers.NodeStyleColorProvider.CreateDefault())
                     End If
                 Catch ex As Exception
                 End Try

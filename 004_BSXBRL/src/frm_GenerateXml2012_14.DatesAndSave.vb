@@ -134,7 +134,7 @@ Partial Public Class frm_GenerateXml2012_14
         Dim nodeCells As Object = App.NodeAccessor.GetCells(node)
         Dim args(App.ManifestKeyHolder.GetInt(593048) - 1) As Object
         args(App.ManifestKeyHolder.GetInt(593052)) = App.ManifestKeyHolder.GetInt(593056)
-        If App.NullChecker.IsEqual(App.MethodInvoker.InvokeGet(nodeCells, args, Nothing), contextName, App.ManifestKeyHolder.GetInt(593060) <> 0) Then
+        If App.ConditionalEqualityChecker.IsEqual(App.LateIndexReader.InvokeGet(nodeCells, args, Nothing), contextName, App.ManifestKeyHolder.GetInt(593060) <> 0) Then
             Return node
         Else
             Return Nothing
@@ -149,7 +149,7 @@ Partial Public Class frm_GenerateXml2012_14
     Private Function BuildNodePath(ByVal node As AdvancedDataGridView.TreeGridNode) As String
         Dim path As String = ""
         Do
-            If App.NullChecker.IsEqual(App.CellValueReader.GetCellValue(App.CellCollectionAccessor.GetCell(node.Cells, App.ManifestKeyHolder.GetInt(593064))), App.ManifestDataHolder.GetString2(76340), App.ManifestKeyHolder.GetInt(593068) <> 0) Then
+            If App.ConditionalEqualityChecker.IsEqual(App.CellValueReader.GetCellValue(App.CellCollectionAccessor.GetCell(node.Cells, App.ManifestKeyHolder.GetInt(593064))), App.ManifestDataHolder.GetString2(76340), App.ManifestKeyHolder.GetInt(593068) <> 0) Then
                 Exit Do
             End If
             Dim table As DataTable = App.TableLookup.GetTable(App.DataSetAccessor.GetTables(ModelDataSet), App.ManifestDataHolder.GetString2(26277))
@@ -159,7 +159,7 @@ Partial Public Class frm_GenerateXml2012_14
             args(App.ManifestKeyHolder.GetInt(593076)) = App.ManifestKeyHolder.GetInt(593080)
             ' A node adds its cell value to the path only when its parent's key has at least one
             ' row in the table. Other nodes are passed over, but the climb continues.
-            If App.RowSelector2.Select(table, App.FilterBuilder.BuildFilter(filterColumn, App.DoubleFormatter.ToText(App.DoubleConverter.ToDouble(App.ValueUnwrapper.GetObject(App.MethodInvoker.InvokeGet(parentCells, args, Nothing)))))).Length > App.ManifestKeyHolder.GetInt(593084) Then
+            If App.RowSelector2.Select(table, App.FilterBuilder.BuildFilter(filterColumn, App.DoubleFormatter.ToText(App.DoubleConverter.ToDouble(App.ValueUnwrapper.GetObject(App.LateIndexReader.InvokeGet(parentCells, args, Nothing)))))).Length > App.ManifestKeyHolder.GetInt(593084) Then
                 path = App.StringConverter.ToText(App.StringJoiner2.Join(App.FilterBuilder.BuildFilter(path, App.ManifestDataHolder.GetString2(12799)), App.CellValueReader.GetCellValue(App.CellCollectionAccessor.GetCell(node.Cells, App.ManifestKeyHolder.GetInt(593088)))))
             End If
             node = node.Parent
@@ -249,8 +249,8 @@ Partial Public Class frm_GenerateXml2012_14
                 oconn2 = App.CommandFactory.CreateCommand()
 
                 App.CommandTextSetter.SetCommandText(oconn, App.ManifestDataHolder.GetString2(633832))
-                Dim pcolmn As OleDbParameter = App.ParameterFactory2.AddWithValue(App.CommandAccessor.GetParameters(oconn), App.ManifestDataHolder.GetString2(131084), App.KeyConverter.ToKey(App.IndexedItemReader.GetItem(arr1, App.ManifestKeyHolder.GetInt(593136))))
-                Dim pcolmn1 As OleDbParameter = App.ParameterFactory2.AddWithValue(App.CommandAccessor.GetParameters(oconn), App.ManifestDataHolder.GetString2(131124), App.KeyConverter.ToKey(App.IndexedItemReader.GetItem(arr1, App.ManifestKeyHolder.GetInt(593140))))
+                Dim pcolmn As OleDbParameter = App.ParameterValueAdder.AddWithValue(App.CommandAccessor.GetParameters(oconn), App.ManifestDataHolder.GetString2(131084), App.KeyConverter.ToKey(App.IndexedItemReader.GetItem(arr1, App.ManifestKeyHolder.GetInt(593136))))
+                Dim pcolmn1 As OleDbParameter = App.ParameterValueAdder.AddWithValue(App.CommandAccessor.GetParameters(oconn), App.ManifestDataHolder.GetString2(131124), App.KeyConverter.ToKey(App.IndexedItemReader.GetItem(arr1, App.ManifestKeyHolder.GetInt(593140))))
 
                 ' The connection is initialised again for every entry, just before that entry's
                 ' command runs.
@@ -258,7 +258,7 @@ Partial Public Class frm_GenerateXml2012_14
 
                 ' When this result check fails, LastMessage is shown to the user, but the loop
                 ' goes on to the next entry. One failed write does not stop the others.
-                If Not (App.IntConverter.ToInteger(_remoteServer.ExecuteNonQueryNew(App.AppSettings.ReportSubtitle, App.CommandArgs.GetCommandText(oconn), App.AppSettings.LastMessage, App.SessionState.SerializeCommand(oconn))) > App.ManifestKeyHolder.GetInt(593148) Or
+                If Not (App.IntConverter.ToInteger(_remoteServer.ExecuteNonQueryNew(App.AppSettings.ReportSubtitle, App.CommandTextReader.GetCommandText(oconn), App.AppSettings.LastMessage, App.SessionState.SerializeCommand(oconn))) > App.ManifestKeyHolder.GetInt(593148) Or
                     App.StringComparer.CompareString(App.StringConverter2.AsString(App.AppSettings.LastMessage), "", App.ManifestKeyHolder.GetInt(593152) <> 0) = App.ManifestKeyHolder.GetInt(593156)) Then
                     Dim msgResult As DialogResult = App.MessageDisplayer.ShowMessage(App.AppSettings.LastMessage)
                 End If
@@ -272,13 +272,13 @@ Partial Public Class frm_GenerateXml2012_14
                 Else
 
                     App.CommandTextSetter.SetCommandText(oconn2, App.ManifestDataHolder.GetString2(469474))
-                    Dim pcolun As OleDbParameter = App.ParameterFactory2.AddWithValue(App.CommandAccessor.GetParameters(oconn2), App.ManifestDataHolder.GetString2(131084), App.KeyConverter.ToKey(App.IndexedItemReader.GetItem(arr1, App.ManifestKeyHolder.GetInt(593180))))
-                    Dim pcolun1 As OleDbParameter = App.ParameterFactory2.AddWithValue(App.CommandAccessor.GetParameters(oconn2), App.ManifestDataHolder.GetString2(37926), App.KeyConverter.ToKey(App.IndexedItemReader.GetItem(arr1, App.ManifestKeyHolder.GetInt(593184))))
-                    Dim pcolun2 As OleDbParameter = App.ParameterFactory2.AddWithValue(App.CommandAccessor.GetParameters(oconn2), App.ManifestDataHolder.GetString2(131124), App.KeyConverter.ToKey(App.IndexedItemReader.GetItem(arr1, App.ManifestKeyHolder.GetInt(593188))))
+                    Dim pcolun As OleDbParameter = App.ParameterValueAdder.AddWithValue(App.CommandAccessor.GetParameters(oconn2), App.ManifestDataHolder.GetString2(131084), App.KeyConverter.ToKey(App.IndexedItemReader.GetItem(arr1, App.ManifestKeyHolder.GetInt(593180))))
+                    Dim pcolun1 As OleDbParameter = App.ParameterValueAdder.AddWithValue(App.CommandAccessor.GetParameters(oconn2), App.ManifestDataHolder.GetString2(37926), App.KeyConverter.ToKey(App.IndexedItemReader.GetItem(arr1, App.ManifestKeyHolder.GetInt(593184))))
+                    Dim pcolun2 As OleDbParameter = App.ParameterValueAdder.AddWithValue(App.CommandAccessor.GetParameters(oconn2), App.ManifestDataHolder.GetString2(131124), App.KeyConverter.ToKey(App.IndexedItemReader.GetItem(arr1, App.ManifestKeyHolder.GetInt(593188))))
 
                     _remoteServer.InitialiseConn(App.AppSettings.ReportSubtitle, App.StringConverter.ToText(connQuery), App.AppPaths2.StartupPath(), App.ManifestKeyHolder.GetInt(593192))
 
-                    If App.ResultChecker.IsMatch(_remoteServer.ExecuteNonQueryNew(App.AppSettings.ReportSubtitle, App.CommandArgs.GetCommandText(oconn2), App.AppSettings.LastMessage, App.SessionState.SerializeCommand(oconn2)), App.ManifestKeyHolder.GetInt(593196), App.ManifestKeyHolder.GetInt(593200) <> 0) Then
+                    If App.ResultChecker.IsMatch(_remoteServer.ExecuteNonQueryNew(App.AppSettings.ReportSubtitle, App.CommandTextReader.GetCommandText(oconn2), App.AppSettings.LastMessage, App.SessionState.SerializeCommand(oconn2)), App.ManifestKeyHolder.GetInt(593196), App.ManifestKeyHolder.GetInt(593200) <> 0) Then
                         Dim tsr1 As AdvancedDataGridView.TreeGridNode = FindTreeNode(App.KeyConverter.ToKey(App.IndexedItemReader.GetItem(arr1, App.ManifestKeyHolder.GetInt(593204))), App.KeyConverter.ToKey(App.IndexedItemReader.GetItem(arr1, App.ManifestKeyHolder.GetInt(593208))), App.KeyConverter.ToKey(App.IndexedItemReader.GetItem(arr1, App.ManifestKeyHolder.GetInt(593212))))
                     End If
                 End If
@@ -395,7 +395,7 @@ Partial Public Class frm_GenerateXml2012_14
         Dim nodeCells As Object = App.NodeAccessor.GetCells(node)
         Dim args(App.ManifestKeyHolder.GetInt(593380) - 1) As Object
         args(App.ManifestKeyHolder.GetInt(593384)) = App.ManifestKeyHolder.GetInt(593388)
-        If App.StringMatcher.Contains(App.TextNormalizer.Normalize(App.KeyConverter.ToKey(App.MethodInvoker.InvokeGet(nodeCells, args, Nothing))), App.TextNormalizer.Normalize(App.StringConverter2.AsString(App.SessionState.Clean(nodeName)))) Then
+        If App.StringMatcher.Contains(App.TextNormalizer.Normalize(App.KeyConverter.ToKey(App.LateIndexReader.InvokeGet(nodeCells, args, Nothing))), App.TextNormalizer.Normalize(App.StringConverter2.AsString(App.SessionState.Clean(nodeName)))) Then
             If trackNode Then
                 Dim nodeIndex As Integer = App.ListIndexer.Add(_changedNodes, node)
             End If
@@ -403,7 +403,7 @@ Partial Public Class frm_GenerateXml2012_14
                 ' The current cell is set first, and then the first displayed row is moved to a
                 ' fixed offset from the node's row index, so the selected node sits below the top
                 ' of the grid.
-                App.TreeNodeValueSetter.SetCurrentCell(tgv_Taxonomy, App.CellCollectionAccessor.GetCell(node.Cells, App.ManifestKeyHolder.GetInt(593392)))
+                App.GridCurrentCellSetter.SetCurrentCell(tgv_Taxonomy, App.CellCollectionAccessor.GetCell(node.Cells, App.ManifestKeyHolder.GetInt(593392)))
                 App.GridScrollPositioner.SetFirstDisplayedColumn(tgv_Taxonomy, App.CellIndexReader.GetColumnIndex(App.CellCollectionAccessor.GetCell(node.Cells, App.ManifestKeyHolder.GetInt(593396))) - App.ManifestKeyHolder.GetInt(593400))
             End If
         End If
@@ -424,7 +424,7 @@ Partial Public Class frm_GenerateXml2012_14
             App.ControlLocationSetter.SetLocation(pf, New Point(App.PointX.GetPoint(App.ControlLocationReader.GetLocation(GroupBox1))))
 
             Dim dig As DialogResult = App.DialogRunner.ShowDialog(pf)
-            Dim thj As Boolean = App.ComboValueReader2.Focus(tgv_Taxonomy)
+            Dim thj As Boolean = App.ControlFocuser.Focus(tgv_Taxonomy)
             If App.AppSettings.IsAutoSave Then
 
                 ' The flag is reset before the selection runs. A selection that throws therefore

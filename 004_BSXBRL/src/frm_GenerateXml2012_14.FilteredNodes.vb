@@ -47,7 +47,7 @@ Partial Public Class frm_GenerateXml2012_14
             coaid = App.StringConverter2.AsString(App.StringSlicer.Substring(coaid, App.IndexFinder.IndexOf(coaid, App.ManifestDataHolder.GetString2(26361)) + App.ManifestKeyHolder.GetInt(586056)))
           End If
           App.CellWriter.SetValue(App.CellCollectionAccessor.GetCell(nodex.Cells, App.ManifestKeyHolder.GetInt(586060)), coaid)
-          App.NodeStyler.SetTag(nodex, App.ListFactory.CreateStyle())
+          App.NodeTagSetter.SetTag(nodex, App.ListFactory.CreateStyle())
           ' This is a late-bound call with one by-reference argument. When the flag in copyBack
           ' comes back true, the possibly changed argument is written into drr, so this loop can
           ' change rows of dt_taxonomylist as it reads them.
@@ -229,18 +229,18 @@ Partial Public Class frm_GenerateXml2012_14
             ' test is turned into 1 or 0 and compared with its own manifest value. The combined
             ' result chooses which value is added under the node.
             If If(App.StringMatcher.Contains(App.TextNormalizer.Normalize(App.StringConverter2.AsString(App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(drr, App.ManifestDataHolder.GetString2(79519)))))), App.ManifestDataHolder.GetString2(129509)), 1, 0) = App.ManifestKeyHolder.GetInt(586668) And If(App.StringMatcher.Contains(App.TextNormalizer.Normalize(App.StringConverter2.AsString(App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(drr, App.ManifestDataHolder.GetString2(79519)))))), App.ManifestDataHolder.GetString2(158472)), 1, 0) = App.ManifestKeyHolder.GetInt(586672) And If(App.StringMatcher.Contains(App.TextNormalizer.Normalize(App.StringConverter2.AsString(App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(drr, App.ManifestDataHolder.GetString2(79519)))))), App.ManifestDataHolder.GetString2(158501)), 1, 0) = App.ManifestKeyHolder.GetInt(586676) Then
-              App.NodeExpander.AddNode(App.DefaultCellStyleReader.GetDefaultCellStyle(nodex), App.NodeStyleColorProvider.CreateDefault())
+              App.ChildNodeAdder.AddNode(App.DefaultCellStyleReader.GetDefaultCellStyle(nodex), App.NodeStyleColorProvider.CreateDefault())
             Else
-              App.NodeExpander.AddNode(App.DefaultCellStyleReader.GetDefaultCellStyle(nodex), App.ForeColorProvider.GetColor())
+              App.ChildNodeAdder.AddNode(App.DefaultCellStyleReader.GetDefaultCellStyle(nodex), App.ForeColorProvider.GetColor())
             End If
             Try
               App.CellWriter.SetValue(App.CellCollectionAccessor.GetCell(nodex.Cells, App.ManifestKeyHolder.GetInt(586680)), "")
               args = New Object(App.ManifestKeyHolder.GetInt(586684) - 1) {}
               args(App.ManifestKeyHolder.GetInt(586688)) = CObj(App.ManifestKeyHolder.GetInt(586692))
-              If App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.GetTables(ModelDataSet), App.ManifestDataHolder.GetString2(19827)), App.FilterBuilder2.Build(App.ManifestDataHolder.GetString2(12716), App.SessionState.ToStr(App.ValueUnwrapper.GetObject(App.MethodInvoker.InvokeGet(App.NodeAccessor.GetCells(nodex), args, Nothing))), App.ManifestDataHolder.GetString2(21329), App.AppSettings.Original)).Length > App.ManifestKeyHolder.GetInt(586696) Then
+              If App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.GetTables(ModelDataSet), App.ManifestDataHolder.GetString2(19827)), App.FilterBuilder2.Build(App.ManifestDataHolder.GetString2(12716), App.SessionState.ToStr(App.ValueUnwrapper.GetObject(App.LateIndexReader.InvokeGet(App.NodeAccessor.GetCells(nodex), args, Nothing))), App.ManifestDataHolder.GetString2(21329), App.AppSettings.Original)).Length > App.ManifestKeyHolder.GetInt(586696) Then
                 args = New Object(App.ManifestKeyHolder.GetInt(586700) - 1) {}
                 args(App.ManifestKeyHolder.GetInt(586704)) = CObj(App.ManifestKeyHolder.GetInt(586708))
-                Dim ht As DataRow = App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.GetTables(ModelDataSet), App.ManifestDataHolder.GetString2(19827)), App.FilterBuilder2.Build(App.ManifestDataHolder.GetString2(12716), App.SessionState.ToStr(App.ValueUnwrapper.GetObject(App.MethodInvoker.InvokeGet(App.NodeAccessor.GetCells(nodex), args, Nothing))), App.ManifestDataHolder.GetString2(21329), App.AppSettings.Original))(App.ManifestKeyHolder.GetInt(586712))
+                Dim ht As DataRow = App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.GetTables(ModelDataSet), App.ManifestDataHolder.GetString2(19827)), App.FilterBuilder2.Build(App.ManifestDataHolder.GetString2(12716), App.SessionState.ToStr(App.ValueUnwrapper.GetObject(App.LateIndexReader.InvokeGet(App.NodeAccessor.GetCells(nodex), args, Nothing))), App.ManifestDataHolder.GetString2(21329), App.AppSettings.Original))(App.ManifestKeyHolder.GetInt(586712))
                 App.CellWriter.SetValue(App.CellCollectionAccessor.GetCell(nodex.Cells, App.ManifestKeyHolder.GetInt(586716)), App.StringConverter2.AsString(App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(ht, App.ManifestDataHolder.GetString2(19943))))))
               End If
             Catch ex As Exception
@@ -249,10 +249,10 @@ Partial Public Class frm_GenerateXml2012_14
               App.CellWriter.SetValue(App.CellCollectionAccessor.GetCell(nodex.Cells, App.ManifestKeyHolder.GetInt(586720)), "")
               args = New Object(App.ManifestKeyHolder.GetInt(586724) - 1) {}
               args(App.ManifestKeyHolder.GetInt(586728)) = CObj(App.ManifestKeyHolder.GetInt(586732))
-              If App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.GetTables(ModelDataSet), App.ManifestDataHolder.GetString2(19827)), App.FilterBuilder2.Build(App.ManifestDataHolder.GetString2(12716), App.SessionState.ToStr(App.ValueUnwrapper.GetObject(App.MethodInvoker.InvokeGet(App.NodeAccessor.GetCells(nodex), args, Nothing))), App.ManifestDataHolder.GetString2(21329), App.AppSettings.Current)).Length > App.ManifestKeyHolder.GetInt(586736) Then
+              If App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.GetTables(ModelDataSet), App.ManifestDataHolder.GetString2(19827)), App.FilterBuilder2.Build(App.ManifestDataHolder.GetString2(12716), App.SessionState.ToStr(App.ValueUnwrapper.GetObject(App.LateIndexReader.InvokeGet(App.NodeAccessor.GetCells(nodex), args, Nothing))), App.ManifestDataHolder.GetString2(21329), App.AppSettings.Current)).Length > App.ManifestKeyHolder.GetInt(586736) Then
                 args = New Object(App.ManifestKeyHolder.GetInt(586740) - 1) {}
                 args(App.ManifestKeyHolder.GetInt(586744)) = CObj(App.ManifestKeyHolder.GetInt(586748))
-                Dim prevRow As DataRow = App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.GetTables(ModelDataSet), App.ManifestDataHolder.GetString2(19827)), App.FilterBuilder2.Build(App.ManifestDataHolder.GetString2(12716), App.SessionState.ToStr(App.ValueUnwrapper.GetObject(App.MethodInvoker.InvokeGet(App.NodeAccessor.GetCells(nodex), args, Nothing))), App.ManifestDataHolder.GetString2(21329), App.AppSettings.Current))(App.ManifestKeyHolder.GetInt(586752))
+                Dim prevRow As DataRow = App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.GetTables(ModelDataSet), App.ManifestDataHolder.GetString2(19827)), App.FilterBuilder2.Build(App.ManifestDataHolder.GetString2(12716), App.SessionState.ToStr(App.ValueUnwrapper.GetObject(App.LateIndexReader.InvokeGet(App.NodeAccessor.GetCells(nodex), args, Nothing))), App.ManifestDataHolder.GetString2(21329), App.AppSettings.Current))(App.ManifestKeyHolder.GetInt(586752))
                 App.CellWriter.SetValue(App.CellCollectionAccessor.GetCell(nodex.Cells, App.ManifestKeyHolder.GetInt(586756)), App.StringConverter2.AsString(App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(prevRow, App.ManifestDataHolder.GetString2(19943))))))
               End If
             Catch ex As Exception
@@ -262,13 +262,13 @@ Partial Public Class frm_GenerateXml2012_14
             ' Each matching row's amount is added onto whatever the cell already holds. For
             ' example, a cell at 0 with rows of 100 and 250 ends at 350. No matching rows leaves
             ' the cell unchanged.
-            Dim currentRows As DataRow() = App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.GetTables(ModelDataSet), App.ManifestDataHolder.GetString2(12130)), App.FilterBuilder2.Build(App.ManifestDataHolder.GetString2(12716), App.SessionState.ToStr(App.ValueUnwrapper.GetObject(App.MethodInvoker.InvokeGet(App.NodeAccessor.GetCells(nodex), args, Nothing))), App.ManifestDataHolder.GetString2(21329), App.AppSettings.Original))
+            Dim currentRows As DataRow() = App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.GetTables(ModelDataSet), App.ManifestDataHolder.GetString2(12130)), App.FilterBuilder2.Build(App.ManifestDataHolder.GetString2(12716), App.SessionState.ToStr(App.ValueUnwrapper.GetObject(App.LateIndexReader.InvokeGet(App.NodeAccessor.GetCells(nodex), args, Nothing))), App.ManifestDataHolder.GetString2(21329), App.AppSettings.Original))
             For Each nd As DataRow In currentRows
               App.CellWriter.SetValue(App.CellCollectionAccessor.GetCell(nodex.Cells, App.ManifestKeyHolder.GetInt(586776)), CObj(App.DoubleConverter.ToDouble(App.ValueUnwrapper.GetObject(App.CellValueReader.GetCellValue(App.CellCollectionAccessor.GetCell(nodex.Cells, App.ManifestKeyHolder.GetInt(586780))))) + App.DoubleConverter.ToDouble(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(nd, App.ManifestDataHolder.GetString2(21383))))))
             Next
             args = New Object(App.ManifestKeyHolder.GetInt(586788) - 1) {}
             args(App.ManifestKeyHolder.GetInt(586792)) = CObj(App.ManifestKeyHolder.GetInt(586796))
-            Dim previousRows As DataRow() = App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.GetTables(ModelDataSet), App.ManifestDataHolder.GetString2(12130)), App.FilterBuilder2.Build(App.ManifestDataHolder.GetString2(12716), App.SessionState.ToStr(App.ValueUnwrapper.GetObject(App.MethodInvoker.InvokeGet(App.NodeAccessor.GetCells(nodex), args, Nothing))), App.ManifestDataHolder.GetString2(21329), App.AppSettings.Current))
+            Dim previousRows As DataRow() = App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.GetTables(ModelDataSet), App.ManifestDataHolder.GetString2(12130)), App.FilterBuilder2.Build(App.ManifestDataHolder.GetString2(12716), App.SessionState.ToStr(App.ValueUnwrapper.GetObject(App.LateIndexReader.InvokeGet(App.NodeAccessor.GetCells(nodex), args, Nothing))), App.ManifestDataHolder.GetString2(21329), App.AppSettings.Current))
             For Each prev As DataRow In previousRows
               App.CellWriter.SetValue(App.CellCollectionAccessor.GetCell(nodex.Cells, App.ManifestKeyHolder.GetInt(586804)), CObj(App.DoubleConverter.ToDouble(App.ValueUnwrapper.GetObject(App.CellValueReader.GetCellValue(App.CellCollectionAccessor.GetCell(nodex.Cells, App.ManifestKeyHolder.GetInt(586808))))) + App.DoubleConverter.ToDouble(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(prev, App.ManifestDataHolder.GetString2(21383))))))
             Next
@@ -299,7 +299,7 @@ Partial Public Class frm_GenerateXml2012_14
           args(App.ManifestKeyHolder.GetInt(586868)) = CObj(App.ManifestKeyHolder.GetInt(586872))
           ' The value at tagIndex comes from the new node's cells, so it reflects the writes made
           ' above, not the raw row.
-          rowValues(tagIndex) = App.MethodInvoker.InvokeGet(App.NodeAccessor.GetCells(nodex), args, Nothing)
+          rowValues(tagIndex) = App.LateIndexReader.InvokeGet(App.NodeAccessor.GetCells(nodex), args, Nothing)
           rowValues(App.ManifestKeyHolder.GetInt(586876)) = App.RowFieldReader.GetColumnValue(drr, App.ManifestDataHolder.GetString2(81708))
           rowValues(App.ManifestKeyHolder.GetInt(586880)) = App.RowFieldReader.GetColumnValue(drr, App.ManifestDataHolder.GetString2(81691))
           rowValues(App.ManifestKeyHolder.GetInt(586884)) = App.RowFieldReader.GetColumnValue(drr, App.ManifestDataHolder.GetString2(81672))
@@ -314,41 +314,41 @@ Partial Public Class frm_GenerateXml2012_14
           ' third node added get level 3, whatever their depth.
           AddTaxonomyNodes(drr, nodex, dt_taxonomylist, "", _rowCounter)
           If nodex.HasChildren Then
-            App.NodeExpander.AddNode(App.DefaultCellStyleReader.GetDefaultCellStyle(nodex), App.NodeStyleColorProvider.CreateDefault())
+            App.ChildNodeAdder.AddNode(App.DefaultCellStyleReader.GetDefaultCellStyle(nodex), App.NodeStyleColorProvider.CreateDefault())
             args = New Object(App.ManifestKeyHolder.GetInt(586904) - 1) {}
             args(App.ManifestKeyHolder.GetInt(586908)) = CObj(App.ManifestKeyHolder.GetInt(586912))
             ' Only the first node with a given key is registered. A later node with the same key
             ' keeps the earlier index path in _levelLookup.
-            If App.HashLookup.GetValue(_levelLookup, App.KeyConverter.ToKey(App.MethodInvoker.InvokeGet(App.NodeAccessor.GetCells(nodex), args, Nothing))) Is Nothing Then
+            If App.HashLookup.GetValue(_levelLookup, App.KeyConverter.ToKey(App.LateIndexReader.InvokeGet(App.NodeAccessor.GetCells(nodex), args, Nothing))) Is Nothing Then
               args = New Object(App.ManifestKeyHolder.GetInt(586916) - 1) {}
               args(App.ManifestKeyHolder.GetInt(586920)) = CObj(App.ManifestKeyHolder.GetInt(586924))
-              App.HashAdder.AddEntry(_levelLookup, App.KeyConverter.ToKey(App.MethodInvoker.InvokeGet(App.NodeAccessor.GetCells(nodex), args, Nothing)), tgv_Taxonomy.FullIndexPath(nodex))
+              App.HashAdder.AddEntry(_levelLookup, App.KeyConverter.ToKey(App.LateIndexReader.InvokeGet(App.NodeAccessor.GetCells(nodex), args, Nothing)), tgv_Taxonomy.FullIndexPath(nodex))
             End If
             args = New Object(App.ManifestKeyHolder.GetInt(586928) - 1) {}
             args(App.ManifestKeyHolder.GetInt(586932)) = CObj(App.ManifestKeyHolder.GetInt(586936))
             ' Same first-wins rule for _nodePathsByKey. Every node stores the current _keyPrefix,
             ' not its own path.
-            If App.HashLookup.GetValue(_nodePathsByKey, App.KeyConverter.ToKey(App.MethodInvoker.InvokeGet(App.NodeAccessor.GetCells(nodex), args, Nothing))) Is Nothing Then
+            If App.HashLookup.GetValue(_nodePathsByKey, App.KeyConverter.ToKey(App.LateIndexReader.InvokeGet(App.NodeAccessor.GetCells(nodex), args, Nothing))) Is Nothing Then
               args = New Object(App.ManifestKeyHolder.GetInt(586940) - 1) {}
               args(App.ManifestKeyHolder.GetInt(586944)) = CObj(App.ManifestKeyHolder.GetInt(586948))
-              App.HashAdder.AddEntry(_nodePathsByKey, App.KeyConverter.ToKey(App.MethodInvoker.InvokeGet(App.NodeAccessor.GetCells(nodex), args, Nothing)), _keyPrefix)
+              App.HashAdder.AddEntry(_nodePathsByKey, App.KeyConverter.ToKey(App.LateIndexReader.InvokeGet(App.NodeAccessor.GetCells(nodex), args, Nothing)), _keyPrefix)
             End If
           ElseIf isHiddenAxisNode Then
             grnode.Nodes.Remove(nodex)
           Else
             args = New Object(App.ManifestKeyHolder.GetInt(586952) - 1) {}
             args(App.ManifestKeyHolder.GetInt(586956)) = CObj(App.ManifestKeyHolder.GetInt(586960))
-            If App.HashLookup.GetValue(_levelLookup, App.KeyConverter.ToKey(App.MethodInvoker.InvokeGet(App.NodeAccessor.GetCells(nodex), args, Nothing))) Is Nothing Then
+            If App.HashLookup.GetValue(_levelLookup, App.KeyConverter.ToKey(App.LateIndexReader.InvokeGet(App.NodeAccessor.GetCells(nodex), args, Nothing))) Is Nothing Then
               args = New Object(App.ManifestKeyHolder.GetInt(586964) - 1) {}
               args(App.ManifestKeyHolder.GetInt(586968)) = CObj(App.ManifestKeyHolder.GetInt(586972))
-              App.HashAdder.AddEntry(_levelLookup, App.KeyConverter.ToKey(App.MethodInvoker.InvokeGet(App.NodeAccessor.GetCells(nodex), args, Nothing)), tgv_Taxonomy.FullIndexPath(nodex))
+              App.HashAdder.AddEntry(_levelLookup, App.KeyConverter.ToKey(App.LateIndexReader.InvokeGet(App.NodeAccessor.GetCells(nodex), args, Nothing)), tgv_Taxonomy.FullIndexPath(nodex))
             End If
             args = New Object(App.ManifestKeyHolder.GetInt(586976) - 1) {}
             args(App.ManifestKeyHolder.GetInt(586980)) = CObj(App.ManifestKeyHolder.GetInt(586984))
-            If App.HashLookup.GetValue(_nodePathsByKey, App.KeyConverter.ToKey(App.MethodInvoker.InvokeGet(App.NodeAccessor.GetCells(nodex), args, Nothing))) Is Nothing Then
+            If App.HashLookup.GetValue(_nodePathsByKey, App.KeyConverter.ToKey(App.LateIndexReader.InvokeGet(App.NodeAccessor.GetCells(nodex), args, Nothing))) Is Nothing Then
               args = New Object(App.ManifestKeyHolder.GetInt(586988) - 1) {}
               args(App.ManifestKeyHolder.GetInt(586992)) = CObj(App.ManifestKeyHolder.GetInt(586996))
-              App.HashAdder.AddEntry(_nodePathsByKey, App.KeyConverter.ToKey(App.MethodInvoker.InvokeGet(App.NodeAccessor.GetCells(nodex), args, Nothing)), _keyPrefix)
+              App.HashAdder.AddEntry(_nodePathsByKey, App.KeyConverter.ToKey(App.LateIndexReader.InvokeGet(App.NodeAccessor.GetCells(nodex), args, Nothing)), _keyPrefix)
             End If
           End If
         Catch ex As Exception

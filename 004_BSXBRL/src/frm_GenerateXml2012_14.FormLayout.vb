@@ -127,7 +127,7 @@ Partial Public Class frm_GenerateXml2012_14
         '
         AppHelpers.DockStyleSetter.Apply(Me.SplitContainer3, CType(AppHelpers.EnumLookup.GetInt(583208), System.Windows.Forms.DockStyle))
         AppHelpers.LocationSetter.SetLocation(Me.SplitContainer3, New System.Drawing.Point(AppHelpers.EnumLookup.GetInt(583212), AppHelpers.EnumLookup.GetInt(583216)))
-        AppHelpers.TextSetter.Apply(Me.SplitContainer3, AppHelpers.ManifestDataHolder.GetString2(26595))
+        AppHelpers.ControlNameSetter.Apply(Me.SplitContainer3, AppHelpers.ManifestDataHolder.GetString2(26595))
         AppHelpers.ControlAdder.Add(AppHelpers.ControlsAccessor.GetControls(AppHelpers.Panel1Accessor.GetPanel(Me.SplitContainer3)), Me.txt_Prec)
         AppHelpers.ControlAdder.Add(AppHelpers.ControlsAccessor.GetControls(AppHelpers.Panel1Accessor.GetPanel(Me.SplitContainer3)), Me.YearOfOperationCheckBox)
         AppHelpers.ControlAdder.Add(AppHelpers.ControlsAccessor.GetControls(AppHelpers.Panel1Accessor.GetPanel(Me.SplitContainer3)), Me.GroupBox5)
@@ -162,7 +162,7 @@ Partial Public Class frm_GenerateXml2012_14
         Me.txt_Prec.MandatoryField = AppHelpers.EnumLookup.GetInt(583260) <> 0
         Me.txt_Prec.Max = AppHelpers.EnumLookup.GetConstant(583264)
         Me.txt_Prec.Min = AppHelpers.EnumLookup.GetConstant(583272)
-        AppHelpers.TextSetter.Apply(Me.txt_Prec, AppHelpers.ManifestDataHolder.GetString2(611605))
+        AppHelpers.ControlNameSetter.Apply(Me.txt_Prec, AppHelpers.ManifestDataHolder.GetString2(611605))
         Me.txt_Prec.OnEnterBackMoveFocus = AppHelpers.EnumLookup.GetInt(583280) <> 0
         Me.txt_Prec.OnLeftRightMoveFocus = AppHelpers.EnumLookup.GetInt(583284) <> 0
         Me.txt_Prec.Precision = CType(AppHelpers.EnumLookup.GetInt(583288), Microsoft.Web.WebUtil.WebTextBox.PRECISION_SETTINGS)
@@ -180,7 +180,7 @@ Partial Public Class frm_GenerateXml2012_14
         '
         AppHelpers.CheckedSetter.Apply(Me.YearOfOperationCheckBox, AppHelpers.EnumLookup.GetInt(583324) <> 0)
         AppHelpers.LocationSetter.SetLocation(Me.YearOfOperationCheckBox, New System.Drawing.Point(AppHelpers.EnumLookup.GetInt(583328), AppHelpers.EnumLookup.GetInt(583332)))
-        AppHelpers.TextSetter.Apply(Me.YearOfOperationCheckBox, AppHelpers.ManifestDataHolder.GetString2(106560))
+        AppHelpers.ControlNameSetter.Apply(Me.YearOfOperationCheckBox, AppHelpers.ManifestDataHolder.GetString2(106560))
         AppHelpers.SizeSetter.Apply(Me.YearOfOperationCheckBox, New System.Drawing.Size(AppHelpers.EnumLookup.GetInt(583336), AppHelpers.EnumLookup.GetInt(583340)))
         AppHelpers.TabIndexSetter.Apply(Me.YearOfOperationCheckBox, AppHelpers.EnumLookup.GetInt(583344))
         AppHelpers.ButtonTextSetter.Apply(Me.YearOfOperationCheckBox, AppHelpers.ManifestDataHolder.GetString2(611622))
@@ -193,7 +193,7 @@ Partial Public Class frm_GenerateXml2012_14
         AppHelpers.ControlAdder.Add(AppHelpers.ControlsAccessor.GetControls(Me.GroupBox5), Me.txt_Srn1)
         AppHelpers.ControlAdder.Add(AppHelpers.ControlsAccessor.GetControls(Me.GroupBox5), Me.Label15)
         AppHelpers.LocationSetter.SetLocation(Me.GroupBox5, New System.Drawing.Point(AppHelpers.EnumLookup.GetInt(583356), AppHelpers.EnumLookup.GetInt(583360)))
-        AppHelpers.TextSetter.Apply(Me.GroupBox5, AppHelpers.ManifestDataHolder.GetString2(106104))
+        AppHelpers.ControlNameSetter.Apply(Me.GroupBox5, AppHelpers.ManifestDataHolder.GetString2(106104))
         AppHelpers.SizeSetter.Apply(Me.GroupBox5, New System.Drawing.Size(AppHelpers.EnumLookup.GetInt(583364), AppHelpers.EnumLookup.GetInt(583368)))
         AppHelpers.TabIndexSetter.Apply(Me.GroupBox5, AppHelpers.EnumLookup.GetInt(583372))
         AppHelpers.TabStopSetter.Apply(Me.GroupBox5, AppHelpers.EnumLookup.GetInt(583376) <> 0)
@@ -203,7 +203,7 @@ Partial Public Class frm_GenerateXml2012_14
         '
         AppHelpers.CheckedSetter.Apply(Me.SrnCheckBox, AppHelpers.EnumLookup.GetInt(583380) <> 0)
         AppHelpers.LocationSetter.SetLocation(Me.SrnCheckBox, New System.Drawing.Point(AppHelpers.EnumLookup.GetInt(583384), AppHelpers.EnumLookup.GetInt(583388)))
-        AppHelpers.TextSetter.Apply(Me.SrnCheckBox, AppHelpers.ManifestDataHolder.GetString2(611696))
+        AppHelpers.ControlNameSetter.Apply(Me.SrnCheckBox, AppHelpers.ManifestDataHolder.GetString2(611696))
         AppHelpers.SizeSetter.Apply(Me.SrnCheckBox, New System.Drawing.Size(AppHelpers.EnumLookup.GetInt(583392), AppHelpers.EnumLookup.GetInt(583396)))
         AppHelpers.TabIndexSetter.Apply(Me.SrnCheckBox, AppHelpers.EnumLookup.GetInt(583400))
         AppHelpers.ButtonTextSetter.Apply(Me.SrnCheckBox, AppHelpers.ManifestDataHolder.GetString2(611711))
@@ -234,7 +234,7 @@ Partial Public Class frm_GenerateXml2012_14
         Me.txt_Srn1.Max = AppHelpers.EnumLookup.GetConstant(583440)
         AppHelpers.MaxLengthSetter.Apply(Me.txt_Srn1, AppHelpers.EnumLookup.GetInt(583448))
         Me.txt_Srn1.Min = AppHelpers.EnumLookup.GetConstant(583452)
-        AppHelpers.TextSetter.Apply(Me.txt_Srn1, AppHelpers.ManifestDataHolder.GetString2(612023))
+        AppHelpers.ControlNameSetter.Apply(Me.txt_Srn1, AppHelpers.ManifestDataHolder.GetString2(612023))
         Me.txt_Srn1.OnEnterBackMoveFocus = AppHelpers.EnumLookup.GetInt(583460) <> 0
         Me.txt_Srn1.OnLeftRightMoveFocus = AppHelpers.EnumLookup.GetInt(583464) <> 0
         Me.txt_Srn1.Precision = CType(AppHelpers.EnumLookup.GetInt(583468), Microsoft.Web.WebUtil.WebTextBox.PRECISION_SETTINGS)
@@ -245,13 +245,13 @@ Partial Public Class frm_GenerateXml2012_14
         Me.txt_Srn1.ShowMessage = AppHelpers.EnumLookup.GetInt(583480) <> 0
         AppHelpers.SizeSetter.Apply(Me.txt_Srn1, New System.Drawing.Size(AppHelpers.EnumLookup.GetInt(583484), AppHelpers.EnumLookup.GetInt(583488)))
         AppHelpers.TabIndexSetter.Apply(Me.txt_Srn1, AppHelpers.EnumLookup.GetInt(583492))
-        AppHelpers.PickerTextSetter.Apply(Me.txt_Srn1, AppHelpers.ManifestDataHolder.GetString2(632386))
+        AppHelpers.PickerTagSetter.Apply(Me.txt_Srn1, AppHelpers.ManifestDataHolder.GetString2(632386))
         '
         'Label15
         '
         AppHelpers.LabelAutoSizeSetter.Apply(Me.Label15, AppHelpers.EnumLookup.GetInt(583496) <> 0)
         AppHelpers.LocationSetter.SetLocation(Me.Label15, New System.Drawing.Point(AppHelpers.EnumLookup.GetInt(583500), AppHelpers.EnumLookup.GetInt(583504)))
-        AppHelpers.TextSetter.Apply(Me.Label15, AppHelpers.ManifestDataHolder.GetString2(40978))
+        AppHelpers.ControlNameSetter.Apply(Me.Label15, AppHelpers.ManifestDataHolder.GetString2(40978))
         AppHelpers.SizeSetter.Apply(Me.Label15, New System.Drawing.Size(AppHelpers.EnumLookup.GetInt(583508), AppHelpers.EnumLookup.GetInt(583512)))
         AppHelpers.TabIndexSetter.Apply(Me.Label15, AppHelpers.EnumLookup.GetInt(583516))
         AppHelpers.LabelTextSetter.Apply(Me.Label15, AppHelpers.ManifestDataHolder.GetString2(612426))
@@ -265,7 +265,7 @@ Partial Public Class frm_GenerateXml2012_14
         AppHelpers.ControlAdder.Add(AppHelpers.ControlsAccessor.GetControls(Me.GroupBox3), Me.Label10)
         AppHelpers.ControlAdder.Add(AppHelpers.ControlsAccessor.GetControls(Me.GroupBox3), Me.dte_PStart)
         AppHelpers.LocationSetter.SetLocation(Me.GroupBox3, New System.Drawing.Point(AppHelpers.EnumLookup.GetInt(583520), AppHelpers.EnumLookup.GetInt(583524)))
-        AppHelpers.TextSetter.Apply(Me.GroupBox3, AppHelpers.ManifestDataHolder.GetString2(89582))
+        AppHelpers.ControlNameSetter.Apply(Me.GroupBox3, AppHelpers.ManifestDataHolder.GetString2(89582))
         AppHelpers.SizeSetter.Apply(Me.GroupBox3, New System.Drawing.Size(AppHelpers.EnumLookup.GetInt(583528), AppHelpers.EnumLookup.GetInt(583532)))
         AppHelpers.TabIndexSetter.Apply(Me.GroupBox3, AppHelpers.EnumLookup.GetInt(583536))
         AppHelpers.TabStopSetter.Apply(Me.GroupBox3, AppHelpers.EnumLookup.GetInt(583540) <> 0)
@@ -275,7 +275,7 @@ Partial Public Class frm_GenerateXml2012_14
         '
         AppHelpers.LabelAutoSizeSetter.Apply(Me.Label6, AppHelpers.EnumLookup.GetInt(583544) <> 0)
         AppHelpers.LocationSetter.SetLocation(Me.Label6, New System.Drawing.Point(AppHelpers.EnumLookup.GetInt(583548), AppHelpers.EnumLookup.GetInt(583552)))
-        AppHelpers.TextSetter.Apply(Me.Label6, AppHelpers.ManifestDataHolder.GetString2(41616))
+        AppHelpers.ControlNameSetter.Apply(Me.Label6, AppHelpers.ManifestDataHolder.GetString2(41616))
         AppHelpers.SizeSetter.Apply(Me.Label6, New System.Drawing.Size(AppHelpers.EnumLookup.GetInt(583556), AppHelpers.EnumLookup.GetInt(583560)))
         AppHelpers.TabIndexSetter.Apply(Me.Label6, AppHelpers.EnumLookup.GetInt(583564))
         AppHelpers.LabelTextSetter.Apply(Me.Label6, AppHelpers.ManifestDataHolder.GetString2(369610))
@@ -285,17 +285,17 @@ Partial Public Class frm_GenerateXml2012_14
         AppHelpers.ControlEnabler.Apply(Me.dte_PMeetng, AppHelpers.EnumLookup.GetInt(583568) <> 0)
         AppHelpers.DatePickerFormatSetter.Apply(Me.dte_PMeetng, CType(AppHelpers.EnumLookup.GetInt(583572), System.Windows.Forms.DateTimePickerFormat))
         AppHelpers.LocationSetter.SetLocation(Me.dte_PMeetng, New System.Drawing.Point(AppHelpers.EnumLookup.GetInt(583576), AppHelpers.EnumLookup.GetInt(583580)))
-        AppHelpers.TextSetter.Apply(Me.dte_PMeetng, AppHelpers.ManifestDataHolder.GetString2(612566))
+        AppHelpers.ControlNameSetter.Apply(Me.dte_PMeetng, AppHelpers.ManifestDataHolder.GetString2(612566))
         AppHelpers.DatePickerEnabler.Apply(Me.dte_PMeetng, AppHelpers.EnumLookup.GetInt(583584) <> 0)
         AppHelpers.SizeSetter.Apply(Me.dte_PMeetng, New System.Drawing.Size(AppHelpers.EnumLookup.GetInt(583588), AppHelpers.EnumLookup.GetInt(583592)))
         AppHelpers.TabIndexSetter.Apply(Me.dte_PMeetng, AppHelpers.EnumLookup.GetInt(583596))
-        AppHelpers.PickerTextSetter.Apply(Me.dte_PMeetng, AppHelpers.ResourceLookup3.GetString(resources, AppHelpers.ManifestDataHolder.GetString2(612589)))
+        AppHelpers.PickerTagSetter.Apply(Me.dte_PMeetng, AppHelpers.ResourceLookup3.GetString(resources, AppHelpers.ManifestDataHolder.GetString2(612589)))
         '
         'Label8
         '
         AppHelpers.LabelAutoSizeSetter.Apply(Me.Label8, AppHelpers.EnumLookup.GetInt(583600) <> 0)
         AppHelpers.LocationSetter.SetLocation(Me.Label8, New System.Drawing.Point(AppHelpers.EnumLookup.GetInt(583604), AppHelpers.EnumLookup.GetInt(583608)))
-        AppHelpers.TextSetter.Apply(Me.Label8, AppHelpers.ManifestDataHolder.GetString2(41527))
+        AppHelpers.ControlNameSetter.Apply(Me.Label8, AppHelpers.ManifestDataHolder.GetString2(41527))
         AppHelpers.SizeSetter.Apply(Me.Label8, New System.Drawing.Size(AppHelpers.EnumLookup.GetInt(583612), AppHelpers.EnumLookup.GetInt(583616)))
         AppHelpers.TabIndexSetter.Apply(Me.Label8, AppHelpers.EnumLookup.GetInt(583620))
         AppHelpers.LabelTextSetter.Apply(Me.Label8, AppHelpers.ManifestDataHolder.GetString2(612620))
@@ -305,17 +305,17 @@ Partial Public Class frm_GenerateXml2012_14
         AppHelpers.ControlEnabler.Apply(Me.dte_PEnd, AppHelpers.EnumLookup.GetInt(583624) <> 0)
         AppHelpers.DatePickerFormatSetter.Apply(Me.dte_PEnd, CType(AppHelpers.EnumLookup.GetInt(583628), System.Windows.Forms.DateTimePickerFormat))
         AppHelpers.LocationSetter.SetLocation(Me.dte_PEnd, New System.Drawing.Point(AppHelpers.EnumLookup.GetInt(583632), AppHelpers.EnumLookup.GetInt(583636)))
-        AppHelpers.TextSetter.Apply(Me.dte_PEnd, AppHelpers.ManifestDataHolder.GetString2(612641))
+        AppHelpers.ControlNameSetter.Apply(Me.dte_PEnd, AppHelpers.ManifestDataHolder.GetString2(612641))
         AppHelpers.DatePickerEnabler.Apply(Me.dte_PEnd, AppHelpers.EnumLookup.GetInt(583640) <> 0)
         AppHelpers.SizeSetter.Apply(Me.dte_PEnd, New System.Drawing.Size(AppHelpers.EnumLookup.GetInt(583644), AppHelpers.EnumLookup.GetInt(583648)))
         AppHelpers.TabIndexSetter.Apply(Me.dte_PEnd, AppHelpers.EnumLookup.GetInt(583652))
-        AppHelpers.PickerTextSetter.Apply(Me.dte_PEnd, AppHelpers.ManifestDataHolder.GetString2(625653))
+        AppHelpers.PickerTagSetter.Apply(Me.dte_PEnd, AppHelpers.ManifestDataHolder.GetString2(625653))
         '
         'Label10
         '
         AppHelpers.LabelAutoSizeSetter.Apply(Me.Label10, AppHelpers.EnumLookup.GetInt(583656) <> 0)
         AppHelpers.LocationSetter.SetLocation(Me.Label10, New System.Drawing.Point(AppHelpers.EnumLookup.GetInt(583660), AppHelpers.EnumLookup.GetInt(583664)))
-        AppHelpers.TextSetter.Apply(Me.Label10, AppHelpers.ManifestDataHolder.GetString2(40737))
+        AppHelpers.ControlNameSetter.Apply(Me.Label10, AppHelpers.ManifestDataHolder.GetString2(40737))
         AppHelpers.SizeSetter.Apply(Me.Label10, New System.Drawing.Size(AppHelpers.EnumLookup.GetInt(583668), AppHelpers.EnumLookup.GetInt(583672)))
         AppHelpers.TabIndexSetter.Apply(Me.Label10, AppHelpers.EnumLookup.GetInt(583676))
         AppHelpers.LabelTextSetter.Apply(Me.Label10, AppHelpers.ManifestDataHolder.GetString2(612683))
@@ -325,11 +325,11 @@ Partial Public Class frm_GenerateXml2012_14
         AppHelpers.ControlEnabler.Apply(Me.dte_PStart, AppHelpers.EnumLookup.GetInt(583680) <> 0)
         AppHelpers.DatePickerFormatSetter.Apply(Me.dte_PStart, CType(AppHelpers.EnumLookup.GetInt(583684), System.Windows.Forms.DateTimePickerFormat))
         AppHelpers.LocationSetter.SetLocation(Me.dte_PStart, New System.Drawing.Point(AppHelpers.EnumLookup.GetInt(583688), AppHelpers.EnumLookup.GetInt(583692)))
-        AppHelpers.TextSetter.Apply(Me.dte_PStart, AppHelpers.ManifestDataHolder.GetString2(612708))
+        AppHelpers.ControlNameSetter.Apply(Me.dte_PStart, AppHelpers.ManifestDataHolder.GetString2(612708))
         AppHelpers.DatePickerEnabler.Apply(Me.dte_PStart, AppHelpers.EnumLookup.GetInt(583696) <> 0)
         AppHelpers.SizeSetter.Apply(Me.dte_PStart, New System.Drawing.Size(AppHelpers.EnumLookup.GetInt(583700), AppHelpers.EnumLookup.GetInt(583704)))
         AppHelpers.TabIndexSetter.Apply(Me.dte_PStart, AppHelpers.EnumLookup.GetInt(583708))
-        AppHelpers.PickerTextSetter.Apply(Me.dte_PStart, AppHelpers.ManifestDataHolder.GetString2(626045))
+        AppHelpers.PickerTagSetter.Apply(Me.dte_PStart, AppHelpers.ManifestDataHolder.GetString2(626045))
         '
         'GroupBox4
         '
@@ -338,7 +338,7 @@ Partial Public Class frm_GenerateXml2012_14
         AppHelpers.ControlAdder.Add(AppHelpers.ControlsAccessor.GetControls(Me.GroupBox4), Me.Label14)
         AppHelpers.ControlAdder.Add(AppHelpers.ControlsAccessor.GetControls(Me.GroupBox4), Me.dte_OStart)
         AppHelpers.LocationSetter.SetLocation(Me.GroupBox4, New System.Drawing.Point(AppHelpers.EnumLookup.GetInt(583712), AppHelpers.EnumLookup.GetInt(583716)))
-        AppHelpers.TextSetter.Apply(Me.GroupBox4, AppHelpers.ManifestDataHolder.GetString2(88905))
+        AppHelpers.ControlNameSetter.Apply(Me.GroupBox4, AppHelpers.ManifestDataHolder.GetString2(88905))
         AppHelpers.SizeSetter.Apply(Me.GroupBox4, New System.Drawing.Size(AppHelpers.EnumLookup.GetInt(583720), AppHelpers.EnumLookup.GetInt(583724)))
         AppHelpers.TabIndexSetter.Apply(Me.GroupBox4, AppHelpers.EnumLookup.GetInt(583728))
         AppHelpers.TabStopSetter.Apply(Me.GroupBox4, AppHelpers.EnumLookup.GetInt(583732) <> 0)
@@ -348,7 +348,7 @@ Partial Public Class frm_GenerateXml2012_14
         '
         AppHelpers.LabelAutoSizeSetter.Apply(Me.Label11, AppHelpers.EnumLookup.GetInt(583736) <> 0)
         AppHelpers.LocationSetter.SetLocation(Me.Label11, New System.Drawing.Point(AppHelpers.EnumLookup.GetInt(583740), AppHelpers.EnumLookup.GetInt(583744)))
-        AppHelpers.TextSetter.Apply(Me.Label11, AppHelpers.ManifestDataHolder.GetString2(41436))
+        AppHelpers.ControlNameSetter.Apply(Me.Label11, AppHelpers.ManifestDataHolder.GetString2(41436))
         AppHelpers.SizeSetter.Apply(Me.Label11, New System.Drawing.Size(AppHelpers.EnumLookup.GetInt(583748), AppHelpers.EnumLookup.GetInt(583752)))
         AppHelpers.TabIndexSetter.Apply(Me.Label11, AppHelpers.EnumLookup.GetInt(583756))
         AppHelpers.LabelTextSetter.Apply(Me.Label11, AppHelpers.ManifestDataHolder.GetString2(612620))
@@ -358,17 +358,17 @@ Partial Public Class frm_GenerateXml2012_14
         AppHelpers.ControlEnabler.Apply(Me.dte_OEnd, AppHelpers.EnumLookup.GetInt(583760) <> 0)
         AppHelpers.DatePickerFormatSetter.Apply(Me.dte_OEnd, CType(AppHelpers.EnumLookup.GetInt(583764), System.Windows.Forms.DateTimePickerFormat))
         AppHelpers.LocationSetter.SetLocation(Me.dte_OEnd, New System.Drawing.Point(AppHelpers.EnumLookup.GetInt(583768), AppHelpers.EnumLookup.GetInt(583772)))
-        AppHelpers.TextSetter.Apply(Me.dte_OEnd, AppHelpers.ManifestDataHolder.GetString2(612803))
+        AppHelpers.ControlNameSetter.Apply(Me.dte_OEnd, AppHelpers.ManifestDataHolder.GetString2(612803))
         AppHelpers.DatePickerEnabler.Apply(Me.dte_OEnd, AppHelpers.EnumLookup.GetInt(583776) <> 0)
         AppHelpers.SizeSetter.Apply(Me.dte_OEnd, New System.Drawing.Size(AppHelpers.EnumLookup.GetInt(583780), AppHelpers.EnumLookup.GetInt(583784)))
         AppHelpers.TabIndexSetter.Apply(Me.dte_OEnd, AppHelpers.EnumLookup.GetInt(583788))
-        AppHelpers.PickerTextSetter.Apply(Me.dte_OEnd, AppHelpers.ManifestDataHolder.GetString2(632754))
+        AppHelpers.PickerTagSetter.Apply(Me.dte_OEnd, AppHelpers.ManifestDataHolder.GetString2(632754))
         '
         'Label14
         '
         AppHelpers.LabelAutoSizeSetter.Apply(Me.Label14, AppHelpers.EnumLookup.GetInt(583792) <> 0)
         AppHelpers.LocationSetter.SetLocation(Me.Label14, New System.Drawing.Point(AppHelpers.EnumLookup.GetInt(583796), AppHelpers.EnumLookup.GetInt(583800)))
-        AppHelpers.TextSetter.Apply(Me.Label14, AppHelpers.ManifestDataHolder.GetString2(40842))
+        AppHelpers.ControlNameSetter.Apply(Me.Label14, AppHelpers.ManifestDataHolder.GetString2(40842))
         AppHelpers.SizeSetter.Apply(Me.Label14, New System.Drawing.Size(AppHelpers.EnumLookup.GetInt(583804), AppHelpers.EnumLookup.GetInt(583808)))
         AppHelpers.TabIndexSetter.Apply(Me.Label14, AppHelpers.EnumLookup.GetInt(583812))
         AppHelpers.LabelTextSetter.Apply(Me.Label14, AppHelpers.ManifestDataHolder.GetString2(612683))
@@ -378,11 +378,11 @@ Partial Public Class frm_GenerateXml2012_14
         AppHelpers.ControlEnabler.Apply(Me.dte_OStart, AppHelpers.EnumLookup.GetInt(583816) <> 0)
         AppHelpers.DatePickerFormatSetter.Apply(Me.dte_OStart, CType(AppHelpers.EnumLookup.GetInt(583820), System.Windows.Forms.DateTimePickerFormat))
         AppHelpers.LocationSetter.SetLocation(Me.dte_OStart, New System.Drawing.Point(AppHelpers.EnumLookup.GetInt(583824), AppHelpers.EnumLookup.GetInt(583828)))
-        AppHelpers.TextSetter.Apply(Me.dte_OStart, AppHelpers.ManifestDataHolder.GetString2(612845))
+        AppHelpers.ControlNameSetter.Apply(Me.dte_OStart, AppHelpers.ManifestDataHolder.GetString2(612845))
         AppHelpers.DatePickerEnabler.Apply(Me.dte_OStart, AppHelpers.EnumLookup.GetInt(583832) <> 0)
         AppHelpers.SizeSetter.Apply(Me.dte_OStart, New System.Drawing.Size(AppHelpers.EnumLookup.GetInt(583836), AppHelpers.EnumLookup.GetInt(583840)))
         AppHelpers.TabIndexSetter.Apply(Me.dte_OStart, AppHelpers.EnumLookup.GetInt(583844))
-        AppHelpers.PickerTextSetter.Apply(Me.dte_OStart, AppHelpers.ManifestDataHolder.GetString2(632763))
+        AppHelpers.PickerTagSetter.Apply(Me.dte_OStart, AppHelpers.ManifestDataHolder.GetString2(632763))
         '
         'GroupBox2
         '
@@ -400,7 +400,7 @@ Partial Public Class frm_GenerateXml2012_14
         AppHelpers.ControlAdder.Add(AppHelpers.ControlsAccessor.GetControls(Me.GroupBox2), Me.dte_CStart)
         AppHelpers.ControlAdder.Add(AppHelpers.ControlsAccessor.GetControls(Me.GroupBox2), Me.dte_CMeetng)
         AppHelpers.LocationSetter.SetLocation(Me.GroupBox2, New System.Drawing.Point(AppHelpers.EnumLookup.GetInt(583848), AppHelpers.EnumLookup.GetInt(583852)))
-        AppHelpers.TextSetter.Apply(Me.GroupBox2, AppHelpers.ManifestDataHolder.GetString2(41846))
+        AppHelpers.ControlNameSetter.Apply(Me.GroupBox2, AppHelpers.ManifestDataHolder.GetString2(41846))
         AppHelpers.SizeSetter.Apply(Me.GroupBox2, New System.Drawing.Size(AppHelpers.EnumLookup.GetInt(583856), AppHelpers.EnumLookup.GetInt(583860)))
         AppHelpers.TabIndexSetter.Apply(Me.GroupBox2, AppHelpers.EnumLookup.GetInt(583864))
         AppHelpers.TabStopSetter.Apply(Me.GroupBox2, AppHelpers.EnumLookup.GetInt(583868) <> 0)
@@ -430,7 +430,7 @@ Partial Public Class frm_GenerateXml2012_14
         Me.txt_period.Max = AppHelpers.EnumLookup.GetConstant(583900)
         AppHelpers.MaxLengthSetter.Apply(Me.txt_period, AppHelpers.EnumLookup.GetInt(583908))
         Me.txt_period.Min = AppHelpers.EnumLookup.GetConstant(583912)
-        AppHelpers.TextSetter.Apply(Me.txt_period, AppHelpers.ManifestDataHolder.GetString2(612895))
+        AppHelpers.ControlNameSetter.Apply(Me.txt_period, AppHelpers.ManifestDataHolder.GetString2(612895))
         Me.txt_period.OnEnterBackMoveFocus = AppHelpers.EnumLookup.GetInt(583920) <> 0
         Me.txt_period.OnLeftRightMoveFocus = AppHelpers.EnumLookup.GetInt(583924) <> 0
         Me.txt_period.Precision = CType(AppHelpers.EnumLookup.GetInt(583928), Microsoft.Web.WebUtil.WebTextBox.PRECISION_SETTINGS)
@@ -441,13 +441,13 @@ Partial Public Class frm_GenerateXml2012_14
         Me.txt_period.ShowMessage = AppHelpers.EnumLookup.GetInt(583940) <> 0
         AppHelpers.SizeSetter.Apply(Me.txt_period, New System.Drawing.Size(AppHelpers.EnumLookup.GetInt(583944), AppHelpers.EnumLookup.GetInt(583948)))
         AppHelpers.TabIndexSetter.Apply(Me.txt_period, AppHelpers.EnumLookup.GetInt(583952))
-        AppHelpers.PickerTextSetter.Apply(Me.txt_period, AppHelpers.ResourceLookup3.GetString(resources, AppHelpers.ManifestDataHolder.GetString2(612916)))
+        AppHelpers.PickerTagSetter.Apply(Me.txt_period, AppHelpers.ResourceLookup3.GetString(resources, AppHelpers.ManifestDataHolder.GetString2(612916)))
         '
         'Label7
         '
         AppHelpers.LabelAutoSizeSetter.Apply(Me.Label7, AppHelpers.EnumLookup.GetInt(583956) <> 0)
         AppHelpers.LocationSetter.SetLocation(Me.Label7, New System.Drawing.Point(AppHelpers.EnumLookup.GetInt(583960), AppHelpers.EnumLookup.GetInt(583964)))
-        AppHelpers.TextSetter.Apply(Me.Label7, AppHelpers.ManifestDataHolder.GetString2(41540))
+        AppHelpers.ControlNameSetter.Apply(Me.Label7, AppHelpers.ManifestDataHolder.GetString2(41540))
         AppHelpers.SizeSetter.Apply(Me.Label7, New System.Drawing.Size(AppHelpers.EnumLookup.GetInt(583968), AppHelpers.EnumLookup.GetInt(583972)))
         AppHelpers.TabIndexSetter.Apply(Me.Label7, AppHelpers.EnumLookup.GetInt(583976))
         AppHelpers.LabelTextSetter.Apply(Me.Label7, AppHelpers.ManifestDataHolder.GetString2(612489))
@@ -456,7 +456,7 @@ Partial Public Class frm_GenerateXml2012_14
         '
         AppHelpers.LabelAutoSizeSetter.Apply(Me.Label4, AppHelpers.EnumLookup.GetInt(583980) <> 0)
         AppHelpers.LocationSetter.SetLocation(Me.Label4, New System.Drawing.Point(AppHelpers.EnumLookup.GetInt(583984), AppHelpers.EnumLookup.GetInt(583988)))
-        AppHelpers.TextSetter.Apply(Me.Label4, AppHelpers.ManifestDataHolder.GetString2(8943))
+        AppHelpers.ControlNameSetter.Apply(Me.Label4, AppHelpers.ManifestDataHolder.GetString2(8943))
         AppHelpers.SizeSetter.Apply(Me.Label4, New System.Drawing.Size(AppHelpers.EnumLookup.GetInt(583992), AppHelpers.EnumLookup.GetInt(583996)))
         AppHelpers.TabIndexSetter.Apply(Me.Label4, AppHelpers.EnumLookup.GetInt(584000))
         AppHelpers.LabelTextSetter.Apply(Me.Label4, AppHelpers.ManifestDataHolder.GetString2(612620))
@@ -466,17 +466,17 @@ Partial Public Class frm_GenerateXml2012_14
         AppHelpers.ControlEnabler.Apply(Me.dte_CClosureEnd, AppHelpers.EnumLookup.GetInt(584004) <> 0)
         AppHelpers.DatePickerFormatSetter.Apply(Me.dte_CClosureEnd, CType(AppHelpers.EnumLookup.GetInt(584008), System.Windows.Forms.DateTimePickerFormat))
         AppHelpers.LocationSetter.SetLocation(Me.dte_CClosureEnd, New System.Drawing.Point(AppHelpers.EnumLookup.GetInt(584012), AppHelpers.EnumLookup.GetInt(584016)))
-        AppHelpers.TextSetter.Apply(Me.dte_CClosureEnd, AppHelpers.ManifestDataHolder.GetString2(612945))
+        AppHelpers.ControlNameSetter.Apply(Me.dte_CClosureEnd, AppHelpers.ManifestDataHolder.GetString2(612945))
         AppHelpers.DatePickerEnabler.Apply(Me.dte_CClosureEnd, AppHelpers.EnumLookup.GetInt(584020) <> 0)
         AppHelpers.SizeSetter.Apply(Me.dte_CClosureEnd, New System.Drawing.Size(AppHelpers.EnumLookup.GetInt(584024), AppHelpers.EnumLookup.GetInt(584028)))
         AppHelpers.TabIndexSetter.Apply(Me.dte_CClosureEnd, AppHelpers.EnumLookup.GetInt(584032))
-        AppHelpers.PickerTextSetter.Apply(Me.dte_CClosureEnd, AppHelpers.ResourceLookup3.GetString(resources, AppHelpers.ManifestDataHolder.GetString2(612976)))
+        AppHelpers.PickerTagSetter.Apply(Me.dte_CClosureEnd, AppHelpers.ResourceLookup3.GetString(resources, AppHelpers.ManifestDataHolder.GetString2(612976)))
         '
         'Label12
         '
         AppHelpers.LabelAutoSizeSetter.Apply(Me.Label12, AppHelpers.EnumLookup.GetInt(584036) <> 0)
         AppHelpers.LocationSetter.SetLocation(Me.Label12, New System.Drawing.Point(AppHelpers.EnumLookup.GetInt(584040), AppHelpers.EnumLookup.GetInt(584044)))
-        AppHelpers.TextSetter.Apply(Me.Label12, AppHelpers.ManifestDataHolder.GetString2(41372))
+        AppHelpers.ControlNameSetter.Apply(Me.Label12, AppHelpers.ManifestDataHolder.GetString2(41372))
         AppHelpers.SizeSetter.Apply(Me.Label12, New System.Drawing.Size(AppHelpers.EnumLookup.GetInt(584048), AppHelpers.EnumLookup.GetInt(584052)))
         AppHelpers.TabIndexSetter.Apply(Me.Label12, AppHelpers.EnumLookup.GetInt(584056))
         AppHelpers.LabelTextSetter.Apply(Me.Label12, AppHelpers.ManifestDataHolder.GetString2(612683))
@@ -486,17 +486,17 @@ Partial Public Class frm_GenerateXml2012_14
         AppHelpers.ControlEnabler.Apply(Me.dte_CClosureStart, AppHelpers.EnumLookup.GetInt(584060) <> 0)
         AppHelpers.DatePickerFormatSetter.Apply(Me.dte_CClosureStart, CType(AppHelpers.EnumLookup.GetInt(584064), System.Windows.Forms.DateTimePickerFormat))
         AppHelpers.LocationSetter.SetLocation(Me.dte_CClosureStart, New System.Drawing.Point(AppHelpers.EnumLookup.GetInt(584068), AppHelpers.EnumLookup.GetInt(584072)))
-        AppHelpers.TextSetter.Apply(Me.dte_CClosureStart, AppHelpers.ManifestDataHolder.GetString2(613015))
+        AppHelpers.ControlNameSetter.Apply(Me.dte_CClosureStart, AppHelpers.ManifestDataHolder.GetString2(613015))
         AppHelpers.DatePickerEnabler.Apply(Me.dte_CClosureStart, AppHelpers.EnumLookup.GetInt(584076) <> 0)
         AppHelpers.SizeSetter.Apply(Me.dte_CClosureStart, New System.Drawing.Size(AppHelpers.EnumLookup.GetInt(584080), AppHelpers.EnumLookup.GetInt(584084)))
         AppHelpers.TabIndexSetter.Apply(Me.dte_CClosureStart, AppHelpers.EnumLookup.GetInt(584088))
-        AppHelpers.PickerTextSetter.Apply(Me.dte_CClosureStart, AppHelpers.ResourceLookup3.GetString(resources, AppHelpers.ManifestDataHolder.GetString2(613050)))
+        AppHelpers.PickerTagSetter.Apply(Me.dte_CClosureStart, AppHelpers.ResourceLookup3.GetString(resources, AppHelpers.ManifestDataHolder.GetString2(613050)))
         '
         'Label5
         '
         AppHelpers.LabelAutoSizeSetter.Apply(Me.Label5, AppHelpers.EnumLookup.GetInt(584092) <> 0)
         AppHelpers.LocationSetter.SetLocation(Me.Label5, New System.Drawing.Point(AppHelpers.EnumLookup.GetInt(584096), AppHelpers.EnumLookup.GetInt(584100)))
-        AppHelpers.TextSetter.Apply(Me.Label5, AppHelpers.ManifestDataHolder.GetString2(8977))
+        AppHelpers.ControlNameSetter.Apply(Me.Label5, AppHelpers.ManifestDataHolder.GetString2(8977))
         AppHelpers.SizeSetter.Apply(Me.Label5, New System.Drawing.Size(AppHelpers.EnumLookup.GetInt(584104), AppHelpers.EnumLookup.GetInt(584108)))
         AppHelpers.TabIndexSetter.Apply(Me.Label5, AppHelpers.EnumLookup.GetInt(584112))
         AppHelpers.LabelTextSetter.Apply(Me.Label5, AppHelpers.ManifestDataHolder.GetString2(612620))
@@ -506,18 +506,18 @@ Partial Public Class frm_GenerateXml2012_14
         AppHelpers.ControlEnabler.Apply(Me.dte_CEnd, AppHelpers.EnumLookup.GetInt(584116) <> 0)
         AppHelpers.DatePickerFormatSetter.Apply(Me.dte_CEnd, CType(AppHelpers.EnumLookup.GetInt(584120), System.Windows.Forms.DateTimePickerFormat))
         AppHelpers.LocationSetter.SetLocation(Me.dte_CEnd, New System.Drawing.Point(AppHelpers.EnumLookup.GetInt(584124), AppHelpers.EnumLookup.GetInt(584128)))
-        AppHelpers.TextSetter.Apply(Me.dte_CEnd, AppHelpers.ManifestDataHolder.GetString2(613093))
+        AppHelpers.ControlNameSetter.Apply(Me.dte_CEnd, AppHelpers.ManifestDataHolder.GetString2(613093))
         AppHelpers.DatePickerEnabler.Apply(Me.dte_CEnd, AppHelpers.EnumLookup.GetInt(584132) <> 0)
         AppHelpers.SizeSetter.Apply(Me.dte_CEnd, New System.Drawing.Size(AppHelpers.EnumLookup.GetInt(584136), AppHelpers.EnumLookup.GetInt(584140)))
         AppHelpers.TabIndexSetter.Apply(Me.dte_CEnd, AppHelpers.EnumLookup.GetInt(584144))
-        AppHelpers.PickerTextSetter.Apply(Me.dte_CEnd, AppHelpers.ManifestDataHolder.GetString2(625653))
+        AppHelpers.PickerTagSetter.Apply(Me.dte_CEnd, AppHelpers.ManifestDataHolder.GetString2(625653))
         '
         'Label2
         '
         AppHelpers.LabelAutoSizeSetter.Apply(Me.Label2, AppHelpers.EnumLookup.GetInt(584148) <> 0)
         AppHelpers.FontSetter.Apply(Me.Label2, AppHelpers.FontFactory.Create(AppHelpers.ManifestDataHolder.GetString2(33193), AppHelpers.EnumLookup.DecodeFloat(584152), CType(AppHelpers.EnumLookup.GetInt(584156), System.Drawing.FontStyle), CType(AppHelpers.EnumLookup.GetInt(584160), System.Drawing.GraphicsUnit), CByte(AppHelpers.EnumLookup.GetInt(584164))))
         AppHelpers.LocationSetter.SetLocation(Me.Label2, New System.Drawing.Point(AppHelpers.EnumLookup.GetInt(584168), AppHelpers.EnumLookup.GetInt(584172)))
-        AppHelpers.TextSetter.Apply(Me.Label2, AppHelpers.ManifestDataHolder.GetString2(8873))
+        AppHelpers.ControlNameSetter.Apply(Me.Label2, AppHelpers.ManifestDataHolder.GetString2(8873))
         AppHelpers.SizeSetter.Apply(Me.Label2, New System.Drawing.Size(AppHelpers.EnumLookup.GetInt(584176), AppHelpers.EnumLookup.GetInt(584180)))
         AppHelpers.TabIndexSetter.Apply(Me.Label2, AppHelpers.EnumLookup.GetInt(584184))
         AppHelpers.LabelTextSetter.Apply(Me.Label2, AppHelpers.ManifestDataHolder.GetString2(613135))
@@ -526,7 +526,7 @@ Partial Public Class frm_GenerateXml2012_14
         '
         AppHelpers.LabelAutoSizeSetter.Apply(Me.Label3, AppHelpers.EnumLookup.GetInt(584188) <> 0)
         AppHelpers.LocationSetter.SetLocation(Me.Label3, New System.Drawing.Point(AppHelpers.EnumLookup.GetInt(584192), AppHelpers.EnumLookup.GetInt(584196)))
-        AppHelpers.TextSetter.Apply(Me.Label3, AppHelpers.ManifestDataHolder.GetString2(8907))
+        AppHelpers.ControlNameSetter.Apply(Me.Label3, AppHelpers.ManifestDataHolder.GetString2(8907))
         AppHelpers.SizeSetter.Apply(Me.Label3, New System.Drawing.Size(AppHelpers.EnumLookup.GetInt(584200), AppHelpers.EnumLookup.GetInt(584204)))
         AppHelpers.TabIndexSetter.Apply(Me.Label3, AppHelpers.EnumLookup.GetInt(584208))
         AppHelpers.LabelTextSetter.Apply(Me.Label3, AppHelpers.ManifestDataHolder.GetString2(612683))
@@ -535,7 +535,7 @@ Partial Public Class frm_GenerateXml2012_14
         '
         AppHelpers.LabelAutoSizeSetter.Apply(Me.Label9, AppHelpers.EnumLookup.GetInt(584212) <> 0)
         AppHelpers.LocationSetter.SetLocation(Me.Label9, New System.Drawing.Point(AppHelpers.EnumLookup.GetInt(584216), AppHelpers.EnumLookup.GetInt(584220)))
-        AppHelpers.TextSetter.Apply(Me.Label9, AppHelpers.ManifestDataHolder.GetString2(41514))
+        AppHelpers.ControlNameSetter.Apply(Me.Label9, AppHelpers.ManifestDataHolder.GetString2(41514))
         AppHelpers.SizeSetter.Apply(Me.Label9, New System.Drawing.Size(AppHelpers.EnumLookup.GetInt(584224), AppHelpers.EnumLookup.GetInt(584228)))
         AppHelpers.TabIndexSetter.Apply(Me.Label9, AppHelpers.EnumLookup.GetInt(584232))
         AppHelpers.LabelTextSetter.Apply(Me.Label9, AppHelpers.ManifestDataHolder.GetString2(369610))
@@ -545,22 +545,22 @@ Partial Public Class frm_GenerateXml2012_14
         AppHelpers.ControlEnabler.Apply(Me.dte_CStart, AppHelpers.EnumLookup.GetInt(584236) <> 0)
         AppHelpers.DatePickerFormatSetter.Apply(Me.dte_CStart, CType(AppHelpers.EnumLookup.GetInt(584240), System.Windows.Forms.DateTimePickerFormat))
         AppHelpers.LocationSetter.SetLocation(Me.dte_CStart, New System.Drawing.Point(AppHelpers.EnumLookup.GetInt(584244), AppHelpers.EnumLookup.GetInt(584248)))
-        AppHelpers.TextSetter.Apply(Me.dte_CStart, AppHelpers.ManifestDataHolder.GetString2(613220))
+        AppHelpers.ControlNameSetter.Apply(Me.dte_CStart, AppHelpers.ManifestDataHolder.GetString2(613220))
         AppHelpers.DatePickerEnabler.Apply(Me.dte_CStart, AppHelpers.EnumLookup.GetInt(584252) <> 0)
         AppHelpers.SizeSetter.Apply(Me.dte_CStart, New System.Drawing.Size(AppHelpers.EnumLookup.GetInt(584256), AppHelpers.EnumLookup.GetInt(584260)))
         AppHelpers.TabIndexSetter.Apply(Me.dte_CStart, AppHelpers.EnumLookup.GetInt(584264))
-        AppHelpers.PickerTextSetter.Apply(Me.dte_CStart, AppHelpers.ManifestDataHolder.GetString2(626045))
+        AppHelpers.PickerTagSetter.Apply(Me.dte_CStart, AppHelpers.ManifestDataHolder.GetString2(626045))
         '
         'dte_CMeetng
         '
         AppHelpers.ControlEnabler.Apply(Me.dte_CMeetng, AppHelpers.EnumLookup.GetInt(584268) <> 0)
         AppHelpers.DatePickerFormatSetter.Apply(Me.dte_CMeetng, CType(AppHelpers.EnumLookup.GetInt(584272), System.Windows.Forms.DateTimePickerFormat))
         AppHelpers.LocationSetter.SetLocation(Me.dte_CMeetng, New System.Drawing.Point(AppHelpers.EnumLookup.GetInt(584276), AppHelpers.EnumLookup.GetInt(584280)))
-        AppHelpers.TextSetter.Apply(Me.dte_CMeetng, AppHelpers.ManifestDataHolder.GetString2(613270))
+        AppHelpers.ControlNameSetter.Apply(Me.dte_CMeetng, AppHelpers.ManifestDataHolder.GetString2(613270))
         AppHelpers.DatePickerEnabler.Apply(Me.dte_CMeetng, AppHelpers.EnumLookup.GetInt(584284) <> 0)
         AppHelpers.SizeSetter.Apply(Me.dte_CMeetng, New System.Drawing.Size(AppHelpers.EnumLookup.GetInt(584288), AppHelpers.EnumLookup.GetInt(584292)))
         AppHelpers.TabIndexSetter.Apply(Me.dte_CMeetng, AppHelpers.EnumLookup.GetInt(584296))
-        AppHelpers.PickerTextSetter.Apply(Me.dte_CMeetng, AppHelpers.ResourceLookup3.GetString(resources, AppHelpers.ManifestDataHolder.GetString2(613293)))
+        AppHelpers.PickerTagSetter.Apply(Me.dte_CMeetng, AppHelpers.ResourceLookup3.GetString(resources, AppHelpers.ManifestDataHolder.GetString2(613293)))
         '
         'tgv_Taxonomy
         '
@@ -570,10 +570,10 @@ Partial Public Class frm_GenerateXml2012_14
         AppHelpers.RowDeletionAllower.Apply(Me.tgv_Taxonomy, AppHelpers.EnumLookup.GetInt(584312) <> 0)
         AppHelpers.CellBorderStyleSetter.Apply(Me.tgv_Taxonomy, CType(AppHelpers.EnumLookup.GetInt(584316), System.Windows.Forms.DataGridViewCellBorderStyle))
         DirectCast(Me.tgv_Taxonomy, GenericDataGridView.GenericDataGridView).ChangeEscape = AppHelpers.EnumLookup.GetInt(584320) <> 0
-        AppHelpers.CellAlignmentFactory.Apply(DataGridViewCellStyle1, CType(AppHelpers.EnumLookup.GetInt(584324), System.Windows.Forms.DataGridViewContentAlignment))
+        AppHelpers.CellStyleAlignmentSetter.Apply(DataGridViewCellStyle1, CType(AppHelpers.EnumLookup.GetInt(584324), System.Windows.Forms.DataGridViewContentAlignment))
         AppHelpers.StyleAppearanceSetter.Apply(DataGridViewCellStyle1, AppHelpers.BorderLabelHelper.GetValue())
         AppHelpers.StyleFontSetter.Apply(DataGridViewCellStyle1, AppHelpers.FontFactory.Create(AppHelpers.ManifestDataHolder.GetString2(33193), AppHelpers.EnumLookup.DecodeFloat(584328), CType(AppHelpers.EnumLookup.GetInt(584332), System.Drawing.FontStyle), CType(AppHelpers.EnumLookup.GetInt(584336), System.Drawing.GraphicsUnit), CByte(AppHelpers.EnumLookup.GetInt(584340))))
-        AppHelpers.NodeExpander.AddNode(DataGridViewCellStyle1, AppHelpers.GridForeColorProvider.GetValue())
+        AppHelpers.ChildNodeAdder.AddNode(DataGridViewCellStyle1, AppHelpers.GridForeColorProvider.GetValue())
         AppHelpers.SelectionBackColorSetter.Apply(DataGridViewCellStyle1, AppHelpers.GridSelectionColorProvider.GetValue())
         AppHelpers.CellSelectionForeColorSetter.Apply(DataGridViewCellStyle1, AppHelpers.SelectionForeColorProvider.GetValue())
         AppHelpers.CellWrapModeSetter.Apply(DataGridViewCellStyle1, CType(AppHelpers.EnumLookup.GetInt(584344), System.Windows.Forms.DataGridViewTriState))
@@ -591,10 +591,10 @@ Partial Public Class frm_GenerateXml2012_14
         DirectCast(Me.tgv_Taxonomy, GenericDataGridView.GenericDataGridView).DataColumns = Nothing
         DirectCast(Me.tgv_Taxonomy, GenericDataGridView.GenericDataGridView).DataColumnsTable = Nothing
         DirectCast(Me.tgv_Taxonomy, GenericDataGridView.GenericDataGridView).DataConnection = Nothing
-        AppHelpers.CellAlignmentFactory.Apply(DataGridViewCellStyle2, CType(AppHelpers.EnumLookup.GetInt(584380), System.Windows.Forms.DataGridViewContentAlignment))
+        AppHelpers.CellStyleAlignmentSetter.Apply(DataGridViewCellStyle2, CType(AppHelpers.EnumLookup.GetInt(584380), System.Windows.Forms.DataGridViewContentAlignment))
         AppHelpers.StyleAppearanceSetter.Apply(DataGridViewCellStyle2, AppHelpers.GridStyleColorProvider.GetValue())
         AppHelpers.StyleFontSetter.Apply(DataGridViewCellStyle2, AppHelpers.FontFactory.Create(AppHelpers.ManifestDataHolder.GetString2(33193), AppHelpers.EnumLookup.DecodeFloat(584384), CType(AppHelpers.EnumLookup.GetInt(584388), System.Drawing.FontStyle), CType(AppHelpers.EnumLookup.GetInt(584392), System.Drawing.GraphicsUnit), CByte(AppHelpers.EnumLookup.GetInt(584396))))
-        AppHelpers.NodeExpander.AddNode(DataGridViewCellStyle2, AppHelpers.EmptyColorProvider.GetValue())
+        AppHelpers.ChildNodeAdder.AddNode(DataGridViewCellStyle2, AppHelpers.EmptyColorProvider.GetValue())
         AppHelpers.SelectionBackColorSetter.Apply(DataGridViewCellStyle2, AppHelpers.GridSelectionColorProvider.GetValue())
         AppHelpers.CellSelectionForeColorSetter.Apply(DataGridViewCellStyle2, AppHelpers.SelectionForeColorProvider.GetValue())
         AppHelpers.CellWrapModeSetter.Apply(DataGridViewCellStyle2, CType(AppHelpers.EnumLookup.GetInt(584400), System.Windows.Forms.DataGridViewTriState))
@@ -604,15 +604,15 @@ Partial Public Class frm_GenerateXml2012_14
         Me.tgv_Taxonomy.ImageList = Nothing
         AppHelpers.LocationSetter.SetLocation(Me.tgv_Taxonomy, New System.Drawing.Point(AppHelpers.EnumLookup.GetInt(584412), AppHelpers.EnumLookup.GetInt(584416)))
         AppHelpers.MultiSelectSetter.Apply(Me.tgv_Taxonomy, AppHelpers.EnumLookup.GetInt(584420) <> 0)
-        AppHelpers.TextSetter.Apply(Me.tgv_Taxonomy, AppHelpers.ManifestDataHolder.GetString2(32787))
-        AppHelpers.CellAlignmentFactory.Apply(DataGridViewCellStyle3, CType(AppHelpers.EnumLookup.GetInt(584424), System.Windows.Forms.DataGridViewContentAlignment))
+        AppHelpers.ControlNameSetter.Apply(Me.tgv_Taxonomy, AppHelpers.ManifestDataHolder.GetString2(32787))
+        AppHelpers.CellStyleAlignmentSetter.Apply(DataGridViewCellStyle3, CType(AppHelpers.EnumLookup.GetInt(584424), System.Windows.Forms.DataGridViewContentAlignment))
         AppHelpers.StyleAppearanceSetter.Apply(DataGridViewCellStyle3, AppHelpers.BorderLabelHelper.GetValue())
         AppHelpers.StyleFontSetter.Apply(DataGridViewCellStyle3, AppHelpers.FontFactory.Create(AppHelpers.ManifestDataHolder.GetString2(33193), AppHelpers.EnumLookup.DecodeFloat(584428), CType(AppHelpers.EnumLookup.GetInt(584432), System.Drawing.FontStyle), CType(AppHelpers.EnumLookup.GetInt(584436), System.Drawing.GraphicsUnit), CByte(AppHelpers.EnumLookup.GetInt(584440))))
-        AppHelpers.NodeExpander.AddNode(DataGridViewCellStyle3, AppHelpers.GridForeColorProvider.GetValue())
+        AppHelpers.ChildNodeAdder.AddNode(DataGridViewCellStyle3, AppHelpers.GridForeColorProvider.GetValue())
         AppHelpers.SelectionBackColorSetter.Apply(DataGridViewCellStyle3, AppHelpers.GridSelectionColorProvider.GetValue())
         AppHelpers.CellSelectionForeColorSetter.Apply(DataGridViewCellStyle3, AppHelpers.SelectionForeColorProvider.GetValue())
         AppHelpers.CellWrapModeSetter.Apply(DataGridViewCellStyle3, CType(AppHelpers.EnumLookup.GetInt(584444), System.Windows.Forms.DataGridViewTriState))
-        AppHelpers.GridSelectionStyleSetter.Apply(Me.tgv_Taxonomy, DataGridViewCellStyle3)
+        AppHelpers.RowHeaderStyleSetter.Apply(Me.tgv_Taxonomy, DataGridViewCellStyle3)
         AppHelpers.RowHeadersSetter.Apply(Me.tgv_Taxonomy, AppHelpers.EnumLookup.GetInt(584448) <> 0)
         AppHelpers.GridSelectionModeSetter.Apply(Me.tgv_Taxonomy, CType(AppHelpers.EnumLookup.GetInt(584452), System.Windows.Forms.DataGridViewSelectionMode))
         AppHelpers.SizeSetter.Apply(Me.tgv_Taxonomy, New System.Drawing.Size(AppHelpers.EnumLookup.GetInt(584456), AppHelpers.EnumLookup.GetInt(584460)))
@@ -635,7 +635,7 @@ Partial Public Class frm_GenerateXml2012_14
         '
         'Clm_CurrentYear
         '
-        AppHelpers.CellAlignmentFactory.Apply(DataGridViewCellStyle4, CType(AppHelpers.EnumLookup.GetInt(584484), System.Windows.Forms.DataGridViewContentAlignment))
+        AppHelpers.CellStyleAlignmentSetter.Apply(DataGridViewCellStyle4, CType(AppHelpers.EnumLookup.GetInt(584484), System.Windows.Forms.DataGridViewContentAlignment))
         AppHelpers.ColumnStyleSetter.Apply(Me.Clm_CurrentYear, DataGridViewCellStyle4)
         AppHelpers.ColumnHeaderTextSetter.Apply(Me.Clm_CurrentYear, AppHelpers.ManifestDataHolder.GetString2(25800))
         AppHelpers.ColumnNameSetter.Apply(Me.Clm_CurrentYear, AppHelpers.ManifestDataHolder.GetString2(355991))
@@ -643,7 +643,7 @@ Partial Public Class frm_GenerateXml2012_14
         '
         'clm_PrevYear
         '
-        AppHelpers.CellAlignmentFactory.Apply(DataGridViewCellStyle5, CType(AppHelpers.EnumLookup.GetInt(584492), System.Windows.Forms.DataGridViewContentAlignment))
+        AppHelpers.CellStyleAlignmentSetter.Apply(DataGridViewCellStyle5, CType(AppHelpers.EnumLookup.GetInt(584492), System.Windows.Forms.DataGridViewContentAlignment))
         AppHelpers.ColumnStyleSetter.Apply(Me.clm_PrevYear, DataGridViewCellStyle5)
         AppHelpers.ColumnHeaderTextSetter.Apply(Me.clm_PrevYear, AppHelpers.ManifestDataHolder.GetString2(25846))
         AppHelpers.ColumnNameSetter.Apply(Me.clm_PrevYear, AppHelpers.ManifestDataHolder.GetString2(356022))
@@ -752,12 +752,12 @@ Partial Public Class frm_GenerateXml2012_14
         '
         'ContextMenuStrip2
         '
-        Dim menuStrip2Items As System.Windows.Forms.ToolStripItemCollection = AppHelpers.ToolStripItemCollectionFactory.GetItems(Me.ContextMenuStrip2)
+        Dim menuStrip2Items As System.Windows.Forms.ToolStripItemCollection = AppHelpers.ContextMenuItemsReader.GetItems(Me.ContextMenuStrip2)
         Dim menuStrip2Array As System.Windows.Forms.ToolStripItem() = New System.Windows.Forms.ToolStripItem(AppHelpers.EnumLookup.GetInt(584644) - 1) {}
         menuStrip2Array(AppHelpers.EnumLookup.GetInt(584648)) = Me.AddToolStripMenuItem
         menuStrip2Array(AppHelpers.EnumLookup.GetInt(584652)) = Me.ReplaceToolStripMenuItem
         AppHelpers.ItemsArrayUtil.AddRange(menuStrip2Items, menuStrip2Array)
-        AppHelpers.TextSetter.Apply(Me.ContextMenuStrip2, AppHelpers.ManifestDataHolder.GetString2(7719))
+        AppHelpers.ControlNameSetter.Apply(Me.ContextMenuStrip2, AppHelpers.ManifestDataHolder.GetString2(7719))
         AppHelpers.SizeSetter.Apply(Me.ContextMenuStrip2, New System.Drawing.Size(AppHelpers.EnumLookup.GetInt(584656), AppHelpers.EnumLookup.GetInt(584660)))
         '
         'AddToolStripMenuItem
@@ -821,7 +821,7 @@ Partial Public Class frm_GenerateXml2012_14
         '
         'ContextMenuStrip1
         '
-        Dim menuStrip1Items As System.Windows.Forms.ToolStripItemCollection = AppHelpers.ToolStripItemCollectionFactory.GetItems(Me.ContextMenuStrip1)
+        Dim menuStrip1Items As System.Windows.Forms.ToolStripItemCollection = AppHelpers.ContextMenuItemsReader.GetItems(Me.ContextMenuStrip1)
         Dim menuStrip1Array As System.Windows.Forms.ToolStripItem() = New System.Windows.Forms.ToolStripItem(AppHelpers.EnumLookup.GetInt(584736) - 1) {}
         menuStrip1Array(AppHelpers.EnumLookup.GetInt(584740)) = Me.RemoveTaggingToolStripMenuItem
         menuStrip1Array(AppHelpers.EnumLookup.GetInt(584744)) = Me.LinkScheduleToolStripMenuItem
@@ -839,14 +839,14 @@ Partial Public Class frm_GenerateXml2012_14
         menuStrip1Array(AppHelpers.EnumLookup.GetInt(584792)) = Me.PropertiesToolStripMenuItem
         menuStrip1Array(AppHelpers.EnumLookup.GetInt(584796)) = Me.ExpandAllToolStripMenuItem
         AppHelpers.ItemsArrayUtil.AddRange(menuStrip1Items, menuStrip1Array)
-        AppHelpers.TextSetter.Apply(Me.ContextMenuStrip1, AppHelpers.ManifestDataHolder.GetString2(7719))
+        AppHelpers.ControlNameSetter.Apply(Me.ContextMenuStrip1, AppHelpers.ManifestDataHolder.GetString2(7719))
         AppHelpers.SizeSetter.Apply(Me.ContextMenuStrip1, New System.Drawing.Size(AppHelpers.EnumLookup.GetInt(584800), AppHelpers.EnumLookup.GetInt(584804)))
         '
         'SplitContainer2
         '
         AppHelpers.DockStyleSetter.Apply(Me.SplitContainer2, CType(AppHelpers.EnumLookup.GetInt(584808), System.Windows.Forms.DockStyle))
         AppHelpers.LocationSetter.SetLocation(Me.SplitContainer2, New System.Drawing.Point(AppHelpers.EnumLookup.GetInt(584812), AppHelpers.EnumLookup.GetInt(584816)))
-        AppHelpers.TextSetter.Apply(Me.SplitContainer2, AppHelpers.ManifestDataHolder.GetString2(26859))
+        AppHelpers.ControlNameSetter.Apply(Me.SplitContainer2, AppHelpers.ManifestDataHolder.GetString2(26859))
         AppHelpers.OrientationSetter.Apply(Me.SplitContainer2, CType(AppHelpers.EnumLookup.GetInt(584820), System.Windows.Forms.Orientation))
         AppHelpers.ControlAdder.Add(AppHelpers.ControlsAccessor.GetControls(AppHelpers.Panel1Accessor.GetPanel(Me.SplitContainer2)), Me.SplitContainer3)
         AppHelpers.ControlAdder.Add(AppHelpers.ControlsAccessor.GetControls(AppHelpers.Panel2Accessor.GetPanel(Me.SplitContainer2)), Me.Button3)
@@ -861,7 +861,7 @@ Partial Public Class frm_GenerateXml2012_14
         AppHelpers.ButtonImageSetter.Apply(Me.Button3, CType(AppHelpers.ResourceImageLoader.GetObject(resources, AppHelpers.ManifestDataHolder.GetString2(149304)), System.Drawing.Image))
         AppHelpers.FontSetter.Apply(Me.Button3, AppHelpers.FontFactory.Create(AppHelpers.ManifestDataHolder.GetString2(26693), AppHelpers.EnumLookup.DecodeFloat(584840), CType(AppHelpers.EnumLookup.GetInt(584844), System.Drawing.FontStyle), CType(AppHelpers.EnumLookup.GetInt(584848), System.Drawing.GraphicsUnit), CByte(AppHelpers.EnumLookup.GetInt(584852))))
         AppHelpers.LocationSetter.SetLocation(Me.Button3, New System.Drawing.Point(AppHelpers.EnumLookup.GetInt(584856), AppHelpers.EnumLookup.GetInt(584860)))
-        AppHelpers.TextSetter.Apply(Me.Button3, AppHelpers.ManifestDataHolder.GetString2(39978))
+        AppHelpers.ControlNameSetter.Apply(Me.Button3, AppHelpers.ManifestDataHolder.GetString2(39978))
         AppHelpers.SizeSetter.Apply(Me.Button3, New System.Drawing.Size(AppHelpers.EnumLookup.GetInt(584864), AppHelpers.EnumLookup.GetInt(584868)))
         AppHelpers.TabIndexSetter.Apply(Me.Button3, AppHelpers.EnumLookup.GetInt(584872))
         AppHelpers.ButtonTextSetter.Apply(Me.Button3, AppHelpers.ManifestDataHolder.GetString2(301631))
@@ -873,7 +873,7 @@ Partial Public Class frm_GenerateXml2012_14
         AppHelpers.FontSetter.Apply(Me.btn_Close, AppHelpers.FontFactory.Create(AppHelpers.ManifestDataHolder.GetString2(26693), AppHelpers.EnumLookup.DecodeFloat(584880), CType(AppHelpers.EnumLookup.GetInt(584884), System.Drawing.FontStyle), CType(AppHelpers.EnumLookup.GetInt(584888), System.Drawing.GraphicsUnit), CByte(AppHelpers.EnumLookup.GetInt(584892))))
         AppHelpers.ButtonAlignSetter.Apply(Me.btn_Close, CType(AppHelpers.EnumLookup.GetInt(584896), System.Drawing.ContentAlignment))
         AppHelpers.LocationSetter.SetLocation(Me.btn_Close, New System.Drawing.Point(AppHelpers.EnumLookup.GetInt(584900), AppHelpers.EnumLookup.GetInt(584904)))
-        AppHelpers.TextSetter.Apply(Me.btn_Close, AppHelpers.ManifestDataHolder.GetString2(26179))
+        AppHelpers.ControlNameSetter.Apply(Me.btn_Close, AppHelpers.ManifestDataHolder.GetString2(26179))
         AppHelpers.SizeSetter.Apply(Me.btn_Close, New System.Drawing.Size(AppHelpers.EnumLookup.GetInt(584908), AppHelpers.EnumLookup.GetInt(584912)))
         AppHelpers.TabIndexSetter.Apply(Me.btn_Close, AppHelpers.EnumLookup.GetInt(584916))
         AppHelpers.ButtonTextSetter.Apply(Me.btn_Close, AppHelpers.ManifestDataHolder.GetString2(24582))
@@ -884,7 +884,7 @@ Partial Public Class frm_GenerateXml2012_14
         AppHelpers.LabelAutoSizeSetter.Apply(Me.lbl_Message, AppHelpers.EnumLookup.GetInt(584924) <> 0)
         AppHelpers.FontSetter.Apply(Me.lbl_Message, AppHelpers.FontFactory.Create(AppHelpers.ManifestDataHolder.GetString2(33193), AppHelpers.EnumLookup.DecodeFloat(584928), CType(AppHelpers.EnumLookup.GetInt(584932), System.Drawing.FontStyle), CType(AppHelpers.EnumLookup.GetInt(584936), System.Drawing.GraphicsUnit), CByte(AppHelpers.EnumLookup.GetInt(584940))))
         AppHelpers.LocationSetter.SetLocation(Me.lbl_Message, New System.Drawing.Point(AppHelpers.EnumLookup.GetInt(584944), AppHelpers.EnumLookup.GetInt(584948)))
-        AppHelpers.TextSetter.Apply(Me.lbl_Message, AppHelpers.ManifestDataHolder.GetString2(292962))
+        AppHelpers.ControlNameSetter.Apply(Me.lbl_Message, AppHelpers.ManifestDataHolder.GetString2(292962))
         AppHelpers.SizeSetter.Apply(Me.lbl_Message, New System.Drawing.Size(AppHelpers.EnumLookup.GetInt(584952), AppHelpers.EnumLookup.GetInt(584956)))
         AppHelpers.TabIndexSetter.Apply(Me.lbl_Message, AppHelpers.EnumLookup.GetInt(584960))
         '
@@ -893,7 +893,7 @@ Partial Public Class frm_GenerateXml2012_14
         AppHelpers.ButtonImageSetter.Apply(Me.btn_Search, CType(AppHelpers.ResourceImageLoader.GetObject(resources, AppHelpers.ManifestDataHolder.GetString2(9982)), System.Drawing.Image))
         AppHelpers.FontSetter.Apply(Me.btn_Search, AppHelpers.FontFactory.Create(AppHelpers.ManifestDataHolder.GetString2(26693), AppHelpers.EnumLookup.DecodeFloat(584964), CType(AppHelpers.EnumLookup.GetInt(584968), System.Drawing.FontStyle), CType(AppHelpers.EnumLookup.GetInt(584972), System.Drawing.GraphicsUnit), CByte(AppHelpers.EnumLookup.GetInt(584976))))
         AppHelpers.LocationSetter.SetLocation(Me.btn_Search, New System.Drawing.Point(AppHelpers.EnumLookup.GetInt(584980), AppHelpers.EnumLookup.GetInt(584984)))
-        AppHelpers.TextSetter.Apply(Me.btn_Search, AppHelpers.ManifestDataHolder.GetString2(10035))
+        AppHelpers.ControlNameSetter.Apply(Me.btn_Search, AppHelpers.ManifestDataHolder.GetString2(10035))
         AppHelpers.SizeSetter.Apply(Me.btn_Search, New System.Drawing.Size(AppHelpers.EnumLookup.GetInt(584988), AppHelpers.EnumLookup.GetInt(584992)))
         AppHelpers.TabIndexSetter.Apply(Me.btn_Search, AppHelpers.EnumLookup.GetInt(584996))
         AppHelpers.ButtonTextSetter.Apply(Me.btn_Search, AppHelpers.ManifestDataHolder.GetString2(75765))
@@ -905,7 +905,7 @@ Partial Public Class frm_GenerateXml2012_14
         AppHelpers.ControlAdder.Add(AppHelpers.ControlsAccessor.GetControls(Me.GroupBox1), Me.btn_Search)
         AppHelpers.ControlAdder.Add(AppHelpers.ControlsAccessor.GetControls(Me.GroupBox1), Me.WebTextBox1)
         AppHelpers.LocationSetter.SetLocation(Me.GroupBox1, New System.Drawing.Point(AppHelpers.EnumLookup.GetInt(585004), AppHelpers.EnumLookup.GetInt(585008)))
-        AppHelpers.TextSetter.Apply(Me.GroupBox1, AppHelpers.ManifestDataHolder.GetString2(40014))
+        AppHelpers.ControlNameSetter.Apply(Me.GroupBox1, AppHelpers.ManifestDataHolder.GetString2(40014))
         AppHelpers.SizeSetter.Apply(Me.GroupBox1, New System.Drawing.Size(AppHelpers.EnumLookup.GetInt(585012), AppHelpers.EnumLookup.GetInt(585016)))
         AppHelpers.TabIndexSetter.Apply(Me.GroupBox1, AppHelpers.EnumLookup.GetInt(585020))
         AppHelpers.TabStopSetter.Apply(Me.GroupBox1, AppHelpers.EnumLookup.GetInt(585024) <> 0)
@@ -938,7 +938,7 @@ Partial Public Class frm_GenerateXml2012_14
         Me.WebCombo1.LeaveColor = AppHelpers.ColorProvider.GetValue()
         Me.WebCombo1.LeaveForeColor = AppHelpers.ForeColorProvider.GetValue()
         AppHelpers.LocationSetter.SetLocation(Me.WebCombo1, New System.Drawing.Point(AppHelpers.EnumLookup.GetInt(585080), AppHelpers.EnumLookup.GetInt(585084)))
-        AppHelpers.TextSetter.Apply(Me.WebCombo1, AppHelpers.ManifestDataHolder.GetString2(39623))
+        AppHelpers.ControlNameSetter.Apply(Me.WebCombo1, AppHelpers.ManifestDataHolder.GetString2(39623))
         AppHelpers.SizeSetter.Apply(Me.WebCombo1, New System.Drawing.Size(AppHelpers.EnumLookup.GetInt(585088), AppHelpers.EnumLookup.GetInt(585092)))
         AppHelpers.TabIndexSetter.Apply(Me.WebCombo1, AppHelpers.EnumLookup.GetInt(585096))
         Me.WebCombo1.Text_Align = CType(AppHelpers.EnumLookup.GetInt(585100), WebControl.WebCombo.MText_Align)
@@ -966,7 +966,7 @@ Partial Public Class frm_GenerateXml2012_14
         Me.WebTextBox1.MandatoryField = AppHelpers.EnumLookup.GetInt(585128) <> 0
         Me.WebTextBox1.Max = AppHelpers.EnumLookup.GetConstant(585132)
         Me.WebTextBox1.Min = AppHelpers.EnumLookup.GetConstant(585140)
-        AppHelpers.TextSetter.Apply(Me.WebTextBox1, AppHelpers.ManifestDataHolder.GetString2(217655))
+        AppHelpers.ControlNameSetter.Apply(Me.WebTextBox1, AppHelpers.ManifestDataHolder.GetString2(217655))
         Me.WebTextBox1.OnEnterBackMoveFocus = AppHelpers.EnumLookup.GetInt(585148) <> 0
         Me.WebTextBox1.OnLeftRightMoveFocus = AppHelpers.EnumLookup.GetInt(585152) <> 0
         Me.WebTextBox1.Precision = CType(AppHelpers.EnumLookup.GetInt(585156), Microsoft.Web.WebUtil.WebTextBox.PRECISION_SETTINGS)
@@ -983,7 +983,7 @@ Partial Public Class frm_GenerateXml2012_14
         '
         AppHelpers.DockStyleSetter.Apply(Me.SplitContainer1, CType(AppHelpers.EnumLookup.GetInt(585184), System.Windows.Forms.DockStyle))
         AppHelpers.LocationSetter.SetLocation(Me.SplitContainer1, New System.Drawing.Point(AppHelpers.EnumLookup.GetInt(585188), AppHelpers.EnumLookup.GetInt(585192)))
-        AppHelpers.TextSetter.Apply(Me.SplitContainer1, AppHelpers.ManifestDataHolder.GetString2(26523))
+        AppHelpers.ControlNameSetter.Apply(Me.SplitContainer1, AppHelpers.ManifestDataHolder.GetString2(26523))
         AppHelpers.OrientationSetter.Apply(Me.SplitContainer1, CType(AppHelpers.EnumLookup.GetInt(585196), System.Windows.Forms.Orientation))
         AppHelpers.ControlAdder.Add(AppHelpers.ControlsAccessor.GetControls(AppHelpers.Panel1Accessor.GetPanel(Me.SplitContainer1)), Me.GroupBox1)
         AppHelpers.ControlAdder.Add(AppHelpers.ControlsAccessor.GetControls(AppHelpers.Panel1Accessor.GetPanel(Me.SplitContainer1)), Me.Label1)
@@ -997,9 +997,9 @@ Partial Public Class frm_GenerateXml2012_14
         AppHelpers.AnchorSetter.Apply(Me.Label1, CType(AppHelpers.EnumLookup.GetInt(585216), System.Windows.Forms.AnchorStyles))
         AppHelpers.LabelAutoSizeSetter.Apply(Me.Label1, AppHelpers.EnumLookup.GetInt(585220) <> 0)
         AppHelpers.FontSetter.Apply(Me.Label1, AppHelpers.FontFactory.Create(AppHelpers.ManifestDataHolder.GetString2(8475), AppHelpers.EnumLookup.DecodeFloat(585224), CType(AppHelpers.EnumLookup.GetInt(585228), System.Drawing.FontStyle), CType(AppHelpers.EnumLookup.GetInt(585232), System.Drawing.GraphicsUnit), CByte(AppHelpers.EnumLookup.GetInt(585236))))
-        AppHelpers.BackColorSetter2.Apply(Me.Label1, AppHelpers.DefaultFontHelper.GetValue())
+        AppHelpers.BackColorSetter2.Apply(Me.Label1, AppHelpers.DefaultTextColorProvider.GetValue())
         AppHelpers.LocationSetter.SetLocation(Me.Label1, New System.Drawing.Point(AppHelpers.EnumLookup.GetInt(585240), AppHelpers.EnumLookup.GetInt(585244)))
-        AppHelpers.TextSetter.Apply(Me.Label1, AppHelpers.ManifestDataHolder.GetString2(8805))
+        AppHelpers.ControlNameSetter.Apply(Me.Label1, AppHelpers.ManifestDataHolder.GetString2(8805))
         AppHelpers.SizeSetter.Apply(Me.Label1, New System.Drawing.Size(AppHelpers.EnumLookup.GetInt(585248), AppHelpers.EnumLookup.GetInt(585252)))
         AppHelpers.TabIndexSetter.Apply(Me.Label1, AppHelpers.EnumLookup.GetInt(585256))
         AppHelpers.LabelTextSetter.Apply(Me.Label1, AppHelpers.ManifestDataHolder.GetString2(613324))
@@ -1011,37 +1011,37 @@ Partial Public Class frm_GenerateXml2012_14
         AppHelpers.FormSizeSetter.Apply(Me, New System.Drawing.Size(AppHelpers.EnumLookup.GetInt(585272), AppHelpers.EnumLookup.GetInt(585276)))
         AppHelpers.ControlAdder.Add(AppHelpers.ControlsAccessor.GetFormControls(Me), Me.SplitContainer1)
         AppHelpers.ControlBoxSetter.Apply(Me, AppHelpers.EnumLookup.GetInt(585280) <> 0)
-        AppHelpers.TextSetter.NameSetterForm(Me, AppHelpers.ManifestDataHolder.GetString2(632905))
+        AppHelpers.ControlNameSetter.NameSetterForm(Me, AppHelpers.ManifestDataHolder.GetString2(632905))
         AppHelpers.FormTextSetter.Apply(Me, AppHelpers.ManifestDataHolder.GetString2(591081))
-        AppHelpers.ControlVisibleSetter.Apply(AppHelpers.Panel1Accessor.GetPanel(Me.SplitContainer3), AppHelpers.EnumLookup.GetInt(585284) <> 0)
+        AppHelpers.ControlLayoutResumer.Apply(AppHelpers.Panel1Accessor.GetPanel(Me.SplitContainer3), AppHelpers.EnumLookup.GetInt(585284) <> 0)
         AppHelpers.ControlRefresher.Apply(AppHelpers.Panel1Accessor.GetPanel(Me.SplitContainer3))
-        AppHelpers.ControlVisibleSetter.Apply(AppHelpers.Panel2Accessor.GetPanel(Me.SplitContainer3), AppHelpers.EnumLookup.GetInt(585288) <> 0)
-        AppHelpers.LayoutResumer.Apply(Me.SplitContainer3)
-        AppHelpers.ControlVisibleSetter.Apply(Me.SplitContainer3, AppHelpers.EnumLookup.GetInt(585292) <> 0)
-        AppHelpers.ControlVisibleSetter.Apply(Me.GroupBox5, AppHelpers.EnumLookup.GetInt(585296) <> 0)
+        AppHelpers.ControlLayoutResumer.Apply(AppHelpers.Panel2Accessor.GetPanel(Me.SplitContainer3), AppHelpers.EnumLookup.GetInt(585288) <> 0)
+        AppHelpers.ControlInitFinisher.Apply(Me.SplitContainer3)
+        AppHelpers.ControlLayoutResumer.Apply(Me.SplitContainer3, AppHelpers.EnumLookup.GetInt(585292) <> 0)
+        AppHelpers.ControlLayoutResumer.Apply(Me.GroupBox5, AppHelpers.EnumLookup.GetInt(585296) <> 0)
         AppHelpers.ControlRefresher.Apply(Me.GroupBox5)
-        AppHelpers.ControlVisibleSetter.Apply(Me.GroupBox3, AppHelpers.EnumLookup.GetInt(585300) <> 0)
+        AppHelpers.ControlLayoutResumer.Apply(Me.GroupBox3, AppHelpers.EnumLookup.GetInt(585300) <> 0)
         AppHelpers.ControlRefresher.Apply(Me.GroupBox3)
-        AppHelpers.ControlVisibleSetter.Apply(Me.GroupBox4, AppHelpers.EnumLookup.GetInt(585304) <> 0)
+        AppHelpers.ControlLayoutResumer.Apply(Me.GroupBox4, AppHelpers.EnumLookup.GetInt(585304) <> 0)
         AppHelpers.ControlRefresher.Apply(Me.GroupBox4)
-        AppHelpers.ControlVisibleSetter.Apply(Me.GroupBox2, AppHelpers.EnumLookup.GetInt(585308) <> 0)
+        AppHelpers.ControlLayoutResumer.Apply(Me.GroupBox2, AppHelpers.EnumLookup.GetInt(585308) <> 0)
         AppHelpers.ControlRefresher.Apply(Me.GroupBox2)
-        AppHelpers.LayoutResumer.Apply(Me.tgv_Taxonomy)
-        AppHelpers.ControlVisibleSetter.Apply(Me.ContextMenuStrip2, AppHelpers.EnumLookup.GetInt(585312) <> 0)
-        AppHelpers.ControlVisibleSetter.Apply(Me.ContextMenuStrip1, AppHelpers.EnumLookup.GetInt(585316) <> 0)
-        AppHelpers.ControlVisibleSetter.Apply(AppHelpers.Panel1Accessor.GetPanel(Me.SplitContainer2), AppHelpers.EnumLookup.GetInt(585320) <> 0)
-        AppHelpers.ControlVisibleSetter.Apply(AppHelpers.Panel2Accessor.GetPanel(Me.SplitContainer2), AppHelpers.EnumLookup.GetInt(585324) <> 0)
+        AppHelpers.ControlInitFinisher.Apply(Me.tgv_Taxonomy)
+        AppHelpers.ControlLayoutResumer.Apply(Me.ContextMenuStrip2, AppHelpers.EnumLookup.GetInt(585312) <> 0)
+        AppHelpers.ControlLayoutResumer.Apply(Me.ContextMenuStrip1, AppHelpers.EnumLookup.GetInt(585316) <> 0)
+        AppHelpers.ControlLayoutResumer.Apply(AppHelpers.Panel1Accessor.GetPanel(Me.SplitContainer2), AppHelpers.EnumLookup.GetInt(585320) <> 0)
+        AppHelpers.ControlLayoutResumer.Apply(AppHelpers.Panel2Accessor.GetPanel(Me.SplitContainer2), AppHelpers.EnumLookup.GetInt(585324) <> 0)
         AppHelpers.ControlRefresher.Apply(AppHelpers.Panel2Accessor.GetPanel(Me.SplitContainer2))
-        AppHelpers.LayoutResumer.Apply(Me.SplitContainer2)
-        AppHelpers.ControlVisibleSetter.Apply(Me.SplitContainer2, AppHelpers.EnumLookup.GetInt(585328) <> 0)
-        AppHelpers.ControlVisibleSetter.Apply(Me.GroupBox1, AppHelpers.EnumLookup.GetInt(585332) <> 0)
+        AppHelpers.ControlInitFinisher.Apply(Me.SplitContainer2)
+        AppHelpers.ControlLayoutResumer.Apply(Me.SplitContainer2, AppHelpers.EnumLookup.GetInt(585328) <> 0)
+        AppHelpers.ControlLayoutResumer.Apply(Me.GroupBox1, AppHelpers.EnumLookup.GetInt(585332) <> 0)
         AppHelpers.ControlRefresher.Apply(Me.GroupBox1)
-        AppHelpers.ControlVisibleSetter.Apply(AppHelpers.Panel1Accessor.GetPanel(Me.SplitContainer1), AppHelpers.EnumLookup.GetInt(585336) <> 0)
+        AppHelpers.ControlLayoutResumer.Apply(AppHelpers.Panel1Accessor.GetPanel(Me.SplitContainer1), AppHelpers.EnumLookup.GetInt(585336) <> 0)
         AppHelpers.ControlRefresher.Apply(AppHelpers.Panel1Accessor.GetPanel(Me.SplitContainer1))
-        AppHelpers.ControlVisibleSetter.Apply(AppHelpers.Panel2Accessor.GetPanel(Me.SplitContainer1), AppHelpers.EnumLookup.GetInt(585340) <> 0)
-        AppHelpers.LayoutResumer.Apply(Me.SplitContainer1)
-        AppHelpers.ControlVisibleSetter.Apply(Me.SplitContainer1, AppHelpers.EnumLookup.GetInt(585344) <> 0)
-        AppHelpers.ControlVisibleSetter.ApplyToForm(Me, AppHelpers.EnumLookup.GetInt(585348) <> 0)
+        AppHelpers.ControlLayoutResumer.Apply(AppHelpers.Panel2Accessor.GetPanel(Me.SplitContainer1), AppHelpers.EnumLookup.GetInt(585340) <> 0)
+        AppHelpers.ControlInitFinisher.Apply(Me.SplitContainer1)
+        AppHelpers.ControlLayoutResumer.Apply(Me.SplitContainer1, AppHelpers.EnumLookup.GetInt(585344) <> 0)
+        AppHelpers.ControlLayoutResumer.ApplyToForm(Me, AppHelpers.EnumLookup.GetInt(585348) <> 0)
     End Sub
 
 #End Region

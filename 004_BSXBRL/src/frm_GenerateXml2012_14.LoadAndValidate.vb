@@ -51,7 +51,7 @@ Partial Public Class frm_GenerateXml2012_14
             ' The validation table is removed before the cleaning. Both steps are skipped when the
             ' dataset has no validation table.
             If ChildTableExist(GetDsChildTable(ModelDataSet), DataDictionary.ValidationTable) Then
-                ColumnRemover.Remove(GetDsChildTable(ModelDataSet).Tables, DataDictionary.ValidationTable)
+                DataTableRemover.Remove(GetDsChildTable(ModelDataSet).Tables, DataDictionary.ValidationTable)
                 TableCleaner.Clean(ModelDataSet)
             End If
             ' The taxonomy table is added only after cleaning, so the cleaning step never sees it.
@@ -192,7 +192,7 @@ Partial Public Class frm_GenerateXml2012_14
 
         ' The schema must be complete before AcceptChanges is called. Columns added afterwards are not
         ' part of that call.
-        TableRefresher.AcceptChanges(dt_SaveData)
+        TableChangesAccepter.AcceptChanges(dt_SaveData)
 
         _reportTable = CreateDTWithDefaultColumns()
         Dim CodeCol2 As DataColumn = _reportTable.Columns.Add(ManifestDataHolder.GetString2(218258), Type.GetType("System.String"))
@@ -219,7 +219,7 @@ Partial Public Class frm_GenerateXml2012_14
         Dim IndexName_Three As DataColumn = dt_taxonomy.Columns.Add(ManifestDataHolder.GetString2(27604), Type.GetType("System.String"))
         Dim rnt_Col As DataColumn = dt_taxonomy.Columns.Add(ManifestDataHolder.GetString2(615736), Type.GetType(ManifestDataHolder.GetString2(76066)))
 
-        TableRefresher.AcceptChanges(dt_taxonomy)
+        TableChangesAccepter.AcceptChanges(dt_taxonomy)
     End Sub
 
     Private Sub SetDefaultDates()
@@ -281,9 +281,9 @@ Partial Public Class frm_GenerateXml2012_14
                 Dim tn_RplcCtxtNde As New TreeNode
                 tn = tgv_Taxonomy.Nodes.Item(0)
 
-                NodeStyler.SetTag(tn, New ArrayList)
+                NodeTagSetter.SetTag(tn, New ArrayList)
                 CallByName(NodeAccessor.GetCells(tn), ManifestDataHolder.GetString2(32923), CallType.Method, lDR_Row(DataDictionaryName.DisplayName))
-                NodeExpander.AddNode(DefaultCellStyleReader.GetDefaultCellStyle(tn), NodeStyleColorProvider.CreateDefault())
+                ChildNodeAdder.AddNode(DefaultCellStyleReader.GetDefaultCellStyle(tn), NodeStyleColorProvider.CreateDefault())
 
                 ' The code cell is optional. A missing Code value leaves the cell empty instead of
                 ' skipping the row.

@@ -204,7 +204,7 @@ Partial Public Class frm_GenerateXml2012_14
             SetDefaultDates()
             AppHelpers.SessionState.ToStr(AppHelpers.ManifestDataHolder.GetString2(621533), AppHelpers.EnumLookup.GetInt(591980), AppHelpers.EnumLookup.GetInt(591984))
             ValidateDateFields()
-            Dim sm As Boolean = AppHelpers.ComboValueReader2.Focus(tgv_Taxonomy)
+            Dim sm As Boolean = AppHelpers.ControlFocuser.Focus(tgv_Taxonomy)
         Catch ex As Exception
         End Try
         AppHelpers.SessionState.ToStr(AppHelpers.ManifestDataHolder.GetString2(82547), AppHelpers.EnumLookup.GetInt(591988), AppHelpers.EnumLookup.GetInt(591992))
@@ -267,7 +267,7 @@ Partial Public Class frm_GenerateXml2012_14
                     AppHelpers.EnumLookup.GetInt(592076),
                     "",
                     AppHelpers.EnumLookup.GetInt(592088))
-                AppHelpers.NodeStyler.SetTag(r, AppHelpers.ListFactory.CreateStyle())
+                AppHelpers.NodeTagSetter.SetTag(r, AppHelpers.ListFactory.CreateStyle())
                 ' Other methods read Tag by position (node.Tag(i)), so these calls and their order
                 ' must stay in step with those readers. The first call passes a column value of
                 ' the row. The second passes one of two fixed strings when the normalized field
@@ -280,7 +280,7 @@ Partial Public Class frm_GenerateXml2012_14
                 Else
                     CallByName(r.Tag, AppHelpers.ManifestDataHolder.GetString2(32923), CallType.Method, row(AppHelpers.ManifestDataHolder.GetString2(218176)))
                 End If
-                AppHelpers.NodeExpander.AddNode(AppHelpers.DefaultCellStyleReader.GetDefaultCellStyle(r), AppHelpers.NodeStyleColorProvider.CreateDefault())
+                AppHelpers.ChildNodeAdder.AddNode(AppHelpers.DefaultCellStyleReader.GetDefaultCellStyle(r), AppHelpers.NodeStyleColorProvider.CreateDefault())
                 Try
                     ' A missing or unreadable column leaves only this cell unset and does not drop
                     ' the whole root.

@@ -29,7 +29,7 @@ Partial Public Class frm_GenerateXml2012_14
                     ' inserting, so nothing may be added to parentNode.Nodes between these two
                     ' lines.
                     Dim node As AdvancedDataGridView.TreeGridNode = parentNode.Nodes(parentNode.Nodes.Count - AppHelpers.ManifestKeyHolder.GetInt(589784))
-                    AppHelpers.NodeStyler.SetTag(node, AppHelpers.ListFactory.CreateStyle())
+                    AppHelpers.NodeTagSetter.SetTag(node, AppHelpers.ListFactory.CreateStyle())
                     ' This number uses the counter value before this node's increment.
                     AppHelpers.CellSetter.SetCellValue(AppHelpers.CellCollectionAccessor.GetCell(node.Cells, AppHelpers.ManifestKeyHolder.GetInt(589788)), _rowCounter + AppHelpers.ManifestKeyHolder.GetInt(589792))
 
@@ -227,7 +227,7 @@ Partial Public Class frm_GenerateXml2012_14
                     ' or 0, compared to its own configured value. VB And evaluates all three
                     ' tests, and only when all match is a default child added to the node.
                     If If(AppHelpers.StringMatcher.Contains(AppHelpers.TextNormalizer.Normalize(AppHelpers.StringConverter2.AsString(AppHelpers.SessionState.Clean(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(row, AppHelpers.ManifestDataHolder.GetString2(79519)))))), AppHelpers.ManifestDataHolder.GetString2(129509)), 1, 0) = AppHelpers.ManifestKeyHolder.GetInt(590332) And If(AppHelpers.StringMatcher.Contains(AppHelpers.TextNormalizer.Normalize(AppHelpers.StringConverter2.AsString(AppHelpers.SessionState.Clean(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(row, AppHelpers.ManifestDataHolder.GetString2(79519)))))), AppHelpers.ManifestDataHolder.GetString2(158472)), 1, 0) = AppHelpers.ManifestKeyHolder.GetInt(590336) And If(AppHelpers.StringMatcher.Contains(AppHelpers.TextNormalizer.Normalize(AppHelpers.StringConverter2.AsString(AppHelpers.SessionState.Clean(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(row, AppHelpers.ManifestDataHolder.GetString2(79519)))))), AppHelpers.ManifestDataHolder.GetString2(158501)), 1, 0) = AppHelpers.ManifestKeyHolder.GetInt(590340) Then
-                        AppHelpers.NodeExpander.AddNode(AppHelpers.DefaultCellStyleReader.GetDefaultCellStyle(node), AppHelpers.NodeStyleColorProvider.CreateDefault())
+                        AppHelpers.ChildNodeAdder.AddNode(AppHelpers.DefaultCellStyleReader.GetDefaultCellStyle(node), AppHelpers.NodeStyleColorProvider.CreateDefault())
                     End If
                     Dim cellMatches As Boolean = AppHelpers.StringMatcher.Contains(AppHelpers.TextNormalizer.Normalize(AppHelpers.KeyConverter.ToKey(AppHelpers.CellValueReader.GetCellValue(AppHelpers.CellCollectionAccessor.GetCell(node.Cells, AppHelpers.ManifestKeyHolder.GetInt(590344))))), AppHelpers.TextNormalizer.NormalizeKey(AppHelpers.ManifestDataHolder.GetString2(368631)))
 
@@ -235,12 +235,12 @@ Partial Public Class frm_GenerateXml2012_14
                     indexArgs(AppHelpers.ManifestKeyHolder.GetInt(590352)) = AppHelpers.ManifestKeyHolder.GetInt(590356)
                     ' First node wins: a key already present keeps the index path of the
                     ' earlier node, and later nodes with the same cell value are not recorded.
-                    If AppHelpers.HashLookup.GetValue(_levelLookup, AppHelpers.KeyConverter.ToKey(AppHelpers.MethodInvoker.InvokeGet(AppHelpers.NodeAccessor.GetCells(node), indexArgs, Nothing))) Is Nothing Then
+                    If AppHelpers.HashLookup.GetValue(_levelLookup, AppHelpers.KeyConverter.ToKey(AppHelpers.LateIndexReader.InvokeGet(AppHelpers.NodeAccessor.GetCells(node), indexArgs, Nothing))) Is Nothing Then
                         indexArgs = New Object(AppHelpers.ManifestKeyHolder.GetInt(590360) - 1) {}
                         indexArgs(AppHelpers.ManifestKeyHolder.GetInt(590364)) = AppHelpers.ManifestKeyHolder.GetInt(590368)
                         ' An index path stays valid only while no node is inserted before this
                         ' one. This holds here because nodes are only ever appended.
-                        AppHelpers.HashAdder.AddEntry(_levelLookup, AppHelpers.KeyConverter.ToKey(AppHelpers.MethodInvoker.InvokeGet(AppHelpers.NodeAccessor.GetCells(node), indexArgs, Nothing)), tgv_Taxonomy.FullIndexPath(node))
+                        AppHelpers.HashAdder.AddEntry(_levelLookup, AppHelpers.KeyConverter.ToKey(AppHelpers.LateIndexReader.InvokeGet(AppHelpers.NodeAccessor.GetCells(node), indexArgs, Nothing)), tgv_Taxonomy.FullIndexPath(node))
                     End If
                     ' Row ids are indexed once. A repeated id is not overwritten. Instead a
                     ' line made from the id, the label column and the parent's cell is
@@ -264,10 +264,10 @@ Partial Public Class frm_GenerateXml2012_14
                         ' Labels are looked up by the node's key cell under the Original
                         ' setting. The block below repeats the lookup under the Current
                         ' setting for a second cell.
-                        If AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.GetTables(ModelDataSet), AppHelpers.ManifestDataHolder.GetString2(19827)), AppHelpers.FilterBuilder2.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(12716), AppHelpers.SessionState.ToStr(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.MethodInvoker.InvokeGet(AppHelpers.NodeAccessor.GetCells(node), indexArgs, Nothing))), AppHelpers.ManifestDataHolder.GetString2(21329), AppHelpers.AppSettings.Original)).Length > AppHelpers.ManifestKeyHolder.GetInt(590392) Then
+                        If AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.GetTables(ModelDataSet), AppHelpers.ManifestDataHolder.GetString2(19827)), AppHelpers.FilterBuilder2.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(12716), AppHelpers.SessionState.ToStr(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.LateIndexReader.InvokeGet(AppHelpers.NodeAccessor.GetCells(node), indexArgs, Nothing))), AppHelpers.ManifestDataHolder.GetString2(21329), AppHelpers.AppSettings.Original)).Length > AppHelpers.ManifestKeyHolder.GetInt(590392) Then
                             indexArgs = New Object(AppHelpers.ManifestKeyHolder.GetInt(590396) - 1) {}
                             indexArgs(AppHelpers.ManifestKeyHolder.GetInt(590400)) = AppHelpers.ManifestKeyHolder.GetInt(590404)
-                            labelRow = AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.GetTables(ModelDataSet), AppHelpers.ManifestDataHolder.GetString2(19827)), AppHelpers.FilterBuilder2.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(12716), AppHelpers.SessionState.ToStr(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.MethodInvoker.InvokeGet(AppHelpers.NodeAccessor.GetCells(node), indexArgs, Nothing))), AppHelpers.ManifestDataHolder.GetString2(21329), AppHelpers.AppSettings.Original))(AppHelpers.ManifestKeyHolder.GetInt(590408))
+                            labelRow = AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.GetTables(ModelDataSet), AppHelpers.ManifestDataHolder.GetString2(19827)), AppHelpers.FilterBuilder2.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(12716), AppHelpers.SessionState.ToStr(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.LateIndexReader.InvokeGet(AppHelpers.NodeAccessor.GetCells(node), indexArgs, Nothing))), AppHelpers.ManifestDataHolder.GetString2(21329), AppHelpers.AppSettings.Original))(AppHelpers.ManifestKeyHolder.GetInt(590408))
                             AppHelpers.CellWriter.SetValue(AppHelpers.CellCollectionAccessor.GetCell(node.Cells, AppHelpers.ManifestKeyHolder.GetInt(590412)), AppHelpers.StringConverter2.AsString(AppHelpers.SessionState.Clean(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(labelRow, AppHelpers.ManifestDataHolder.GetString2(19943))))))
                         End If
                     Catch ex As Exception
@@ -280,10 +280,10 @@ Partial Public Class frm_GenerateXml2012_14
                         AppHelpers.CellWriter.SetValue(AppHelpers.CellCollectionAccessor.GetCell(node.Cells, AppHelpers.ManifestKeyHolder.GetInt(590416)), "")
                         indexArgs = New Object(AppHelpers.ManifestKeyHolder.GetInt(590420) - 1) {}
                         indexArgs(AppHelpers.ManifestKeyHolder.GetInt(590424)) = AppHelpers.ManifestKeyHolder.GetInt(590428)
-                        If AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.GetTables(ModelDataSet), AppHelpers.ManifestDataHolder.GetString2(19827)), AppHelpers.FilterBuilder2.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(12716), AppHelpers.SessionState.ToStr(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.MethodInvoker.InvokeGet(AppHelpers.NodeAccessor.GetCells(node), indexArgs, Nothing))), AppHelpers.ManifestDataHolder.GetString2(21329), AppHelpers.AppSettings.Current)).Length > AppHelpers.ManifestKeyHolder.GetInt(590432) Then
+                        If AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.GetTables(ModelDataSet), AppHelpers.ManifestDataHolder.GetString2(19827)), AppHelpers.FilterBuilder2.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(12716), AppHelpers.SessionState.ToStr(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.LateIndexReader.InvokeGet(AppHelpers.NodeAccessor.GetCells(node), indexArgs, Nothing))), AppHelpers.ManifestDataHolder.GetString2(21329), AppHelpers.AppSettings.Current)).Length > AppHelpers.ManifestKeyHolder.GetInt(590432) Then
                             indexArgs = New Object(AppHelpers.ManifestKeyHolder.GetInt(590436) - 1) {}
                             indexArgs(AppHelpers.ManifestKeyHolder.GetInt(590440)) = AppHelpers.ManifestKeyHolder.GetInt(590444)
-                            currentLabelRow = AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.GetTables(ModelDataSet), AppHelpers.ManifestDataHolder.GetString2(19827)), AppHelpers.FilterBuilder2.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(12716), AppHelpers.SessionState.ToStr(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.MethodInvoker.InvokeGet(AppHelpers.NodeAccessor.GetCells(node), indexArgs, Nothing))), AppHelpers.ManifestDataHolder.GetString2(21329), AppHelpers.AppSettings.Current))(AppHelpers.ManifestKeyHolder.GetInt(590448))
+                            currentLabelRow = AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.GetTables(ModelDataSet), AppHelpers.ManifestDataHolder.GetString2(19827)), AppHelpers.FilterBuilder2.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(12716), AppHelpers.SessionState.ToStr(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.LateIndexReader.InvokeGet(AppHelpers.NodeAccessor.GetCells(node), indexArgs, Nothing))), AppHelpers.ManifestDataHolder.GetString2(21329), AppHelpers.AppSettings.Current))(AppHelpers.ManifestKeyHolder.GetInt(590448))
                             AppHelpers.CellWriter.SetValue(AppHelpers.CellCollectionAccessor.GetCell(node.Cells, AppHelpers.ManifestKeyHolder.GetInt(590452)), AppHelpers.StringConverter2.AsString(AppHelpers.SessionState.Clean(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(currentLabelRow, AppHelpers.ManifestDataHolder.GetString2(19943))))))
                         End If
                     Catch ex As Exception
@@ -295,7 +295,7 @@ Partial Public Class frm_GenerateXml2012_14
                     indexArgs(AppHelpers.ManifestKeyHolder.GetInt(590460)) = AppHelpers.ManifestKeyHolder.GetInt(590464)
                     ' Totals for the Original setting. The filter matches every row for this
                     ' node's key cell and that setting.
-                    Dim originalRows As DataRow() = AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.GetTables(ModelDataSet), AppHelpers.ManifestDataHolder.GetString2(12130)), AppHelpers.FilterBuilder2.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(12716), AppHelpers.SessionState.ToStr(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.MethodInvoker.InvokeGet(AppHelpers.NodeAccessor.GetCells(node), indexArgs, Nothing))), AppHelpers.ManifestDataHolder.GetString2(21329), AppHelpers.AppSettings.Original))
+                    Dim originalRows As DataRow() = AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.GetTables(ModelDataSet), AppHelpers.ManifestDataHolder.GetString2(12130)), AppHelpers.FilterBuilder2.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(12716), AppHelpers.SessionState.ToStr(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.LateIndexReader.InvokeGet(AppHelpers.NodeAccessor.GetCells(node), indexArgs, Nothing))), AppHelpers.ManifestDataHolder.GetString2(21329), AppHelpers.AppSettings.Original))
                     Dim originalRow As DataRow
                     For k As Integer = AppHelpers.ManifestKeyHolder.GetInt(590468) To originalRows.Length - 1 Step AppHelpers.ManifestKeyHolder.GetInt(590480)
                         originalRow = originalRows(k)
@@ -310,7 +310,7 @@ Partial Public Class frm_GenerateXml2012_14
                     indexArgs(AppHelpers.ManifestKeyHolder.GetInt(590488)) = AppHelpers.ManifestKeyHolder.GetInt(590492)
                     ' The same accumulation runs for the Current setting into its own cell.
                     ' With no matching rows, the cell is left unchanged.
-                    Dim currentRows As DataRow() = AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.GetTables(ModelDataSet), AppHelpers.ManifestDataHolder.GetString2(12130)), AppHelpers.FilterBuilder2.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(12716), AppHelpers.SessionState.ToStr(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.MethodInvoker.InvokeGet(AppHelpers.NodeAccessor.GetCells(node), indexArgs, Nothing))), AppHelpers.ManifestDataHolder.GetString2(21329), AppHelpers.AppSettings.Current))
+                    Dim currentRows As DataRow() = AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.GetTables(ModelDataSet), AppHelpers.ManifestDataHolder.GetString2(12130)), AppHelpers.FilterBuilder2.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(12716), AppHelpers.SessionState.ToStr(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.LateIndexReader.InvokeGet(AppHelpers.NodeAccessor.GetCells(node), indexArgs, Nothing))), AppHelpers.ManifestDataHolder.GetString2(21329), AppHelpers.AppSettings.Current))
                     For k As Integer = AppHelpers.ManifestKeyHolder.GetInt(590496) To currentRows.Length - 1 Step AppHelpers.ManifestKeyHolder.GetInt(590508)
                         Dim currentRow As DataRow = currentRows(k)
                         AppHelpers.CellWriter.SetValue(AppHelpers.CellCollectionAccessor.GetCell(node.Cells, AppHelpers.ManifestKeyHolder.GetInt(590500)), AppHelpers.DoubleConverter.ToDouble(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.CellValueReader.GetCellValue(AppHelpers.CellCollectionAccessor.GetCell(node.Cells, AppHelpers.ManifestKeyHolder.GetInt(590504))))) + AppHelpers.DoubleConverter.ToDouble(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(currentRow, AppHelpers.ManifestDataHolder.GetString2(21383)))))
@@ -331,14 +331,14 @@ Partial Public Class frm_GenerateXml2012_14
                     indexArgs(AppHelpers.ManifestKeyHolder.GetInt(590536)) = AppHelpers.ManifestKeyHolder.GetInt(590540)
                     ' The parent's cell value is stored so that each taxonomy row can be
                     ' linked to the row written for its parent.
-                    rowValues(AppHelpers.ManifestKeyHolder.GetInt(590528)) = AppHelpers.MethodInvoker.InvokeGet(AppHelpers.NodeAccessor.GetCells(node.Parent), indexArgs, Nothing)
+                    rowValues(AppHelpers.ManifestKeyHolder.GetInt(590528)) = AppHelpers.LateIndexReader.InvokeGet(AppHelpers.NodeAccessor.GetCells(node.Parent), indexArgs, Nothing)
                     rowValues(AppHelpers.ManifestKeyHolder.GetInt(590544)) = AppHelpers.DoubleConverter.ToDouble(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(row, AppHelpers.ManifestDataHolder.GetString2(128536))))
                     rowValues(AppHelpers.ManifestKeyHolder.GetInt(590548)) = AppHelpers.RowFieldReader.GetColumnValue(row, AppHelpers.ManifestDataHolder.GetString2(21130))
                     rowValues(AppHelpers.ManifestKeyHolder.GetInt(590552)) = AppHelpers.RowFieldReader.GetColumnValue(row, AppHelpers.ManifestDataHolder.GetString2(128399))
                     rowValues(AppHelpers.ManifestKeyHolder.GetInt(590556)) = AppHelpers.RowFieldReader.GetColumnValue(row, AppHelpers.ManifestDataHolder.GetString2(28060))
                     indexArgs = New Object(AppHelpers.ManifestKeyHolder.GetInt(590564) - 1) {}
                     indexArgs(AppHelpers.ManifestKeyHolder.GetInt(590568)) = AppHelpers.ManifestKeyHolder.GetInt(590572)
-                    rowValues(AppHelpers.ManifestKeyHolder.GetInt(590560)) = AppHelpers.MethodInvoker.InvokeGet(AppHelpers.NodeAccessor.GetCells(node), indexArgs, Nothing)
+                    rowValues(AppHelpers.ManifestKeyHolder.GetInt(590560)) = AppHelpers.LateIndexReader.InvokeGet(AppHelpers.NodeAccessor.GetCells(node), indexArgs, Nothing)
                     ' The tags are copied unchanged from the caller. The slot between them
                     ' always holds an empty string.
                     rowValues(AppHelpers.ManifestKeyHolder.GetInt(590576)) = firstTag
@@ -349,7 +349,7 @@ Partial Public Class frm_GenerateXml2012_14
                     rowValues(AppHelpers.ManifestKeyHolder.GetInt(590600)) = AppHelpers.CellAccessor.GetValue(AppHelpers.CellCollectionAccessor.GetCell(node.Parent.Cells, AppHelpers.ManifestKeyHolder.GetInt(590604)))
                     AppHelpers.RowAdder.AddRow(taxonomyRows, rowValues)
                     ' Runs after every added row, not once per build.
-                    AppHelpers.TableRefresher.AcceptChanges(dt_taxonomy)
+                    AppHelpers.TableChangesAccepter.AcceptChanges(dt_taxonomy)
 
                     ' The child level is keyed by this row's id column, not by parentId. It
                     ' runs after this node's taxonomy row is added, so a parent always
@@ -358,7 +358,7 @@ Partial Public Class frm_GenerateXml2012_14
                     ' Checked after the recursive call, so it sees the children just added as
                     ' well as any default child added earlier for this node.
                     If node.HasChildren Then
-                        AppHelpers.NodeExpander.AddNode(AppHelpers.DefaultCellStyleReader.GetDefaultCellStyle(node), AppHelpers.NodeStyleColorProvider.CreateDefault())
+                        AppHelpers.ChildNodeAdder.AddNode(AppHelpers.DefaultCellStyleReader.GetDefaultCellStyle(node), AppHelpers.NodeStyleColorProvider.CreateDefault())
                     End If
                 Catch ex As Exception
                     ' Failures inside the recursive call are caught at the child's own level.

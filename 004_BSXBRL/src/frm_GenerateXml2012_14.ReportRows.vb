@@ -12,7 +12,7 @@ Partial Public Class frm_GenerateXml2012_14
         Try
             ' The five columns below are added to whatever table this assignment sets, so it has
             ' to come first.
-            ReportStateOne.ReportPublicTable = ConnectionFactory.Create()
+            ReportStateOne.ReportPublicTable = DataTableFactory.Create()
             ' Each added row fills exactly these five columns, so adding or removing a column here
             ' means changing every rowValues block below.
             Dim elmcode As DataColumn = ColumnFactory.AddColumn(SchemaReader.GetColumns(ReportStateOne.ReportPublicTable), ManifestDataHolder.GetString2(12515), TypeResolver2.Resolve(ManifestDataHolder.GetString2(12530)))
@@ -51,7 +51,7 @@ Partial Public Class frm_GenerateXml2012_14
                             ' This assumes the key contains the marker searched for on the next
                             ' line, because the removed range ends at that marker's position.
                             Dim clink As String = StringSlicer.Substring(KeyConverter.ToKey(RowFieldReader.GetColumnValue(row, ManifestDataHolder.GetString2(12743))), ManifestKeyHolder.GetInt(592364))
-                            clink = StringReplacer2.RemoveRange(clink, ManifestKeyHolder.GetInt(592368), IndexFinder.IndexOf(clink, ManifestDataHolder.GetString2(12799)))
+                            clink = SubstringExtractor.RemoveRange(clink, ManifestKeyHolder.GetInt(592368), IndexFinder.IndexOf(clink, ManifestDataHolder.GetString2(12799)))
                             Dim targetRows As DataRowCollection = RowCollectionProvider.GetRows(ReportStateOne.ReportPublicTable)
                             Dim rowValues As Object() = New Object(ManifestKeyHolder.GetInt(592372) - 1) {}
                             ' The element code is built from clink with the same three-part
@@ -72,7 +72,7 @@ Partial Public Class frm_GenerateXml2012_14
                 ElseIf RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(ModelDataSet), ManifestDataHolder.GetString2(12130)), FilterBuilder3.BuildFilter(ManifestDataHolder.GetString2(12716), SessionState.ToStr(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(row, ManifestDataHolder.GetString2(12743)))), ManifestDataHolder.GetString2(12766))).Length <> 0 Then
 
                     Dim clink As String = StringSlicer.Substring(KeyConverter.ToKey(RowFieldReader.GetColumnValue(row, ManifestDataHolder.GetString2(12743))), ManifestKeyHolder.GetInt(592400))
-                    clink = StringReplacer2.RemoveRange(clink, ManifestKeyHolder.GetInt(592404), IndexFinder.IndexOf(clink, ManifestDataHolder.GetString2(12799)))
+                    clink = SubstringExtractor.RemoveRange(clink, ManifestKeyHolder.GetInt(592404), IndexFinder.IndexOf(clink, ManifestDataHolder.GetString2(12799)))
 
                     ' Each branch below matches clink against one fixed text and adds at most one
                     ' row per link row. Its guard reads the model data set, not ReportPublicTable,
@@ -339,7 +339,7 @@ Partial Public Class frm_GenerateXml2012_14
                 ' The tag goes in the first slot of the entry, so each picker's Tag has to be set
                 ' to its element code before this runs.
                 Dim dteCStart As Integer = ListIndexer.Add(_currentRows, ValueUnwrapper.GetObject(ControlTagReader2.GetTag(dte_CStart)))
-                Dim dteCStartstr As Integer = ListIndexer.Add(_currentRows, DateTextFormatter.Format(DateConverter.GetValue(dte_CStart), ManifestDataHolder.GetString2(618963)))
+                Dim dteCStartstr As Integer = ListIndexer.Add(_currentRows, DateTextFormatter.Format(DatePickerValueReader.GetValue(dte_CStart), ManifestDataHolder.GetString2(618963)))
                 val = ListIndexer.Add(_currentRows, AppSettings.DefaultDateFormat)
                 AddValueToGrid = ListIndexer.Add(_footNoteNodes, _currentRows)
             Else
@@ -354,7 +354,7 @@ Partial Public Class frm_GenerateXml2012_14
             If DatePickerCheckedReader.IsChecked(dte_CEnd) Then
                 _currentRows = ListFactory.CreateStyle()
                 Dim dteCEnd As Integer = ListIndexer.Add(_currentRows, ValueUnwrapper.GetObject(ControlTagReader2.GetTag(dte_CEnd)))
-                Dim dteCEndStr As Integer = ListIndexer.Add(_currentRows, DateTextFormatter.Format(DateConverter.GetValue(dte_CEnd), ManifestDataHolder.GetString2(618963)))
+                Dim dteCEndStr As Integer = ListIndexer.Add(_currentRows, DateTextFormatter.Format(DatePickerValueReader.GetValue(dte_CEnd), ManifestDataHolder.GetString2(618963)))
                 Dim val4 As Integer = ListIndexer.Add(_currentRows, AppSettings.DefaultDateFormat)
                 AddValueToGrid = ListIndexer.Add(_footNoteNodes, _currentRows)
             Else
@@ -368,7 +368,7 @@ Partial Public Class frm_GenerateXml2012_14
             If DatePickerCheckedReader.IsChecked(dte_CMeetng) Then
                 _currentRows = ListFactory.CreateStyle()
                 Dim dteCMeetng As Integer = ListIndexer.Add(_currentRows, ValueUnwrapper.GetObject(ControlTagReader2.GetTag(dte_CMeetng)))
-                Dim dteCMeetngstr As Integer = ListIndexer.Add(_currentRows, DateTextFormatter.Format(DateConverter.GetValue(dte_CMeetng), ManifestDataHolder.GetString2(618963)))
+                Dim dteCMeetngstr As Integer = ListIndexer.Add(_currentRows, DateTextFormatter.Format(DatePickerValueReader.GetValue(dte_CMeetng), ManifestDataHolder.GetString2(618963)))
                 Dim val5 As Integer = ListIndexer.Add(_currentRows, AppSettings.DefaultDateFormat)
                 AddValueToGrid = ListIndexer.Add(_footNoteNodes, _currentRows)
             Else
@@ -439,7 +439,7 @@ Partial Public Class frm_GenerateXml2012_14
             If DatePickerCheckedReader.IsChecked(dte_PStart) Then
                 _currentRows = ListFactory.CreateStyle()
                 Dim dteCPbeg As Integer = ListIndexer.Add(_currentRows, ValueUnwrapper.GetObject(ControlTagReader2.GetTag(dte_PStart)))
-                Dim dteCPbeg1 As Integer = ListIndexer.Add(_currentRows, DateTextFormatter.Format(DateConverter.GetValue(dte_PStart), ManifestDataHolder.GetString2(618963)))
+                Dim dteCPbeg1 As Integer = ListIndexer.Add(_currentRows, DateTextFormatter.Format(DatePickerValueReader.GetValue(dte_PStart), ManifestDataHolder.GetString2(618963)))
                 val = ListIndexer.Add(_currentRows, AppSettings.DefaultNumberFormat)
                 AddValueToGrid = ListIndexer.Add(_footNoteNodes, _currentRows)
             Else
@@ -453,7 +453,7 @@ Partial Public Class frm_GenerateXml2012_14
             If DatePickerCheckedReader.IsChecked(dte_PEnd) Then
                 _currentRows = ListFactory.CreateStyle()
                 Dim dteCPENd As Integer = ListIndexer.Add(_currentRows, ValueUnwrapper.GetObject(ControlTagReader2.GetTag(dte_PEnd)))
-                Dim dteCPENd1 As Integer = ListIndexer.Add(_currentRows, DateTextFormatter.Format(DateConverter.GetValue(dte_PEnd), ManifestDataHolder.GetString2(618963)))
+                Dim dteCPENd1 As Integer = ListIndexer.Add(_currentRows, DateTextFormatter.Format(DatePickerValueReader.GetValue(dte_PEnd), ManifestDataHolder.GetString2(618963)))
                 val = ListIndexer.Add(_currentRows, AppSettings.DefaultNumberFormat)
                 AddValueToGrid = ListIndexer.Add(_footNoteNodes, _currentRows)
             Else
@@ -467,7 +467,7 @@ Partial Public Class frm_GenerateXml2012_14
             If DatePickerCheckedReader.IsChecked(dte_PMeetng) Then
                 _currentRows = ListFactory.CreateStyle()
                 Dim dte_PMeetngDate As Integer = ListIndexer.Add(_currentRows, ValueUnwrapper.GetObject(ControlTagReader2.GetTag(dte_PMeetng)))
-                Dim dte_PMeetng1 As Integer = ListIndexer.Add(_currentRows, DateTextFormatter.Format(DateConverter.GetValue(dte_PMeetng), ManifestDataHolder.GetString2(618963)))
+                Dim dte_PMeetng1 As Integer = ListIndexer.Add(_currentRows, DateTextFormatter.Format(DatePickerValueReader.GetValue(dte_PMeetng), ManifestDataHolder.GetString2(618963)))
                 val = ListIndexer.Add(_currentRows, AppSettings.DefaultNumberFormat)
                 AddValueToGrid = ListIndexer.Add(_footNoteNodes, _currentRows)
             Else
@@ -500,7 +500,7 @@ Partial Public Class frm_GenerateXml2012_14
             If DatePickerCheckedReader.IsChecked(dte_CClosureEnd) Then
                 _currentRows = ListFactory.CreateStyle()
                 Dim closureEndTag As Integer = ListIndexer.Add(_currentRows, ValueUnwrapper.GetObject(ControlTagReader2.GetTag(dte_CClosureEnd)))
-                Dim closureEndText As Integer = ListIndexer.Add(_currentRows, DateTextFormatter.Format(DateConverter.GetValue(dte_CClosureEnd), ManifestDataHolder.GetString2(618963)))
+                Dim closureEndText As Integer = ListIndexer.Add(_currentRows, DateTextFormatter.Format(DatePickerValueReader.GetValue(dte_CClosureEnd), ManifestDataHolder.GetString2(618963)))
                 val = ListIndexer.Add(_currentRows, AppSettings.DefaultDateFormat)
                 AddValueToGrid = ListIndexer.Add(_footNoteNodes, _currentRows)
             Else
@@ -514,7 +514,7 @@ Partial Public Class frm_GenerateXml2012_14
             If DatePickerCheckedReader.IsChecked(dte_CClosureStart) Then
                 _currentRows = ListFactory.CreateStyle()
                 Dim closureStartTag As Integer = ListIndexer.Add(_currentRows, ValueUnwrapper.GetObject(ControlTagReader2.GetTag(dte_CClosureStart)))
-                Dim closureStartText As Integer = ListIndexer.Add(_currentRows, DateTextFormatter.Format(DateConverter.GetValue(dte_CClosureStart), ManifestDataHolder.GetString2(618963)))
+                Dim closureStartText As Integer = ListIndexer.Add(_currentRows, DateTextFormatter.Format(DatePickerValueReader.GetValue(dte_CClosureStart), ManifestDataHolder.GetString2(618963)))
                 val = ListIndexer.Add(_currentRows, AppSettings.DefaultDateFormat)
                 AddValueToGrid = ListIndexer.Add(_footNoteNodes, _currentRows)
             Else

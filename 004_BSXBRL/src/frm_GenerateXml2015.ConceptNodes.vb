@@ -92,7 +92,7 @@ Partial Public Class frm_GenerateXml2015
                     ' An empty default child is added only when the mapping contains all three
                     ' words: balance, credit and debit.
                     If StringMatcher.Contains(TextNormalizer.Normalize(iLabel.Item("actualmapping")), "balance") = True And StringMatcher.Contains(TextNormalizer.Normalize(iLabel.Item("actualmapping")), "credit") = True And StringMatcher.Contains(TextNormalizer.Normalize(iLabel.Item("actualmapping")), "debit") = True Then
-                        NodeExpander.AddNode(DefaultCellStyleReader.GetDefaultCellStyle(childNode), NodeStyleColorProvider.CreateDefault())
+                        ChildNodeAdder.AddNode(DefaultCellStyleReader.GetDefaultCellStyle(childNode), NodeStyleColorProvider.CreateDefault())
                     End If
                     ' Keeps the first index path recorded for a tag.
                     If _itemIndexes(childNode.Tag) Is Nothing Then
@@ -134,13 +134,13 @@ Partial Public Class frm_GenerateXml2015
                         parentNode.Cells(DGNames.Resource.xe).Value, Trim(iLabel.Item("actuallabel")), sectionText, Nothing, childNode.Cells(DGNames.Resourceid.xe).Value, childNode.Cells(DGNames.fileName.xe).Value, iLabel.Item(Fld.ConceptDescriptionSRS.V), childNode.Parent.Cells(DGNames.DepthId.xe).Value}
                     Dim newRow = dt_taxonomy.Rows.Add(nr)
                     ' The table is saved after every row, before children are added.
-                    TableRefresher.AcceptChanges(dt_taxonomy)
+                    TableChangesAccepter.AcceptChanges(dt_taxonomy)
                     ' Children receive this row's number as their parentRowId.
                     AddTaxonomyNodes(childNode, iLabel.Item("conceptname"), sourceTable, _rowCounter, groupText, sectionText)
                     ' The expander entry is added only after recursion has shown that children
                     ' exist.
                     If childNode.HasChildren = True Then
-                        NodeExpander.AddNode(DefaultCellStyleReader.GetDefaultCellStyle(childNode), NodeStyleColorProvider.CreateDefault())
+                        ChildNodeAdder.AddNode(DefaultCellStyleReader.GetDefaultCellStyle(childNode), NodeStyleColorProvider.CreateDefault())
                     End If
                 Catch ex As Exception
                 End Try

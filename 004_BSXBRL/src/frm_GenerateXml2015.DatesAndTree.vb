@@ -201,14 +201,14 @@ Partial Public Class frm_GenerateXml2015
 
                 Dim treeNode As New TreeNode
 
-                NodeStyler.SetTag(rootNode, ListFactory.CreateStyle())
+                NodeTagSetter.SetTag(rootNode, ListFactory.CreateStyle())
 
                 ' CallByName looks up the method on the cells collection by name at run time. If
                 ' that name does not resolve, the error only appears while loading, and the outer
                 ' Catch drops this row without a message.
                 CallByName(NodeAccessor.GetCells(rootNode), ManifestDataHolder.GetString2(32923), CallType.Method, it_al(ManifestDataHolder.GetString2(26016)))
 
-                NodeExpander.AddNode(DefaultCellStyleReader.GetDefaultCellStyle(rootNode), NodeStyleColorProvider.CreateDefault())
+                ChildNodeAdder.AddNode(DefaultCellStyleReader.GetDefaultCellStyle(rootNode), NodeStyleColorProvider.CreateDefault())
                 ' A failure setting cell 2 is swallowed so the row still gets its children and
                 ' index entry.
                 Try
@@ -302,10 +302,10 @@ Partial Public Class frm_GenerateXml2015
                 Dim twTgDesc As New TreeNode
 
 
-                NodeStyler.SetTag(nod_child_all, ListFactory.CreateStyle())
+                NodeTagSetter.SetTag(nod_child_all, ListFactory.CreateStyle())
                 CallByName(NodeAccessor.GetCells(nod_child_all), ManifestDataHolder.GetString2(32923), CallType.Method, it_al(ManifestDataHolder.GetString2(26016)))
 
-                NodeExpander.AddNode(DefaultCellStyleReader.GetDefaultCellStyle(nod_child_all), NodeStyleColorProvider.CreateDefault())
+                ChildNodeAdder.AddNode(DefaultCellStyleReader.GetDefaultCellStyle(nod_child_all), NodeStyleColorProvider.CreateDefault())
                 Try
                     nod_child_all.Cells(2).Value = it_al(ManifestDataHolder.GetString2(21130))
                 Catch ex As Exception
@@ -367,7 +367,7 @@ Partial Public Class frm_GenerateXml2015
         Dim saveColumn4 As DataColumn = dt_SaveData.Columns.Add(ManifestDataHolder.GetString2(28060), System.Type.GetType(ManifestDataHolder.GetString2(12530)))
         Dim saveColumn5 As DataColumn = dt_SaveData.Columns.Add(ManifestDataHolder.GetString2(21383), System.Type.GetType(ManifestDataHolder.GetString2(76066)))
         Dim saveColumn6 As DataColumn = dt_SaveData.Columns.Add(ManifestDataHolder.GetString2(45848), System.Type.GetType(ManifestDataHolder.GetString2(76066)))
-        TableRefresher.AcceptChanges(dt_SaveData)
+        TableChangesAccepter.AcceptChanges(dt_SaveData)
 
         _detailTable = New DataTable
 
@@ -401,7 +401,7 @@ Partial Public Class frm_GenerateXml2015
         Dim taxonomyColumn15 As DataColumn = dt_taxonomy.Columns.Add(ManifestDataHolder.GetString2(21098), System.Type.GetType(ManifestDataHolder.GetString2(76066)))
         Dim taxonomyColumn16 As DataColumn = dt_taxonomy.Columns.Add(ManifestDataHolder.GetString2(19812), System.Type.GetType(ManifestDataHolder.GetString2(76066)))
 
-        TableRefresher.AcceptChanges(dt_taxonomy)
+        TableChangesAccepter.AcceptChanges(dt_taxonomy)
 
 
     End Sub

@@ -14,7 +14,7 @@ Partial Public Class frm_GenerateXml2015
             ' Every call therefore starts with an empty error list instead of adding to the
             ' rows of an earlier run. Any code that keeps a reference to the old table will
             ' not see the new errors.
-            ReportStateOne.ReportPublicTable = ConnectionFactory.CreateTable()
+            ReportStateOne.ReportPublicTable = DataTableFactory.CreateTable()
             Dim messageColumn As DataColumn = ColumnFactory.AddColumn(SchemaReader.GetColumns(ReportStateOne.ReportPublicTable), ManifestDataHolder.GetString2(12515), TypeResolver2.Resolve(ManifestDataHolder.GetString2(12530)))
             Dim categoryColumn As DataColumn = ColumnFactory.AddColumn(SchemaReader.GetColumns(ReportStateOne.ReportPublicTable), ManifestDataHolder.GetString2(12557), TypeResolver2.Resolve(ManifestDataHolder.GetString2(12530)))
             Dim elementColumn As DataColumn = ColumnFactory.AddColumn(SchemaReader.GetColumns(ReportStateOne.ReportPublicTable), ManifestDataHolder.GetString2(12574), TypeResolver2.Resolve(ManifestDataHolder.GetString2(12530)))
@@ -50,7 +50,7 @@ Partial Public Class frm_GenerateXml2015
                             ' throw. That exception skips the rest of this form row through
                             ' the per-row Catch.
                             Dim elementCode As String = StringSlicer.Substring(KeyConverter.ToKey(RowFieldReader.GetColumnValue(formRow, ManifestDataHolder.GetString2(12743))), ManifestKeyHolder.GetInt(580976))
-                            elementCode = StringReplacer2.Cut(elementCode, ManifestKeyHolder.GetInt(580980), IndexFinder.IndexOf(elementCode, ManifestDataHolder.GetString2(12799)))
+                            elementCode = SubstringExtractor.Cut(elementCode, ManifestKeyHolder.GetInt(580980), IndexFinder.IndexOf(elementCode, ManifestDataHolder.GetString2(12799)))
                             Dim errorRows As DataRowCollection = RowCollectionProvider.GetRows(ReportStateOne.ReportPublicTable)
                             Dim values As Object() = New Object(ManifestKeyHolder.GetInt(580984) - 1) {}
                             values(ManifestKeyHolder.GetInt(580988)) = FilterBuilder3.BuildFilter(ManifestDataHolder.GetString2(12804), elementCode, ManifestDataHolder.GetString2(12841))
@@ -68,7 +68,7 @@ Partial Public Class frm_GenerateXml2015
                     End If
                 ElseIf RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(ModelDataSet), ManifestDataHolder.GetString2(12130)), FilterBuilder3.BuildFilter(ManifestDataHolder.GetString2(12716), SessionState.ToStr(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(formRow, ManifestDataHolder.GetString2(12743)))), ManifestDataHolder.GetString2(12766))).Length <> 0 Then
                     Dim elementCode As String = StringSlicer.Substring(KeyConverter.ToKey(RowFieldReader.GetColumnValue(formRow, ManifestDataHolder.GetString2(12743))), ManifestKeyHolder.GetInt(581012))
-                    elementCode = StringReplacer2.Cut(elementCode, ManifestKeyHolder.GetInt(581016), IndexFinder.IndexOf(elementCode, ManifestDataHolder.GetString2(12799)))
+                    elementCode = SubstringExtractor.Cut(elementCode, ManifestKeyHolder.GetInt(581016), IndexFinder.IndexOf(elementCode, ManifestDataHolder.GetString2(12799)))
                     ' Each ElseIf compares elementCode against one fixed code. The order
                     ' matters only if two codes could compare equal under the same comparison
                     ' flag, because only the first matching branch runs.
@@ -808,7 +808,7 @@ Partial Public Class frm_GenerateXml2015
             For nodeIndex As Integer = ManifestKeyHolder.GetInt(582332) To nodeRows.Length - 1 Step ManifestKeyHolder.GetInt(582448)
                 Dim nodeRow As DataRow = nodeRows(nodeIndex)
                 Try
-                Dim isMatch As Boolean = NullChecker.IsEqual(RowFieldReader.GetColumnValue(nodeRow, ManifestDataHolder.GetString2(21130)), ManifestDataHolder.GetString2(632826), ManifestKeyHolder.GetInt(582336) <> 0)
+                Dim isMatch As Boolean = ConditionalEqualityChecker.IsEqual(RowFieldReader.GetColumnValue(nodeRow, ManifestDataHolder.GetString2(21130)), ManifestDataHolder.GetString2(632826), ManifestKeyHolder.GetInt(582336) <> 0)
                 ' This loop has only the FooterText skip rule. When the footer equals 12435,
                 ' no node row is skipped, unlike the data-row loop, which skips on either
                 ' side.

@@ -40,7 +40,7 @@ Partial Class frm_GenerateXml2015
                     args(AppHelpers.EnumLookup.GetInt(573636)) = AppHelpers.EnumLookup.GetInt(573640)
                     ' The cell value is turned into a whole number before the mark test. Each
                     ' child is then either kept open or collapsed.
-                    If IsNodeMarked(CInt(AppHelpers.IntegerConverter.ToWhole(AppHelpers.DoubleConverter.ToDouble(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.MethodInvoker.InvokeGet(cells, args, Nothing)))))) Then
+                    If IsNodeMarked(CInt(AppHelpers.IntegerConverter.ToWhole(AppHelpers.DoubleConverter.ToDouble(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.LateIndexReader.InvokeGet(cells, args, Nothing)))))) Then
                         AppHelpers.TreeNodeExpander.SetState(node, AppHelpers.EnumLookup.GetInt(573644) <> 0)
                     Else
                         ' Only children that fail the test are collapsed. Marked children are
@@ -64,7 +64,7 @@ Partial Class frm_GenerateXml2015
                     Dim childCells As Object = AppHelpers.NodeAccessor.GetCells(childNode)
                     Dim childArgs As Object() = New Object(AppHelpers.EnumLookup.GetInt(573668) - 1) {}
                     childArgs(AppHelpers.EnumLookup.GetInt(573672)) = AppHelpers.EnumLookup.GetInt(573676)
-                    If CheckNodeChain(CInt(AppHelpers.IntegerConverter.ToWhole(AppHelpers.DoubleConverter.ToDouble(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.MethodInvoker.InvokeGet(childCells, childArgs, Nothing)))))) Then
+                    If CheckNodeChain(CInt(AppHelpers.IntegerConverter.ToWhole(AppHelpers.DoubleConverter.ToDouble(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.LateIndexReader.InvokeGet(childCells, childArgs, Nothing)))))) Then
                         AppHelpers.TreeNodeExpander.SetState(childNode, AppHelpers.EnumLookup.GetInt(573680) <> 0)
                     Else
                         Dim childCollapsed As Boolean = childNode.Collapse()

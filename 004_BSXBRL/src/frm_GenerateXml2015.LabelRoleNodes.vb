@@ -11,13 +11,13 @@ Partial Public Class frm_GenerateXml2015
     ''' </summary>
     Private Sub BuildTaxonomyNodes(ByVal StartNode As AdvancedDataGridView.TreeGridNode, ByVal k As Integer, ByVal taxonomyTable As DataTable, ByVal label_Roles As String, Optional ByVal tableCounter As Integer = 2, Optional ByVal parentContextCounter As Integer = 0, Optional ByVal parentName As String = "", Optional ByVal parentdimName As String = "")
         ' A node that already has children is not rebuilt. Each existing child is walked with the
-        ' same k, and its child collection is passed to NodeExpander.AddNode only after that
+        ' same k, and its child collection is passed to ChildNodeAdder.AddNode only after that
         ' child's own subtree has been processed.
         If StartNode.HasChildren Then
             For Each CurrentNode As AdvancedDataGridView.TreeGridNode In StartNode.Nodes
                 BuildTaxonomyNodes(CurrentNode, k, taxonomyTable, label_Roles, tableCounter, parentContextCounter, parentName, parentdimName)
                 If CurrentNode.HasChildren Then
-                    AppHelpers.NodeExpander.AddNode(AppHelpers.DefaultCellStyleReader.GetDefaultCellStyle(CurrentNode), AppHelpers.NodeStyleColorProvider.CreateDefault())
+                    AppHelpers.ChildNodeAdder.AddNode(AppHelpers.DefaultCellStyleReader.GetDefaultCellStyle(CurrentNode), AppHelpers.NodeStyleColorProvider.CreateDefault())
                 End If
             Next
         ElseIf AppHelpers.RowSelector2.Select(taxonomyTable, AppHelpers.FilterBuilder.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(26021), AppHelpers.IndexFormatter.ToText(k))).Length = AppHelpers.EnumLookup.GetInt(579272) Then
@@ -26,7 +26,7 @@ Partial Public Class frm_GenerateXml2015
             ' the recursion moves along the key chain without adding a tree level.
             BuildTaxonomyNodes(StartNode, AppHelpers.IntConverter.ToInteger(AppHelpers.RowFieldReader.GetColumnValue(AppHelpers.RowSelector2.Select(taxonomyTable, AppHelpers.FilterBuilder.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(26021), AppHelpers.IndexFormatter.ToText(k)))(AppHelpers.EnumLookup.GetInt(579276)), AppHelpers.ManifestDataHolder.GetString2(26016))), taxonomyTable, label_Roles, tableCounter, parentContextCounter, parentName, parentdimName)
             If StartNode.HasChildren Then
-                AppHelpers.NodeExpander.AddNode(AppHelpers.DefaultCellStyleReader.GetDefaultCellStyle(StartNode), AppHelpers.NodeStyleColorProvider.CreateDefault())
+                AppHelpers.ChildNodeAdder.AddNode(AppHelpers.DefaultCellStyleReader.GetDefaultCellStyle(StartNode), AppHelpers.NodeStyleColorProvider.CreateDefault())
                 Exit Sub
             End If
         Else
@@ -56,7 +56,7 @@ Partial Public Class frm_GenerateXml2015
                     ' The new node is fetched by position from the end of the collection. This
                     ' depends on Nodes.Add appending at the end.
                     Dim currentNode As AdvancedDataGridView.TreeGridNode = StartNode.Nodes(StartNode.Nodes.Count - AppHelpers.EnumLookup.GetInt(579304))
-                    AppHelpers.NodeStyler.SetTag(currentNode, AppHelpers.ListFactory.CreateStyle())
+                    AppHelpers.NodeTagSetter.SetTag(currentNode, AppHelpers.ListFactory.CreateStyle())
                     ' This cell uses _rowCounter before the increment further down. The
                     ' dt_taxonomy row stores it after the increment. The two match only when this
                     ' offset equals that step. If both were 1 and the counter stood at 5, the cell
@@ -279,7 +279,7 @@ Partial Public Class frm_GenerateXml2015
                     ' number. With And, all three tests on the column always run. This happens
                     ' before the node's children are added at the recursive call.
                     If (If(AppHelpers.StringMatcher.Contains(AppHelpers.TextNormalizer.Normalize(AppHelpers.StringConverter2.AsString(AppHelpers.SessionState.Clean(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(myRow, AppHelpers.ManifestDataHolder.GetString2(79519)))))), AppHelpers.ManifestDataHolder.GetString2(129509)), 1, 0) = AppHelpers.EnumLookup.GetInt(579932)) And (If(AppHelpers.StringMatcher.Contains(AppHelpers.TextNormalizer.Normalize(AppHelpers.StringConverter2.AsString(AppHelpers.SessionState.Clean(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(myRow, AppHelpers.ManifestDataHolder.GetString2(79519)))))), AppHelpers.ManifestDataHolder.GetString2(158472)), 1, 0) = AppHelpers.EnumLookup.GetInt(579936)) And (If(AppHelpers.StringMatcher.Contains(AppHelpers.TextNormalizer.Normalize(AppHelpers.StringConverter2.AsString(AppHelpers.SessionState.Clean(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(myRow, AppHelpers.ManifestDataHolder.GetString2(79519)))))), AppHelpers.ManifestDataHolder.GetString2(158501)), 1, 0) = AppHelpers.EnumLookup.GetInt(579940)) Then
-                        AppHelpers.NodeExpander.AddNode(AppHelpers.DefaultCellStyleReader.GetDefaultCellStyle(currentNode), AppHelpers.NodeStyleColorProvider.CreateDefault())
+                        AppHelpers.ChildNodeAdder.AddNode(AppHelpers.DefaultCellStyleReader.GetDefaultCellStyle(currentNode), AppHelpers.NodeStyleColorProvider.CreateDefault())
                     End If
 
                     Dim hasSuffix As Boolean = AppHelpers.StringMatcher.Contains(AppHelpers.TextNormalizer.Normalize(AppHelpers.KeyConverter.ToKey(AppHelpers.CellValueReader.GetCellValue(AppHelpers.CellCollectionAccessor.GetCell(currentNode.Cells, AppHelpers.EnumLookup.GetInt(579944))))), AppHelpers.TextNormalizer.NormalizeKey(AppHelpers.ManifestDataHolder.GetString2(368631)))
@@ -289,10 +289,10 @@ Partial Public Class frm_GenerateXml2015
                     indexArgs(AppHelpers.EnumLookup.GetInt(579952)) = AppHelpers.EnumLookup.GetInt(579956)
                     ' _itemIndexes keeps only the first node seen for each key. A later node with
                     ' the same key leaves the stored FullIndexPath unchanged.
-                    If AppHelpers.HashLookup.GetValue(_itemIndexes, AppHelpers.KeyConverter.ToKey(AppHelpers.MethodInvoker.InvokeGet(AppHelpers.NodeAccessor.GetCells(currentNode), indexArgs, Nothing))) Is Nothing Then
+                    If AppHelpers.HashLookup.GetValue(_itemIndexes, AppHelpers.KeyConverter.ToKey(AppHelpers.LateIndexReader.InvokeGet(AppHelpers.NodeAccessor.GetCells(currentNode), indexArgs, Nothing))) Is Nothing Then
                         indexArgs = New Object(AppHelpers.EnumLookup.GetInt(579960) - 1) {}
                         indexArgs(AppHelpers.EnumLookup.GetInt(579964)) = AppHelpers.EnumLookup.GetInt(579968)
-                        AppHelpers.HashAdder.AddEntry(_itemIndexes, AppHelpers.KeyConverter.ToKey(AppHelpers.MethodInvoker.InvokeGet(AppHelpers.NodeAccessor.GetCells(currentNode), indexArgs, Nothing)), tgv_Taxonomy.FullIndexPath(currentNode))
+                        AppHelpers.HashAdder.AddEntry(_itemIndexes, AppHelpers.KeyConverter.ToKey(AppHelpers.LateIndexReader.InvokeGet(AppHelpers.NodeAccessor.GetCells(currentNode), indexArgs, Nothing)), tgv_Taxonomy.FullIndexPath(currentNode))
                     End If
 
                     Try
@@ -303,10 +303,10 @@ Partial Public Class frm_GenerateXml2015
                         ' the lookup throws and the error is caught below, the cell stays empty
                         ' instead of keeping an older value. Keep the filter in this condition
                         ' identical to the one used to fetch previousRow.
-                        If AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.GetTables(ModelDataSet), AppHelpers.ManifestDataHolder.GetString2(19827)), AppHelpers.FilterBuilder2.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(12716), AppHelpers.SessionState.ToStr(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.MethodInvoker.InvokeGet(AppHelpers.NodeAccessor.GetCells(currentNode), indexArgs, Nothing))), AppHelpers.ManifestDataHolder.GetString2(21329), AppHelpers.AppSettings.Original)).Length > AppHelpers.EnumLookup.GetInt(579988) Then
+                        If AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.GetTables(ModelDataSet), AppHelpers.ManifestDataHolder.GetString2(19827)), AppHelpers.FilterBuilder2.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(12716), AppHelpers.SessionState.ToStr(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.LateIndexReader.InvokeGet(AppHelpers.NodeAccessor.GetCells(currentNode), indexArgs, Nothing))), AppHelpers.ManifestDataHolder.GetString2(21329), AppHelpers.AppSettings.Original)).Length > AppHelpers.EnumLookup.GetInt(579988) Then
                             indexArgs = New Object(AppHelpers.EnumLookup.GetInt(579992) - 1) {}
                             indexArgs(AppHelpers.EnumLookup.GetInt(579996)) = AppHelpers.EnumLookup.GetInt(580000)
-                            Dim previousRow As DataRow = AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.GetTables(ModelDataSet), AppHelpers.ManifestDataHolder.GetString2(19827)), AppHelpers.FilterBuilder2.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(12716), AppHelpers.SessionState.ToStr(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.MethodInvoker.InvokeGet(AppHelpers.NodeAccessor.GetCells(currentNode), indexArgs, Nothing))), AppHelpers.ManifestDataHolder.GetString2(21329), AppHelpers.AppSettings.Original))(AppHelpers.EnumLookup.GetInt(580004))
+                            Dim previousRow As DataRow = AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.GetTables(ModelDataSet), AppHelpers.ManifestDataHolder.GetString2(19827)), AppHelpers.FilterBuilder2.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(12716), AppHelpers.SessionState.ToStr(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.LateIndexReader.InvokeGet(AppHelpers.NodeAccessor.GetCells(currentNode), indexArgs, Nothing))), AppHelpers.ManifestDataHolder.GetString2(21329), AppHelpers.AppSettings.Original))(AppHelpers.EnumLookup.GetInt(580004))
                             AppHelpers.CellWriter.SetValue(AppHelpers.CellCollectionAccessor.GetCell(currentNode.Cells, AppHelpers.EnumLookup.GetInt(580008)), AppHelpers.StringConverter2.AsString(AppHelpers.SessionState.Clean(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(previousRow, AppHelpers.ManifestDataHolder.GetString2(19943))))))
                         End If
                     Catch ex As Exception
@@ -319,10 +319,10 @@ Partial Public Class frm_GenerateXml2015
                         ' Same pattern as the lookup above, but for the Current setting instead of
                         ' Original. The cell is cleared first, so a missing or failing lookup
                         ' leaves it empty.
-                        If AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.GetTables(ModelDataSet), AppHelpers.ManifestDataHolder.GetString2(19827)), AppHelpers.FilterBuilder2.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(12716), AppHelpers.SessionState.ToStr(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.MethodInvoker.InvokeGet(AppHelpers.NodeAccessor.GetCells(currentNode), indexArgs, Nothing))), AppHelpers.ManifestDataHolder.GetString2(21329), AppHelpers.AppSettings.Current)).Length > AppHelpers.EnumLookup.GetInt(580028) Then
+                        If AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.GetTables(ModelDataSet), AppHelpers.ManifestDataHolder.GetString2(19827)), AppHelpers.FilterBuilder2.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(12716), AppHelpers.SessionState.ToStr(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.LateIndexReader.InvokeGet(AppHelpers.NodeAccessor.GetCells(currentNode), indexArgs, Nothing))), AppHelpers.ManifestDataHolder.GetString2(21329), AppHelpers.AppSettings.Current)).Length > AppHelpers.EnumLookup.GetInt(580028) Then
                             indexArgs = New Object(AppHelpers.EnumLookup.GetInt(580032) - 1) {}
                             indexArgs(AppHelpers.EnumLookup.GetInt(580036)) = AppHelpers.EnumLookup.GetInt(580040)
-                            Dim currentRow As DataRow = AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.GetTables(ModelDataSet), AppHelpers.ManifestDataHolder.GetString2(19827)), AppHelpers.FilterBuilder2.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(12716), AppHelpers.SessionState.ToStr(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.MethodInvoker.InvokeGet(AppHelpers.NodeAccessor.GetCells(currentNode), indexArgs, Nothing))), AppHelpers.ManifestDataHolder.GetString2(21329), AppHelpers.AppSettings.Current))(AppHelpers.EnumLookup.GetInt(580044))
+                            Dim currentRow As DataRow = AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.GetTables(ModelDataSet), AppHelpers.ManifestDataHolder.GetString2(19827)), AppHelpers.FilterBuilder2.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(12716), AppHelpers.SessionState.ToStr(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.LateIndexReader.InvokeGet(AppHelpers.NodeAccessor.GetCells(currentNode), indexArgs, Nothing))), AppHelpers.ManifestDataHolder.GetString2(21329), AppHelpers.AppSettings.Current))(AppHelpers.EnumLookup.GetInt(580044))
                             AppHelpers.CellWriter.SetValue(AppHelpers.CellCollectionAccessor.GetCell(currentNode.Cells, AppHelpers.EnumLookup.GetInt(580048)), AppHelpers.StringConverter2.AsString(AppHelpers.SessionState.Clean(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(currentRow, AppHelpers.ManifestDataHolder.GetString2(19943))))))
                         End If
                     Catch ex As Exception
@@ -335,7 +335,7 @@ Partial Public Class frm_GenerateXml2015
                     ' example, a cell holding 100 with matching rows of 40 and 60 ends at 200.
                     ' Nothing shown resets the cell before the loop, so the total starts from
                     ' whatever the cell already held.
-                    For Each amountRow As DataRow In AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.GetTables(ModelDataSet), AppHelpers.ManifestDataHolder.GetString2(12130)), AppHelpers.FilterBuilder2.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(12716), AppHelpers.SessionState.ToStr(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.MethodInvoker.InvokeGet(AppHelpers.NodeAccessor.GetCells(currentNode), indexArgs, Nothing))), AppHelpers.ManifestDataHolder.GetString2(21329), AppHelpers.AppSettings.Original))
+                    For Each amountRow As DataRow In AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.GetTables(ModelDataSet), AppHelpers.ManifestDataHolder.GetString2(12130)), AppHelpers.FilterBuilder2.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(12716), AppHelpers.SessionState.ToStr(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.LateIndexReader.InvokeGet(AppHelpers.NodeAccessor.GetCells(currentNode), indexArgs, Nothing))), AppHelpers.ManifestDataHolder.GetString2(21329), AppHelpers.AppSettings.Original))
                         AppHelpers.CellWriter.SetValue(AppHelpers.CellCollectionAccessor.GetCell(currentNode.Cells, AppHelpers.EnumLookup.GetInt(580068)), AppHelpers.DoubleConverter.ToDouble(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.CellValueReader.GetCellValue(AppHelpers.CellCollectionAccessor.GetCell(currentNode.Cells, AppHelpers.EnumLookup.GetInt(580072))))) + AppHelpers.DoubleConverter.ToDouble(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(amountRow, AppHelpers.ManifestDataHolder.GetString2(21383)))))
                     Next
 
@@ -343,7 +343,7 @@ Partial Public Class frm_GenerateXml2015
                     indexArgs(AppHelpers.EnumLookup.GetInt(580084)) = AppHelpers.EnumLookup.GetInt(580088)
                     ' Same running total as the loop above, but over the rows for the Current
                     ' setting, written into their own cell.
-                    For Each amountRow As DataRow In AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.GetTables(ModelDataSet), AppHelpers.ManifestDataHolder.GetString2(12130)), AppHelpers.FilterBuilder2.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(12716), AppHelpers.SessionState.ToStr(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.MethodInvoker.InvokeGet(AppHelpers.NodeAccessor.GetCells(currentNode), indexArgs, Nothing))), AppHelpers.ManifestDataHolder.GetString2(21329), AppHelpers.AppSettings.Current))
+                    For Each amountRow As DataRow In AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.GetTables(ModelDataSet), AppHelpers.ManifestDataHolder.GetString2(12130)), AppHelpers.FilterBuilder2.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(12716), AppHelpers.SessionState.ToStr(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.LateIndexReader.InvokeGet(AppHelpers.NodeAccessor.GetCells(currentNode), indexArgs, Nothing))), AppHelpers.ManifestDataHolder.GetString2(21329), AppHelpers.AppSettings.Current))
                         AppHelpers.CellWriter.SetValue(AppHelpers.CellCollectionAccessor.GetCell(currentNode.Cells, AppHelpers.EnumLookup.GetInt(580096)), AppHelpers.DoubleConverter.ToDouble(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.CellValueReader.GetCellValue(AppHelpers.CellCollectionAccessor.GetCell(currentNode.Cells, AppHelpers.EnumLookup.GetInt(580100))))) + AppHelpers.DoubleConverter.ToDouble(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(amountRow, AppHelpers.ManifestDataHolder.GetString2(21383)))))
                     Next
 
@@ -363,14 +363,14 @@ Partial Public Class frm_GenerateXml2015
                     indexArgs(AppHelpers.EnumLookup.GetInt(580132)) = AppHelpers.EnumLookup.GetInt(580136)
                     ' currentNode.Parent is StartNode, so this slot and the one read from
                     ' Parent.Cells below record the values of the node this row was added under.
-                    values(AppHelpers.EnumLookup.GetInt(580124)) = AppHelpers.MethodInvoker.InvokeGet(AppHelpers.NodeAccessor.GetCells(currentNode.Parent), indexArgs, Nothing)
+                    values(AppHelpers.EnumLookup.GetInt(580124)) = AppHelpers.LateIndexReader.InvokeGet(AppHelpers.NodeAccessor.GetCells(currentNode.Parent), indexArgs, Nothing)
                     values(AppHelpers.EnumLookup.GetInt(580140)) = AppHelpers.DoubleConverter.ToDouble(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(myRow, AppHelpers.ManifestDataHolder.GetString2(128536))))
                     values(AppHelpers.EnumLookup.GetInt(580144)) = AppHelpers.RowFieldReader.GetColumnValue(myRow, AppHelpers.ManifestDataHolder.GetString2(21130))
                     values(AppHelpers.EnumLookup.GetInt(580148)) = AppHelpers.RowFieldReader.GetColumnValue(myRow, AppHelpers.ManifestDataHolder.GetString2(128399))
                     values(AppHelpers.EnumLookup.GetInt(580152)) = AppHelpers.RowFieldReader.GetColumnValue(myRow, AppHelpers.ManifestDataHolder.GetString2(28060))
                     indexArgs = New Object(AppHelpers.EnumLookup.GetInt(580160) - 1) {}
                     indexArgs(AppHelpers.EnumLookup.GetInt(580164)) = AppHelpers.EnumLookup.GetInt(580168)
-                    values(AppHelpers.EnumLookup.GetInt(580156)) = AppHelpers.MethodInvoker.InvokeGet(AppHelpers.NodeAccessor.GetCells(currentNode), indexArgs, Nothing)
+                    values(AppHelpers.EnumLookup.GetInt(580156)) = AppHelpers.LateIndexReader.InvokeGet(AppHelpers.NodeAccessor.GetCells(currentNode), indexArgs, Nothing)
                     values(AppHelpers.EnumLookup.GetInt(580172)) = ""
                     values(AppHelpers.EnumLookup.GetInt(580176)) = parentName
                     values(AppHelpers.EnumLookup.GetInt(580180)) = parentdimName
@@ -380,7 +380,7 @@ Partial Public Class frm_GenerateXml2015
                     AppHelpers.RowAdder.AddRow(AppHelpers.RowCollectionProvider.GetRows(dt_taxonomy), values)
                     ' The table is saved after every single node rather than once at the end. Rows
                     ' written before a later failure are therefore already kept.
-                    AppHelpers.TableRefresher.AcceptChanges(dt_taxonomy)
+                    AppHelpers.TableChangesAccepter.AcceptChanges(dt_taxonomy)
 
                     indexArgs = New Object(AppHelpers.EnumLookup.GetInt(580204) - 1) {}
                     indexArgs(AppHelpers.EnumLookup.GetInt(580208)) = AppHelpers.EnumLookup.GetInt(580212)
@@ -389,10 +389,10 @@ Partial Public Class frm_GenerateXml2015
                     ' new node. parentContextCounter becomes the number this node was just given.
                     ' parentName and parentdimName pass through unchanged, so every level sees the
                     ' values of the outermost call.
-                    BuildTaxonomyNodes(currentNode, AppHelpers.IntConverter.ToInteger(AppHelpers.RowFieldReader.GetColumnValue(myRow, AppHelpers.ManifestDataHolder.GetString2(26016))), taxonomyTable, AppHelpers.SessionState.Clean(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.MethodInvoker.InvokeGet(AppHelpers.NodeAccessor.GetCells(currentNode), indexArgs, Nothing))), tableCounter, _rowCounter, parentName, parentdimName)
+                    BuildTaxonomyNodes(currentNode, AppHelpers.IntConverter.ToInteger(AppHelpers.RowFieldReader.GetColumnValue(myRow, AppHelpers.ManifestDataHolder.GetString2(26016))), taxonomyTable, AppHelpers.SessionState.Clean(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.LateIndexReader.InvokeGet(AppHelpers.NodeAccessor.GetCells(currentNode), indexArgs, Nothing))), tableCounter, _rowCounter, parentName, parentdimName)
 
                     If currentNode.HasChildren Then
-                        AppHelpers.NodeExpander.AddNode(AppHelpers.DefaultCellStyleReader.GetDefaultCellStyle(currentNode), AppHelpers.NodeStyleColorProvider.CreateDefault())
+                        AppHelpers.ChildNodeAdder.AddNode(AppHelpers.DefaultCellStyleReader.GetDefaultCellStyle(currentNode), AppHelpers.NodeStyleColorProvider.CreateDefault())
                     End If
                 Catch ex As Exception
                 End Try

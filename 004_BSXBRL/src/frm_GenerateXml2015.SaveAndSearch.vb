@@ -220,7 +220,7 @@ Partial Public Class frm_GenerateXml2015
 
             Dim frm_rightClickEventNodeNewResult As DialogResult = frm_rightClickEventNodeNew.ShowDialog()
 
-            Dim blnIsExpanded As Boolean = ComboValueReader2.Focus(tgv_Taxonomy)
+            Dim blnIsExpanded As Boolean = ControlFocuser.Focus(tgv_Taxonomy)
             ' IsAutoSave is cleared before use so the path is expanded only once per time the flag
             ' is set.
             If AppSettings.IsAutoSave Then
@@ -303,7 +303,7 @@ Partial Public Class frm_GenerateXml2015
             Call SessionState.ToStr(ManifestDataHolder.GetString2(621533), ManifestKeyHolder.GetInt(583132), ManifestKeyHolder.GetInt(583136))
             ' Loaded dates are applied after the defaults are set.
             Call ApplyLoadedDates()
-            Dim v As Boolean = ComboValueReader2.Focus(tgv_Taxonomy)
+            Dim v As Boolean = ControlFocuser.Focus(tgv_Taxonomy)
         Catch df As Exception
             Dim dtrsltLoad As System.Windows.Forms.DialogResult = MessageDisplayer.ShowMessage(ExceptionFormatter.FormatMessage(df))
             Return

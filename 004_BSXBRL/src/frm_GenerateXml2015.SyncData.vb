@@ -256,11 +256,11 @@ Partial Public Class frm_GenerateXml2015
             Dim tableData As Byte() = _remoteServer.GetDataTableNew(App.AppSettings.ReportSubtitle, App.ManifestDataHolder.GetString2(11584), App.AppSettings.LastMessage)
             flag = App.ManifestKeyHolder.GetInt(572948)
             table = WebControlCS.DataSetCodec.DecompressDataTable(tableData, flag)
-            App.ColumnTagger.SetTableName(table, App.ManifestDataHolder.GetString2(12130))
+            App.DataTableNameSetter.SetTableName(table, App.ManifestDataHolder.GetString2(12130))
             ' Any table already present under that name is removed first, so the downloaded copy
             ' is the only one under it.
-            If App.TableHasColumn.Contains(App.DataSetAccessor.GetTables(ModelDataSet), App.ManifestDataHolder.GetString2(12130)) Then
-                App.ColumnRemover.Remove(App.DataSetAccessor.GetTables(ModelDataSet), App.ManifestDataHolder.GetString2(12130))
+            If App.TableExistenceChecker.Contains(App.DataSetAccessor.GetTables(ModelDataSet), App.ManifestDataHolder.GetString2(12130)) Then
+                App.DataTableRemover.Remove(App.DataSetAccessor.GetTables(ModelDataSet), App.ManifestDataHolder.GetString2(12130))
                 App.TableCleaner.Clean(ModelDataSet)
             End If
             App.TableAdder.Add(App.DataSetAccessor.GetTables(ModelDataSet), table)

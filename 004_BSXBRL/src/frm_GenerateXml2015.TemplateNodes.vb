@@ -78,12 +78,12 @@ Partial Public Class frm_GenerateXml2015
                             ' The root node's cell value, fetched through lateArgs, is passed on
                             ' with a constant and the caller's lvl. The name of this row is passed
                             ' last, so the nodes built below can tell which row they came from.
-                            BuildTaxonomyNodes(elemRootNode, parentKey, dt_templateMorphLine, App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.MethodInvoker.InvokeGet(App.NodeAccessor.GetCells(elemRootNode), lateArgs, Nothing))), App.ManifestKeyHolder.GetInt(575708), lvl, "", App.StringConverter.ToText(App.RowFieldReader.GetColumnValue(rw_morphline, App.ManifestDataHolder.GetString2(21130))))
+                            BuildTaxonomyNodes(elemRootNode, parentKey, dt_templateMorphLine, App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.LateIndexReader.InvokeGet(App.NodeAccessor.GetCells(elemRootNode), lateArgs, Nothing))), App.ManifestKeyHolder.GetInt(575708), lvl, "", App.StringConverter.ToText(App.RowFieldReader.GetColumnValue(rw_morphline, App.ManifestDataHolder.GetString2(21130))))
                         Next
                         ' Styling is applied after the children exist, because HasChildren is
                         ' false before BuildTaxonomyNodes has added anything.
                         If elemRootNode.HasChildren Then
-                            App.NodeExpander.AddNode(App.DefaultCellStyleReader.GetDefaultCellStyle(elemRootNode), App.NodeStyleColorProvider.CreateDefault())
+                            App.ChildNodeAdder.AddNode(App.DefaultCellStyleReader.GetDefaultCellStyle(elemRootNode), App.NodeStyleColorProvider.CreateDefault())
                         End If
                     Next
                     ' Returning here means rows chosen into ars_morph are skipped for a grouping
@@ -113,7 +113,7 @@ Partial Public Class frm_GenerateXml2015
                             ' The node is fetched back from the end of the collection, which
                             ' relies on Add having appended it.
                             Dim lineNode As AdvancedDataGridView.TreeGridNode = elemRootNode.Nodes(elemRootNode.Nodes.Count - App.ManifestKeyHolder.GetInt(575740))
-                            App.NodeStyler.SetTag(lineNode, App.ListFactory.CreateStyle())
+                            App.NodeTagSetter.SetTag(lineNode, App.ListFactory.CreateStyle())
                             ' The counter is not advanced until later, so this cell holds the
                             ' counter plus a constant as it stands before the increment.
                             App.CellSetter.SetValue(App.CellCollectionAccessor.GetCell(lineNode.Cells, App.ManifestKeyHolder.GetInt(575744)), _rowCounter + App.ManifestKeyHolder.GetInt(575748))
@@ -329,7 +329,7 @@ Partial Public Class frm_GenerateXml2015
                             ' the And here does not short-circuit. The node gets the default style
                             ' only when each test equals its expected flag.
                             If (If(App.StringMatcher.Contains(App.TextNormalizer.Normalize(App.StringConverter2.AsString(App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(lineRow, App.ManifestDataHolder.GetString2(79519)))))), App.ManifestDataHolder.GetString2(129509)), 1, 0) = App.ManifestKeyHolder.GetInt(576288)) And (If(App.StringMatcher.Contains(App.TextNormalizer.Normalize(App.StringConverter2.AsString(App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(lineRow, App.ManifestDataHolder.GetString2(79519)))))), App.ManifestDataHolder.GetString2(158472)), 1, 0) = App.ManifestKeyHolder.GetInt(576292)) And (If(App.StringMatcher.Contains(App.TextNormalizer.Normalize(App.StringConverter2.AsString(App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(lineRow, App.ManifestDataHolder.GetString2(79519)))))), App.ManifestDataHolder.GetString2(158501)), 1, 0) = App.ManifestKeyHolder.GetInt(576296)) Then
-                                App.NodeExpander.AddNode(App.DefaultCellStyleReader.GetDefaultCellStyle(lineNode), App.NodeStyleColorProvider.CreateDefault())
+                                App.ChildNodeAdder.AddNode(App.DefaultCellStyleReader.GetDefaultCellStyle(lineNode), App.NodeStyleColorProvider.CreateDefault())
                             End If
 
                             Dim isTotalLine As Boolean = App.StringMatcher.Contains(App.TextNormalizer.Normalize(App.KeyConverter.ToKey(App.CellValueReader.GetCellValue(App.CellCollectionAccessor.GetCell(lineNode.Cells, App.ManifestKeyHolder.GetInt(576300))))), App.TextNormalizer.NormalizeKey(App.ManifestDataHolder.GetString2(368631)))
@@ -340,14 +340,14 @@ Partial Public Class frm_GenerateXml2015
                             ' overwrites it. The key is read from a node cell, not from the row. A
                             ' line whose cell value matches an earlier line therefore points at
                             ' the earlier node's path.
-                            If App.HashLookup.GetValue(_itemIndexes, App.KeyConverter.ToKey(App.MethodInvoker.InvokeGet(App.NodeAccessor.GetCells(lineNode), lateArgs, Nothing))) Is Nothing Then
+                            If App.HashLookup.GetValue(_itemIndexes, App.KeyConverter.ToKey(App.LateIndexReader.InvokeGet(App.NodeAccessor.GetCells(lineNode), lateArgs, Nothing))) Is Nothing Then
                                 lateArgs = New Object(App.ManifestKeyHolder.GetInt(576316) - 1) {}
                                 lateArgs(App.ManifestKeyHolder.GetInt(576320)) = App.ManifestKeyHolder.GetInt(576324)
                                 ' FullIndexPath depends on the node's position among its siblings.
                                 ' It is only valid for the tree as it stands now; inserting or
                                 ' removing nodes ahead of this one later would leave the stored
                                 ' path stale.
-                                App.HashAdder.AddEntry(_itemIndexes, App.KeyConverter.ToKey(App.MethodInvoker.InvokeGet(App.NodeAccessor.GetCells(lineNode), lateArgs, Nothing)), tgv_Taxonomy.FullIndexPath(lineNode))
+                                App.HashAdder.AddEntry(_itemIndexes, App.KeyConverter.ToKey(App.LateIndexReader.InvokeGet(App.NodeAccessor.GetCells(lineNode), lateArgs, Nothing)), tgv_Taxonomy.FullIndexPath(lineNode))
                             End If
 
                             ' Only the first line for a given concept key is indexed, and its
@@ -371,10 +371,10 @@ Partial Public Class frm_GenerateXml2015
                                 App.CellWriter.SetValue(App.CellCollectionAccessor.GetCell(lineNode.Cells, App.ManifestKeyHolder.GetInt(576332)), "")
                                 lateArgs = New Object(App.ManifestKeyHolder.GetInt(576336) - 1) {}
                                 lateArgs(App.ManifestKeyHolder.GetInt(576340)) = App.ManifestKeyHolder.GetInt(576344)
-                                If App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.GetTables(ModelDataSet), App.ManifestDataHolder.GetString2(19827)), App.FilterBuilder2.BuildFilter(App.ManifestDataHolder.GetString2(12716), App.SessionState.ToStr(App.ValueUnwrapper.GetObject(App.MethodInvoker.InvokeGet(App.NodeAccessor.GetCells(lineNode), lateArgs, Nothing))), App.ManifestDataHolder.GetString2(21329), App.AppSettings.DefaultDateFormat)).Length > App.ManifestKeyHolder.GetInt(576348) Then
+                                If App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.GetTables(ModelDataSet), App.ManifestDataHolder.GetString2(19827)), App.FilterBuilder2.BuildFilter(App.ManifestDataHolder.GetString2(12716), App.SessionState.ToStr(App.ValueUnwrapper.GetObject(App.LateIndexReader.InvokeGet(App.NodeAccessor.GetCells(lineNode), lateArgs, Nothing))), App.ManifestDataHolder.GetString2(21329), App.AppSettings.DefaultDateFormat)).Length > App.ManifestKeyHolder.GetInt(576348) Then
                                     lateArgs = New Object(App.ManifestKeyHolder.GetInt(576352) - 1) {}
                                     lateArgs(App.ManifestKeyHolder.GetInt(576356)) = App.ManifestKeyHolder.GetInt(576360)
-                                    Dim balanceRow As DataRow = App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.GetTables(ModelDataSet), App.ManifestDataHolder.GetString2(19827)), App.FilterBuilder2.BuildFilter(App.ManifestDataHolder.GetString2(12716), App.SessionState.ToStr(App.ValueUnwrapper.GetObject(App.MethodInvoker.InvokeGet(App.NodeAccessor.GetCells(lineNode), lateArgs, Nothing))), App.ManifestDataHolder.GetString2(21329), App.AppSettings.DefaultDateFormat))(App.ManifestKeyHolder.GetInt(576364))
+                                    Dim balanceRow As DataRow = App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.GetTables(ModelDataSet), App.ManifestDataHolder.GetString2(19827)), App.FilterBuilder2.BuildFilter(App.ManifestDataHolder.GetString2(12716), App.SessionState.ToStr(App.ValueUnwrapper.GetObject(App.LateIndexReader.InvokeGet(App.NodeAccessor.GetCells(lineNode), lateArgs, Nothing))), App.ManifestDataHolder.GetString2(21329), App.AppSettings.DefaultDateFormat))(App.ManifestKeyHolder.GetInt(576364))
                                     App.CellWriter.SetValue(App.CellCollectionAccessor.GetCell(lineNode.Cells, App.ManifestKeyHolder.GetInt(576368)), App.StringConverter2.AsString(App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(balanceRow, App.ManifestDataHolder.GetString2(19943))))))
                                 End If
                             Catch ex As Exception
@@ -384,10 +384,10 @@ Partial Public Class frm_GenerateXml2015
                                 App.CellWriter.SetValue(App.CellCollectionAccessor.GetCell(lineNode.Cells, App.ManifestKeyHolder.GetInt(576372)), "")
                                 lateArgs = New Object(App.ManifestKeyHolder.GetInt(576376) - 1) {}
                                 lateArgs(App.ManifestKeyHolder.GetInt(576380)) = App.ManifestKeyHolder.GetInt(576384)
-                                If App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.GetTables(ModelDataSet), App.ManifestDataHolder.GetString2(19827)), App.FilterBuilder2.BuildFilter(App.ManifestDataHolder.GetString2(12716), App.SessionState.ToStr(App.ValueUnwrapper.GetObject(App.MethodInvoker.InvokeGet(App.NodeAccessor.GetCells(lineNode), lateArgs, Nothing))), App.ManifestDataHolder.GetString2(21329), App.AppSettings.DefaultNumberFormat)).Length > App.ManifestKeyHolder.GetInt(576388) Then
+                                If App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.GetTables(ModelDataSet), App.ManifestDataHolder.GetString2(19827)), App.FilterBuilder2.BuildFilter(App.ManifestDataHolder.GetString2(12716), App.SessionState.ToStr(App.ValueUnwrapper.GetObject(App.LateIndexReader.InvokeGet(App.NodeAccessor.GetCells(lineNode), lateArgs, Nothing))), App.ManifestDataHolder.GetString2(21329), App.AppSettings.DefaultNumberFormat)).Length > App.ManifestKeyHolder.GetInt(576388) Then
                                     lateArgs = New Object(App.ManifestKeyHolder.GetInt(576392) - 1) {}
                                     lateArgs(App.ManifestKeyHolder.GetInt(576396)) = App.ManifestKeyHolder.GetInt(576400)
-                                    Dim balanceRow As DataRow = App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.GetTables(ModelDataSet), App.ManifestDataHolder.GetString2(19827)), App.FilterBuilder2.BuildFilter(App.ManifestDataHolder.GetString2(12716), App.SessionState.ToStr(App.ValueUnwrapper.GetObject(App.MethodInvoker.InvokeGet(App.NodeAccessor.GetCells(lineNode), lateArgs, Nothing))), App.ManifestDataHolder.GetString2(21329), App.AppSettings.DefaultNumberFormat))(App.ManifestKeyHolder.GetInt(576404))
+                                    Dim balanceRow As DataRow = App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.GetTables(ModelDataSet), App.ManifestDataHolder.GetString2(19827)), App.FilterBuilder2.BuildFilter(App.ManifestDataHolder.GetString2(12716), App.SessionState.ToStr(App.ValueUnwrapper.GetObject(App.LateIndexReader.InvokeGet(App.NodeAccessor.GetCells(lineNode), lateArgs, Nothing))), App.ManifestDataHolder.GetString2(21329), App.AppSettings.DefaultNumberFormat))(App.ManifestKeyHolder.GetInt(576404))
                                     App.CellWriter.SetValue(App.CellCollectionAccessor.GetCell(lineNode.Cells, App.ManifestKeyHolder.GetInt(576408)), App.StringConverter2.AsString(App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(balanceRow, App.ManifestDataHolder.GetString2(19943))))))
                                 End If
                             Catch ex As Exception
@@ -395,7 +395,7 @@ Partial Public Class frm_GenerateXml2015
 
                             lateArgs = New Object(App.ManifestKeyHolder.GetInt(576412) - 1) {}
                             lateArgs(App.ManifestKeyHolder.GetInt(576416)) = App.ManifestKeyHolder.GetInt(576420)
-                            Dim dateAmountRows As DataRow() = App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.GetTables(ModelDataSet), App.ManifestDataHolder.GetString2(12130)), App.FilterBuilder2.BuildFilter(App.ManifestDataHolder.GetString2(12716), App.SessionState.ToStr(App.ValueUnwrapper.GetObject(App.MethodInvoker.InvokeGet(App.NodeAccessor.GetCells(lineNode), lateArgs, Nothing))), App.ManifestDataHolder.GetString2(21329), App.AppSettings.DefaultDateFormat))
+                            Dim dateAmountRows As DataRow() = App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.GetTables(ModelDataSet), App.ManifestDataHolder.GetString2(12130)), App.FilterBuilder2.BuildFilter(App.ManifestDataHolder.GetString2(12716), App.SessionState.ToStr(App.ValueUnwrapper.GetObject(App.LateIndexReader.InvokeGet(App.NodeAccessor.GetCells(lineNode), lateArgs, Nothing))), App.ManifestDataHolder.GetString2(21329), App.AppSettings.DefaultDateFormat))
                             For Each amountRow As DataRow In dateAmountRows
                                 ' Each matching row is added onto whatever the cell already holds,
                                 ' because the cell is not reset before this loop. Example: if the
@@ -409,7 +409,7 @@ Partial Public Class frm_GenerateXml2015
 
                             lateArgs = New Object(App.ManifestKeyHolder.GetInt(576440) - 1) {}
                             lateArgs(App.ManifestKeyHolder.GetInt(576444)) = App.ManifestKeyHolder.GetInt(576448)
-                            Dim numberAmountRows As DataRow() = App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.GetTables(ModelDataSet), App.ManifestDataHolder.GetString2(12130)), App.FilterBuilder2.BuildFilter(App.ManifestDataHolder.GetString2(12716), App.SessionState.ToStr(App.ValueUnwrapper.GetObject(App.MethodInvoker.InvokeGet(App.NodeAccessor.GetCells(lineNode), lateArgs, Nothing))), App.ManifestDataHolder.GetString2(21329), App.AppSettings.DefaultNumberFormat))
+                            Dim numberAmountRows As DataRow() = App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.GetTables(ModelDataSet), App.ManifestDataHolder.GetString2(12130)), App.FilterBuilder2.BuildFilter(App.ManifestDataHolder.GetString2(12716), App.SessionState.ToStr(App.ValueUnwrapper.GetObject(App.LateIndexReader.InvokeGet(App.NodeAccessor.GetCells(lineNode), lateArgs, Nothing))), App.ManifestDataHolder.GetString2(21329), App.AppSettings.DefaultNumberFormat))
                             For Each amountRow As DataRow In numberAmountRows
                                 App.CellWriter.SetValue(App.CellCollectionAccessor.GetCell(lineNode.Cells, App.ManifestKeyHolder.GetInt(576456)), App.DoubleConverter.ToDouble(App.ValueUnwrapper.GetObject(App.CellValueReader.GetCellValue(App.CellCollectionAccessor.GetCell(lineNode.Cells, App.ManifestKeyHolder.GetInt(576460))))) + App.DoubleConverter.ToDouble(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(amountRow, App.ManifestDataHolder.GetString2(21383)))))
                             Next
@@ -426,14 +426,14 @@ Partial Public Class frm_GenerateXml2015
                             taxonomyValues(App.ManifestKeyHolder.GetInt(576480)) = App.DoubleConverter.ToDouble(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(lineRow, App.ManifestDataHolder.GetString2(26016))))
                             lateArgs = New Object(App.ManifestKeyHolder.GetInt(576488) - 1) {}
                             lateArgs(App.ManifestKeyHolder.GetInt(576492)) = App.ManifestKeyHolder.GetInt(576496)
-                            taxonomyValues(App.ManifestKeyHolder.GetInt(576484)) = App.MethodInvoker.InvokeGet(App.NodeAccessor.GetCells(lineNode.Parent), lateArgs, Nothing)
+                            taxonomyValues(App.ManifestKeyHolder.GetInt(576484)) = App.LateIndexReader.InvokeGet(App.NodeAccessor.GetCells(lineNode.Parent), lateArgs, Nothing)
                             taxonomyValues(App.ManifestKeyHolder.GetInt(576500)) = App.DoubleConverter.ToDouble(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(lineRow, App.ManifestDataHolder.GetString2(128536))))
                             taxonomyValues(App.ManifestKeyHolder.GetInt(576504)) = App.RowFieldReader.GetColumnValue(lineRow, App.ManifestDataHolder.GetString2(21130))
                             taxonomyValues(App.ManifestKeyHolder.GetInt(576508)) = App.CellValueReader.GetCellValue(App.CellCollectionAccessor.GetCell(elemRootNode.Cells, App.ManifestKeyHolder.GetInt(576512)))
                             taxonomyValues(App.ManifestKeyHolder.GetInt(576516)) = App.RowFieldReader.GetColumnValue(lineRow, App.ManifestDataHolder.GetString2(28060))
                             lateArgs = New Object(App.ManifestKeyHolder.GetInt(576524) - 1) {}
                             lateArgs(App.ManifestKeyHolder.GetInt(576528)) = App.ManifestKeyHolder.GetInt(576532)
-                            taxonomyValues(App.ManifestKeyHolder.GetInt(576520)) = App.MethodInvoker.InvokeGet(App.NodeAccessor.GetCells(lineNode), lateArgs, Nothing)
+                            taxonomyValues(App.ManifestKeyHolder.GetInt(576520)) = App.LateIndexReader.InvokeGet(App.NodeAccessor.GetCells(lineNode), lateArgs, Nothing)
                             ' These two positions are written as empty strings, not left as
                             ' Nothing.
                             taxonomyValues(App.ManifestKeyHolder.GetInt(576536)) = ""
@@ -447,7 +447,7 @@ Partial Public Class frm_GenerateXml2015
                             App.RowAdder.AddRow(App.RowCollectionProvider.GetRows(dt_taxonomy), taxonomyValues)
                             ' The table is saved after every single row. A later failure leaves
                             ' the rows already saved in place.
-                            App.TableRefresher.AcceptChanges(dt_taxonomy)
+                            App.TableChangesAccepter.AcceptChanges(dt_taxonomy)
 
                             ' The line's key, converted to an integer, selects its children. The
                             ' template row's field is passed along with the counter as it stands
@@ -456,7 +456,7 @@ Partial Public Class frm_GenerateXml2015
                             ' As at the other call sites, styling is applied only after the
                             ' children have been added.
                             If lineNode.HasChildren Then
-                                App.NodeExpander.AddNode(App.DefaultCellStyleReader.GetDefaultCellStyle(lineNode), App.NodeStyleColorProvider.CreateDefault())
+                                App.ChildNodeAdder.AddNode(App.DefaultCellStyleReader.GetDefaultCellStyle(lineNode), App.NodeStyleColorProvider.CreateDefault())
                             End If
                         Next
                     Next
@@ -497,7 +497,7 @@ Partial Public Class frm_GenerateXml2015
                         definitionName = App.StringConverter2.AsString(App.StringSlicer.Substring(definitionName, App.IndexFinder.IndexOf(definitionName, App.ManifestDataHolder.GetString2(26361)) + App.ManifestKeyHolder.GetInt(576612)))
                     End If
                     App.CellWriter.SetValue(App.CellCollectionAccessor.GetCell(childElemNode.Cells, App.ManifestKeyHolder.GetInt(576616)), definitionName)
-                    App.NodeStyler.SetTag(childElemNode, App.ListFactory.CreateStyle())
+                    App.NodeTagSetter.SetTag(childElemNode, App.ListFactory.CreateStyle())
                     ' The counter plus a constant is written before the increment below, matching
                     ' the template block.
                     App.CellSetter.SetValue(App.CellCollectionAccessor.GetCell(childElemNode.Cells, App.ManifestKeyHolder.GetInt(576620)), _rowCounter + App.ManifestKeyHolder.GetInt(576624))
@@ -670,10 +670,10 @@ Partial Public Class frm_GenerateXml2015
 
                         lateArgs = New Object(App.ManifestKeyHolder.GetInt(577112) - 1) {}
                         lateArgs(App.ManifestKeyHolder.GetInt(577116)) = App.ManifestKeyHolder.GetInt(577120)
-                        If App.HashLookup.GetValue(_itemIndexes, App.KeyConverter.ToKey(App.MethodInvoker.InvokeGet(App.NodeAccessor.GetCells(childElemNode), lateArgs, Nothing))) Is Nothing Then
+                        If App.HashLookup.GetValue(_itemIndexes, App.KeyConverter.ToKey(App.LateIndexReader.InvokeGet(App.NodeAccessor.GetCells(childElemNode), lateArgs, Nothing))) Is Nothing Then
                             lateArgs = New Object(App.ManifestKeyHolder.GetInt(577124) - 1) {}
                             lateArgs(App.ManifestKeyHolder.GetInt(577128)) = App.ManifestKeyHolder.GetInt(577132)
-                            App.HashAdder.AddEntry(_itemIndexes, App.KeyConverter.ToKey(App.MethodInvoker.InvokeGet(App.NodeAccessor.GetCells(childElemNode), lateArgs, Nothing)), tgv_Taxonomy.FullIndexPath(childElemNode))
+                            App.HashAdder.AddEntry(_itemIndexes, App.KeyConverter.ToKey(App.LateIndexReader.InvokeGet(App.NodeAccessor.GetCells(childElemNode), lateArgs, Nothing)), tgv_Taxonomy.FullIndexPath(childElemNode))
                         End If
 
                         ' Concepts first seen in the generic loop and in the template block share
@@ -742,10 +742,10 @@ Partial Public Class frm_GenerateXml2015
                                 App.CellWriter.SetValue(App.CellCollectionAccessor.GetCell(childElemNode.Cells, App.ManifestKeyHolder.GetInt(577248)), "")
                                 lateArgs = New Object(App.ManifestKeyHolder.GetInt(577252) - 1) {}
                                 lateArgs(App.ManifestKeyHolder.GetInt(577256)) = App.ManifestKeyHolder.GetInt(577260)
-                                If App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.GetTables(ModelDataSet), App.ManifestDataHolder.GetString2(19827)), App.FilterBuilder2.BuildFilter(App.ManifestDataHolder.GetString2(12716), App.SessionState.ToStr(App.ValueUnwrapper.GetObject(App.MethodInvoker.InvokeGet(App.NodeAccessor.GetCells(childElemNode), lateArgs, Nothing))), App.ManifestDataHolder.GetString2(21329), App.AppSettings.DefaultDateFormat)).Length > App.ManifestKeyHolder.GetInt(577264) Then
+                                If App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.GetTables(ModelDataSet), App.ManifestDataHolder.GetString2(19827)), App.FilterBuilder2.BuildFilter(App.ManifestDataHolder.GetString2(12716), App.SessionState.ToStr(App.ValueUnwrapper.GetObject(App.LateIndexReader.InvokeGet(App.NodeAccessor.GetCells(childElemNode), lateArgs, Nothing))), App.ManifestDataHolder.GetString2(21329), App.AppSettings.DefaultDateFormat)).Length > App.ManifestKeyHolder.GetInt(577264) Then
                                     lateArgs = New Object(App.ManifestKeyHolder.GetInt(577268) - 1) {}
                                     lateArgs(App.ManifestKeyHolder.GetInt(577272)) = App.ManifestKeyHolder.GetInt(577276)
-                                    Dim balanceRow As DataRow = App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.GetTables(ModelDataSet), App.ManifestDataHolder.GetString2(19827)), App.FilterBuilder2.BuildFilter(App.ManifestDataHolder.GetString2(12716), App.SessionState.ToStr(App.ValueUnwrapper.GetObject(App.MethodInvoker.InvokeGet(App.NodeAccessor.GetCells(childElemNode), lateArgs, Nothing))), App.ManifestDataHolder.GetString2(21329), App.AppSettings.DefaultDateFormat))(App.ManifestKeyHolder.GetInt(577280))
+                                    Dim balanceRow As DataRow = App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.GetTables(ModelDataSet), App.ManifestDataHolder.GetString2(19827)), App.FilterBuilder2.BuildFilter(App.ManifestDataHolder.GetString2(12716), App.SessionState.ToStr(App.ValueUnwrapper.GetObject(App.LateIndexReader.InvokeGet(App.NodeAccessor.GetCells(childElemNode), lateArgs, Nothing))), App.ManifestDataHolder.GetString2(21329), App.AppSettings.DefaultDateFormat))(App.ManifestKeyHolder.GetInt(577280))
                                     App.CellWriter.SetValue(App.CellCollectionAccessor.GetCell(childElemNode.Cells, App.ManifestKeyHolder.GetInt(577284)), App.StringConverter2.AsString(App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(balanceRow, App.ManifestDataHolder.GetString2(19943))))))
                                 End If
                             Catch ex As Exception
@@ -755,10 +755,10 @@ Partial Public Class frm_GenerateXml2015
                                 App.CellWriter.SetValue(App.CellCollectionAccessor.GetCell(childElemNode.Cells, App.ManifestKeyHolder.GetInt(577288)), "")
                                 lateArgs = New Object(App.ManifestKeyHolder.GetInt(577292) - 1) {}
                                 lateArgs(App.ManifestKeyHolder.GetInt(577296)) = App.ManifestKeyHolder.GetInt(577300)
-                                If App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.GetTables(ModelDataSet), App.ManifestDataHolder.GetString2(19827)), App.FilterBuilder2.BuildFilter(App.ManifestDataHolder.GetString2(12716), App.SessionState.ToStr(App.ValueUnwrapper.GetObject(App.MethodInvoker.InvokeGet(App.NodeAccessor.GetCells(childElemNode), lateArgs, Nothing))), App.ManifestDataHolder.GetString2(21329), App.AppSettings.DefaultNumberFormat)).Length > App.ManifestKeyHolder.GetInt(577304) Then
+                                If App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.GetTables(ModelDataSet), App.ManifestDataHolder.GetString2(19827)), App.FilterBuilder2.BuildFilter(App.ManifestDataHolder.GetString2(12716), App.SessionState.ToStr(App.ValueUnwrapper.GetObject(App.LateIndexReader.InvokeGet(App.NodeAccessor.GetCells(childElemNode), lateArgs, Nothing))), App.ManifestDataHolder.GetString2(21329), App.AppSettings.DefaultNumberFormat)).Length > App.ManifestKeyHolder.GetInt(577304) Then
                                     lateArgs = New Object(App.ManifestKeyHolder.GetInt(577308) - 1) {}
                                     lateArgs(App.ManifestKeyHolder.GetInt(577312)) = App.ManifestKeyHolder.GetInt(577316)
-                                    Dim balanceRow As DataRow = App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.GetTables(ModelDataSet), App.ManifestDataHolder.GetString2(19827)), App.FilterBuilder2.BuildFilter(App.ManifestDataHolder.GetString2(12716), App.SessionState.ToStr(App.ValueUnwrapper.GetObject(App.MethodInvoker.InvokeGet(App.NodeAccessor.GetCells(childElemNode), lateArgs, Nothing))), App.ManifestDataHolder.GetString2(21329), App.AppSettings.DefaultNumberFormat))(App.ManifestKeyHolder.GetInt(577320))
+                                    Dim balanceRow As DataRow = App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.GetTables(ModelDataSet), App.ManifestDataHolder.GetString2(19827)), App.FilterBuilder2.BuildFilter(App.ManifestDataHolder.GetString2(12716), App.SessionState.ToStr(App.ValueUnwrapper.GetObject(App.LateIndexReader.InvokeGet(App.NodeAccessor.GetCells(childElemNode), lateArgs, Nothing))), App.ManifestDataHolder.GetString2(21329), App.AppSettings.DefaultNumberFormat))(App.ManifestKeyHolder.GetInt(577320))
                                     App.CellWriter.SetValue(App.CellCollectionAccessor.GetCell(childElemNode.Cells, App.ManifestKeyHolder.GetInt(577324)), App.StringConverter2.AsString(App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(balanceRow, App.ManifestDataHolder.GetString2(19943))))))
                                 End If
                             Catch ex As Exception
@@ -766,25 +766,25 @@ Partial Public Class frm_GenerateXml2015
 
                             ' The default style is applied after both balance lookups, whether
                             ' they found rows or not.
-                            App.NodeExpander.AddNode(App.DefaultCellStyleReader.GetDefaultCellStyle(childElemNode), App.NodeStyleColorProvider.CreateDefault())
+                            App.ChildNodeAdder.AddNode(App.DefaultCellStyleReader.GetDefaultCellStyle(childElemNode), App.NodeStyleColorProvider.CreateDefault())
                         Else
                             ' Nodes that fail the test keep empty balance cells from the clearing
                             ' above and get this colour instead.
-                            App.NodeExpander.AddNode(App.DefaultCellStyleReader.GetDefaultCellStyle(childElemNode), App.ForeColorProvider.GetColor())
+                            App.ChildNodeAdder.AddNode(App.DefaultCellStyleReader.GetDefaultCellStyle(childElemNode), App.ForeColorProvider.GetColor())
                         End If
 
                         ' The two amount passes differ only in the AppSettings value appended to
                         ' the filter. Each sums its matches into its own cell.
                         lateArgs = New Object(App.ManifestKeyHolder.GetInt(577328) - 1) {}
                         lateArgs(App.ManifestKeyHolder.GetInt(577332)) = App.ManifestKeyHolder.GetInt(577336)
-                        Dim dateAmountRows As DataRow() = App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.GetTables(ModelDataSet), App.ManifestDataHolder.GetString2(12130)), App.FilterBuilder2.BuildFilter(App.ManifestDataHolder.GetString2(12716), App.SessionState.ToStr(App.ValueUnwrapper.GetObject(App.MethodInvoker.InvokeGet(App.NodeAccessor.GetCells(childElemNode), lateArgs, Nothing))), App.ManifestDataHolder.GetString2(21329), App.AppSettings.DefaultDateFormat))
+                        Dim dateAmountRows As DataRow() = App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.GetTables(ModelDataSet), App.ManifestDataHolder.GetString2(12130)), App.FilterBuilder2.BuildFilter(App.ManifestDataHolder.GetString2(12716), App.SessionState.ToStr(App.ValueUnwrapper.GetObject(App.LateIndexReader.InvokeGet(App.NodeAccessor.GetCells(childElemNode), lateArgs, Nothing))), App.ManifestDataHolder.GetString2(21329), App.AppSettings.DefaultDateFormat))
                         For Each amountRow As DataRow In dateAmountRows
                             App.CellWriter.SetValue(App.CellCollectionAccessor.GetCell(childElemNode.Cells, App.ManifestKeyHolder.GetInt(577344)), App.DoubleConverter.ToDouble(App.ValueUnwrapper.GetObject(App.CellValueReader.GetCellValue(App.CellCollectionAccessor.GetCell(childElemNode.Cells, App.ManifestKeyHolder.GetInt(577348))))) + App.DoubleConverter.ToDouble(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(amountRow, App.ManifestDataHolder.GetString2(21383)))))
                         Next
 
                         lateArgs = New Object(App.ManifestKeyHolder.GetInt(577356) - 1) {}
                         lateArgs(App.ManifestKeyHolder.GetInt(577360)) = App.ManifestKeyHolder.GetInt(577364)
-                        Dim numberAmountRows As DataRow() = App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.GetTables(ModelDataSet), App.ManifestDataHolder.GetString2(12130)), App.FilterBuilder2.BuildFilter(App.ManifestDataHolder.GetString2(12716), App.SessionState.ToStr(App.ValueUnwrapper.GetObject(App.MethodInvoker.InvokeGet(App.NodeAccessor.GetCells(childElemNode), lateArgs, Nothing))), App.ManifestDataHolder.GetString2(21329), App.AppSettings.DefaultNumberFormat))
+                        Dim numberAmountRows As DataRow() = App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.GetTables(ModelDataSet), App.ManifestDataHolder.GetString2(12130)), App.FilterBuilder2.BuildFilter(App.ManifestDataHolder.GetString2(12716), App.SessionState.ToStr(App.ValueUnwrapper.GetObject(App.LateIndexReader.InvokeGet(App.NodeAccessor.GetCells(childElemNode), lateArgs, Nothing))), App.ManifestDataHolder.GetString2(21329), App.AppSettings.DefaultNumberFormat))
                         For Each amountRow As DataRow In numberAmountRows
                             App.CellWriter.SetValue(App.CellCollectionAccessor.GetCell(childElemNode.Cells, App.ManifestKeyHolder.GetInt(577372)), App.DoubleConverter.ToDouble(App.ValueUnwrapper.GetObject(App.CellValueReader.GetCellValue(App.CellCollectionAccessor.GetCell(childElemNode.Cells, App.ManifestKeyHolder.GetInt(577376))))) + App.DoubleConverter.ToDouble(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(amountRow, App.ManifestDataHolder.GetString2(21383)))))
                         Next
@@ -801,7 +801,7 @@ Partial Public Class frm_GenerateXml2015
                     lateArgs(App.ManifestKeyHolder.GetInt(577408)) = App.ManifestKeyHolder.GetInt(577412)
                     ' The parent's cell is read through the cells collection of
                     ' childElemNode.Parent, which is elemRootNode here.
-                    taxonomyValues(App.ManifestKeyHolder.GetInt(577400)) = App.MethodInvoker.InvokeGet(App.NodeAccessor.GetCells(childElemNode.Parent), lateArgs, Nothing)
+                    taxonomyValues(App.ManifestKeyHolder.GetInt(577400)) = App.LateIndexReader.InvokeGet(App.NodeAccessor.GetCells(childElemNode.Parent), lateArgs, Nothing)
                     taxonomyValues(App.ManifestKeyHolder.GetInt(577416)) = App.DoubleConverter.ToDouble(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(rw_morphline_int, App.ManifestDataHolder.GetString2(128536))))
                     taxonomyValues(App.ManifestKeyHolder.GetInt(577420)) = App.RowFieldReader.GetColumnValue(rw_morphline_int, App.ManifestDataHolder.GetString2(21130))
                     ' Every row added under the same root carries that root's cell value, which
@@ -810,7 +810,7 @@ Partial Public Class frm_GenerateXml2015
                     taxonomyValues(App.ManifestKeyHolder.GetInt(577432)) = App.RowFieldReader.GetColumnValue(rw_morphline_int, App.ManifestDataHolder.GetString2(28060))
                     lateArgs = New Object(App.ManifestKeyHolder.GetInt(577440) - 1) {}
                     lateArgs(App.ManifestKeyHolder.GetInt(577444)) = App.ManifestKeyHolder.GetInt(577448)
-                    taxonomyValues(App.ManifestKeyHolder.GetInt(577436)) = App.MethodInvoker.InvokeGet(App.NodeAccessor.GetCells(childElemNode), lateArgs, Nothing)
+                    taxonomyValues(App.ManifestKeyHolder.GetInt(577436)) = App.LateIndexReader.InvokeGet(App.NodeAccessor.GetCells(childElemNode), lateArgs, Nothing)
                     taxonomyValues(App.ManifestKeyHolder.GetInt(577452)) = ""
                     taxonomyValues(App.ManifestKeyHolder.GetInt(577456)) = ""
                     ' This block writes three empty strings and one constant where the template
@@ -823,7 +823,7 @@ Partial Public Class frm_GenerateXml2015
                     taxonomyValues(App.ManifestKeyHolder.GetInt(577472)) = App.RowFieldReader.GetColumnValue(rw_morphline_int, App.ManifestDataHolder.GetString2(27604))
                     taxonomyValues(App.ManifestKeyHolder.GetInt(577476)) = App.CellAccessor.GetValue(App.CellCollectionAccessor.GetCell(childElemNode.Parent.Cells, App.ManifestKeyHolder.GetInt(577480)))
                     App.RowAdder.AddRow(App.RowCollectionProvider.GetRows(dt_taxonomy), taxonomyValues)
-                    App.TableRefresher.AcceptChanges(dt_taxonomy)
+                    App.TableChangesAccepter.AcceptChanges(dt_taxonomy)
 
                     ' Each selected row recurses with itself as the parent row and its new node as
                     ' the root. The walk ends only when a selection returns no rows. The
@@ -834,7 +834,7 @@ Partial Public Class frm_GenerateXml2015
                     ' Styling is applied after the recursive call, since only then can the node
                     ' have children.
                     If childElemNode.HasChildren Then
-                        App.NodeExpander.AddNode(App.DefaultCellStyleReader.GetDefaultCellStyle(childElemNode), App.NodeStyleColorProvider.CreateDefault())
+                        App.ChildNodeAdder.AddNode(App.DefaultCellStyleReader.GetDefaultCellStyle(childElemNode), App.NodeStyleColorProvider.CreateDefault())
                     End If
 
                 Catch ex As Exception

@@ -273,7 +273,7 @@ Partial Public Class frm_GenerateXml2017
                 oNewNode.Tag = New ArrayList
                 ' The first Tag item is the row's code, and it is the key used in CodeIndexPaths.
                 oNewNode.Tag.Add(drow.Item(ManifestDataHolder.GetString2(26016)))
-                NodeExpander.AddNode(DefaultCellStyleReader.GetDefaultCellStyle(oNewNode), NodeStyleColorProvider.CreateDefault())
+                ChildNodeAdder.AddNode(DefaultCellStyleReader.GetDefaultCellStyle(oNewNode), NodeStyleColorProvider.CreateDefault())
 
                 Try
                     oNewNode.Cells(C_COL_INDEX_ZERO).Value = drow.Item(ADDITIONAL_COL_CAPTION)
@@ -339,7 +339,7 @@ Partial Public Class frm_GenerateXml2017
 
                 oNewNode.Tag = New ArrayList
                 oNewNode.Tag.Add(drow.Item(ManifestDataHolder.GetString2(26016)))
-                NodeExpander.AddNode(DefaultCellStyleReader.GetDefaultCellStyle(oNewNode), NodeStyleColorProvider.CreateDefault())
+                ChildNodeAdder.AddNode(DefaultCellStyleReader.GetDefaultCellStyle(oNewNode), NodeStyleColorProvider.CreateDefault())
 
                 Try
                     oNewNode.Cells(C_COL_INDEX_ZERO).Value = drow.Item(ADDITIONAL_COL_CAPTION)

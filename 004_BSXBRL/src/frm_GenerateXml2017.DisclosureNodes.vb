@@ -19,7 +19,7 @@ Partial Public Class frm_GenerateXml2017
                 If node.HasChildren Then
                     ' The expand call runs after the child's subtree is built, so a child is
                     ' expanded only if it ended up with children.
-                    NodeExpander.AddNode(DefaultCellStyleReader.GetDefaultCellStyle(node), NodeStyleColorProvider.CreateDefault())
+                    ChildNodeAdder.AddNode(DefaultCellStyleReader.GetDefaultCellStyle(node), NodeStyleColorProvider.CreateDefault())
                 End If
             Next
         ElseIf RowSelector2.Select(dt_source, FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(26021), IndexFormatter.ToText(i_node_index))).Length = ManifestKeyHolder.GetInt(551508) Then
@@ -28,7 +28,7 @@ Partial Public Class frm_GenerateXml2017
             ' from that key's rows.
             BuildTreeNodes(n_child_node, IntConverter.ToInteger(RowFieldReader.GetColumnValue(RowSelector2.Select(dt_source, FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(26021), IndexFormatter.ToText(i_node_index)))(ManifestKeyHolder.GetInt(551512)), ManifestDataHolder.GetString2(26016))), dt_source, macro_type, i_disclosure_type, i_start_number, sibling_text, relation)
             If n_child_node.HasChildren Then
-                NodeExpander.AddNode(DefaultCellStyleReader.GetDefaultCellStyle(n_child_node), NodeStyleColorProvider.CreateDefault())
+                ChildNodeAdder.AddNode(DefaultCellStyleReader.GetDefaultCellStyle(n_child_node), NodeStyleColorProvider.CreateDefault())
                 ' Returns early only when the redirected build added children. Otherwise control
                 ' falls out of the If and the Sub ends.
                 Return
@@ -53,7 +53,7 @@ Partial Public Class frm_GenerateXml2017
                     ' The new node is read back by its position from the end of the collection.
                     ' This relies on Add appending at the end.
                     Dim added_node As TreeGridNode = n_child_node.Nodes(n_child_node.Nodes.Count - ManifestKeyHolder.GetInt(551540))
-                    NodeStyler.SetTag(added_node, ListFactory.CreateStyle())
+                    NodeTagSetter.SetTag(added_node, ListFactory.CreateStyle())
                     ' The cell gets the counter plus an offset before the counter is increased
                     ' further down. It can therefore differ from the number stored in dt_taxonomy
                     ' for the same node.
@@ -207,13 +207,13 @@ Partial Public Class frm_GenerateXml2017
                     ' Each Contains test becomes 1 or 0 and is compared to its own configured
                     ' value. The node is expanded only when all three tests match.
                     If (If(StringMatcher.Contains(TextNormalizer.Normalize(StringConverter2.AsString(SessionState.Clean(RowFieldReader.GetColumnValue(r_map, ManifestDataHolder.GetString2(79519))))), ManifestDataHolder.GetString2(129509)), 1, 0) = ManifestKeyHolder.GetInt(552168)) And (If(StringMatcher.Contains(TextNormalizer.Normalize(StringConverter2.AsString(SessionState.Clean(RowFieldReader.GetColumnValue(r_map, ManifestDataHolder.GetString2(79519))))), ManifestDataHolder.GetString2(158472)), 1, 0) = ManifestKeyHolder.GetInt(552172)) And (If(StringMatcher.Contains(TextNormalizer.Normalize(StringConverter2.AsString(SessionState.Clean(RowFieldReader.GetColumnValue(r_map, ManifestDataHolder.GetString2(79519))))), ManifestDataHolder.GetString2(158501)), 1, 0) = ManifestKeyHolder.GetInt(552176)) Then
-                        NodeExpander.AddNode(DefaultCellStyleReader.GetDefaultCellStyle(added_node), NodeStyleColorProvider.CreateDefault())
+                        ChildNodeAdder.AddNode(DefaultCellStyleReader.GetDefaultCellStyle(added_node), NodeStyleColorProvider.CreateDefault())
                     End If
                     Dim has_link As Boolean = StringMatcher.Contains(TextNormalizer.Normalize(KeyConverter.ToKey(CellValueReader.GetCellValue(CellCollectionAccessor.GetCell(added_node.Cells, ManifestKeyHolder.GetInt(552180))))), TextNormalizer.NormalizeKey(ManifestDataHolder.GetString2(368631)))
                     ' Only the first node seen for a key records its index path. Later nodes with
                     ' the same key leave the stored path unchanged.
-                    If HashLookup.GetValue(NodeIndexPaths, KeyConverter.ToKey(App.MethodInvoker.InvokeGet(NodeAccessor.GetCells(added_node), New Object() {ManifestKeyHolder.GetInt(552192)}, Nothing))) Is Nothing Then
-                        HashAdder.AddEntry(NodeIndexPaths, KeyConverter.ToKey(App.MethodInvoker.InvokeGet(NodeAccessor.GetCells(added_node), New Object() {ManifestKeyHolder.GetInt(552204)}, Nothing)), tgv_Taxonomy.FullIndexPath(added_node))
+                    If HashLookup.GetValue(NodeIndexPaths, KeyConverter.ToKey(App.LateIndexReader.InvokeGet(NodeAccessor.GetCells(added_node), New Object() {ManifestKeyHolder.GetInt(552192)}, Nothing))) Is Nothing Then
+                        HashAdder.AddEntry(NodeIndexPaths, KeyConverter.ToKey(App.LateIndexReader.InvokeGet(NodeAccessor.GetCells(added_node), New Object() {ManifestKeyHolder.GetInt(552204)}, Nothing)), tgv_Taxonomy.FullIndexPath(added_node))
                     End If
                     Dim dr_label As DataRow
                     Try
@@ -223,8 +223,8 @@ Partial Public Class frm_GenerateXml2017
                         ' This lookup uses the date format setting, and the next block uses the
                         ' number format setting. Each one fills its own label cell from the first
                         ' match.
-                        If RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(AppSettings.ExportData), ManifestDataHolder.GetString2(19827)), FilterBuilder2.BuildFilter(ManifestDataHolder.GetString2(12716), SessionState.ToStr(App.MethodInvoker.InvokeGet(NodeAccessor.GetCells(added_node), New Object() {ManifestKeyHolder.GetInt(552220)}, Nothing)), ManifestDataHolder.GetString2(21329), AppSettings.DefaultDateFormat)).Length > ManifestKeyHolder.GetInt(552224) Then
-                            dr_label = RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(AppSettings.ExportData), ManifestDataHolder.GetString2(19827)), FilterBuilder2.BuildFilter(ManifestDataHolder.GetString2(12716), SessionState.ToStr(App.MethodInvoker.InvokeGet(NodeAccessor.GetCells(added_node), New Object() {ManifestKeyHolder.GetInt(552236)}, Nothing)), ManifestDataHolder.GetString2(21329), AppSettings.DefaultDateFormat))(ManifestKeyHolder.GetInt(552240))
+                        If RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(AppSettings.ExportData), ManifestDataHolder.GetString2(19827)), FilterBuilder2.BuildFilter(ManifestDataHolder.GetString2(12716), SessionState.ToStr(App.LateIndexReader.InvokeGet(NodeAccessor.GetCells(added_node), New Object() {ManifestKeyHolder.GetInt(552220)}, Nothing)), ManifestDataHolder.GetString2(21329), AppSettings.DefaultDateFormat)).Length > ManifestKeyHolder.GetInt(552224) Then
+                            dr_label = RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(AppSettings.ExportData), ManifestDataHolder.GetString2(19827)), FilterBuilder2.BuildFilter(ManifestDataHolder.GetString2(12716), SessionState.ToStr(App.LateIndexReader.InvokeGet(NodeAccessor.GetCells(added_node), New Object() {ManifestKeyHolder.GetInt(552236)}, Nothing)), ManifestDataHolder.GetString2(21329), AppSettings.DefaultDateFormat))(ManifestKeyHolder.GetInt(552240))
                             CellWriter.SetValue(CellCollectionAccessor.GetCell(added_node.Cells, ManifestKeyHolder.GetInt(552244)), StringConverter2.AsString(SessionState.Clean(RowFieldReader.GetColumnValue(dr_label, ManifestDataHolder.GetString2(19943)))))
                         End If
                     Catch ex As Exception
@@ -234,8 +234,8 @@ Partial Public Class frm_GenerateXml2017
                         ' Same clearing as above, so a failed lookup for this second label also
                         ' leaves an empty cell.
                         CellWriter.SetValue(CellCollectionAccessor.GetCell(added_node.Cells, ManifestKeyHolder.GetInt(552248)), "")
-                        If RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(AppSettings.ExportData), ManifestDataHolder.GetString2(19827)), FilterBuilder2.BuildFilter(ManifestDataHolder.GetString2(12716), SessionState.ToStr(App.MethodInvoker.InvokeGet(NodeAccessor.GetCells(added_node), New Object() {ManifestKeyHolder.GetInt(552260)}, Nothing)), ManifestDataHolder.GetString2(21329), AppSettings.DefaultNumberFormat)).Length > ManifestKeyHolder.GetInt(552264) Then
-                            dr_current_label = RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(AppSettings.ExportData), ManifestDataHolder.GetString2(19827)), FilterBuilder2.BuildFilter(ManifestDataHolder.GetString2(12716), SessionState.ToStr(App.MethodInvoker.InvokeGet(NodeAccessor.GetCells(added_node), New Object() {ManifestKeyHolder.GetInt(552276)}, Nothing)), ManifestDataHolder.GetString2(21329), AppSettings.DefaultNumberFormat))(ManifestKeyHolder.GetInt(552280))
+                        If RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(AppSettings.ExportData), ManifestDataHolder.GetString2(19827)), FilterBuilder2.BuildFilter(ManifestDataHolder.GetString2(12716), SessionState.ToStr(App.LateIndexReader.InvokeGet(NodeAccessor.GetCells(added_node), New Object() {ManifestKeyHolder.GetInt(552260)}, Nothing)), ManifestDataHolder.GetString2(21329), AppSettings.DefaultNumberFormat)).Length > ManifestKeyHolder.GetInt(552264) Then
+                            dr_current_label = RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(AppSettings.ExportData), ManifestDataHolder.GetString2(19827)), FilterBuilder2.BuildFilter(ManifestDataHolder.GetString2(12716), SessionState.ToStr(App.LateIndexReader.InvokeGet(NodeAccessor.GetCells(added_node), New Object() {ManifestKeyHolder.GetInt(552276)}, Nothing)), ManifestDataHolder.GetString2(21329), AppSettings.DefaultNumberFormat))(ManifestKeyHolder.GetInt(552280))
                             CellWriter.SetValue(CellCollectionAccessor.GetCell(added_node.Cells, ManifestKeyHolder.GetInt(552284)), StringConverter2.AsString(SessionState.Clean(RowFieldReader.GetColumnValue(dr_current_label, ManifestDataHolder.GetString2(19943)))))
                         End If
                     Catch ex As Exception
@@ -243,7 +243,7 @@ Partial Public Class frm_GenerateXml2017
                     ' The amount rows are found with the date format setting, and their total goes
                     ' into one cell. The current-period rows below use the number format setting
                     ' and another cell.
-                    Dim original_rows As DataRow() = RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(AppSettings.ExportData), ManifestDataHolder.GetString2(12130)), FilterBuilder2.BuildFilter(ManifestDataHolder.GetString2(12716), SessionState.ToStr(App.MethodInvoker.InvokeGet(NodeAccessor.GetCells(added_node), New Object() {ManifestKeyHolder.GetInt(552296)}, Nothing)), ManifestDataHolder.GetString2(21329), AppSettings.DefaultDateFormat))
+                    Dim original_rows As DataRow() = RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(AppSettings.ExportData), ManifestDataHolder.GetString2(12130)), FilterBuilder2.BuildFilter(ManifestDataHolder.GetString2(12716), SessionState.ToStr(App.LateIndexReader.InvokeGet(NodeAccessor.GetCells(added_node), New Object() {ManifestKeyHolder.GetInt(552296)}, Nothing)), ManifestDataHolder.GetString2(21329), AppSettings.DefaultDateFormat))
                     Dim amount_row As DataRow
                     For Each amount_row In original_rows
                         ' Each row's amount is added to the cell's current value. Starting from 0,
@@ -251,7 +251,7 @@ Partial Public Class frm_GenerateXml2017
                         ' earlier value.
                         CellWriter.SetValue(CellCollectionAccessor.GetCell(added_node.Cells, ManifestKeyHolder.GetInt(552304)), DoubleConverter.ToDouble(CellValueReader.GetCellValue(CellCollectionAccessor.GetCell(added_node.Cells, ManifestKeyHolder.GetInt(552308)))) + DoubleConverter.ToDouble(RowFieldReader.GetColumnValue(amount_row, ManifestDataHolder.GetString2(21383))))
                     Next
-                    Dim current_rows As DataRow() = RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(AppSettings.ExportData), ManifestDataHolder.GetString2(12130)), FilterBuilder2.BuildFilter(ManifestDataHolder.GetString2(12716), SessionState.ToStr(App.MethodInvoker.InvokeGet(NodeAccessor.GetCells(added_node), New Object() {ManifestKeyHolder.GetInt(552324)}, Nothing)), ManifestDataHolder.GetString2(21329), AppSettings.DefaultNumberFormat))
+                    Dim current_rows As DataRow() = RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(AppSettings.ExportData), ManifestDataHolder.GetString2(12130)), FilterBuilder2.BuildFilter(ManifestDataHolder.GetString2(12716), SessionState.ToStr(App.LateIndexReader.InvokeGet(NodeAccessor.GetCells(added_node), New Object() {ManifestKeyHolder.GetInt(552324)}, Nothing)), ManifestDataHolder.GetString2(21329), AppSettings.DefaultNumberFormat))
                     For Each current_row As DataRow In current_rows
                         CellWriter.SetValue(CellCollectionAccessor.GetCell(added_node.Cells, ManifestKeyHolder.GetInt(552332)), DoubleConverter.ToDouble(CellValueReader.GetCellValue(CellCollectionAccessor.GetCell(added_node.Cells, ManifestKeyHolder.GetInt(552336)))) + DoubleConverter.ToDouble(RowFieldReader.GetColumnValue(current_row, ManifestDataHolder.GetString2(21383))))
                     Next
@@ -265,12 +265,12 @@ Partial Public Class frm_GenerateXml2017
                     RowAdder.AddRow(RowCollectionProvider.GetRows(dt_taxonomy), New Object() {
                         _rowCounter,
                         DoubleConverter.ToDouble(RowFieldReader.GetColumnValue(r_map, ManifestDataHolder.GetString2(26016))),
-                        App.MethodInvoker.InvokeGet(NodeAccessor.GetCells(added_node.Parent), New Object() {ManifestKeyHolder.GetInt(552372)}, Nothing),
+                        App.LateIndexReader.InvokeGet(NodeAccessor.GetCells(added_node.Parent), New Object() {ManifestKeyHolder.GetInt(552372)}, Nothing),
                         DoubleConverter.ToDouble(RowFieldReader.GetColumnValue(r_map, ManifestDataHolder.GetString2(128536))),
                         RowFieldReader.GetColumnValue(r_map, ManifestDataHolder.GetString2(21130)),
                         RowFieldReader.GetColumnValue(r_map, ManifestDataHolder.GetString2(128399)),
                         RowFieldReader.GetColumnValue(r_map, ManifestDataHolder.GetString2(28060)),
-                        App.MethodInvoker.InvokeGet(NodeAccessor.GetCells(added_node), New Object() {ManifestKeyHolder.GetInt(552404)}, Nothing),
+                        App.LateIndexReader.InvokeGet(NodeAccessor.GetCells(added_node), New Object() {ManifestKeyHolder.GetInt(552404)}, Nothing),
                         "",
                         sibling_text,
                         relation,
@@ -279,15 +279,15 @@ Partial Public Class frm_GenerateXml2017
                         CellAccessor.GetValue(CellCollectionAccessor.GetCell(added_node.Parent.Cells, ManifestKeyHolder.GetInt(552436)))})
                     ' The table is saved after every row, not once at the end. Rows from earlier
                     ' nodes are stored even if a later row fails.
-                    TableRefresher.AcceptChanges(dt_taxonomy)
+                    TableChangesAccepter.AcceptChanges(dt_taxonomy)
                     ' The child's key comes from the row, and the macro type comes from the node's
                     ' own cell. Any change made to that cell above therefore reaches the whole
                     ' subtree.
-                    BuildTreeNodes(added_node, IntConverter.ToInteger(RowFieldReader.GetColumnValue(r_map, ManifestDataHolder.GetString2(26016))), dt_source, SessionState.Clean(App.MethodInvoker.InvokeGet(NodeAccessor.GetCells(added_node), New Object() {ManifestKeyHolder.GetInt(552448)}, Nothing)), i_disclosure_type, _rowCounter, sibling_text, relation)
+                    BuildTreeNodes(added_node, IntConverter.ToInteger(RowFieldReader.GetColumnValue(r_map, ManifestDataHolder.GetString2(26016))), dt_source, SessionState.Clean(App.LateIndexReader.InvokeGet(NodeAccessor.GetCells(added_node), New Object() {ManifestKeyHolder.GetInt(552448)}, Nothing)), i_disclosure_type, _rowCounter, sibling_text, relation)
                     If added_node.HasChildren Then
                         ' Expansion happens only after the subtree exists, so nodes left without
                         ' children stay collapsed.
-                        NodeExpander.AddNode(DefaultCellStyleReader.GetDefaultCellStyle(added_node), NodeStyleColorProvider.CreateDefault())
+                        ChildNodeAdder.AddNode(DefaultCellStyleReader.GetDefaultCellStyle(added_node), NodeStyleColorProvider.CreateDefault())
                     End If
                 Catch ex As Exception
                 End Try

@@ -92,8 +92,8 @@ Partial Public Class frm_GenerateXml2017
                 firstCommand = AppHelpers.CommandFactory.Create()
                 secondCommand = AppHelpers.CommandFactory.Create()
                 AppHelpers.CommandTextSetter.SetText(firstCommand, AppHelpers.ManifestDataHolder.GetString2(619305))
-                Dim firstParam As OleDbParameter = AppHelpers.ParameterFactory2.Add(AppHelpers.CommandAccessor.GetParameters(firstCommand), AppHelpers.ManifestDataHolder.GetString2(131084), AppHelpers.KeyConverter.ToKey(AppHelpers.IndexedItemReader.GetItem(groupRow, AppHelpers.EnumLookup.GetInt(555148))))
-                Dim secondParam As OleDbParameter = AppHelpers.ParameterFactory2.Add(AppHelpers.CommandAccessor.GetParameters(firstCommand), AppHelpers.ManifestDataHolder.GetString2(131124), AppHelpers.KeyConverter.ToKey(AppHelpers.IndexedItemReader.GetItem(groupRow, AppHelpers.EnumLookup.GetInt(555152))))
+                Dim firstParam As OleDbParameter = AppHelpers.ParameterValueAdder.Add(AppHelpers.CommandAccessor.GetParameters(firstCommand), AppHelpers.ManifestDataHolder.GetString2(131084), AppHelpers.KeyConverter.ToKey(AppHelpers.IndexedItemReader.GetItem(groupRow, AppHelpers.EnumLookup.GetInt(555148))))
+                Dim secondParam As OleDbParameter = AppHelpers.ParameterValueAdder.Add(AppHelpers.CommandAccessor.GetParameters(firstCommand), AppHelpers.ManifestDataHolder.GetString2(131124), AppHelpers.KeyConverter.ToKey(AppHelpers.IndexedItemReader.GetItem(groupRow, AppHelpers.EnumLookup.GetInt(555152))))
                 ' The connection is re-initialised before every execute. The two commands in one
                 ' group go to different connections: this one is built from the connection string
                 ' and company id, the second from connectionValue.
@@ -101,7 +101,7 @@ Partial Public Class frm_GenerateXml2017
                 ' When the result check fails, the message shown is whatever ConnectionStatus
                 ' holds after the call. The loop then goes on with the next group, so one failed
                 ' group does not stop the others.
-                If Not (AppHelpers.IntConverter.ToInteger(_remoteServer.ExecuteNonQueryNew(AppHelpers.AppSettings.Connection, AppHelpers.CommandArgs.GetText(firstCommand), AppHelpers.AppSettings.ConnectionStatus, AppHelpers.SessionState.GetParameterArray(firstCommand))) > AppHelpers.EnumLookup.GetInt(555160) Or AppHelpers.StringComparer.CompareString(AppHelpers.StringConverter2.AsString(AppHelpers.AppSettings.ConnectionStatus), "", AppHelpers.EnumLookup.GetInt(555164) <> 0) = AppHelpers.EnumLookup.GetInt(555168)) Then
+                If Not (AppHelpers.IntConverter.ToInteger(_remoteServer.ExecuteNonQueryNew(AppHelpers.AppSettings.Connection, AppHelpers.CommandTextReader.GetText(firstCommand), AppHelpers.AppSettings.ConnectionStatus, AppHelpers.SessionState.GetParameterArray(firstCommand))) > AppHelpers.EnumLookup.GetInt(555160) Or AppHelpers.StringComparer.CompareString(AppHelpers.StringConverter2.AsString(AppHelpers.AppSettings.ConnectionStatus), "", AppHelpers.EnumLookup.GetInt(555164) <> 0) = AppHelpers.EnumLookup.GetInt(555168)) Then
                     Dim statusResult As DialogResult = AppHelpers.MessageDisplayer.Show(AppHelpers.AppSettings.ConnectionStatus)
                 End If
                 ' The first command runs for every group. The second command runs only when this
@@ -110,11 +110,11 @@ Partial Public Class frm_GenerateXml2017
                     Dim foundNode As TreeGridNode = FindTaxonomyNode(AppHelpers.KeyConverter.ToKey(AppHelpers.IndexedItemReader.GetItem(groupRow, AppHelpers.EnumLookup.GetInt(555180))), AppHelpers.KeyConverter.ToKey(AppHelpers.IndexedItemReader.GetItem(groupRow, AppHelpers.EnumLookup.GetInt(555184))), AppHelpers.KeyConverter.ToKey(AppHelpers.IndexedItemReader.GetItem(groupRow, AppHelpers.EnumLookup.GetInt(555188))))
                 Else
                     AppHelpers.CommandTextSetter.SetText(secondCommand, AppHelpers.ManifestDataHolder.GetString2(469474))
-                    Dim thirdParam As OleDbParameter = AppHelpers.ParameterFactory2.Add(AppHelpers.CommandAccessor.GetParameters(secondCommand), AppHelpers.ManifestDataHolder.GetString2(131084), AppHelpers.KeyConverter.ToKey(AppHelpers.IndexedItemReader.GetItem(groupRow, AppHelpers.EnumLookup.GetInt(555192))))
-                    Dim fourthParam As OleDbParameter = AppHelpers.ParameterFactory2.Add(AppHelpers.CommandAccessor.GetParameters(secondCommand), AppHelpers.ManifestDataHolder.GetString2(37926), AppHelpers.KeyConverter.ToKey(AppHelpers.IndexedItemReader.GetItem(groupRow, AppHelpers.EnumLookup.GetInt(555196))))
-                    Dim fifthParam As OleDbParameter = AppHelpers.ParameterFactory2.Add(AppHelpers.CommandAccessor.GetParameters(secondCommand), AppHelpers.ManifestDataHolder.GetString2(131124), AppHelpers.KeyConverter.ToKey(AppHelpers.IndexedItemReader.GetItem(groupRow, AppHelpers.EnumLookup.GetInt(555200))))
+                    Dim thirdParam As OleDbParameter = AppHelpers.ParameterValueAdder.Add(AppHelpers.CommandAccessor.GetParameters(secondCommand), AppHelpers.ManifestDataHolder.GetString2(131084), AppHelpers.KeyConverter.ToKey(AppHelpers.IndexedItemReader.GetItem(groupRow, AppHelpers.EnumLookup.GetInt(555192))))
+                    Dim fourthParam As OleDbParameter = AppHelpers.ParameterValueAdder.Add(AppHelpers.CommandAccessor.GetParameters(secondCommand), AppHelpers.ManifestDataHolder.GetString2(37926), AppHelpers.KeyConverter.ToKey(AppHelpers.IndexedItemReader.GetItem(groupRow, AppHelpers.EnumLookup.GetInt(555196))))
+                    Dim fifthParam As OleDbParameter = AppHelpers.ParameterValueAdder.Add(AppHelpers.CommandAccessor.GetParameters(secondCommand), AppHelpers.ManifestDataHolder.GetString2(131124), AppHelpers.KeyConverter.ToKey(AppHelpers.IndexedItemReader.GetItem(groupRow, AppHelpers.EnumLookup.GetInt(555200))))
                     _remoteServer.InitialiseConn(AppHelpers.AppSettings.Connection, AppHelpers.StringConverter.ToText(connectionValue), AppHelpers.AppPaths2.GetPath(), AppHelpers.EnumLookup.GetInt(555204))
-                    If AppHelpers.ResultChecker.IsEqual(_remoteServer.ExecuteNonQueryNew(AppHelpers.AppSettings.Connection, AppHelpers.CommandArgs.GetText(secondCommand), AppHelpers.AppSettings.ConnectionStatus, AppHelpers.SessionState.GetParameterArray(secondCommand)), AppHelpers.EnumLookup.GetInt(555208), AppHelpers.EnumLookup.GetInt(555212) <> 0) Then
+                    If AppHelpers.ResultChecker.IsEqual(_remoteServer.ExecuteNonQueryNew(AppHelpers.AppSettings.Connection, AppHelpers.CommandTextReader.GetText(secondCommand), AppHelpers.AppSettings.ConnectionStatus, AppHelpers.SessionState.GetParameterArray(secondCommand)), AppHelpers.EnumLookup.GetInt(555208), AppHelpers.EnumLookup.GetInt(555212) <> 0) Then
                         Dim updatedNode As TreeGridNode = FindTaxonomyNode(AppHelpers.KeyConverter.ToKey(AppHelpers.IndexedItemReader.GetItem(groupRow, AppHelpers.EnumLookup.GetInt(555216))), AppHelpers.KeyConverter.ToKey(AppHelpers.IndexedItemReader.GetItem(groupRow, AppHelpers.EnumLookup.GetInt(555220))), AppHelpers.KeyConverter.ToKey(AppHelpers.IndexedItemReader.GetItem(groupRow, AppHelpers.EnumLookup.GetInt(555224))))
                     End If
                 End If
@@ -357,14 +357,14 @@ Partial Public Class frm_GenerateXml2017
         arguments(AppHelpers.EnumLookup.GetInt(555612)) = AppHelpers.EnumLookup.GetInt(555616)
         ' The match is a substring test after both texts are normalised, so a shorter nodeText can
         ' match a longer cell text.
-        If AppHelpers.StringMatcher.Contains(AppHelpers.TextNormalizer.Normalize(AppHelpers.KeyConverter.ToKey(AppHelpers.MethodInvoker.InvokeGet(nodeCells, arguments, Nothing))), AppHelpers.TextNormalizer.Normalize(AppHelpers.StringConverter2.AsString(AppHelpers.SessionState.Clean(nodeText)))) Then
+        If AppHelpers.StringMatcher.Contains(AppHelpers.TextNormalizer.Normalize(AppHelpers.KeyConverter.ToKey(AppHelpers.LateIndexReader.InvokeGet(nodeCells, arguments, Nothing))), AppHelpers.TextNormalizer.Normalize(AppHelpers.StringConverter2.AsString(AppHelpers.SessionState.Clean(nodeText)))) Then
             ' _nodeList is not checked for duplicates. Calling this more than once for the same
             ' node adds it again.
             If addToList Then
                 Dim listIndex As Integer = AppHelpers.ListIndexer.Add(_nodeList, currentNode)
             End If
             If selectNode Then
-                AppHelpers.TreeNodeValueSetter.SetCurrentCell(tgv_Taxonomy, AppHelpers.CellCollectionAccessor.GetCell(currentNode.Cells, AppHelpers.EnumLookup.GetInt(555620)))
+                AppHelpers.GridCurrentCellSetter.SetCurrentCell(tgv_Taxonomy, AppHelpers.CellCollectionAccessor.GetCell(currentNode.Cells, AppHelpers.EnumLookup.GetInt(555620)))
                 ' The grid is scrolled so the selected row shows a fixed number of rows below the
                 ' top instead of at the very top.
                 AppHelpers.GridScrollPositioner.SetFirstDisplayedRow(tgv_Taxonomy, Math.Max(0, AppHelpers.CellIndexReader.GetRowIndex(AppHelpers.CellCollectionAccessor.GetCell(currentNode.Cells, AppHelpers.EnumLookup.GetInt(555624))) - AppHelpers.EnumLookup.GetInt(555628)))
@@ -380,7 +380,7 @@ Partial Public Class frm_GenerateXml2017
             selectForm.SendOption(AppHelpers.AppSettings.ExportData, AppHelpers.CharToString.ToText(AppHelpers.CharConverter.ToChar(CInt(AppHelpers.KeyCodeReader.GetKeyCode(e)))), dt_taxonomy)
             AppHelpers.ControlLocationSetter.SetLocation(selectForm, New Point(AppHelpers.PointX.Compute(AppHelpers.ControlLocationReader.GetLocation(GroupBox1))))
             Dim dialogResult As DialogResult = AppHelpers.DialogRunner.ShowDialog(selectForm)
-            Dim focused As Boolean = AppHelpers.ComboValueReader2.Focus(tgv_Taxonomy)
+            Dim focused As Boolean = AppHelpers.ControlFocuser.Focus(tgv_Taxonomy)
             If AppHelpers.AppSettings.IsAutoSave Then
                 ' The flag is cleared before navigating, so a failed lookup cannot leave it set
                 ' for the next key press.
@@ -454,7 +454,7 @@ Partial Public Class frm_GenerateXml2017
             InitializeDates()
             AppHelpers.SessionState.ToStr(AppHelpers.ManifestDataHolder.GetString2(621533), AppHelpers.EnumLookup.GetInt(555700), AppHelpers.EnumLookup.GetInt(555704))
             RestoreDateControls()
-            Dim focused As Boolean = AppHelpers.ComboValueReader2.Focus(tgv_Taxonomy)
+            Dim focused As Boolean = AppHelpers.ControlFocuser.Focus(tgv_Taxonomy)
         Catch ex As Exception
             AppHelpers.SessionState.ShowError(AppHelpers.FilterBuilder.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(621568), AppHelpers.ExceptionFormatter.FormatMessage(ex)))
         End Try

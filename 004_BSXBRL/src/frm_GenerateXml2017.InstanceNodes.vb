@@ -106,13 +106,13 @@ Partial Public Class frm_GenerateXml2017
                             ' Every member is built directly under tn, not under a node for its
                             ' group. tn's cell value is passed as the parent reference and
                             ' calbalance is passed through unchanged.
-                            BuildTreeNodes(tn, errorKey, tbal, AppHelpers.SessionState.Clean(AppHelpers.MethodInvoker.InvokeGet(AppHelpers.NodeAccessor.GetCells(tn), indexArgs, Nothing)), AppHelpers.EnumLookup.GetInt(547944), calbalance, "", AppHelpers.StringConverter.ToText(AppHelpers.RowFieldReader.GetColumnValue(tdesc, AppHelpers.ManifestDataHolder.GetString2(21130))))
+                            BuildTreeNodes(tn, errorKey, tbal, AppHelpers.SessionState.Clean(AppHelpers.LateIndexReader.InvokeGet(AppHelpers.NodeAccessor.GetCells(tn), indexArgs, Nothing)), AppHelpers.EnumLookup.GetInt(547944), calbalance, "", AppHelpers.StringConverter.ToText(AppHelpers.RowFieldReader.GetColumnValue(tdesc, AppHelpers.ManifestDataHolder.GetString2(21130))))
                         Next
 
                         ' This runs once per group, after that group's members are built. With
                         ' several groups, tn is styled again each time it has children.
                         If tn.HasChildren Then
-                            AppHelpers.NodeExpander.AddNode(AppHelpers.DefaultCellStyleReader.GetDefaultCellStyle(tn), AppHelpers.NodeStyleColorProvider.CreateDefault())
+                            AppHelpers.ChildNodeAdder.AddNode(AppHelpers.DefaultCellStyleReader.GetDefaultCellStyle(tn), AppHelpers.NodeStyleColorProvider.CreateDefault())
                         End If
                     Next
                     ' Leaving here skips both the generic child loop below and the second
@@ -141,7 +141,7 @@ Partial Public Class frm_GenerateXml2017
                             ' The node is read back by its offset from the end of tn.Nodes, so
                             ' nothing may add to tn between the Add above and this line.
                             itemNode = tn.Nodes(tn.Nodes.Count - AppHelpers.EnumLookup.GetInt(547976))
-                            AppHelpers.NodeStyler.SetTag(itemNode, AppHelpers.ListFactory.CreateStyle())
+                            AppHelpers.NodeTagSetter.SetTag(itemNode, AppHelpers.ListFactory.CreateStyle())
                             ' This cell is written from _rowCounter before this item's increment
                             ' further down, while the dt_taxonomy row stores the counter after it.
                             ' With _rowCounter at 10 on arrival, the cell gets 10 plus this offset
@@ -357,7 +357,7 @@ Partial Public Class frm_GenerateXml2017
                             If (If(AppHelpers.StringMatcher.Contains(AppHelpers.TextNormalizer.Normalize(AppHelpers.StringConverter2.AsString(AppHelpers.SessionState.Clean(AppHelpers.RowFieldReader.GetColumnValue(itemRow, AppHelpers.ManifestDataHolder.GetString2(79519))))), AppHelpers.ManifestDataHolder.GetString2(129509)), 1, 0) = AppHelpers.EnumLookup.GetInt(548524)) And
                                (If(AppHelpers.StringMatcher.Contains(AppHelpers.TextNormalizer.Normalize(AppHelpers.StringConverter2.AsString(AppHelpers.SessionState.Clean(AppHelpers.RowFieldReader.GetColumnValue(itemRow, AppHelpers.ManifestDataHolder.GetString2(79519))))), AppHelpers.ManifestDataHolder.GetString2(158472)), 1, 0) = AppHelpers.EnumLookup.GetInt(548528)) And
                                (If(AppHelpers.StringMatcher.Contains(AppHelpers.TextNormalizer.Normalize(AppHelpers.StringConverter2.AsString(AppHelpers.SessionState.Clean(AppHelpers.RowFieldReader.GetColumnValue(itemRow, AppHelpers.ManifestDataHolder.GetString2(79519))))), AppHelpers.ManifestDataHolder.GetString2(158501)), 1, 0) = AppHelpers.EnumLookup.GetInt(548532)) Then
-                                AppHelpers.NodeExpander.AddNode(AppHelpers.DefaultCellStyleReader.GetDefaultCellStyle(itemNode), AppHelpers.NodeStyleColorProvider.CreateDefault())
+                                AppHelpers.ChildNodeAdder.AddNode(AppHelpers.DefaultCellStyleReader.GetDefaultCellStyle(itemNode), AppHelpers.NodeStyleColorProvider.CreateDefault())
                             End If
 
                             Dim isFlagged As Boolean = AppHelpers.StringMatcher.Contains(AppHelpers.TextNormalizer.Normalize(AppHelpers.KeyConverter.ToKey(AppHelpers.CellValueReader.GetCellValue(AppHelpers.CellCollectionAccessor.GetCell(itemNode.Cells, AppHelpers.EnumLookup.GetInt(548536))))), AppHelpers.TextNormalizer.NormalizeKey(AppHelpers.ManifestDataHolder.GetString2(368631)))
@@ -367,10 +367,10 @@ Partial Public Class frm_GenerateXml2017
                             ' below, no line is written for it.
                             indexArgs = New Object(AppHelpers.EnumLookup.GetInt(548540) - 1) {}
                             indexArgs(AppHelpers.EnumLookup.GetInt(548544)) = AppHelpers.EnumLookup.GetInt(548548)
-                            If AppHelpers.HashLookup.GetValue(NodeIndexPaths, AppHelpers.KeyConverter.ToKey(AppHelpers.MethodInvoker.InvokeGet(AppHelpers.NodeAccessor.GetCells(itemNode), indexArgs, Nothing))) Is Nothing Then
+                            If AppHelpers.HashLookup.GetValue(NodeIndexPaths, AppHelpers.KeyConverter.ToKey(AppHelpers.LateIndexReader.InvokeGet(AppHelpers.NodeAccessor.GetCells(itemNode), indexArgs, Nothing))) Is Nothing Then
                                 indexArgs = New Object(AppHelpers.EnumLookup.GetInt(548552) - 1) {}
                                 indexArgs(AppHelpers.EnumLookup.GetInt(548556)) = AppHelpers.EnumLookup.GetInt(548560)
-                                AppHelpers.HashAdder.AddEntry(NodeIndexPaths, AppHelpers.KeyConverter.ToKey(AppHelpers.MethodInvoker.InvokeGet(AppHelpers.NodeAccessor.GetCells(itemNode), indexArgs, Nothing)), tgv_Taxonomy.FullIndexPath(itemNode))
+                                AppHelpers.HashAdder.AddEntry(NodeIndexPaths, AppHelpers.KeyConverter.ToKey(AppHelpers.LateIndexReader.InvokeGet(AppHelpers.NodeAccessor.GetCells(itemNode), indexArgs, Nothing)), tgv_Taxonomy.FullIndexPath(itemNode))
                             End If
 
                             ' The first occurrence of a code wins and keeps its index path. Each
@@ -393,10 +393,10 @@ Partial Public Class frm_GenerateXml2017
                                 AppHelpers.CellWriter.SetValue(AppHelpers.CellCollectionAccessor.GetCell(itemNode.Cells, AppHelpers.EnumLookup.GetInt(548568)), "")
                                 indexArgs = New Object(AppHelpers.EnumLookup.GetInt(548572) - 1) {}
                                 indexArgs(AppHelpers.EnumLookup.GetInt(548576)) = AppHelpers.EnumLookup.GetInt(548580)
-                                If AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.GetTables(AppHelpers.AppSettings.ExportData), AppHelpers.ManifestDataHolder.GetString2(19827)), AppHelpers.FilterBuilder2.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(12716), AppHelpers.SessionState.ToStr(AppHelpers.MethodInvoker.InvokeGet(AppHelpers.NodeAccessor.GetCells(itemNode), indexArgs, Nothing)), AppHelpers.ManifestDataHolder.GetString2(21329), AppHelpers.AppSettings.Original)).Length > AppHelpers.EnumLookup.GetInt(548584) Then
+                                If AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.GetTables(AppHelpers.AppSettings.ExportData), AppHelpers.ManifestDataHolder.GetString2(19827)), AppHelpers.FilterBuilder2.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(12716), AppHelpers.SessionState.ToStr(AppHelpers.LateIndexReader.InvokeGet(AppHelpers.NodeAccessor.GetCells(itemNode), indexArgs, Nothing)), AppHelpers.ManifestDataHolder.GetString2(21329), AppHelpers.AppSettings.Original)).Length > AppHelpers.EnumLookup.GetInt(548584) Then
                                     indexArgs = New Object(AppHelpers.EnumLookup.GetInt(548588) - 1) {}
                                     indexArgs(AppHelpers.EnumLookup.GetInt(548592)) = AppHelpers.EnumLookup.GetInt(548596)
-                                    originalRow = AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.GetTables(AppHelpers.AppSettings.ExportData), AppHelpers.ManifestDataHolder.GetString2(19827)), AppHelpers.FilterBuilder2.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(12716), AppHelpers.SessionState.ToStr(AppHelpers.MethodInvoker.InvokeGet(AppHelpers.NodeAccessor.GetCells(itemNode), indexArgs, Nothing)), AppHelpers.ManifestDataHolder.GetString2(21329), AppHelpers.AppSettings.Original))(AppHelpers.EnumLookup.GetInt(548600))
+                                    originalRow = AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.GetTables(AppHelpers.AppSettings.ExportData), AppHelpers.ManifestDataHolder.GetString2(19827)), AppHelpers.FilterBuilder2.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(12716), AppHelpers.SessionState.ToStr(AppHelpers.LateIndexReader.InvokeGet(AppHelpers.NodeAccessor.GetCells(itemNode), indexArgs, Nothing)), AppHelpers.ManifestDataHolder.GetString2(21329), AppHelpers.AppSettings.Original))(AppHelpers.EnumLookup.GetInt(548600))
                                     AppHelpers.CellWriter.SetValue(AppHelpers.CellCollectionAccessor.GetCell(itemNode.Cells, AppHelpers.EnumLookup.GetInt(548604)), AppHelpers.StringConverter2.AsString(AppHelpers.SessionState.Clean(AppHelpers.RowFieldReader.GetColumnValue(originalRow, AppHelpers.ManifestDataHolder.GetString2(19943)))))
                                 End If
                             Catch ex As Exception
@@ -409,10 +409,10 @@ Partial Public Class frm_GenerateXml2017
                                 AppHelpers.CellWriter.SetValue(AppHelpers.CellCollectionAccessor.GetCell(itemNode.Cells, AppHelpers.EnumLookup.GetInt(548608)), "")
                                 indexArgs = New Object(AppHelpers.EnumLookup.GetInt(548612) - 1) {}
                                 indexArgs(AppHelpers.EnumLookup.GetInt(548616)) = AppHelpers.EnumLookup.GetInt(548620)
-                                If AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.GetTables(AppHelpers.AppSettings.ExportData), AppHelpers.ManifestDataHolder.GetString2(19827)), AppHelpers.FilterBuilder2.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(12716), AppHelpers.SessionState.ToStr(AppHelpers.MethodInvoker.InvokeGet(AppHelpers.NodeAccessor.GetCells(itemNode), indexArgs, Nothing)), AppHelpers.ManifestDataHolder.GetString2(21329), AppHelpers.AppSettings.Current)).Length > AppHelpers.EnumLookup.GetInt(548624) Then
+                                If AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.GetTables(AppHelpers.AppSettings.ExportData), AppHelpers.ManifestDataHolder.GetString2(19827)), AppHelpers.FilterBuilder2.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(12716), AppHelpers.SessionState.ToStr(AppHelpers.LateIndexReader.InvokeGet(AppHelpers.NodeAccessor.GetCells(itemNode), indexArgs, Nothing)), AppHelpers.ManifestDataHolder.GetString2(21329), AppHelpers.AppSettings.Current)).Length > AppHelpers.EnumLookup.GetInt(548624) Then
                                     indexArgs = New Object(AppHelpers.EnumLookup.GetInt(548628) - 1) {}
                                     indexArgs(AppHelpers.EnumLookup.GetInt(548632)) = AppHelpers.EnumLookup.GetInt(548636)
-                                    currentRow = AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.GetTables(AppHelpers.AppSettings.ExportData), AppHelpers.ManifestDataHolder.GetString2(19827)), AppHelpers.FilterBuilder2.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(12716), AppHelpers.SessionState.ToStr(AppHelpers.MethodInvoker.InvokeGet(AppHelpers.NodeAccessor.GetCells(itemNode), indexArgs, Nothing)), AppHelpers.ManifestDataHolder.GetString2(21329), AppHelpers.AppSettings.Current))(AppHelpers.EnumLookup.GetInt(548640))
+                                    currentRow = AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.GetTables(AppHelpers.AppSettings.ExportData), AppHelpers.ManifestDataHolder.GetString2(19827)), AppHelpers.FilterBuilder2.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(12716), AppHelpers.SessionState.ToStr(AppHelpers.LateIndexReader.InvokeGet(AppHelpers.NodeAccessor.GetCells(itemNode), indexArgs, Nothing)), AppHelpers.ManifestDataHolder.GetString2(21329), AppHelpers.AppSettings.Current))(AppHelpers.EnumLookup.GetInt(548640))
                                     AppHelpers.CellWriter.SetValue(AppHelpers.CellCollectionAccessor.GetCell(itemNode.Cells, AppHelpers.EnumLookup.GetInt(548644)), AppHelpers.StringConverter2.AsString(AppHelpers.SessionState.Clean(AppHelpers.RowFieldReader.GetColumnValue(currentRow, AppHelpers.ManifestDataHolder.GetString2(19943)))))
                                 End If
                             Catch ex As Exception
@@ -425,7 +425,7 @@ Partial Public Class frm_GenerateXml2017
                             ' ends the whole method through the outer handler.
                             indexArgs = New Object(AppHelpers.EnumLookup.GetInt(548648) - 1) {}
                             indexArgs(AppHelpers.EnumLookup.GetInt(548652)) = AppHelpers.EnumLookup.GetInt(548656)
-                            originalValues = AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.GetTables(AppHelpers.AppSettings.ExportData), AppHelpers.ManifestDataHolder.GetString2(12130)), AppHelpers.FilterBuilder2.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(12716), AppHelpers.SessionState.ToStr(AppHelpers.MethodInvoker.InvokeGet(AppHelpers.NodeAccessor.GetCells(itemNode), indexArgs, Nothing)), AppHelpers.ManifestDataHolder.GetString2(21329), AppHelpers.AppSettings.Original))
+                            originalValues = AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.GetTables(AppHelpers.AppSettings.ExportData), AppHelpers.ManifestDataHolder.GetString2(12130)), AppHelpers.FilterBuilder2.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(12716), AppHelpers.SessionState.ToStr(AppHelpers.LateIndexReader.InvokeGet(AppHelpers.NodeAccessor.GetCells(itemNode), indexArgs, Nothing)), AppHelpers.ManifestDataHolder.GetString2(21329), AppHelpers.AppSettings.Original))
                             For originalIndex = AppHelpers.EnumLookup.GetInt(548660) To originalValues.Length - 1 Step AppHelpers.EnumLookup.GetInt(548672)
                                 originalValueRow = originalValues(originalIndex)
                                 AppHelpers.CellWriter.SetValue(AppHelpers.CellCollectionAccessor.GetCell(itemNode.Cells, AppHelpers.EnumLookup.GetInt(548664)), AppHelpers.DoubleConverter.ToDouble(AppHelpers.CellValueReader.GetCellValue(AppHelpers.CellCollectionAccessor.GetCell(itemNode.Cells, AppHelpers.EnumLookup.GetInt(548668)))) + AppHelpers.DoubleConverter.ToDouble(AppHelpers.RowFieldReader.GetColumnValue(originalValueRow, AppHelpers.ManifestDataHolder.GetString2(21383))))
@@ -433,7 +433,7 @@ Partial Public Class frm_GenerateXml2017
 
                             indexArgs = New Object(AppHelpers.EnumLookup.GetInt(548676) - 1) {}
                             indexArgs(AppHelpers.EnumLookup.GetInt(548680)) = AppHelpers.EnumLookup.GetInt(548684)
-                            currentValues = AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.GetTables(AppHelpers.AppSettings.ExportData), AppHelpers.ManifestDataHolder.GetString2(12130)), AppHelpers.FilterBuilder2.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(12716), AppHelpers.SessionState.ToStr(AppHelpers.MethodInvoker.InvokeGet(AppHelpers.NodeAccessor.GetCells(itemNode), indexArgs, Nothing)), AppHelpers.ManifestDataHolder.GetString2(21329), AppHelpers.AppSettings.Current))
+                            currentValues = AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.GetTables(AppHelpers.AppSettings.ExportData), AppHelpers.ManifestDataHolder.GetString2(12130)), AppHelpers.FilterBuilder2.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(12716), AppHelpers.SessionState.ToStr(AppHelpers.LateIndexReader.InvokeGet(AppHelpers.NodeAccessor.GetCells(itemNode), indexArgs, Nothing)), AppHelpers.ManifestDataHolder.GetString2(21329), AppHelpers.AppSettings.Current))
                             For currentIndex = AppHelpers.EnumLookup.GetInt(548688) To currentValues.Length - 1 Step AppHelpers.EnumLookup.GetInt(548700)
                                 currentValueRow = currentValues(currentIndex)
                                 AppHelpers.CellWriter.SetValue(AppHelpers.CellCollectionAccessor.GetCell(itemNode.Cells, AppHelpers.EnumLookup.GetInt(548692)), AppHelpers.DoubleConverter.ToDouble(AppHelpers.CellValueReader.GetCellValue(AppHelpers.CellCollectionAccessor.GetCell(itemNode.Cells, AppHelpers.EnumLookup.GetInt(548696)))) + AppHelpers.DoubleConverter.ToDouble(AppHelpers.RowFieldReader.GetColumnValue(currentValueRow, AppHelpers.ManifestDataHolder.GetString2(21383))))
@@ -453,14 +453,14 @@ Partial Public Class frm_GenerateXml2017
                             indexArgs(AppHelpers.EnumLookup.GetInt(548728)) = AppHelpers.EnumLookup.GetInt(548732)
                             ' itemNode.Parent is tn here, so this slot and the one reading
                             ' tn.Cells both take their values from the parent node.
-                            rowValues(AppHelpers.EnumLookup.GetInt(548720)) = AppHelpers.MethodInvoker.InvokeGet(AppHelpers.NodeAccessor.GetCells(itemNode.Parent), indexArgs, Nothing)
+                            rowValues(AppHelpers.EnumLookup.GetInt(548720)) = AppHelpers.LateIndexReader.InvokeGet(AppHelpers.NodeAccessor.GetCells(itemNode.Parent), indexArgs, Nothing)
                             rowValues(AppHelpers.EnumLookup.GetInt(548736)) = AppHelpers.DoubleConverter.ToDouble(AppHelpers.RowFieldReader.GetColumnValue(itemRow, AppHelpers.ManifestDataHolder.GetString2(128536)))
                             rowValues(AppHelpers.EnumLookup.GetInt(548740)) = AppHelpers.RowFieldReader.GetColumnValue(itemRow, AppHelpers.ManifestDataHolder.GetString2(21130))
                             rowValues(AppHelpers.EnumLookup.GetInt(548744)) = AppHelpers.CellValueReader.GetCellValue(AppHelpers.CellCollectionAccessor.GetCell(tn.Cells, AppHelpers.EnumLookup.GetInt(548748)))
                             rowValues(AppHelpers.EnumLookup.GetInt(548752)) = AppHelpers.RowFieldReader.GetColumnValue(itemRow, AppHelpers.ManifestDataHolder.GetString2(28060))
                             indexArgs = New Object(AppHelpers.EnumLookup.GetInt(548760) - 1) {}
                             indexArgs(AppHelpers.EnumLookup.GetInt(548764)) = AppHelpers.EnumLookup.GetInt(548768)
-                            rowValues(AppHelpers.EnumLookup.GetInt(548756)) = AppHelpers.MethodInvoker.InvokeGet(AppHelpers.NodeAccessor.GetCells(itemNode), indexArgs, Nothing)
+                            rowValues(AppHelpers.EnumLookup.GetInt(548756)) = AppHelpers.LateIndexReader.InvokeGet(AppHelpers.NodeAccessor.GetCells(itemNode), indexArgs, Nothing)
                             rowValues(AppHelpers.EnumLookup.GetInt(548772)) = ""
                             rowValues(AppHelpers.EnumLookup.GetInt(548776)) = ""
                             rowValues(AppHelpers.EnumLookup.GetInt(548780)) = AppHelpers.RowFieldReader.GetColumnValue(tdesc, AppHelpers.ManifestDataHolder.GetString2(21130))
@@ -471,7 +471,7 @@ Partial Public Class frm_GenerateXml2017
                             ' precedes anything its children add to dt_taxonomy. AcceptChanges runs
                             ' after every single row rather than once after the loop.
                             AppHelpers.RowAdder.AddRow(AppHelpers.RowCollectionProvider.GetRows(dt_taxonomy), rowValues)
-                            AppHelpers.TableRefresher.AcceptChanges(dt_taxonomy)
+                            AppHelpers.TableChangesAccepter.AcceptChanges(dt_taxonomy)
 
                             ' The item's children are built by BuildTreeNodes. The call passes the
                             ' item's own key, the section row's key column and the counter value
@@ -480,7 +480,7 @@ Partial Public Class frm_GenerateXml2017
                             ' Style is applied only if the recursion added children, so leaf items
                             ' keep the style set when they were created.
                             If itemNode.HasChildren Then
-                                AppHelpers.NodeExpander.AddNode(AppHelpers.DefaultCellStyleReader.GetDefaultCellStyle(itemNode), AppHelpers.NodeStyleColorProvider.CreateDefault())
+                                AppHelpers.ChildNodeAdder.AddNode(AppHelpers.DefaultCellStyleReader.GetDefaultCellStyle(itemNode), AppHelpers.NodeStyleColorProvider.CreateDefault())
                             End If
                         Next
                     Next
@@ -532,7 +532,7 @@ Partial Public Class frm_GenerateXml2017
                     End If
 
                     AppHelpers.CellWriter.SetValue(AppHelpers.CellCollectionAccessor.GetCell(childNode.Cells, AppHelpers.EnumLookup.GetInt(548852)), str)
-                    AppHelpers.NodeStyler.SetTag(childNode, AppHelpers.ListFactory.CreateStyle())
+                    AppHelpers.NodeTagSetter.SetTag(childNode, AppHelpers.ListFactory.CreateStyle())
                     ' The same counter rule applies here. The cell is computed before the
                     ' increment near the end of this iteration, and the dt_taxonomy row uses the
                     ' value after it.
@@ -710,10 +710,10 @@ Partial Public Class frm_GenerateXml2017
 
                         indexArgs = New Object(AppHelpers.EnumLookup.GetInt(549348) - 1) {}
                         indexArgs(AppHelpers.EnumLookup.GetInt(549352)) = AppHelpers.EnumLookup.GetInt(549356)
-                        If AppHelpers.HashLookup.GetValue(NodeIndexPaths, AppHelpers.KeyConverter.ToKey(AppHelpers.MethodInvoker.InvokeGet(AppHelpers.NodeAccessor.GetCells(childNode), indexArgs, Nothing))) Is Nothing Then
+                        If AppHelpers.HashLookup.GetValue(NodeIndexPaths, AppHelpers.KeyConverter.ToKey(AppHelpers.LateIndexReader.InvokeGet(AppHelpers.NodeAccessor.GetCells(childNode), indexArgs, Nothing))) Is Nothing Then
                             indexArgs = New Object(AppHelpers.EnumLookup.GetInt(549360) - 1) {}
                             indexArgs(AppHelpers.EnumLookup.GetInt(549364)) = AppHelpers.EnumLookup.GetInt(549368)
-                            AppHelpers.HashAdder.AddEntry(NodeIndexPaths, AppHelpers.KeyConverter.ToKey(AppHelpers.MethodInvoker.InvokeGet(AppHelpers.NodeAccessor.GetCells(childNode), indexArgs, Nothing)), tgv_Taxonomy.FullIndexPath(childNode))
+                            AppHelpers.HashAdder.AddEntry(NodeIndexPaths, AppHelpers.KeyConverter.ToKey(AppHelpers.LateIndexReader.InvokeGet(AppHelpers.NodeAccessor.GetCells(childNode), indexArgs, Nothing)), tgv_Taxonomy.FullIndexPath(childNode))
                         End If
 
                         ' This follows the same first-wins rule for generic rows. The duplicate
@@ -778,10 +778,10 @@ Partial Public Class frm_GenerateXml2017
                                 AppHelpers.CellWriter.SetValue(AppHelpers.CellCollectionAccessor.GetCell(childNode.Cells, AppHelpers.EnumLookup.GetInt(549484)), "")
                                 indexArgs = New Object(AppHelpers.EnumLookup.GetInt(549488) - 1) {}
                                 indexArgs(AppHelpers.EnumLookup.GetInt(549492)) = AppHelpers.EnumLookup.GetInt(549496)
-                                If AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.GetTables(AppHelpers.AppSettings.ExportData), AppHelpers.ManifestDataHolder.GetString2(19827)), AppHelpers.FilterBuilder2.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(12716), AppHelpers.SessionState.ToStr(AppHelpers.MethodInvoker.InvokeGet(AppHelpers.NodeAccessor.GetCells(childNode), indexArgs, Nothing)), AppHelpers.ManifestDataHolder.GetString2(21329), AppHelpers.AppSettings.Original)).Length > AppHelpers.EnumLookup.GetInt(549500) Then
+                                If AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.GetTables(AppHelpers.AppSettings.ExportData), AppHelpers.ManifestDataHolder.GetString2(19827)), AppHelpers.FilterBuilder2.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(12716), AppHelpers.SessionState.ToStr(AppHelpers.LateIndexReader.InvokeGet(AppHelpers.NodeAccessor.GetCells(childNode), indexArgs, Nothing)), AppHelpers.ManifestDataHolder.GetString2(21329), AppHelpers.AppSettings.Original)).Length > AppHelpers.EnumLookup.GetInt(549500) Then
                                     indexArgs = New Object(AppHelpers.EnumLookup.GetInt(549504) - 1) {}
                                     indexArgs(AppHelpers.EnumLookup.GetInt(549508)) = AppHelpers.EnumLookup.GetInt(549512)
-                                    Dim originalAmountRow As DataRow = AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.GetTables(AppHelpers.AppSettings.ExportData), AppHelpers.ManifestDataHolder.GetString2(19827)), AppHelpers.FilterBuilder2.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(12716), AppHelpers.SessionState.ToStr(AppHelpers.MethodInvoker.InvokeGet(AppHelpers.NodeAccessor.GetCells(childNode), indexArgs, Nothing)), AppHelpers.ManifestDataHolder.GetString2(21329), AppHelpers.AppSettings.Original))(AppHelpers.EnumLookup.GetInt(549516))
+                                    Dim originalAmountRow As DataRow = AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.GetTables(AppHelpers.AppSettings.ExportData), AppHelpers.ManifestDataHolder.GetString2(19827)), AppHelpers.FilterBuilder2.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(12716), AppHelpers.SessionState.ToStr(AppHelpers.LateIndexReader.InvokeGet(AppHelpers.NodeAccessor.GetCells(childNode), indexArgs, Nothing)), AppHelpers.ManifestDataHolder.GetString2(21329), AppHelpers.AppSettings.Original))(AppHelpers.EnumLookup.GetInt(549516))
                                     AppHelpers.CellWriter.SetValue(AppHelpers.CellCollectionAccessor.GetCell(childNode.Cells, AppHelpers.EnumLookup.GetInt(549520)), AppHelpers.StringConverter2.AsString(AppHelpers.SessionState.Clean(AppHelpers.RowFieldReader.GetColumnValue(originalAmountRow, AppHelpers.ManifestDataHolder.GetString2(19943)))))
                                 End If
                             Catch ex As Exception
@@ -791,18 +791,18 @@ Partial Public Class frm_GenerateXml2017
                                 AppHelpers.CellWriter.SetValue(AppHelpers.CellCollectionAccessor.GetCell(childNode.Cells, AppHelpers.EnumLookup.GetInt(549524)), "")
                                 indexArgs = New Object(AppHelpers.EnumLookup.GetInt(549528) - 1) {}
                                 indexArgs(AppHelpers.EnumLookup.GetInt(549532)) = AppHelpers.EnumLookup.GetInt(549536)
-                                If AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.GetTables(AppHelpers.AppSettings.ExportData), AppHelpers.ManifestDataHolder.GetString2(19827)), AppHelpers.FilterBuilder2.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(12716), AppHelpers.SessionState.ToStr(AppHelpers.MethodInvoker.InvokeGet(AppHelpers.NodeAccessor.GetCells(childNode), indexArgs, Nothing)), AppHelpers.ManifestDataHolder.GetString2(21329), AppHelpers.AppSettings.Current)).Length > AppHelpers.EnumLookup.GetInt(549540) Then
+                                If AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.GetTables(AppHelpers.AppSettings.ExportData), AppHelpers.ManifestDataHolder.GetString2(19827)), AppHelpers.FilterBuilder2.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(12716), AppHelpers.SessionState.ToStr(AppHelpers.LateIndexReader.InvokeGet(AppHelpers.NodeAccessor.GetCells(childNode), indexArgs, Nothing)), AppHelpers.ManifestDataHolder.GetString2(21329), AppHelpers.AppSettings.Current)).Length > AppHelpers.EnumLookup.GetInt(549540) Then
                                     indexArgs = New Object(AppHelpers.EnumLookup.GetInt(549544) - 1) {}
                                     indexArgs(AppHelpers.EnumLookup.GetInt(549548)) = AppHelpers.EnumLookup.GetInt(549552)
-                                    Dim currentAmountRow As DataRow = AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.GetTables(AppHelpers.AppSettings.ExportData), AppHelpers.ManifestDataHolder.GetString2(19827)), AppHelpers.FilterBuilder2.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(12716), AppHelpers.SessionState.ToStr(AppHelpers.MethodInvoker.InvokeGet(AppHelpers.NodeAccessor.GetCells(childNode), indexArgs, Nothing)), AppHelpers.ManifestDataHolder.GetString2(21329), AppHelpers.AppSettings.Current))(AppHelpers.EnumLookup.GetInt(549556))
+                                    Dim currentAmountRow As DataRow = AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.GetTables(AppHelpers.AppSettings.ExportData), AppHelpers.ManifestDataHolder.GetString2(19827)), AppHelpers.FilterBuilder2.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(12716), AppHelpers.SessionState.ToStr(AppHelpers.LateIndexReader.InvokeGet(AppHelpers.NodeAccessor.GetCells(childNode), indexArgs, Nothing)), AppHelpers.ManifestDataHolder.GetString2(21329), AppHelpers.AppSettings.Current))(AppHelpers.EnumLookup.GetInt(549556))
                                     AppHelpers.CellWriter.SetValue(AppHelpers.CellCollectionAccessor.GetCell(childNode.Cells, AppHelpers.EnumLookup.GetInt(549560)), AppHelpers.StringConverter2.AsString(AppHelpers.SessionState.Clean(AppHelpers.RowFieldReader.GetColumnValue(currentAmountRow, AppHelpers.ManifestDataHolder.GetString2(19943)))))
                                 End If
                             Catch ex As Exception
                             End Try
 
-                            AppHelpers.NodeExpander.AddNode(AppHelpers.DefaultCellStyleReader.GetDefaultCellStyle(childNode), AppHelpers.NodeStyleColorProvider.CreateDefault())
+                            AppHelpers.ChildNodeAdder.AddNode(AppHelpers.DefaultCellStyleReader.GetDefaultCellStyle(childNode), AppHelpers.NodeStyleColorProvider.CreateDefault())
                         Else
-                            AppHelpers.NodeExpander.AddNode(AppHelpers.DefaultCellStyleReader.GetDefaultCellStyle(childNode), AppHelpers.ForeColorProvider.GetForeColor())
+                            AppHelpers.ChildNodeAdder.AddNode(AppHelpers.DefaultCellStyleReader.GetDefaultCellStyle(childNode), AppHelpers.ForeColorProvider.GetForeColor())
                         End If
 
                         ' This is the same summation for generic rows, starting from the cell's
@@ -811,7 +811,7 @@ Partial Public Class frm_GenerateXml2017
                         ' for this row.
                         indexArgs = New Object(AppHelpers.EnumLookup.GetInt(549564) - 1) {}
                         indexArgs(AppHelpers.EnumLookup.GetInt(549568)) = AppHelpers.EnumLookup.GetInt(549572)
-                        Dim childOriginalValues() As DataRow = AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.GetTables(AppHelpers.AppSettings.ExportData), AppHelpers.ManifestDataHolder.GetString2(12130)), AppHelpers.FilterBuilder2.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(12716), AppHelpers.SessionState.ToStr(AppHelpers.MethodInvoker.InvokeGet(AppHelpers.NodeAccessor.GetCells(childNode), indexArgs, Nothing)), AppHelpers.ManifestDataHolder.GetString2(21329), AppHelpers.AppSettings.Original))
+                        Dim childOriginalValues() As DataRow = AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.GetTables(AppHelpers.AppSettings.ExportData), AppHelpers.ManifestDataHolder.GetString2(12130)), AppHelpers.FilterBuilder2.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(12716), AppHelpers.SessionState.ToStr(AppHelpers.LateIndexReader.InvokeGet(AppHelpers.NodeAccessor.GetCells(childNode), indexArgs, Nothing)), AppHelpers.ManifestDataHolder.GetString2(21329), AppHelpers.AppSettings.Original))
                         Dim childOriginalIndex As Integer
                         Dim childOriginalRow As DataRow
                         For childOriginalIndex = AppHelpers.EnumLookup.GetInt(549576) To childOriginalValues.Length - 1 Step AppHelpers.EnumLookup.GetInt(549588)
@@ -821,7 +821,7 @@ Partial Public Class frm_GenerateXml2017
 
                         indexArgs = New Object(AppHelpers.EnumLookup.GetInt(549592) - 1) {}
                         indexArgs(AppHelpers.EnumLookup.GetInt(549596)) = AppHelpers.EnumLookup.GetInt(549600)
-                        Dim childCurrentValues() As DataRow = AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.GetTables(AppHelpers.AppSettings.ExportData), AppHelpers.ManifestDataHolder.GetString2(12130)), AppHelpers.FilterBuilder2.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(12716), AppHelpers.SessionState.ToStr(AppHelpers.MethodInvoker.InvokeGet(AppHelpers.NodeAccessor.GetCells(childNode), indexArgs, Nothing)), AppHelpers.ManifestDataHolder.GetString2(21329), AppHelpers.AppSettings.Current))
+                        Dim childCurrentValues() As DataRow = AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.GetTables(AppHelpers.AppSettings.ExportData), AppHelpers.ManifestDataHolder.GetString2(12130)), AppHelpers.FilterBuilder2.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(12716), AppHelpers.SessionState.ToStr(AppHelpers.LateIndexReader.InvokeGet(AppHelpers.NodeAccessor.GetCells(childNode), indexArgs, Nothing)), AppHelpers.ManifestDataHolder.GetString2(21329), AppHelpers.AppSettings.Current))
                         For childCurrentIndex As Integer = AppHelpers.EnumLookup.GetInt(549604) To childCurrentValues.Length - 1 Step AppHelpers.EnumLookup.GetInt(549616)
                             Dim childCurrentRow As DataRow = childCurrentValues(childCurrentIndex)
                             AppHelpers.CellWriter.SetValue(AppHelpers.CellCollectionAccessor.GetCell(childNode.Cells, AppHelpers.EnumLookup.GetInt(549608)), AppHelpers.DoubleConverter.ToDouble(AppHelpers.CellValueReader.GetCellValue(AppHelpers.CellCollectionAccessor.GetCell(childNode.Cells, AppHelpers.EnumLookup.GetInt(549612)))) + AppHelpers.DoubleConverter.ToDouble(AppHelpers.RowFieldReader.GetColumnValue(childCurrentRow, AppHelpers.ManifestDataHolder.GetString2(21383))))
@@ -838,14 +838,14 @@ Partial Public Class frm_GenerateXml2017
                     rowValues(AppHelpers.EnumLookup.GetInt(549632)) = AppHelpers.DoubleConverter.ToDouble(AppHelpers.RowFieldReader.GetColumnValue(childRow, AppHelpers.ManifestDataHolder.GetString2(26016)))
                     indexArgs = New Object(AppHelpers.EnumLookup.GetInt(549640) - 1) {}
                     indexArgs(AppHelpers.EnumLookup.GetInt(549644)) = AppHelpers.EnumLookup.GetInt(549648)
-                    rowValues(AppHelpers.EnumLookup.GetInt(549636)) = AppHelpers.MethodInvoker.InvokeGet(AppHelpers.NodeAccessor.GetCells(childNode.Parent), indexArgs, Nothing)
+                    rowValues(AppHelpers.EnumLookup.GetInt(549636)) = AppHelpers.LateIndexReader.InvokeGet(AppHelpers.NodeAccessor.GetCells(childNode.Parent), indexArgs, Nothing)
                     rowValues(AppHelpers.EnumLookup.GetInt(549652)) = AppHelpers.DoubleConverter.ToDouble(AppHelpers.RowFieldReader.GetColumnValue(childRow, AppHelpers.ManifestDataHolder.GetString2(128536)))
                     rowValues(AppHelpers.EnumLookup.GetInt(549656)) = AppHelpers.RowFieldReader.GetColumnValue(childRow, AppHelpers.ManifestDataHolder.GetString2(21130))
                     rowValues(AppHelpers.EnumLookup.GetInt(549660)) = AppHelpers.CellValueReader.GetCellValue(AppHelpers.CellCollectionAccessor.GetCell(tn.Cells, AppHelpers.EnumLookup.GetInt(549664)))
                     rowValues(AppHelpers.EnumLookup.GetInt(549668)) = AppHelpers.RowFieldReader.GetColumnValue(childRow, AppHelpers.ManifestDataHolder.GetString2(28060))
                     indexArgs = New Object(AppHelpers.EnumLookup.GetInt(549676) - 1) {}
                     indexArgs(AppHelpers.EnumLookup.GetInt(549680)) = AppHelpers.EnumLookup.GetInt(549684)
-                    rowValues(AppHelpers.EnumLookup.GetInt(549672)) = AppHelpers.MethodInvoker.InvokeGet(AppHelpers.NodeAccessor.GetCells(childNode), indexArgs, Nothing)
+                    rowValues(AppHelpers.EnumLookup.GetInt(549672)) = AppHelpers.LateIndexReader.InvokeGet(AppHelpers.NodeAccessor.GetCells(childNode), indexArgs, Nothing)
                     rowValues(AppHelpers.EnumLookup.GetInt(549688)) = ""
                     rowValues(AppHelpers.EnumLookup.GetInt(549692)) = ""
                     ' This slot layout differs from the section items. Where the section path
@@ -856,7 +856,7 @@ Partial Public Class frm_GenerateXml2017
                     rowValues(AppHelpers.EnumLookup.GetInt(549708)) = AppHelpers.RowFieldReader.GetColumnValue(childRow, AppHelpers.ManifestDataHolder.GetString2(27604))
                     rowValues(AppHelpers.EnumLookup.GetInt(549712)) = AppHelpers.CellAccessor.GetValue(AppHelpers.CellCollectionAccessor.GetCell(childNode.Parent.Cells, AppHelpers.EnumLookup.GetInt(549716)))
                     AppHelpers.RowAdder.AddRow(AppHelpers.RowCollectionProvider.GetRows(dt_taxonomy), rowValues)
-                    AppHelpers.TableRefresher.AcceptChanges(dt_taxonomy)
+                    AppHelpers.TableChangesAccepter.AcceptChanges(dt_taxonomy)
 
                     ' The recursion always passes an empty parentrowid, so nested calls select
                     ' children by key alone. calbalance becomes this row's counter value, which is
@@ -865,7 +865,7 @@ Partial Public Class frm_GenerateXml2017
                     ' stack overflow is not caught by the surrounding Try blocks.
                     AddTaxonomyNodes2(childRow, childNode, tbal, "", _rowCounter)
                     If childNode.HasChildren Then
-                        AppHelpers.NodeExpander.AddNode(AppHelpers.DefaultCellStyleReader.GetDefaultCellStyle(childNode), AppHelpers.NodeStyleColorProvider.CreateDefault())
+                        AppHelpers.ChildNodeAdder.AddNode(AppHelpers.DefaultCellStyleReader.GetDefaultCellStyle(childNode), AppHelpers.NodeStyleColorProvider.CreateDefault())
                     End If
                 Catch ex As Exception
                 End Try

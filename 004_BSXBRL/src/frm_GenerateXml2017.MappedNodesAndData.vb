@@ -34,7 +34,7 @@ Partial Public Class frm_GenerateXml2017
                     '//Mapped description for the original period
                     Try
                         Dim cellsObject As Object = AppHelpers.NodeAccessor.GetCells(node)
-                        Dim isMatch As Boolean = AppHelpers.StringMatcher.Contains(AppHelpers.SessionState.ToStr(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.MethodInvoker.InvokeGet(cellsObject, New Object() {AppHelpers.EnumLookup.GetInt(544324)}, Nothing))), AppHelpers.ManifestDataHolder.GetString2(613433))
+                        Dim isMatch As Boolean = AppHelpers.StringMatcher.Contains(AppHelpers.SessionState.ToStr(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.LateIndexReader.InvokeGet(cellsObject, New Object() {AppHelpers.EnumLookup.GetInt(544324)}, Nothing))), AppHelpers.ManifestDataHolder.GetString2(613433))
                         ' The cell is cleared before the lookup. A node with no mapping row, or
                         ' one whose lookup throws, then shows empty rather than a description left
                         ' from an earlier run.
@@ -42,8 +42,8 @@ Partial Public Class frm_GenerateXml2017
                         ' The same query runs twice, once to count rows and once to fetch one.
                         ' Both calls must use the same table, filter and period, or the fetched
                         ' index may not match what was counted.
-                        If AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.GetTables(AppHelpers.AppSettings.ExportData), AppHelpers.ManifestDataHolder.GetString2(19827)), AppHelpers.FilterBuilder2.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(12716), AppHelpers.SessionState.ToStr(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.MethodInvoker.InvokeGet(AppHelpers.NodeAccessor.GetCells(node), New Object() {AppHelpers.EnumLookup.GetInt(544340)}, Nothing))), AppHelpers.ManifestDataHolder.GetString2(21329), AppHelpers.AppSettings.Original)).Length > AppHelpers.EnumLookup.GetInt(544344) Then
-                            Dim mappedRow As DataRow = AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.GetTables(AppHelpers.AppSettings.ExportData), AppHelpers.ManifestDataHolder.GetString2(19827)), AppHelpers.FilterBuilder2.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(12716), AppHelpers.SessionState.ToStr(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.MethodInvoker.InvokeGet(AppHelpers.NodeAccessor.GetCells(node), New Object() {AppHelpers.EnumLookup.GetInt(544356)}, Nothing))), AppHelpers.ManifestDataHolder.GetString2(21329), AppHelpers.AppSettings.Original))(AppHelpers.EnumLookup.GetInt(544360))
+                        If AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.GetTables(AppHelpers.AppSettings.ExportData), AppHelpers.ManifestDataHolder.GetString2(19827)), AppHelpers.FilterBuilder2.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(12716), AppHelpers.SessionState.ToStr(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.LateIndexReader.InvokeGet(AppHelpers.NodeAccessor.GetCells(node), New Object() {AppHelpers.EnumLookup.GetInt(544340)}, Nothing))), AppHelpers.ManifestDataHolder.GetString2(21329), AppHelpers.AppSettings.Original)).Length > AppHelpers.EnumLookup.GetInt(544344) Then
+                            Dim mappedRow As DataRow = AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.GetTables(AppHelpers.AppSettings.ExportData), AppHelpers.ManifestDataHolder.GetString2(19827)), AppHelpers.FilterBuilder2.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(12716), AppHelpers.SessionState.ToStr(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.LateIndexReader.InvokeGet(AppHelpers.NodeAccessor.GetCells(node), New Object() {AppHelpers.EnumLookup.GetInt(544356)}, Nothing))), AppHelpers.ManifestDataHolder.GetString2(21329), AppHelpers.AppSettings.Original))(AppHelpers.EnumLookup.GetInt(544360))
                             AppHelpers.CellWriter.SetValue(AppHelpers.CellCollectionAccessor.GetCell(node.Cells, AppHelpers.EnumLookup.GetInt(544364)), AppHelpers.StringConverter2.AsString(AppHelpers.SessionState.Clean(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(mappedRow, AppHelpers.ManifestDataHolder.GetString2(19943))))))
                             hasValue = 1D
                         End If
@@ -57,8 +57,8 @@ Partial Public Class frm_GenerateXml2017
                     '//Mapped description for the current period
                     Try
                         AppHelpers.CellWriter.SetValue(AppHelpers.CellCollectionAccessor.GetCell(node.Cells, AppHelpers.EnumLookup.GetInt(544368)), "")
-                        If AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.GetTables(AppHelpers.AppSettings.ExportData), AppHelpers.ManifestDataHolder.GetString2(19827)), AppHelpers.FilterBuilder2.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(12716), AppHelpers.SessionState.ToStr(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.MethodInvoker.InvokeGet(AppHelpers.NodeAccessor.GetCells(node), New Object() {AppHelpers.EnumLookup.GetInt(544380)}, Nothing))), AppHelpers.ManifestDataHolder.GetString2(21329), AppHelpers.AppSettings.Current)).Length > AppHelpers.EnumLookup.GetInt(544384) Then
-                            Dim mappedRow As DataRow = AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.GetTables(AppHelpers.AppSettings.ExportData), AppHelpers.ManifestDataHolder.GetString2(19827)), AppHelpers.FilterBuilder2.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(12716), AppHelpers.SessionState.ToStr(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.MethodInvoker.InvokeGet(AppHelpers.NodeAccessor.GetCells(node), New Object() {AppHelpers.EnumLookup.GetInt(544396)}, Nothing))), AppHelpers.ManifestDataHolder.GetString2(21329), AppHelpers.AppSettings.Current))(AppHelpers.EnumLookup.GetInt(544400))
+                        If AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.GetTables(AppHelpers.AppSettings.ExportData), AppHelpers.ManifestDataHolder.GetString2(19827)), AppHelpers.FilterBuilder2.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(12716), AppHelpers.SessionState.ToStr(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.LateIndexReader.InvokeGet(AppHelpers.NodeAccessor.GetCells(node), New Object() {AppHelpers.EnumLookup.GetInt(544380)}, Nothing))), AppHelpers.ManifestDataHolder.GetString2(21329), AppHelpers.AppSettings.Current)).Length > AppHelpers.EnumLookup.GetInt(544384) Then
+                            Dim mappedRow As DataRow = AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.GetTables(AppHelpers.AppSettings.ExportData), AppHelpers.ManifestDataHolder.GetString2(19827)), AppHelpers.FilterBuilder2.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(12716), AppHelpers.SessionState.ToStr(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.LateIndexReader.InvokeGet(AppHelpers.NodeAccessor.GetCells(node), New Object() {AppHelpers.EnumLookup.GetInt(544396)}, Nothing))), AppHelpers.ManifestDataHolder.GetString2(21329), AppHelpers.AppSettings.Current))(AppHelpers.EnumLookup.GetInt(544400))
                             AppHelpers.CellWriter.SetValue(AppHelpers.CellCollectionAccessor.GetCell(node.Cells, AppHelpers.EnumLookup.GetInt(544404)), AppHelpers.StringConverter2.AsString(AppHelpers.SessionState.Clean(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(mappedRow, AppHelpers.ManifestDataHolder.GetString2(19943))))))
                             hasValue = 1D
                         End If
@@ -68,7 +68,7 @@ Partial Public Class frm_GenerateXml2017
                     End Try
 
                     '//Values of the original period
-                    Dim originalRows As DataRow() = AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.GetTables(AppHelpers.AppSettings.ExportData), AppHelpers.ManifestDataHolder.GetString2(12130)), AppHelpers.FilterBuilder2.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(12716), AppHelpers.SessionState.ToStr(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.MethodInvoker.InvokeGet(AppHelpers.NodeAccessor.GetCells(node), New Object() {AppHelpers.EnumLookup.GetInt(544416)}, Nothing))), AppHelpers.ManifestDataHolder.GetString2(21329), AppHelpers.AppSettings.Original))
+                    Dim originalRows As DataRow() = AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.GetTables(AppHelpers.AppSettings.ExportData), AppHelpers.ManifestDataHolder.GetString2(12130)), AppHelpers.FilterBuilder2.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(12716), AppHelpers.SessionState.ToStr(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.LateIndexReader.InvokeGet(AppHelpers.NodeAccessor.GetCells(node), New Object() {AppHelpers.EnumLookup.GetInt(544416)}, Nothing))), AppHelpers.ManifestDataHolder.GetString2(21329), AppHelpers.AppSettings.Original))
                     If originalRows.Length > AppHelpers.EnumLookup.GetInt(544420) Then
                         Dim lastOriginalRow As DataRow = Nothing
                         For Each valueRow As DataRow In originalRows
@@ -93,15 +93,15 @@ Partial Public Class frm_GenerateXml2017
                             ' passes. The first node to claim a code-and-period key gets this
                             ' amount written. Any later match for the same key, in this pass or in
                             ' the value-table pass, leaves the cell as it is.
-                            If AppHelpers.HashLookup.GetValue(addedKeys, AppHelpers.FilterBuilder3.BuildFilter(AppHelpers.SessionState.ToStr(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.MethodInvoker.InvokeGet(AppHelpers.NodeAccessor.GetCells(node), New Object() {AppHelpers.EnumLookup.GetInt(544448)}, Nothing))), AppHelpers.ManifestDataHolder.GetString2(59025), AppHelpers.AppSettings.Original)) Is Nothing Then
-                                AppHelpers.HashAdder.AddEntry(addedKeys, AppHelpers.FilterBuilder3.BuildFilter(AppHelpers.SessionState.ToStr(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.MethodInvoker.InvokeGet(AppHelpers.NodeAccessor.GetCells(node), New Object() {AppHelpers.EnumLookup.GetInt(544460)}, Nothing))), AppHelpers.ManifestDataHolder.GetString2(59025), AppHelpers.AppSettings.Original), "")
+                            If AppHelpers.HashLookup.GetValue(addedKeys, AppHelpers.FilterBuilder3.BuildFilter(AppHelpers.SessionState.ToStr(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.LateIndexReader.InvokeGet(AppHelpers.NodeAccessor.GetCells(node), New Object() {AppHelpers.EnumLookup.GetInt(544448)}, Nothing))), AppHelpers.ManifestDataHolder.GetString2(59025), AppHelpers.AppSettings.Original)) Is Nothing Then
+                                AppHelpers.HashAdder.AddEntry(addedKeys, AppHelpers.FilterBuilder3.BuildFilter(AppHelpers.SessionState.ToStr(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.LateIndexReader.InvokeGet(AppHelpers.NodeAccessor.GetCells(node), New Object() {AppHelpers.EnumLookup.GetInt(544460)}, Nothing))), AppHelpers.ManifestDataHolder.GetString2(59025), AppHelpers.AppSettings.Original), "")
                                 AppHelpers.CellWriter.SetValue(AppHelpers.CellCollectionAccessor.GetCell(node.Cells, AppHelpers.EnumLookup.GetInt(544464)), AppHelpers.DoubleConverter.ToDouble(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(lastOriginalRow, AppHelpers.ManifestDataHolder.GetString2(21383)))))
                             End If
                         End If
                     End If
 
                     '//Values of the current period
-                    Dim currentRows As DataRow() = AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.GetTables(AppHelpers.AppSettings.ExportData), AppHelpers.ManifestDataHolder.GetString2(12130)), AppHelpers.FilterBuilder2.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(12716), AppHelpers.SessionState.ToStr(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.MethodInvoker.InvokeGet(AppHelpers.NodeAccessor.GetCells(node), New Object() {AppHelpers.EnumLookup.GetInt(544476)}, Nothing))), AppHelpers.ManifestDataHolder.GetString2(21329), AppHelpers.AppSettings.Current))
+                    Dim currentRows As DataRow() = AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.GetTables(AppHelpers.AppSettings.ExportData), AppHelpers.ManifestDataHolder.GetString2(12130)), AppHelpers.FilterBuilder2.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(12716), AppHelpers.SessionState.ToStr(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.LateIndexReader.InvokeGet(AppHelpers.NodeAccessor.GetCells(node), New Object() {AppHelpers.EnumLookup.GetInt(544476)}, Nothing))), AppHelpers.ManifestDataHolder.GetString2(21329), AppHelpers.AppSettings.Current))
                     If currentRows.Length > AppHelpers.EnumLookup.GetInt(544480) Then
                         Dim lastCurrentRow As DataRow = Nothing
                         For Each valueRow As DataRow In currentRows
@@ -131,8 +131,8 @@ Partial Public Class frm_GenerateXml2017
                             hasValue = 1D
                         Next
                         If lastCurrentRow IsNot Nothing Then
-                            If AppHelpers.HashLookup.GetValue(addedKeys, AppHelpers.FilterBuilder3.BuildFilter(AppHelpers.SessionState.ToStr(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.MethodInvoker.InvokeGet(AppHelpers.NodeAccessor.GetCells(node), New Object() {AppHelpers.EnumLookup.GetInt(544528)}, Nothing))), AppHelpers.ManifestDataHolder.GetString2(59025), AppHelpers.AppSettings.Current)) Is Nothing Then
-                                AppHelpers.HashAdder.AddEntry(addedKeys, AppHelpers.FilterBuilder3.BuildFilter(AppHelpers.SessionState.ToStr(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.MethodInvoker.InvokeGet(AppHelpers.NodeAccessor.GetCells(node), New Object() {AppHelpers.EnumLookup.GetInt(544540)}, Nothing))), AppHelpers.ManifestDataHolder.GetString2(59025), AppHelpers.AppSettings.Current), "")
+                            If AppHelpers.HashLookup.GetValue(addedKeys, AppHelpers.FilterBuilder3.BuildFilter(AppHelpers.SessionState.ToStr(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.LateIndexReader.InvokeGet(AppHelpers.NodeAccessor.GetCells(node), New Object() {AppHelpers.EnumLookup.GetInt(544528)}, Nothing))), AppHelpers.ManifestDataHolder.GetString2(59025), AppHelpers.AppSettings.Current)) Is Nothing Then
+                                AppHelpers.HashAdder.AddEntry(addedKeys, AppHelpers.FilterBuilder3.BuildFilter(AppHelpers.SessionState.ToStr(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.LateIndexReader.InvokeGet(AppHelpers.NodeAccessor.GetCells(node), New Object() {AppHelpers.EnumLookup.GetInt(544540)}, Nothing))), AppHelpers.ManifestDataHolder.GetString2(59025), AppHelpers.AppSettings.Current), "")
                                 AppHelpers.CellWriter.SetValue(AppHelpers.CellCollectionAccessor.GetCell(node.Cells, AppHelpers.EnumLookup.GetInt(544544)), AppHelpers.DoubleConverter.ToDouble(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(lastCurrentRow, AppHelpers.ManifestDataHolder.GetString2(21383)))))
                             End If
                         End If
@@ -162,8 +162,8 @@ Partial Public Class frm_GenerateXml2017
                         AppHelpers.CellWriter.SetValue(AppHelpers.CellCollectionAccessor.GetCell(codeNode.Cells, AppHelpers.EnumLookup.GetInt(544580)), "")
                         Try
                             AppHelpers.CellWriter.SetValue(AppHelpers.CellCollectionAccessor.GetCell(codeNode.Cells, AppHelpers.EnumLookup.GetInt(544584)), "")
-                            If AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.GetTables(AppHelpers.AppSettings.ExportData), AppHelpers.ManifestDataHolder.GetString2(19827)), AppHelpers.FilterBuilder2.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(12716), AppHelpers.SessionState.ToStr(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.MethodInvoker.InvokeGet(AppHelpers.NodeAccessor.GetCells(codeNode), New Object() {AppHelpers.EnumLookup.GetInt(544596)}, Nothing))), AppHelpers.ManifestDataHolder.GetString2(21329), AppHelpers.AppSettings.Original)).Length > AppHelpers.EnumLookup.GetInt(544600) Then
-                                Dim mappedRow As DataRow = AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.GetTables(AppHelpers.AppSettings.ExportData), AppHelpers.ManifestDataHolder.GetString2(19827)), AppHelpers.FilterBuilder2.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(12716), AppHelpers.SessionState.ToStr(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.MethodInvoker.InvokeGet(AppHelpers.NodeAccessor.GetCells(codeNode), New Object() {AppHelpers.EnumLookup.GetInt(544612)}, Nothing))), AppHelpers.ManifestDataHolder.GetString2(21329), AppHelpers.AppSettings.Original))(AppHelpers.EnumLookup.GetInt(544616))
+                            If AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.GetTables(AppHelpers.AppSettings.ExportData), AppHelpers.ManifestDataHolder.GetString2(19827)), AppHelpers.FilterBuilder2.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(12716), AppHelpers.SessionState.ToStr(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.LateIndexReader.InvokeGet(AppHelpers.NodeAccessor.GetCells(codeNode), New Object() {AppHelpers.EnumLookup.GetInt(544596)}, Nothing))), AppHelpers.ManifestDataHolder.GetString2(21329), AppHelpers.AppSettings.Original)).Length > AppHelpers.EnumLookup.GetInt(544600) Then
+                                Dim mappedRow As DataRow = AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.GetTables(AppHelpers.AppSettings.ExportData), AppHelpers.ManifestDataHolder.GetString2(19827)), AppHelpers.FilterBuilder2.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(12716), AppHelpers.SessionState.ToStr(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.LateIndexReader.InvokeGet(AppHelpers.NodeAccessor.GetCells(codeNode), New Object() {AppHelpers.EnumLookup.GetInt(544612)}, Nothing))), AppHelpers.ManifestDataHolder.GetString2(21329), AppHelpers.AppSettings.Original))(AppHelpers.EnumLookup.GetInt(544616))
                                 AppHelpers.CellWriter.SetValue(AppHelpers.CellCollectionAccessor.GetCell(codeNode.Cells, AppHelpers.EnumLookup.GetInt(544620)), AppHelpers.StringConverter2.AsString(AppHelpers.SessionState.Clean(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(mappedRow, AppHelpers.ManifestDataHolder.GetString2(19943))))))
                                 codeHasValue = 1D
                             End If
@@ -173,8 +173,8 @@ Partial Public Class frm_GenerateXml2017
                         End Try
                         Try
                             AppHelpers.CellWriter.SetValue(AppHelpers.CellCollectionAccessor.GetCell(codeNode.Cells, AppHelpers.EnumLookup.GetInt(544624)), "")
-                            If AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.GetTables(AppHelpers.AppSettings.ExportData), AppHelpers.ManifestDataHolder.GetString2(19827)), AppHelpers.FilterBuilder2.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(12716), AppHelpers.SessionState.ToStr(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.MethodInvoker.InvokeGet(AppHelpers.NodeAccessor.GetCells(codeNode), New Object() {AppHelpers.EnumLookup.GetInt(544636)}, Nothing))), AppHelpers.ManifestDataHolder.GetString2(21329), AppHelpers.AppSettings.Current)).Length > AppHelpers.EnumLookup.GetInt(544640) Then
-                                Dim mappedRow As DataRow = AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.GetTables(AppHelpers.AppSettings.ExportData), AppHelpers.ManifestDataHolder.GetString2(19827)), AppHelpers.FilterBuilder2.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(12716), AppHelpers.SessionState.ToStr(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.MethodInvoker.InvokeGet(AppHelpers.NodeAccessor.GetCells(codeNode), New Object() {AppHelpers.EnumLookup.GetInt(544652)}, Nothing))), AppHelpers.ManifestDataHolder.GetString2(21329), AppHelpers.AppSettings.Current))(AppHelpers.EnumLookup.GetInt(544656))
+                            If AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.GetTables(AppHelpers.AppSettings.ExportData), AppHelpers.ManifestDataHolder.GetString2(19827)), AppHelpers.FilterBuilder2.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(12716), AppHelpers.SessionState.ToStr(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.LateIndexReader.InvokeGet(AppHelpers.NodeAccessor.GetCells(codeNode), New Object() {AppHelpers.EnumLookup.GetInt(544636)}, Nothing))), AppHelpers.ManifestDataHolder.GetString2(21329), AppHelpers.AppSettings.Current)).Length > AppHelpers.EnumLookup.GetInt(544640) Then
+                                Dim mappedRow As DataRow = AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.GetTables(AppHelpers.AppSettings.ExportData), AppHelpers.ManifestDataHolder.GetString2(19827)), AppHelpers.FilterBuilder2.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(12716), AppHelpers.SessionState.ToStr(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.LateIndexReader.InvokeGet(AppHelpers.NodeAccessor.GetCells(codeNode), New Object() {AppHelpers.EnumLookup.GetInt(544652)}, Nothing))), AppHelpers.ManifestDataHolder.GetString2(21329), AppHelpers.AppSettings.Current))(AppHelpers.EnumLookup.GetInt(544656))
                                 AppHelpers.CellWriter.SetValue(AppHelpers.CellCollectionAccessor.GetCell(codeNode.Cells, AppHelpers.EnumLookup.GetInt(544660)), AppHelpers.StringConverter2.AsString(AppHelpers.SessionState.Clean(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(mappedRow, AppHelpers.ManifestDataHolder.GetString2(19943))))))
                                 codeHasValue = 1D
                             End If
@@ -185,7 +185,7 @@ Partial Public Class frm_GenerateXml2017
                         ' The taxonomy row is looked up again by the node's code, because this
                         ' pass starts from the mapping table rather than from dt_taxonomy. When
                         ' there is no match, no flag is written.
-                        Dim taxonomyMatches As DataRow() = AppHelpers.RowSelector2.Select(dt_taxonomy, AppHelpers.FilterBuilder3.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(359714), AppHelpers.SessionState.ToStr(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.MethodInvoker.InvokeGet(AppHelpers.NodeAccessor.GetCells(codeNode), New Object() {AppHelpers.EnumLookup.GetInt(544672)}, Nothing))), AppHelpers.ManifestDataHolder.GetString2(12688)))
+                        Dim taxonomyMatches As DataRow() = AppHelpers.RowSelector2.Select(dt_taxonomy, AppHelpers.FilterBuilder3.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(359714), AppHelpers.SessionState.ToStr(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.LateIndexReader.InvokeGet(AppHelpers.NodeAccessor.GetCells(codeNode), New Object() {AppHelpers.EnumLookup.GetInt(544672)}, Nothing))), AppHelpers.ManifestDataHolder.GetString2(12688)))
                         If taxonomyMatches.Length > AppHelpers.EnumLookup.GetInt(544676) Then
                             ' This assignment replaces any flag already held in that taxonomy row;
                             ' it is not combined with it.
@@ -214,7 +214,7 @@ Partial Public Class frm_GenerateXml2017
                         AppHelpers.CellWriter.SetValue(AppHelpers.CellCollectionAccessor.GetCell(valueNode.Cells, AppHelpers.EnumLookup.GetInt(544708)), "")
                         AppHelpers.CellWriter.SetValue(AppHelpers.CellCollectionAccessor.GetCell(valueNode.Cells, AppHelpers.EnumLookup.GetInt(544712)), "")
 
-                        Dim originalValueRows As DataRow() = AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.GetTables(AppHelpers.AppSettings.ExportData), AppHelpers.ManifestDataHolder.GetString2(12130)), AppHelpers.FilterBuilder2.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(12716), AppHelpers.SessionState.ToStr(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.MethodInvoker.InvokeGet(AppHelpers.NodeAccessor.GetCells(valueNode), New Object() {AppHelpers.EnumLookup.GetInt(544724)}, Nothing))), AppHelpers.ManifestDataHolder.GetString2(21329), AppHelpers.AppSettings.Original))
+                        Dim originalValueRows As DataRow() = AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.GetTables(AppHelpers.AppSettings.ExportData), AppHelpers.ManifestDataHolder.GetString2(12130)), AppHelpers.FilterBuilder2.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(12716), AppHelpers.SessionState.ToStr(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.LateIndexReader.InvokeGet(AppHelpers.NodeAccessor.GetCells(valueNode), New Object() {AppHelpers.EnumLookup.GetInt(544724)}, Nothing))), AppHelpers.ManifestDataHolder.GetString2(21329), AppHelpers.AppSettings.Original))
                         If originalValueRows.Length > AppHelpers.EnumLookup.GetInt(544728) Then
                             Dim lastOriginalRow As DataRow = Nothing
                             For Each valueRow As DataRow In originalValueRows
@@ -228,14 +228,14 @@ Partial Public Class frm_GenerateXml2017
                             If lastOriginalRow IsNot Nothing Then
                                 ' The key check uses the same addedKeys as the first pass. A node
                                 ' and period written there are not written again here.
-                                If AppHelpers.HashLookup.GetValue(addedKeys, AppHelpers.FilterBuilder3.BuildFilter(AppHelpers.SessionState.ToStr(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.MethodInvoker.InvokeGet(AppHelpers.NodeAccessor.GetCells(valueNode), New Object() {AppHelpers.EnumLookup.GetInt(544756)}, Nothing))), AppHelpers.ManifestDataHolder.GetString2(59025), AppHelpers.AppSettings.Original)) Is Nothing Then
-                                    AppHelpers.HashAdder.AddEntry(addedKeys, AppHelpers.FilterBuilder3.BuildFilter(AppHelpers.SessionState.ToStr(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.MethodInvoker.InvokeGet(AppHelpers.NodeAccessor.GetCells(valueNode), New Object() {AppHelpers.EnumLookup.GetInt(544768)}, Nothing))), AppHelpers.ManifestDataHolder.GetString2(59025), AppHelpers.AppSettings.Original), "")
+                                If AppHelpers.HashLookup.GetValue(addedKeys, AppHelpers.FilterBuilder3.BuildFilter(AppHelpers.SessionState.ToStr(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.LateIndexReader.InvokeGet(AppHelpers.NodeAccessor.GetCells(valueNode), New Object() {AppHelpers.EnumLookup.GetInt(544756)}, Nothing))), AppHelpers.ManifestDataHolder.GetString2(59025), AppHelpers.AppSettings.Original)) Is Nothing Then
+                                    AppHelpers.HashAdder.AddEntry(addedKeys, AppHelpers.FilterBuilder3.BuildFilter(AppHelpers.SessionState.ToStr(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.LateIndexReader.InvokeGet(AppHelpers.NodeAccessor.GetCells(valueNode), New Object() {AppHelpers.EnumLookup.GetInt(544768)}, Nothing))), AppHelpers.ManifestDataHolder.GetString2(59025), AppHelpers.AppSettings.Original), "")
                                     AppHelpers.CellWriter.SetValue(AppHelpers.CellCollectionAccessor.GetCell(valueNode.Cells, AppHelpers.EnumLookup.GetInt(544772)), AppHelpers.DoubleConverter.ToDouble(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(lastOriginalRow, AppHelpers.ManifestDataHolder.GetString2(21383)))))
                                 End If
                             End If
                         End If
 
-                        Dim currentValueRows As DataRow() = AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.GetTables(AppHelpers.AppSettings.ExportData), AppHelpers.ManifestDataHolder.GetString2(12130)), AppHelpers.FilterBuilder2.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(12716), AppHelpers.SessionState.ToStr(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.MethodInvoker.InvokeGet(AppHelpers.NodeAccessor.GetCells(valueNode), New Object() {AppHelpers.EnumLookup.GetInt(544784)}, Nothing))), AppHelpers.ManifestDataHolder.GetString2(21329), AppHelpers.AppSettings.Current))
+                        Dim currentValueRows As DataRow() = AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.GetTables(AppHelpers.AppSettings.ExportData), AppHelpers.ManifestDataHolder.GetString2(12130)), AppHelpers.FilterBuilder2.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(12716), AppHelpers.SessionState.ToStr(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.LateIndexReader.InvokeGet(AppHelpers.NodeAccessor.GetCells(valueNode), New Object() {AppHelpers.EnumLookup.GetInt(544784)}, Nothing))), AppHelpers.ManifestDataHolder.GetString2(21329), AppHelpers.AppSettings.Current))
                         If currentValueRows.Length > AppHelpers.EnumLookup.GetInt(544788) Then
                             Dim lastCurrentRow As DataRow = Nothing
                             For Each valueRow As DataRow In currentValueRows
@@ -256,14 +256,14 @@ Partial Public Class frm_GenerateXml2017
                                 valueHasValue = 1D
                             Next
                             If lastCurrentRow IsNot Nothing Then
-                                If AppHelpers.HashLookup.GetValue(addedKeys, AppHelpers.FilterBuilder3.BuildFilter(AppHelpers.SessionState.ToStr(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.MethodInvoker.InvokeGet(AppHelpers.NodeAccessor.GetCells(valueNode), New Object() {AppHelpers.EnumLookup.GetInt(544836)}, Nothing))), AppHelpers.ManifestDataHolder.GetString2(59025), AppHelpers.AppSettings.Current)) Is Nothing Then
-                                    AppHelpers.HashAdder.AddEntry(addedKeys, AppHelpers.FilterBuilder3.BuildFilter(AppHelpers.SessionState.ToStr(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.MethodInvoker.InvokeGet(AppHelpers.NodeAccessor.GetCells(valueNode), New Object() {AppHelpers.EnumLookup.GetInt(544848)}, Nothing))), AppHelpers.ManifestDataHolder.GetString2(59025), AppHelpers.AppSettings.Current), "")
+                                If AppHelpers.HashLookup.GetValue(addedKeys, AppHelpers.FilterBuilder3.BuildFilter(AppHelpers.SessionState.ToStr(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.LateIndexReader.InvokeGet(AppHelpers.NodeAccessor.GetCells(valueNode), New Object() {AppHelpers.EnumLookup.GetInt(544836)}, Nothing))), AppHelpers.ManifestDataHolder.GetString2(59025), AppHelpers.AppSettings.Current)) Is Nothing Then
+                                    AppHelpers.HashAdder.AddEntry(addedKeys, AppHelpers.FilterBuilder3.BuildFilter(AppHelpers.SessionState.ToStr(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.LateIndexReader.InvokeGet(AppHelpers.NodeAccessor.GetCells(valueNode), New Object() {AppHelpers.EnumLookup.GetInt(544848)}, Nothing))), AppHelpers.ManifestDataHolder.GetString2(59025), AppHelpers.AppSettings.Current), "")
                                     AppHelpers.CellWriter.SetValue(AppHelpers.CellCollectionAccessor.GetCell(valueNode.Cells, AppHelpers.EnumLookup.GetInt(544852)), AppHelpers.DoubleConverter.ToDouble(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(lastCurrentRow, AppHelpers.ManifestDataHolder.GetString2(21383)))))
                                 End If
                             End If
                         End If
 
-                        Dim valueTaxonomyMatches As DataRow() = AppHelpers.RowSelector2.Select(dt_taxonomy, AppHelpers.FilterBuilder3.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(359714), AppHelpers.SessionState.ToStr(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.MethodInvoker.InvokeGet(AppHelpers.NodeAccessor.GetCells(valueNode), New Object() {AppHelpers.EnumLookup.GetInt(544864)}, Nothing))), AppHelpers.ManifestDataHolder.GetString2(12688)))
+                        Dim valueTaxonomyMatches As DataRow() = AppHelpers.RowSelector2.Select(dt_taxonomy, AppHelpers.FilterBuilder3.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(359714), AppHelpers.SessionState.ToStr(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.LateIndexReader.InvokeGet(AppHelpers.NodeAccessor.GetCells(valueNode), New Object() {AppHelpers.EnumLookup.GetInt(544864)}, Nothing))), AppHelpers.ManifestDataHolder.GetString2(12688)))
                         If valueTaxonomyMatches.Length > AppHelpers.EnumLookup.GetInt(544868) Then
                             ' This write runs last. When a code reaches both later passes, a
                             ' description found by the mapping pass still counts toward the flag.
@@ -319,31 +319,31 @@ Partial Public Class frm_GenerateXml2017
 
             Try
                 '//Taxonomy
-                If Not AppHelpers.TableHasColumn.Contains(AppHelpers.DataSetAccessor.GetTables(AppHelpers.AppSettings.ExportData), "dt_chitieuDe_detailNew") Then
+                If Not AppHelpers.TableExistenceChecker.Contains(AppHelpers.DataSetAccessor.GetTables(AppHelpers.AppSettings.ExportData), "dt_chitieuDe_detailNew") Then
 
                     ' All four taxonomy tables depend on whether dt_chitieuDe_detailNew is
                     ' present. If that table exists but one of the others does not, the missing
                     ' one is not loaded.
                     Dim dtChitieuDe_detailNew As DataTable = _remoteServer.GetDataTableDefault(AppHelpers.AppSettings.Connection, "Select * From dt_chitieuDe_detailNew", AppHelpers.AppSettings.ConnectionStatus)
-                    AppHelpers.ColumnTagger.SetName(dtChitieuDe_detailNew, "dt_chitieuDe_detailNew")
+                    AppHelpers.DataTableNameSetter.SetName(dtChitieuDe_detailNew, "dt_chitieuDe_detailNew")
                     AppHelpers.TableAdder.Add(AppHelpers.DataSetAccessor.GetTables(AppHelpers.AppSettings.ExportData), dtChitieuDe_detailNew)
                     ' Changes are accepted after each add, so the loaded rows count as unchanged
                     ' data in the dataset.
                     AppHelpers.TableCleaner.AcceptChanges(AppHelpers.AppSettings.ExportData)
 
                     Dim dtChitieu_detail As DataTable = _remoteServer.GetDataTableDefault(AppHelpers.AppSettings.Connection, "Select * From dt_chitieu_detail", AppHelpers.AppSettings.ConnectionStatus)
-                    AppHelpers.ColumnTagger.SetName(dtChitieu_detail, "dt_chitieu_detail")
+                    AppHelpers.DataTableNameSetter.SetName(dtChitieu_detail, "dt_chitieu_detail")
                     AppHelpers.TableAdder.Add(AppHelpers.DataSetAccessor.GetTables(AppHelpers.AppSettings.ExportData), dtChitieu_detail)
                     AppHelpers.TableCleaner.AcceptChanges(AppHelpers.AppSettings.ExportData)
 
                     ' Only rows with a Rowid of 2 or less are fetched from dt_chitieu.
                     Dim dtChitieu As DataTable = _remoteServer.GetDataTableDefault(AppHelpers.AppSettings.Connection, "Select * From dt_chitieu Where Rowid <=2 ", AppHelpers.AppSettings.ConnectionStatus)
-                    AppHelpers.ColumnTagger.SetName(dtChitieu, "dt_chitieu")
+                    AppHelpers.DataTableNameSetter.SetName(dtChitieu, "dt_chitieu")
                     AppHelpers.TableAdder.Add(AppHelpers.DataSetAccessor.GetTables(AppHelpers.AppSettings.ExportData), dtChitieu)
                     AppHelpers.TableCleaner.AcceptChanges(AppHelpers.AppSettings.ExportData)
 
                     Dim dtchitieuListNew As DataTable = _remoteServer.GetDataTableDefault(AppHelpers.AppSettings.Connection, "Select * From dtchitieuListNew", AppHelpers.AppSettings.ConnectionStatus)
-                    AppHelpers.ColumnTagger.SetName(dtchitieuListNew, "dtchitieuListNew")
+                    AppHelpers.DataTableNameSetter.SetName(dtchitieuListNew, "dtchitieuListNew")
                     AppHelpers.TableAdder.Add(AppHelpers.DataSetAccessor.GetTables(AppHelpers.AppSettings.ExportData), dtchitieuListNew)
                     AppHelpers.TableCleaner.AcceptChanges(AppHelpers.AppSettings.ExportData)
                 End If
@@ -352,12 +352,12 @@ Partial Public Class frm_GenerateXml2017
                 ' mapping table below under its own name. Renaming either one breaks the lookups
                 ' there.
                 Dim dtValues As DataTable = _remoteServer.GetDataTableNew1(AppHelpers.AppSettings.Connection, AppHelpers.ManifestDataHolder.GetString2(11584), AppHelpers.AppSettings.ConnectionStatus)
-                AppHelpers.ColumnTagger.SetName(dtValues, AppHelpers.ManifestDataHolder.GetString2(12130))
+                AppHelpers.DataTableNameSetter.SetName(dtValues, AppHelpers.ManifestDataHolder.GetString2(12130))
                 ' The old table is removed only after the new one has been fetched, so a fetch
                 ' that throws leaves the previous table in place. The removal is needed because a
                 ' DataSet cannot hold two tables with the same name.
-                If AppHelpers.TableHasColumn.Contains(AppHelpers.DataSetAccessor.GetTables(AppHelpers.AppSettings.ExportData), AppHelpers.ManifestDataHolder.GetString2(12130)) Then
-                    AppHelpers.ColumnRemover.Remove(AppHelpers.DataSetAccessor.GetTables(AppHelpers.AppSettings.ExportData), AppHelpers.ManifestDataHolder.GetString2(12130))
+                If AppHelpers.TableExistenceChecker.Contains(AppHelpers.DataSetAccessor.GetTables(AppHelpers.AppSettings.ExportData), AppHelpers.ManifestDataHolder.GetString2(12130)) Then
+                    AppHelpers.DataTableRemover.Remove(AppHelpers.DataSetAccessor.GetTables(AppHelpers.AppSettings.ExportData), AppHelpers.ManifestDataHolder.GetString2(12130))
                     AppHelpers.TableCleaner.AcceptChanges(AppHelpers.AppSettings.ExportData)
                 End If
                 AppHelpers.TableAdder.Add(AppHelpers.DataSetAccessor.GetTables(AppHelpers.AppSettings.ExportData), dtValues)
@@ -366,25 +366,25 @@ Partial Public Class frm_GenerateXml2017
                 ' descriptions and codes from this table.
                 Dim dtMapping As DataTable = _remoteServer.GetDataTableNew1(AppHelpers.AppSettings.Connection, AppHelpers.ManifestDataHolder.GetString2(613658), AppHelpers.AppSettings.ConnectionStatus)
                 dt_mapping = dtMapping
-                AppHelpers.ColumnTagger.SetName(dtMapping, AppHelpers.ManifestDataHolder.GetString2(19827))
-                If AppHelpers.TableHasColumn.Contains(AppHelpers.DataSetAccessor.GetTables(AppHelpers.AppSettings.ExportData), AppHelpers.ManifestDataHolder.GetString2(19827)) Then
-                    AppHelpers.ColumnRemover.Remove(AppHelpers.DataSetAccessor.GetTables(AppHelpers.AppSettings.ExportData), AppHelpers.ManifestDataHolder.GetString2(19827))
+                AppHelpers.DataTableNameSetter.SetName(dtMapping, AppHelpers.ManifestDataHolder.GetString2(19827))
+                If AppHelpers.TableExistenceChecker.Contains(AppHelpers.DataSetAccessor.GetTables(AppHelpers.AppSettings.ExportData), AppHelpers.ManifestDataHolder.GetString2(19827)) Then
+                    AppHelpers.DataTableRemover.Remove(AppHelpers.DataSetAccessor.GetTables(AppHelpers.AppSettings.ExportData), AppHelpers.ManifestDataHolder.GetString2(19827))
                     AppHelpers.TableCleaner.AcceptChanges(AppHelpers.AppSettings.ExportData)
                 End If
                 AppHelpers.TableAdder.Add(AppHelpers.DataSetAccessor.GetTables(AppHelpers.AppSettings.ExportData), dtMapping)
 
                 Dim dtReference As DataTable = _remoteServer.GetDataTableNew1(AppHelpers.AppSettings.Connection, AppHelpers.ManifestDataHolder.GetString2(42161), AppHelpers.AppSettings.ConnectionStatus)
-                AppHelpers.ColumnTagger.SetName(dtReference, AppHelpers.ManifestDataHolder.GetString2(151646))
-                If AppHelpers.TableHasColumn.Contains(AppHelpers.DataSetAccessor.GetTables(AppHelpers.AppSettings.ExportData), AppHelpers.ManifestDataHolder.GetString2(151646)) Then
-                    AppHelpers.ColumnRemover.Remove(AppHelpers.DataSetAccessor.GetTables(AppHelpers.AppSettings.ExportData), AppHelpers.ManifestDataHolder.GetString2(151646))
+                AppHelpers.DataTableNameSetter.SetName(dtReference, AppHelpers.ManifestDataHolder.GetString2(151646))
+                If AppHelpers.TableExistenceChecker.Contains(AppHelpers.DataSetAccessor.GetTables(AppHelpers.AppSettings.ExportData), AppHelpers.ManifestDataHolder.GetString2(151646)) Then
+                    AppHelpers.DataTableRemover.Remove(AppHelpers.DataSetAccessor.GetTables(AppHelpers.AppSettings.ExportData), AppHelpers.ManifestDataHolder.GetString2(151646))
                     AppHelpers.TableCleaner.AcceptChanges(AppHelpers.AppSettings.ExportData)
                 End If
                 AppHelpers.TableAdder.Add(AppHelpers.DataSetAccessor.GetTables(AppHelpers.AppSettings.ExportData), dtReference)
 
                 Dim dtExtra As DataTable = _remoteServer.GetDataTableNew1(AppHelpers.AppSettings.Connection, AppHelpers.ManifestDataHolder.GetString2(613717), AppHelpers.AppSettings.ConnectionStatus)
-                AppHelpers.ColumnTagger.SetName(dtExtra, AppHelpers.ManifestDataHolder.GetString2(13055))
-                If AppHelpers.TableHasColumn.Contains(AppHelpers.DataSetAccessor.GetTables(AppHelpers.AppSettings.ExportData), AppHelpers.ManifestDataHolder.GetString2(13055)) Then
-                    AppHelpers.ColumnRemover.Remove(AppHelpers.DataSetAccessor.GetTables(AppHelpers.AppSettings.ExportData), AppHelpers.ManifestDataHolder.GetString2(13055))
+                AppHelpers.DataTableNameSetter.SetName(dtExtra, AppHelpers.ManifestDataHolder.GetString2(13055))
+                If AppHelpers.TableExistenceChecker.Contains(AppHelpers.DataSetAccessor.GetTables(AppHelpers.AppSettings.ExportData), AppHelpers.ManifestDataHolder.GetString2(13055)) Then
+                    AppHelpers.DataTableRemover.Remove(AppHelpers.DataSetAccessor.GetTables(AppHelpers.AppSettings.ExportData), AppHelpers.ManifestDataHolder.GetString2(13055))
                     AppHelpers.TableCleaner.AcceptChanges(AppHelpers.AppSettings.ExportData)
                 End If
                 AppHelpers.TableAdder.Add(AppHelpers.DataSetAccessor.GetTables(AppHelpers.AppSettings.ExportData), dtExtra)

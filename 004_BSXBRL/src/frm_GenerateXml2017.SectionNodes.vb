@@ -18,7 +18,7 @@ Partial Public Class frm_GenerateXml2017
             If RowSelector2.Select(p_table, FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(26021), IndexFormatter.ToText(p_intRow))).Length > ManifestKeyHolder.GetInt(549724) Then
                 ' Child roles are expanded only when RowExists returns False for this cell value.
                 ' The value is parsed, rounded, and then converted to Integer with CInt.
-                If Not RowExists(CInt(IntegerConverter.Round(DoubleConverter.ToDouble(MethodInvoker.InvokeGet(NodeAccessor.GetCells(p_gridNode), New Object() {ManifestKeyHolder.GetInt(549736)}, Nothing))))) Then
+                If Not RowExists(CInt(IntegerConverter.Round(DoubleConverter.ToDouble(LateIndexReader.InvokeGet(NodeAccessor.GetCells(p_gridNode), New Object() {ManifestKeyHolder.GetInt(549736)}, Nothing))))) Then
                     For Each row As DataRow In RowSelector.SelectRows(p_table, FilterBuilder3.BuildFilter(ManifestDataHolder.GetString2(368745), IndexFormatter.ToText(p_section), ManifestDataHolder.GetString2(368760)), ManifestDataHolder.GetString2(128608))
                         ' For Each reads _errorList once. If the recursion at 24 assigns the field
                         ' again, the field is rebound, but the object this loop walks does not
@@ -34,12 +34,12 @@ Partial Public Class frm_GenerateXml2017
                             ' The recursion reuses p_gridNode as the parent, so nodes for child
                             ' roles are added beside this node's other children, not under a new
                             ' node.
-                            BuildTreeNodes(p_gridNode, childRoleOrder, p_table, SessionState.Clean(MethodInvoker.InvokeGet(NodeAccessor.GetCells(p_gridNode), New Object() {ManifestKeyHolder.GetInt(549760)}, Nothing)), ManifestKeyHolder.GetInt(549764), p_intLevel, StringConverter.ToText(CellValueReader.GetCellValue(CellCollectionAccessor.GetCell(p_gridNode.Cells, ManifestKeyHolder.GetInt(549768)))), p_lineItem_linkrole)
+                            BuildTreeNodes(p_gridNode, childRoleOrder, p_table, SessionState.Clean(LateIndexReader.InvokeGet(NodeAccessor.GetCells(p_gridNode), New Object() {ManifestKeyHolder.GetInt(549760)}, Nothing)), ManifestKeyHolder.GetInt(549764), p_intLevel, StringConverter.ToText(CellValueReader.GetCellValue(CellCollectionAccessor.GetCell(p_gridNode.Cells, ManifestKeyHolder.GetInt(549768)))), p_lineItem_linkrole)
                         Next
                         ' This runs only after every child role of this row has been built, so it
                         ' sees the nodes that the recursion added.
                         If p_gridNode.HasChildren Then
-                            NodeExpander.AddNode(DefaultCellStyleReader.GetDefaultCellStyle(p_gridNode), NodeStyleColorProvider.CreateDefault())
+                            ChildNodeAdder.AddNode(DefaultCellStyleReader.GetDefaultCellStyle(p_gridNode), NodeStyleColorProvider.CreateDefault())
                         End If
                     Next
                 End If
@@ -53,7 +53,7 @@ Partial Public Class frm_GenerateXml2017
                         ' The new node is fetched by its position from the end of Nodes. This
                         ' depends on Add appending to the end.
                         Dim trNode2 As AdvancedDataGridView.TreeGridNode = p_gridNode.Nodes(p_gridNode.Nodes.Count - ManifestKeyHolder.GetInt(549788))
-                        NodeStyler.SetTag(trNode2, ListFactory.CreateStyle())
+                        NodeTagSetter.SetTag(trNode2, ListFactory.CreateStyle())
                         ' This uses _rowCounter before the increment further down, while
                         ' dt_taxonomy stores the value after that increment.
                         CellSetter.Assign(CellCollectionAccessor.GetCell(trNode2.Cells, ManifestKeyHolder.GetInt(549792)), _rowCounter + ManifestKeyHolder.GetInt(549796))
@@ -204,16 +204,16 @@ Partial Public Class frm_GenerateXml2017
                         ' configured values. And evaluates all three tests, not just until the
                         ' first one fails.
                         If (If(StringMatcher.Contains(TextNormalizer.Normalize(StringConverter2.AsString(SessionState.Clean(RowFieldReader.GetColumnValue(sectionRow, ManifestDataHolder.GetString2(79519))))), ManifestDataHolder.GetString2(129509)), 1, 0) = ManifestKeyHolder.GetInt(550336)) And (If(StringMatcher.Contains(TextNormalizer.Normalize(StringConverter2.AsString(SessionState.Clean(RowFieldReader.GetColumnValue(sectionRow, ManifestDataHolder.GetString2(79519))))), ManifestDataHolder.GetString2(158472)), 1, 0) = ManifestKeyHolder.GetInt(550340)) And (If(StringMatcher.Contains(TextNormalizer.Normalize(StringConverter2.AsString(SessionState.Clean(RowFieldReader.GetColumnValue(sectionRow, ManifestDataHolder.GetString2(79519))))), ManifestDataHolder.GetString2(158501)), 1, 0) = ManifestKeyHolder.GetInt(550344)) Then
-                            NodeExpander.AddNode(DefaultCellStyleReader.GetDefaultCellStyle(trNode2), NodeStyleColorProvider.CreateDefault())
+                            ChildNodeAdder.AddNode(DefaultCellStyleReader.GetDefaultCellStyle(trNode2), NodeStyleColorProvider.CreateDefault())
                         End If
 
                         Dim isMatch As Boolean = StringMatcher.Contains(TextNormalizer.Normalize(KeyConverter.ToKey(CellValueReader.GetCellValue(CellCollectionAccessor.GetCell(trNode2.Cells, ManifestKeyHolder.GetInt(550348))))), TextNormalizer.NormalizeKey(ManifestDataHolder.GetString2(368631)))
 
                         'storing line item info for detail role
-                        If HashLookup.GetValue(NodeIndexPaths, KeyConverter.ToKey(MethodInvoker.InvokeGet(NodeAccessor.GetCells(trNode2), New Object() {ManifestKeyHolder.GetInt(550360)}, Nothing))) Is Nothing Then
+                        If HashLookup.GetValue(NodeIndexPaths, KeyConverter.ToKey(LateIndexReader.InvokeGet(NodeAccessor.GetCells(trNode2), New Object() {ManifestKeyHolder.GetInt(550360)}, Nothing))) Is Nothing Then
                             ' Only the first node for a key is stored, so later nodes with the
                             ' same key never replace its index path.
-                            HashAdder.AddEntry(NodeIndexPaths, KeyConverter.ToKey(MethodInvoker.InvokeGet(NodeAccessor.GetCells(trNode2), New Object() {ManifestKeyHolder.GetInt(550372)}, Nothing)), tgv_Taxonomy.FullIndexPath(trNode2))
+                            HashAdder.AddEntry(NodeIndexPaths, KeyConverter.ToKey(LateIndexReader.InvokeGet(NodeAccessor.GetCells(trNode2), New Object() {ManifestKeyHolder.GetInt(550372)}, Nothing)), tgv_Taxonomy.FullIndexPath(trNode2))
                         End If
 
                         'storing section name for detail role, to store line items again
@@ -231,8 +231,8 @@ Partial Public Class frm_GenerateXml2017
                             ' leaves it blank instead of keeping an earlier value. An error here
                             ' is absorbed by this Try and does not skip the steps below.
                             CellWriter.SetValue(CellCollectionAccessor.GetCell(trNode2.Cells, ManifestKeyHolder.GetInt(550380)), "")
-                            If RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(AppSettings.ExportData), ManifestDataHolder.GetString2(19827)), FilterBuilder2.BuildFilter(ManifestDataHolder.GetString2(12716), SessionState.ToStr(MethodInvoker.InvokeGet(NodeAccessor.GetCells(trNode2), New Object() {ManifestKeyHolder.GetInt(550392)}, Nothing)), ManifestDataHolder.GetString2(21329), AppSettings.DefaultDateFormat)).Length > ManifestKeyHolder.GetInt(550396) Then
-                                Dim originalRow As DataRow = RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(AppSettings.ExportData), ManifestDataHolder.GetString2(19827)), FilterBuilder2.BuildFilter(ManifestDataHolder.GetString2(12716), SessionState.ToStr(MethodInvoker.InvokeGet(NodeAccessor.GetCells(trNode2), New Object() {ManifestKeyHolder.GetInt(550408)}, Nothing)), ManifestDataHolder.GetString2(21329), AppSettings.DefaultDateFormat))(ManifestKeyHolder.GetInt(550412))
+                            If RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(AppSettings.ExportData), ManifestDataHolder.GetString2(19827)), FilterBuilder2.BuildFilter(ManifestDataHolder.GetString2(12716), SessionState.ToStr(LateIndexReader.InvokeGet(NodeAccessor.GetCells(trNode2), New Object() {ManifestKeyHolder.GetInt(550392)}, Nothing)), ManifestDataHolder.GetString2(21329), AppSettings.DefaultDateFormat)).Length > ManifestKeyHolder.GetInt(550396) Then
+                                Dim originalRow As DataRow = RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(AppSettings.ExportData), ManifestDataHolder.GetString2(19827)), FilterBuilder2.BuildFilter(ManifestDataHolder.GetString2(12716), SessionState.ToStr(LateIndexReader.InvokeGet(NodeAccessor.GetCells(trNode2), New Object() {ManifestKeyHolder.GetInt(550408)}, Nothing)), ManifestDataHolder.GetString2(21329), AppSettings.DefaultDateFormat))(ManifestKeyHolder.GetInt(550412))
                                 CellWriter.SetValue(CellCollectionAccessor.GetCell(trNode2.Cells, ManifestKeyHolder.GetInt(550416)), StringConverter2.AsString(SessionState.Clean(RowFieldReader.GetColumnValue(originalRow, ManifestDataHolder.GetString2(19943)))))
                             End If
                         Catch ex As Exception
@@ -243,8 +243,8 @@ Partial Public Class frm_GenerateXml2017
                             ' passed to the filter. It also clears its cell first and absorbs its
                             ' own errors.
                             CellWriter.SetValue(CellCollectionAccessor.GetCell(trNode2.Cells, ManifestKeyHolder.GetInt(550420)), "")
-                            If RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(AppSettings.ExportData), ManifestDataHolder.GetString2(19827)), FilterBuilder2.BuildFilter(ManifestDataHolder.GetString2(12716), SessionState.ToStr(MethodInvoker.InvokeGet(NodeAccessor.GetCells(trNode2), New Object() {ManifestKeyHolder.GetInt(550432)}, Nothing)), ManifestDataHolder.GetString2(21329), AppSettings.DefaultNumberFormat)).Length > ManifestKeyHolder.GetInt(550436) Then
-                                Dim currentRow As DataRow = RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(AppSettings.ExportData), ManifestDataHolder.GetString2(19827)), FilterBuilder2.BuildFilter(ManifestDataHolder.GetString2(12716), SessionState.ToStr(MethodInvoker.InvokeGet(NodeAccessor.GetCells(trNode2), New Object() {ManifestKeyHolder.GetInt(550448)}, Nothing)), ManifestDataHolder.GetString2(21329), AppSettings.DefaultNumberFormat))(ManifestKeyHolder.GetInt(550452))
+                            If RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(AppSettings.ExportData), ManifestDataHolder.GetString2(19827)), FilterBuilder2.BuildFilter(ManifestDataHolder.GetString2(12716), SessionState.ToStr(LateIndexReader.InvokeGet(NodeAccessor.GetCells(trNode2), New Object() {ManifestKeyHolder.GetInt(550432)}, Nothing)), ManifestDataHolder.GetString2(21329), AppSettings.DefaultNumberFormat)).Length > ManifestKeyHolder.GetInt(550436) Then
+                                Dim currentRow As DataRow = RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(AppSettings.ExportData), ManifestDataHolder.GetString2(19827)), FilterBuilder2.BuildFilter(ManifestDataHolder.GetString2(12716), SessionState.ToStr(LateIndexReader.InvokeGet(NodeAccessor.GetCells(trNode2), New Object() {ManifestKeyHolder.GetInt(550448)}, Nothing)), ManifestDataHolder.GetString2(21329), AppSettings.DefaultNumberFormat))(ManifestKeyHolder.GetInt(550452))
                                 CellWriter.SetValue(CellCollectionAccessor.GetCell(trNode2.Cells, ManifestKeyHolder.GetInt(550456)), StringConverter2.AsString(SessionState.Clean(RowFieldReader.GetColumnValue(currentRow, ManifestDataHolder.GetString2(19943)))))
                             End If
                         Catch ex As Exception
@@ -253,13 +253,13 @@ Partial Public Class frm_GenerateXml2017
                         ' Every matching row is added to the cell's current value. With a cell at
                         ' 100 and rows of 20 and 5, the cell ends at 125. With no matching rows,
                         ' the cell keeps whatever it held before.
-                        For Each amountRow As DataRow In RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(AppSettings.ExportData), ManifestDataHolder.GetString2(12130)), FilterBuilder2.BuildFilter(ManifestDataHolder.GetString2(12716), SessionState.ToStr(MethodInvoker.InvokeGet(NodeAccessor.GetCells(trNode2), New Object() {ManifestKeyHolder.GetInt(550468)}, Nothing)), ManifestDataHolder.GetString2(21329), AppSettings.DefaultDateFormat))
+                        For Each amountRow As DataRow In RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(AppSettings.ExportData), ManifestDataHolder.GetString2(12130)), FilterBuilder2.BuildFilter(ManifestDataHolder.GetString2(12716), SessionState.ToStr(LateIndexReader.InvokeGet(NodeAccessor.GetCells(trNode2), New Object() {ManifestKeyHolder.GetInt(550468)}, Nothing)), ManifestDataHolder.GetString2(21329), AppSettings.DefaultDateFormat))
                             CellWriter.SetValue(CellCollectionAccessor.GetCell(trNode2.Cells, ManifestKeyHolder.GetInt(550476)), DoubleConverter.ToDouble(CellValueReader.GetCellValue(CellCollectionAccessor.GetCell(trNode2.Cells, ManifestKeyHolder.GetInt(550480)))) + DoubleConverter.ToDouble(RowFieldReader.GetColumnValue(amountRow, ManifestDataHolder.GetString2(21383))))
                         Next
 
                         ' This is the same summation as above, with the other AppSettings value in
                         ' the filter.
-                        For Each amountRow As DataRow In RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(AppSettings.ExportData), ManifestDataHolder.GetString2(12130)), FilterBuilder2.BuildFilter(ManifestDataHolder.GetString2(12716), SessionState.ToStr(MethodInvoker.InvokeGet(NodeAccessor.GetCells(trNode2), New Object() {ManifestKeyHolder.GetInt(550496)}, Nothing)), ManifestDataHolder.GetString2(21329), AppSettings.DefaultNumberFormat))
+                        For Each amountRow As DataRow In RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(AppSettings.ExportData), ManifestDataHolder.GetString2(12130)), FilterBuilder2.BuildFilter(ManifestDataHolder.GetString2(12716), SessionState.ToStr(LateIndexReader.InvokeGet(NodeAccessor.GetCells(trNode2), New Object() {ManifestKeyHolder.GetInt(550496)}, Nothing)), ManifestDataHolder.GetString2(21329), AppSettings.DefaultNumberFormat))
                             CellWriter.SetValue(CellCollectionAccessor.GetCell(trNode2.Cells, ManifestKeyHolder.GetInt(550504)), DoubleConverter.ToDouble(CellValueReader.GetCellValue(CellCollectionAccessor.GetCell(trNode2.Cells, ManifestKeyHolder.GetInt(550508)))) + DoubleConverter.ToDouble(RowFieldReader.GetColumnValue(amountRow, ManifestDataHolder.GetString2(21383))))
                         Next
 
@@ -276,12 +276,12 @@ Partial Public Class frm_GenerateXml2017
                         rowValues(ManifestKeyHolder.GetInt(550528)) = DoubleConverter.ToDouble(RowFieldReader.GetColumnValue(sectionRow, ManifestDataHolder.GetString2(26016)))
                         ' trNode2.Parent is p_gridNode, so this stores a cell value of the node
                         ' that the new row hangs under.
-                        rowValues(ManifestKeyHolder.GetInt(550532)) = MethodInvoker.InvokeGet(NodeAccessor.GetCells(trNode2.Parent), New Object() {ManifestKeyHolder.GetInt(550544)}, Nothing)
+                        rowValues(ManifestKeyHolder.GetInt(550532)) = LateIndexReader.InvokeGet(NodeAccessor.GetCells(trNode2.Parent), New Object() {ManifestKeyHolder.GetInt(550544)}, Nothing)
                         rowValues(ManifestKeyHolder.GetInt(550548)) = DoubleConverter.ToDouble(RowFieldReader.GetColumnValue(sectionRow, ManifestDataHolder.GetString2(128536)))
                         rowValues(ManifestKeyHolder.GetInt(550552)) = RowFieldReader.GetColumnValue(sectionRow, ManifestDataHolder.GetString2(21130))
                         rowValues(ManifestKeyHolder.GetInt(550556)) = RowFieldReader.GetColumnValue(sectionRow, ManifestDataHolder.GetString2(128399))
                         rowValues(ManifestKeyHolder.GetInt(550560)) = RowFieldReader.GetColumnValue(sectionRow, ManifestDataHolder.GetString2(28060))
-                        rowValues(ManifestKeyHolder.GetInt(550564)) = MethodInvoker.InvokeGet(NodeAccessor.GetCells(trNode2), New Object() {ManifestKeyHolder.GetInt(550576)}, Nothing)
+                        rowValues(ManifestKeyHolder.GetInt(550564)) = LateIndexReader.InvokeGet(NodeAccessor.GetCells(trNode2), New Object() {ManifestKeyHolder.GetInt(550576)}, Nothing)
                         ' The line item code and link role are passed through unchanged from the
                         ' caller. Only the child-role recursion supplies new values for them.
                         rowValues(ManifestKeyHolder.GetInt(550580)) = p_lineItem_Code
@@ -293,7 +293,7 @@ Partial Public Class frm_GenerateXml2017
                         ' One row is added per node, and the table is saved after every node
                         ' instead of once at the end.
                         RowAdder.AddRow(RowCollectionProvider.GetRows(dt_taxonomy), rowValues)
-                        TableRefresher.AcceptChanges(dt_taxonomy)
+                        TableChangesAccepter.AcceptChanges(dt_taxonomy)
 
                         ' trNode2 becomes the parent for the next level. p_intLevel receives the
                         ' _rowCounter value just recorded for this node.
@@ -301,7 +301,7 @@ Partial Public Class frm_GenerateXml2017
                         ' This runs after the recursion returns, so the nodes added for this row's
                         ' children are already in place.
                         If trNode2.HasChildren Then
-                            NodeExpander.AddNode(DefaultCellStyleReader.GetDefaultCellStyle(trNode2), NodeStyleColorProvider.CreateDefault())
+                            ChildNodeAdder.AddNode(DefaultCellStyleReader.GetDefaultCellStyle(trNode2), NodeStyleColorProvider.CreateDefault())
                         End If
                     Catch ex As Exception
                     End Try
@@ -309,7 +309,7 @@ Partial Public Class frm_GenerateXml2017
             Else
                 ' This repeats the child-role expansion at 16–27 for the case where p_intRow
                 ' selects too few rows. A change to one copy needs the same change in the other.
-                If Not RowExists(CInt(IntegerConverter.Round(DoubleConverter.ToDouble(MethodInvoker.InvokeGet(NodeAccessor.GetCells(p_gridNode), New Object() {ManifestKeyHolder.GetInt(550624)}, Nothing))))) Then
+                If Not RowExists(CInt(IntegerConverter.Round(DoubleConverter.ToDouble(LateIndexReader.InvokeGet(NodeAccessor.GetCells(p_gridNode), New Object() {ManifestKeyHolder.GetInt(550624)}, Nothing))))) Then
                     For Each row As DataRow In RowSelector.SelectRows(p_table, FilterBuilder3.BuildFilter(ManifestDataHolder.GetString2(368745), IndexFormatter.ToText(p_section), ManifestDataHolder.GetString2(368760)), ManifestDataHolder.GetString2(128608))
                         _errorList = ListFactory.CreateStyle()
                         For Each childRow As DataRow In RowSelector.SelectRows(p_table, StringConverter.ToText(StringJoiner2.Join(ManifestDataHolder.GetString2(26326), RowFieldReader.GetColumnValue(row, ManifestDataHolder.GetString2(26016)))), ManifestDataHolder.GetString2(128608))
@@ -317,10 +317,10 @@ Partial Public Class frm_GenerateXml2017
                         Next
                         For Each item As Object In _errorList
                             Dim childRoleOrder As Integer = IntConverter.ToInteger(item)
-                            BuildTreeNodes(p_gridNode, childRoleOrder, p_table, SessionState.Clean(MethodInvoker.InvokeGet(NodeAccessor.GetCells(p_gridNode), New Object() {ManifestKeyHolder.GetInt(550648)}, Nothing)), ManifestKeyHolder.GetInt(550652), p_intLevel, StringConverter.ToText(CellValueReader.GetCellValue(CellCollectionAccessor.GetCell(p_gridNode.Cells, ManifestKeyHolder.GetInt(550656)))), p_lineItem_linkrole)
+                            BuildTreeNodes(p_gridNode, childRoleOrder, p_table, SessionState.Clean(LateIndexReader.InvokeGet(NodeAccessor.GetCells(p_gridNode), New Object() {ManifestKeyHolder.GetInt(550648)}, Nothing)), ManifestKeyHolder.GetInt(550652), p_intLevel, StringConverter.ToText(CellValueReader.GetCellValue(CellCollectionAccessor.GetCell(p_gridNode.Cells, ManifestKeyHolder.GetInt(550656)))), p_lineItem_linkrole)
                         Next
                         If p_gridNode.HasChildren Then
-                            NodeExpander.AddNode(DefaultCellStyleReader.GetDefaultCellStyle(p_gridNode), NodeStyleColorProvider.CreateDefault())
+                            ChildNodeAdder.AddNode(DefaultCellStyleReader.GetDefaultCellStyle(p_gridNode), NodeStyleColorProvider.CreateDefault())
                         End If
                     Next
                 End If

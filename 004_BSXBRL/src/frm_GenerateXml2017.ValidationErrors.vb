@@ -14,7 +14,7 @@ Partial Public Class frm_GenerateXml2017
             ' All columns and error rows below go to the object assigned here, so this must
             ' run before any AddColumn or AddRow. Moving it later would send them to the
             ' previous value of ReportStateOne.Connection.
-            App.ReportStateOne.Connection = App.ConnectionFactory.Create()
+            App.ReportStateOne.Connection = App.DataTableFactory.Create()
             ' The five columns are added in this order, and every values array below fills
             ' five slots by index. Keep this order and the slot indices in step when adding or
             ' moving a column. Columns one, two, three and five resolve their type from the
@@ -62,7 +62,7 @@ Partial Public Class frm_GenerateXml2017
                             ' but its offsets are read under separate ManifestKeyHolder keys,
                             ' so changing one does not change the other.
                             memberName = App.StringSlicer.Substring(App.KeyConverter.ToKey(App.RowFieldReader.GetColumnValue(taxonomyRow, App.ManifestDataHolder.GetString2(12743))), App.ManifestKeyHolder.GetInt(553272))
-                            memberName = App.StringReplacer2.Slice(memberName, App.ManifestKeyHolder.GetInt(553276), App.IndexFinder.IndexOf(memberName, App.ManifestDataHolder.GetString2(12799)))
+                            memberName = App.SubstringExtractor.Slice(memberName, App.ManifestKeyHolder.GetInt(553276), App.IndexFinder.IndexOf(memberName, App.ManifestDataHolder.GetString2(12799)))
                             Dim rowList As DataRowCollection = App.RowCollectionProvider.GetRows(App.ReportStateOne.Connection)
                             ' VB sizes an array by its upper bound, so subtracting one gives
                             ' exactly as many slots as the value read; for example, a value of
@@ -90,7 +90,7 @@ Partial Public Class frm_GenerateXml2017
                     elementName = App.StringSlicer.Substring(App.KeyConverter.ToKey(App.RowFieldReader.GetColumnValue(taxonomyRow, App.ManifestDataHolder.GetString2(12743))), App.ManifestKeyHolder.GetInt(553308))
                     ' This is the same two-step cut as memberName, so element names are
                     ' compared below only after that cut.
-                    elementName = App.StringReplacer2.Slice(elementName, App.ManifestKeyHolder.GetInt(553312), App.IndexFinder.IndexOf(elementName, App.ManifestDataHolder.GetString2(12799)))
+                    elementName = App.SubstringExtractor.Slice(elementName, App.ManifestKeyHolder.GetInt(553312), App.IndexFinder.IndexOf(elementName, App.ManifestDataHolder.GetString2(12799)))
                     ' Element names are tested in order and the first match wins. A name
                     ' matching none of them adds no row.
                     If App.StringComparer.CompareString(elementName, App.ManifestDataHolder.GetString2(12913), App.ManifestKeyHolder.GetInt(553316) <> 0) = 0 Then
@@ -827,7 +827,7 @@ Partial Public Class frm_GenerateXml2017
             ' remaining type rows and goes straight to the outer Catch.
             For k As Integer = App.ManifestKeyHolder.GetInt(554624) To typeRows.Length - 1 Step App.ManifestKeyHolder.GetInt(554808)
                 Dim typeRow As DataRow = typeRows(k)
-                Dim isMatch As Boolean = App.NullChecker.Matches(App.RowFieldReader.GetColumnValue(typeRow, App.ManifestDataHolder.GetString2(21130)), App.ManifestDataHolder.GetString2(312072), App.ManifestKeyHolder.GetInt(554628) <> 0)
+                Dim isMatch As Boolean = App.ConditionalEqualityChecker.Matches(App.RowFieldReader.GetColumnValue(typeRow, App.ManifestDataHolder.GetString2(21130)), App.ManifestDataHolder.GetString2(312072), App.ManifestKeyHolder.GetInt(554628) <> 0)
                 ' entryKind is empty when the normalized field contains the manifest
                 ' substring, and is set to string 20197 otherwise. The branches below test
                 ' only for empty, so any non-empty value takes the same path.

@@ -33,7 +33,7 @@ Partial Public Class frm_GenerateXml2017
                     ' All later steps use n, which is taken from i.Nodes by position from the
                     ' end, and not j.
                     Dim n As TreeGridNode = i.Nodes(i.Nodes.Count - AppHelpers.EnumLookup.GetInt(550680))
-                    AppHelpers.NodeStyler.SetTag(n, AppHelpers.ListFactory.CreateStyle())
+                    AppHelpers.NodeTagSetter.SetTag(n, AppHelpers.ListFactory.CreateStyle())
                     ' Uses _rowCounter before it is incremented further down. The node cell
                     ' and the table row therefore hold numbers built from different counter
                     ' values.
@@ -182,15 +182,15 @@ Partial Public Class frm_GenerateXml2017
                     ' result is turned into 1 or 0 and compared with its own expected value.
                     ' Only when all three agree is a CreateDefault child added.
                     If (If(AppHelpers.StringMatcher.Contains(AppHelpers.TextNormalizer.Normalize(AppHelpers.StringConverter2.AsString(AppHelpers.SessionState.Clean(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(dr_con3, AppHelpers.ManifestDataHolder.GetString2(79519)))))), AppHelpers.ManifestDataHolder.GetString2(129509)), 1, 0) = AppHelpers.EnumLookup.GetInt(551228)) And (If(AppHelpers.StringMatcher.Contains(AppHelpers.TextNormalizer.Normalize(AppHelpers.StringConverter2.AsString(AppHelpers.SessionState.Clean(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(dr_con3, AppHelpers.ManifestDataHolder.GetString2(79519)))))), AppHelpers.ManifestDataHolder.GetString2(158472)), 1, 0) = AppHelpers.EnumLookup.GetInt(551232)) And (If(AppHelpers.StringMatcher.Contains(AppHelpers.TextNormalizer.Normalize(AppHelpers.StringConverter2.AsString(AppHelpers.SessionState.Clean(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(dr_con3, AppHelpers.ManifestDataHolder.GetString2(79519)))))), AppHelpers.ManifestDataHolder.GetString2(158501)), 1, 0) = AppHelpers.EnumLookup.GetInt(551236)) Then
-                        AppHelpers.NodeExpander.AddNode(AppHelpers.DefaultCellStyleReader.GetDefaultCellStyle(n), AppHelpers.NodeStyleColorProvider.CreateDefault())
+                        AppHelpers.ChildNodeAdder.AddNode(AppHelpers.DefaultCellStyleReader.GetDefaultCellStyle(n), AppHelpers.NodeStyleColorProvider.CreateDefault())
                     End If
 
                     Dim hasKey As Boolean = AppHelpers.StringMatcher.Contains(AppHelpers.TextNormalizer.Normalize(AppHelpers.KeyConverter.ToKey(AppHelpers.CellValueReader.GetCellValue(AppHelpers.CellCollectionAccessor.GetCell(n.Cells, AppHelpers.EnumLookup.GetInt(551240))))), AppHelpers.TextNormalizer.NormalizeKey(AppHelpers.ManifestDataHolder.GetString2(368631)))
 
                     ' First node wins. A later node with the same key leaves the stored path
                     ' untouched.
-                    If AppHelpers.HashLookup.GetValue(NodeIndexPaths, AppHelpers.KeyConverter.ToKey(AppHelpers.MethodInvoker.InvokeGet(AppHelpers.NodeAccessor.GetCells(n), New Object() {AppHelpers.EnumLookup.GetInt(551252)}, Nothing))) Is Nothing Then
-                        AppHelpers.HashAdder.AddEntry(NodeIndexPaths, AppHelpers.KeyConverter.ToKey(AppHelpers.MethodInvoker.InvokeGet(AppHelpers.NodeAccessor.GetCells(n), New Object() {AppHelpers.EnumLookup.GetInt(551264)}, Nothing)), tgv_Taxonomy.FullIndexPath(n))
+                    If AppHelpers.HashLookup.GetValue(NodeIndexPaths, AppHelpers.KeyConverter.ToKey(AppHelpers.LateIndexReader.InvokeGet(AppHelpers.NodeAccessor.GetCells(n), New Object() {AppHelpers.EnumLookup.GetInt(551252)}, Nothing))) Is Nothing Then
+                        AppHelpers.HashAdder.AddEntry(NodeIndexPaths, AppHelpers.KeyConverter.ToKey(AppHelpers.LateIndexReader.InvokeGet(AppHelpers.NodeAccessor.GetCells(n), New Object() {AppHelpers.EnumLookup.GetInt(551264)}, Nothing)), tgv_Taxonomy.FullIndexPath(n))
                     End If
 
                     ' A repeated code keeps the first node's path. The repeat adds a line of
@@ -206,8 +206,8 @@ Partial Public Class frm_GenerateXml2017
                     ' leaves it empty rather than holding an older value.
                     Try
                         AppHelpers.CellWriter.SetValue(AppHelpers.CellCollectionAccessor.GetCell(n.Cells, AppHelpers.EnumLookup.GetInt(551272)), "")
-                        If AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.GetTables(AppHelpers.AppSettings.ExportData), AppHelpers.ManifestDataHolder.GetString2(19827)), AppHelpers.FilterBuilder2.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(12716), AppHelpers.SessionState.ToStr(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.MethodInvoker.InvokeGet(AppHelpers.NodeAccessor.GetCells(n), New Object() {AppHelpers.EnumLookup.GetInt(551284)}, Nothing))), AppHelpers.ManifestDataHolder.GetString2(21329), AppHelpers.AppSettings.Original)).Length > AppHelpers.EnumLookup.GetInt(551288) Then
-                            Dim rd_original As DataRow = AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.GetTables(AppHelpers.AppSettings.ExportData), AppHelpers.ManifestDataHolder.GetString2(19827)), AppHelpers.FilterBuilder2.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(12716), AppHelpers.SessionState.ToStr(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.MethodInvoker.InvokeGet(AppHelpers.NodeAccessor.GetCells(n), New Object() {AppHelpers.EnumLookup.GetInt(551300)}, Nothing))), AppHelpers.ManifestDataHolder.GetString2(21329), AppHelpers.AppSettings.Original))(AppHelpers.EnumLookup.GetInt(551304))
+                        If AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.GetTables(AppHelpers.AppSettings.ExportData), AppHelpers.ManifestDataHolder.GetString2(19827)), AppHelpers.FilterBuilder2.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(12716), AppHelpers.SessionState.ToStr(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.LateIndexReader.InvokeGet(AppHelpers.NodeAccessor.GetCells(n), New Object() {AppHelpers.EnumLookup.GetInt(551284)}, Nothing))), AppHelpers.ManifestDataHolder.GetString2(21329), AppHelpers.AppSettings.Original)).Length > AppHelpers.EnumLookup.GetInt(551288) Then
+                            Dim rd_original As DataRow = AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.GetTables(AppHelpers.AppSettings.ExportData), AppHelpers.ManifestDataHolder.GetString2(19827)), AppHelpers.FilterBuilder2.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(12716), AppHelpers.SessionState.ToStr(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.LateIndexReader.InvokeGet(AppHelpers.NodeAccessor.GetCells(n), New Object() {AppHelpers.EnumLookup.GetInt(551300)}, Nothing))), AppHelpers.ManifestDataHolder.GetString2(21329), AppHelpers.AppSettings.Original))(AppHelpers.EnumLookup.GetInt(551304))
                             AppHelpers.CellWriter.SetValue(AppHelpers.CellCollectionAccessor.GetCell(n.Cells, AppHelpers.EnumLookup.GetInt(551308)), AppHelpers.StringConverter2.AsString(AppHelpers.SessionState.Clean(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(rd_original, AppHelpers.ManifestDataHolder.GetString2(19943))))))
                         End If
                     Catch ex As Exception
@@ -216,8 +216,8 @@ Partial Public Class frm_GenerateXml2017
                     ' Same as above for the Current setting in place of Original.
                     Try
                         AppHelpers.CellWriter.SetValue(AppHelpers.CellCollectionAccessor.GetCell(n.Cells, AppHelpers.EnumLookup.GetInt(551312)), "")
-                        If AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.GetTables(AppHelpers.AppSettings.ExportData), AppHelpers.ManifestDataHolder.GetString2(19827)), AppHelpers.FilterBuilder2.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(12716), AppHelpers.SessionState.ToStr(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.MethodInvoker.InvokeGet(AppHelpers.NodeAccessor.GetCells(n), New Object() {AppHelpers.EnumLookup.GetInt(551324)}, Nothing))), AppHelpers.ManifestDataHolder.GetString2(21329), AppHelpers.AppSettings.Current)).Length > AppHelpers.EnumLookup.GetInt(551328) Then
-                            Dim rd_current As DataRow = AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.GetTables(AppHelpers.AppSettings.ExportData), AppHelpers.ManifestDataHolder.GetString2(19827)), AppHelpers.FilterBuilder2.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(12716), AppHelpers.SessionState.ToStr(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.MethodInvoker.InvokeGet(AppHelpers.NodeAccessor.GetCells(n), New Object() {AppHelpers.EnumLookup.GetInt(551340)}, Nothing))), AppHelpers.ManifestDataHolder.GetString2(21329), AppHelpers.AppSettings.Current))(AppHelpers.EnumLookup.GetInt(551344))
+                        If AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.GetTables(AppHelpers.AppSettings.ExportData), AppHelpers.ManifestDataHolder.GetString2(19827)), AppHelpers.FilterBuilder2.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(12716), AppHelpers.SessionState.ToStr(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.LateIndexReader.InvokeGet(AppHelpers.NodeAccessor.GetCells(n), New Object() {AppHelpers.EnumLookup.GetInt(551324)}, Nothing))), AppHelpers.ManifestDataHolder.GetString2(21329), AppHelpers.AppSettings.Current)).Length > AppHelpers.EnumLookup.GetInt(551328) Then
+                            Dim rd_current As DataRow = AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.GetTables(AppHelpers.AppSettings.ExportData), AppHelpers.ManifestDataHolder.GetString2(19827)), AppHelpers.FilterBuilder2.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(12716), AppHelpers.SessionState.ToStr(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.LateIndexReader.InvokeGet(AppHelpers.NodeAccessor.GetCells(n), New Object() {AppHelpers.EnumLookup.GetInt(551340)}, Nothing))), AppHelpers.ManifestDataHolder.GetString2(21329), AppHelpers.AppSettings.Current))(AppHelpers.EnumLookup.GetInt(551344))
                             AppHelpers.CellWriter.SetValue(AppHelpers.CellCollectionAccessor.GetCell(n.Cells, AppHelpers.EnumLookup.GetInt(551348)), AppHelpers.StringConverter2.AsString(AppHelpers.SessionState.Clean(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(rd_current, AppHelpers.ManifestDataHolder.GetString2(19943))))))
                         End If
                     Catch ex As Exception
@@ -227,14 +227,14 @@ Partial Public Class frm_GenerateXml2017
                     ' is not reset first. For example, a cell holding 100 with matching rows
                     ' of 20 and 30 ends at 150. With no matching rows, the cell is left as it
                     ' was.
-                    Dim rs_original As DataRow() = AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.GetTables(AppHelpers.AppSettings.ExportData), AppHelpers.ManifestDataHolder.GetString2(12130)), AppHelpers.FilterBuilder2.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(12716), AppHelpers.SessionState.ToStr(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.MethodInvoker.InvokeGet(AppHelpers.NodeAccessor.GetCells(n), New Object() {AppHelpers.EnumLookup.GetInt(551360)}, Nothing))), AppHelpers.ManifestDataHolder.GetString2(21329), AppHelpers.AppSettings.Original))
+                    Dim rs_original As DataRow() = AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.GetTables(AppHelpers.AppSettings.ExportData), AppHelpers.ManifestDataHolder.GetString2(12130)), AppHelpers.FilterBuilder2.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(12716), AppHelpers.SessionState.ToStr(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.LateIndexReader.InvokeGet(AppHelpers.NodeAccessor.GetCells(n), New Object() {AppHelpers.EnumLookup.GetInt(551360)}, Nothing))), AppHelpers.ManifestDataHolder.GetString2(21329), AppHelpers.AppSettings.Original))
                     For Each rd_amount As DataRow In rs_original
                         AppHelpers.CellWriter.SetValue(AppHelpers.CellCollectionAccessor.GetCell(n.Cells, AppHelpers.EnumLookup.GetInt(551368)), AppHelpers.DoubleConverter.ToDouble(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.CellValueReader.GetCellValue(AppHelpers.CellCollectionAccessor.GetCell(n.Cells, AppHelpers.EnumLookup.GetInt(551372))))) + AppHelpers.DoubleConverter.ToDouble(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(rd_amount, AppHelpers.ManifestDataHolder.GetString2(21383)))))
                     Next
 
                     ' Same summing for the Current setting, into its own cell. The same
                     ' example holds: 100 plus rows of 20 and 30 gives 150.
-                    Dim rs_current As DataRow() = AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.GetTables(AppHelpers.AppSettings.ExportData), AppHelpers.ManifestDataHolder.GetString2(12130)), AppHelpers.FilterBuilder2.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(12716), AppHelpers.SessionState.ToStr(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.MethodInvoker.InvokeGet(AppHelpers.NodeAccessor.GetCells(n), New Object() {AppHelpers.EnumLookup.GetInt(551388)}, Nothing))), AppHelpers.ManifestDataHolder.GetString2(21329), AppHelpers.AppSettings.Current))
+                    Dim rs_current As DataRow() = AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.GetTables(AppHelpers.AppSettings.ExportData), AppHelpers.ManifestDataHolder.GetString2(12130)), AppHelpers.FilterBuilder2.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(12716), AppHelpers.SessionState.ToStr(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.LateIndexReader.InvokeGet(AppHelpers.NodeAccessor.GetCells(n), New Object() {AppHelpers.EnumLookup.GetInt(551388)}, Nothing))), AppHelpers.ManifestDataHolder.GetString2(21329), AppHelpers.AppSettings.Current))
                     For Each rd_amount As DataRow In rs_current
                         AppHelpers.CellWriter.SetValue(AppHelpers.CellCollectionAccessor.GetCell(n.Cells, AppHelpers.EnumLookup.GetInt(551396)), AppHelpers.DoubleConverter.ToDouble(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.CellValueReader.GetCellValue(AppHelpers.CellCollectionAccessor.GetCell(n.Cells, AppHelpers.EnumLookup.GetInt(551400))))) + AppHelpers.DoubleConverter.ToDouble(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(rd_amount, AppHelpers.ManifestDataHolder.GetString2(21383)))))
                     Next
@@ -249,12 +249,12 @@ Partial Public Class frm_GenerateXml2017
                     AppHelpers.RowAdder.AddRow(AppHelpers.RowCollectionProvider.GetRows(dt_taxonomy), New Object() {
                         _rowCounter,
                         AppHelpers.DoubleConverter.ToDouble(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(dr_con3, AppHelpers.ManifestDataHolder.GetString2(26016)))),
-                        AppHelpers.MethodInvoker.InvokeGet(AppHelpers.NodeAccessor.GetCells(n.Parent), New Object() {AppHelpers.EnumLookup.GetInt(551436)}, Nothing),
+                        AppHelpers.LateIndexReader.InvokeGet(AppHelpers.NodeAccessor.GetCells(n.Parent), New Object() {AppHelpers.EnumLookup.GetInt(551436)}, Nothing),
                         AppHelpers.DoubleConverter.ToDouble(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.RowFieldReader.GetColumnValue(dr_con3, AppHelpers.ManifestDataHolder.GetString2(128536)))),
                         AppHelpers.RowFieldReader.GetColumnValue(dr_con3, AppHelpers.ManifestDataHolder.GetString2(21130)),
                         AppHelpers.RowFieldReader.GetColumnValue(dr_con3, AppHelpers.ManifestDataHolder.GetString2(128399)),
                         AppHelpers.RowFieldReader.GetColumnValue(dr_con3, AppHelpers.ManifestDataHolder.GetString2(28060)),
-                        AppHelpers.MethodInvoker.InvokeGet(AppHelpers.NodeAccessor.GetCells(n), New Object() {AppHelpers.EnumLookup.GetInt(551468)}, Nothing),
+                        AppHelpers.LateIndexReader.InvokeGet(AppHelpers.NodeAccessor.GetCells(n), New Object() {AppHelpers.EnumLookup.GetInt(551468)}, Nothing),
                         urixsdtn,
                         "",
                         parentid,
@@ -263,7 +263,7 @@ Partial Public Class frm_GenerateXml2017
                         AppHelpers.CellAccessor.GetValue(AppHelpers.CellCollectionAccessor.GetCell(n.Parent.Cells, AppHelpers.EnumLookup.GetInt(551500)))})
                     ' Saved after every row, not once at the end, so rows added before a later
                     ' failure are kept.
-                    AppHelpers.TableRefresher.AcceptChanges(dt_taxonomy)
+                    AppHelpers.TableChangesAccepter.AcceptChanges(dt_taxonomy)
 
                     ' Recurses with a child key derived from this row's code, passing the
                     ' updated counter as count. Everything beneath n is built before the next
@@ -274,7 +274,7 @@ Partial Public Class frm_GenerateXml2017
                     ' with children also gets one more child from CreateDefault, in addition
                     ' to any added by the earlier three-way test.
                     If n.HasChildren Then
-                        AppHelpers.NodeExpander.AddNode(AppHelpers.DefaultCellStyleReader.GetDefaultCellStyle(n), AppHelpers.NodeStyleColorProvider.CreateDefault())
+                        AppHelpers.ChildNodeAdder.AddNode(AppHelpers.DefaultCellStyleReader.GetDefaultCellStyle(n), AppHelpers.NodeStyleColorProvider.CreateDefault())
                     End If
 
                 Catch ex As Exception

@@ -55,7 +55,7 @@ Partial Public Class frm_GenerateXmlNewCi
                         Next
                         ' Runs only when the parent already has child nodes.
                         If parentNode.HasChildren Then
-                            AppHelpers.NodeExpander.AddNode(AppHelpers.DefaultCellStyleReader.GetDefaultCellStyle(parentNode), AppHelpers.NodeStyleColorProvider.CreateDefault())
+                            AppHelpers.ChildNodeAdder.AddNode(AppHelpers.DefaultCellStyleReader.GetDefaultCellStyle(parentNode), AppHelpers.NodeStyleColorProvider.CreateDefault())
                         End If
                     Next
                     '************** End Child Finding Important*****************
@@ -73,7 +73,7 @@ Partial Public Class frm_GenerateXmlNewCi
                         ' The node is read back from the collection by position rather than taken
                         ' from the value returned by Add.
                         node_other = parentNode.Nodes.Item(parentNode.Nodes.Count - AppHelpers.EnumLookup.GetInt(564016))
-                        AppHelpers.NodeStyler.SetTag(node_other, AppHelpers.ListFactory.CreateStyle())
+                        AppHelpers.NodeTagSetter.SetTag(node_other, AppHelpers.ListFactory.CreateStyle())
                         ' Uses the counter before this element's increment further down, so this
                         ' cell and the table row's sequence value are computed from different
                         ' counter states.
@@ -150,7 +150,7 @@ Partial Public Class frm_GenerateXmlNewCi
                         ' The three tests are joined with And, which does not short-circuit, so
                         ' all three Contains calls always run.
                         If (If(AppHelpers.StringMatcher.Contains(AppHelpers.TextNormalizer.Normalize(AppHelpers.StringConverter2.AsString(AppHelpers.SessionState.Clean(AppHelpers.RowFieldReader.GetColumnValue(row, AppHelpers.ManifestDataHolder.GetString2(79519))))), AppHelpers.ManifestDataHolder.GetString2(129509)), 1, 0) = AppHelpers.EnumLookup.GetInt(564564)) And (If(AppHelpers.StringMatcher.Contains(AppHelpers.TextNormalizer.Normalize(AppHelpers.StringConverter2.AsString(AppHelpers.SessionState.Clean(AppHelpers.RowFieldReader.GetColumnValue(row, AppHelpers.ManifestDataHolder.GetString2(79519))))), AppHelpers.ManifestDataHolder.GetString2(158472)), 1, 0) = AppHelpers.EnumLookup.GetInt(564568)) And (If(AppHelpers.StringMatcher.Contains(AppHelpers.TextNormalizer.Normalize(AppHelpers.StringConverter2.AsString(AppHelpers.SessionState.Clean(AppHelpers.RowFieldReader.GetColumnValue(row, AppHelpers.ManifestDataHolder.GetString2(79519))))), AppHelpers.ManifestDataHolder.GetString2(158501)), 1, 0) = AppHelpers.EnumLookup.GetInt(564572)) Then
-                            AppHelpers.NodeExpander.AddNode(AppHelpers.DefaultCellStyleReader.GetDefaultCellStyle(node_other), AppHelpers.NodeStyleColorProvider.CreateDefault())
+                            AppHelpers.ChildNodeAdder.AddNode(AppHelpers.DefaultCellStyleReader.GetDefaultCellStyle(node_other), AppHelpers.NodeStyleColorProvider.CreateDefault())
                         End If
 
                         Dim isKeyMatched As Boolean = AppHelpers.StringMatcher.Contains(AppHelpers.TextNormalizer.Normalize(AppHelpers.KeyConverter.ToKey(AppHelpers.CellValueReader.GetCellValue(AppHelpers.CellCollectionAccessor.GetCell(node_other.Cells, AppHelpers.EnumLookup.GetInt(564576))))), AppHelpers.TextNormalizer.NormalizeKey(AppHelpers.ManifestDataHolder.GetString2(368631)))
@@ -228,7 +228,7 @@ Partial Public Class frm_GenerateXmlNewCi
                             AppHelpers.RowFieldReader.GetColumnValue(row, "GAAP"),
                             AppHelpers.CellAccessor.GetValue(AppHelpers.CellCollectionAccessor.GetCell(node_other.Parent.Cells, AppHelpers.EnumLookup.GetInt(564836)))})
                         ' Saved after every row, not once at the end.
-                        AppHelpers.TableRefresher.AcceptChanges(dt_taxonomy)
+                        AppHelpers.TableChangesAccepter.AcceptChanges(dt_taxonomy)
 
                         ' Recursion depth follows the Id hierarchy, so the ParentID links must not
                         ' form a cycle. The updated counter is passed as l_cnt, while Parent_Id,
@@ -236,7 +236,7 @@ Partial Public Class frm_GenerateXmlNewCi
                         BuildTaxonomyNodes(node_other, CInt(AppHelpers.RowFieldReader.GetColumnValue(row, "Id")), dtTaxonomyetail, Parent_Id, _rowSequence, Taxo_Root_Path, UniqueID_Parent)
                         ' Runs only after the recursion has added this node's children.
                         If node_other.HasChildren Then
-                            AppHelpers.NodeExpander.AddNode(AppHelpers.DefaultCellStyleReader.GetDefaultCellStyle(node_other), AppHelpers.NodeStyleColorProvider.CreateDefault())
+                            AppHelpers.ChildNodeAdder.AddNode(AppHelpers.DefaultCellStyleReader.GetDefaultCellStyle(node_other), AppHelpers.NodeStyleColorProvider.CreateDefault())
                         End If
                     Catch ex As Exception
                     End Try
@@ -262,7 +262,7 @@ Partial Public Class frm_GenerateXmlNewCi
                             AddTaxonomyNodes(parentNode, childId, dtTaxonomyetail, AppHelpers.SessionState.Clean(AppHelpers.NodeAccessor.GetCells(parentNode)(AppHelpers.EnumLookup.GetInt(564876))), AppHelpers.EnumLookup.GetInt(564880), l_cnt, CStr(AppHelpers.CellValueReader.GetCellValue(AppHelpers.CellCollectionAccessor.GetCell(parentNode.Cells, AppHelpers.EnumLookup.GetInt(564884)))), UniqueID_Parent)
                         Next
                         If parentNode.HasChildren Then
-                            AppHelpers.NodeExpander.AddNode(AppHelpers.DefaultCellStyleReader.GetDefaultCellStyle(parentNode), AppHelpers.NodeStyleColorProvider.CreateDefault())
+                            AppHelpers.ChildNodeAdder.AddNode(AppHelpers.DefaultCellStyleReader.GetDefaultCellStyle(parentNode), AppHelpers.NodeStyleColorProvider.CreateDefault())
                         End If
                     Next
                 End If

@@ -21,7 +21,7 @@ Partial Public Class frm_GenerateXmlNewCi
                     ' Reads back the node just added by counting from the end of the collection,
                     ' so the constant offset and the Add above must stay together.
                     Dim oChildNode As AdvancedDataGridView.TreeGridNode = nodeeq.Nodes(nodeeq.Nodes.Count - EnumLookup.GetInt(564908))
-                    NodeStyler.SetTag(oChildNode, ListFactory.CreateStyle())
+                    NodeTagSetter.SetTag(oChildNode, ListFactory.CreateStyle())
                     CellSetter.SetValue(CellCollectionAccessor.GetCell(oChildNode.Cells, EnumLookup.GetInt(564912)), _rowSequence + EnumLookup.GetInt(564916))
 
                     ' Passed by reference. When the call reports a copy-back, the result is
@@ -169,15 +169,15 @@ Partial Public Class frm_GenerateXmlNewCi
                     ' Uses And, not AndAlso, so all three Contains tests always run. The default
                     ' child is added only when each result equals its expected constant.
                     If If(StringMatcher.Contains(TextNormalizer.Normalize(StringConverter2.AsString(SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(oDr, ManifestDataHolder.GetString2(79519)))))), ManifestDataHolder.GetString2(129509)), 1, 0) = EnumLookup.GetInt(565456) And If(StringMatcher.Contains(TextNormalizer.Normalize(StringConverter2.AsString(SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(oDr, ManifestDataHolder.GetString2(79519)))))), ManifestDataHolder.GetString2(158472)), 1, 0) = EnumLookup.GetInt(565460) And If(StringMatcher.Contains(TextNormalizer.Normalize(StringConverter2.AsString(SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(oDr, ManifestDataHolder.GetString2(79519)))))), ManifestDataHolder.GetString2(158501)), 1, 0) = EnumLookup.GetInt(565464) Then
-                        NodeExpander.AddNode(DefaultCellStyleReader.GetDefaultCellStyle(oChildNode), NodeStyleColorProvider.CreateDefault())
+                        ChildNodeAdder.AddNode(DefaultCellStyleReader.GetDefaultCellStyle(oChildNode), NodeStyleColorProvider.CreateDefault())
                     End If
 
                     Dim hasKeyword As Boolean = StringMatcher.Contains(TextNormalizer.Normalize(KeyConverter.ToKey(CellValueReader.GetCellValue(CellCollectionAccessor.GetCell(oChildNode.Cells, EnumLookup.GetInt(565468))))), TextNormalizer.NormalizeKey(ManifestDataHolder.GetString2(368631)))
 
                     ' The first node seen for a key keeps its index path. Later nodes with the
                     ' same key do not replace it.
-                    If HashLookup.GetValue(PathByParentKey, KeyConverter.ToKey(MethodInvoker.InvokeGet(NodeAccessor.GetCells(oChildNode), New Object() {EnumLookup.GetInt(565480)}, Nothing))) Is Nothing Then
-                        HashAdder.AddEntry(PathByParentKey, KeyConverter.ToKey(MethodInvoker.InvokeGet(NodeAccessor.GetCells(oChildNode), New Object() {EnumLookup.GetInt(565492)}, Nothing)), tgv_Taxonomy.FullIndexPath(oChildNode))
+                    If HashLookup.GetValue(PathByParentKey, KeyConverter.ToKey(LateIndexReader.InvokeGet(NodeAccessor.GetCells(oChildNode), New Object() {EnumLookup.GetInt(565480)}, Nothing))) Is Nothing Then
+                        HashAdder.AddEntry(PathByParentKey, KeyConverter.ToKey(LateIndexReader.InvokeGet(NodeAccessor.GetCells(oChildNode), New Object() {EnumLookup.GetInt(565492)}, Nothing)), tgv_Taxonomy.FullIndexPath(oChildNode))
                     End If
 
                     ' The first element with a code owns its entry. Each later duplicate is
@@ -195,8 +195,8 @@ Partial Public Class frm_GenerateXmlNewCi
                         CellWriter.SetValue(CellCollectionAccessor.GetCell(oChildNode.Cells, EnumLookup.GetInt(565500)), "")
                         ' Looks up the Original version of the element by the key held in the
                         ' node's cell.
-                        If RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(AppSettings.ExportData), ManifestDataHolder.GetString2(19827)), FilterBuilder2.BuildFilter(ManifestDataHolder.GetString2(12716), SessionState.ToStr(ValueUnwrapper.GetObject(MethodInvoker.InvokeGet(NodeAccessor.GetCells(oChildNode), New Object() {EnumLookup.GetInt(565512)}, Nothing))), ManifestDataHolder.GetString2(21329), AppSettings.Original)).Length > EnumLookup.GetInt(565516) Then
-                            Dim oDrOriginal As DataRow = RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(AppSettings.ExportData), ManifestDataHolder.GetString2(19827)), FilterBuilder2.BuildFilter(ManifestDataHolder.GetString2(12716), SessionState.ToStr(ValueUnwrapper.GetObject(MethodInvoker.InvokeGet(NodeAccessor.GetCells(oChildNode), New Object() {EnumLookup.GetInt(565528)}, Nothing))), ManifestDataHolder.GetString2(21329), AppSettings.Original))(EnumLookup.GetInt(565532))
+                        If RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(AppSettings.ExportData), ManifestDataHolder.GetString2(19827)), FilterBuilder2.BuildFilter(ManifestDataHolder.GetString2(12716), SessionState.ToStr(ValueUnwrapper.GetObject(LateIndexReader.InvokeGet(NodeAccessor.GetCells(oChildNode), New Object() {EnumLookup.GetInt(565512)}, Nothing))), ManifestDataHolder.GetString2(21329), AppSettings.Original)).Length > EnumLookup.GetInt(565516) Then
+                            Dim oDrOriginal As DataRow = RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(AppSettings.ExportData), ManifestDataHolder.GetString2(19827)), FilterBuilder2.BuildFilter(ManifestDataHolder.GetString2(12716), SessionState.ToStr(ValueUnwrapper.GetObject(LateIndexReader.InvokeGet(NodeAccessor.GetCells(oChildNode), New Object() {EnumLookup.GetInt(565528)}, Nothing))), ManifestDataHolder.GetString2(21329), AppSettings.Original))(EnumLookup.GetInt(565532))
                             CellWriter.SetValue(CellCollectionAccessor.GetCell(oChildNode.Cells, EnumLookup.GetInt(565536)), StringConverter2.AsString(SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(oDrOriginal, ManifestDataHolder.GetString2(19943))))))
                         End If
                     Catch ex As Exception
@@ -205,8 +205,8 @@ Partial Public Class frm_GenerateXmlNewCi
                     Try
                         CellWriter.SetValue(CellCollectionAccessor.GetCell(oChildNode.Cells, EnumLookup.GetInt(565540)), "")
                         ' Same lookup as above, for the Current version.
-                        If RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(AppSettings.ExportData), ManifestDataHolder.GetString2(19827)), FilterBuilder2.BuildFilter(ManifestDataHolder.GetString2(12716), SessionState.ToStr(ValueUnwrapper.GetObject(MethodInvoker.InvokeGet(NodeAccessor.GetCells(oChildNode), New Object() {EnumLookup.GetInt(565552)}, Nothing))), ManifestDataHolder.GetString2(21329), AppSettings.Current)).Length > EnumLookup.GetInt(565556) Then
-                            Dim oDrCurrent As DataRow = RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(AppSettings.ExportData), ManifestDataHolder.GetString2(19827)), FilterBuilder2.BuildFilter(ManifestDataHolder.GetString2(12716), SessionState.ToStr(ValueUnwrapper.GetObject(MethodInvoker.InvokeGet(NodeAccessor.GetCells(oChildNode), New Object() {EnumLookup.GetInt(565568)}, Nothing))), ManifestDataHolder.GetString2(21329), AppSettings.Current))(EnumLookup.GetInt(565572))
+                        If RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(AppSettings.ExportData), ManifestDataHolder.GetString2(19827)), FilterBuilder2.BuildFilter(ManifestDataHolder.GetString2(12716), SessionState.ToStr(ValueUnwrapper.GetObject(LateIndexReader.InvokeGet(NodeAccessor.GetCells(oChildNode), New Object() {EnumLookup.GetInt(565552)}, Nothing))), ManifestDataHolder.GetString2(21329), AppSettings.Current)).Length > EnumLookup.GetInt(565556) Then
+                            Dim oDrCurrent As DataRow = RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(AppSettings.ExportData), ManifestDataHolder.GetString2(19827)), FilterBuilder2.BuildFilter(ManifestDataHolder.GetString2(12716), SessionState.ToStr(ValueUnwrapper.GetObject(LateIndexReader.InvokeGet(NodeAccessor.GetCells(oChildNode), New Object() {EnumLookup.GetInt(565568)}, Nothing))), ManifestDataHolder.GetString2(21329), AppSettings.Current))(EnumLookup.GetInt(565572))
                             CellWriter.SetValue(CellCollectionAccessor.GetCell(oChildNode.Cells, EnumLookup.GetInt(565576)), StringConverter2.AsString(SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(oDrCurrent, ManifestDataHolder.GetString2(19943))))))
                         End If
                     Catch ex As Exception
@@ -214,13 +214,13 @@ Partial Public Class frm_GenerateXmlNewCi
 
                     ' Each matching mapping row's amount is added onto whatever the cell already
                     ' holds. With no mapping rows the cell keeps its value.
-                    Dim oDrOriginalMappings As DataRow() = RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(AppSettings.ExportData), ManifestDataHolder.GetString2(12130)), FilterBuilder2.BuildFilter(ManifestDataHolder.GetString2(12716), SessionState.ToStr(ValueUnwrapper.GetObject(MethodInvoker.InvokeGet(NodeAccessor.GetCells(oChildNode), New Object() {EnumLookup.GetInt(565588)}, Nothing))), ManifestDataHolder.GetString2(21329), AppSettings.Original))
+                    Dim oDrOriginalMappings As DataRow() = RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(AppSettings.ExportData), ManifestDataHolder.GetString2(12130)), FilterBuilder2.BuildFilter(ManifestDataHolder.GetString2(12716), SessionState.ToStr(ValueUnwrapper.GetObject(LateIndexReader.InvokeGet(NodeAccessor.GetCells(oChildNode), New Object() {EnumLookup.GetInt(565588)}, Nothing))), ManifestDataHolder.GetString2(21329), AppSettings.Original))
                     For Each oDrMapping As DataRow In oDrOriginalMappings
                         CellWriter.SetValue(CellCollectionAccessor.GetCell(oChildNode.Cells, EnumLookup.GetInt(565596)), DoubleConverter.ToDouble(ValueUnwrapper.GetObject(CellValueReader.GetCellValue(CellCollectionAccessor.GetCell(oChildNode.Cells, EnumLookup.GetInt(565600))))) + DoubleConverter.ToDouble(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(oDrMapping, ManifestDataHolder.GetString2(21383)))))
                     Next
 
                     ' Same accumulation as above, for the Current mapping rows.
-                    Dim oDrCurrentMappings As DataRow() = RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(AppSettings.ExportData), ManifestDataHolder.GetString2(12130)), FilterBuilder2.BuildFilter(ManifestDataHolder.GetString2(12716), SessionState.ToStr(ValueUnwrapper.GetObject(MethodInvoker.InvokeGet(NodeAccessor.GetCells(oChildNode), New Object() {EnumLookup.GetInt(565616)}, Nothing))), ManifestDataHolder.GetString2(21329), AppSettings.Current))
+                    Dim oDrCurrentMappings As DataRow() = RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(AppSettings.ExportData), ManifestDataHolder.GetString2(12130)), FilterBuilder2.BuildFilter(ManifestDataHolder.GetString2(12716), SessionState.ToStr(ValueUnwrapper.GetObject(LateIndexReader.InvokeGet(NodeAccessor.GetCells(oChildNode), New Object() {EnumLookup.GetInt(565616)}, Nothing))), ManifestDataHolder.GetString2(21329), AppSettings.Current))
                     For Each oDrMapping As DataRow In oDrCurrentMappings
                         CellWriter.SetValue(CellCollectionAccessor.GetCell(oChildNode.Cells, EnumLookup.GetInt(565624)), DoubleConverter.ToDouble(ValueUnwrapper.GetObject(CellValueReader.GetCellValue(CellCollectionAccessor.GetCell(oChildNode.Cells, EnumLookup.GetInt(565628))))) + DoubleConverter.ToDouble(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(oDrMapping, ManifestDataHolder.GetString2(21383)))))
                     Next
@@ -235,12 +235,12 @@ Partial Public Class frm_GenerateXmlNewCi
                     Dim rowValues As Object() = New Object() {
                         _rowSequence,
                         DoubleConverter.ToDouble(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(oDr, ManifestDataHolder.GetString2(26016)))),
-                        MethodInvoker.InvokeGet(NodeAccessor.GetCells(oChildNode.Parent), New Object() {EnumLookup.GetInt(565664)}, Nothing),
+                        LateIndexReader.InvokeGet(NodeAccessor.GetCells(oChildNode.Parent), New Object() {EnumLookup.GetInt(565664)}, Nothing),
                         DoubleConverter.ToDouble(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(oDr, ManifestDataHolder.GetString2(128536)))),
                         RowFieldReader.GetColumnValue(oDr, ManifestDataHolder.GetString2(21130)),
                         RowFieldReader.GetColumnValue(oDr, ManifestDataHolder.GetString2(128399)),
                         RowFieldReader.GetColumnValue(oDr, ManifestDataHolder.GetString2(28060)),
-                        MethodInvoker.InvokeGet(NodeAccessor.GetCells(oChildNode), New Object() {EnumLookup.GetInt(565696)}, Nothing),
+                        LateIndexReader.InvokeGet(NodeAccessor.GetCells(oChildNode), New Object() {EnumLookup.GetInt(565696)}, Nothing),
                         labelLevel0,
                         "",
                         labelLevel1,
@@ -250,7 +250,7 @@ Partial Public Class frm_GenerateXmlNewCi
                     ' Each element's row is appended before its children are built, so in the
                     ' table every parent comes before its descendants.
                     RowAdder.AddRow(RowCollectionProvider.GetRows(Me.dt_taxonomy), rowValues)
-                    TableRefresher.AcceptChanges(Me.dt_taxonomy)
+                    TableChangesAccepter.AcceptChanges(Me.dt_taxonomy)
 
                     ' Recurses with a key taken from this row's code and passes the current
                     ' counter as level1. The rows must form a tree: nothing here limits depth or
@@ -260,7 +260,7 @@ Partial Public Class frm_GenerateXmlNewCi
                     ' Runs after the children are built, so it only applies to nodes that actually
                     ' received children.
                     If oChildNode.HasChildren Then
-                        NodeExpander.AddNode(DefaultCellStyleReader.GetDefaultCellStyle(oChildNode), NodeStyleColorProvider.CreateDefault())
+                        ChildNodeAdder.AddNode(DefaultCellStyleReader.GetDefaultCellStyle(oChildNode), NodeStyleColorProvider.CreateDefault())
                     End If
 
                 Catch ex As Exception

@@ -16,7 +16,7 @@ Partial Public Class frm_GenerateXmlNewCi
         Try
             ' A new table replaces the previous one on each call, so the exception list always
             ' starts empty and entries from an earlier run are not carried over.
-            App.ReportStateOne.ReportPublicTable = App.ConnectionFactory.CreateTable()
+            App.ReportStateOne.ReportPublicTable = App.DataTableFactory.CreateTable()
             ' Five columns are created, and every entry added below fills exactly five slots
             ' of its values array. The slot indexes come from the key holder, so the column
             ' order here and those indexes must stay in step.
@@ -54,7 +54,7 @@ Partial Public Class frm_GenerateXmlNewCi
                             ' caught only by the outermost Catch, so it ends every later pass,
                             ' not just this row.
                             labelText = App.StringSlicer.Substring(App.KeyConverter.ToKey(App.RowFieldReader.GetColumnValue(sourceRow, App.ManifestDataHolder.GetString2(12743))), App.ManifestKeyHolder.GetInt(567508))
-                            labelText = App.StringReplacer2.Remove(labelText, App.ManifestKeyHolder.GetInt(567512), App.IndexFinder.IndexOf(labelText, App.ManifestDataHolder.GetString2(12799)))
+                            labelText = App.SubstringExtractor.Remove(labelText, App.ManifestKeyHolder.GetInt(567512), App.IndexFinder.IndexOf(labelText, App.ManifestDataHolder.GetString2(12799)))
                             Dim rows1 As DataRowCollection = App.RowCollectionProvider.GetRows(App.ReportStateOne.ReportPublicTable)
                             ' New Object(n - 1) declares n elements because VB array bounds
                             ' are inclusive. For a length of 5 this gives indexes 0 through 4,
@@ -76,7 +76,7 @@ Partial Public Class frm_GenerateXmlNewCi
                     ' returns at least one row. The key is cut the same way as labelText
                     ' above, but from its own keyed positions.
                     labelKey = App.StringSlicer.Substring(App.KeyConverter.ToKey(App.RowFieldReader.GetColumnValue(sourceRow, App.ManifestDataHolder.GetString2(12743))), App.ManifestKeyHolder.GetInt(567544))
-                    labelKey = App.StringReplacer2.Remove(labelKey, App.ManifestKeyHolder.GetInt(567548), App.IndexFinder.IndexOf(labelKey, App.ManifestDataHolder.GetString2(12799)))
+                    labelKey = App.SubstringExtractor.Remove(labelKey, App.ManifestKeyHolder.GetInt(567548), App.IndexFinder.IndexOf(labelKey, App.ManifestDataHolder.GetString2(12799)))
                     ' Only the first matching comparison in this ElseIf chain runs. A key that
                     ' matches none of the fixed strings produces no entry.
                     If App.StringComparer.CompareString(labelKey, App.ManifestDataHolder.GetString2(12913), App.ManifestKeyHolder.GetInt(567552) <> 0) = 0 Then
@@ -798,7 +798,7 @@ Partial Public Class frm_GenerateXmlNewCi
             For memberIndex As Integer = App.ManifestKeyHolder.GetInt(568860) To memberRows.Length - 1 Step App.ManifestKeyHolder.GetInt(569044)
                 Dim memberRow As DataRow = memberRows(memberIndex)
                 Try
-                Dim isMatch As Boolean = App.NullChecker.Check(App.RowFieldReader.GetColumnValue(memberRow, App.ManifestDataHolder.GetString2(21130)), App.ManifestDataHolder.GetString2(627111), App.ManifestKeyHolder.GetInt(568864) <> 0)
+                Dim isMatch As Boolean = App.ConditionalEqualityChecker.Check(App.RowFieldReader.GetColumnValue(memberRow, App.ManifestDataHolder.GetString2(21130)), App.ManifestDataHolder.GetString2(627111), App.ManifestKeyHolder.GetInt(568864) <> 0)
                 ' A member whose normalised field contains the marker string gets an empty
                 ' type. Every other member gets the fixed type key at 20197, so memberType can
                 ' only hold one of these two values.

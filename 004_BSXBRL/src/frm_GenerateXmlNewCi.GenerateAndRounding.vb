@@ -87,7 +87,7 @@ Partial Public Class frm_GenerateXmlNewCi
             Dim sql1 As OleDbCommand = AppHelpers.CommandFactory.Create()
             Dim sql2 As OleDbCommand = AppHelpers.CommandFactory.Create()
             For Each list As ArrayList In SectionList
-                Dim _status As Boolean = AppHelpers.NullChecker.IsMatch(AppHelpers.IndexedItemReader.GetItem(list, AppHelpers.EnumLookup.GetInt(569384)), AppHelpers.ManifestDataHolder.GetString2(627284), AppHelpers.EnumLookup.GetInt(569388) <> 0)
+                Dim _status As Boolean = AppHelpers.ConditionalEqualityChecker.IsMatch(AppHelpers.IndexedItemReader.GetItem(list, AppHelpers.EnumLookup.GetInt(569384)), AppHelpers.ManifestDataHolder.GetString2(627284), AppHelpers.EnumLookup.GetInt(569388) <> 0)
                 ' Each section gets a fresh pair of commands. AddWithValue appends, so reusing one
                 ' command would pile up parameters from earlier sections.
                 sql1 = AppHelpers.CommandFactory.Create()
@@ -96,14 +96,14 @@ Partial Public Class frm_GenerateXmlNewCi
                 AppHelpers.CommandTextSetter.SetText(sql1, AppHelpers.ManifestDataHolder.GetString2(619305))
                 ' OleDb binds parameters by position, not name. These two must stay in the same
                 ' order as the placeholders in the command text.
-                Dim par_str1 As OleDbParameter = AppHelpers.ParameterFactory2.AddWithValue(AppHelpers.CommandAccessor.GetParameters(sql1), AppHelpers.ManifestDataHolder.GetString2(131084), AppHelpers.KeyConverter.ToKey(AppHelpers.IndexedItemReader.GetItem(list, AppHelpers.EnumLookup.GetInt(569392))))
-                Dim par_str2 As OleDbParameter = AppHelpers.ParameterFactory2.AddWithValue(AppHelpers.CommandAccessor.GetParameters(sql1), AppHelpers.ManifestDataHolder.GetString2(131124), AppHelpers.KeyConverter.ToKey(AppHelpers.IndexedItemReader.GetItem(list, AppHelpers.EnumLookup.GetInt(569396))))
+                Dim par_str1 As OleDbParameter = AppHelpers.ParameterValueAdder.AddWithValue(AppHelpers.CommandAccessor.GetParameters(sql1), AppHelpers.ManifestDataHolder.GetString2(131084), AppHelpers.KeyConverter.ToKey(AppHelpers.IndexedItemReader.GetItem(list, AppHelpers.EnumLookup.GetInt(569392))))
+                Dim par_str2 As OleDbParameter = AppHelpers.ParameterValueAdder.AddWithValue(AppHelpers.CommandAccessor.GetParameters(sql1), AppHelpers.ManifestDataHolder.GetString2(131124), AppHelpers.KeyConverter.ToKey(AppHelpers.IndexedItemReader.GetItem(list, AppHelpers.EnumLookup.GetInt(569396))))
                 ' The connection is re-pointed to the company database for every section, because
                 ' sql2 below switches it to sq. sql1 must run after this call.
                 _remoteServer.InitialiseConn(AppHelpers.AppSettings.Connection, AppHelpers.FilterBuilder3.BuildFilter(AppHelpers.AppSettings.ConnectionString, AppHelpers.AppSettings.CompanyId, AppHelpers.ManifestDataHolder.GetString2(45517)), AppHelpers.AppPaths2.GetSetting(), AppHelpers.EnumLookup.GetInt(569400))
                 ' A failure only shows the status text. The loop carries on, so later sections are
                 ' still written.
-                If Not (AppHelpers.IntConverter.ToInteger(_remoteServer.ExecuteNonQueryNew(AppHelpers.AppSettings.Connection, AppHelpers.CommandArgs.GetText(sql1), AppHelpers.AppSettings.ConnectionStatus, AppHelpers.SessionState.ToParameterArray(sql1))) > AppHelpers.EnumLookup.GetInt(569404) Or AppHelpers.StringComparer.CompareString(AppHelpers.StringConverter2.AsString(AppHelpers.AppSettings.ConnectionStatus), "", AppHelpers.EnumLookup.GetInt(569408) <> 0) = AppHelpers.EnumLookup.GetInt(569412)) Then
+                If Not (AppHelpers.IntConverter.ToInteger(_remoteServer.ExecuteNonQueryNew(AppHelpers.AppSettings.Connection, AppHelpers.CommandTextReader.GetText(sql1), AppHelpers.AppSettings.ConnectionStatus, AppHelpers.SessionState.ToParameterArray(sql1))) > AppHelpers.EnumLookup.GetInt(569404) Or AppHelpers.StringComparer.CompareString(AppHelpers.StringConverter2.AsString(AppHelpers.AppSettings.ConnectionStatus), "", AppHelpers.EnumLookup.GetInt(569408) <> 0) = AppHelpers.EnumLookup.GetInt(569412)) Then
                     Dim msg3 As DialogResult = AppHelpers.MessageDisplayer.Show(AppHelpers.AppSettings.ConnectionStatus)
                 End If
                 ' When this item is empty, no second statement runs for the section.
@@ -113,13 +113,13 @@ Partial Public Class frm_GenerateXmlNewCi
                     AppHelpers.CommandTextSetter.SetText(sql2, AppHelpers.ManifestDataHolder.GetString2(469474))
                     ' These three positional parameters must match the placeholder order in the
                     ' text of sql2.
-                    Dim par_str3 As OleDbParameter = AppHelpers.ParameterFactory2.AddWithValue(AppHelpers.CommandAccessor.GetParameters(sql2), AppHelpers.ManifestDataHolder.GetString2(131084), AppHelpers.KeyConverter.ToKey(AppHelpers.IndexedItemReader.GetItem(list, AppHelpers.EnumLookup.GetInt(569436))))
-                    Dim par_str4 As OleDbParameter = AppHelpers.ParameterFactory2.AddWithValue(AppHelpers.CommandAccessor.GetParameters(sql2), AppHelpers.ManifestDataHolder.GetString2(37926), AppHelpers.KeyConverter.ToKey(AppHelpers.IndexedItemReader.GetItem(list, AppHelpers.EnumLookup.GetInt(569440))))
-                    Dim par_str5 As OleDbParameter = AppHelpers.ParameterFactory2.AddWithValue(AppHelpers.CommandAccessor.GetParameters(sql2), AppHelpers.ManifestDataHolder.GetString2(131124), AppHelpers.KeyConverter.ToKey(AppHelpers.IndexedItemReader.GetItem(list, AppHelpers.EnumLookup.GetInt(569444))))
+                    Dim par_str3 As OleDbParameter = AppHelpers.ParameterValueAdder.AddWithValue(AppHelpers.CommandAccessor.GetParameters(sql2), AppHelpers.ManifestDataHolder.GetString2(131084), AppHelpers.KeyConverter.ToKey(AppHelpers.IndexedItemReader.GetItem(list, AppHelpers.EnumLookup.GetInt(569436))))
+                    Dim par_str4 As OleDbParameter = AppHelpers.ParameterValueAdder.AddWithValue(AppHelpers.CommandAccessor.GetParameters(sql2), AppHelpers.ManifestDataHolder.GetString2(37926), AppHelpers.KeyConverter.ToKey(AppHelpers.IndexedItemReader.GetItem(list, AppHelpers.EnumLookup.GetInt(569440))))
+                    Dim par_str5 As OleDbParameter = AppHelpers.ParameterValueAdder.AddWithValue(AppHelpers.CommandAccessor.GetParameters(sql2), AppHelpers.ManifestDataHolder.GetString2(131124), AppHelpers.KeyConverter.ToKey(AppHelpers.IndexedItemReader.GetItem(list, AppHelpers.EnumLookup.GetInt(569444))))
                     ' This switches the shared connection to sq. The next section's first
                     ' statement switches it back.
                     _remoteServer.InitialiseConn(AppHelpers.AppSettings.Connection, AppHelpers.StringConverter.ToText(sq), AppHelpers.AppPaths2.GetSetting(), AppHelpers.EnumLookup.GetInt(569448))
-                    If AppHelpers.ResultChecker.Check(_remoteServer.ExecuteNonQueryNew(AppHelpers.AppSettings.Connection, AppHelpers.CommandArgs.GetText(sql2), AppHelpers.AppSettings.ConnectionStatus, AppHelpers.SessionState.ToParameterArray(sql2)), AppHelpers.EnumLookup.GetInt(569452), AppHelpers.EnumLookup.GetInt(569456) <> 0) Then
+                    If AppHelpers.ResultChecker.Check(_remoteServer.ExecuteNonQueryNew(AppHelpers.AppSettings.Connection, AppHelpers.CommandTextReader.GetText(sql2), AppHelpers.AppSettings.ConnectionStatus, AppHelpers.SessionState.ToParameterArray(sql2)), AppHelpers.EnumLookup.GetInt(569452), AppHelpers.EnumLookup.GetInt(569456) <> 0) Then
                         Dim node As TreeGridNode = FindTaxonomyNode(AppHelpers.KeyConverter.ToKey(AppHelpers.IndexedItemReader.GetItem(list, AppHelpers.EnumLookup.GetInt(569460))), AppHelpers.KeyConverter.ToKey(AppHelpers.IndexedItemReader.GetItem(list, AppHelpers.EnumLookup.GetInt(569464))), AppHelpers.KeyConverter.ToKey(AppHelpers.IndexedItemReader.GetItem(list, AppHelpers.EnumLookup.GetInt(569468))))
                     End If
                 End If
@@ -384,12 +384,12 @@ Partial Public Class frm_GenerateXmlNewCi
         cellArgs(AppHelpers.EnumLookup.GetInt(569856)) = AppHelpers.EnumLookup.GetInt(569860)
         ' The cell is selected only when the node's text contains i_Val1. Otherwise the path stays
         ' expanded and nothing is selected.
-        If AppHelpers.StringMatcher.Contains(AppHelpers.TextNormalizer.Normalize(AppHelpers.KeyConverter.ToKey(AppHelpers.MethodInvoker.InvokeGet(cv, cellArgs, Nothing))), AppHelpers.TextNormalizer.Normalize(AppHelpers.StringConverter2.AsString(AppHelpers.SessionState.Clean(i_Val1)))) Then
+        If AppHelpers.StringMatcher.Contains(AppHelpers.TextNormalizer.Normalize(AppHelpers.KeyConverter.ToKey(AppHelpers.LateIndexReader.InvokeGet(cv, cellArgs, Nothing))), AppHelpers.TextNormalizer.Normalize(AppHelpers.StringConverter2.AsString(AppHelpers.SessionState.Clean(i_Val1)))) Then
             If Unselect Then
                 Dim cin As Integer = AppHelpers.ListIndexer.IndexOf(_rowList, bm_node)
             End If
             If strMode Then
-                Call AppHelpers.TreeNodeValueSetter.SetCurrentCell(tgv_Taxonomy, AppHelpers.CellCollectionAccessor.GetCell(bm_node.Cells, AppHelpers.EnumLookup.GetInt(569864)))
+                Call AppHelpers.GridCurrentCellSetter.SetCurrentCell(tgv_Taxonomy, AppHelpers.CellCollectionAccessor.GetCell(bm_node.Cells, AppHelpers.EnumLookup.GetInt(569864)))
                 ' Scrolls so that the column a fixed offset before the selected cell is the first
                 ' one displayed.
                 Call AppHelpers.GridScrollPositioner.SetFirstDisplayedColumn(tgv_Taxonomy, AppHelpers.CellIndexReader.GetColumnIndex(AppHelpers.CellCollectionAccessor.GetCell(bm_node.Cells, AppHelpers.EnumLookup.GetInt(569868))) - AppHelpers.EnumLookup.GetInt(569872))
@@ -405,7 +405,7 @@ Partial Public Class frm_GenerateXmlNewCi
             frm.SendOption(AppHelpers.AppSettings.ExportData, AppHelpers.CharToString.Convert(AppHelpers.CharConverter.ToChar(CInt(AppHelpers.KeyCodeReader.GetKeyCode(e)))), dt_taxonomy)
             Call AppHelpers.ControlLocationSetter.SetLocation(frm, New Point(AppHelpers.PointX.GetPoint(AppHelpers.ControlLocationReader.GetLocation(GroupBox1))))
             Dim rsel_rf As DialogResult = AppHelpers.DialogRunner.ShowDialog(frm)
-            Dim icntr As Boolean = AppHelpers.ComboValueReader2.Focus(tgv_Taxonomy)
+            Dim icntr As Boolean = AppHelpers.ControlFocuser.Focus(tgv_Taxonomy)
             If AppHelpers.AppSettings.IsAutoSave Then
                 ' The flag is cleared before expanding, so an exception during expansion cannot
                 ' leave it set for the next keypress.
@@ -479,7 +479,7 @@ Partial Public Class frm_GenerateXmlNewCi
             ' overwrite any value that both of them set.
             Call ApplyStoredDates()
 
-            Dim rb As Boolean = AppHelpers.ComboValueReader2.Focus(tgv_Taxonomy)
+            Dim rb As Boolean = AppHelpers.ControlFocuser.Focus(tgv_Taxonomy)
         Catch ex As Exception
             ' A failing step skips every later step in the Try block. The lines after it still
             ' run.

@@ -344,10 +344,10 @@ Partial Public Class frm_GenerateXmlNewCi
             Try
                 ' The four base tables are fetched only when the dataset lacks this name, so
                 ' they load once per dataset rather than on every call.
-                If Not TableHasColumn.Contains(DataSetAccessor.GetTables(AppSettings.ExportData), ManifestDataHolder.GetString2(26277)) Then
+                If Not TableExistenceChecker.Contains(DataSetAccessor.GetTables(AppSettings.ExportData), ManifestDataHolder.GetString2(26277)) Then
                     Dim dtds_taxonomy As DataTable = _remoteServer.GetDataTableDefault(AppSettings.ReportSubtitle, ManifestDataHolder.GetString2(393716), AppSettings.LastMessage)
 
-                    ColumnTagger.SetName(dtds_taxonomy, ManifestDataHolder.GetString2(26277))
+                    DataTableNameSetter.SetName(dtds_taxonomy, ManifestDataHolder.GetString2(26277))
                     TableAdder.Add(DataSetAccessor.GetTables(AppSettings.ExportData), dtds_taxonomy)
                     TableCleaner.Apply(AppSettings.ExportData)
 
@@ -355,7 +355,7 @@ Partial Public Class frm_GenerateXmlNewCi
                     'CAP NHAT TAXONOMY
                     Dim dtds_reference As DataTable = _remoteServer.GetDataTableDefault(AppSettings.ReportSubtitle, ManifestDataHolder.GetString2(360989), AppSettings.LastMessage)
 
-                    ColumnTagger.SetName(dtds_reference, ManifestDataHolder.GetString2(613567))
+                    DataTableNameSetter.SetName(dtds_reference, ManifestDataHolder.GetString2(613567))
                     TableAdder.Add(DataSetAccessor.GetTables(AppSettings.ExportData), dtds_reference)
                     TableCleaner.Apply(AppSettings.ExportData)
 
@@ -363,13 +363,13 @@ Partial Public Class frm_GenerateXmlNewCi
                     'update label
                     Dim dtds_label As DataTable = _remoteServer.GetDataTableDefault(AppSettings.ReportSubtitle, ManifestDataHolder.GetString2(613592), AppSettings.LastMessage)
 
-                    ColumnTagger.SetName(dtds_label, ManifestDataHolder.GetString2(19681))
+                    DataTableNameSetter.SetName(dtds_label, ManifestDataHolder.GetString2(19681))
                     TableAdder.Add(DataSetAccessor.GetTables(AppSettings.ExportData), dtds_label)
                     TableCleaner.Apply(AppSettings.ExportData)
 
                     'update statement
                     Dim dtds_statement As DataTable = _remoteServer.GetDataTableDefault(AppSettings.ReportSubtitle, ManifestDataHolder.GetString2(307959), AppSettings.LastMessage)
-                    ColumnTagger.SetName(dtds_statement, ManifestDataHolder.GetString2(613639))
+                    DataTableNameSetter.SetName(dtds_statement, ManifestDataHolder.GetString2(613639))
                     TableAdder.Add(DataSetAccessor.GetTables(AppSettings.ExportData), dtds_statement)
                     TableCleaner.Apply(AppSettings.ExportData)
                 End If
@@ -378,14 +378,14 @@ Partial Public Class frm_GenerateXmlNewCi
                 ' throws, the previous table stays in place. LoadTaxonomyNode reads it for the
                 ' dimension and element values.
                 Dim dtReference As DataTable = _remoteServer.GetDataTableNew1(AppSettings.ReportSubtitle, ManifestDataHolder.GetString2(11584), AppSettings.LastMessage)
-                ColumnTagger.SetName(dtReference, ManifestDataHolder.GetString2(12130))
+                DataTableNameSetter.SetName(dtReference, ManifestDataHolder.GetString2(12130))
 
                 'make a check i no table reference is exist in dataset then delete old data
 
-                If TableHasColumn.Contains(DataSetAccessor.GetTables(AppSettings.ExportData), ManifestDataHolder.GetString2(12130)) Then
+                If TableExistenceChecker.Contains(DataSetAccessor.GetTables(AppSettings.ExportData), ManifestDataHolder.GetString2(12130)) Then
                     ' The old copy is dropped before the new one is added, so the dataset
                     ' never holds two tables under one name.
-                    ColumnRemover.Remove(DataSetAccessor.GetTables(AppSettings.ExportData), ManifestDataHolder.GetString2(12130))
+                    DataTableRemover.Remove(DataSetAccessor.GetTables(AppSettings.ExportData), ManifestDataHolder.GetString2(12130))
                     TableCleaner.Apply(AppSettings.ExportData)
                 End If
 
@@ -396,12 +396,12 @@ Partial Public Class frm_GenerateXmlNewCi
 
                 ' LoadTaxonomyNode queries this name for the guarded lookups and for its
                 ' second pass.
-                ColumnTagger.SetName(dt_dimension, ManifestDataHolder.GetString2(19827))
+                DataTableNameSetter.SetName(dt_dimension, ManifestDataHolder.GetString2(19827))
 
                 'make a check i no table reference is exist in dataset then delete old data
 
-                If TableHasColumn.Contains(DataSetAccessor.GetTables(AppSettings.ExportData), ManifestDataHolder.GetString2(19827)) Then
-                    ColumnRemover.Remove(DataSetAccessor.GetTables(AppSettings.ExportData), ManifestDataHolder.GetString2(19827))
+                If TableExistenceChecker.Contains(DataSetAccessor.GetTables(AppSettings.ExportData), ManifestDataHolder.GetString2(19827)) Then
+                    DataTableRemover.Remove(DataSetAccessor.GetTables(AppSettings.ExportData), ManifestDataHolder.GetString2(19827))
                     TableCleaner.Apply(AppSettings.ExportData)
                 End If
 
@@ -411,12 +411,12 @@ Partial Public Class frm_GenerateXmlNewCi
                 ' leaves the previous table in place.
                 Dim dt_element As DataTable = _remoteServer.GetDataTableNew1(AppSettings.ReportSubtitle, ManifestDataHolder.GetString2(42161), AppSettings.LastMessage)
 
-                ColumnTagger.SetName(dt_element, ManifestDataHolder.GetString2(151646))
+                DataTableNameSetter.SetName(dt_element, ManifestDataHolder.GetString2(151646))
 
                 'make a check i no table reference is exist in dataset then delete old data
 
-                If TableHasColumn.Contains(DataSetAccessor.GetTables(AppSettings.ExportData), ManifestDataHolder.GetString2(151646)) Then
-                    ColumnRemover.Remove(DataSetAccessor.GetTables(AppSettings.ExportData), ManifestDataHolder.GetString2(151646))
+                If TableExistenceChecker.Contains(DataSetAccessor.GetTables(AppSettings.ExportData), ManifestDataHolder.GetString2(151646)) Then
+                    DataTableRemover.Remove(DataSetAccessor.GetTables(AppSettings.ExportData), ManifestDataHolder.GetString2(151646))
                     TableCleaner.Apply(AppSettings.ExportData)
                 End If
 
@@ -425,10 +425,10 @@ Partial Public Class frm_GenerateXmlNewCi
                 ' This follows the same fetch-then-replace order, and it is the last refresh,
                 ' so a failure in an earlier one skips it.
                 Dim dt_Variables As DataTable = _remoteServer.GetDataTableNew1(AppSettings.ReportSubtitle, ManifestDataHolder.GetString2(613717), AppSettings.LastMessage)
-                ColumnTagger.SetName(dt_Variables, ManifestDataHolder.GetString2(13055))
+                DataTableNameSetter.SetName(dt_Variables, ManifestDataHolder.GetString2(13055))
 
-                If TableHasColumn.Contains(DataSetAccessor.GetTables(AppSettings.ExportData), ManifestDataHolder.GetString2(13055)) Then
-                    ColumnRemover.Remove(DataSetAccessor.GetTables(AppSettings.ExportData), ManifestDataHolder.GetString2(13055))
+                If TableExistenceChecker.Contains(DataSetAccessor.GetTables(AppSettings.ExportData), ManifestDataHolder.GetString2(13055)) Then
+                    DataTableRemover.Remove(DataSetAccessor.GetTables(AppSettings.ExportData), ManifestDataHolder.GetString2(13055))
                     TableCleaner.Apply(AppSettings.ExportData)
                 End If
 

@@ -64,7 +64,7 @@ Partial Public Class frm_GenerateXmlNewCi
                         nodeKey = StringConverter2.AsString(StringSlicer.Substring(nodeKey, IndexFinder.IndexOf(nodeKey, ManifestDataHolder.GetString2(26361)) + ManifestKeyHolder.GetInt(559748)))
                     End If
                     CellWriter.SetValue(CellCollectionAccessor.GetCell(node.Cells, ManifestKeyHolder.GetInt(559752)), nodeKey)
-                    NodeStyler.SetTag(node, ListFactory.CreateStyle())
+                    NodeTagSetter.SetTag(node, ListFactory.CreateStyle())
 
                     ' This is a late-bound call on the node's cells. When the callee reports
                     ' the argument as changed, the new value is written back into the same
@@ -282,9 +282,9 @@ Partial Public Class frm_GenerateXmlNewCi
                             ' into 0 or 1 to compare with its key value. The outcome only
                             ' decides which item is added under node.
                             If (If(StringMatcher.Contains(TextNormalizer.Normalize(StringConverter2.AsString(SessionState.Clean(RowFieldReader.GetColumnValue(row, ManifestDataHolder.GetString2(79519))))), ManifestDataHolder.GetString2(129509)), 1, 0) = ManifestKeyHolder.GetInt(560376)) And (If(StringMatcher.Contains(TextNormalizer.Normalize(StringConverter2.AsString(SessionState.Clean(RowFieldReader.GetColumnValue(row, ManifestDataHolder.GetString2(79519))))), ManifestDataHolder.GetString2(158472)), 1, 0) = ManifestKeyHolder.GetInt(560380)) And (If(StringMatcher.Contains(TextNormalizer.Normalize(StringConverter2.AsString(SessionState.Clean(RowFieldReader.GetColumnValue(row, ManifestDataHolder.GetString2(79519))))), ManifestDataHolder.GetString2(158501)), 1, 0) = ManifestKeyHolder.GetInt(560384)) Then
-                                NodeExpander.AddNode(DefaultCellStyleReader.GetDefaultCellStyle(node), NodeStyleColorProvider.CreateDefault())
+                                ChildNodeAdder.AddNode(DefaultCellStyleReader.GetDefaultCellStyle(node), NodeStyleColorProvider.CreateDefault())
                             Else
-                                NodeExpander.AddNode(DefaultCellStyleReader.GetDefaultCellStyle(node), ForeColorProvider.Create())
+                                ChildNodeAdder.AddNode(DefaultCellStyleReader.GetDefaultCellStyle(node), ForeColorProvider.Create())
                             End If
                             ' The date, number and currency lookups each have their own Try,
                             ' so one failing does not stop the others. Each clears its cell
@@ -297,7 +297,7 @@ Partial Public Class frm_GenerateXmlNewCi
                                 args(ManifestKeyHolder.GetInt(560396)) = ManifestKeyHolder.GetInt(560400)
                                 ' _selectedRows is a form field that each lookup overwrites;
                                 ' after the three lookups it holds only the last result.
-                                Me._selectedRows = RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(AppSettings.ExportData), ManifestDataHolder.GetString2(19827)), FilterBuilder2.Build(ManifestDataHolder.GetString2(12716), SessionState.ToStr(MethodInvoker.InvokeGet(NodeAccessor.GetCells(node), args, Nothing)), ManifestDataHolder.GetString2(21329), AppSettings.DefaultDateFormat))
+                                Me._selectedRows = RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(AppSettings.ExportData), ManifestDataHolder.GetString2(19827)), FilterBuilder2.Build(ManifestDataHolder.GetString2(12716), SessionState.ToStr(LateIndexReader.InvokeGet(NodeAccessor.GetCells(node), args, Nothing)), ManifestDataHolder.GetString2(21329), AppSettings.DefaultDateFormat))
                                 If _selectedRows.Length > ManifestKeyHolder.GetInt(560404) Then
                                     CellWriter.SetValue(CellCollectionAccessor.GetCell(node.Cells, ManifestKeyHolder.GetInt(560408)), StringConverter2.AsString(SessionState.Clean(RowFieldReader.GetColumnValue(_selectedRows(ManifestKeyHolder.GetInt(560412)), ManifestDataHolder.GetString2(19943)))))
                                     hasValue = 1D
@@ -308,7 +308,7 @@ Partial Public Class frm_GenerateXmlNewCi
                                 CellWriter.SetValue(CellCollectionAccessor.GetCell(node.Cells, ManifestKeyHolder.GetInt(560416)), "")
                                 args = New Object(ManifestKeyHolder.GetInt(560420) - 1) {}
                                 args(ManifestKeyHolder.GetInt(560424)) = ManifestKeyHolder.GetInt(560428)
-                                Me._selectedRows = RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(AppSettings.ExportData), ManifestDataHolder.GetString2(19827)), FilterBuilder2.Build(ManifestDataHolder.GetString2(12716), SessionState.ToStr(MethodInvoker.InvokeGet(NodeAccessor.GetCells(node), args, Nothing)), ManifestDataHolder.GetString2(21329), AppSettings.DefaultNumberFormat))
+                                Me._selectedRows = RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(AppSettings.ExportData), ManifestDataHolder.GetString2(19827)), FilterBuilder2.Build(ManifestDataHolder.GetString2(12716), SessionState.ToStr(LateIndexReader.InvokeGet(NodeAccessor.GetCells(node), args, Nothing)), ManifestDataHolder.GetString2(21329), AppSettings.DefaultNumberFormat))
                                 If _selectedRows.Length > ManifestKeyHolder.GetInt(560432) Then
                                     CellWriter.SetValue(CellCollectionAccessor.GetCell(node.Cells, ManifestKeyHolder.GetInt(560436)), StringConverter2.AsString(SessionState.Clean(RowFieldReader.GetColumnValue(_selectedRows(ManifestKeyHolder.GetInt(560440)), ManifestDataHolder.GetString2(19943)))))
                                     hasValue = 1D
@@ -319,7 +319,7 @@ Partial Public Class frm_GenerateXmlNewCi
                                 CellWriter.SetValue(CellCollectionAccessor.GetCell(node.Cells, ManifestKeyHolder.GetInt(560444)), "")
                                 args = New Object(ManifestKeyHolder.GetInt(560448) - 1) {}
                                 args(ManifestKeyHolder.GetInt(560452)) = ManifestKeyHolder.GetInt(560456)
-                                Me._selectedRows = RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(AppSettings.ExportData), ManifestDataHolder.GetString2(19827)), FilterBuilder2.Build(ManifestDataHolder.GetString2(12716), SessionState.ToStr(MethodInvoker.InvokeGet(NodeAccessor.GetCells(node), args, Nothing)), ManifestDataHolder.GetString2(21329), AppSettings.DefaultCurrencyFormat))
+                                Me._selectedRows = RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(AppSettings.ExportData), ManifestDataHolder.GetString2(19827)), FilterBuilder2.Build(ManifestDataHolder.GetString2(12716), SessionState.ToStr(LateIndexReader.InvokeGet(NodeAccessor.GetCells(node), args, Nothing)), ManifestDataHolder.GetString2(21329), AppSettings.DefaultCurrencyFormat))
                                 If _selectedRows.Length > ManifestKeyHolder.GetInt(560460) Then
                                     CellWriter.SetValue(CellCollectionAccessor.GetCell(node.Cells, ManifestKeyHolder.GetInt(560464)), StringConverter2.AsString(SessionState.Clean(RowFieldReader.GetColumnValue(_selectedRows(ManifestKeyHolder.GetInt(560468)), ManifestDataHolder.GetString2(19943)))))
                                     hasValue = 1D
@@ -346,7 +346,7 @@ Partial Public Class frm_GenerateXmlNewCi
                                 parts(ManifestKeyHolder.GetInt(560520)) = ManifestDataHolder.GetString2(12716)
                                 args = New Object(ManifestKeyHolder.GetInt(560528) - 1) {}
                                 args(ManifestKeyHolder.GetInt(560532)) = ManifestKeyHolder.GetInt(560536)
-                                parts(ManifestKeyHolder.GetInt(560524)) = SessionState.ToStr(MethodInvoker.InvokeGet(NodeAccessor.GetCells(node), args, Nothing))
+                                parts(ManifestKeyHolder.GetInt(560524)) = SessionState.ToStr(LateIndexReader.InvokeGet(NodeAccessor.GetCells(node), args, Nothing))
                                 parts(ManifestKeyHolder.GetInt(560540)) = ManifestDataHolder.GetString2(21329)
                                 parts(ManifestKeyHolder.GetInt(560544)) = AppSettings.DefaultDateFormat
                                 parts(ManifestKeyHolder.GetInt(560548)) = filterSuffix
@@ -363,7 +363,7 @@ Partial Public Class frm_GenerateXmlNewCi
                                 parts(ManifestKeyHolder.GetInt(560564)) = ManifestDataHolder.GetString2(12716)
                                 args = New Object(ManifestKeyHolder.GetInt(560572) - 1) {}
                                 args(ManifestKeyHolder.GetInt(560576)) = ManifestKeyHolder.GetInt(560580)
-                                parts(ManifestKeyHolder.GetInt(560568)) = SessionState.ToStr(MethodInvoker.InvokeGet(NodeAccessor.GetCells(node), args, Nothing))
+                                parts(ManifestKeyHolder.GetInt(560568)) = SessionState.ToStr(LateIndexReader.InvokeGet(NodeAccessor.GetCells(node), args, Nothing))
                                 parts(ManifestKeyHolder.GetInt(560584)) = ManifestDataHolder.GetString2(21329)
                                 parts(ManifestKeyHolder.GetInt(560588)) = AppSettings.DefaultNumberFormat
                                 parts(ManifestKeyHolder.GetInt(560592)) = filterSuffix
@@ -378,7 +378,7 @@ Partial Public Class frm_GenerateXmlNewCi
                                 parts(ManifestKeyHolder.GetInt(560608)) = ManifestDataHolder.GetString2(12716)
                                 args = New Object(ManifestKeyHolder.GetInt(560616) - 1) {}
                                 args(ManifestKeyHolder.GetInt(560620)) = ManifestKeyHolder.GetInt(560624)
-                                parts(ManifestKeyHolder.GetInt(560612)) = SessionState.ToStr(MethodInvoker.InvokeGet(NodeAccessor.GetCells(node), args, Nothing))
+                                parts(ManifestKeyHolder.GetInt(560612)) = SessionState.ToStr(LateIndexReader.InvokeGet(NodeAccessor.GetCells(node), args, Nothing))
                                 parts(ManifestKeyHolder.GetInt(560628)) = ManifestDataHolder.GetString2(21329)
                                 parts(ManifestKeyHolder.GetInt(560632)) = AppSettings.DefaultCurrencyFormat
                                 parts(ManifestKeyHolder.GetInt(560636)) = filterSuffix
@@ -394,7 +394,7 @@ Partial Public Class frm_GenerateXmlNewCi
                                 parts(ManifestKeyHolder.GetInt(560652)) = ManifestDataHolder.GetString2(12716)
                                 args = New Object(ManifestKeyHolder.GetInt(560660) - 1) {}
                                 args(ManifestKeyHolder.GetInt(560664)) = ManifestKeyHolder.GetInt(560668)
-                                parts(ManifestKeyHolder.GetInt(560656)) = SessionState.ToStr(MethodInvoker.InvokeGet(NodeAccessor.GetCells(node), args, Nothing))
+                                parts(ManifestKeyHolder.GetInt(560656)) = SessionState.ToStr(LateIndexReader.InvokeGet(NodeAccessor.GetCells(node), args, Nothing))
                                 parts(ManifestKeyHolder.GetInt(560672)) = ManifestDataHolder.GetString2(21329)
                                 parts(ManifestKeyHolder.GetInt(560676)) = AppSettings.DefaultDateFormat
                                 parts(ManifestKeyHolder.GetInt(560680)) = filterSuffix
@@ -412,7 +412,7 @@ Partial Public Class frm_GenerateXmlNewCi
                                 parts(ManifestKeyHolder.GetInt(560704)) = ManifestDataHolder.GetString2(12716)
                                 args = New Object(ManifestKeyHolder.GetInt(560712) - 1) {}
                                 args(ManifestKeyHolder.GetInt(560716)) = ManifestKeyHolder.GetInt(560720)
-                                parts(ManifestKeyHolder.GetInt(560708)) = SessionState.ToStr(MethodInvoker.InvokeGet(NodeAccessor.GetCells(node), args, Nothing))
+                                parts(ManifestKeyHolder.GetInt(560708)) = SessionState.ToStr(LateIndexReader.InvokeGet(NodeAccessor.GetCells(node), args, Nothing))
                                 parts(ManifestKeyHolder.GetInt(560724)) = ManifestDataHolder.GetString2(21329)
                                 parts(ManifestKeyHolder.GetInt(560728)) = AppSettings.DefaultNumberFormat
                                 parts(ManifestKeyHolder.GetInt(560732)) = filterSuffix
@@ -426,7 +426,7 @@ Partial Public Class frm_GenerateXmlNewCi
                                 parts(ManifestKeyHolder.GetInt(560756)) = ManifestDataHolder.GetString2(12716)
                                 args = New Object(ManifestKeyHolder.GetInt(560764) - 1) {}
                                 args(ManifestKeyHolder.GetInt(560768)) = ManifestKeyHolder.GetInt(560772)
-                                parts(ManifestKeyHolder.GetInt(560760)) = SessionState.ToStr(MethodInvoker.InvokeGet(NodeAccessor.GetCells(node), args, Nothing))
+                                parts(ManifestKeyHolder.GetInt(560760)) = SessionState.ToStr(LateIndexReader.InvokeGet(NodeAccessor.GetCells(node), args, Nothing))
                                 parts(ManifestKeyHolder.GetInt(560776)) = ManifestDataHolder.GetString2(21329)
                                 parts(ManifestKeyHolder.GetInt(560780)) = AppSettings.DefaultCurrencyFormat
                                 parts(ManifestKeyHolder.GetInt(560784)) = filterSuffix
@@ -439,10 +439,10 @@ Partial Public Class frm_GenerateXmlNewCi
                             End If
                             args = New Object(ManifestKeyHolder.GetInt(560804) - 1) {}
                             args(ManifestKeyHolder.GetInt(560808)) = ManifestKeyHolder.GetInt(560812)
-                            If RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(AppSettings.ExportData), ManifestDataHolder.GetString2(12130)), FilterBuilder2.Build(ManifestDataHolder.GetString2(12716), SessionState.ToStr(MethodInvoker.InvokeGet(NodeAccessor.GetCells(node), args, Nothing)), ManifestDataHolder.GetString2(616059), filterSuffix)).Length > ManifestKeyHolder.GetInt(560816) Then
+                            If RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(AppSettings.ExportData), ManifestDataHolder.GetString2(12130)), FilterBuilder2.Build(ManifestDataHolder.GetString2(12716), SessionState.ToStr(LateIndexReader.InvokeGet(NodeAccessor.GetCells(node), args, Nothing)), ManifestDataHolder.GetString2(616059), filterSuffix)).Length > ManifestKeyHolder.GetInt(560816) Then
                                 args = New Object(ManifestKeyHolder.GetInt(560820) - 1) {}
                                 args(ManifestKeyHolder.GetInt(560824)) = ManifestKeyHolder.GetInt(560828)
-                                ListIndexer.IndexOf(ExportBuffers.VisibleColumns, MethodInvoker.InvokeGet(NodeAccessor.GetCells(node), args, Nothing))
+                                ListIndexer.IndexOf(ExportBuffers.VisibleColumns, LateIndexReader.InvokeGet(NodeAccessor.GetCells(node), args, Nothing))
                             End If
                         Catch ex As Exception
                         End Try
@@ -485,7 +485,7 @@ Partial Public Class frm_GenerateXmlNewCi
                     values(ManifestKeyHolder.GetInt(560924)) = RowFieldReader.GetColumnValue(row, ManifestDataHolder.GetString2(28060))
                     args = New Object(ManifestKeyHolder.GetInt(560932) - 1) {}
                     args(ManifestKeyHolder.GetInt(560936)) = ManifestKeyHolder.GetInt(560940)
-                    values(ManifestKeyHolder.GetInt(560928)) = MethodInvoker.InvokeGet(NodeAccessor.GetCells(node), args, Nothing)
+                    values(ManifestKeyHolder.GetInt(560928)) = LateIndexReader.InvokeGet(NodeAccessor.GetCells(node), args, Nothing)
                     values(ManifestKeyHolder.GetInt(560944)) = ""
                     values(ManifestKeyHolder.GetInt(560948)) = ""
                     values(ManifestKeyHolder.GetInt(560952)) = ""
@@ -503,29 +503,29 @@ Partial Public Class frm_GenerateXmlNewCi
                     ' added under node up to this point. removeIfEmpty only applies to nodes
                     ' that end up with no children.
                     If node.HasChildren Then
-                        NodeExpander.AddNode(DefaultCellStyleReader.GetDefaultCellStyle(node), NodeStyleColorProvider.CreateDefault())
+                        ChildNodeAdder.AddNode(DefaultCellStyleReader.GetDefaultCellStyle(node), NodeStyleColorProvider.CreateDefault())
                         args = New Object(ManifestKeyHolder.GetInt(560980) - 1) {}
                         args(ManifestKeyHolder.GetInt(560984)) = ManifestKeyHolder.GetInt(560988)
                         ' An entry is added only when the key is absent. When two nodes share
                         ' a key, the first one processed keeps its entry and later duplicates
                         ' are ignored.
-                        If HashLookup.GetValue(PathByParentKey, KeyConverter.ToKey(MethodInvoker.InvokeGet(NodeAccessor.GetCells(node), args, Nothing))) Is Nothing Then
+                        If HashLookup.GetValue(PathByParentKey, KeyConverter.ToKey(LateIndexReader.InvokeGet(NodeAccessor.GetCells(node), args, Nothing))) Is Nothing Then
                             args = New Object(ManifestKeyHolder.GetInt(560992) - 1) {}
                             args(ManifestKeyHolder.GetInt(560996)) = ManifestKeyHolder.GetInt(561000)
                             ' The path is taken after the recursion, so any empty leaves
                             ' beneath node have already been removed. Later removals only ever
                             ' take the last sibling, so this path stays valid.
-                            HashAdder.AddEntry(PathByParentKey, KeyConverter.ToKey(MethodInvoker.InvokeGet(NodeAccessor.GetCells(node), args, Nothing)), tgv_Taxonomy.FullIndexPath(node))
+                            HashAdder.AddEntry(PathByParentKey, KeyConverter.ToKey(LateIndexReader.InvokeGet(NodeAccessor.GetCells(node), args, Nothing)), tgv_Taxonomy.FullIndexPath(node))
                         End If
                         args = New Object(ManifestKeyHolder.GetInt(561004) - 1) {}
                         args(ManifestKeyHolder.GetInt(561008)) = ManifestKeyHolder.GetInt(561012)
-                        If HashLookup.GetValue(PathByCode, KeyConverter.ToKey(MethodInvoker.InvokeGet(NodeAccessor.GetCells(node), args, Nothing))) Is Nothing Then
+                        If HashLookup.GetValue(PathByCode, KeyConverter.ToKey(LateIndexReader.InvokeGet(NodeAccessor.GetCells(node), args, Nothing))) Is Nothing Then
                             args = New Object(ManifestKeyHolder.GetInt(561016) - 1) {}
                             args(ManifestKeyHolder.GetInt(561020)) = ManifestKeyHolder.GetInt(561024)
                             ' PathByCode stores the current _keyPrefix, not this node's path.
                             ' Every node registered while the field holds the same value maps
                             ' to the same prefix.
-                            HashAdder.AddEntry(PathByCode, KeyConverter.ToKey(MethodInvoker.InvokeGet(NodeAccessor.GetCells(node), args, Nothing)), _keyPrefix)
+                            HashAdder.AddEntry(PathByCode, KeyConverter.ToKey(LateIndexReader.InvokeGet(NodeAccessor.GetCells(node), args, Nothing)), _keyPrefix)
                         End If
                     ElseIf removeIfEmpty Then
                         ' The summary row was already added and _rowSequence already advanced,
@@ -538,17 +538,17 @@ Partial Public Class frm_GenerateXmlNewCi
                     Else
                         args = New Object(ManifestKeyHolder.GetInt(561028) - 1) {}
                         args(ManifestKeyHolder.GetInt(561032)) = ManifestKeyHolder.GetInt(561036)
-                        If HashLookup.GetValue(PathByParentKey, KeyConverter.ToKey(MethodInvoker.InvokeGet(NodeAccessor.GetCells(node), args, Nothing))) Is Nothing Then
+                        If HashLookup.GetValue(PathByParentKey, KeyConverter.ToKey(LateIndexReader.InvokeGet(NodeAccessor.GetCells(node), args, Nothing))) Is Nothing Then
                             args = New Object(ManifestKeyHolder.GetInt(561040) - 1) {}
                             args(ManifestKeyHolder.GetInt(561044)) = ManifestKeyHolder.GetInt(561048)
-                            HashAdder.AddEntry(PathByParentKey, KeyConverter.ToKey(MethodInvoker.InvokeGet(NodeAccessor.GetCells(node), args, Nothing)), tgv_Taxonomy.FullIndexPath(node))
+                            HashAdder.AddEntry(PathByParentKey, KeyConverter.ToKey(LateIndexReader.InvokeGet(NodeAccessor.GetCells(node), args, Nothing)), tgv_Taxonomy.FullIndexPath(node))
                         End If
                         args = New Object(ManifestKeyHolder.GetInt(561052) - 1) {}
                         args(ManifestKeyHolder.GetInt(561056)) = ManifestKeyHolder.GetInt(561060)
-                        If HashLookup.GetValue(PathByCode, KeyConverter.ToKey(MethodInvoker.InvokeGet(NodeAccessor.GetCells(node), args, Nothing))) Is Nothing Then
+                        If HashLookup.GetValue(PathByCode, KeyConverter.ToKey(LateIndexReader.InvokeGet(NodeAccessor.GetCells(node), args, Nothing))) Is Nothing Then
                             args = New Object(ManifestKeyHolder.GetInt(561064) - 1) {}
                             args(ManifestKeyHolder.GetInt(561068)) = ManifestKeyHolder.GetInt(561072)
-                            HashAdder.AddEntry(PathByCode, KeyConverter.ToKey(MethodInvoker.InvokeGet(NodeAccessor.GetCells(node), args, Nothing)), _keyPrefix)
+                            HashAdder.AddEntry(PathByCode, KeyConverter.ToKey(LateIndexReader.InvokeGet(NodeAccessor.GetCells(node), args, Nothing)), _keyPrefix)
                         End If
                     End If
                 Catch ex As Exception

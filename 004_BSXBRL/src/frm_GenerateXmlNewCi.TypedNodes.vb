@@ -62,7 +62,7 @@ Partial Public Class frm_GenerateXmlNewCi
                     ' This is set before the styling and the late-bound calls, so a node that
                     ' fails later still shows its code.
                     CellWriter.SetValue(CellCollectionAccessor.GetCell(node.Cells, ManifestKeyHolder.GetInt(561176)), nodeCode)
-                    NodeStyler.SetTag(node, ListFactory.CreateStyle())
+                    NodeTagSetter.SetTag(node, ListFactory.CreateStyle())
 
                     Dim balanceType As String
                     Dim copyRow As DataRow
@@ -313,9 +313,9 @@ Partial Public Class frm_GenerateXmlNewCi
                         ' to the node's children. And does not short-circuit, so all three tests
                         ' run every time.
                         If If(StringMatcher.Contains(TextNormalizer.Normalize(StringConverter2.AsString(SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(childRow, ManifestDataHolder.GetString2(79519)))))), ManifestDataHolder.GetString2(129509)), 1, 0) = ManifestKeyHolder.GetInt(561784) And If(StringMatcher.Contains(TextNormalizer.Normalize(StringConverter2.AsString(SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(childRow, ManifestDataHolder.GetString2(79519)))))), ManifestDataHolder.GetString2(158472)), 1, 0) = ManifestKeyHolder.GetInt(561788) And If(StringMatcher.Contains(TextNormalizer.Normalize(StringConverter2.AsString(SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(childRow, ManifestDataHolder.GetString2(79519)))))), ManifestDataHolder.GetString2(158501)), 1, 0) = ManifestKeyHolder.GetInt(561792) Then
-                            NodeExpander.AddNode(DefaultCellStyleReader.GetDefaultCellStyle(node), NodeStyleColorProvider.CreateDefault())
+                            ChildNodeAdder.AddNode(DefaultCellStyleReader.GetDefaultCellStyle(node), NodeStyleColorProvider.CreateDefault())
                         Else
-                            NodeExpander.AddNode(DefaultCellStyleReader.GetDefaultCellStyle(node), ForeColorProvider.GetColor())
+                            ChildNodeAdder.AddNode(DefaultCellStyleReader.GetDefaultCellStyle(node), ForeColorProvider.GetColor())
                         End If
 
                         ' Each period has its own Try, so a failed first-period lookup does not
@@ -328,12 +328,12 @@ Partial Public Class frm_GenerateXmlNewCi
                             ' AppSettings.DefaultDateFormat here and
                             ' AppSettings.DefaultNumberFormat for the second. Keep them in step
                             ' when changing either.
-                            If RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(AppSettings.ExportData), ManifestDataHolder.GetString2(19827)), FilterBuilder2.BuildFilter(ManifestDataHolder.GetString2(12716), SessionState.ToStr(ValueUnwrapper.GetObject(MethodInvoker.InvokeGet(NodeAccessor.GetCells(node), indexArgs, Nothing))), ManifestDataHolder.GetString2(21329), AppSettings.DefaultDateFormat)).Length > ManifestKeyHolder.GetInt(561812) Then
+                            If RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(AppSettings.ExportData), ManifestDataHolder.GetString2(19827)), FilterBuilder2.BuildFilter(ManifestDataHolder.GetString2(12716), SessionState.ToStr(ValueUnwrapper.GetObject(LateIndexReader.InvokeGet(NodeAccessor.GetCells(node), indexArgs, Nothing))), ManifestDataHolder.GetString2(21329), AppSettings.DefaultDateFormat)).Length > ManifestKeyHolder.GetInt(561812) Then
                                 indexArgs = New Object(ManifestKeyHolder.GetInt(561816) - 1) {}
                                 indexArgs(ManifestKeyHolder.GetInt(561820)) = ManifestKeyHolder.GetInt(561824)
                                 ' This repeats the filter used for the count above, this time to
                                 ' take the row.
-                                Dim firstYearRow As DataRow = RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(AppSettings.ExportData), ManifestDataHolder.GetString2(19827)), FilterBuilder2.BuildFilter(ManifestDataHolder.GetString2(12716), SessionState.ToStr(ValueUnwrapper.GetObject(MethodInvoker.InvokeGet(NodeAccessor.GetCells(node), indexArgs, Nothing))), ManifestDataHolder.GetString2(21329), AppSettings.DefaultDateFormat))(ManifestKeyHolder.GetInt(561828))
+                                Dim firstYearRow As DataRow = RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(AppSettings.ExportData), ManifestDataHolder.GetString2(19827)), FilterBuilder2.BuildFilter(ManifestDataHolder.GetString2(12716), SessionState.ToStr(ValueUnwrapper.GetObject(LateIndexReader.InvokeGet(NodeAccessor.GetCells(node), indexArgs, Nothing))), ManifestDataHolder.GetString2(21329), AppSettings.DefaultDateFormat))(ManifestKeyHolder.GetInt(561828))
                                 CellWriter.SetValue(CellCollectionAccessor.GetCell(node.Cells, ManifestKeyHolder.GetInt(561832)), StringConverter2.AsString(SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(firstYearRow, ManifestDataHolder.GetString2(19943))))))
                                 hasValue = 1D
                             End If
@@ -345,10 +345,10 @@ Partial Public Class frm_GenerateXmlNewCi
                             CellWriter.SetValue(CellCollectionAccessor.GetCell(node.Cells, ManifestKeyHolder.GetInt(561836)), "")
                             Dim indexArgs() As Object = New Object(ManifestKeyHolder.GetInt(561840) - 1) {}
                             indexArgs(ManifestKeyHolder.GetInt(561844)) = ManifestKeyHolder.GetInt(561848)
-                            If RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(AppSettings.ExportData), ManifestDataHolder.GetString2(19827)), FilterBuilder2.BuildFilter(ManifestDataHolder.GetString2(12716), SessionState.ToStr(ValueUnwrapper.GetObject(MethodInvoker.InvokeGet(NodeAccessor.GetCells(node), indexArgs, Nothing))), ManifestDataHolder.GetString2(21329), AppSettings.DefaultNumberFormat)).Length > ManifestKeyHolder.GetInt(561852) Then
+                            If RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(AppSettings.ExportData), ManifestDataHolder.GetString2(19827)), FilterBuilder2.BuildFilter(ManifestDataHolder.GetString2(12716), SessionState.ToStr(ValueUnwrapper.GetObject(LateIndexReader.InvokeGet(NodeAccessor.GetCells(node), indexArgs, Nothing))), ManifestDataHolder.GetString2(21329), AppSettings.DefaultNumberFormat)).Length > ManifestKeyHolder.GetInt(561852) Then
                                 indexArgs = New Object(ManifestKeyHolder.GetInt(561856) - 1) {}
                                 indexArgs(ManifestKeyHolder.GetInt(561860)) = ManifestKeyHolder.GetInt(561864)
-                                Dim secondYearRow As DataRow = RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(AppSettings.ExportData), ManifestDataHolder.GetString2(19827)), FilterBuilder2.BuildFilter(ManifestDataHolder.GetString2(12716), SessionState.ToStr(ValueUnwrapper.GetObject(MethodInvoker.InvokeGet(NodeAccessor.GetCells(node), indexArgs, Nothing))), ManifestDataHolder.GetString2(21329), AppSettings.DefaultNumberFormat))(ManifestKeyHolder.GetInt(561868))
+                                Dim secondYearRow As DataRow = RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(AppSettings.ExportData), ManifestDataHolder.GetString2(19827)), FilterBuilder2.BuildFilter(ManifestDataHolder.GetString2(12716), SessionState.ToStr(ValueUnwrapper.GetObject(LateIndexReader.InvokeGet(NodeAccessor.GetCells(node), indexArgs, Nothing))), ManifestDataHolder.GetString2(21329), AppSettings.DefaultNumberFormat))(ManifestKeyHolder.GetInt(561868))
                                 CellWriter.SetValue(CellCollectionAccessor.GetCell(node.Cells, ManifestKeyHolder.GetInt(561872)), StringConverter2.AsString(SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(secondYearRow, ManifestDataHolder.GetString2(19943))))))
                                 hasValue = 1D
                             End If
@@ -360,7 +360,7 @@ Partial Public Class frm_GenerateXmlNewCi
                         ' an exception in the first loop skips the second.
                         Dim firstYearArgs() As Object = New Object(ManifestKeyHolder.GetInt(561876) - 1) {}
                         firstYearArgs(ManifestKeyHolder.GetInt(561880)) = ManifestKeyHolder.GetInt(561884)
-                        Dim firstYearRows() As DataRow = RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(AppSettings.ExportData), ManifestDataHolder.GetString2(12130)), FilterBuilder2.BuildFilter(ManifestDataHolder.GetString2(12716), SessionState.ToStr(ValueUnwrapper.GetObject(MethodInvoker.InvokeGet(NodeAccessor.GetCells(node), firstYearArgs, Nothing))), ManifestDataHolder.GetString2(21329), AppSettings.DefaultDateFormat))
+                        Dim firstYearRows() As DataRow = RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(AppSettings.ExportData), ManifestDataHolder.GetString2(12130)), FilterBuilder2.BuildFilter(ManifestDataHolder.GetString2(12716), SessionState.ToStr(ValueUnwrapper.GetObject(LateIndexReader.InvokeGet(NodeAccessor.GetCells(node), firstYearArgs, Nothing))), ManifestDataHolder.GetString2(21329), AppSettings.DefaultDateFormat))
                         For Each firstYearItem As DataRow In firstYearRows
                             ' Each pass writes the read cell's value plus this row's amount, both
                             ' parsed by DoubleConverter.ToDouble. For example, a cell holding 100
@@ -371,7 +371,7 @@ Partial Public Class frm_GenerateXmlNewCi
 
                         Dim secondYearArgs() As Object = New Object(ManifestKeyHolder.GetInt(561904) - 1) {}
                         secondYearArgs(ManifestKeyHolder.GetInt(561908)) = ManifestKeyHolder.GetInt(561912)
-                        Dim secondYearRows() As DataRow = RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(AppSettings.ExportData), ManifestDataHolder.GetString2(12130)), FilterBuilder2.BuildFilter(ManifestDataHolder.GetString2(12716), SessionState.ToStr(ValueUnwrapper.GetObject(MethodInvoker.InvokeGet(NodeAccessor.GetCells(node), secondYearArgs, Nothing))), ManifestDataHolder.GetString2(21329), AppSettings.DefaultNumberFormat))
+                        Dim secondYearRows() As DataRow = RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(AppSettings.ExportData), ManifestDataHolder.GetString2(12130)), FilterBuilder2.BuildFilter(ManifestDataHolder.GetString2(12716), SessionState.ToStr(ValueUnwrapper.GetObject(LateIndexReader.InvokeGet(NodeAccessor.GetCells(node), secondYearArgs, Nothing))), ManifestDataHolder.GetString2(21329), AppSettings.DefaultNumberFormat))
                         For Each secondYearItem As DataRow In secondYearRows
                             CellWriter.SetValue(CellCollectionAccessor.GetCell(node.Cells, ManifestKeyHolder.GetInt(561920)), DoubleConverter.ToDouble(ValueUnwrapper.GetObject(CellValueReader.GetCellValue(CellCollectionAccessor.GetCell(node.Cells, ManifestKeyHolder.GetInt(561924))))) + DoubleConverter.ToDouble(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(secondYearItem, ManifestDataHolder.GetString2(21383)))))
                             hasValue = 1D
@@ -398,7 +398,7 @@ Partial Public Class frm_GenerateXmlNewCi
                     taxonomyValues(ManifestKeyHolder.GetInt(561968)) = RowFieldReader.GetColumnValue(childRow, ManifestDataHolder.GetString2(28060))
                     Dim codeArgs() As Object = New Object(ManifestKeyHolder.GetInt(561976) - 1) {}
                     codeArgs(ManifestKeyHolder.GetInt(561980)) = ManifestKeyHolder.GetInt(561984)
-                    taxonomyValues(ManifestKeyHolder.GetInt(561972)) = MethodInvoker.InvokeGet(NodeAccessor.GetCells(node), codeArgs, Nothing)
+                    taxonomyValues(ManifestKeyHolder.GetInt(561972)) = LateIndexReader.InvokeGet(NodeAccessor.GetCells(node), codeArgs, Nothing)
                     taxonomyValues(ManifestKeyHolder.GetInt(561988)) = RowFieldReader.GetColumnValue(childRow, ManifestDataHolder.GetString2(81708))
                     taxonomyValues(ManifestKeyHolder.GetInt(561992)) = RowFieldReader.GetColumnValue(childRow, ManifestDataHolder.GetString2(81691))
                     taxonomyValues(ManifestKeyHolder.GetInt(561996)) = RowFieldReader.GetColumnValue(childRow, ManifestDataHolder.GetString2(81672))
@@ -424,24 +424,24 @@ Partial Public Class frm_GenerateXmlNewCi
                     ' This is tested after the recursion, so it reflects only the children that
                     ' survived it.
                     If node.HasChildren Then
-                        NodeExpander.AddNode(DefaultCellStyleReader.GetDefaultCellStyle(node), NodeStyleColorProvider.CreateDefault())
+                        ChildNodeAdder.AddNode(DefaultCellStyleReader.GetDefaultCellStyle(node), NodeStyleColorProvider.CreateDefault())
                         keyArgs = New Object(ManifestKeyHolder.GetInt(562024) - 1) {}
                         keyArgs(ManifestKeyHolder.GetInt(562028)) = ManifestKeyHolder.GetInt(562032)
                         ' An entry is added only when the lookup yields Nothing. The first node
                         ' seen with a key keeps that entry, and later duplicates are ignored.
-                        If HashLookup.GetValue(PathByParentKey, KeyConverter.ToKey(MethodInvoker.InvokeGet(NodeAccessor.GetCells(node), keyArgs, Nothing))) Is Nothing Then
+                        If HashLookup.GetValue(PathByParentKey, KeyConverter.ToKey(LateIndexReader.InvokeGet(NodeAccessor.GetCells(node), keyArgs, Nothing))) Is Nothing Then
                             keyArgs = New Object(ManifestKeyHolder.GetInt(562036) - 1) {}
                             keyArgs(ManifestKeyHolder.GetInt(562040)) = ManifestKeyHolder.GetInt(562044)
-                            HashAdder.AddEntry(PathByParentKey, KeyConverter.ToKey(MethodInvoker.InvokeGet(NodeAccessor.GetCells(node), keyArgs, Nothing)), tgv_Taxonomy.FullIndexPath(node))
+                            HashAdder.AddEntry(PathByParentKey, KeyConverter.ToKey(LateIndexReader.InvokeGet(NodeAccessor.GetCells(node), keyArgs, Nothing)), tgv_Taxonomy.FullIndexPath(node))
                         End If
                         keyArgs = New Object(ManifestKeyHolder.GetInt(562048) - 1) {}
                         keyArgs(ManifestKeyHolder.GetInt(562052)) = ManifestKeyHolder.GetInt(562056)
-                        If HashLookup.GetValue(PathByCode, KeyConverter.ToKey(MethodInvoker.InvokeGet(NodeAccessor.GetCells(node), keyArgs, Nothing))) Is Nothing Then
+                        If HashLookup.GetValue(PathByCode, KeyConverter.ToKey(LateIndexReader.InvokeGet(NodeAccessor.GetCells(node), keyArgs, Nothing))) Is Nothing Then
                             keyArgs = New Object(ManifestKeyHolder.GetInt(562060) - 1) {}
                             keyArgs(ManifestKeyHolder.GetInt(562064)) = ManifestKeyHolder.GetInt(562068)
                             ' PathByCode receives _keyPrefix, not the node path, and this method
                             ' never changes that field.
-                            HashAdder.AddEntry(PathByCode, KeyConverter.ToKey(MethodInvoker.InvokeGet(NodeAccessor.GetCells(node), keyArgs, Nothing)), _keyPrefix)
+                            HashAdder.AddEntry(PathByCode, KeyConverter.ToKey(LateIndexReader.InvokeGet(NodeAccessor.GetCells(node), keyArgs, Nothing)), _keyPrefix)
                         End If
                     ElseIf removeIfEmpty Then
                         parentNode.Nodes.Remove(node)
@@ -450,17 +450,17 @@ Partial Public Class frm_GenerateXmlNewCi
                         ' the extra child entry.
                         keyArgs = New Object(ManifestKeyHolder.GetInt(562072) - 1) {}
                         keyArgs(ManifestKeyHolder.GetInt(562076)) = ManifestKeyHolder.GetInt(562080)
-                        If HashLookup.GetValue(PathByParentKey, KeyConverter.ToKey(MethodInvoker.InvokeGet(NodeAccessor.GetCells(node), keyArgs, Nothing))) Is Nothing Then
+                        If HashLookup.GetValue(PathByParentKey, KeyConverter.ToKey(LateIndexReader.InvokeGet(NodeAccessor.GetCells(node), keyArgs, Nothing))) Is Nothing Then
                             keyArgs = New Object(ManifestKeyHolder.GetInt(562084) - 1) {}
                             keyArgs(ManifestKeyHolder.GetInt(562088)) = ManifestKeyHolder.GetInt(562092)
-                            HashAdder.AddEntry(PathByParentKey, KeyConverter.ToKey(MethodInvoker.InvokeGet(NodeAccessor.GetCells(node), keyArgs, Nothing)), tgv_Taxonomy.FullIndexPath(node))
+                            HashAdder.AddEntry(PathByParentKey, KeyConverter.ToKey(LateIndexReader.InvokeGet(NodeAccessor.GetCells(node), keyArgs, Nothing)), tgv_Taxonomy.FullIndexPath(node))
                         End If
                         keyArgs = New Object(ManifestKeyHolder.GetInt(562096) - 1) {}
                         keyArgs(ManifestKeyHolder.GetInt(562100)) = ManifestKeyHolder.GetInt(562104)
-                        If HashLookup.GetValue(PathByCode, KeyConverter.ToKey(MethodInvoker.InvokeGet(NodeAccessor.GetCells(node), keyArgs, Nothing))) Is Nothing Then
+                        If HashLookup.GetValue(PathByCode, KeyConverter.ToKey(LateIndexReader.InvokeGet(NodeAccessor.GetCells(node), keyArgs, Nothing))) Is Nothing Then
                             keyArgs = New Object(ManifestKeyHolder.GetInt(562108) - 1) {}
                             keyArgs(ManifestKeyHolder.GetInt(562112)) = ManifestKeyHolder.GetInt(562116)
-                            HashAdder.AddEntry(PathByCode, KeyConverter.ToKey(MethodInvoker.InvokeGet(NodeAccessor.GetCells(node), keyArgs, Nothing)), _keyPrefix)
+                            HashAdder.AddEntry(PathByCode, KeyConverter.ToKey(LateIndexReader.InvokeGet(NodeAccessor.GetCells(node), keyArgs, Nothing)), _keyPrefix)
                         End If
                     End If
                 Catch rowError As Exception

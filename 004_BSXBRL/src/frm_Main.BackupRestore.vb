@@ -88,7 +88,7 @@ Partial Public Class frm_Main
             _downloadProgress = ManifestKeyHolder.GetInt(187748)
             downlodeClient(_reportingPeriod, "")
             Do While Not _downloadComplete
-                ApplicationExiter.DoEvents()
+                PendingEventsProcessor.DoEvents()
             Loop
             Dim updateZip As Ionic.Zip.ZipFile = ZipFileOpener.ReadZip(FilterBuilder3.BuildFilter(AppPaths2.StartupPath(), ManifestDataHolder.GetString2(3019), _reportingPeriod))
             ZipExtractor.ExtractAll(updateZip, AppPaths2.StartupPath(), CType(ManifestKeyHolder.GetInt(187752), Ionic.Zip.ExtractExistingFileAction))
@@ -124,7 +124,7 @@ Partial Public Class frm_Main
                     Dim aye As DialogResult = DialogRunner.Run(FormRegistry.CompanyBackupForm)
 
                 Else
-                    Dim fg As Boolean = ComboValueReader2.Focus(FormRegistry.CompanyBackupForm)
+                    Dim fg As Boolean = ControlFocuser.Focus(FormRegistry.CompanyBackupForm)
                 End If
 
             Catch ex As Exception
@@ -248,7 +248,7 @@ Partial Public Class frm_Main
 
                     SessionState.ShowError(FilterBuilder3.BuildFilter(ManifestDataHolder.GetString2(327257), headerPath, ManifestDataHolder.GetString2(327296)))
 
-                    Dim mydata As DataTable = ConnectionFactory.CreateTable()
+                    Dim mydata As DataTable = DataTableFactory.CreateTable()
 
                     Dim strYrId As String = TextConverter.Normalize(AppSettings.DefaultDateFormat)
                     Dim databaseParts As String() = New String(ManifestKeyHolder.GetInt(187968) - 1) {}
@@ -405,7 +405,7 @@ Partial Public Class frm_Main
 
             FormRegistry.FillTupleForm = New frm_FillTouple
             FormRegistry.FillTupleForm.SetFormFromID((strMsgheadingNEW2), Paramstring2112)
-            FormDataBinder.SetMdiParent(FormRegistry.FillTupleForm, Me)
+            MdiParentSetter.SetMdiParent(FormRegistry.FillTupleForm, Me)
             FormShower.Show(FormRegistry.FillTupleForm)
 
         Catch ex As Exception
@@ -422,7 +422,7 @@ Partial Public Class frm_Main
 
             FormRegistry.FillTupleForm = New frm_FillTouple
             FormRegistry.FillTupleForm.SetFormFromID((strMsgheadingNEW2), Paramstring2112)
-            FormDataBinder.SetMdiParent(FormRegistry.FillTupleForm, Me)
+            MdiParentSetter.SetMdiParent(FormRegistry.FillTupleForm, Me)
             FormShower.Show(FormRegistry.FillTupleForm)
 
         Catch ex As Exception
@@ -439,7 +439,7 @@ Partial Public Class frm_Main
 
             FormRegistry.FillTupleForm = New frm_FillTouple
             FormRegistry.FillTupleForm.SetFormFromID((strMsgheadingNEW2), Paramstring2112)
-            FormDataBinder.SetMdiParent(FormRegistry.FillTupleForm, Me)
+            MdiParentSetter.SetMdiParent(FormRegistry.FillTupleForm, Me)
             FormShower.Show(FormRegistry.FillTupleForm)
 
         Catch ex As Exception
@@ -454,7 +454,7 @@ Partial Public Class frm_Main
 
             FormRegistry.FillTupleForm = New frm_FillTouple
             FormRegistry.FillTupleForm.SetFormFromID((Rbisyltt), Paramstring2112)
-            FormDataBinder.SetMdiParent(FormRegistry.FillTupleForm, Me)
+            MdiParentSetter.SetMdiParent(FormRegistry.FillTupleForm, Me)
             FormShower.Show(FormRegistry.FillTupleForm)
 
         Catch ex As Exception
@@ -469,7 +469,7 @@ Partial Public Class frm_Main
 
             FormRegistry.FillTupleForm = New frm_FillTouple
             FormRegistry.FillTupleForm.SetFormFromID((Rbisyltt), Paramstring2112)
-            FormDataBinder.SetMdiParent(FormRegistry.FillTupleForm, Me)
+            MdiParentSetter.SetMdiParent(FormRegistry.FillTupleForm, Me)
             FormShower.Show(FormRegistry.FillTupleForm)
 
         Catch ex As Exception
@@ -535,14 +535,14 @@ Partial Public Class frm_Main
 
 
                 FormRegistry.HelpVideoDemoForm = New frm_HelpVideoDemo
-                FormDataBinder.SetMdiParent(FormRegistry.HelpVideoDemoForm, FormRegistry.MainForm)
+                MdiParentSetter.SetMdiParent(FormRegistry.HelpVideoDemoForm, FormRegistry.MainForm)
 
 
                 WindowStateSetter.SetWindowState(FormRegistry.HelpVideoDemoForm, CType(ManifestKeyHolder.GetInt(188272), FormWindowState))
                 FormShower.Show(FormRegistry.HelpVideoDemoForm)
             ElseIf FormOpenChecker.IsDisposed(FormRegistry.HelpVideoDemoForm) Then
                 FormRegistry.HelpVideoDemoForm = New frm_HelpVideoDemo
-                FormDataBinder.SetMdiParent(FormRegistry.HelpVideoDemoForm, FormRegistry.MainForm)
+                MdiParentSetter.SetMdiParent(FormRegistry.HelpVideoDemoForm, FormRegistry.MainForm)
 
 
                 WindowStateSetter.SetWindowState(FormRegistry.HelpVideoDemoForm, CType(ManifestKeyHolder.GetInt(188276), FormWindowState))
@@ -551,7 +551,7 @@ Partial Public Class frm_Main
 
             Else
 
-                Dim temp As Boolean = ComboValueReader2.Focus(FormRegistry.HelpVideoDemoForm)
+                Dim temp As Boolean = ControlFocuser.Focus(FormRegistry.HelpVideoDemoForm)
 
             End If
 

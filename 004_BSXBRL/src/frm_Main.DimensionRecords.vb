@@ -103,7 +103,7 @@ RetryPeriods:
 RetryLoad:
         Try
             Dim xmlDoc As XmlDocument = XmlDocumentFactory.CreateDocument()
-            XmlTextLoader.LoadDocument(xmlDoc, LineJoiner.JoinLines(AppPaths.GetSeparator(), sec0))
+            XmlTextLoader.LoadDocument(xmlDoc, LineJoiner.JoinLines(LineSeparatorProvider.GetSeparator(), sec0))
 
             Dim nodeList1 As XmlNodeList = XmlQuery.SelectNodes(xmlDoc, ManifestDataHolder.GetString2(340497))
             ' When the first query finds no nodes, the second one is tried.
@@ -114,12 +114,12 @@ RetryLoad:
             ' is appended, and later entries move up by one. The date step below always
             ' appends exactly one entry.
             If NodeCounter.Count(nodeList1) > ManifestKeyHolder.GetInt(192732) Then
-                ListIndexer.AddItem(ds, TextConverter.Normalize(Decoder.GetText(NodeAccessor2.ItemAt(nodeList1, ManifestKeyHolder.GetInt(192736)))))
+                ListIndexer.AddItem(ds, TextConverter.Normalize(XmlNodeTextReader.GetText(NodeAccessor2.ItemAt(nodeList1, ManifestKeyHolder.GetInt(192736)))))
             End If
 
             Dim nodeList2 As XmlNodeList = XmlQuery.SelectNodes(xmlDoc, ManifestDataHolder.GetString2(340551))
             If NodeCounter.Count(nodeList2) > ManifestKeyHolder.GetInt(192740) Then
-                ListIndexer.AddItem(ds, TextConverter.Normalize(Decoder.GetText(NodeAccessor2.ItemAt(nodeList2, ManifestKeyHolder.GetInt(192744)))))
+                ListIndexer.AddItem(ds, TextConverter.Normalize(XmlNodeTextReader.GetText(NodeAccessor2.ItemAt(nodeList2, ManifestKeyHolder.GetInt(192744)))))
             End If
 
             Dim nodeList3 As XmlNodeList = XmlQuery.SelectNodes(xmlDoc, ManifestDataHolder.GetString2(340636))
@@ -140,21 +140,21 @@ RetryLoad:
             If NodeCounter.Count(nodeList7) > ManifestKeyHolder.GetInt(192764) Then
                 ' The two extracted parts are compared as strings, and the result decides
                 ' which part leads in the joined text.
-                If StringReplacer2.Extract(TextConverter.Normalize(Decoder.GetText(NodeAccessor2.ItemAt(nodeList7, ManifestKeyHolder.GetInt(192768)))), ManifestKeyHolder.GetInt(192772), ManifestKeyHolder.GetInt(192776)) > StringReplacer2.Extract(TextConverter.Normalize(Decoder.GetText(NodeAccessor2.ItemAt(nodeList7, ManifestKeyHolder.GetInt(192780)))), ManifestKeyHolder.GetInt(192784), ManifestKeyHolder.GetInt(192788)) Then
-                    idstrw = StringReplacer2.Extract(TextConverter.Normalize(Decoder.GetText(NodeAccessor2.ItemAt(nodeList7, ManifestKeyHolder.GetInt(192800)))), ManifestKeyHolder.GetInt(192804), ManifestKeyHolder.GetInt(192808)) & ManifestDataHolder.GetString2(6934) & StringReplacer2.Extract(TextConverter.Normalize(Decoder.GetText(NodeAccessor2.ItemAt(nodeList7, ManifestKeyHolder.GetInt(192812)))), ManifestKeyHolder.GetInt(192816), ManifestKeyHolder.GetInt(192820))
+                If SubstringExtractor.Extract(TextConverter.Normalize(XmlNodeTextReader.GetText(NodeAccessor2.ItemAt(nodeList7, ManifestKeyHolder.GetInt(192768)))), ManifestKeyHolder.GetInt(192772), ManifestKeyHolder.GetInt(192776)) > SubstringExtractor.Extract(TextConverter.Normalize(XmlNodeTextReader.GetText(NodeAccessor2.ItemAt(nodeList7, ManifestKeyHolder.GetInt(192780)))), ManifestKeyHolder.GetInt(192784), ManifestKeyHolder.GetInt(192788)) Then
+                    idstrw = SubstringExtractor.Extract(TextConverter.Normalize(XmlNodeTextReader.GetText(NodeAccessor2.ItemAt(nodeList7, ManifestKeyHolder.GetInt(192800)))), ManifestKeyHolder.GetInt(192804), ManifestKeyHolder.GetInt(192808)) & ManifestDataHolder.GetString2(6934) & SubstringExtractor.Extract(TextConverter.Normalize(XmlNodeTextReader.GetText(NodeAccessor2.ItemAt(nodeList7, ManifestKeyHolder.GetInt(192812)))), ManifestKeyHolder.GetInt(192816), ManifestKeyHolder.GetInt(192820))
                 Else
-                    idstrw = StringReplacer2.Extract(TextConverter.Normalize(Decoder.GetText(NodeAccessor2.ItemAt(nodeList7, ManifestKeyHolder.GetInt(192824)))), ManifestKeyHolder.GetInt(192828), ManifestKeyHolder.GetInt(192832)) & ManifestDataHolder.GetString2(6934) & StringReplacer2.Extract(TextConverter.Normalize(Decoder.GetText(NodeAccessor2.ItemAt(nodeList7, ManifestKeyHolder.GetInt(192836)))), ManifestKeyHolder.GetInt(192840), ManifestKeyHolder.GetInt(192844))
+                    idstrw = SubstringExtractor.Extract(TextConverter.Normalize(XmlNodeTextReader.GetText(NodeAccessor2.ItemAt(nodeList7, ManifestKeyHolder.GetInt(192824)))), ManifestKeyHolder.GetInt(192828), ManifestKeyHolder.GetInt(192832)) & ManifestDataHolder.GetString2(6934) & SubstringExtractor.Extract(TextConverter.Normalize(XmlNodeTextReader.GetText(NodeAccessor2.ItemAt(nodeList7, ManifestKeyHolder.GetInt(192836)))), ManifestKeyHolder.GetInt(192840), ManifestKeyHolder.GetInt(192844))
                 End If
                 ListIndexer.AddItem(ds, idstrw)
             ElseIf NodeCounter.Count(nodeList7) = ManifestKeyHolder.GetInt(192848) Then
                 If AppSettings.ExportFormat = ManifestKeyHolder.GetInt(192852) Then
                     Dim nodeList12 As XmlNodeList = XmlQuery.SelectNodes(xmlDoc, ManifestDataHolder.GetString2(341040))
-                    idstrw = StringReplacer2.Extract(TextConverter.Normalize(Decoder.GetText(NodeAccessor2.ItemAt(nodeList12, ManifestKeyHolder.GetInt(192856)))), ManifestKeyHolder.GetInt(192860), ManifestKeyHolder.GetInt(192864)) & ManifestDataHolder.GetString2(6934) & StringReplacer2.Extract(TextConverter.Normalize(Decoder.GetText(NodeAccessor2.ItemAt(nodeList7, ManifestKeyHolder.GetInt(192868)))), ManifestKeyHolder.GetInt(192872), ManifestKeyHolder.GetInt(192876))
+                    idstrw = SubstringExtractor.Extract(TextConverter.Normalize(XmlNodeTextReader.GetText(NodeAccessor2.ItemAt(nodeList12, ManifestKeyHolder.GetInt(192856)))), ManifestKeyHolder.GetInt(192860), ManifestKeyHolder.GetInt(192864)) & ManifestDataHolder.GetString2(6934) & SubstringExtractor.Extract(TextConverter.Normalize(XmlNodeTextReader.GetText(NodeAccessor2.ItemAt(nodeList7, ManifestKeyHolder.GetInt(192868)))), ManifestKeyHolder.GetInt(192872), ManifestKeyHolder.GetInt(192876))
                     ' When both extracted parts are equal, the leading part becomes its
                     ' integer value less a constant.
-                    If StringReplacer2.Extract(TextConverter.Normalize(Decoder.GetText(NodeAccessor2.ItemAt(nodeList12, ManifestKeyHolder.GetInt(192880)))), ManifestKeyHolder.GetInt(192884), ManifestKeyHolder.GetInt(192888)) = StringReplacer2.Extract(TextConverter.Normalize(Decoder.GetText(NodeAccessor2.ItemAt(nodeList7, ManifestKeyHolder.GetInt(192892)))), ManifestKeyHolder.GetInt(192896), ManifestKeyHolder.GetInt(192900)) Then
-                        Dim previousYear As Integer = App.Converter.ToInteger(StringReplacer2.Extract(TextConverter.Normalize(Decoder.GetText(NodeAccessor2.ItemAt(nodeList12, ManifestKeyHolder.GetInt(192908)))), ManifestKeyHolder.GetInt(192912), ManifestKeyHolder.GetInt(192916))) - ManifestKeyHolder.GetInt(192920)
-                        idstrw = previousYear.ToString() & ManifestDataHolder.GetString2(6934) & StringReplacer2.Extract(TextConverter.Normalize(Decoder.GetText(NodeAccessor2.ItemAt(nodeList7, ManifestKeyHolder.GetInt(192924)))), ManifestKeyHolder.GetInt(192928), ManifestKeyHolder.GetInt(192932))
+                    If SubstringExtractor.Extract(TextConverter.Normalize(XmlNodeTextReader.GetText(NodeAccessor2.ItemAt(nodeList12, ManifestKeyHolder.GetInt(192880)))), ManifestKeyHolder.GetInt(192884), ManifestKeyHolder.GetInt(192888)) = SubstringExtractor.Extract(TextConverter.Normalize(XmlNodeTextReader.GetText(NodeAccessor2.ItemAt(nodeList7, ManifestKeyHolder.GetInt(192892)))), ManifestKeyHolder.GetInt(192896), ManifestKeyHolder.GetInt(192900)) Then
+                        Dim previousYear As Integer = App.Converter.ToInteger(SubstringExtractor.Extract(TextConverter.Normalize(XmlNodeTextReader.GetText(NodeAccessor2.ItemAt(nodeList12, ManifestKeyHolder.GetInt(192908)))), ManifestKeyHolder.GetInt(192912), ManifestKeyHolder.GetInt(192916))) - ManifestKeyHolder.GetInt(192920)
+                        idstrw = previousYear.ToString() & ManifestDataHolder.GetString2(6934) & SubstringExtractor.Extract(TextConverter.Normalize(XmlNodeTextReader.GetText(NodeAccessor2.ItemAt(nodeList7, ManifestKeyHolder.GetInt(192924)))), ManifestKeyHolder.GetInt(192928), ManifestKeyHolder.GetInt(192932))
                     End If
                     ListIndexer.AddItem(ds, idstrw)
                 Else
@@ -172,7 +172,7 @@ RetryLoad:
             End If
             ' Otherwise the result is the joined lines, including any removals made in the
             ' Catch.
-            str = LineJoiner.JoinLines(AppPaths.GetSeparator(), sec0)
+            str = LineJoiner.JoinLines(LineSeparatorProvider.GetSeparator(), sec0)
         Catch ex As Exception
             ' Only exceptions whose message contains this text are handled here. The last
             ' parts of the message are read as a line and a column, text at that spot is
@@ -242,15 +242,15 @@ RetryLoad:
                             HashAdder.AddEntry(_seenKeys, StringConverter2.AsString(TextNormalizer.Normalize(TextConverter.Normalize(ManifestDataHolder.GetString2(12799) & xrelsetnms & ManifestDataHolder.GetString2(12799) & irdet & ManifestDataHolder.GetString2(345186) & fdat))), "")
                             ' _command2 is shared and keeps parameter values between uses, so
                             ' every parameter is set again here on each pass.
-                            ParameterSetter.SetValue(CommandParameterFactory.GetParameter(CommandAccessor.GetParameters(_command2), ManifestDataHolder.GetString2(37901)), StringConverter2.AsString(StringReplacer.Replace(ManifestDataHolder.GetString2(12799) & xrelsetnms & ManifestDataHolder.GetString2(12799) & irdet, ManifestDataHolder.GetString2(330669), ManifestDataHolder.GetString2(12799))))
-                            ParameterSetter.SetValue(CommandParameterFactory.GetParameter(CommandAccessor.GetParameters(_command2), ManifestDataHolder.GetString2(330678)), "")
-                            ParameterSetter.SetValue(CommandParameterFactory.GetParameter(CommandAccessor.GetParameters(_command2), ManifestDataHolder.GetString2(329971)), ManifestDataHolder.GetString2(345221))
-                            ParameterSetter.SetValue(CommandParameterFactory.GetParameter(CommandAccessor.GetParameters(_command2), ManifestDataHolder.GetString2(330705)), "")
-                            ParameterSetter.SetValue(CommandParameterFactory.GetParameter(CommandAccessor.GetParameters(_command2), ManifestDataHolder.GetString2(330230)), irdet)
-                            ParameterSetter.SetValue(CommandParameterFactory.GetParameter(CommandAccessor.GetParameters(_command2), ManifestDataHolder.GetString2(28440)), fdat)
-                            ParameterSetter.SetValue(CommandParameterFactory.GetParameter(CommandAccessor.GetParameters(_command2), ManifestDataHolder.GetString2(131109)), TextConverter.Normalize(ConType))
-                            ParameterSetter.SetValue(CommandParameterFactory.GetParameter(CommandAccessor.GetParameters(_command2), ManifestDataHolder.GetString2(140543)), ManifestKeyHolder.GetInt(194776))
-                            ParameterSetter.SetValue(CommandParameterFactory.GetParameter(CommandAccessor.GetParameters(_command2), ManifestDataHolder.GetString2(330742)), ptys)
+                            ParameterSetter.SetValue(CommandParameterReader.GetParameter(CommandAccessor.GetParameters(_command2), ManifestDataHolder.GetString2(37901)), StringConverter2.AsString(StringReplacer.Replace(ManifestDataHolder.GetString2(12799) & xrelsetnms & ManifestDataHolder.GetString2(12799) & irdet, ManifestDataHolder.GetString2(330669), ManifestDataHolder.GetString2(12799))))
+                            ParameterSetter.SetValue(CommandParameterReader.GetParameter(CommandAccessor.GetParameters(_command2), ManifestDataHolder.GetString2(330678)), "")
+                            ParameterSetter.SetValue(CommandParameterReader.GetParameter(CommandAccessor.GetParameters(_command2), ManifestDataHolder.GetString2(329971)), ManifestDataHolder.GetString2(345221))
+                            ParameterSetter.SetValue(CommandParameterReader.GetParameter(CommandAccessor.GetParameters(_command2), ManifestDataHolder.GetString2(330705)), "")
+                            ParameterSetter.SetValue(CommandParameterReader.GetParameter(CommandAccessor.GetParameters(_command2), ManifestDataHolder.GetString2(330230)), irdet)
+                            ParameterSetter.SetValue(CommandParameterReader.GetParameter(CommandAccessor.GetParameters(_command2), ManifestDataHolder.GetString2(28440)), fdat)
+                            ParameterSetter.SetValue(CommandParameterReader.GetParameter(CommandAccessor.GetParameters(_command2), ManifestDataHolder.GetString2(131109)), TextConverter.Normalize(ConType))
+                            ParameterSetter.SetValue(CommandParameterReader.GetParameter(CommandAccessor.GetParameters(_command2), ManifestDataHolder.GetString2(140543)), ManifestKeyHolder.GetInt(194776))
+                            ParameterSetter.SetValue(CommandParameterReader.GetParameter(CommandAccessor.GetParameters(_command2), ManifestDataHolder.GetString2(330742)), ptys)
                             Dim query As String = ManifestDataHolder.GetString2(330765)
                             Dim result As Object = _remoteServer.ExecuteNonQueryNew(AppSettings.Connection, query, AppSettings.ConnectionStatus, SessionState.GetCommandParameters(_command2))
                             Dim saved As Boolean = BoolConverter2.ToBoolean(BoolConverter.Combine(AppSettings.ConnectionStatus <> "", ValueEqualityChecker.CompareValues(result, ManifestKeyHolder.GetInt(194788), ManifestKeyHolder.GetInt(194792) <> 0)))
@@ -274,7 +274,7 @@ RetryLoad:
     ''' number of rows. Any other count falls through to the document editor.
     ''' </summary>
     Private Sub OpenTaxTagDocument(ByVal sender As Object, ByVal e As EventArgs)
-        Dim dt As DataTable = ConnectionFactory.CreateTable()
+        Dim dt As DataTable = DataTableFactory.CreateTable()
         SessionState.BeginWait(ManifestKeyHolder.GetInt(194800), ManifestKeyHolder.GetInt(194804))
         SessionState.ToStr(ManifestDataHolder.GetString2(321362), ManifestKeyHolder.GetInt(194808), ManifestKeyHolder.GetInt(194812))
         _remoteServer.InitialiseConn(AppSettings.Connection, AppSettings.ConnectionString & AppSettings.CompanyId & ManifestDataHolder.GetString2(45517), AppPaths2.GetPath(), ManifestKeyHolder.GetInt(194816))
@@ -290,7 +290,7 @@ RetryLoad:
             FileCloser.Close(stream)
             Dim decoded As String = SessionState.DecodeText(Base64Encoder.Encode(CStr(AppPaths2.GetPath() & ManifestDataHolder.GetString2(3019) & RowFieldReader.GetColumnValue(row, ManifestDataHolder.GetString2(321669)) & ManifestDataHolder.GetString2(156087))))
             FormRegistry.TaxTagForm = New frm_TaxTag()
-            FormDataBinder.SetParent(FormRegistry.TaxTagForm, Me)
+            MdiParentSetter.SetParent(FormRegistry.TaxTagForm, Me)
             WindowStateSetter.SetState(FormRegistry.TaxTagForm, CType(ManifestKeyHolder.GetInt(194844), FormWindowState))
             SessionState.ToStr(ManifestDataHolder.GetString2(82547), ManifestKeyHolder.GetInt(194848), ManifestKeyHolder.GetInt(194852))
             FormShower.ShowForm(FormRegistry.TaxTagForm)
@@ -315,7 +315,7 @@ RetryLoad:
             Dim result As DialogResult = DialogRunner.ShowDialog(FormRegistry.WorddocForm)
             Return
         End If
-        Dim focused As Boolean = ComboValueReader2.FocusForm(FormRegistry.WorddocForm)
+        Dim focused As Boolean = ControlFocuser.FocusForm(FormRegistry.WorddocForm)
     End Sub
 
     Private Sub OnOpenFormClick(ByVal sender As Object, ByVal e As EventArgs) Handles TestToolStripMenuItem1.Click
@@ -338,13 +338,13 @@ RetryLoad:
         ' A visible tagging form is focused and refreshed without contacting the server. A
         ' hidden or disposed one is replaced by a new instance below.
         If FormRegistry.CustomTaggingForm IsNot Nothing Then
-            If TaggingGuard.IsVisible(FormRegistry.CustomTaggingForm) Then
-                Dim focused As Boolean = ComboValueReader2.FocusForm(FormRegistry.CustomTaggingForm)
+            If FormShownChecker.IsVisible(FormRegistry.CustomTaggingForm) Then
+                Dim focused As Boolean = ControlFocuser.FocusForm(FormRegistry.CustomTaggingForm)
                 ControlRefresher2.RefreshControl(FormRegistry.CustomTaggingForm)
                 Return
             End If
         End If
-        Dim dt As DataTable = ConnectionFactory.CreateTable()
+        Dim dt As DataTable = DataTableFactory.CreateTable()
         SessionState.BeginWait(ManifestKeyHolder.GetInt(194872), ManifestKeyHolder.GetInt(194876))
         SessionState.ToStr(ManifestDataHolder.GetString2(321362), ManifestKeyHolder.GetInt(194880), ManifestKeyHolder.GetInt(194884))
         _remoteServer.InitialiseConn(AppSettings.Connection, AppSettings.ConnectionString & AppSettings.CompanyId & ManifestDataHolder.GetString2(45517), AppPaths2.GetPath(), ManifestKeyHolder.GetInt(194888))
@@ -364,7 +364,7 @@ RetryLoad:
             Dim decoded As String = SessionState.DecodeText(Base64Encoder.Encode(CStr(AppPaths2.GetPath() & ManifestDataHolder.GetString2(3019) & RowFieldReader.GetColumnValue(row, ManifestDataHolder.GetString2(321669)) & ManifestDataHolder.GetString2(156087))))
             FormRegistry.CustomTaggingForm = New frm_cstmTagging()
             ' The parent here is FormRegistry.MainForm, not Me as on the tax tag path.
-            FormDataBinder.SetParent(FormRegistry.CustomTaggingForm, FormRegistry.MainForm)
+            MdiParentSetter.SetParent(FormRegistry.CustomTaggingForm, FormRegistry.MainForm)
             FormRegistry.CustomTaggingForm.SendOption1()
             SessionState.ToStr(ManifestDataHolder.GetString2(82547), ManifestKeyHolder.GetInt(194916), ManifestKeyHolder.GetInt(194920))
             FormShower.ShowForm(FormRegistry.CustomTaggingForm)
@@ -385,6 +385,6 @@ RetryLoad:
             Dim result As DialogResult = DialogRunner.ShowDialog(FormRegistry.WorddocForm)
             Return
         End If
-        Dim focusedDoc As Boolean = ComboValueReader2.FocusForm(FormRegistry.WorddocForm)
+        Dim focusedDoc As Boolean = ControlFocuser.FocusForm(FormRegistry.WorddocForm)
     End Sub
 End Class

@@ -44,11 +44,11 @@ Partial Public Class frm_Main
                 Dim sourceData As ResourceLocation = ResourceLocationFactory.CreateLocation()
                 ResourceLocationHelper.SetUrl(sourceData, filenames)
                 Dim dlManager As Downloader = DownloaderFactory.GetDownloader(DownloadFolderProvider.GetDownloadFolder(), sourceData, Nothing, pathname, ManifestKeyHolder.GetInt(187060), ManifestKeyHolder.GetInt(187064) <> 0)
-                MessageDisplay.Wait(ManifestKeyHolder.GetInt(187068))
+                ThreadSleepHelper.Wait(ManifestKeyHolder.GetInt(187068))
 
                 Dim remoteInfo As BrasatiaDownload.Core.RemoteFileInfo
                 Do
-                    MessageDisplay.Wait(ManifestKeyHolder.GetInt(187072))
+                    ThreadSleepHelper.Wait(ManifestKeyHolder.GetInt(187072))
                     If CInt(DownloadStateReader.GetState(dlManager)) = ManifestKeyHolder.GetInt(187076) Or
                         CInt(DownloadStateReader.GetState(dlManager)) = ManifestKeyHolder.GetInt(187080) Then
                         Exit Do
@@ -58,7 +58,7 @@ Partial Public Class frm_Main
 
                 Do
                     Try
-                        ApplicationExiter.DoEvents()
+                        PendingEventsProcessor.DoEvents()
                         If CInt(DownloadStateReader.GetState(dlManager)) = ManifestKeyHolder.GetInt(187084) Or
                             CInt(DownloadStateReader.GetState(dlManager)) = ManifestKeyHolder.GetInt(187088) Then
                             Exit Do
@@ -115,10 +115,10 @@ Partial Public Class frm_Main
             Return ManifestKeyHolder.GetInt(187112) <> 0
         End Try
 
-        Dim updateVersionInDouble As Double = NumberConverter.Format(Decoder.GetText(NodeAccessor2.GetItem(XmlQuery.SelectNodes(updateXmlDocument, ManifestDataHolder.GetString2(278217)), ManifestKeyHolder.GetInt(187116))))
-        Dim updateVersion As String = SessionState.Clean(Decoder.GetText(NodeAccessor2.GetItem(XmlQuery.SelectNodes(updateXmlDocument, ManifestDataHolder.GetString2(324627)), ManifestKeyHolder.GetInt(187120))))
-        Dim versionInDouble As Double = NumberConverter.Format(Decoder.GetText(NodeAccessor2.GetItem(XmlQuery.SelectNodes(localXmlDocument, ManifestDataHolder.GetString2(278217)), ManifestKeyHolder.GetInt(187124))))
-        Dim currentVersion As String = SessionState.Clean(Decoder.GetText(NodeAccessor2.GetItem(XmlQuery.SelectNodes(localXmlDocument, ManifestDataHolder.GetString2(324627)), ManifestKeyHolder.GetInt(187128))))
+        Dim updateVersionInDouble As Double = NumberConverter.Format(XmlNodeTextReader.GetText(NodeAccessor2.GetItem(XmlQuery.SelectNodes(updateXmlDocument, ManifestDataHolder.GetString2(278217)), ManifestKeyHolder.GetInt(187116))))
+        Dim updateVersion As String = SessionState.Clean(XmlNodeTextReader.GetText(NodeAccessor2.GetItem(XmlQuery.SelectNodes(updateXmlDocument, ManifestDataHolder.GetString2(324627)), ManifestKeyHolder.GetInt(187120))))
+        Dim versionInDouble As Double = NumberConverter.Format(XmlNodeTextReader.GetText(NodeAccessor2.GetItem(XmlQuery.SelectNodes(localXmlDocument, ManifestDataHolder.GetString2(278217)), ManifestKeyHolder.GetInt(187124))))
+        Dim currentVersion As String = SessionState.Clean(XmlNodeTextReader.GetText(NodeAccessor2.GetItem(XmlQuery.SelectNodes(localXmlDocument, ManifestDataHolder.GetString2(324627)), ManifestKeyHolder.GetInt(187128))))
 
         'clear the xml data
         updateXmlDocument = Nothing
@@ -151,8 +151,8 @@ Partial Public Class frm_Main
             Return ManifestKeyHolder.GetInt(187144) <> 0
         End Try
 
-        Dim updateFYear As Integer = IntValueCaster.ToInt(Decoder.GetText(NodeAccessor2.GetItem(XmlQuery.SelectNodes(updateXmlDocument, ManifestDataHolder.GetString2(283862)), ManifestKeyHolder.GetInt(187148))))
-        Dim updateTYear As Integer = IntValueCaster.ToInt(Decoder.GetText(NodeAccessor2.GetItem(XmlQuery.SelectNodes(updateXmlDocument, ManifestDataHolder.GetString2(283889)), ManifestKeyHolder.GetInt(187152))))
+        Dim updateFYear As Integer = IntValueCaster.ToInt(XmlNodeTextReader.GetText(NodeAccessor2.GetItem(XmlQuery.SelectNodes(updateXmlDocument, ManifestDataHolder.GetString2(283862)), ManifestKeyHolder.GetInt(187148))))
+        Dim updateTYear As Integer = IntValueCaster.ToInt(XmlNodeTextReader.GetText(NodeAccessor2.GetItem(XmlQuery.SelectNodes(updateXmlDocument, ManifestDataHolder.GetString2(283889)), ManifestKeyHolder.GetInt(187152))))
 
         Dim localFYearNodes As System.Xml.XmlNodeList = XmlQuery.SelectNodes(localXmlDocument, ManifestDataHolder.GetString2(283862))
         Dim localFYear As Integer = AppSettings.LiveUpdateVersion
@@ -307,23 +307,23 @@ Partial Public Class frm_Main
         Try
             XmlLoader.Load(updateXmlDocument, updateFilePath)
             updateXmlNodeList = XmlQuery.SelectNodes(updateXmlDocument, ManifestDataHolder.GetString2(325345))
-            updateVersionInDouble = DoubleNumberConverter.ToDouble(Decoder.GetText(NodeAccessor2.GetItem(updateXmlNodeList, ManifestKeyHolder.GetInt(187276))))
+            updateVersionInDouble = DoubleNumberConverter.ToDouble(XmlNodeTextReader.GetText(NodeAccessor2.GetItem(updateXmlNodeList, ManifestKeyHolder.GetInt(187276))))
 
             updateXmlNodeList = XmlQuery.SelectNodes(updateXmlDocument, ManifestDataHolder.GetString2(325376))
-            _companyName2 = Decoder.GetText(NodeAccessor2.GetItem(updateXmlNodeList, ManifestKeyHolder.GetInt(187280)))
+            _companyName2 = XmlNodeTextReader.GetText(NodeAccessor2.GetItem(updateXmlNodeList, ManifestKeyHolder.GetInt(187280)))
 
             updateXmlNodeList = XmlQuery.SelectNodes(updateXmlDocument, ManifestDataHolder.GetString2(325413))
-            _releaseVersion = Decoder.GetText(NodeAccessor2.GetItem(updateXmlNodeList, ManifestKeyHolder.GetInt(187284)))
+            _releaseVersion = XmlNodeTextReader.GetText(NodeAccessor2.GetItem(updateXmlNodeList, ManifestKeyHolder.GetInt(187284)))
 
             updateXmlNodeList = XmlQuery.SelectNodes(updateXmlDocument, ManifestDataHolder.GetString2(325438))
-            _reportingPeriod = Decoder.GetText(NodeAccessor2.GetItem(updateXmlNodeList, ManifestKeyHolder.GetInt(187288)))
+            _reportingPeriod = XmlNodeTextReader.GetText(NodeAccessor2.GetItem(updateXmlNodeList, ManifestKeyHolder.GetInt(187288)))
         Catch ex As Exception
             Return ManifestKeyHolder.GetInt(187292) <> 0
         End Try
 
         Try
             XmlLoader.Load(localXmlDocument, localFilePath)
-            localVersionInDouble = DoubleNumberConverter.ToDouble(Decoder.GetText(NodeAccessor2.GetItem(XmlQuery.SelectNodes(localXmlDocument, ManifestDataHolder.GetString2(325345)), ManifestKeyHolder.GetInt(187296))))
+            localVersionInDouble = DoubleNumberConverter.ToDouble(XmlNodeTextReader.GetText(NodeAccessor2.GetItem(XmlQuery.SelectNodes(localXmlDocument, ManifestDataHolder.GetString2(325345)), ManifestKeyHolder.GetInt(187296))))
         Catch ex As Exception
             Return ManifestKeyHolder.GetInt(187300) <> 0
         End Try
@@ -345,11 +345,11 @@ Partial Public Class frm_Main
         Try
             XmlLoader.Load(localXmlDocument, localFilePath)
             Dim localXmlNodeList As System.Xml.XmlNodeList = XmlQuery.SelectNodes(localXmlDocument, ManifestDataHolder.GetString2(325376))
-            _companyName2 = Decoder.GetText(NodeAccessor2.GetItem(localXmlNodeList, ManifestKeyHolder.GetInt(187324)))
+            _companyName2 = XmlNodeTextReader.GetText(NodeAccessor2.GetItem(localXmlNodeList, ManifestKeyHolder.GetInt(187324)))
             localXmlNodeList = XmlQuery.SelectNodes(localXmlDocument, ManifestDataHolder.GetString2(325413))
-            _releaseVersion = Decoder.GetText(NodeAccessor2.GetItem(localXmlNodeList, ManifestKeyHolder.GetInt(187328)))
+            _releaseVersion = XmlNodeTextReader.GetText(NodeAccessor2.GetItem(localXmlNodeList, ManifestKeyHolder.GetInt(187328)))
             localXmlNodeList = XmlQuery.SelectNodes(localXmlDocument, ManifestDataHolder.GetString2(325438))
-            _reportingPeriod = Decoder.GetText(NodeAccessor2.GetItem(localXmlNodeList, ManifestKeyHolder.GetInt(187332)))
+            _reportingPeriod = XmlNodeTextReader.GetText(NodeAccessor2.GetItem(localXmlNodeList, ManifestKeyHolder.GetInt(187332)))
         Catch ex As Exception
             SessionState.ShowError(ManifestDataHolder.GetString2(325470) & ExceptionFormatter.FormatMessage(ex))
         End Try
@@ -406,10 +406,10 @@ Partial Public Class frm_Main
     End Sub
 
     Private Sub OnUpdateWorkCompleted(sender As Object, e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles bkw_update.RunWorkerCompleted
-        ApplicationExiter.DoEvents()
+        PendingEventsProcessor.DoEvents()
         If AppSettings.IsExpanded Then
             AppSettings.IsExpanded = ManifestKeyHolder.GetInt(187372) <> 0
-            ApplicationExiter.DoEvents()
+            PendingEventsProcessor.DoEvents()
             If CInt(ConfirmDialogShower.Show(ManifestDataHolder.GetString2(325722), ManifestDataHolder.GetString2(325815), CType(ManifestKeyHolder.GetInt(187376), MessageBoxButtons))) = ManifestKeyHolder.GetInt(187380) Then
                 WorkerRunner.RunAsync(bkw_RunUpdate)
             Else
@@ -420,7 +420,7 @@ Partial Public Class frm_Main
             TimerIntervalHelper.SetInterval(tmr_update, ManifestKeyHolder.GetInt(187392))
             TimerEnabler.SetEnabled(tmr_update, ManifestKeyHolder.GetInt(187396) <> 0)
         End If
-        ApplicationExiter.DoEvents()
+        PendingEventsProcessor.DoEvents()
     End Sub
 
     Private Sub OnApplyUpdateClick(sender As Object, e As EventArgs)
@@ -429,13 +429,13 @@ Partial Public Class frm_Main
                 If CInt(MessageBoxHelper.Show(ManifestDataHolder.GetString2(325863), CType(ManifestKeyHolder.GetInt(187400), MsgBoxStyle), ManifestDataHolder.GetString2(325912))) = ManifestKeyHolder.GetInt(187404) Then
                     AppSettings.WaitForm = New frm_wait()
                     FormShower.Show(AppSettings.WaitForm)
-                    ApplicationExiter.DoEvents()
+                    PendingEventsProcessor.DoEvents()
                     SessionState.ShowError(ManifestDataHolder.GetString2(325933))
 
                     Dim openForms As System.Windows.Forms.Form() = MdiChildrenReader.GetForms(Me)
                     For Each openForm As System.Windows.Forms.Form In openForms
                         Try
-                            If TaggingGuard.IsVisible(openForm) Then
+                            If FormShownChecker.IsVisible(openForm) Then
                                 Try
                                     FormCloser.Close(openForm)
                                 Catch closeEx As Exception
@@ -479,7 +479,7 @@ Partial Public Class frm_Main
         If FormRegistry.CompanyMasterForm Is Nothing OrElse FormOpenChecker.IsClosed(FormRegistry.CompanyMasterForm) Then
             'open form
             Dim myoutlookform As New Frm_CompanyMas
-            FormDataBinder.Apply(myoutlookform, FormRegistry.LicenseConfig)
+            MdiParentSetter.Apply(myoutlookform, FormRegistry.LicenseConfig)
             FormRegistry.CompanyMasterForm = myoutlookform
             FormShower.Show(FormRegistry.CompanyMasterForm)
         Else
@@ -498,7 +498,7 @@ Partial Public Class frm_Main
         If FormRegistry.CompanyMasterForm Is Nothing OrElse FormOpenChecker.IsClosed(FormRegistry.CompanyMasterForm) Then
             'open form
             Dim myoutlookform As New Frm_CompanyMas
-            FormDataBinder.Apply(myoutlookform, FormRegistry.LicenseConfig)
+            MdiParentSetter.Apply(myoutlookform, FormRegistry.LicenseConfig)
             FormRegistry.CompanyMasterForm = myoutlookform
             FormShower.Show(FormRegistry.CompanyMasterForm)
         Else
@@ -567,7 +567,7 @@ Partial Public Class frm_Main
 
             Dim remoteInfo As BrasatiaDownload.Core.RemoteFileInfo
             Do
-                MessageDisplay.Wait(ManifestKeyHolder.GetInt(187516))
+                ThreadSleepHelper.Wait(ManifestKeyHolder.GetInt(187516))
                 If CInt(DownloadStateReader.GetState(dlManager)) = ManifestKeyHolder.GetInt(187520) Or
                     CInt(DownloadStateReader.GetState(dlManager)) = ManifestKeyHolder.GetInt(187524) Then
                     Exit Do
@@ -580,7 +580,7 @@ Partial Public Class frm_Main
             Do
                 Try
                     SessionState.ToStr(_releaseVersion & ManifestDataHolder.GetString2(326162) & CInt(DownloadProgressReader.GetDownloadedLength(dlManager) / ManifestKeyHolder.GetConstant(187556)).ToString() & ManifestDataHolder.GetString2(326169) & CInt(RemoteFileInfoHelper.GetSize(RemoteInfoReader.GetRemoteInfo(dlManager)) / ManifestKeyHolder.GetConstant(187572)).ToString() & ManifestDataHolder.GetString2(326178), CInt(DownloadProgressReader.GetDownloadedLength(dlManager) / ManifestKeyHolder.GetConstant(187584)))
-                    ApplicationExiter.DoEvents()
+                    PendingEventsProcessor.DoEvents()
                     If CInt(DownloadStateReader.GetState(dlManager)) = ManifestKeyHolder.GetInt(187592) Or
                         CInt(DownloadStateReader.GetState(dlManager)) = ManifestKeyHolder.GetInt(187596) Then
                         Exit Do

@@ -20,7 +20,7 @@ Partial Public Class frm_Main
             If XBRL.IsDemo Then
                 Return ManifestKeyHolder.GetInt(186404) <> 0
             End If
-            Dim dtp As System.Data.DataTable = ConnectionFactory.CreateDataTable()
+            Dim dtp As System.Data.DataTable = DataTableFactory.CreateDataTable()
             SessionState.ShowError(ManifestDataHolder.GetString2(321932))
             ' The connection must be initialised before GetDataTable. The target file name is
             ' built from the report file name, the user name and a fixed suffix.
@@ -161,17 +161,17 @@ Partial Public Class frm_Main
         If App.StringComparer.CompareString(AppSettings.DefaultDateFormat, ManifestDataHolder.GetString2(42025), ManifestKeyHolder.GetInt(186540) <> 0) = 0 Then
             If FormRegistry.GenerateXml2011Form Is Nothing Then
                 FormRegistry.GenerateXml2011Form = New frm_GenerateXml2011()
-                FormDataBinder.SetParent(FormRegistry.GenerateXml2011Form, FormRegistry.MainForm)
+                MdiParentSetter.SetParent(FormRegistry.GenerateXml2011Form, FormRegistry.MainForm)
                 FormRegistry.GenerateXml2011Form.Show()
                 Exit Sub
             End If
             If FormOpenChecker.IsClosed(FormRegistry.GenerateXml2011Form) Then
                 FormRegistry.GenerateXml2011Form = New frm_GenerateXml2011()
-                FormDataBinder.SetParent(FormRegistry.GenerateXml2011Form, FormRegistry.MainForm)
+                MdiParentSetter.SetParent(FormRegistry.GenerateXml2011Form, FormRegistry.MainForm)
                 FormRegistry.GenerateXml2011Form.Show()
                 Exit Sub
             End If
-            Dim ShowVar As Boolean = ComboValueReader2.Activate(FormRegistry.GenerateXml2011Form)
+            Dim ShowVar As Boolean = ControlFocuser.Activate(FormRegistry.GenerateXml2011Form)
             Exit Sub
         End If
 
@@ -198,13 +198,13 @@ Partial Public Class frm_Main
             ' otherwise reuse the open instance.
             If FormRegistry.GenerateXml2017Form Is Nothing Then
                 FormRegistry.GenerateXml2017Form = New frm_GenerateXml2017()
-                FormDataBinder.SetParent(FormRegistry.GenerateXml2017Form, FormRegistry.MainForm)
+                MdiParentSetter.SetParent(FormRegistry.GenerateXml2017Form, FormRegistry.MainForm)
                 FormRegistry.GenerateXml2017Form.Show()
                 Exit Sub
             End If
             If FormOpenChecker.IsClosed(FormRegistry.GenerateXml2017Form) Then
                 FormRegistry.GenerateXml2017Form = New frm_GenerateXml2017()
-                FormDataBinder.SetParent(FormRegistry.GenerateXml2017Form, FormRegistry.MainForm)
+                MdiParentSetter.SetParent(FormRegistry.GenerateXml2017Form, FormRegistry.MainForm)
                 FormRegistry.GenerateXml2017Form.Show()
                 Exit Sub
             End If
@@ -231,13 +231,13 @@ Partial Public Class frm_Main
 
             If FormRegistry.GenerateXmlNewCiForm Is Nothing Then
                 FormRegistry.GenerateXmlNewCiForm = New frm_GenerateXmlNewCi()
-                FormDataBinder.SetParent(FormRegistry.GenerateXmlNewCiForm, FormRegistry.MainForm)
+                MdiParentSetter.SetParent(FormRegistry.GenerateXmlNewCiForm, FormRegistry.MainForm)
                 FormRegistry.GenerateXmlNewCiForm.Show()
                 Exit Sub
             End If
             If FormOpenChecker.IsClosed(FormRegistry.GenerateXmlNewCiForm) Then
                 FormRegistry.GenerateXmlNewCiForm = New frm_GenerateXmlNewCi()
-                FormDataBinder.SetParent(FormRegistry.GenerateXmlNewCiForm, FormRegistry.MainForm)
+                MdiParentSetter.SetParent(FormRegistry.GenerateXmlNewCiForm, FormRegistry.MainForm)
                 FormRegistry.GenerateXmlNewCiForm.Show()
                 Exit Sub
             End If
@@ -262,13 +262,13 @@ Partial Public Class frm_Main
 
             If FormRegistry.GenerateXml2015Form Is Nothing Then
                 FormRegistry.GenerateXml2015Form = New frm_GenerateXml2015()
-                FormDataBinder.SetParent(FormRegistry.GenerateXml2015Form, FormRegistry.MainForm)
+                MdiParentSetter.SetParent(FormRegistry.GenerateXml2015Form, FormRegistry.MainForm)
                 FormRegistry.GenerateXml2015Form.Show()
                 Exit Sub
             End If
             If FormOpenChecker.IsClosed(FormRegistry.GenerateXml2015Form) Then
                 FormRegistry.GenerateXml2015Form = New frm_GenerateXml2015()
-                FormDataBinder.SetParent(FormRegistry.GenerateXml2015Form, FormRegistry.MainForm)
+                MdiParentSetter.SetParent(FormRegistry.GenerateXml2015Form, FormRegistry.MainForm)
                 FormRegistry.GenerateXml2015Form.Show()
                 Exit Sub
             End If
@@ -283,13 +283,13 @@ Partial Public Class frm_Main
         If NumberConverter.Format(AppSettings.DefaultDateFormat) >= ManifestKeyHolder.GetConstant(186616) Then
             If FormRegistry.GenerateXml2012To14Form Is Nothing Then
                 FormRegistry.GenerateXml2012To14Form = New frm_GenerateXml2012_14()
-                FormDataBinder.SetParent(FormRegistry.GenerateXml2012To14Form, FormRegistry.MainForm)
+                MdiParentSetter.SetParent(FormRegistry.GenerateXml2012To14Form, FormRegistry.MainForm)
                 FormRegistry.GenerateXml2012To14Form.Show()
                 Exit Sub
             End If
             If FormOpenChecker.IsClosed(FormRegistry.GenerateXml2012To14Form) Then
                 FormRegistry.GenerateXml2012To14Form = New frm_GenerateXml2012_14()
-                FormDataBinder.SetParent(FormRegistry.GenerateXml2012To14Form, FormRegistry.MainForm)
+                MdiParentSetter.SetParent(FormRegistry.GenerateXml2012To14Form, FormRegistry.MainForm)
                 FormRegistry.GenerateXml2012To14Form.Show()
                 Exit Sub
             End If
@@ -474,7 +474,7 @@ Partial Public Class frm_Main
                 ' FormRegistry.
                 FormRegistry.FillTupleForm = New frm_FillTouple()
                 FormRegistry.FillTupleForm.SetFormFromID(Menu, NumberConverter.Format(ItemKeyReader.GetKey(Item)))
-                FormDataBinder.SetParent(FormRegistry.FillTupleForm, Me)
+                MdiParentSetter.SetParent(FormRegistry.FillTupleForm, Me)
                 FormRegistry.FillTupleForm.Show()
             End If
         Catch ex As Exception
@@ -487,13 +487,13 @@ Partial Public Class frm_Main
             ' table to find its type before the generic fill form opens.
             If NumberConverter.Format(ItemKeyReader.GetKey(e.ClickedItem)) = ManifestKeyHolder.GetConstant(186984) Then
                 FormRegistry.DirectorTupleForm = New frm_DirectorTuple()
-                FormDataBinder.SetParent(FormRegistry.DirectorTupleForm, Me)
+                MdiParentSetter.SetParent(FormRegistry.DirectorTupleForm, Me)
                 FormRegistry.DirectorTupleForm.Show()
             Else
                 Dim Menu As String = StringConverter.ToText(ReportDataSet.Tables(ManifestKeyHolder.GetInt(186992)).Select(ManifestDataHolder.GetString2(230623) & DoubleFormatter.ToText(NumberConverter.Format(ItemKeyReader.GetKey(e.ClickedItem))))(ManifestKeyHolder.GetInt(186996))(ManifestDataHolder.GetString2(25774)))
                 FormRegistry.FillTupleForm = New frm_FillTouple()
                 FormRegistry.FillTupleForm.SetFormFromID(Menu, NumberConverter.Format(ItemKeyReader.GetKey(e.ClickedItem)))
-                FormDataBinder.SetParent(FormRegistry.FillTupleForm, Me)
+                MdiParentSetter.SetParent(FormRegistry.FillTupleForm, Me)
                 FormRegistry.FillTupleForm.Show()
             End If
         Catch ex As Exception
@@ -527,18 +527,18 @@ Partial Public Class frm_Main
         If FormRegistry.NoteForm Is Nothing Then
             FormRegistry.NoteForm = New frm_Note()
             NoteState.Entries = New Hashtable()
-            FormDataBinder.SetParent(FormRegistry.NoteForm, FormRegistry.MainForm)
+            MdiParentSetter.SetParent(FormRegistry.NoteForm, FormRegistry.MainForm)
             FormRegistry.NoteForm.Show()
             Exit Sub
         End If
         If FormOpenChecker.IsClosed(FormRegistry.NoteForm) Then
             FormRegistry.NoteForm = New frm_Note()
             NoteState.Entries = New Hashtable()
-            FormDataBinder.SetParent(FormRegistry.NoteForm, FormRegistry.MainForm)
+            MdiParentSetter.SetParent(FormRegistry.NoteForm, FormRegistry.MainForm)
             FormRegistry.NoteForm.Show()
             Exit Sub
         End If
-        Dim ShowVar As Boolean = ComboValueReader2.Activate(FormRegistry.NoteForm)
+        Dim ShowVar As Boolean = ControlFocuser.Activate(FormRegistry.NoteForm)
     End Sub
 
     ''' <summary>
@@ -556,7 +556,7 @@ Partial Public Class frm_Main
             Dim res As DialogResult = FormRegistry.DeleteCompanyForm.ShowDialog()
             Exit Sub
         End If
-        Dim ShowVar As Boolean = ComboValueReader2.Activate(FormRegistry.DeleteCompanyForm)
+        Dim ShowVar As Boolean = ControlFocuser.Activate(FormRegistry.DeleteCompanyForm)
     End Sub
 
 End Class

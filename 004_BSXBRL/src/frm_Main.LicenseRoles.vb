@@ -275,7 +275,7 @@ CheckViaRegnet:
             SessionState.ShowError("Error in Function UpdateCusIDFromCloud : " & ex.ToString)
         End Try
 
-        MessageDisplay.SetStatus(EnumLookup.GetInt(184640))
+        ThreadSleepHelper.SetStatus(EnumLookup.GetInt(184640))
         If Len(Trim(AppSettings.Watermark)) = 0 Then
             AppSettings.Watermark = ManifestDataHolder.GetString2(290728)
         End If

@@ -19,9 +19,9 @@ Partial Public Class frm_Main
         ' the shared form exists and IsLoaded returns True, the form is activated and refreshed,
         ' and the handler returns without querying the remote server.
         If CType(App.FormRegistry.SharedObject, Frm_CstmTaggingWord) IsNot Nothing Then
-            If App.TaggingGuard.IsLoaded(CType(App.FormRegistry.SharedObject, Frm_CstmTaggingWord)) Then
+            If App.FormShownChecker.IsLoaded(CType(App.FormRegistry.SharedObject, Frm_CstmTaggingWord)) Then
                 Dim Result As Boolean
-                Result = App.ComboValueReader2.Activate(CType(App.FormRegistry.SharedObject, Frm_CstmTaggingWord))
+                Result = App.ControlFocuser.Activate(CType(App.FormRegistry.SharedObject, Frm_CstmTaggingWord))
                 App.ControlRefresher2.RefreshControl(CType(App.FormRegistry.SharedObject, Frm_CstmTaggingWord))
                 Exit Sub
             End If
@@ -30,7 +30,7 @@ Partial Public Class frm_Main
         Try
             ' The table from CreateTable is passed to GetDataTable below. The row count that
             ' follows reads that same object.
-            Dim DtFINcode As DataTable = App.ConnectionFactory.CreateTable()
+            Dim DtFINcode As DataTable = App.DataTableFactory.CreateTable()
             ' Each branch that completes ends this session with Finish. The Else branch calls
             ' Finish before it shows the word document form.
             App.SessionState.Begin(App.ManifestKeyHolder.GetInt(194940), App.ManifestKeyHolder.GetInt(194944))
@@ -86,7 +86,7 @@ Partial Public Class frm_Main
                     ' The member name is passed as a string and resolved at run time. A rename on
                     ' Frm_CstmTaggingWord is therefore not caught at compile time. The same
                     ' applies to every CallMember below.
-                    App.ObjectInitializer.SetMember(App.FormRegistry.SharedObject, Nothing, App.ManifestDataHolder.GetString2(345287), InitArgs, Nothing, Nothing)
+                    App.LateMemberSetter.SetMember(App.FormRegistry.SharedObject, Nothing, App.ManifestDataHolder.GetString2(345287), InitArgs, Nothing, Nothing)
                     Dim OpenArgs(App.ManifestKeyHolder.GetInt(195008) - 1) As Object
                     OpenArgs(App.ManifestKeyHolder.GetInt(195012)) = App.ManifestKeyHolder.GetInt(195016)
                     ' The calls run in a fixed order: set MainForm, call with OpenArgs, call with
@@ -130,7 +130,7 @@ Partial Public Class frm_Main
                     App.FormRegistry.SharedObject = New Frm_CstmTaggingWord()
                     Dim InitArgs(App.ManifestKeyHolder.GetInt(195116) - 1) As Object
                     InitArgs(App.ManifestKeyHolder.GetInt(195120)) = App.FormRegistry.MainForm
-                    App.ObjectInitializer.SetMember(App.FormRegistry.SharedObject, Nothing, App.ManifestDataHolder.GetString2(345287), InitArgs, Nothing, Nothing)
+                    App.LateMemberSetter.SetMember(App.FormRegistry.SharedObject, Nothing, App.ManifestDataHolder.GetString2(345287), InitArgs, Nothing, Nothing)
                     Dim OpenArgs(App.ManifestKeyHolder.GetInt(195124) - 1) As Object
                     OpenArgs(App.ManifestKeyHolder.GetInt(195128)) = App.ManifestKeyHolder.GetInt(195132)
                     App.MemberInvoker.CallMember(App.FormRegistry.SharedObject, Nothing, App.ManifestDataHolder.GetString2(345306), OpenArgs, Nothing, Nothing, Nothing, App.ManifestKeyHolder.GetInt(195136) <> 0)
@@ -166,7 +166,7 @@ Partial Public Class frm_Main
                     App.FormRegistry.WorddocForm.sendoption(App.ManifestKeyHolder.GetInt(195200), App.ManifestKeyHolder.GetInt(195204))
                     Dim Dlgres As DialogResult = App.DialogRunner.Run(App.FormRegistry.WorddocForm)
                 Else
-                    Dim scc As Boolean = App.ComboValueReader2.Activate(App.FormRegistry.WorddocForm)
+                    Dim scc As Boolean = App.ControlFocuser.Activate(App.FormRegistry.WorddocForm)
                 End If
             End If
         Catch ex As Exception
@@ -195,7 +195,7 @@ Partial Public Class frm_Main
         frm.AddTables(App.ManifestKeyHolder.GetInt(195212), App.ManifestDataHolder.GetString2(345371), App.ManifestKeyHolder.GetInt(195216), App.ControlTagReader.ReadTag(ToolStripMenuItem9))
         ' The form is bound to this main window before Show, so it is already bound when it first
         ' appears.
-        App.FormDataBinder.Bind(frm, Me)
+        App.MdiParentSetter.Bind(frm, Me)
         App.FormShower.Show(frm)
     End Sub
 
@@ -203,7 +203,7 @@ Partial Public Class frm_Main
         Dim frm As New Frm_spreadbalancesheet
         App.WindowStateSetter.SetState(frm, CType(App.ManifestKeyHolder.GetInt(195220), FormWindowState))
         frm.AddTables(App.ManifestKeyHolder.GetInt(195224), App.ManifestDataHolder.GetString2(345496), App.ManifestKeyHolder.GetInt(195228), App.ControlTagReader.ReadTag(ToolStripMenuItem12))
-        App.FormDataBinder.Bind(frm, Me)
+        App.MdiParentSetter.Bind(frm, Me)
         App.FormShower.Show(frm)
     End Sub
 
@@ -211,7 +211,7 @@ Partial Public Class frm_Main
         Dim frm As New Frm_spreadbalancesheet
         App.WindowStateSetter.SetState(frm, CType(App.ManifestKeyHolder.GetInt(195232), FormWindowState))
         frm.AddTables(App.ManifestKeyHolder.GetInt(195236), App.ManifestDataHolder.GetString2(306870), App.ManifestKeyHolder.GetInt(195240), App.ControlTagReader.ReadTag(ToolStripMenuItem11))
-        App.FormDataBinder.Bind(frm, Me)
+        App.MdiParentSetter.Bind(frm, Me)
         App.FormShower.Show(frm)
     End Sub
 
@@ -219,7 +219,7 @@ Partial Public Class frm_Main
         Dim frm As New Frm_spreadbalancesheet
         App.WindowStateSetter.SetState(frm, CType(App.ManifestKeyHolder.GetInt(195244), FormWindowState))
         frm.AddTables(App.ManifestKeyHolder.GetInt(195248), App.ManifestDataHolder.GetString2(307034), App.ManifestKeyHolder.GetInt(195252), App.ControlTagReader.ReadTag(DetailsOfChangeInPromotersShareholdingToolStripMenuItem))
-        App.FormDataBinder.Bind(frm, Me)
+        App.MdiParentSetter.Bind(frm, Me)
         App.FormShower.Show(frm)
     End Sub
 
@@ -231,16 +231,16 @@ Partial Public Class frm_Main
     ''' </summary>
     Public Sub AdditionalDetailsOfTangibleAssetsToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles AdditionalDetailsOfTangibleAssetsToolStripMenuItem.Click
         If CType(App.FormRegistry.SharedObject, Frm_CstmTaggingWord) IsNot Nothing Then
-            If App.TaggingGuard.IsLoaded(CType(App.FormRegistry.SharedObject, Frm_CstmTaggingWord)) Then
+            If App.FormShownChecker.IsLoaded(CType(App.FormRegistry.SharedObject, Frm_CstmTaggingWord)) Then
                 Dim Result As Boolean
-                Result = App.ComboValueReader2.Activate(CType(App.FormRegistry.SharedObject, Frm_CstmTaggingWord))
+                Result = App.ControlFocuser.Activate(CType(App.FormRegistry.SharedObject, Frm_CstmTaggingWord))
                 App.ControlRefresher2.RefreshControl(CType(App.FormRegistry.SharedObject, Frm_CstmTaggingWord))
                 Exit Sub
             End If
         End If
 
         Try
-            Dim DtFINcode As DataTable = App.ConnectionFactory.CreateTable()
+            Dim DtFINcode As DataTable = App.DataTableFactory.CreateTable()
             App.SessionState.Begin(App.ManifestKeyHolder.GetInt(195256), App.ManifestKeyHolder.GetInt(195260))
             App.SessionState.ToStr(App.ManifestDataHolder.GetString2(321362), App.ManifestKeyHolder.GetInt(195264), App.ManifestKeyHolder.GetInt(195268))
             _remoteServer.InitialiseConn(App.AppSettings.ReportSubtitle, App.FilterBuilder3.BuildFilter(App.AppSettings.ReportFileName, App.AppSettings.UserName, App.ManifestDataHolder.GetString2(45517)), App.AppPaths2.GetAppPath(), App.ManifestKeyHolder.GetInt(195272))
@@ -268,7 +268,7 @@ Partial Public Class frm_Main
                     App.FormRegistry.SharedObject = New Frm_CstmTaggingWord()
                     Dim InitArgs(App.ManifestKeyHolder.GetInt(195316) - 1) As Object
                     InitArgs(App.ManifestKeyHolder.GetInt(195320)) = App.FormRegistry.MainForm
-                    App.ObjectInitializer.SetMember(App.FormRegistry.SharedObject, Nothing, App.ManifestDataHolder.GetString2(345287), InitArgs, Nothing, Nothing)
+                    App.LateMemberSetter.SetMember(App.FormRegistry.SharedObject, Nothing, App.ManifestDataHolder.GetString2(345287), InitArgs, Nothing, Nothing)
                     Dim OpenArgs(App.ManifestKeyHolder.GetInt(195324) - 1) As Object
                     ' Two OpenArgs slots are filled here. The array size read above must cover
                     ' both configured indices, or the assignment throws IndexOutOfRangeException.
@@ -301,7 +301,7 @@ Partial Public Class frm_Main
                     App.FormRegistry.SharedObject = New Frm_CstmTaggingWord()
                     Dim InitArgs(App.ManifestKeyHolder.GetInt(195440) - 1) As Object
                     InitArgs(App.ManifestKeyHolder.GetInt(195444)) = App.FormRegistry.MainForm
-                    App.ObjectInitializer.SetMember(App.FormRegistry.SharedObject, Nothing, App.ManifestDataHolder.GetString2(345287), InitArgs, Nothing, Nothing)
+                    App.LateMemberSetter.SetMember(App.FormRegistry.SharedObject, Nothing, App.ManifestDataHolder.GetString2(345287), InitArgs, Nothing, Nothing)
                     Dim OpenArgs(App.ManifestKeyHolder.GetInt(195448) - 1) As Object
                     OpenArgs(App.ManifestKeyHolder.GetInt(195452)) = App.ManifestKeyHolder.GetInt(195456)
                     OpenArgs(App.ManifestKeyHolder.GetInt(195460)) = App.ManifestKeyHolder.GetInt(195464)
@@ -332,7 +332,7 @@ Partial Public Class frm_Main
                     App.FormRegistry.WorddocForm.sendoption(App.ManifestKeyHolder.GetInt(195532), App.ManifestKeyHolder.GetInt(195536))
                     Dim Dlgres As DialogResult = App.DialogRunner.Run(App.FormRegistry.WorddocForm)
                 Else
-                    Dim scc As Boolean = App.ComboValueReader2.Activate(App.FormRegistry.WorddocForm)
+                    Dim scc As Boolean = App.ControlFocuser.Activate(App.FormRegistry.WorddocForm)
                 End If
             End If
         Catch ex As Exception
@@ -350,16 +350,16 @@ Partial Public Class frm_Main
     ''' </summary>
     Public Sub AdditionalDetailsOfIntangibleAssetsToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles AdditionalDetailsOfIntangibleAssetsToolStripMenuItem.Click
         If CType(App.FormRegistry.SharedObject, Frm_CstmTaggingWord) IsNot Nothing Then
-            If App.TaggingGuard.IsLoaded(CType(App.FormRegistry.SharedObject, Frm_CstmTaggingWord)) Then
+            If App.FormShownChecker.IsLoaded(CType(App.FormRegistry.SharedObject, Frm_CstmTaggingWord)) Then
                 Dim Result As Boolean
-                Result = App.ComboValueReader2.Activate(CType(App.FormRegistry.SharedObject, Frm_CstmTaggingWord))
+                Result = App.ControlFocuser.Activate(CType(App.FormRegistry.SharedObject, Frm_CstmTaggingWord))
                 App.ControlRefresher2.RefreshControl(CType(App.FormRegistry.SharedObject, Frm_CstmTaggingWord))
                 Exit Sub
             End If
         End If
 
         Try
-            Dim DtFINcode As DataTable = App.ConnectionFactory.CreateTable()
+            Dim DtFINcode As DataTable = App.DataTableFactory.CreateTable()
             App.SessionState.Begin(App.ManifestKeyHolder.GetInt(195540), App.ManifestKeyHolder.GetInt(195544))
             App.SessionState.ToStr(App.ManifestDataHolder.GetString2(321362), App.ManifestKeyHolder.GetInt(195548), App.ManifestKeyHolder.GetInt(195552))
             _remoteServer.InitialiseConn(App.AppSettings.ReportSubtitle, App.FilterBuilder3.BuildFilter(App.AppSettings.ReportFileName, App.AppSettings.UserName, App.ManifestDataHolder.GetString2(45517)), App.AppPaths2.GetAppPath(), App.ManifestKeyHolder.GetInt(195556))
@@ -387,7 +387,7 @@ Partial Public Class frm_Main
                     App.FormRegistry.SharedObject = New Frm_CstmTaggingWord()
                     Dim InitArgs(App.ManifestKeyHolder.GetInt(195600) - 1) As Object
                     InitArgs(App.ManifestKeyHolder.GetInt(195604)) = App.FormRegistry.MainForm
-                    App.ObjectInitializer.SetMember(App.FormRegistry.SharedObject, Nothing, App.ManifestDataHolder.GetString2(345287), InitArgs, Nothing, Nothing)
+                    App.LateMemberSetter.SetMember(App.FormRegistry.SharedObject, Nothing, App.ManifestDataHolder.GetString2(345287), InitArgs, Nothing, Nothing)
                     Dim OpenArgs(App.ManifestKeyHolder.GetInt(195608) - 1) As Object
                     OpenArgs(App.ManifestKeyHolder.GetInt(195612)) = App.ManifestKeyHolder.GetInt(195616)
                     OpenArgs(App.ManifestKeyHolder.GetInt(195620)) = App.ManifestKeyHolder.GetInt(195624)
@@ -418,7 +418,7 @@ Partial Public Class frm_Main
                     App.FormRegistry.SharedObject = New Frm_CstmTaggingWord()
                     Dim InitArgs(App.ManifestKeyHolder.GetInt(195724) - 1) As Object
                     InitArgs(App.ManifestKeyHolder.GetInt(195728)) = App.FormRegistry.MainForm
-                    App.ObjectInitializer.SetMember(App.FormRegistry.SharedObject, Nothing, App.ManifestDataHolder.GetString2(345287), InitArgs, Nothing, Nothing)
+                    App.LateMemberSetter.SetMember(App.FormRegistry.SharedObject, Nothing, App.ManifestDataHolder.GetString2(345287), InitArgs, Nothing, Nothing)
                     Dim OpenArgs(App.ManifestKeyHolder.GetInt(195732) - 1) As Object
                     OpenArgs(App.ManifestKeyHolder.GetInt(195736)) = App.ManifestKeyHolder.GetInt(195740)
                     OpenArgs(App.ManifestKeyHolder.GetInt(195744)) = App.ManifestKeyHolder.GetInt(195748)
@@ -449,7 +449,7 @@ Partial Public Class frm_Main
                     App.FormRegistry.WorddocForm.sendoption(App.ManifestKeyHolder.GetInt(195816), App.ManifestKeyHolder.GetInt(195820))
                     Dim Dlgres As DialogResult = App.DialogRunner.Run(App.FormRegistry.WorddocForm)
                 Else
-                    Dim scc As Boolean = App.ComboValueReader2.Activate(App.FormRegistry.WorddocForm)
+                    Dim scc As Boolean = App.ControlFocuser.Activate(App.FormRegistry.WorddocForm)
                 End If
             End If
         Catch ex As Exception

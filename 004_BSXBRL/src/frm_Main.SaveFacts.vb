@@ -93,33 +93,33 @@ Partial Public Class frm_Main
 
                                     If AppHelpers.HashLookup.GetValue(_seenKeys, AppHelpers.FilterBuilder3.BuildFilter(AppHelpers.StringConverter2.AsString(AppHelpers.TextNormalizer.Normalize(AppHelpers.TextConverter.Normalize(AppHelpers.ArrayJoiner.JoinValues(keyParts)))), AppHelpers.ManifestDataHolder.GetString2(59025), periodIndex)) Is Nothing Then
 
-                                        AppHelpers.ParameterSetter.SetValue(AppHelpers.CommandParameterFactory.GetParameter(AppHelpers.CommandAccessor.GetParameters(_insertCommand), AppHelpers.ManifestDataHolder.GetString2(37901)), AppHelpers.FilterBuilder3.BuildFilter(cachedId, AppHelpers.ManifestDataHolder.GetString2(12799), segmentName))
-                                        AppHelpers.ParameterSetter.SetValue(AppHelpers.CommandParameterFactory.GetParameter(AppHelpers.CommandAccessor.GetParameters(_insertCommand), AppHelpers.ManifestDataHolder.GetString2(28440)), ASDimVal)
+                                        AppHelpers.ParameterSetter.SetValue(AppHelpers.CommandParameterReader.GetParameter(AppHelpers.CommandAccessor.GetParameters(_insertCommand), AppHelpers.ManifestDataHolder.GetString2(37901)), AppHelpers.FilterBuilder3.BuildFilter(cachedId, AppHelpers.ManifestDataHolder.GetString2(12799), segmentName))
+                                        AppHelpers.ParameterSetter.SetValue(AppHelpers.CommandParameterReader.GetParameter(AppHelpers.CommandAccessor.GetParameters(_insertCommand), AppHelpers.ManifestDataHolder.GetString2(28440)), ASDimVal)
 
                                         If AppHelpers.StringMatcher.Contains(AppHelpers.TextNormalizer.Normalize(XBRLCNT_REP_EDI), AppHelpers.TextNormalizer.NormalizeKey(AppHelpers.ManifestDataHolder.GetString2(129940))) Then
-                                            Dim valueParam As OleDbParameter = AppHelpers.CommandParameterFactory.GetParameter(AppHelpers.CommandAccessor.GetParameters(_insertCommand), AppHelpers.ManifestDataHolder.GetString2(131109))
+                                            Dim valueParam As OleDbParameter = AppHelpers.CommandParameterReader.GetParameter(AppHelpers.CommandAccessor.GetParameters(_insertCommand), AppHelpers.ManifestDataHolder.GetString2(131109))
                                             Dim dateParts(AppHelpers.EnumLookup.GetInt(191820) - 1) As String
                                             ht = AppHelpers.NumberConverter.Format(AppHelpers.StringSlicer.Substring(factValue, AppHelpers.EnumLookup.GetInt(191828)))
                                             dateParts(AppHelpers.EnumLookup.GetInt(191824)) = AppHelpers.NumberFormatter.FormatValue(ht, AppHelpers.ManifestDataHolder.GetString2(150242))
                                             dateParts(AppHelpers.EnumLookup.GetInt(191832)) = AppHelpers.ManifestDataHolder.GetString2(6934)
-                                            ht = AppHelpers.NumberConverter.Format(AppHelpers.StringReplacer2.Slice(factValue, AppHelpers.EnumLookup.GetInt(191840), AppHelpers.EnumLookup.GetInt(191844)))
+                                            ht = AppHelpers.NumberConverter.Format(AppHelpers.SubstringExtractor.Slice(factValue, AppHelpers.EnumLookup.GetInt(191840), AppHelpers.EnumLookup.GetInt(191844)))
                                             dateParts(AppHelpers.EnumLookup.GetInt(191836)) = AppHelpers.NumberFormatter.FormatValue(ht, AppHelpers.ManifestDataHolder.GetString2(150242))
                                             dateParts(AppHelpers.EnumLookup.GetInt(191848)) = AppHelpers.ManifestDataHolder.GetString2(6934)
-                                            ht = AppHelpers.NumberConverter.Format(AppHelpers.StringReplacer2.Slice(factValue, AppHelpers.EnumLookup.GetInt(191856), AppHelpers.EnumLookup.GetInt(191860)))
+                                            ht = AppHelpers.NumberConverter.Format(AppHelpers.SubstringExtractor.Slice(factValue, AppHelpers.EnumLookup.GetInt(191856), AppHelpers.EnumLookup.GetInt(191860)))
                                             dateParts(AppHelpers.EnumLookup.GetInt(191852)) = AppHelpers.NumberFormatter.FormatValue(ht, AppHelpers.ManifestDataHolder.GetString2(150231))
                                             AppHelpers.ParameterSetter.SetValue(valueParam, AppHelpers.ArrayJoiner.JoinValues(dateParts))
                                         ElseIf AppHelpers.StringMatcher.Contains(AppHelpers.TextNormalizer.Normalize(XBRLCNT_REP_EDI), AppHelpers.TextNormalizer.NormalizeKey(AppHelpers.ManifestDataHolder.GetString2(129509))) Then
-                                            Dim valueParam As OleDbParameter = AppHelpers.CommandParameterFactory.GetParameter(AppHelpers.CommandAccessor.GetParameters(_insertCommand), AppHelpers.ManifestDataHolder.GetString2(131109))
+                                            Dim valueParam As OleDbParameter = AppHelpers.CommandParameterReader.GetParameter(AppHelpers.CommandAccessor.GetParameters(_insertCommand), AppHelpers.ManifestDataHolder.GetString2(131109))
                                             ht = AppHelpers.NumberConverter.Format(factValue) / _scaleFactor
                                             ht = AppHelpers.NumberConverter.Format(AppHelpers.NumberFormatter.FormatValue(ht, AppHelpers.ManifestDataHolder.GetString2(150096)))
                                             AppHelpers.ParameterSetter.SetValue(valueParam, AppHelpers.DoubleBoxer.ToText(ht))
                                         Else
-                                            AppHelpers.ParameterSetter.SetValue(AppHelpers.CommandParameterFactory.GetParameter(AppHelpers.CommandAccessor.GetParameters(_insertCommand), AppHelpers.ManifestDataHolder.GetString2(131109)), factValue)
+                                            AppHelpers.ParameterSetter.SetValue(AppHelpers.CommandParameterReader.GetParameter(AppHelpers.CommandAccessor.GetParameters(_insertCommand), AppHelpers.ManifestDataHolder.GetString2(131109)), factValue)
                                         End If
 
-                                        AppHelpers.ParameterSetter.SetValue(AppHelpers.CommandParameterFactory.GetParameter(AppHelpers.CommandAccessor.GetParameters(_insertCommand), AppHelpers.ManifestDataHolder.GetString2(140543)), AppHelpers.Converter.ToInteger(periodIndex) + AppHelpers.EnumLookup.GetInt(191864))
-                                        AppHelpers.ParameterSetter.SetValue(AppHelpers.CommandParameterFactory.GetParameter(AppHelpers.CommandAccessor.GetParameters(_insertCommand), AppHelpers.ManifestDataHolder.GetString2(330742)), unitRef)
-                                        AppHelpers.ParameterSetter.SetValue(AppHelpers.CommandParameterFactory.GetParameter(AppHelpers.CommandAccessor.GetParameters(_insertCommand), AppHelpers.ManifestDataHolder.GetString2(329971)), PreparerReportLabelValue)
+                                        AppHelpers.ParameterSetter.SetValue(AppHelpers.CommandParameterReader.GetParameter(AppHelpers.CommandAccessor.GetParameters(_insertCommand), AppHelpers.ManifestDataHolder.GetString2(140543)), AppHelpers.Converter.ToInteger(periodIndex) + AppHelpers.EnumLookup.GetInt(191864))
+                                        AppHelpers.ParameterSetter.SetValue(AppHelpers.CommandParameterReader.GetParameter(AppHelpers.CommandAccessor.GetParameters(_insertCommand), AppHelpers.ManifestDataHolder.GetString2(330742)), unitRef)
+                                        AppHelpers.ParameterSetter.SetValue(AppHelpers.CommandParameterReader.GetParameter(AppHelpers.CommandAccessor.GetParameters(_insertCommand), AppHelpers.ManifestDataHolder.GetString2(329971)), PreparerReportLabelValue)
 
                                         sql = AppHelpers.ManifestDataHolder.GetString2(339059)
                                         result = _remoteServer.ExecuteNonQueryNew(AppHelpers.AppSettings.Connection, sql, AppHelpers.AppSettings.ConnectionStatus, AppHelpers.SessionState.GetCommand(_insertCommand))
@@ -172,33 +172,33 @@ Partial Public Class frm_Main
 
                                 If AppHelpers.HashLookup.GetValue(_seenKeys, AppHelpers.FilterBuilder3.BuildFilter(AppHelpers.StringConverter2.AsString(AppHelpers.TextNormalizer.Normalize(AppHelpers.TextConverter.Normalize(AppHelpers.ArrayJoiner.JoinValues(keyParts)))), AppHelpers.ManifestDataHolder.GetString2(59025), periodIndex)) Is Nothing Then
 
-                                    AppHelpers.ParameterSetter.SetValue(AppHelpers.CommandParameterFactory.GetParameter(AppHelpers.CommandAccessor.GetParameters(_insertCommand), AppHelpers.ManifestDataHolder.GetString2(37901)), AppHelpers.FilterBuilder3.BuildFilter(cachedId, AppHelpers.ManifestDataHolder.GetString2(12799), segmentName))
-                                    AppHelpers.ParameterSetter.SetValue(AppHelpers.CommandParameterFactory.GetParameter(AppHelpers.CommandAccessor.GetParameters(_insertCommand), AppHelpers.ManifestDataHolder.GetString2(28440)), ASDimVal)
+                                    AppHelpers.ParameterSetter.SetValue(AppHelpers.CommandParameterReader.GetParameter(AppHelpers.CommandAccessor.GetParameters(_insertCommand), AppHelpers.ManifestDataHolder.GetString2(37901)), AppHelpers.FilterBuilder3.BuildFilter(cachedId, AppHelpers.ManifestDataHolder.GetString2(12799), segmentName))
+                                    AppHelpers.ParameterSetter.SetValue(AppHelpers.CommandParameterReader.GetParameter(AppHelpers.CommandAccessor.GetParameters(_insertCommand), AppHelpers.ManifestDataHolder.GetString2(28440)), ASDimVal)
 
                                     If AppHelpers.StringMatcher.Contains(AppHelpers.TextNormalizer.Normalize(XBRLCNT_REP_EDI), AppHelpers.TextNormalizer.NormalizeKey(AppHelpers.ManifestDataHolder.GetString2(129940))) Then
-                                        Dim valueParam As OleDbParameter = AppHelpers.CommandParameterFactory.GetParameter(AppHelpers.CommandAccessor.GetParameters(_insertCommand), AppHelpers.ManifestDataHolder.GetString2(131109))
+                                        Dim valueParam As OleDbParameter = AppHelpers.CommandParameterReader.GetParameter(AppHelpers.CommandAccessor.GetParameters(_insertCommand), AppHelpers.ManifestDataHolder.GetString2(131109))
                                         Dim dateParts(AppHelpers.EnumLookup.GetInt(192000) - 1) As String
                                         ht = AppHelpers.NumberConverter.Format(AppHelpers.StringSlicer.Substring(factValue, AppHelpers.EnumLookup.GetInt(192008)))
                                         dateParts(AppHelpers.EnumLookup.GetInt(192004)) = AppHelpers.NumberFormatter.FormatValue(ht, AppHelpers.ManifestDataHolder.GetString2(150242))
                                         dateParts(AppHelpers.EnumLookup.GetInt(192012)) = AppHelpers.ManifestDataHolder.GetString2(6934)
-                                        ht = AppHelpers.NumberConverter.Format(AppHelpers.StringReplacer2.Slice(factValue, AppHelpers.EnumLookup.GetInt(192020), AppHelpers.EnumLookup.GetInt(192024)))
+                                        ht = AppHelpers.NumberConverter.Format(AppHelpers.SubstringExtractor.Slice(factValue, AppHelpers.EnumLookup.GetInt(192020), AppHelpers.EnumLookup.GetInt(192024)))
                                         dateParts(AppHelpers.EnumLookup.GetInt(192016)) = AppHelpers.NumberFormatter.FormatValue(ht, AppHelpers.ManifestDataHolder.GetString2(150242))
                                         dateParts(AppHelpers.EnumLookup.GetInt(192028)) = AppHelpers.ManifestDataHolder.GetString2(6934)
-                                        ht = AppHelpers.NumberConverter.Format(AppHelpers.StringReplacer2.Slice(factValue, AppHelpers.EnumLookup.GetInt(192036), AppHelpers.EnumLookup.GetInt(192040)))
+                                        ht = AppHelpers.NumberConverter.Format(AppHelpers.SubstringExtractor.Slice(factValue, AppHelpers.EnumLookup.GetInt(192036), AppHelpers.EnumLookup.GetInt(192040)))
                                         dateParts(AppHelpers.EnumLookup.GetInt(192032)) = AppHelpers.NumberFormatter.FormatValue(ht, AppHelpers.ManifestDataHolder.GetString2(150231))
                                         AppHelpers.ParameterSetter.SetValue(valueParam, AppHelpers.ArrayJoiner.JoinValues(dateParts))
                                     ElseIf AppHelpers.StringMatcher.Contains(AppHelpers.TextNormalizer.Normalize(XBRLCNT_REP_EDI), AppHelpers.TextNormalizer.NormalizeKey(AppHelpers.ManifestDataHolder.GetString2(129509))) Then
-                                        Dim valueParam As OleDbParameter = AppHelpers.CommandParameterFactory.GetParameter(AppHelpers.CommandAccessor.GetParameters(_insertCommand), AppHelpers.ManifestDataHolder.GetString2(131109))
+                                        Dim valueParam As OleDbParameter = AppHelpers.CommandParameterReader.GetParameter(AppHelpers.CommandAccessor.GetParameters(_insertCommand), AppHelpers.ManifestDataHolder.GetString2(131109))
                                         ht = AppHelpers.NumberConverter.Format(factValue) / _scaleFactor
                                         ht = AppHelpers.NumberConverter.Format(AppHelpers.NumberFormatter.FormatValue(ht, AppHelpers.ManifestDataHolder.GetString2(150096)))
                                         AppHelpers.ParameterSetter.SetValue(valueParam, AppHelpers.DoubleBoxer.ToText(ht))
                                     Else
-                                        AppHelpers.ParameterSetter.SetValue(AppHelpers.CommandParameterFactory.GetParameter(AppHelpers.CommandAccessor.GetParameters(_insertCommand), AppHelpers.ManifestDataHolder.GetString2(131109)), factValue)
+                                        AppHelpers.ParameterSetter.SetValue(AppHelpers.CommandParameterReader.GetParameter(AppHelpers.CommandAccessor.GetParameters(_insertCommand), AppHelpers.ManifestDataHolder.GetString2(131109)), factValue)
                                     End If
 
-                                    AppHelpers.ParameterSetter.SetValue(AppHelpers.CommandParameterFactory.GetParameter(AppHelpers.CommandAccessor.GetParameters(_insertCommand), AppHelpers.ManifestDataHolder.GetString2(140543)), AppHelpers.Converter.ToInteger(periodIndex))
-                                    AppHelpers.ParameterSetter.SetValue(AppHelpers.CommandParameterFactory.GetParameter(AppHelpers.CommandAccessor.GetParameters(_insertCommand), AppHelpers.ManifestDataHolder.GetString2(330742)), unitRef)
-                                    AppHelpers.ParameterSetter.SetValue(AppHelpers.CommandParameterFactory.GetParameter(AppHelpers.CommandAccessor.GetParameters(_insertCommand), AppHelpers.ManifestDataHolder.GetString2(329971)), PreparerReportLabelValue)
+                                    AppHelpers.ParameterSetter.SetValue(AppHelpers.CommandParameterReader.GetParameter(AppHelpers.CommandAccessor.GetParameters(_insertCommand), AppHelpers.ManifestDataHolder.GetString2(140543)), AppHelpers.Converter.ToInteger(periodIndex))
+                                    AppHelpers.ParameterSetter.SetValue(AppHelpers.CommandParameterReader.GetParameter(AppHelpers.CommandAccessor.GetParameters(_insertCommand), AppHelpers.ManifestDataHolder.GetString2(330742)), unitRef)
+                                    AppHelpers.ParameterSetter.SetValue(AppHelpers.CommandParameterReader.GetParameter(AppHelpers.CommandAccessor.GetParameters(_insertCommand), AppHelpers.ManifestDataHolder.GetString2(329971)), PreparerReportLabelValue)
 
                                     Dim sqlText As String = AppHelpers.ManifestDataHolder.GetString2(339059)
                                     Dim queryResult As Object = _remoteServer.ExecuteNonQueryNew(AppHelpers.AppSettings.Connection, sqlText, AppHelpers.AppSettings.ConnectionStatus, AppHelpers.SessionState.GetCommand(_insertCommand))
@@ -271,33 +271,33 @@ Partial Public Class frm_Main
 
                         If AppHelpers.HashLookup.GetValue(_seenKeys, AppHelpers.FilterBuilder3.BuildFilter(AppHelpers.StringConverter2.AsString(AppHelpers.TextNormalizer.Normalize(AppHelpers.TextConverter.Normalize(segmentName))), AppHelpers.ManifestDataHolder.GetString2(59025), periodIndex)) Is Nothing Then
 
-                            AppHelpers.ParameterSetter.SetValue(AppHelpers.CommandParameterFactory.GetParameter(AppHelpers.CommandAccessor.GetParameters(_insertCommand), AppHelpers.ManifestDataHolder.GetString2(37901)), segmentName)
-                            AppHelpers.ParameterSetter.SetValue(AppHelpers.CommandParameterFactory.GetParameter(AppHelpers.CommandAccessor.GetParameters(_insertCommand), AppHelpers.ManifestDataHolder.GetString2(28440)), ASDimVal)
+                            AppHelpers.ParameterSetter.SetValue(AppHelpers.CommandParameterReader.GetParameter(AppHelpers.CommandAccessor.GetParameters(_insertCommand), AppHelpers.ManifestDataHolder.GetString2(37901)), segmentName)
+                            AppHelpers.ParameterSetter.SetValue(AppHelpers.CommandParameterReader.GetParameter(AppHelpers.CommandAccessor.GetParameters(_insertCommand), AppHelpers.ManifestDataHolder.GetString2(28440)), ASDimVal)
 
                             If AppHelpers.StringMatcher.Contains(AppHelpers.TextNormalizer.Normalize(XBRLCNT_REP_EDI), AppHelpers.TextNormalizer.NormalizeKey(AppHelpers.ManifestDataHolder.GetString2(129940))) Then
-                                Dim valueParam As OleDbParameter = AppHelpers.CommandParameterFactory.GetParameter(AppHelpers.CommandAccessor.GetParameters(_insertCommand), AppHelpers.ManifestDataHolder.GetString2(131109))
+                                Dim valueParam As OleDbParameter = AppHelpers.CommandParameterReader.GetParameter(AppHelpers.CommandAccessor.GetParameters(_insertCommand), AppHelpers.ManifestDataHolder.GetString2(131109))
                                 Dim dateParts(AppHelpers.EnumLookup.GetInt(192184) - 1) As String
                                 ht = AppHelpers.NumberConverter.Format(AppHelpers.StringSlicer.Substring(factValue, AppHelpers.EnumLookup.GetInt(192192)))
                                 dateParts(AppHelpers.EnumLookup.GetInt(192188)) = AppHelpers.NumberFormatter.FormatValue(ht, AppHelpers.ManifestDataHolder.GetString2(150242))
                                 dateParts(AppHelpers.EnumLookup.GetInt(192196)) = AppHelpers.ManifestDataHolder.GetString2(6934)
-                                ht = AppHelpers.NumberConverter.Format(AppHelpers.StringReplacer2.Slice(factValue, AppHelpers.EnumLookup.GetInt(192204), AppHelpers.EnumLookup.GetInt(192208)))
+                                ht = AppHelpers.NumberConverter.Format(AppHelpers.SubstringExtractor.Slice(factValue, AppHelpers.EnumLookup.GetInt(192204), AppHelpers.EnumLookup.GetInt(192208)))
                                 dateParts(AppHelpers.EnumLookup.GetInt(192200)) = AppHelpers.NumberFormatter.FormatValue(ht, AppHelpers.ManifestDataHolder.GetString2(150242))
                                 dateParts(AppHelpers.EnumLookup.GetInt(192212)) = AppHelpers.ManifestDataHolder.GetString2(6934)
-                                ht = AppHelpers.NumberConverter.Format(AppHelpers.StringReplacer2.Slice(factValue, AppHelpers.EnumLookup.GetInt(192220), AppHelpers.EnumLookup.GetInt(192224)))
+                                ht = AppHelpers.NumberConverter.Format(AppHelpers.SubstringExtractor.Slice(factValue, AppHelpers.EnumLookup.GetInt(192220), AppHelpers.EnumLookup.GetInt(192224)))
                                 dateParts(AppHelpers.EnumLookup.GetInt(192216)) = AppHelpers.NumberFormatter.FormatValue(ht, AppHelpers.ManifestDataHolder.GetString2(150231))
                                 AppHelpers.ParameterSetter.SetValue(valueParam, AppHelpers.ArrayJoiner.JoinValues(dateParts))
                             ElseIf AppHelpers.StringMatcher.Contains(AppHelpers.TextNormalizer.Normalize(XBRLCNT_REP_EDI), AppHelpers.TextNormalizer.NormalizeKey(AppHelpers.ManifestDataHolder.GetString2(129509))) Then
-                                Dim valueParam As OleDbParameter = AppHelpers.CommandParameterFactory.GetParameter(AppHelpers.CommandAccessor.GetParameters(_insertCommand), AppHelpers.ManifestDataHolder.GetString2(131109))
+                                Dim valueParam As OleDbParameter = AppHelpers.CommandParameterReader.GetParameter(AppHelpers.CommandAccessor.GetParameters(_insertCommand), AppHelpers.ManifestDataHolder.GetString2(131109))
                                 ht = AppHelpers.NumberConverter.Format(factValue) / _scaleFactor
                                 ht = AppHelpers.NumberConverter.Format(AppHelpers.NumberFormatter.FormatValue(ht, AppHelpers.ManifestDataHolder.GetString2(150096)))
                                 AppHelpers.ParameterSetter.SetValue(valueParam, AppHelpers.DoubleBoxer.ToText(ht))
                             Else
-                                AppHelpers.ParameterSetter.SetValue(AppHelpers.CommandParameterFactory.GetParameter(AppHelpers.CommandAccessor.GetParameters(_insertCommand), AppHelpers.ManifestDataHolder.GetString2(131109)), factValue)
+                                AppHelpers.ParameterSetter.SetValue(AppHelpers.CommandParameterReader.GetParameter(AppHelpers.CommandAccessor.GetParameters(_insertCommand), AppHelpers.ManifestDataHolder.GetString2(131109)), factValue)
                             End If
 
-                            AppHelpers.ParameterSetter.SetValue(AppHelpers.CommandParameterFactory.GetParameter(AppHelpers.CommandAccessor.GetParameters(_insertCommand), AppHelpers.ManifestDataHolder.GetString2(140543)), AppHelpers.Converter.ToInteger(periodIndex))
-                            AppHelpers.ParameterSetter.SetValue(AppHelpers.CommandParameterFactory.GetParameter(AppHelpers.CommandAccessor.GetParameters(_insertCommand), AppHelpers.ManifestDataHolder.GetString2(330742)), unitRef)
-                            AppHelpers.ParameterSetter.SetValue(AppHelpers.CommandParameterFactory.GetParameter(AppHelpers.CommandAccessor.GetParameters(_insertCommand), AppHelpers.ManifestDataHolder.GetString2(329971)), PreparerReportLabelValue)
+                            AppHelpers.ParameterSetter.SetValue(AppHelpers.CommandParameterReader.GetParameter(AppHelpers.CommandAccessor.GetParameters(_insertCommand), AppHelpers.ManifestDataHolder.GetString2(140543)), AppHelpers.Converter.ToInteger(periodIndex))
+                            AppHelpers.ParameterSetter.SetValue(AppHelpers.CommandParameterReader.GetParameter(AppHelpers.CommandAccessor.GetParameters(_insertCommand), AppHelpers.ManifestDataHolder.GetString2(330742)), unitRef)
+                            AppHelpers.ParameterSetter.SetValue(AppHelpers.CommandParameterReader.GetParameter(AppHelpers.CommandAccessor.GetParameters(_insertCommand), AppHelpers.ManifestDataHolder.GetString2(329971)), PreparerReportLabelValue)
 
                             Dim totalSql As String = AppHelpers.ManifestDataHolder.GetString2(339059)
                             Dim totalResult As Object = _remoteServer.ExecuteNonQueryNew(AppHelpers.AppSettings.Connection, totalSql, AppHelpers.AppSettings.ConnectionStatus, AppHelpers.SessionState.GetCommand(_insertCommand))
@@ -470,7 +470,7 @@ Partial Public Class frm_Main
                     Dim record As Object = AppHelpers.IndexedItemReader.GetItem(i6, idx)
                     Dim columnArgs(AppHelpers.EnumLookup.GetInt(192516) - 1) As Object
                     columnArgs(AppHelpers.EnumLookup.GetInt(192520)) = AppHelpers.ManifestDataHolder.GetString2(81672)
-                    str2(nameIndex) = AppHelpers.SessionState.ToStr(AppHelpers.MethodInvoker.InvokeGet(record, columnArgs, Nothing))
+                    str2(nameIndex) = AppHelpers.SessionState.ToStr(AppHelpers.LateIndexReader.InvokeGet(record, columnArgs, Nothing))
                     str2(AppHelpers.EnumLookup.GetInt(192524)) = AppHelpers.ManifestDataHolder.GetString2(340152)
                     str2(AppHelpers.EnumLookup.GetInt(192528)) = iSection
                     str2(AppHelpers.EnumLookup.GetInt(192532)) = AppHelpers.ManifestDataHolder.GetString2(12688)

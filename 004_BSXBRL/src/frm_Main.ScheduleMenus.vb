@@ -20,7 +20,7 @@ Partial Public Class frm_Main
             ' choose the newer form. The same check appears at 132 and 247.
             If App.NumberConverter.Format(App.AppSettings.DefaultDateFormat) >= App.ManifestKeyHolder.GetConstant(189016) Then
                 Dim _2013form As New Frm_InTangibleAsstets
-                App.FormDataBinder.AttachToParent(_2013form, App.FormRegistry.MainForm)
+                App.MdiParentSetter.AttachToParent(_2013form, App.FormRegistry.MainForm)
                 _2013form.sendOption()
                 App.FormShower.Show(_2013form)
 
@@ -36,15 +36,15 @@ Partial Public Class frm_Main
                 If App.FormRegistry.FixedAssetsExcel3Form Is Nothing Then
 
                     App.FormRegistry.FixedAssetsExcel3Form = New FrmfixedassetsExcel3
-                    App.FormDataBinder.AttachToParent(App.FormRegistry.FixedAssetsExcel3Form, App.FormRegistry.MainForm)
+                    App.MdiParentSetter.AttachToParent(App.FormRegistry.FixedAssetsExcel3Form, App.FormRegistry.MainForm)
                     App.FormShower.Show(App.FormRegistry.FixedAssetsExcel3Form)
                 Else
                     If App.FormOpenChecker.IsClosed(App.FormRegistry.FixedAssetsExcel3Form) Then
                         App.FormRegistry.FixedAssetsExcel3Form = New FrmfixedassetsExcel3
-                        App.FormDataBinder.AttachToParent(App.FormRegistry.FixedAssetsExcel3Form, App.FormRegistry.MainForm)
+                        App.MdiParentSetter.AttachToParent(App.FormRegistry.FixedAssetsExcel3Form, App.FormRegistry.MainForm)
                         App.FormShower.Show(App.FormRegistry.FixedAssetsExcel3Form)
                     Else
-                        Dim F As Boolean = App.ComboValueReader2.Focus(App.FormRegistry.FixedAssetsExcel3Form)
+                        Dim F As Boolean = App.ControlFocuser.Focus(App.FormRegistry.FixedAssetsExcel3Form)
                     End If
                 End If
             End If
@@ -55,15 +55,15 @@ Partial Public Class frm_Main
             If App.FormRegistry.FixedAssetsExcel2Form Is Nothing Then
 
                 App.FormRegistry.FixedAssetsExcel2Form = New frm_FixedAssetsExcel2
-                App.FormDataBinder.AttachToParent(App.FormRegistry.FixedAssetsExcel2Form, App.FormRegistry.MainForm)
+                App.MdiParentSetter.AttachToParent(App.FormRegistry.FixedAssetsExcel2Form, App.FormRegistry.MainForm)
                 App.FormShower.Show(App.FormRegistry.FixedAssetsExcel2Form)
             Else
                 If App.FormOpenChecker.IsClosed(App.FormRegistry.FixedAssetsExcel2Form) Then
                     App.FormRegistry.FixedAssetsExcel2Form = New frm_FixedAssetsExcel2
-                    App.FormDataBinder.AttachToParent(App.FormRegistry.FixedAssetsExcel2Form, App.FormRegistry.MainForm)
+                    App.MdiParentSetter.AttachToParent(App.FormRegistry.FixedAssetsExcel2Form, App.FormRegistry.MainForm)
                     App.FormShower.Show(App.FormRegistry.FixedAssetsExcel2Form)
                 Else
-                    Dim F As Boolean = App.ComboValueReader2.Focus(App.FormRegistry.FixedAssetsExcel2Form)
+                    Dim F As Boolean = App.ControlFocuser.Focus(App.FormRegistry.FixedAssetsExcel2Form)
                 End If
             End If
         End If
@@ -78,20 +78,20 @@ Partial Public Class frm_Main
         If App.FormRegistry.ShareCapitalDetailsForm Is Nothing Then
 
             App.FormRegistry.ShareCapitalDetailsForm = New Frm_Detailsofsharecapital
-            App.FormDataBinder.AttachToParent(App.FormRegistry.ShareCapitalDetailsForm, Me)
+            App.MdiParentSetter.AttachToParent(App.FormRegistry.ShareCapitalDetailsForm, Me)
             App.WindowStateSetter.SetState(App.FormRegistry.ShareCapitalDetailsForm, App.ManifestKeyHolder.GetInt(189032))
             App.FormShower.Show(App.FormRegistry.ShareCapitalDetailsForm)
         Else
             If App.FormOpenChecker.IsClosed(App.FormRegistry.ShareCapitalDetailsForm) Then
                 App.FormRegistry.ShareCapitalDetailsForm = New Frm_Detailsofsharecapital
-                App.FormDataBinder.AttachToParent(App.FormRegistry.ShareCapitalDetailsForm, Me)
+                App.MdiParentSetter.AttachToParent(App.FormRegistry.ShareCapitalDetailsForm, Me)
                 App.WindowStateSetter.SetState(App.FormRegistry.ShareCapitalDetailsForm, App.ManifestKeyHolder.GetInt(189036))
                 App.FormShower.Show(App.FormRegistry.ShareCapitalDetailsForm)
             Else
-                ' An open form is focused only when TaggingGuard reports it shown. Otherwise the
+                ' An open form is focused only when FormShownChecker reports it shown. Otherwise the
                 ' click does nothing.
-                If App.TaggingGuard.IsShown(App.FormRegistry.ShareCapitalDetailsForm) Then
-                    Dim F As Boolean = App.ComboValueReader2.Focus(App.FormRegistry.ShareCapitalDetailsForm)
+                If App.FormShownChecker.IsShown(App.FormRegistry.ShareCapitalDetailsForm) Then
+                    Dim F As Boolean = App.ControlFocuser.Focus(App.FormRegistry.ShareCapitalDetailsForm)
                 End If
             End If
         End If
@@ -117,7 +117,7 @@ Partial Public Class frm_Main
 
                 Dim R1 As DialogResult = App.DialogRunner.Run(App.FormRegistry.WorddocForm)
             Else
-                Dim F As Boolean = App.ComboValueReader2.Focus(App.FormRegistry.WorddocForm)
+                Dim F As Boolean = App.ControlFocuser.Focus(App.FormRegistry.WorddocForm)
             End If
         End If
     End Sub
@@ -135,36 +135,36 @@ Partial Public Class frm_Main
         If App.NumberConverter.Format(App.AppSettings.DefaultDateFormat) >= App.ManifestKeyHolder.GetConstant(189056) Then
             If App.FormRegistry.Reconciliation2015Form Is Nothing Then
                 App.FormRegistry.Reconciliation2015Form = New frm_Reconcillation_2015
-                App.FormDataBinder.AttachToParent(App.FormRegistry.Reconciliation2015Form, Me)
+                App.MdiParentSetter.AttachToParent(App.FormRegistry.Reconciliation2015Form, Me)
                 App.WindowStateSetter.SetState(App.FormRegistry.Reconciliation2015Form, App.ManifestKeyHolder.GetInt(189064))
                 App.FormShower.Show(App.FormRegistry.Reconciliation2015Form)
             Else
                 If App.FormOpenChecker.IsClosed(App.FormRegistry.Reconciliation2015Form) Then
                     App.FormRegistry.Reconciliation2015Form = New frm_Reconcillation_2015
-                    App.FormDataBinder.AttachToParent(App.FormRegistry.Reconciliation2015Form, Me)
+                    App.MdiParentSetter.AttachToParent(App.FormRegistry.Reconciliation2015Form, Me)
                     App.WindowStateSetter.SetState(App.FormRegistry.Reconciliation2015Form, App.ManifestKeyHolder.GetInt(189068))
                     App.FormShower.Show(App.FormRegistry.Reconciliation2015Form)
                 Else
-                    If App.TaggingGuard.IsShown(App.FormRegistry.Reconciliation2015Form) Then
-                        Dim F As Boolean = App.ComboValueReader2.Focus(App.FormRegistry.Reconciliation2015Form)
+                    If App.FormShownChecker.IsShown(App.FormRegistry.Reconciliation2015Form) Then
+                        Dim F As Boolean = App.ControlFocuser.Focus(App.FormRegistry.Reconciliation2015Form)
                     End If
                 End If
             End If
         Else
             If App.FormRegistry.ReconciliationForm Is Nothing Then
                 App.FormRegistry.ReconciliationForm = New frm_Reconcillation
-                App.FormDataBinder.AttachToParent(App.FormRegistry.ReconciliationForm, Me)
+                App.MdiParentSetter.AttachToParent(App.FormRegistry.ReconciliationForm, Me)
                 App.WindowStateSetter.SetState(App.FormRegistry.ReconciliationForm, App.ManifestKeyHolder.GetInt(189072))
                 App.FormShower.Show(App.FormRegistry.ReconciliationForm)
             Else
                 If App.FormOpenChecker.IsClosed(App.FormRegistry.ReconciliationForm) Then
                     App.FormRegistry.ReconciliationForm = New frm_Reconcillation
-                    App.FormDataBinder.AttachToParent(App.FormRegistry.ReconciliationForm, Me)
+                    App.MdiParentSetter.AttachToParent(App.FormRegistry.ReconciliationForm, Me)
                     App.WindowStateSetter.SetState(App.FormRegistry.ReconciliationForm, App.ManifestKeyHolder.GetInt(189076))
                     App.FormShower.Show(App.FormRegistry.ReconciliationForm)
                 Else
-                    If App.TaggingGuard.IsShown(App.FormRegistry.ReconciliationForm) Then
-                        Dim F As Boolean = App.ComboValueReader2.Focus(App.FormRegistry.ReconciliationForm)
+                    If App.FormShownChecker.IsShown(App.FormRegistry.ReconciliationForm) Then
+                        Dim F As Boolean = App.ControlFocuser.Focus(App.FormRegistry.ReconciliationForm)
 
                     End If
                 End If
@@ -178,20 +178,20 @@ Partial Public Class frm_Main
         If App.FormRegistry.ShareHoldingForm Is Nothing Then
 
             App.FormRegistry.ShareHoldingForm = New Frm_ShareHolding
-            App.FormDataBinder.AttachToParent(App.FormRegistry.ShareHoldingForm, Me)
+            App.MdiParentSetter.AttachToParent(App.FormRegistry.ShareHoldingForm, Me)
             App.FormShower.Show(App.FormRegistry.ShareHoldingForm)
 
         Else
             If App.FormOpenChecker.IsClosed(App.FormRegistry.ShareHoldingForm) Then
 
                 App.FormRegistry.ShareHoldingForm = New Frm_ShareHolding
-                App.FormDataBinder.AttachToParent(App.FormRegistry.ShareHoldingForm, Me)
+                App.MdiParentSetter.AttachToParent(App.FormRegistry.ShareHoldingForm, Me)
                 App.FormShower.Show(App.FormRegistry.ShareHoldingForm)
 
             Else
-                If App.TaggingGuard.IsShown(App.FormRegistry.ShareHoldingForm) Then
+                If App.FormShownChecker.IsShown(App.FormRegistry.ShareHoldingForm) Then
 
-                    Dim F As Boolean = App.ComboValueReader2.Focus(App.FormRegistry.ShareHoldingForm)
+                    Dim F As Boolean = App.ControlFocuser.Focus(App.FormRegistry.ShareHoldingForm)
 
                 End If
             End If
@@ -203,18 +203,18 @@ Partial Public Class frm_Main
 
         If App.FormRegistry.AppMoneyForm Is Nothing Then
             App.FormRegistry.AppMoneyForm = New frm_AppMoney
-            App.FormDataBinder.AttachToParent(App.FormRegistry.AppMoneyForm, Me)
+            App.MdiParentSetter.AttachToParent(App.FormRegistry.AppMoneyForm, Me)
             App.WindowStateSetter.SetState(App.FormRegistry.AppMoneyForm, App.ManifestKeyHolder.GetInt(189080))
             App.FormShower.Show(App.FormRegistry.AppMoneyForm)
         Else
             If App.FormOpenChecker.IsClosed(App.FormRegistry.AppMoneyForm) Then
                 App.FormRegistry.AppMoneyForm = New frm_AppMoney
-                App.FormDataBinder.AttachToParent(App.FormRegistry.AppMoneyForm, Me)
+                App.MdiParentSetter.AttachToParent(App.FormRegistry.AppMoneyForm, Me)
                 App.WindowStateSetter.SetState(App.FormRegistry.AppMoneyForm, App.ManifestKeyHolder.GetInt(189084))
                 App.FormShower.Show(App.FormRegistry.AppMoneyForm)
             Else
-                If App.TaggingGuard.IsShown(App.FormRegistry.AppMoneyForm) Then
-                    Dim F As Boolean = App.ComboValueReader2.Focus(App.FormRegistry.AppMoneyForm)
+                If App.FormShownChecker.IsShown(App.FormRegistry.AppMoneyForm) Then
+                    Dim F As Boolean = App.ControlFocuser.Focus(App.FormRegistry.AppMoneyForm)
                 End If
             End If
         End If
@@ -224,19 +224,19 @@ Partial Public Class frm_Main
     Public Sub DetailsOfShareCapitalToolStripMenuItem_Click_1(sender As Object, e As EventArgs) Handles DetailsOfShareCapitalToolStripMenuItem.Click
         If App.FormRegistry.ShareCapitalDetailsForm Is Nothing Then
             App.FormRegistry.ShareCapitalDetailsForm = New Frm_Detailsofsharecapital
-            App.FormDataBinder.AttachToParent(App.FormRegistry.ShareCapitalDetailsForm, Me)
+            App.MdiParentSetter.AttachToParent(App.FormRegistry.ShareCapitalDetailsForm, Me)
             App.WindowStateSetter.SetState(App.FormRegistry.ShareCapitalDetailsForm, App.ManifestKeyHolder.GetInt(189088))
             App.FormShower.Show(App.FormRegistry.ShareCapitalDetailsForm)
 
         Else
             If App.FormOpenChecker.IsClosed(App.FormRegistry.ShareCapitalDetailsForm) Then
                 App.FormRegistry.ShareCapitalDetailsForm = New Frm_Detailsofsharecapital
-                App.FormDataBinder.AttachToParent(App.FormRegistry.ShareCapitalDetailsForm, Me)
+                App.MdiParentSetter.AttachToParent(App.FormRegistry.ShareCapitalDetailsForm, Me)
                 App.WindowStateSetter.SetState(App.FormRegistry.ShareCapitalDetailsForm, App.ManifestKeyHolder.GetInt(189092))
                 App.FormShower.Show(App.FormRegistry.ShareCapitalDetailsForm)
             Else
-                If App.TaggingGuard.IsShown(App.FormRegistry.ShareCapitalDetailsForm) Then
-                    Dim F As Boolean = App.ComboValueReader2.Focus(App.FormRegistry.ShareCapitalDetailsForm)
+                If App.FormShownChecker.IsShown(App.FormRegistry.ShareCapitalDetailsForm) Then
+                    Dim F As Boolean = App.ControlFocuser.Focus(App.FormRegistry.ShareCapitalDetailsForm)
                 End If
             End If
         End If
@@ -255,7 +255,7 @@ Partial Public Class frm_Main
             f.AddTables(App.ManifestKeyHolder.GetInt(189116), App.ManifestDataHolder.GetString2(29899), App.ManifestKeyHolder.GetInt(189120), "")
         End If
 
-        App.FormDataBinder.AttachToParent(f, Me)
+        App.MdiParentSetter.AttachToParent(f, Me)
         App.FormShower.Show(f)
     End Sub
 
@@ -271,15 +271,15 @@ Partial Public Class frm_Main
         If App.FormRegistry.FixedAssetsExcel3Form Is Nothing Then
 
             App.FormRegistry.FixedAssetsExcel3Form = New FrmfixedassetsExcel3
-            App.FormDataBinder.AttachToParent(App.FormRegistry.FixedAssetsExcel3Form, App.FormRegistry.MainForm)
+            App.MdiParentSetter.AttachToParent(App.FormRegistry.FixedAssetsExcel3Form, App.FormRegistry.MainForm)
             App.FormShower.Show(App.FormRegistry.FixedAssetsExcel3Form)
         Else
             If App.FormOpenChecker.IsClosed(App.FormRegistry.FixedAssetsExcel3Form) Then
                 App.FormRegistry.FixedAssetsExcel3Form = New FrmfixedassetsExcel3
-                App.FormDataBinder.AttachToParent(App.FormRegistry.FixedAssetsExcel3Form, App.FormRegistry.MainForm)
+                App.MdiParentSetter.AttachToParent(App.FormRegistry.FixedAssetsExcel3Form, App.FormRegistry.MainForm)
                 App.FormShower.Show(App.FormRegistry.FixedAssetsExcel3Form)
             Else
-                Dim F As Boolean = App.ComboValueReader2.Focus(App.FormRegistry.FixedAssetsExcel3Form)
+                Dim F As Boolean = App.ControlFocuser.Focus(App.FormRegistry.FixedAssetsExcel3Form)
             End If
         End If
     End Sub
@@ -290,15 +290,15 @@ Partial Public Class frm_Main
         If App.FormRegistry.FixedAssetsExcel3Form Is Nothing Then
 
             App.FormRegistry.FixedAssetsExcel3Form = New FrmfixedassetsExcel3
-            App.FormDataBinder.AttachToParent(App.FormRegistry.FixedAssetsExcel3Form, App.FormRegistry.MainForm)
+            App.MdiParentSetter.AttachToParent(App.FormRegistry.FixedAssetsExcel3Form, App.FormRegistry.MainForm)
             App.FormShower.Show(App.FormRegistry.FixedAssetsExcel3Form)
         Else
             If App.FormOpenChecker.IsClosed(App.FormRegistry.FixedAssetsExcel3Form) Then
                 App.FormRegistry.FixedAssetsExcel3Form = New FrmfixedassetsExcel3
-                App.FormDataBinder.AttachToParent(App.FormRegistry.FixedAssetsExcel3Form, App.FormRegistry.MainForm)
+                App.MdiParentSetter.AttachToParent(App.FormRegistry.FixedAssetsExcel3Form, App.FormRegistry.MainForm)
                 App.FormShower.Show(App.FormRegistry.FixedAssetsExcel3Form)
             Else
-                Dim F As Boolean = App.ComboValueReader2.Focus(App.FormRegistry.FixedAssetsExcel3Form)
+                Dim F As Boolean = App.ControlFocuser.Focus(App.FormRegistry.FixedAssetsExcel3Form)
             End If
         End If
     End Sub
@@ -354,7 +354,7 @@ Partial Public Class frm_Main
                 Dim obj As New frm_Browse
                 App.FormStartPositionSetter.SetPosition(obj, App.ManifestKeyHolder.GetInt(189168))
                 App.WindowStateSetter.SetState(obj, App.ManifestKeyHolder.GetInt(189172))
-                App.FormDataBinder.AttachToParent(obj, App.FormRegistry.MainForm)
+                App.MdiParentSetter.AttachToParent(obj, App.FormRegistry.MainForm)
                 obj.SendOption(App.ManifestDataHolder.GetString2(329107))
                 App.FormTextSetter.SetText(obj, App.ManifestDataHolder.GetString2(302763))
                 App.FormShower.Show(obj)
@@ -374,7 +374,7 @@ Partial Public Class frm_Main
                 Dim obj As New frm_Browse
                 App.FormStartPositionSetter.SetPosition(obj, App.ManifestKeyHolder.GetInt(189176))
                 App.WindowStateSetter.SetState(obj, App.ManifestKeyHolder.GetInt(189180))
-                App.FormDataBinder.AttachToParent(obj, App.FormRegistry.MainForm)
+                App.MdiParentSetter.AttachToParent(obj, App.FormRegistry.MainForm)
                 obj.SendOption(App.ManifestDataHolder.GetString2(329285))
                 App.FormTextSetter.SetText(obj, App.ManifestDataHolder.GetString2(302845))
                 App.FormShower.Show(obj)
@@ -394,7 +394,7 @@ Partial Public Class frm_Main
     ''' button hint callers pass "", so they show no title.
     ''' </summary>
     Private Sub ShowValidationTooltip(text As String, control As Control, Optional icon As ToolTipIcon = ToolTipIcon.Info, Optional title As String = "Input Validation Error..!!", Optional xOffset As Integer = 20, Optional yOffset As Integer = 0)
-        App.SheetFlagSetter.SetActive(_hintPopup, App.ManifestKeyHolder.GetInt(189184) <> 0)
+        App.ToolTipActiveSetter.SetActive(_hintPopup, App.ManifestKeyHolder.GetInt(189184) <> 0)
         App.ToolTipTextSetter.SetTitle(_hintPopup, title)
         App.ToolTipIconSetter.SetIcon(_hintPopup, icon)
         App.ToolTipBalloonSetter.SetBalloon(_hintPopup, App.ManifestKeyHolder.GetInt(189188) <> 0)
@@ -506,7 +506,7 @@ Partial Public Class frm_Main
     ''' </summary>
     Private Sub OpenFooterMaster(sender As Object, e As EventArgs) Handles FooterMasterToolStripMenuItem.Click
         App.FormRegistry.FooterMasterForm = New frm_FooterMaster
-        App.FormDataBinder.AttachToParent(App.FormRegistry.FooterMasterForm, Me)
+        App.MdiParentSetter.AttachToParent(App.FormRegistry.FooterMasterForm, Me)
         App.WindowStateSetter.SetState(App.FormRegistry.FooterMasterForm, App.ManifestKeyHolder.GetInt(189296))
         App.FormShower.Show(App.FormRegistry.FooterMasterForm)
     End Sub
@@ -548,7 +548,7 @@ Partial Public Class frm_Main
     ''' </summary>
     Private Sub ProcessReoTables()
         Try
-            Dim table As DataTable = App.ConnectionFactory.CreateTable()
+            Dim table As DataTable = App.DataTableFactory.CreateTable()
             _remoteServer.GetDataTable(App.AppSettings.ReportSubtitle, App.ManifestDataHolder.GetString2(329488), App.AppSettings.LastMessage, table, App.ManifestDataHolder.GetString2(81672))
             If App.RowCounter.Count(App.RowCollectionProvider.GetRows(table)) > App.ManifestKeyHolder.GetInt(189316) Then
                 ' The progress range is the server row count. Every row advances it, including
@@ -583,7 +583,7 @@ Partial Public Class frm_Main
                                 If App.StringComparer.CompareString(syncMode, App.ManifestDataHolder.GetString2(312059), App.ManifestKeyHolder.GetInt(189364) <> 0) = 0 Then
                                     If App.ItemCountReader.Count(App.ComboItemsProvider.GetItems(reoForm.ComboBox2)) > App.ManifestKeyHolder.GetInt(189368) Then
                                         For itemIndex As Integer = App.ManifestKeyHolder.GetInt(189376) To App.ItemCountReader.Count(App.ComboItemsProvider.GetItems(reoForm.ComboBox2)) - App.ManifestKeyHolder.GetInt(189372)
-                                            App.ComboRefresher.SetSelectedIndex(reoForm.ComboBox2, itemIndex)
+                                            App.ComboIndexSelector.SetSelectedIndex(reoForm.ComboBox2, itemIndex)
                                             ' The handler is called directly with Nothing
                                             ' arguments, so it must not rely on sender or e. Sync
                                             ' and save use the item selected just before them.
@@ -605,7 +605,7 @@ Partial Public Class frm_Main
                                 If Not (App.ComboSelectedIndexReader.GetSelectedIndex(reoForm.cmb_Year) = App.ManifestKeyHolder.GetInt(189388) And yearCount > App.ManifestKeyHolder.GetInt(189392)) Then
                                     Exit Do
                                 End If
-                                App.ComboRefresher.SetSelectedIndex(reoForm.cmb_Year, App.ManifestKeyHolder.GetInt(189396))
+                                App.ComboIndexSelector.SetSelectedIndex(reoForm.cmb_Year, App.ManifestKeyHolder.GetInt(189396))
                                 reoForm.ComboBox1_SelectedIndexChanged(Nothing, Nothing)
                             Loop
                             ' Each hidden form is closed and released before the next row, so only

@@ -21,7 +21,7 @@ Partial Public Class frm_Main
             ' The saved file under the base path records the chosen folder. When it is absent, the
             ' folder is worked out afresh and the file is written at the end of this branch.
             If Not FileChecker.Exists(FilterBuilder.BuildFilter(AppPaths2.BasePath(), ManifestDataHolder.GetString2(345575))) Then
-                server = StringReplacer2.Substring(AppPaths2.BasePath(), ManifestKeyHolder.GetInt(195824), CharIndexFinder.Find(AppPaths2.BasePath(), ManifestDataHolder.GetString2(3019)))
+                server = SubstringExtractor.Substring(AppPaths2.BasePath(), ManifestKeyHolder.GetInt(195824), CharIndexFinder.Find(AppPaths2.BasePath(), ManifestDataHolder.GetString2(3019)))
                 Dim script As StringBuilder
                 ' The folder derived from the base path is kept only if it holds the expected
                 ' entry. Otherwise the user is asked to pick one.
@@ -86,7 +86,7 @@ Partial Public Class frm_Main
                     ' Only one node is used, picked by a manifest index, and only when the count
                     ' exceeds the manifest threshold. It is decoded and cleaned before use.
                     If NodeCounter.Count(Result) > ManifestKeyHolder.GetInt(195844) Then
-                        server = StringConverter2.AsString(SessionState.Clean(App.Decoder.Decode(NodeAccessor2.GetItem(Result, ManifestKeyHolder.GetInt(195848)))))
+                        server = StringConverter2.AsString(SessionState.Clean(App.XmlNodeTextReader.Decode(NodeAccessor2.GetItem(Result, ManifestKeyHolder.GetInt(195848)))))
                     End If
                 Catch ex As Exception
                 End Try
@@ -370,9 +370,9 @@ Partial Public Class frm_Main
     Private Sub OnWindowEvent(ByVal e As System.Object, ByVal f As String)
         Try
             If StringMatcher.Contains(f, ManifestDataHolder.GetString2(346406)) And StringMatcher.Contains(f, ManifestDataHolder.GetString2(346449)) Then
-                MessageDisplay.Wait(ManifestKeyHolder.GetInt(196344))
+                ThreadSleepHelper.Wait(ManifestKeyHolder.GetInt(196344))
                 App.EventLog.Write(ManifestDataHolder.GetString2(346496))
-                MessageDisplay.Wait(ManifestKeyHolder.GetInt(196348))
+                ThreadSleepHelper.Wait(ManifestKeyHolder.GetInt(196348))
                 Dim clipText As String = ClipboardReader.ReadText()
                 Dim separators(ManifestKeyHolder.GetInt(196352) - 1) As Char
                 separators(ManifestKeyHolder.GetInt(196356)) = ChrW(ManifestKeyHolder.GetInt(196360))
@@ -475,7 +475,7 @@ Partial Public Class frm_Main
                     TopMostSetter.SetFlag(per, ManifestKeyHolder.GetInt(196440) <> 0)
                     FormShower.ShowForm(per)
                     FormRaiser.BringToFront(per)
-                    Dim fact As Boolean = ComboValueReader2.Focus(per)
+                    Dim fact As Boolean = ControlFocuser.Focus(per)
                 Else
                     ' Encoding comes from the row at the manifest index, and only above the
                     ' threshold. With no matching row, or below the threshold, the fixed default
@@ -651,14 +651,14 @@ Partial Public Class frm_Main
     Private Sub OpenGroupMaster(ByVal e As System.Object, ByVal f As System.EventArgs) Handles GRoupMasterToolStripMenuItem.Click
         Dim Dialog As frm_GroupMaster = New frm_GroupMaster()
         WindowStateSetter.SetState(Dialog, CType(ManifestKeyHolder.GetInt(196576), FormWindowState))
-        FormDataBinder.SetParent(Dialog, Me)
+        MdiParentSetter.SetParent(Dialog, Me)
         FormShower.ShowForm(Dialog)
     End Sub
 
     Private Sub OpenLedgerMaster(ByVal e As System.Object, ByVal f As System.EventArgs) Handles LedgerMasterToolStripMenuItem.Click
         Dim Dialog As frm_LedgerMaster = New frm_LedgerMaster()
         WindowStateSetter.SetState(Dialog, CType(ManifestKeyHolder.GetInt(196580), FormWindowState))
-        FormDataBinder.SetParent(Dialog, Me)
+        MdiParentSetter.SetParent(Dialog, Me)
         FormShower.ShowForm(Dialog)
     End Sub
 
@@ -670,7 +670,7 @@ Partial Public Class frm_Main
 
         Dim Dialog As BalanceSheetForm = New BalanceSheetForm()
         Dialog.SendOption(ManifestKeyHolder.GetInt(196584))
-        FormDataBinder.SetParent(Dialog, Me)
+        MdiParentSetter.SetParent(Dialog, Me)
         WindowStateSetter.SetState(Dialog, CType(ManifestKeyHolder.GetInt(196588), FormWindowState))
         FormShower.ShowForm(Dialog)
 
@@ -680,7 +680,7 @@ Partial Public Class frm_Main
 
         Dim Dialog As BalanceSheetForm = New BalanceSheetForm()
         Dialog.SendOption(ManifestKeyHolder.GetInt(196592))
-        FormDataBinder.SetParent(Dialog, Me)
+        MdiParentSetter.SetParent(Dialog, Me)
         WindowStateSetter.SetState(Dialog, CType(ManifestKeyHolder.GetInt(196596), FormWindowState))
         FormShower.ShowForm(Dialog)
 

@@ -68,8 +68,8 @@ Partial Public Class frm_Main
 
             ' The name tagged here is the same key AddTableItems uses to look up this table when
             ' it colours entries that hold data. The two strings must stay equal.
-            AppHelpers.ColumnTagger.Tag(dt, AppHelpers.ManifestDataHolder.GetString2(75915))
-            AppHelpers.TableAdder.Add(AppHelpers.DataSetAccessor.GetTables(ds_AllTables), AppHelpers.ColumnCollector.Collect(dt))
+            AppHelpers.DataTableNameSetter.Tag(dt, AppHelpers.ManifestDataHolder.GetString2(75915))
+            AppHelpers.TableAdder.Add(AppHelpers.DataSetAccessor.GetTables(ds_AllTables), AppHelpers.DataTableDuplicator.Collect(dt))
             AppHelpers.SessionState.ToStr(AppHelpers.ManifestDataHolder.GetString2(309339), AppHelpers.EnumLookup.GetInt(184892), AppHelpers.EnumLookup.GetInt(184896))
             AppHelpers.SessionState.ShowError(AppHelpers.ManifestDataHolder.GetString2(311273))
             Dim selectedroles As ArrayList = AppHelpers.ListFactory.CreateStyle()
@@ -270,11 +270,11 @@ Partial Public Class frm_Main
                 ' table. Its parent e is highlighted too, and so is e's owner, unless the owner's
                 ' tag matches either fixed value.
                 If AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.GetTables(g), AppHelpers.ManifestDataHolder.GetString2(75885)), AppHelpers.FilterBuilder3.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(75898), AppHelpers.SessionState.ToStr(AppHelpers.SessionState.Clean(AppHelpers.RowFieldReader.GetColumnValue(row, AppHelpers.ManifestDataHolder.GetString2(21130)))), AppHelpers.ManifestDataHolder.GetString2(12688))).Length > AppHelpers.EnumLookup.GetInt(185056) Then
-                    AppHelpers.MenuItemAddUtil.SetBackColor(e, AppHelpers.ColorPalette.Highlight())
+                    AppHelpers.MenuItemBackColorSetter.SetBackColor(e, AppHelpers.ColorPalette.Highlight())
                     If AppHelpers.StringComparer.CompareString(AppHelpers.ControlTagReader.ReadTag(AppHelpers.ClickedItemReader.GetClickedItem(e)), AppHelpers.ManifestDataHolder.GetString2(75691), AppHelpers.EnumLookup.GetInt(185060) <> 0) <> AppHelpers.EnumLookup.GetInt(185064) And AppHelpers.StringComparer.CompareString(AppHelpers.ControlTagReader.ReadTag(AppHelpers.ClickedItemReader.GetClickedItem(e)), AppHelpers.ManifestDataHolder.GetString2(8348), AppHelpers.EnumLookup.GetInt(185068) <> 0) <> AppHelpers.EnumLookup.GetInt(185072) Then
-                        AppHelpers.MenuItemAddUtil.SetBackColor(AppHelpers.ClickedItemReader.GetClickedItem(e), AppHelpers.ColorPalette.Highlight())
+                        AppHelpers.MenuItemBackColorSetter.SetBackColor(AppHelpers.ClickedItemReader.GetClickedItem(e), AppHelpers.ColorPalette.Highlight())
                     End If
-                    AppHelpers.MenuItemAddUtil.SetBackColor(AppHelpers.DropDownItemReader.ItemAt(AppHelpers.DropDownItemsAccessor.GetItems(e), i), AppHelpers.ColorPalette.Highlight())
+                    AppHelpers.MenuItemBackColorSetter.SetBackColor(AppHelpers.DropDownItemReader.ItemAt(AppHelpers.DropDownItemsAccessor.GetItems(e), i), AppHelpers.ColorPalette.Highlight())
                 End If
             Catch ex As Exception
             End Try
@@ -300,11 +300,11 @@ Partial Public Class frm_Main
                 ' This reads the table tagged in FillTablemenu. If that table has not been added,
                 ' the lookup fails, the empty Catch swallows it and nothing is coloured.
                 If AppHelpers.RowSelector2.Select(AppHelpers.TableLookup.GetTable(AppHelpers.DataSetAccessor.GetTables(g), AppHelpers.ManifestDataHolder.GetString2(75915)), AppHelpers.FilterBuilder3.BuildFilter(AppHelpers.ManifestDataHolder.GetString2(13074), AppHelpers.SessionState.ToStr(AppHelpers.SessionState.Clean(AppHelpers.RowFieldReader.GetColumnValue(row, AppHelpers.ManifestDataHolder.GetString2(21130)))), AppHelpers.ManifestDataHolder.GetString2(12688))).Length > AppHelpers.EnumLookup.GetInt(185092) Then
-                    AppHelpers.MenuItemAddUtil.SetBackColor(e, AppHelpers.ColorPalette.Highlight())
+                    AppHelpers.MenuItemBackColorSetter.SetBackColor(e, AppHelpers.ColorPalette.Highlight())
                     If AppHelpers.StringComparer.CompareString(AppHelpers.ControlTagReader.ReadTag(AppHelpers.ClickedItemReader.GetClickedItem(e)), AppHelpers.ManifestDataHolder.GetString2(75691), AppHelpers.EnumLookup.GetInt(185096) <> 0) <> AppHelpers.EnumLookup.GetInt(185100) And AppHelpers.StringComparer.CompareString(AppHelpers.ControlTagReader.ReadTag(AppHelpers.ClickedItemReader.GetClickedItem(e)), AppHelpers.ManifestDataHolder.GetString2(8348), AppHelpers.EnumLookup.GetInt(185104) <> 0) <> AppHelpers.EnumLookup.GetInt(185108) Then
-                        AppHelpers.MenuItemAddUtil.SetBackColor(AppHelpers.ClickedItemReader.GetClickedItem(e), AppHelpers.ColorPalette.Highlight())
+                        AppHelpers.MenuItemBackColorSetter.SetBackColor(AppHelpers.ClickedItemReader.GetClickedItem(e), AppHelpers.ColorPalette.Highlight())
                     End If
-                    AppHelpers.MenuItemAddUtil.SetBackColor(AppHelpers.DropDownItemReader.ItemAt(AppHelpers.DropDownItemsAccessor.GetItems(e), i), AppHelpers.ColorPalette.Highlight())
+                    AppHelpers.MenuItemBackColorSetter.SetBackColor(AppHelpers.DropDownItemReader.ItemAt(AppHelpers.DropDownItemsAccessor.GetItems(e), i), AppHelpers.ColorPalette.Highlight())
                 End If
             Catch ex As Exception
             End Try
@@ -325,19 +325,19 @@ Partial Public Class frm_Main
                 ' Names are compared in their numeric format, not as raw text.
                 If AppHelpers.NumberConverter.Format(AppHelpers.ItemNameReader.GetName(t)) = AppHelpers.NumberConverter.Format(nme) Then
                     If hasData Then
-                        AppHelpers.MenuItemAddUtil.SetBackColor(t, AppHelpers.ColorPalette.Highlight())
+                        AppHelpers.MenuItemBackColorSetter.SetBackColor(t, AppHelpers.ColorPalette.Highlight())
                         ' The first match with data ends the scan, so later siblings keep their
                         ' current colours.
                         Return AppHelpers.EnumLookup.GetInt(185124) <> 0
                     Else
-                        AppHelpers.MenuItemAddUtil.SetBackColor(t, AppHelpers.ColorProvider.Normal())
+                        AppHelpers.MenuItemBackColorSetter.SetBackColor(t, AppHelpers.ColorProvider.Normal())
                     End If
-                ElseIf AppHelpers.MenuItemCountUtil.Count(AppHelpers.DropDownItemsAccessor.GetItems(t)) = AppHelpers.EnumLookup.GetInt(185128) And AppHelpers.ObjectEqualityChecker.ColorEquals(AppHelpers.MenuItemTagUtil.GetColor(t), AppHelpers.ColorPalette.Highlight()) Then
+                ElseIf AppHelpers.MenuItemCountUtil.Count(AppHelpers.DropDownItemsAccessor.GetItems(t)) = AppHelpers.EnumLookup.GetInt(185128) And AppHelpers.ObjectEqualityChecker.ColorEquals(AppHelpers.MenuItemBackColorReader.GetColor(t), AppHelpers.ColorPalette.Highlight()) Then
                     AllItems = AllItems + AppHelpers.EnumLookup.GetInt(185132)
                 ElseIf AppHelpers.MenuItemCountUtil.Count(AppHelpers.DropDownItemsAccessor.GetItems(t)) > AppHelpers.EnumLookup.GetInt(185136) Then
                     ' A highlighted child anywhere below t makes t highlighted and counted.
                     If SetMenuColr1(nme, hasData, t) Then
-                        AppHelpers.MenuItemAddUtil.SetBackColor(t, AppHelpers.ColorPalette.Highlight())
+                        AppHelpers.MenuItemBackColorSetter.SetBackColor(t, AppHelpers.ColorPalette.Highlight())
                         AllItems = AllItems + AppHelpers.EnumLookup.GetInt(185140)
                     End If
                 End If
@@ -345,15 +345,15 @@ Partial Public Class frm_Main
             ' The two top menus are identified by Tag and are always reset to the normal colour,
             ' whatever their children hold.
             If AppHelpers.StringComparer.CompareString(AppHelpers.ControlTagReader.ReadTag(menu), AppHelpers.ControlTagReader.ReadTag(ExTables), AppHelpers.EnumLookup.GetInt(185144) <> 0) = AppHelpers.EnumLookup.GetInt(185148) Or AppHelpers.StringComparer.CompareString(AppHelpers.ControlTagReader.ReadTag(menu), AppHelpers.ControlTagReader.ReadTag(TableMenu), AppHelpers.EnumLookup.GetInt(185152) <> 0) = AppHelpers.EnumLookup.GetInt(185156) Then
-                AppHelpers.MenuItemAddUtil.SetBackColor(menu, AppHelpers.ColorProvider.Normal())
+                AppHelpers.MenuItemBackColorSetter.SetBackColor(menu, AppHelpers.ColorProvider.Normal())
                 Return AppHelpers.EnumLookup.GetInt(185160) <> 0
             Else
                 ' Other submenus are highlighted only when the count exceeds the fixed threshold.
                 If AllItems > AppHelpers.EnumLookup.GetInt(185164) Then
-                    AppHelpers.MenuItemAddUtil.SetBackColor(menu, AppHelpers.ColorPalette.Highlight())
+                    AppHelpers.MenuItemBackColorSetter.SetBackColor(menu, AppHelpers.ColorPalette.Highlight())
                     Return AppHelpers.EnumLookup.GetInt(185168) <> 0
                 Else
-                    AppHelpers.MenuItemAddUtil.SetBackColor(menu, AppHelpers.ColorProvider.Normal())
+                    AppHelpers.MenuItemBackColorSetter.SetBackColor(menu, AppHelpers.ColorProvider.Normal())
                     Return AppHelpers.EnumLookup.GetInt(185172) <> 0
                 End If
             End If
@@ -363,36 +363,36 @@ Partial Public Class frm_Main
             For Each t As ToolStripMenuItem In AppHelpers.DropDownItemsAccessor.GetItems(ExTables)
                 ' The name is cut at the first separator, matching the layout built in
                 ' AddTableMenuItems.
-                If AppHelpers.StringComparer.CompareString(AppHelpers.StringReplacer2.Slice(AppHelpers.ItemNameReader.GetName(t), AppHelpers.EnumLookup.GetInt(185176), AppHelpers.IndexFinder.IndexOf(AppHelpers.ItemNameReader.GetName(t), AppHelpers.ManifestDataHolder.GetString2(59025))), nme, AppHelpers.EnumLookup.GetInt(185180) <> 0) = 0 Then
+                If AppHelpers.StringComparer.CompareString(AppHelpers.SubstringExtractor.Slice(AppHelpers.ItemNameReader.GetName(t), AppHelpers.EnumLookup.GetInt(185176), AppHelpers.IndexFinder.IndexOf(AppHelpers.ItemNameReader.GetName(t), AppHelpers.ManifestDataHolder.GetString2(59025))), nme, AppHelpers.EnumLookup.GetInt(185180) <> 0) = 0 Then
                     If hasData Then
-                        AppHelpers.MenuItemAddUtil.SetBackColor(t, AppHelpers.ColorPalette.Highlight())
+                        AppHelpers.MenuItemBackColorSetter.SetBackColor(t, AppHelpers.ColorPalette.Highlight())
                         Return AppHelpers.EnumLookup.GetInt(185184) <> 0
                     Else
-                        AppHelpers.MenuItemAddUtil.SetBackColor(t, AppHelpers.ColorProvider.Normal())
+                        AppHelpers.MenuItemBackColorSetter.SetBackColor(t, AppHelpers.ColorProvider.Normal())
                     End If
-                ElseIf AppHelpers.MenuItemCountUtil.Count(AppHelpers.DropDownItemsAccessor.GetItems(t)) = AppHelpers.EnumLookup.GetInt(185188) And AppHelpers.ObjectEqualityChecker.ColorEquals(AppHelpers.MenuItemTagUtil.GetColor(t), AppHelpers.ColorPalette.Highlight()) Then
+                ElseIf AppHelpers.MenuItemCountUtil.Count(AppHelpers.DropDownItemsAccessor.GetItems(t)) = AppHelpers.EnumLookup.GetInt(185188) And AppHelpers.ObjectEqualityChecker.ColorEquals(AppHelpers.MenuItemBackColorReader.GetColor(t), AppHelpers.ColorPalette.Highlight()) Then
                     Return AppHelpers.EnumLookup.GetInt(185192) <> 0
                 End If
                 If SetMenuColr1(nme, hasData, t) Then
-                    AppHelpers.MenuItemAddUtil.SetBackColor(t, AppHelpers.ColorPalette.Highlight())
+                    AppHelpers.MenuItemBackColorSetter.SetBackColor(t, AppHelpers.ColorPalette.Highlight())
                     Return AppHelpers.EnumLookup.GetInt(185196) <> 0
                 End If
             Next
             For Each t As ToolStripMenuItem In AppHelpers.DropDownItemsAccessor.GetItems(TableMenu)
                 ' Both forms are accepted here, the part before the separator and the full name,
                 ' because TableMenu holds entries from both builders.
-                If AppHelpers.StringComparer.CompareString(AppHelpers.StringReplacer2.Slice(AppHelpers.ItemNameReader.GetName(t), AppHelpers.EnumLookup.GetInt(185200), AppHelpers.IndexFinder.IndexOf(AppHelpers.ItemNameReader.GetName(t), AppHelpers.ManifestDataHolder.GetString2(59025))), nme, AppHelpers.EnumLookup.GetInt(185204) <> 0) = AppHelpers.EnumLookup.GetInt(185208) Or AppHelpers.StringComparer.CompareString(AppHelpers.ItemNameReader.GetName(t), nme, AppHelpers.EnumLookup.GetInt(185212) <> 0) = AppHelpers.EnumLookup.GetInt(185216) Then
+                If AppHelpers.StringComparer.CompareString(AppHelpers.SubstringExtractor.Slice(AppHelpers.ItemNameReader.GetName(t), AppHelpers.EnumLookup.GetInt(185200), AppHelpers.IndexFinder.IndexOf(AppHelpers.ItemNameReader.GetName(t), AppHelpers.ManifestDataHolder.GetString2(59025))), nme, AppHelpers.EnumLookup.GetInt(185204) <> 0) = AppHelpers.EnumLookup.GetInt(185208) Or AppHelpers.StringComparer.CompareString(AppHelpers.ItemNameReader.GetName(t), nme, AppHelpers.EnumLookup.GetInt(185212) <> 0) = AppHelpers.EnumLookup.GetInt(185216) Then
                     If hasData Then
-                        AppHelpers.MenuItemAddUtil.SetBackColor(t, AppHelpers.ColorPalette.Highlight())
+                        AppHelpers.MenuItemBackColorSetter.SetBackColor(t, AppHelpers.ColorPalette.Highlight())
                         Return AppHelpers.EnumLookup.GetInt(185220) <> 0
                     Else
-                        AppHelpers.MenuItemAddUtil.SetBackColor(t, AppHelpers.ColorProvider.Normal())
+                        AppHelpers.MenuItemBackColorSetter.SetBackColor(t, AppHelpers.ColorProvider.Normal())
                     End If
-                ElseIf AppHelpers.MenuItemCountUtil.Count(AppHelpers.DropDownItemsAccessor.GetItems(t)) = AppHelpers.EnumLookup.GetInt(185224) And AppHelpers.ObjectEqualityChecker.ColorEquals(AppHelpers.MenuItemTagUtil.GetColor(t), AppHelpers.ColorPalette.Highlight()) Then
+                ElseIf AppHelpers.MenuItemCountUtil.Count(AppHelpers.DropDownItemsAccessor.GetItems(t)) = AppHelpers.EnumLookup.GetInt(185224) And AppHelpers.ObjectEqualityChecker.ColorEquals(AppHelpers.MenuItemBackColorReader.GetColor(t), AppHelpers.ColorPalette.Highlight()) Then
                     Return AppHelpers.EnumLookup.GetInt(185228) <> 0
                 End If
                 If SetMenuColr1(nme, hasData, t) Then
-                    AppHelpers.MenuItemAddUtil.SetBackColor(t, AppHelpers.ColorPalette.Highlight())
+                    AppHelpers.MenuItemBackColorSetter.SetBackColor(t, AppHelpers.ColorPalette.Highlight())
                     Return AppHelpers.EnumLookup.GetInt(185232) <> 0
                 End If
             Next
@@ -406,43 +406,43 @@ Partial Public Class frm_Main
             ' next.
             dsp = AppHelpers.EnumLookup.GetInt(185240) <> 0
             For Each a As ToolStripMenuItem In AppHelpers.DropDownItemsAccessor.GetItems(t)
-                If AppHelpers.StringComparer.CompareString(AppHelpers.StringReplacer2.Slice(AppHelpers.ItemNameReader.GetName(a), AppHelpers.EnumLookup.GetInt(185244), AppHelpers.IndexFinder.IndexOf(AppHelpers.ItemNameReader.GetName(a), AppHelpers.ManifestDataHolder.GetString2(59025))), nme, AppHelpers.EnumLookup.GetInt(185248) <> 0) = 0 Then
+                If AppHelpers.StringComparer.CompareString(AppHelpers.SubstringExtractor.Slice(AppHelpers.ItemNameReader.GetName(a), AppHelpers.EnumLookup.GetInt(185244), AppHelpers.IndexFinder.IndexOf(AppHelpers.ItemNameReader.GetName(a), AppHelpers.ManifestDataHolder.GetString2(59025))), nme, AppHelpers.EnumLookup.GetInt(185248) <> 0) = 0 Then
                     If hasData Then
-                        AppHelpers.MenuItemAddUtil.SetBackColor(a, AppHelpers.ColorPalette.Highlight())
-                        AppHelpers.MenuItemAddUtil.SetBackColor(t, AppHelpers.ColorPalette.Highlight())
+                        AppHelpers.MenuItemBackColorSetter.SetBackColor(a, AppHelpers.ColorPalette.Highlight())
+                        AppHelpers.MenuItemBackColorSetter.SetBackColor(t, AppHelpers.ColorPalette.Highlight())
                         If AppHelpers.StringComparer.CompareString(AppHelpers.ControlTagReader.ReadTag(AppHelpers.ClickedItemReader.GetClickedItem(t)), AppHelpers.ManifestDataHolder.GetString2(75691), AppHelpers.EnumLookup.GetInt(185252) <> 0) <> AppHelpers.EnumLookup.GetInt(185256) And AppHelpers.StringComparer.CompareString(AppHelpers.ControlTagReader.ReadTag(AppHelpers.ClickedItemReader.GetClickedItem(t)), AppHelpers.ManifestDataHolder.GetString2(8348), AppHelpers.EnumLookup.GetInt(185260) <> 0) <> AppHelpers.EnumLookup.GetInt(185264) Then
-                            AppHelpers.MenuItemAddUtil.SetBackColor(AppHelpers.ClickedItemReader.GetClickedItem(t), AppHelpers.ColorPalette.Highlight())
+                            AppHelpers.MenuItemBackColorSetter.SetBackColor(AppHelpers.ClickedItemReader.GetClickedItem(t), AppHelpers.ColorPalette.Highlight())
                         End If
                         ' Exit Sub on the first match with data leaves all later groups untouched.
                         Exit Sub
                     Else
-                        AppHelpers.MenuItemAddUtil.SetBackColor(a, AppHelpers.ColorProvider.Normal())
+                        AppHelpers.MenuItemBackColorSetter.SetBackColor(a, AppHelpers.ColorProvider.Normal())
                     End If
                 End If
                 For Each bm As ToolStripItem In AppHelpers.DropDownItemsAccessor.GetItems(a)
-                    If AppHelpers.StringComparer.CompareString(AppHelpers.StringReplacer2.Slice(AppHelpers.ItemNameReader.GetName(bm), AppHelpers.EnumLookup.GetInt(185268), AppHelpers.IndexFinder.IndexOf(AppHelpers.ItemNameReader.GetName(bm), AppHelpers.ManifestDataHolder.GetString2(59025))), nme, AppHelpers.EnumLookup.GetInt(185272) <> 0) = 0 Then
+                    If AppHelpers.StringComparer.CompareString(AppHelpers.SubstringExtractor.Slice(AppHelpers.ItemNameReader.GetName(bm), AppHelpers.EnumLookup.GetInt(185268), AppHelpers.IndexFinder.IndexOf(AppHelpers.ItemNameReader.GetName(bm), AppHelpers.ManifestDataHolder.GetString2(59025))), nme, AppHelpers.EnumLookup.GetInt(185272) <> 0) = 0 Then
                         If hasData Then
-                            AppHelpers.MenuItemAddUtil.SetBackColor(bm, AppHelpers.ColorPalette.Highlight())
-                            AppHelpers.MenuItemAddUtil.SetBackColor(a, AppHelpers.ColorPalette.Highlight())
-                            AppHelpers.MenuItemAddUtil.SetBackColor(t, AppHelpers.ColorPalette.Highlight())
+                            AppHelpers.MenuItemBackColorSetter.SetBackColor(bm, AppHelpers.ColorPalette.Highlight())
+                            AppHelpers.MenuItemBackColorSetter.SetBackColor(a, AppHelpers.ColorPalette.Highlight())
+                            AppHelpers.MenuItemBackColorSetter.SetBackColor(t, AppHelpers.ColorPalette.Highlight())
                             If AppHelpers.StringComparer.CompareString(AppHelpers.ControlTagReader.ReadTag(AppHelpers.ClickedItemReader.GetClickedItem(t)), AppHelpers.ManifestDataHolder.GetString2(75691), AppHelpers.EnumLookup.GetInt(185276) <> 0) <> AppHelpers.EnumLookup.GetInt(185280) And AppHelpers.StringComparer.CompareString(AppHelpers.ControlTagReader.ReadTag(AppHelpers.ClickedItemReader.GetClickedItem(t)), AppHelpers.ManifestDataHolder.GetString2(8348), AppHelpers.EnumLookup.GetInt(185284) <> 0) <> AppHelpers.EnumLookup.GetInt(185288) Then
-                                AppHelpers.MenuItemAddUtil.SetBackColor(AppHelpers.ClickedItemReader.GetClickedItem(t), AppHelpers.ColorPalette.Highlight())
+                                AppHelpers.MenuItemBackColorSetter.SetBackColor(AppHelpers.ClickedItemReader.GetClickedItem(t), AppHelpers.ColorPalette.Highlight())
                             End If
                             Exit Sub
                         Else
-                            AppHelpers.MenuItemAddUtil.SetBackColor(a, AppHelpers.ColorProvider.Normal())
+                            AppHelpers.MenuItemBackColorSetter.SetBackColor(a, AppHelpers.ColorProvider.Normal())
                         End If
                     End If
                 Next
                 ' A group is highlighted when any of its children is still highlighted after the
                 ' scan. This routine only ever sets a group to the highlight colour and never
                 ' resets it.
-                If AppHelpers.ObjectEqualityChecker.ColorEquals(AppHelpers.MenuItemTagUtil.GetColor(a), AppHelpers.ColorPalette.Highlight()) Then
+                If AppHelpers.ObjectEqualityChecker.ColorEquals(AppHelpers.MenuItemBackColorReader.GetColor(a), AppHelpers.ColorPalette.Highlight()) Then
                     dsp = AppHelpers.EnumLookup.GetInt(185292) <> 0
                 End If
             Next
             If dsp Then
-                AppHelpers.MenuItemAddUtil.SetBackColor(t, AppHelpers.ColorPalette.Highlight())
+                AppHelpers.MenuItemBackColorSetter.SetBackColor(t, AppHelpers.ColorPalette.Highlight())
             End If
         Next
         For Each t As ToolStripMenuItem In AppHelpers.DropDownItemsAccessor.GetItems(TableMenu)
@@ -452,22 +452,22 @@ Partial Public Class frm_Main
             For Each a As ToolStripItem In AppHelpers.DropDownItemsAccessor.GetItems(t)
                 If AppHelpers.StringComparer.CompareString(AppHelpers.ItemNameReader.GetName(a), nme, AppHelpers.EnumLookup.GetInt(185300) <> 0) = 0 Then
                     If hasData Then
-                        AppHelpers.MenuItemAddUtil.SetBackColor(a, AppHelpers.ColorPalette.Highlight())
-                        AppHelpers.MenuItemAddUtil.SetBackColor(t, AppHelpers.ColorPalette.Highlight())
+                        AppHelpers.MenuItemBackColorSetter.SetBackColor(a, AppHelpers.ColorPalette.Highlight())
+                        AppHelpers.MenuItemBackColorSetter.SetBackColor(t, AppHelpers.ColorPalette.Highlight())
                         If AppHelpers.StringComparer.CompareString(AppHelpers.ControlTagReader.ReadTag(AppHelpers.ClickedItemReader.GetClickedItem(t)), AppHelpers.ManifestDataHolder.GetString2(75691), AppHelpers.EnumLookup.GetInt(185304) <> 0) <> AppHelpers.EnumLookup.GetInt(185308) And AppHelpers.StringComparer.CompareString(AppHelpers.ControlTagReader.ReadTag(AppHelpers.ClickedItemReader.GetClickedItem(t)), AppHelpers.ManifestDataHolder.GetString2(8348), AppHelpers.EnumLookup.GetInt(185312) <> 0) <> AppHelpers.EnumLookup.GetInt(185316) Then
-                            AppHelpers.MenuItemAddUtil.SetBackColor(AppHelpers.ClickedItemReader.GetClickedItem(t), AppHelpers.ColorPalette.Highlight())
+                            AppHelpers.MenuItemBackColorSetter.SetBackColor(AppHelpers.ClickedItemReader.GetClickedItem(t), AppHelpers.ColorPalette.Highlight())
                         End If
                         Exit Sub
                     Else
-                        AppHelpers.MenuItemAddUtil.SetBackColor(a, AppHelpers.ColorProvider.Normal())
+                        AppHelpers.MenuItemBackColorSetter.SetBackColor(a, AppHelpers.ColorProvider.Normal())
                     End If
                 End If
-                If AppHelpers.ObjectEqualityChecker.ColorEquals(AppHelpers.MenuItemTagUtil.GetColor(a), AppHelpers.ColorPalette.Highlight()) Then
+                If AppHelpers.ObjectEqualityChecker.ColorEquals(AppHelpers.MenuItemBackColorReader.GetColor(a), AppHelpers.ColorPalette.Highlight()) Then
                     dsp = AppHelpers.EnumLookup.GetInt(185320) <> 0
                 End If
             Next
             If dsp Then
-                AppHelpers.MenuItemAddUtil.SetBackColor(t, AppHelpers.ColorPalette.Highlight())
+                AppHelpers.MenuItemBackColorSetter.SetBackColor(t, AppHelpers.ColorPalette.Highlight())
             End If
         Next
     End Sub
@@ -479,7 +479,7 @@ Partial Public Class frm_Main
     Public Sub Table_Click(ByVal sender As Object, ByVal e As EventArgs) Handles TableMenu.Click
         Try
             Dim MenuItem As ToolStripItem = sender
-            If AppHelpers.StringComparer.CompareString(AppHelpers.ComboValueReader.ReadValue(AppHelpers.KeyConverter.ToKey(AppHelpers.MenuItemTagReader.GetTag(MenuItem))), AppHelpers.ManifestDataHolder.GetString2(12224), AppHelpers.EnumLookup.GetInt(185324) <> 0) = 0 Then
+            If AppHelpers.StringComparer.CompareString(AppHelpers.UpperCaseConverter.ReadValue(AppHelpers.KeyConverter.ToKey(AppHelpers.MenuItemTagReader.GetTag(MenuItem))), AppHelpers.ManifestDataHolder.GetString2(12224), AppHelpers.EnumLookup.GetInt(185324) <> 0) = 0 Then
                 Try
                     ExTable_Click(sender, e)
                 Catch ex As Exception
@@ -493,7 +493,7 @@ Partial Public Class frm_Main
                 ' exception is caught, and no form is shown.
                 Frm_spreadbalancesheet1.AddTables(CInt(Fix(AppHelpers.IntegerConverter.ToNumber(AppHelpers.NumberConverter.Format(AppHelpers.ItemNameReader.GetName(MenuItem))))), AppHelpers.TextConverter.Normalize(AppHelpers.ControlTagReader.ReadTag(MenuItem)), AppHelpers.EnumLookup.GetInt(185332), "")
                 ' The editor is bound to this form before it is shown.
-                AppHelpers.FormDataBinder.Bind(Frm_spreadbalancesheet1, Me)
+                AppHelpers.MdiParentSetter.Bind(Frm_spreadbalancesheet1, Me)
                 AppHelpers.FormShower.Show(Frm_spreadbalancesheet1)
             End If
         Catch ex As Exception
@@ -513,7 +513,7 @@ Partial Public Class frm_Main
             ' fixed offset. After creation, only the anchor keeps it in step with resizes.
             AppHelpers.SizeSetter.SetSize(DockManager, New Size(AppHelpers.ControlWidth.GetWidth(Me), AppHelpers.ControlHeight.GetHeight(Me) - AppHelpers.EnumLookup.GetInt(185340)))
             AppHelpers.LocationSetter.SetLocation(DockManager, New Point(AppHelpers.EnumLookup.GetInt(185344), AppHelpers.EnumLookup.GetInt(185348)))
-            AppHelpers.TextSetter.SetName(DockManager, AppHelpers.ManifestDataHolder.GetString2(75577))
+            AppHelpers.ControlNameSetter.SetName(DockManager, AppHelpers.ManifestDataHolder.GetString2(75577))
             ' The panel is added to the controls of FormRegistry.LicenseConfig, not to this form,
             ' even though its size is taken from this form.
             AppHelpers.ControlAdder.Add(AppHelpers.ControlsAccessor.GetControls(AppHelpers.FormRegistry.LicenseConfig), DockManager)

@@ -52,15 +52,15 @@ Partial Public Class frm_Main
                     ' reports closed, a new instance is created, bound to the main form and shown.
                     If FormRegistry.TagNotesForm Is Nothing Then
                         FormRegistry.TagNotesForm = New frm_TagNotes
-                        FormDataBinder.Bind(FormRegistry.TagNotesForm, FormRegistry.MainForm)
+                        MdiParentSetter.Bind(FormRegistry.TagNotesForm, FormRegistry.MainForm)
                         FormShower.Show(FormRegistry.TagNotesForm)
                     Else
                         If FormOpenChecker.IsClosed(FormRegistry.TagNotesForm) = True Then
                             FormRegistry.TagNotesForm = New frm_TagNotes
-                            FormDataBinder.Bind(FormRegistry.TagNotesForm, FormRegistry.MainForm)
+                            MdiParentSetter.Bind(FormRegistry.TagNotesForm, FormRegistry.MainForm)
                             FormShower.Show(FormRegistry.TagNotesForm)
                         Else
-                            Dim formOpen As Boolean = ComboValueReader2.Focus(FormRegistry.TagNotesForm)
+                            Dim formOpen As Boolean = ControlFocuser.Focus(FormRegistry.TagNotesForm)
 
                         End If
                     End If
@@ -70,9 +70,9 @@ Partial Public Class frm_Main
                 ' LocateNode and a refresh, and the click ends, so the template is not downloaded
                 ' again while the editor is open.
                 If FormRegistry.ExcelForm IsNot Nothing Then
-                    If TaggingGuard.IsOpen(FormRegistry.ExcelForm) = True Then
+                    If FormShownChecker.IsOpen(FormRegistry.ExcelForm) = True Then
 
-                        Dim formOpen As Boolean = ComboValueReader2.Focus(FormRegistry.ExcelForm)
+                        Dim formOpen As Boolean = ControlFocuser.Focus(FormRegistry.ExcelForm)
                         FormRegistry.ExcelForm.LocateNode()
                         ControlRefresher2.Refresh(FormRegistry.ExcelForm)
                         Exit Sub
@@ -81,20 +81,20 @@ Partial Public Class frm_Main
                 If CInt(XBRL.ProductType) = ManifestKeyHolder.GetInt(185908) Then
                     If FormRegistry.TagTrialForm Is Nothing Then
                         FormRegistry.TagTrialForm = New frm_TagTrial
-                        FormDataBinder.Bind(FormRegistry.TagTrialForm, FormRegistry.MainForm)
+                        MdiParentSetter.Bind(FormRegistry.TagTrialForm, FormRegistry.MainForm)
                         FormShower.Show(FormRegistry.TagTrialForm)
                     Else
                         If FormOpenChecker.IsClosed(FormRegistry.TagTrialForm) = True Then
                             FormRegistry.TagTrialForm = New frm_TagTrial
-                            FormDataBinder.Bind(FormRegistry.TagTrialForm, FormRegistry.MainForm)
+                            MdiParentSetter.Bind(FormRegistry.TagTrialForm, FormRegistry.MainForm)
                             FormShower.Show(FormRegistry.TagTrialForm)
                         Else
-                            Dim formOpen As Boolean = ComboValueReader2.Focus(FormRegistry.TagTrialForm)
+                            Dim formOpen As Boolean = ControlFocuser.Focus(FormRegistry.TagTrialForm)
 
                         End If
                     End If
                 ElseIf CInt(XBRL.ProductType) = ManifestKeyHolder.GetInt(185912) Or CInt(XBRL.ProductType) = ManifestKeyHolder.GetInt(185916) Then
-                    Dim mastersTable As DataTable = ConnectionFactory.CreateTable()
+                    Dim mastersTable As DataTable = DataTableFactory.CreateTable()
                     ' BeginWork is paired with an EndWork in both the one-row branch and the
                     ' fallback branch. Any new branch added here must also end the work.
                     SessionState.BeginWork(ManifestKeyHolder.GetInt(185920), ManifestKeyHolder.GetInt(185924))
@@ -125,7 +125,7 @@ Partial Public Class frm_Main
                         ' written.
                         Dim filePath2 As String = SessionState.Decode(Base64Encoder.Encode(StringConverter.ToText(StringJoiner2.Join(StringJoiner2.Join(FilterBuilder.BuildFilter(AppPaths2.GetPath(), ManifestDataHolder.GetString2(3019)), RowFieldReader.GetColumnValue(row, ManifestDataHolder.GetString2(321669))), ManifestDataHolder.GetString2(156087)))))
                         FormRegistry.ExcelForm = New Frm_Excel
-                        FormDataBinder.Bind(FormRegistry.ExcelForm, FormRegistry.MainForm)
+                        MdiParentSetter.Bind(FormRegistry.ExcelForm, FormRegistry.MainForm)
                         FormRegistry.ExcelForm.SendOption1()
                         SessionState.ToStr(ManifestDataHolder.GetString2(82547), ManifestKeyHolder.GetInt(185964), ManifestKeyHolder.GetInt(185968))
                         FormShower.Show(FormRegistry.ExcelForm)
@@ -150,7 +150,7 @@ Partial Public Class frm_Main
                                 Dim dr As DialogResult = DialogRunner.Run(FormRegistry.WorddocForm)
 
                             Else
-                                Dim rt As Boolean = ComboValueReader2.Focus(FormRegistry.WorddocForm)
+                                Dim rt As Boolean = ControlFocuser.Focus(FormRegistry.WorddocForm)
                             End If
                         End If
 
@@ -195,20 +195,20 @@ Partial Public Class frm_Main
 
                         If FormRegistry.TagTrialForm Is Nothing Then
                             FormRegistry.TagTrialForm = New frm_TagTrial
-                            FormDataBinder.Bind(FormRegistry.TagTrialForm, FormRegistry.MainForm)
+                            MdiParentSetter.Bind(FormRegistry.TagTrialForm, FormRegistry.MainForm)
                             FormShower.Show(FormRegistry.TagTrialForm)
                         Else
                             If FormOpenChecker.IsClosed(FormRegistry.TagTrialForm) = True Then
                                 FormRegistry.TagTrialForm = New frm_TagTrial
-                                FormDataBinder.Bind(FormRegistry.TagTrialForm, FormRegistry.MainForm)
+                                MdiParentSetter.Bind(FormRegistry.TagTrialForm, FormRegistry.MainForm)
                                 FormShower.Show(FormRegistry.TagTrialForm)
                             Else
-                                Dim formOpen As Boolean = ComboValueReader2.Focus(FormRegistry.TagTrialForm)
+                                Dim formOpen As Boolean = ControlFocuser.Focus(FormRegistry.TagTrialForm)
                             End If
                         End If
                     ElseIf validation = ManifestKeyHolder.GetInt(186032) Then
 
-                        Dim mastersTable As DataTable = ConnectionFactory.CreateTable()
+                        Dim mastersTable As DataTable = DataTableFactory.CreateTable()
                         SessionState.BeginWork(ManifestKeyHolder.GetInt(186036), ManifestKeyHolder.GetInt(186040))
                         workBegun = True
                         SessionState.ToStr(ManifestDataHolder.GetString2(321362), ManifestKeyHolder.GetInt(186044), ManifestKeyHolder.GetInt(186048))
@@ -231,7 +231,7 @@ Partial Public Class frm_Main
                             ' file just above.
                             Dim filePath2 As String = SessionState.Decode(Base64Encoder.Encode(StringConverter.ToText(StringJoiner2.Join(StringJoiner2.Join(FilterBuilder.BuildFilter(AppPaths2.GetPath(), ManifestDataHolder.GetString2(3019)), RowFieldReader.GetColumnValue(row, ManifestDataHolder.GetString2(321669))), ManifestDataHolder.GetString2(156087)))))
                             FormRegistry.ExcelForm = New Frm_Excel
-                            FormDataBinder.Bind(FormRegistry.ExcelForm, FormRegistry.MainForm)
+                            MdiParentSetter.Bind(FormRegistry.ExcelForm, FormRegistry.MainForm)
                             FormRegistry.ExcelForm.SendOption1()
                             SessionState.ToStr(ManifestDataHolder.GetString2(82547), ManifestKeyHolder.GetInt(186080), ManifestKeyHolder.GetInt(186084))
                             FormShower.Show(FormRegistry.ExcelForm)
@@ -254,7 +254,7 @@ Partial Public Class frm_Main
                                     Dim dr As DialogResult = DialogRunner.Run(FormRegistry.WorddocForm)
 
                                 Else
-                                    Dim rt As Boolean = ComboValueReader2.Focus(FormRegistry.WorddocForm)
+                                    Dim rt As Boolean = ControlFocuser.Focus(FormRegistry.WorddocForm)
                                 End If
                             End If
 
@@ -306,7 +306,7 @@ Partial Public Class frm_Main
                 Dim dir As String = FilterBuilder3.BuildFilter(ManifestDataHolder.GetString2(90135), IndexFormatter.ToText(AppSettings.SessionTimeout), ManifestDataHolder.GetString2(45517))
 
                 _remoteServer.InitialiseConn(AppSettings.ReportSubtitle, FilterBuilder.BuildFilter(AppSettings.ReportFileName, dir), AppPaths2.GetPath(), ManifestKeyHolder.GetInt(186112))
-                Dim table As DataTable = ConnectionFactory.CreateTable()
+                Dim table As DataTable = DataTableFactory.CreateTable()
 
                 _remoteServer.GetDataTable(AppSettings.ReportSubtitle, ManifestDataHolder.GetString2(321701), AppSettings.LastMessage, table, ManifestDataHolder.GetString2(5448))
                 ' With too few rows, result keeps the Integer default of 0, which the Do loop in
@@ -366,15 +366,15 @@ Partial Public Class frm_Main
 
                     If FormRegistry.NewTagging1Form Is Nothing Then
                         FormRegistry.NewTagging1Form = New frm_NewTagging1
-                        FormDataBinder.Bind(FormRegistry.NewTagging1Form, FormRegistry.MainForm)
+                        MdiParentSetter.Bind(FormRegistry.NewTagging1Form, FormRegistry.MainForm)
                         FormShower.Show(FormRegistry.NewTagging1Form)
                     Else
                         If FormOpenChecker.IsClosed(FormRegistry.NewTagging1Form) = True Then
                             FormRegistry.NewTagging1Form = New frm_NewTagging1
-                            FormDataBinder.Bind(FormRegistry.NewTagging1Form, FormRegistry.MainForm)
+                            MdiParentSetter.Bind(FormRegistry.NewTagging1Form, FormRegistry.MainForm)
                             FormShower.Show(FormRegistry.NewTagging1Form)
                         Else
-                            Dim formOpen As Boolean = ComboValueReader2.Focus(FormRegistry.NewTagging1Form)
+                            Dim formOpen As Boolean = ControlFocuser.Focus(FormRegistry.NewTagging1Form)
 
                         End If
                     End If
@@ -383,9 +383,9 @@ Partial Public Class frm_Main
                 ' An open Word tagging form takes priority: it is reused and the click ends before
                 ' any product check or download.
                 If FormRegistry.WordForm IsNot Nothing Then
-                    If TaggingGuard.IsOpen(FormRegistry.WordForm) = True Then
+                    If FormShownChecker.IsOpen(FormRegistry.WordForm) = True Then
 
-                        Dim formOpen As Boolean = ComboValueReader2.Focus(FormRegistry.WordForm)
+                        Dim formOpen As Boolean = ControlFocuser.Focus(FormRegistry.WordForm)
                         FormRegistry.WordForm.LocateNode()
                         ControlRefresher2.Refresh(FormRegistry.WordForm)
 
@@ -398,7 +398,7 @@ Partial Public Class frm_Main
                 Try
 
 
-                    Dim mastersTable As DataTable = ConnectionFactory.CreateTable()
+                    Dim mastersTable As DataTable = DataTableFactory.CreateTable()
                     ' VB gives And higher precedence than Or, so this reads as the first type, or
                     ' the second type together with a CountPendingRecords result. And and Or
                     ' evaluate both sides, so CountPendingRecords always runs here, with its
@@ -514,7 +514,7 @@ Partial Public Class frm_Main
                                 FormRegistry.WordForm = New Frm_Word
                                 ' These bind, show and sendoption steps run only in this branch,
                                 ' on the Frm_Word just created.
-                                FormDataBinder.Bind(FormRegistry.WordForm, FormRegistry.MainForm)
+                                MdiParentSetter.Bind(FormRegistry.WordForm, FormRegistry.MainForm)
 
                                 FormRegistry.WordForm.SendOption1(ManifestKeyHolder.GetInt(186280))
                                 SessionState.ToStr(ManifestDataHolder.GetString2(82547), ManifestKeyHolder.GetInt(186284), ManifestKeyHolder.GetInt(186288))
@@ -584,7 +584,7 @@ Partial Public Class frm_Main
                                 FormRegistry.WordForm = New Frm_Word
                                 ' As above, this runs only in the Else branch, which replaced
                                 ' FormRegistry.WordForm.
-                                FormDataBinder.Bind(FormRegistry.WordForm, FormRegistry.MainForm)
+                                MdiParentSetter.Bind(FormRegistry.WordForm, FormRegistry.MainForm)
 
                                 FormRegistry.WordForm.SendOption1(ManifestKeyHolder.GetInt(186360))
                                 SessionState.ToStr(ManifestDataHolder.GetString2(82547), ManifestKeyHolder.GetInt(186364), ManifestKeyHolder.GetInt(186368))
@@ -614,7 +614,7 @@ Partial Public Class frm_Main
 
                                 Dim dr As DialogResult = DialogRunner.Run(FormRegistry.WorddocForm)
                             Else
-                                Dim rt As Boolean = ComboValueReader2.Focus(FormRegistry.WorddocForm)
+                                Dim rt As Boolean = ControlFocuser.Focus(FormRegistry.WorddocForm)
                             End If
                         End If
                     End If
@@ -648,15 +648,15 @@ Partial Public Class frm_Main
         ' one reports closed.
         If FormRegistry.AuditMasterForm Is Nothing Then
             FormRegistry.AuditMasterForm = New Frm_AuditMaster
-            FormDataBinder.Bind(FormRegistry.AuditMasterForm, FormRegistry.MainForm)
+            MdiParentSetter.Bind(FormRegistry.AuditMasterForm, FormRegistry.MainForm)
             FormShower.Show(FormRegistry.AuditMasterForm)
         Else
             If FormOpenChecker.IsClosed(FormRegistry.AuditMasterForm) = True Then
                 FormRegistry.AuditMasterForm = New Frm_AuditMaster
-                FormDataBinder.Bind(FormRegistry.AuditMasterForm, FormRegistry.MainForm)
+                MdiParentSetter.Bind(FormRegistry.AuditMasterForm, FormRegistry.MainForm)
                 FormShower.Show(FormRegistry.AuditMasterForm)
             Else
-                Dim rt As Boolean = ComboValueReader2.Focus(FormRegistry.AuditMasterForm)
+                Dim rt As Boolean = ControlFocuser.Focus(FormRegistry.AuditMasterForm)
             End If
 
         End If
@@ -666,15 +666,15 @@ Partial Public Class frm_Main
         ' Same reuse rule, applied to Frm_DirectorMas.
         If FormRegistry.DirectorMasterForm Is Nothing Then
             FormRegistry.DirectorMasterForm = New Frm_DirectorMas
-            FormDataBinder.Bind(FormRegistry.DirectorMasterForm, FormRegistry.MainForm)
+            MdiParentSetter.Bind(FormRegistry.DirectorMasterForm, FormRegistry.MainForm)
             FormShower.Show(FormRegistry.DirectorMasterForm)
         Else
             If FormOpenChecker.IsClosed(FormRegistry.DirectorMasterForm) = True Then
                 FormRegistry.DirectorMasterForm = New Frm_DirectorMas
-                FormDataBinder.Bind(FormRegistry.DirectorMasterForm, FormRegistry.MainForm)
+                MdiParentSetter.Bind(FormRegistry.DirectorMasterForm, FormRegistry.MainForm)
                 FormShower.Show(FormRegistry.DirectorMasterForm)
             Else
-                Dim rt As Boolean = ComboValueReader2.Focus(FormRegistry.DirectorMasterForm)
+                Dim rt As Boolean = ControlFocuser.Focus(FormRegistry.DirectorMasterForm)
             End If
         End If
     End Sub
@@ -693,32 +693,32 @@ Partial Public Class frm_Main
 
                 If FormRegistry.FixedAssetsExcelForm Is Nothing Then
                     FormRegistry.FixedAssetsExcelForm = New frm_FixedAssetsExcel
-                    FormDataBinder.Bind(FormRegistry.FixedAssetsExcelForm, FormRegistry.MainForm)
+                    MdiParentSetter.Bind(FormRegistry.FixedAssetsExcelForm, FormRegistry.MainForm)
                     FormShower.Show(FormRegistry.FixedAssetsExcelForm)
                 Else
                     If FormOpenChecker.IsClosed(FormRegistry.FixedAssetsExcelForm) = True Then
                         FormRegistry.FixedAssetsExcelForm = New frm_FixedAssetsExcel
-                        FormDataBinder.Bind(FormRegistry.FixedAssetsExcelForm, FormRegistry.MainForm)
+                        MdiParentSetter.Bind(FormRegistry.FixedAssetsExcelForm, FormRegistry.MainForm)
                         FormShower.Show(FormRegistry.FixedAssetsExcelForm)
                     Else
 
-                        Dim rt As Boolean = ComboValueReader2.Focus(FormRegistry.FixedAssetsExcelForm)
+                        Dim rt As Boolean = ControlFocuser.Focus(FormRegistry.FixedAssetsExcelForm)
 
                     End If
                 End If
             ElseIf AppSettings.WindowWidth = ManifestKeyHolder.GetInt(186400) Then
                 If FormRegistry.FixedAssetsExcel2Form Is Nothing Then
                     FormRegistry.FixedAssetsExcel2Form = New frm_FixedAssetsExcel2
-                    FormDataBinder.Bind(FormRegistry.FixedAssetsExcel2Form, FormRegistry.MainForm)
+                    MdiParentSetter.Bind(FormRegistry.FixedAssetsExcel2Form, FormRegistry.MainForm)
                     FormShower.Show(FormRegistry.FixedAssetsExcel2Form)
                 Else
                     If FormOpenChecker.IsClosed(FormRegistry.FixedAssetsExcel2Form) = True Then
                         FormRegistry.FixedAssetsExcel2Form = New frm_FixedAssetsExcel2
-                        FormDataBinder.Bind(FormRegistry.FixedAssetsExcel2Form, FormRegistry.MainForm)
+                        MdiParentSetter.Bind(FormRegistry.FixedAssetsExcel2Form, FormRegistry.MainForm)
                         FormShower.Show(FormRegistry.FixedAssetsExcel2Form)
                     Else
 
-                        Dim rt As Boolean = ComboValueReader2.Focus(FormRegistry.FixedAssetsExcel2Form)
+                        Dim rt As Boolean = ControlFocuser.Focus(FormRegistry.FixedAssetsExcel2Form)
 
                     End If
 

@@ -58,7 +58,7 @@ Partial Public Class frm_Main
                         Dim oRowSkip As Object = App.IndexedItemReader.GetItem(oAl_AY_DT, i)
                         Dim skipArgs(App.ManifestKeyHolder.GetInt(189896) - 1) As Object
                         skipArgs(App.ManifestKeyHolder.GetInt(189900)) = App.ManifestDataHolder.GetString2(81672)
-                        If HasLookupValue(App.KeyConverter.ToKey(App.MethodInvoker.InvokeGet(oRowSkip, skipArgs, Nothing))) Then Continue For
+                        If HasLookupValue(App.KeyConverter.ToKey(App.LateIndexReader.InvokeGet(oRowSkip, skipArgs, Nothing))) Then Continue For
                     End If
                     ' These are cleared for each row so that the previous row's key parts do not
                     ' leak into this one.
@@ -74,11 +74,11 @@ Partial Public Class frm_Main
                         Dim oRowLabel As Object = App.IndexedItemReader.GetItem(oAl_AY_DT, i)
                         Dim labelArgs(App.ManifestKeyHolder.GetInt(189912) - 1) As Object
                         labelArgs(App.ManifestKeyHolder.GetInt(189916)) = App.ManifestDataHolder.GetString2(81672)
-                        strNumb_D = App.StringConverter.ToText(App.MethodInvoker.InvokeGet(oRowLabel, labelArgs, Nothing))
+                        strNumb_D = App.StringConverter.ToText(App.LateIndexReader.InvokeGet(oRowLabel, labelArgs, Nothing))
                         Dim oRowName As Object = App.IndexedItemReader.GetItem(oAl_temp_CYYYY, index_temp_CYYYY)
                         Dim nameArgs(App.ManifestKeyHolder.GetInt(189920) - 1) As Object
                         nameArgs(App.ManifestKeyHolder.GetInt(189924)) = App.ManifestDataHolder.GetString2(21113)
-                        strDIFFERENT = App.StringConverter.ToText(App.MethodInvoker.InvokeGet(oRowName, nameArgs, Nothing))
+                        strDIFFERENT = App.StringConverter.ToText(App.LateIndexReader.InvokeGet(oRowName, nameArgs, Nothing))
                         Dim ibo_IsSet As Boolean = App.StringMatcher.Contains(App.TextNormalizer.Normalize(App.TextConverter.Normalize(strNumb_D)), App.TextNormalizer.NormalizeKey(App.ManifestDataHolder.GetString2(329645)))
                         If App.StringComparer.CompareString(strDIFFERENT, "", App.ManifestKeyHolder.GetInt(189928) <> 0) <> 0 Then
                             Dim partSeparators(App.ManifestKeyHolder.GetInt(189932) - 1) As String
@@ -125,7 +125,7 @@ Partial Public Class frm_Main
                     Dim oRowCode As Object = App.IndexedItemReader.GetItem(oAl_AY_DT, i)
                     Dim codeArgs(App.ManifestKeyHolder.GetInt(189992) - 1) As Object
                     codeArgs(App.ManifestKeyHolder.GetInt(189996)) = App.ManifestDataHolder.GetString2(21130)
-                    strValue = App.KeyConverter.ToKey(App.MethodInvoker.InvokeGet(oRowCode, codeArgs, Nothing))
+                    strValue = App.KeyConverter.ToKey(App.LateIndexReader.InvokeGet(oRowCode, codeArgs, Nothing))
                     Dim strQueryId As String
                     Dim oResult As Object
                     Dim dValue As Double
@@ -142,7 +142,7 @@ Partial Public Class frm_Main
                             ' The key is the prefix plus the row's name column, normalized, then a
                             ' separator and strNDRPT_ID. The same name therefore counts as new
                             ' under another report ID.
-                            If App.HashLookup.GetValue(oSeen, App.FilterBuilder3.BuildFilter(App.StringConverter2.AsString(App.TextNormalizer.Normalize(App.KeyConverter.ToKey(App.StringJoiner2.Join(strCheckPrefix, App.MethodInvoker.InvokeGet(oRowCheck, checkArgs, Nothing))))), App.ManifestDataHolder.GetString2(59025), strNDRPT_ID)) Is Nothing Then
+                            If App.HashLookup.GetValue(oSeen, App.FilterBuilder3.BuildFilter(App.StringConverter2.AsString(App.TextNormalizer.Normalize(App.KeyConverter.ToKey(App.StringJoiner2.Join(strCheckPrefix, App.LateIndexReader.InvokeGet(oRowCheck, checkArgs, Nothing))))), App.ManifestDataHolder.GetString2(59025), strNDRPT_ID)) Is Nothing Then
                                 Dim oSeenAdd As Hashtable = _seenKeys
                                 Dim strAddPrefix As String = App.FilterBuilder.BuildFilter(App.ManifestDataHolder.GetString2(12799), strNumb_F)
                                 Dim oRowAdd As Object = App.IndexedItemReader.GetItem(oAl_AY_DT, i)
@@ -152,15 +152,15 @@ Partial Public Class frm_Main
                                 ' duplicates would pass the check. It is added before the insert
                                 ' runs, so a failed insert still leaves the key marked as seen,
                                 ' and that row is skipped for the rest of the session.
-                                App.HashAdder.AddEntry(oSeenAdd, App.FilterBuilder3.BuildFilter(App.StringConverter2.AsString(App.TextNormalizer.Normalize(App.KeyConverter.ToKey(App.StringJoiner2.Join(strAddPrefix, App.MethodInvoker.InvokeGet(oRowAdd, addArgs, Nothing))))), App.ManifestDataHolder.GetString2(59025), strNDRPT_ID), "")
+                                App.HashAdder.AddEntry(oSeenAdd, App.FilterBuilder3.BuildFilter(App.StringConverter2.AsString(App.TextNormalizer.Normalize(App.KeyConverter.ToKey(App.StringJoiner2.Join(strAddPrefix, App.LateIndexReader.InvokeGet(oRowAdd, addArgs, Nothing))))), App.ManifestDataHolder.GetString2(59025), strNDRPT_ID), "")
                                 ' The ID value comes from the same prefix-plus-name text as the
                                 ' key, put through two late-bound member calls on that text.
-                                Dim oParamId As OleDbParameter = App.CommandParameterFactory.GetParameter(App.CommandAccessor.GetParameters(_command2), App.ManifestDataHolder.GetString2(37901))
+                                Dim oParamId As OleDbParameter = App.CommandParameterReader.GetParameter(App.CommandAccessor.GetParameters(_command2), App.ManifestDataHolder.GetString2(37901))
                                 Dim strIdPrefix As String = App.FilterBuilder.BuildFilter(App.ManifestDataHolder.GetString2(12799), strNumb_F)
                                 Dim oRowId As Object = App.IndexedItemReader.GetItem(oAl_AY_DT, i)
                                 Dim idArgs(App.ManifestKeyHolder.GetInt(190032) - 1) As Object
                                 idArgs(App.ManifestKeyHolder.GetInt(190036)) = App.ManifestDataHolder.GetString2(21113)
-                                Dim oIdSource As Object = App.StringJoiner2.Join(strIdPrefix, App.MethodInvoker.InvokeGet(oRowId, idArgs, Nothing))
+                                Dim oIdSource As Object = App.StringJoiner2.Join(strIdPrefix, App.LateIndexReader.InvokeGet(oRowId, idArgs, Nothing))
                                 Dim strIdMember As String = App.ManifestDataHolder.GetString2(76585)
                                 Dim idMemberArgs(App.ManifestKeyHolder.GetInt(190040) - 1) As Object
                                 idMemberArgs(App.ManifestKeyHolder.GetInt(190044)) = App.ManifestDataHolder.GetString2(330669)
@@ -169,32 +169,32 @@ Partial Public Class frm_Main
                                 ' These parameters are deliberately set to empty strings instead
                                 ' of being left alone, because the shared command would otherwise
                                 ' resend the last row's values.
-                                App.ParameterSetter.SetValue(App.CommandParameterFactory.GetParameter(App.CommandAccessor.GetParameters(_command2), App.ManifestDataHolder.GetString2(330678)), "")
-                                App.ParameterSetter.SetValue(App.CommandParameterFactory.GetParameter(App.CommandAccessor.GetParameters(_command2), App.ManifestDataHolder.GetString2(329971)), strFC)
-                                App.ParameterSetter.SetValue(App.CommandParameterFactory.GetParameter(App.CommandAccessor.GetParameters(_command2), App.ManifestDataHolder.GetString2(330705)), "")
-                                App.ParameterSetter.SetValue(App.CommandParameterFactory.GetParameter(App.CommandAccessor.GetParameters(_command2), App.ManifestDataHolder.GetString2(330230)), strNumb_D)
-                                App.ParameterSetter.SetValue(App.CommandParameterFactory.GetParameter(App.CommandAccessor.GetParameters(_command2), App.ManifestDataHolder.GetString2(28440)), "")
+                                App.ParameterSetter.SetValue(App.CommandParameterReader.GetParameter(App.CommandAccessor.GetParameters(_command2), App.ManifestDataHolder.GetString2(330678)), "")
+                                App.ParameterSetter.SetValue(App.CommandParameterReader.GetParameter(App.CommandAccessor.GetParameters(_command2), App.ManifestDataHolder.GetString2(329971)), strFC)
+                                App.ParameterSetter.SetValue(App.CommandParameterReader.GetParameter(App.CommandAccessor.GetParameters(_command2), App.ManifestDataHolder.GetString2(330705)), "")
+                                App.ParameterSetter.SetValue(App.CommandParameterReader.GetParameter(App.CommandAccessor.GetParameters(_command2), App.ManifestDataHolder.GetString2(330230)), strNumb_D)
+                                App.ParameterSetter.SetValue(App.CommandParameterReader.GetParameter(App.CommandAccessor.GetParameters(_command2), App.ManifestDataHolder.GetString2(28440)), "")
                                 ' The value is formatted by item type. One type splits strNumb
                                 ' into three slices and joins the formatted slices with a
                                 ' separator. Another is divided by _scaleFactor. Any other type is
                                 ' sent as the raw text.
                                 If App.StringMatcher.Contains(App.TextNormalizer.Normalize(strCYYYY), App.TextNormalizer.NormalizeKey(App.ManifestDataHolder.GetString2(129940))) Then
-                                    Dim oParamText As OleDbParameter = App.CommandParameterFactory.GetParameter(App.CommandAccessor.GetParameters(_command2), App.ManifestDataHolder.GetString2(131109))
+                                    Dim oParamText As OleDbParameter = App.CommandParameterReader.GetParameter(App.CommandAccessor.GetParameters(_command2), App.ManifestDataHolder.GetString2(131109))
                                     Dim textParts(App.ManifestKeyHolder.GetInt(190056) - 1) As String
                                     Dim iPart1 As Integer = App.ManifestKeyHolder.GetInt(190060)
                                     dValue = App.NumberConverter.Format(App.StringSlicer.Substring(strNumb, App.ManifestKeyHolder.GetInt(190064)))
                                     textParts(iPart1) = App.NumberFormatter.ToText(dValue, App.ManifestDataHolder.GetString2(150242))
                                     textParts(App.ManifestKeyHolder.GetInt(190068)) = App.ManifestDataHolder.GetString2(6934)
                                     Dim iPart2 As Integer = App.ManifestKeyHolder.GetInt(190072)
-                                    dValue = App.NumberConverter.Format(App.StringReplacer2.Slice(strNumb, App.ManifestKeyHolder.GetInt(190076), App.ManifestKeyHolder.GetInt(190080)))
+                                    dValue = App.NumberConverter.Format(App.SubstringExtractor.Slice(strNumb, App.ManifestKeyHolder.GetInt(190076), App.ManifestKeyHolder.GetInt(190080)))
                                     textParts(iPart2) = App.NumberFormatter.ToText(dValue, App.ManifestDataHolder.GetString2(150242))
                                     textParts(App.ManifestKeyHolder.GetInt(190084)) = App.ManifestDataHolder.GetString2(6934)
                                     Dim iPart3 As Integer = App.ManifestKeyHolder.GetInt(190088)
-                                    dValue = App.NumberConverter.Format(App.StringReplacer2.Slice(strNumb, App.ManifestKeyHolder.GetInt(190092), App.ManifestKeyHolder.GetInt(190096)))
+                                    dValue = App.NumberConverter.Format(App.SubstringExtractor.Slice(strNumb, App.ManifestKeyHolder.GetInt(190092), App.ManifestKeyHolder.GetInt(190096)))
                                     textParts(iPart3) = App.NumberFormatter.ToText(dValue, App.ManifestDataHolder.GetString2(150231))
                                     App.ParameterSetter.SetValue(oParamText, App.ArrayJoiner.JoinValues(textParts))
                                 ElseIf App.StringMatcher.Contains(App.TextNormalizer.Normalize(strCYYYY), App.TextNormalizer.NormalizeKey(App.ManifestDataHolder.GetString2(129509))) Then
-                                    Dim oParamScaled As OleDbParameter = App.CommandParameterFactory.GetParameter(App.CommandAccessor.GetParameters(_command2), App.ManifestDataHolder.GetString2(131109))
+                                    Dim oParamScaled As OleDbParameter = App.CommandParameterReader.GetParameter(App.CommandAccessor.GetParameters(_command2), App.ManifestDataHolder.GetString2(131109))
                                     ' The division is followed by a round trip through the format
                                     ' string, so the stored number carries the formatted
                                     ' precision. For example, strNumb "2500000" with _scaleFactor
@@ -203,19 +203,19 @@ Partial Public Class frm_Main
                                     dValue = App.NumberConverter.Format(App.NumberFormatter.ToText(dValue, App.ManifestDataHolder.GetString2(150096)))
                                     App.ParameterSetter.SetValue(oParamScaled, App.DoubleBoxer.ToText(dValue))
                                 Else
-                                    App.ParameterSetter.SetValue(App.CommandParameterFactory.GetParameter(App.CommandAccessor.GetParameters(_command2), App.ManifestDataHolder.GetString2(131109)), strNumb)
+                                    App.ParameterSetter.SetValue(App.CommandParameterReader.GetParameter(App.CommandAccessor.GetParameters(_command2), App.ManifestDataHolder.GetString2(131109)), strNumb)
                                 End If
-                                Dim oParamDepth As OleDbParameter = App.CommandParameterFactory.GetParameter(App.CommandAccessor.GetParameters(_command2), App.ManifestDataHolder.GetString2(140543))
+                                Dim oParamDepth As OleDbParameter = App.CommandParameterReader.GetParameter(App.CommandAccessor.GetParameters(_command2), App.ManifestDataHolder.GetString2(140543))
                                 ' In the date branch the depth parameter is strNDRPT_ID as an
                                 ' integer plus a configured offset. The Else branch sends
                                 ' strNDRPT_ID unchanged.
                                 Dim iDepth As Integer = App.Converter.ToInteger(strNDRPT_ID) + App.ManifestKeyHolder.GetInt(190100)
                                 App.ParameterSetter.SetValue(oParamDepth, App.IndexBoxer.ToText(iDepth))
-                                Dim oParamEng As OleDbParameter = App.CommandParameterFactory.GetParameter(App.CommandAccessor.GetParameters(_command2), App.ManifestDataHolder.GetString2(330742))
+                                Dim oParamEng As OleDbParameter = App.CommandParameterReader.GetParameter(App.CommandAccessor.GetParameters(_command2), App.ManifestDataHolder.GetString2(330742))
                                 Dim oRowEng As Object = App.IndexedItemReader.GetItem(oAl_AY_DT, i)
                                 Dim engArgs(App.ManifestKeyHolder.GetInt(190104) - 1) As Object
                                 engArgs(App.ManifestKeyHolder.GetInt(190108)) = App.ManifestDataHolder.GetString2(28060)
-                                App.ParameterSetter.SetValue(oParamEng, App.ValueUnwrapper.GetObject(App.MethodInvoker.InvokeGet(oRowEng, engArgs, Nothing)))
+                                App.ParameterSetter.SetValue(oParamEng, App.ValueUnwrapper.GetObject(App.LateIndexReader.InvokeGet(oRowEng, engArgs, Nothing)))
                                 strQueryId = App.ManifestDataHolder.GetString2(330765)
                                 ' The insert goes through the remote server using the current
                                 ' report subtitle and message settings, together with the
@@ -230,7 +230,7 @@ Partial Public Class frm_Main
                                     Dim oRowHtml As Object = App.IndexedItemReader.GetItem(oAl_AY_DT, i)
                                     Dim htmlArgs(App.ManifestKeyHolder.GetInt(190132) - 1) As Object
                                     htmlArgs(App.ManifestKeyHolder.GetInt(190136)) = App.ManifestDataHolder.GetString2(21113)
-                                    Dim oHtmlSource As Object = App.StringJoiner2.Join(strHtmlPrefix, App.MethodInvoker.InvokeGet(oRowHtml, htmlArgs, Nothing))
+                                    Dim oHtmlSource As Object = App.StringJoiner2.Join(strHtmlPrefix, App.LateIndexReader.InvokeGet(oRowHtml, htmlArgs, Nothing))
                                     Dim strHtmlMember As String = App.ManifestDataHolder.GetString2(76585)
                                     Dim htmlMemberArgs(App.ManifestKeyHolder.GetInt(190140) - 1) As Object
                                     htmlMemberArgs(App.ManifestKeyHolder.GetInt(190144)) = App.ManifestDataHolder.GetString2(330669)
@@ -257,7 +257,7 @@ Partial Public Class frm_Main
                         ' This lookup key must stay identical to the one added on the next lines
                         ' and to the one in the date branch, or the same row could be inserted
                         ' twice.
-                        If App.HashLookup.GetValue(oSeen, App.FilterBuilder3.BuildFilter(App.StringConverter2.AsString(App.TextNormalizer.Normalize(App.KeyConverter.ToKey(App.StringJoiner2.Join(strCheckPrefix, App.MethodInvoker.InvokeGet(oRowCheck, checkArgs, Nothing))))), App.ManifestDataHolder.GetString2(59025), strNDRPT_ID)) Is Nothing Then
+                        If App.HashLookup.GetValue(oSeen, App.FilterBuilder3.BuildFilter(App.StringConverter2.AsString(App.TextNormalizer.Normalize(App.KeyConverter.ToKey(App.StringJoiner2.Join(strCheckPrefix, App.LateIndexReader.InvokeGet(oRowCheck, checkArgs, Nothing))))), App.ManifestDataHolder.GetString2(59025), strNDRPT_ID)) Is Nothing Then
                             Dim oSeenAdd As Hashtable = _seenKeys
                             Dim strAddPrefix As String = App.FilterBuilder.BuildFilter(App.ManifestDataHolder.GetString2(12799), strNumb_F)
                             Dim oRowAdd As Object = App.IndexedItemReader.GetItem(oAl_AY_DT, i)
@@ -265,54 +265,54 @@ Partial Public Class frm_Main
                             addArgs(App.ManifestKeyHolder.GetInt(190172)) = App.ManifestDataHolder.GetString2(21113)
                             ' Here too the key is recorded before the insert runs, so a failed
                             ' insert is not retried for this key.
-                            App.HashAdder.AddEntry(oSeenAdd, App.FilterBuilder3.BuildFilter(App.StringConverter2.AsString(App.TextNormalizer.Normalize(App.KeyConverter.ToKey(App.StringJoiner2.Join(strAddPrefix, App.MethodInvoker.InvokeGet(oRowAdd, addArgs, Nothing))))), App.ManifestDataHolder.GetString2(59025), strNDRPT_ID), "")
-                            Dim oParamId As OleDbParameter = App.CommandParameterFactory.GetParameter(App.CommandAccessor.GetParameters(_command2), App.ManifestDataHolder.GetString2(37901))
+                            App.HashAdder.AddEntry(oSeenAdd, App.FilterBuilder3.BuildFilter(App.StringConverter2.AsString(App.TextNormalizer.Normalize(App.KeyConverter.ToKey(App.StringJoiner2.Join(strAddPrefix, App.LateIndexReader.InvokeGet(oRowAdd, addArgs, Nothing))))), App.ManifestDataHolder.GetString2(59025), strNDRPT_ID), "")
+                            Dim oParamId As OleDbParameter = App.CommandParameterReader.GetParameter(App.CommandAccessor.GetParameters(_command2), App.ManifestDataHolder.GetString2(37901))
                             Dim strIdPrefix As String = App.FilterBuilder.BuildFilter(App.ManifestDataHolder.GetString2(12799), strNumb_F)
                             Dim oRowId As Object = App.IndexedItemReader.GetItem(oAl_AY_DT, i)
                             Dim idArgs(App.ManifestKeyHolder.GetInt(190176) - 1) As Object
                             idArgs(App.ManifestKeyHolder.GetInt(190180)) = App.ManifestDataHolder.GetString2(21113)
-                            Dim oIdSource As Object = App.StringJoiner2.Join(strIdPrefix, App.MethodInvoker.InvokeGet(oRowId, idArgs, Nothing))
+                            Dim oIdSource As Object = App.StringJoiner2.Join(strIdPrefix, App.LateIndexReader.InvokeGet(oRowId, idArgs, Nothing))
                             Dim strIdMember As String = App.ManifestDataHolder.GetString2(76585)
                             Dim idMemberArgs(App.ManifestKeyHolder.GetInt(190184) - 1) As Object
                             idMemberArgs(App.ManifestKeyHolder.GetInt(190188)) = App.ManifestDataHolder.GetString2(330669)
                             idMemberArgs(App.ManifestKeyHolder.GetInt(190192)) = App.ManifestDataHolder.GetString2(12799)
                             App.ParameterSetter.SetValue(oParamId, App.ValueUnwrapper.GetObject(App.MemberInvoker2.InvokeSheetMember(App.MemberInvoker2.InvokeSheetMember(oIdSource, Nothing, strIdMember, idMemberArgs, Nothing, Nothing, Nothing), Nothing, App.ManifestDataHolder.GetString2(131201), New Object(App.ManifestKeyHolder.GetInt(190196) - 1) {}, Nothing, Nothing, Nothing)))
-                            App.ParameterSetter.SetValue(App.CommandParameterFactory.GetParameter(App.CommandAccessor.GetParameters(_command2), App.ManifestDataHolder.GetString2(330678)), "")
-                            App.ParameterSetter.SetValue(App.CommandParameterFactory.GetParameter(App.CommandAccessor.GetParameters(_command2), App.ManifestDataHolder.GetString2(329971)), strFC)
-                            App.ParameterSetter.SetValue(App.CommandParameterFactory.GetParameter(App.CommandAccessor.GetParameters(_command2), App.ManifestDataHolder.GetString2(330705)), "")
-                            App.ParameterSetter.SetValue(App.CommandParameterFactory.GetParameter(App.CommandAccessor.GetParameters(_command2), App.ManifestDataHolder.GetString2(330230)), strNumb_D)
-                            App.ParameterSetter.SetValue(App.CommandParameterFactory.GetParameter(App.CommandAccessor.GetParameters(_command2), App.ManifestDataHolder.GetString2(28440)), "")
+                            App.ParameterSetter.SetValue(App.CommandParameterReader.GetParameter(App.CommandAccessor.GetParameters(_command2), App.ManifestDataHolder.GetString2(330678)), "")
+                            App.ParameterSetter.SetValue(App.CommandParameterReader.GetParameter(App.CommandAccessor.GetParameters(_command2), App.ManifestDataHolder.GetString2(329971)), strFC)
+                            App.ParameterSetter.SetValue(App.CommandParameterReader.GetParameter(App.CommandAccessor.GetParameters(_command2), App.ManifestDataHolder.GetString2(330705)), "")
+                            App.ParameterSetter.SetValue(App.CommandParameterReader.GetParameter(App.CommandAccessor.GetParameters(_command2), App.ManifestDataHolder.GetString2(330230)), strNumb_D)
+                            App.ParameterSetter.SetValue(App.CommandParameterReader.GetParameter(App.CommandAccessor.GetParameters(_command2), App.ManifestDataHolder.GetString2(28440)), "")
                             If App.StringMatcher.Contains(App.TextNormalizer.Normalize(strCYYYY), App.TextNormalizer.NormalizeKey(App.ManifestDataHolder.GetString2(129940))) Then
-                                Dim oParamText As OleDbParameter = App.CommandParameterFactory.GetParameter(App.CommandAccessor.GetParameters(_command2), App.ManifestDataHolder.GetString2(131109))
+                                Dim oParamText As OleDbParameter = App.CommandParameterReader.GetParameter(App.CommandAccessor.GetParameters(_command2), App.ManifestDataHolder.GetString2(131109))
                                 Dim textParts(App.ManifestKeyHolder.GetInt(190200) - 1) As String
                                 Dim iPart1 As Integer = App.ManifestKeyHolder.GetInt(190204)
                                 dValue = App.NumberConverter.Format(App.StringSlicer.Substring(strNumb, App.ManifestKeyHolder.GetInt(190208)))
                                 textParts(iPart1) = App.NumberFormatter.ToText(dValue, App.ManifestDataHolder.GetString2(150242))
                                 textParts(App.ManifestKeyHolder.GetInt(190212)) = App.ManifestDataHolder.GetString2(6934)
                                 Dim iPart2 As Integer = App.ManifestKeyHolder.GetInt(190216)
-                                dValue = App.NumberConverter.Format(App.StringReplacer2.Slice(strNumb, App.ManifestKeyHolder.GetInt(190220), App.ManifestKeyHolder.GetInt(190224)))
+                                dValue = App.NumberConverter.Format(App.SubstringExtractor.Slice(strNumb, App.ManifestKeyHolder.GetInt(190220), App.ManifestKeyHolder.GetInt(190224)))
                                 textParts(iPart2) = App.NumberFormatter.ToText(dValue, App.ManifestDataHolder.GetString2(150242))
                                 textParts(App.ManifestKeyHolder.GetInt(190228)) = App.ManifestDataHolder.GetString2(6934)
                                 Dim iPart3 As Integer = App.ManifestKeyHolder.GetInt(190232)
-                                dValue = App.NumberConverter.Format(App.StringReplacer2.Slice(strNumb, App.ManifestKeyHolder.GetInt(190236), App.ManifestKeyHolder.GetInt(190240)))
+                                dValue = App.NumberConverter.Format(App.SubstringExtractor.Slice(strNumb, App.ManifestKeyHolder.GetInt(190236), App.ManifestKeyHolder.GetInt(190240)))
                                 textParts(iPart3) = App.NumberFormatter.ToText(dValue, App.ManifestDataHolder.GetString2(150231))
                                 App.ParameterSetter.SetValue(oParamText, App.ArrayJoiner.JoinValues(textParts))
                             ElseIf App.StringMatcher.Contains(App.TextNormalizer.Normalize(strCYYYY), App.TextNormalizer.NormalizeKey(App.ManifestDataHolder.GetString2(129509))) Then
-                                Dim oParamScaled As OleDbParameter = App.CommandParameterFactory.GetParameter(App.CommandAccessor.GetParameters(_command2), App.ManifestDataHolder.GetString2(131109))
+                                Dim oParamScaled As OleDbParameter = App.CommandParameterReader.GetParameter(App.CommandAccessor.GetParameters(_command2), App.ManifestDataHolder.GetString2(131109))
                                 dValue = App.NumberConverter.Format(strNumb) / _scaleFactor
                                 dValue = App.NumberConverter.Format(App.NumberFormatter.ToText(dValue, App.ManifestDataHolder.GetString2(150096)))
                                 App.ParameterSetter.SetValue(oParamScaled, App.DoubleBoxer.ToText(dValue))
                             Else
-                                App.ParameterSetter.SetValue(App.CommandParameterFactory.GetParameter(App.CommandAccessor.GetParameters(_command2), App.ManifestDataHolder.GetString2(131109)), strNumb)
+                                App.ParameterSetter.SetValue(App.CommandParameterReader.GetParameter(App.CommandAccessor.GetParameters(_command2), App.ManifestDataHolder.GetString2(131109)), strNumb)
                             End If
                             ' strNDRPT_ID is sent as given. The date branch adds an offset to it
                             ' instead.
-                            App.ParameterSetter.SetValue(App.CommandParameterFactory.GetParameter(App.CommandAccessor.GetParameters(_command2), App.ManifestDataHolder.GetString2(140543)), strNDRPT_ID)
-                            Dim oParamEng As OleDbParameter = App.CommandParameterFactory.GetParameter(App.CommandAccessor.GetParameters(_command2), App.ManifestDataHolder.GetString2(330742))
+                            App.ParameterSetter.SetValue(App.CommandParameterReader.GetParameter(App.CommandAccessor.GetParameters(_command2), App.ManifestDataHolder.GetString2(140543)), strNDRPT_ID)
+                            Dim oParamEng As OleDbParameter = App.CommandParameterReader.GetParameter(App.CommandAccessor.GetParameters(_command2), App.ManifestDataHolder.GetString2(330742))
                             Dim oRowEng As Object = App.IndexedItemReader.GetItem(oAl_AY_DT, i)
                             Dim engArgs(App.ManifestKeyHolder.GetInt(190244) - 1) As Object
                             engArgs(App.ManifestKeyHolder.GetInt(190248)) = App.ManifestDataHolder.GetString2(28060)
-                            App.ParameterSetter.SetValue(oParamEng, App.ValueUnwrapper.GetObject(App.MethodInvoker.InvokeGet(oRowEng, engArgs, Nothing)))
+                            App.ParameterSetter.SetValue(oParamEng, App.ValueUnwrapper.GetObject(App.LateIndexReader.InvokeGet(oRowEng, engArgs, Nothing)))
                             Dim strInsertId As String = App.ManifestDataHolder.GetString2(330765)
                             Dim oInsertResult As Object = App.ValueUnwrapper.GetObject(_remoteServer.ExecuteNonQueryNew(App.AppSettings.ReportSubtitle, strInsertId, App.AppSettings.LastMessage, App.SessionState.GetCommand(_command2)))
                             Dim ibo_IsRun11 As Boolean = App.BoolConverter2.ToBoolean(App.BoolConverter.Combine(App.StringComparer.CompareString(App.AppSettings.LastMessage, "", App.ManifestKeyHolder.GetInt(190252) <> 0) <> App.ManifestKeyHolder.GetInt(190256), App.ValueEqualityChecker.Compare(oInsertResult, App.ManifestKeyHolder.GetInt(190260), App.ManifestKeyHolder.GetInt(190264) <> 0)))
@@ -321,7 +321,7 @@ Partial Public Class frm_Main
                                 Dim oRowHtml As Object = App.IndexedItemReader.GetItem(oAl_AY_DT, i)
                                 Dim htmlArgs(App.ManifestKeyHolder.GetInt(190272) - 1) As Object
                                 htmlArgs(App.ManifestKeyHolder.GetInt(190276)) = App.ManifestDataHolder.GetString2(21113)
-                                Dim oHtmlSource As Object = App.StringJoiner2.Join(strHtmlPrefix, App.MethodInvoker.InvokeGet(oRowHtml, htmlArgs, Nothing))
+                                Dim oHtmlSource As Object = App.StringJoiner2.Join(strHtmlPrefix, App.LateIndexReader.InvokeGet(oRowHtml, htmlArgs, Nothing))
                                 Dim strHtmlMember As String = App.ManifestDataHolder.GetString2(76585)
                                 Dim htmlMemberArgs(App.ManifestKeyHolder.GetInt(190280) - 1) As Object
                                 htmlMemberArgs(App.ManifestKeyHolder.GetInt(190284)) = App.ManifestDataHolder.GetString2(330669)

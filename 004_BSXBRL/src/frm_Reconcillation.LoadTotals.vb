@@ -66,12 +66,12 @@ Partial Public Class frm_Reconcillation
     Private Sub OnYearSelected(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmb_Year.SelectedIndexChanged
         ' The type list is rebound and recorded on every year change, before the year checks, so
         ' this runs even when handling exits early.
-        App.ComboBinder.ClearItems(App.ComboItemsProvider.GetItems(cmb_Type))
-        App.ItemRecorder.Clear(cmb_Type.ItemData)
+        App.ComboItemsClearer.ClearItems(App.ComboItemsProvider.GetItems(cmb_Type))
+        App.ListClearer.Clear(cmb_Type.ItemData)
         ' The entry InitialiseForm preselects ends handling here after the year list is refreshed,
         ' so _selectedRow keeps its previous value.
         If App.StringComparer.CompareString(App.ComboSelection.GetText(cmb_Year), App.ManifestDataHolder.GetString2(223249), App.ManifestKeyHolder.GetInt(155020) <> 0) = 0 Then
-            App.ComboRefresher.SetSelectedIndex(cmb_Year, App.ManifestKeyHolder.GetInt(155024))
+            App.ComboIndexSelector.SetSelectedIndex(cmb_Year, App.ManifestKeyHolder.GetInt(155024))
             Exit Sub
         End If
         ' Each of the two recognised year texts maps _selectedRow to a code taken from a different

@@ -31,21 +31,21 @@ Partial Public Class frm_TagNotes
         Dim labelAmountRow As DataRow
         Try
             Dim isFirstColumn As Boolean = AppHelpers.CellEventHelper.GetColumnIndex(e) = AppHelpers.EnumLookup.GetInt(326448)
-            If isFirstColumn And AppHelpers.StringComparer.CompareString(AppHelpers.StringConverter2.AsString(AppHelpers.TextConverter.Normalize(AppHelpers.SessionState.Clean(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.CellValueReader.GetCellValue(AppHelpers.GridCellLocator.GetGridCell(CalendarTree, AppHelpers.CellEventHelper.GetColumnIndex(e), AppHelpers.ColumnIndexGetter.GetRowIndex(e))))))), _firstCellText, AppHelpers.EnumLookup.GetInt(326452) <> 0) <> AppHelpers.EnumLookup.GetInt(326456) Then
+            If isFirstColumn And AppHelpers.StringComparer.CompareString(AppHelpers.StringConverter2.AsString(AppHelpers.TextConverter.Normalize(AppHelpers.SessionState.Clean(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.CellValueReader.GetCellValue(AppHelpers.GridCellLocator.GetGridCell(CalendarTree, AppHelpers.CellEventHelper.GetColumnIndex(e), AppHelpers.EventRowIndexReader.GetRowIndex(e))))))), _firstCellText, AppHelpers.EnumLookup.GetInt(326452) <> 0) <> AppHelpers.EnumLookup.GetInt(326456) Then
                 Dim server As RemoteClass.RemoteServer = _remoteServer
                 Dim connection As String = AppHelpers.AppSettings.Connection
                 Dim sqlStart As String = AppHelpers.ManifestDataHolder.GetString2(447647)
-                Dim cellText As String = AppHelpers.SessionState.ToText(AppHelpers.KeyConverter.ToKey(AppHelpers.CellValueReader.GetCellValue(AppHelpers.GridCellLocator.GetGridCell(CalendarTree, AppHelpers.CellEventHelper.GetColumnIndex(e), AppHelpers.ColumnIndexGetter.GetRowIndex(e)))))
+                Dim cellText As String = AppHelpers.SessionState.ToText(AppHelpers.KeyConverter.ToKey(AppHelpers.CellValueReader.GetCellValue(AppHelpers.GridCellLocator.GetGridCell(CalendarTree, AppHelpers.CellEventHelper.GetColumnIndex(e), AppHelpers.EventRowIndexReader.GetRowIndex(e)))))
                 Dim sqlEnd As String = AppHelpers.ManifestDataHolder.GetString2(447724)
                 Dim keyCells As Object = AppHelpers.NodeAccessor.GetCells(CalendarTree.CurrentNode)
                 Dim keyArgs As Object() = New Object(AppHelpers.EnumLookup.GetInt(326460) - 1) {}
                 keyArgs(AppHelpers.EnumLookup.GetInt(326464)) = AppHelpers.EnumLookup.GetInt(326468)
-                If Not (AppHelpers.IntConverter.ToInteger(server.ExecuteNonQueryNew(connection, AppHelpers.FilterBuilder2.Build(sqlStart, cellText, sqlEnd, AppHelpers.KeyConverter.ToKey(AppHelpers.MethodInvoker.InvokeGet(keyCells, keyArgs, Nothing))), AppHelpers.AppSettings.ConnectionStatus, Nothing)) > AppHelpers.EnumLookup.GetInt(326472) Or AppHelpers.StringComparer.CompareString(AppHelpers.StringConverter2.AsString(AppHelpers.AppSettings.ConnectionStatus), "", AppHelpers.EnumLookup.GetInt(326476) <> 0) = AppHelpers.EnumLookup.GetInt(326480)) Then
+                If Not (AppHelpers.IntConverter.ToInteger(server.ExecuteNonQueryNew(connection, AppHelpers.FilterBuilder2.Build(sqlStart, cellText, sqlEnd, AppHelpers.KeyConverter.ToKey(AppHelpers.LateIndexReader.InvokeGet(keyCells, keyArgs, Nothing))), AppHelpers.AppSettings.ConnectionStatus, Nothing)) > AppHelpers.EnumLookup.GetInt(326472) Or AppHelpers.StringComparer.CompareString(AppHelpers.StringConverter2.AsString(AppHelpers.AppSettings.ConnectionStatus), "", AppHelpers.EnumLookup.GetInt(326476) <> 0) = AppHelpers.EnumLookup.GetInt(326480)) Then
                     Dim result As DialogResult = AppHelpers.MessageDisplayer.Display(AppHelpers.AppSettings.ConnectionStatus)
                 End If
             Else
                 Dim isSecondColumn As Boolean = AppHelpers.CellEventHelper.GetColumnIndex(e) = AppHelpers.EnumLookup.GetInt(326484)
-                If isSecondColumn And AppHelpers.StringComparer.CompareString(AppHelpers.StringConverter2.AsString(AppHelpers.TextConverter.Normalize(AppHelpers.SessionState.Clean(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.CellValueReader.GetCellValue(AppHelpers.GridCellLocator.GetGridCell(CalendarTree, AppHelpers.CellEventHelper.GetColumnIndex(e), AppHelpers.ColumnIndexGetter.GetRowIndex(e))))))), _secondCellText, AppHelpers.EnumLookup.GetInt(326488) <> 0) <> AppHelpers.EnumLookup.GetInt(326492) Then
+                If isSecondColumn And AppHelpers.StringComparer.CompareString(AppHelpers.StringConverter2.AsString(AppHelpers.TextConverter.Normalize(AppHelpers.SessionState.Clean(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.CellValueReader.GetCellValue(AppHelpers.GridCellLocator.GetGridCell(CalendarTree, AppHelpers.CellEventHelper.GetColumnIndex(e), AppHelpers.EventRowIndexReader.GetRowIndex(e))))))), _secondCellText, AppHelpers.EnumLookup.GetInt(326488) <> 0) <> AppHelpers.EnumLookup.GetInt(326492) Then
                     Dim noteKey As String = LookupNoteValue(AppHelpers.TextNormalizer.Normalize(AppHelpers.SessionState.Clean(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.CellValueReader.GetCellValue(AppHelpers.CellCollectionAccessor.GetCell(CalendarTree.CurrentNode.Cells, AppHelpers.EnumLookup.GetInt(326496)))))))
                     If AppHelpers.StringComparer.CompareString(noteKey, AppHelpers.ManifestDataHolder.GetString2(129496), AppHelpers.EnumLookup.GetInt(326500) <> 0) = 0 Then
                         Dim deleteServer As RemoteClass.RemoteServer = _remoteServer
@@ -54,7 +54,7 @@ Partial Public Class frm_TagNotes
                         Dim deleteCells As Object = AppHelpers.NodeAccessor.GetCells(CalendarTree.CurrentNode)
                         Dim deleteArgs As Object() = New Object(AppHelpers.EnumLookup.GetInt(326504) - 1) {}
                         deleteArgs(AppHelpers.EnumLookup.GetInt(326508)) = AppHelpers.EnumLookup.GetInt(326512)
-                        Dim deletedCount As Integer = AppHelpers.IntConverter.ToInteger(deleteServer.ExecuteNonQueryNew(deleteConnection, AppHelpers.FilterBuilder.BuildFilter(deleteSql, AppHelpers.KeyConverter.ToKey(AppHelpers.MethodInvoker.InvokeGet(deleteCells, deleteArgs, Nothing))), AppHelpers.AppSettings.ConnectionStatus, Nothing))
+                        Dim deletedCount As Integer = AppHelpers.IntConverter.ToInteger(deleteServer.ExecuteNonQueryNew(deleteConnection, AppHelpers.FilterBuilder.BuildFilter(deleteSql, AppHelpers.KeyConverter.ToKey(AppHelpers.LateIndexReader.InvokeGet(deleteCells, deleteArgs, Nothing))), AppHelpers.AppSettings.ConnectionStatus, Nothing))
                         If AppHelpers.StringComparer.CompareString(AppHelpers.StringConverter2.AsString(AppHelpers.AppSettings.ConnectionStatus), "", AppHelpers.EnumLookup.GetInt(326516) <> 0) <> 0 Then
                             Dim deleteResult As DialogResult = AppHelpers.MessageDisplayer.Display(AppHelpers.AppSettings.ConnectionStatus)
                         End If
@@ -65,7 +65,7 @@ Partial Public Class frm_TagNotes
                         Dim insertCells As Object = AppHelpers.NodeAccessor.GetCells(CalendarTree.CurrentNode)
                         Dim insertArgs As Object() = New Object(AppHelpers.EnumLookup.GetInt(326532) - 1) {}
                         insertArgs(AppHelpers.EnumLookup.GetInt(326536)) = AppHelpers.EnumLookup.GetInt(326540)
-                        insertParts(AppHelpers.EnumLookup.GetInt(326528)) = AppHelpers.KeyConverter.ToKey(AppHelpers.MethodInvoker.InvokeGet(insertCells, insertArgs, Nothing))
+                        insertParts(AppHelpers.EnumLookup.GetInt(326528)) = AppHelpers.KeyConverter.ToKey(AppHelpers.LateIndexReader.InvokeGet(insertCells, insertArgs, Nothing))
                         insertParts(AppHelpers.EnumLookup.GetInt(326544)) = AppHelpers.ManifestDataHolder.GetString2(447955)
                         insertParts(AppHelpers.EnumLookup.GetInt(326548)) = AppHelpers.SessionState.ToText(AppHelpers.StringConverter2.AsString(AppHelpers.SessionState.Clean(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.CellValueReader.GetCellValue(AppHelpers.CellCollectionAccessor.GetCell(CalendarTree.CurrentNode.Cells, AppHelpers.EnumLookup.GetInt(326552)))))))
                         insertParts(AppHelpers.EnumLookup.GetInt(326556)) = AppHelpers.ManifestDataHolder.GetString2(95323)
@@ -76,7 +76,7 @@ Partial Public Class frm_TagNotes
                         End If
                     Else
                         If _roundingDigits = 0 Then
-                            noteTable = AppHelpers.ColumnCollector.Collect(AppHelpers.IndexedItemReader.GetItem(AppHelpers.NodeAccessor.GetCells(CalendarTree.CurrentNode), AppHelpers.EnumLookup.GetInt(326580)))
+                            noteTable = AppHelpers.DataTableDuplicator.Collect(AppHelpers.IndexedItemReader.GetItem(AppHelpers.NodeAccessor.GetCells(CalendarTree.CurrentNode), AppHelpers.EnumLookup.GetInt(326580)))
                             Try
                                 noteRows = AppHelpers.EnumeratorFactory4.GetEnumerator(AppHelpers.RowCollectionProvider.GetRows(noteTable))
                                 While AppHelpers.EnumeratorMoveNext.MoveNext(noteRows)
@@ -100,25 +100,25 @@ Partial Public Class frm_TagNotes
                         Dim filterCells As Object = AppHelpers.NodeAccessor.GetCells(CalendarTree.CurrentNode)
                         Dim filterArgs As Object() = New Object(AppHelpers.EnumLookup.GetInt(326592) - 1) {}
                         filterArgs(AppHelpers.EnumLookup.GetInt(326596)) = AppHelpers.EnumLookup.GetInt(326600)
-                        If AppHelpers.RowSelector2.Select(noteDataTable, AppHelpers.FilterBuilder.BuildFilter(filterStart, AppHelpers.KeyConverter.ToKey(AppHelpers.MethodInvoker.InvokeGet(filterCells, filterArgs, Nothing)))).Length > AppHelpers.EnumLookup.GetInt(326604) Then
+                        If AppHelpers.RowSelector2.Select(noteDataTable, AppHelpers.FilterBuilder.BuildFilter(filterStart, AppHelpers.KeyConverter.ToKey(AppHelpers.LateIndexReader.InvokeGet(filterCells, filterArgs, Nothing)))).Length > AppHelpers.EnumLookup.GetInt(326604) Then
                             Dim clearServer As RemoteClass.RemoteServer = _remoteServer
                             Dim clearConnection As String = AppHelpers.AppSettings.Connection
                             Dim clearSql As String = AppHelpers.ManifestDataHolder.GetString2(45985)
                             Dim clearCells As Object = AppHelpers.NodeAccessor.GetCells(CalendarTree.CurrentNode)
                             Dim clearArgs As Object() = New Object(AppHelpers.EnumLookup.GetInt(326608) - 1) {}
                             clearArgs(AppHelpers.EnumLookup.GetInt(326612)) = AppHelpers.EnumLookup.GetInt(326616)
-                            Dim clearedCount As Integer = AppHelpers.IntConverter.ToInteger(clearServer.ExecuteNonQueryNew(clearConnection, AppHelpers.FilterBuilder.BuildFilter(clearSql, AppHelpers.KeyConverter.ToKey(AppHelpers.MethodInvoker.InvokeGet(clearCells, clearArgs, Nothing))), AppHelpers.AppSettings.ConnectionStatus, Nothing))
+                            Dim clearedCount As Integer = AppHelpers.IntConverter.ToInteger(clearServer.ExecuteNonQueryNew(clearConnection, AppHelpers.FilterBuilder.BuildFilter(clearSql, AppHelpers.KeyConverter.ToKey(AppHelpers.LateIndexReader.InvokeGet(clearCells, clearArgs, Nothing))), AppHelpers.AppSettings.ConnectionStatus, Nothing))
                             If AppHelpers.StringComparer.CompareString(AppHelpers.StringConverter2.AsString(AppHelpers.AppSettings.ConnectionStatus), "", AppHelpers.EnumLookup.GetInt(326620) <> 0) <> 0 Then
                                 Dim clearResult As DialogResult = AppHelpers.MessageDisplayer.Display(AppHelpers.AppSettings.ConnectionStatus)
                             End If
                             Dim sqlParts As String() = New String(AppHelpers.EnumLookup.GetInt(326624) - 1) {}
                             sqlParts(AppHelpers.EnumLookup.GetInt(326628)) = AppHelpers.ManifestDataHolder.GetString2(447964)
-                            sqlParts(AppHelpers.EnumLookup.GetInt(326632)) = AppHelpers.DoubleFormatter.ToText(AppHelpers.DoubleConverter.ToDouble(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.CellValueReader.GetCellValue(AppHelpers.GridCellLocator.GetGridCell(CalendarTree, AppHelpers.CellEventHelper.GetColumnIndex(e), AppHelpers.ColumnIndexGetter.GetRowIndex(e))))))
+                            sqlParts(AppHelpers.EnumLookup.GetInt(326632)) = AppHelpers.DoubleFormatter.ToText(AppHelpers.DoubleConverter.ToDouble(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.CellValueReader.GetCellValue(AppHelpers.GridCellLocator.GetGridCell(CalendarTree, AppHelpers.CellEventHelper.GetColumnIndex(e), AppHelpers.EventRowIndexReader.GetRowIndex(e))))))
                             sqlParts(AppHelpers.EnumLookup.GetInt(326636)) = AppHelpers.ManifestDataHolder.GetString2(4555)
                             Dim sqlCells As Object = AppHelpers.NodeAccessor.GetCells(CalendarTree.CurrentNode)
                             Dim sqlArgs As Object() = New Object(AppHelpers.EnumLookup.GetInt(326644) - 1) {}
                             sqlArgs(AppHelpers.EnumLookup.GetInt(326648)) = AppHelpers.EnumLookup.GetInt(326652)
-                            sqlParts(AppHelpers.EnumLookup.GetInt(326640)) = AppHelpers.KeyConverter.ToKey(AppHelpers.MethodInvoker.InvokeGet(sqlCells, sqlArgs, Nothing))
+                            sqlParts(AppHelpers.EnumLookup.GetInt(326640)) = AppHelpers.KeyConverter.ToKey(AppHelpers.LateIndexReader.InvokeGet(sqlCells, sqlArgs, Nothing))
                             sqlParts(AppHelpers.EnumLookup.GetInt(326656)) = AppHelpers.ManifestDataHolder.GetString2(286000)
                             sqlParts(AppHelpers.EnumLookup.GetInt(326660)) = AppHelpers.SessionState.ToText(AppHelpers.StringConverter2.AsString(AppHelpers.SessionState.Clean(AppHelpers.TreeCellValueReader.ReadValue(AppHelpers.CellCollectionAccessor.GetCell(CalendarTree.CurrentNode.Cells, AppHelpers.EnumLookup.GetInt(326664))))))
                             sqlParts(AppHelpers.EnumLookup.GetInt(326668)) = AppHelpers.ManifestDataHolder.GetString2(322526)
@@ -129,7 +129,7 @@ Partial Public Class frm_TagNotes
                             Dim checkCells As Object = AppHelpers.NodeAccessor.GetCells(CalendarTree.CurrentNode)
                             Dim checkArgs As Object() = New Object(AppHelpers.EnumLookup.GetInt(326676) - 1) {}
                             checkArgs(AppHelpers.EnumLookup.GetInt(326680)) = AppHelpers.EnumLookup.GetInt(326684)
-                            If AppHelpers.RowSelector2.Select(checkTable, AppHelpers.FilterBuilder.BuildFilter(checkFilterStart, AppHelpers.KeyConverter.ToKey(AppHelpers.MethodInvoker.InvokeGet(checkCells, checkArgs, Nothing)))).Length = 0 Then
+                            If AppHelpers.RowSelector2.Select(checkTable, AppHelpers.FilterBuilder.BuildFilter(checkFilterStart, AppHelpers.KeyConverter.ToKey(AppHelpers.LateIndexReader.InvokeGet(checkCells, checkArgs, Nothing)))).Length = 0 Then
                                 Dim newRowServer As RemoteClass.RemoteServer = _remoteServer
                                 Dim newRowConnection As String = AppHelpers.AppSettings.Connection
                                 Dim newRowParts As String() = New String(AppHelpers.EnumLookup.GetInt(326688) - 1) {}
@@ -139,7 +139,7 @@ Partial Public Class frm_TagNotes
                                 Dim newRowCells As Object = AppHelpers.NodeAccessor.GetCells(CalendarTree.CurrentNode)
                                 Dim newRowArgs As Object() = New Object(AppHelpers.EnumLookup.GetInt(326712) - 1) {}
                                 newRowArgs(AppHelpers.EnumLookup.GetInt(326716)) = AppHelpers.EnumLookup.GetInt(326720)
-                                newRowParts(AppHelpers.EnumLookup.GetInt(326708)) = AppHelpers.KeyConverter.ToKey(AppHelpers.MethodInvoker.InvokeGet(newRowCells, newRowArgs, Nothing))
+                                newRowParts(AppHelpers.EnumLookup.GetInt(326708)) = AppHelpers.KeyConverter.ToKey(AppHelpers.LateIndexReader.InvokeGet(newRowCells, newRowArgs, Nothing))
                                 newRowParts(AppHelpers.EnumLookup.GetInt(326724)) = AppHelpers.ManifestDataHolder.GetString2(286000)
                                 newRowParts(AppHelpers.EnumLookup.GetInt(326728)) = AppHelpers.SessionState.ToText(AppHelpers.StringConverter2.AsString(AppHelpers.SessionState.Clean(AppHelpers.TreeCellValueReader.ReadValue(AppHelpers.CellCollectionAccessor.GetCell(CalendarTree.CurrentNode.Cells, AppHelpers.EnumLookup.GetInt(326732))))))
                                 newRowParts(AppHelpers.EnumLookup.GetInt(326736)) = AppHelpers.ManifestDataHolder.GetString2(322526)
@@ -149,12 +149,12 @@ Partial Public Class frm_TagNotes
                             End If
                             Dim sqlParts As String() = New String(AppHelpers.EnumLookup.GetInt(326752) - 1) {}
                             sqlParts(AppHelpers.EnumLookup.GetInt(326756)) = AppHelpers.ManifestDataHolder.GetString2(447964)
-                            sqlParts(AppHelpers.EnumLookup.GetInt(326760)) = AppHelpers.DoubleFormatter.ToText(AppHelpers.DoubleConverter.ToDouble(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.CellValueReader.GetCellValue(AppHelpers.GridCellLocator.GetGridCell(CalendarTree, AppHelpers.CellEventHelper.GetColumnIndex(e), AppHelpers.ColumnIndexGetter.GetRowIndex(e))))))
+                            sqlParts(AppHelpers.EnumLookup.GetInt(326760)) = AppHelpers.DoubleFormatter.ToText(AppHelpers.DoubleConverter.ToDouble(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.CellValueReader.GetCellValue(AppHelpers.GridCellLocator.GetGridCell(CalendarTree, AppHelpers.CellEventHelper.GetColumnIndex(e), AppHelpers.EventRowIndexReader.GetRowIndex(e))))))
                             sqlParts(AppHelpers.EnumLookup.GetInt(326764)) = AppHelpers.ManifestDataHolder.GetString2(4555)
                             Dim sqlCells As Object = AppHelpers.NodeAccessor.GetCells(CalendarTree.CurrentNode)
                             Dim sqlArgs As Object() = New Object(AppHelpers.EnumLookup.GetInt(326772) - 1) {}
                             sqlArgs(AppHelpers.EnumLookup.GetInt(326776)) = AppHelpers.EnumLookup.GetInt(326780)
-                            sqlParts(AppHelpers.EnumLookup.GetInt(326768)) = AppHelpers.KeyConverter.ToKey(AppHelpers.MethodInvoker.InvokeGet(sqlCells, sqlArgs, Nothing))
+                            sqlParts(AppHelpers.EnumLookup.GetInt(326768)) = AppHelpers.KeyConverter.ToKey(AppHelpers.LateIndexReader.InvokeGet(sqlCells, sqlArgs, Nothing))
                             sqlParts(AppHelpers.EnumLookup.GetInt(326784)) = AppHelpers.ManifestDataHolder.GetString2(286000)
                             sqlParts(AppHelpers.EnumLookup.GetInt(326788)) = AppHelpers.SessionState.ToText(AppHelpers.StringConverter2.AsString(AppHelpers.SessionState.Clean(AppHelpers.TreeCellValueReader.ReadValue(AppHelpers.CellCollectionAccessor.GetCell(CalendarTree.CurrentNode.Cells, AppHelpers.EnumLookup.GetInt(326792))))))
                             sqlParts(AppHelpers.EnumLookup.GetInt(326796)) = AppHelpers.ManifestDataHolder.GetString2(322526)
@@ -189,12 +189,12 @@ Partial Public Class frm_TagNotes
                             Dim parentCells As Object = AppHelpers.NodeAccessor.GetCells(CalendarTree.CurrentNode.Parent)
                             Dim parentArgs As Object() = New Object(AppHelpers.EnumLookup.GetInt(326944) - 1) {}
                             parentArgs(AppHelpers.EnumLookup.GetInt(326948)) = AppHelpers.EnumLookup.GetInt(326952)
-                            AppendNodeRows(CInt(AppHelpers.IntegerConverter.Round(AppHelpers.DoubleConverter.ToDouble(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.MethodInvoker.InvokeGet(parentCells, parentArgs, Nothing))))))
+                            AppendNodeRows(CInt(AppHelpers.IntegerConverter.Round(AppHelpers.DoubleConverter.ToDouble(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.LateIndexReader.InvokeGet(parentCells, parentArgs, Nothing))))))
                         Else
                             Dim nodeCells As Object = AppHelpers.NodeAccessor.GetCells(CalendarTree.CurrentNode)
                             Dim nodeArgs As Object() = New Object(AppHelpers.EnumLookup.GetInt(326956) - 1) {}
                             nodeArgs(AppHelpers.EnumLookup.GetInt(326960)) = AppHelpers.EnumLookup.GetInt(326964)
-                            WriteNodeAmounts(CInt(AppHelpers.IntegerConverter.Round(AppHelpers.DoubleConverter.ToDouble(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.MethodInvoker.InvokeGet(nodeCells, nodeArgs, Nothing))))), CalendarTree.CurrentNode)
+                            WriteNodeAmounts(CInt(AppHelpers.IntegerConverter.Round(AppHelpers.DoubleConverter.ToDouble(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.LateIndexReader.InvokeGet(nodeCells, nodeArgs, Nothing))))), CalendarTree.CurrentNode)
                             Dim totalCellValue As Object = AppHelpers.CellValueReader.GetCellValue(AppHelpers.CellCollectionAccessor.GetCell(ResolveTargetNode(CalendarTree.CurrentNode).Cells, AppHelpers.EnumLookup.GetInt(326968)))
                             Dim isSumRow As Boolean = AppHelpers.StringComparer.CompareString(AppHelpers.TextNormalizer.Normalize(AppHelpers.StringConverter2.AsString(AppHelpers.KeyConverter.ToKey(totalCellValue))), AppHelpers.TextNormalizer.NormalizeKey(AppHelpers.ManifestDataHolder.GetString2(447192)), AppHelpers.EnumLookup.GetInt(326972) <> 0) = AppHelpers.EnumLookup.GetInt(326976)
                             Dim typeCellValue As Object = AppHelpers.CellValueReader.GetCellValue(AppHelpers.CellCollectionAccessor.GetCell(ResolveTargetNode(CalendarTree.CurrentNode).Cells, AppHelpers.EnumLookup.GetInt(326980)))
@@ -230,15 +230,15 @@ Partial Public Class frm_TagNotes
                                         Dim clearTableCells1 As Object = AppHelpers.NodeAccessor.GetCells(targetNode)
                                         Dim clearTableArgs1 As Object() = New Object(AppHelpers.EnumLookup.GetInt(327040) - 1) {}
                                         clearTableArgs1(AppHelpers.EnumLookup.GetInt(327044)) = AppHelpers.EnumLookup.GetInt(327048)
-                                        AppHelpers.DataTableClearer.Clear(AppHelpers.RowCollectionProvider.GetRows(AppHelpers.MethodInvoker.InvokeGet(clearTableCells1, clearTableArgs1, Nothing)))
+                                        AppHelpers.DataTableClearer.Clear(AppHelpers.RowCollectionProvider.GetRows(AppHelpers.LateIndexReader.InvokeGet(clearTableCells1, clearTableArgs1, Nothing)))
                                         Dim clearTableCells2 As Object = AppHelpers.NodeAccessor.GetCells(targetNode)
                                         Dim clearTableArgs2 As Object() = New Object(AppHelpers.EnumLookup.GetInt(327052) - 1) {}
                                         clearTableArgs2(AppHelpers.EnumLookup.GetInt(327056)) = AppHelpers.EnumLookup.GetInt(327060)
-                                        AppHelpers.DataTableClearer.Clear(AppHelpers.RowCollectionProvider.GetRows(AppHelpers.MethodInvoker.InvokeGet(clearTableCells2, clearTableArgs2, Nothing)))
+                                        AppHelpers.DataTableClearer.Clear(AppHelpers.RowCollectionProvider.GetRows(AppHelpers.LateIndexReader.InvokeGet(clearTableCells2, clearTableArgs2, Nothing)))
                                         Dim firstCells As Object = AppHelpers.NodeAccessor.GetCells(targetNode)
                                         Dim firstArgs As Object() = New Object(AppHelpers.EnumLookup.GetInt(327064) - 1) {}
                                         firstArgs(AppHelpers.EnumLookup.GetInt(327068)) = AppHelpers.EnumLookup.GetInt(327072)
-                                        Dim firstRows As DataRowCollection = AppHelpers.RowCollectionProvider.GetRows(AppHelpers.MethodInvoker.InvokeGet(firstCells, firstArgs, Nothing))
+                                        Dim firstRows As DataRowCollection = AppHelpers.RowCollectionProvider.GetRows(AppHelpers.LateIndexReader.InvokeGet(firstCells, firstArgs, Nothing))
                                         Dim firstValues As Object() = New Object(AppHelpers.EnumLookup.GetInt(327076) - 1) {}
                                         firstValues(AppHelpers.EnumLookup.GetInt(327080)) = AppHelpers.EnumLookup.GetInt(327084)
                                         Dim firstKeyCells As Object = AppHelpers.NodeAccessor.GetCells(targetNode)
@@ -254,7 +254,7 @@ Partial Public Class frm_TagNotes
                                         Dim secondCells As Object = AppHelpers.NodeAccessor.GetCells(targetNode)
                                         Dim secondArgs As Object() = New Object(AppHelpers.EnumLookup.GetInt(327128) - 1) {}
                                         secondArgs(AppHelpers.EnumLookup.GetInt(327132)) = AppHelpers.EnumLookup.GetInt(327136)
-                                        Dim secondRows As DataRowCollection = AppHelpers.RowCollectionProvider.GetRows(AppHelpers.MethodInvoker.InvokeGet(secondCells, secondArgs, Nothing))
+                                        Dim secondRows As DataRowCollection = AppHelpers.RowCollectionProvider.GetRows(AppHelpers.LateIndexReader.InvokeGet(secondCells, secondArgs, Nothing))
                                         Dim secondValues As Object() = New Object(AppHelpers.EnumLookup.GetInt(327140) - 1) {}
                                         secondValues(AppHelpers.EnumLookup.GetInt(327144)) = AppHelpers.EnumLookup.GetInt(327148)
                                         Dim secondKeyCells As Object = AppHelpers.NodeAccessor.GetCells(targetNode)
@@ -272,7 +272,7 @@ Partial Public Class frm_TagNotes
                                         Dim prevDelCells As Object = AppHelpers.NodeAccessor.GetCells(targetNode)
                                         Dim prevDelArgs As Object() = New Object(AppHelpers.EnumLookup.GetInt(327200) - 1) {}
                                         prevDelArgs(AppHelpers.EnumLookup.GetInt(327204)) = AppHelpers.EnumLookup.GetInt(327208)
-                                        prevDelValues(AppHelpers.EnumLookup.GetInt(327196)) = AppHelpers.DoubleConverter.ToDouble(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.MethodInvoker.InvokeGet(prevDelCells, prevDelArgs, Nothing)))
+                                        prevDelValues(AppHelpers.EnumLookup.GetInt(327196)) = AppHelpers.DoubleConverter.ToDouble(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.LateIndexReader.InvokeGet(prevDelCells, prevDelArgs, Nothing)))
                                         prevDelValues(AppHelpers.EnumLookup.GetInt(327212)) = ""
                                         Dim prevDelNewRow As DataRow = AppHelpers.RowAdder.AddRow(prevDelRows, prevDelValues)
                                         Dim delRows As DataRowCollection = AppHelpers.RowCollectionProvider.GetRows(DtDel)
@@ -280,7 +280,7 @@ Partial Public Class frm_TagNotes
                                         Dim delCells As Object = AppHelpers.NodeAccessor.GetCells(targetNode)
                                         Dim delArgs As Object() = New Object(AppHelpers.EnumLookup.GetInt(327224) - 1) {}
                                         delArgs(AppHelpers.EnumLookup.GetInt(327228)) = AppHelpers.EnumLookup.GetInt(327232)
-                                        delValues(AppHelpers.EnumLookup.GetInt(327220)) = AppHelpers.DoubleConverter.ToDouble(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.MethodInvoker.InvokeGet(delCells, delArgs, Nothing)))
+                                        delValues(AppHelpers.EnumLookup.GetInt(327220)) = AppHelpers.DoubleConverter.ToDouble(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.LateIndexReader.InvokeGet(delCells, delArgs, Nothing)))
                                         delValues(AppHelpers.EnumLookup.GetInt(327236)) = ""
                                         Dim delNewRow As DataRow = AppHelpers.RowAdder.AddRow(delRows, delValues)
                                         Dim prevRows As DataRowCollection = AppHelpers.RowCollectionProvider.GetRows(Prevdt)
@@ -317,14 +317,14 @@ Partial Public Class frm_TagNotes
                         Dim highlightCells As Object = AppHelpers.NodeAccessor.GetCells(CalendarTree.CurrentNode)
                         Dim highlightArgs As Object() = New Object(AppHelpers.EnumLookup.GetInt(327348) - 1) {}
                         highlightArgs(AppHelpers.EnumLookup.GetInt(327352)) = AppHelpers.EnumLookup.GetInt(327356)
-                        Dim highlighted As Boolean = ApplyNodeHighlight(CInt(AppHelpers.IntegerConverter.Round(AppHelpers.DoubleConverter.ToDouble(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.MethodInvoker.InvokeGet(highlightCells, highlightArgs, Nothing))))))
+                        Dim highlighted As Boolean = ApplyNodeHighlight(CInt(AppHelpers.IntegerConverter.Round(AppHelpers.DoubleConverter.ToDouble(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.LateIndexReader.InvokeGet(highlightCells, highlightArgs, Nothing))))))
                         saveSelectedNode()
                     End If
                 Else
                     Dim isLabelColumn As Boolean = AppHelpers.CellEventHelper.GetColumnIndex(e) = AppHelpers.EnumLookup.GetInt(327360)
-                    If isLabelColumn And AppHelpers.StringComparer.CompareString(AppHelpers.StringConverter2.AsString(AppHelpers.TextConverter.Normalize(AppHelpers.SessionState.Clean(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.CellValueReader.GetCellValue(AppHelpers.GridCellLocator.GetGridCell(CalendarTree, AppHelpers.CellEventHelper.GetColumnIndex(e), AppHelpers.ColumnIndexGetter.GetRowIndex(e))))))), _labelText, AppHelpers.EnumLookup.GetInt(327364) <> 0) <> AppHelpers.EnumLookup.GetInt(327368) Then
+                    If isLabelColumn And AppHelpers.StringComparer.CompareString(AppHelpers.StringConverter2.AsString(AppHelpers.TextConverter.Normalize(AppHelpers.SessionState.Clean(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.CellValueReader.GetCellValue(AppHelpers.GridCellLocator.GetGridCell(CalendarTree, AppHelpers.CellEventHelper.GetColumnIndex(e), AppHelpers.EventRowIndexReader.GetRowIndex(e))))))), _labelText, AppHelpers.EnumLookup.GetInt(327364) <> 0) <> AppHelpers.EnumLookup.GetInt(327368) Then
                         If _roundingDigits = 0 Then
-                            labelTable = AppHelpers.ColumnCollector.Collect(AppHelpers.IndexedItemReader.GetItem(AppHelpers.NodeAccessor.GetCells(CalendarTree.CurrentNode), AppHelpers.EnumLookup.GetInt(327372)))
+                            labelTable = AppHelpers.DataTableDuplicator.Collect(AppHelpers.IndexedItemReader.GetItem(AppHelpers.NodeAccessor.GetCells(CalendarTree.CurrentNode), AppHelpers.EnumLookup.GetInt(327372)))
                             Try
                                 labelRows = AppHelpers.EnumeratorFactory4.GetEnumerator(AppHelpers.RowCollectionProvider.GetRows(labelTable))
                                 While AppHelpers.EnumeratorMoveNext.MoveNext(labelRows)
@@ -348,25 +348,25 @@ Partial Public Class frm_TagNotes
                         Dim filterCells As Object = AppHelpers.NodeAccessor.GetCells(CalendarTree.CurrentNode)
                         Dim filterArgs As Object() = New Object(AppHelpers.EnumLookup.GetInt(327384) - 1) {}
                         filterArgs(AppHelpers.EnumLookup.GetInt(327388)) = AppHelpers.EnumLookup.GetInt(327392)
-                        If AppHelpers.RowSelector2.Select(labelDataTable, AppHelpers.FilterBuilder.BuildFilter(filterStart, AppHelpers.KeyConverter.ToKey(AppHelpers.MethodInvoker.InvokeGet(filterCells, filterArgs, Nothing)))).Length > AppHelpers.EnumLookup.GetInt(327396) Then
+                        If AppHelpers.RowSelector2.Select(labelDataTable, AppHelpers.FilterBuilder.BuildFilter(filterStart, AppHelpers.KeyConverter.ToKey(AppHelpers.LateIndexReader.InvokeGet(filterCells, filterArgs, Nothing)))).Length > AppHelpers.EnumLookup.GetInt(327396) Then
                             Dim clearServer As RemoteClass.RemoteServer = _remoteServer
                             Dim clearConnection As String = AppHelpers.AppSettings.Connection
                             Dim clearSql As String = AppHelpers.ManifestDataHolder.GetString2(46176)
                             Dim clearCells As Object = AppHelpers.NodeAccessor.GetCells(CalendarTree.CurrentNode)
                             Dim clearArgs As Object() = New Object(AppHelpers.EnumLookup.GetInt(327400) - 1) {}
                             clearArgs(AppHelpers.EnumLookup.GetInt(327404)) = AppHelpers.EnumLookup.GetInt(327408)
-                            Dim clearedCount As Integer = AppHelpers.IntConverter.ToInteger(clearServer.ExecuteNonQueryNew(clearConnection, AppHelpers.FilterBuilder.BuildFilter(clearSql, AppHelpers.KeyConverter.ToKey(AppHelpers.MethodInvoker.InvokeGet(clearCells, clearArgs, Nothing))), AppHelpers.AppSettings.ConnectionStatus, Nothing))
+                            Dim clearedCount As Integer = AppHelpers.IntConverter.ToInteger(clearServer.ExecuteNonQueryNew(clearConnection, AppHelpers.FilterBuilder.BuildFilter(clearSql, AppHelpers.KeyConverter.ToKey(AppHelpers.LateIndexReader.InvokeGet(clearCells, clearArgs, Nothing))), AppHelpers.AppSettings.ConnectionStatus, Nothing))
                             If AppHelpers.StringComparer.CompareString(AppHelpers.StringConverter2.AsString(AppHelpers.AppSettings.ConnectionStatus), "", AppHelpers.EnumLookup.GetInt(327412) <> 0) <> 0 Then
                                 Dim clearResult As DialogResult = AppHelpers.MessageDisplayer.Display(AppHelpers.AppSettings.ConnectionStatus)
                             End If
                             Dim sqlParts As String() = New String(AppHelpers.EnumLookup.GetInt(327416) - 1) {}
                             sqlParts(AppHelpers.EnumLookup.GetInt(327420)) = AppHelpers.ManifestDataHolder.GetString2(448081)
-                            sqlParts(AppHelpers.EnumLookup.GetInt(327424)) = AppHelpers.DoubleFormatter.ToText(AppHelpers.DoubleConverter.ToDouble(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.CellValueReader.GetCellValue(AppHelpers.GridCellLocator.GetGridCell(CalendarTree, AppHelpers.CellEventHelper.GetColumnIndex(e), AppHelpers.ColumnIndexGetter.GetRowIndex(e))))))
+                            sqlParts(AppHelpers.EnumLookup.GetInt(327424)) = AppHelpers.DoubleFormatter.ToText(AppHelpers.DoubleConverter.ToDouble(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.CellValueReader.GetCellValue(AppHelpers.GridCellLocator.GetGridCell(CalendarTree, AppHelpers.CellEventHelper.GetColumnIndex(e), AppHelpers.EventRowIndexReader.GetRowIndex(e))))))
                             sqlParts(AppHelpers.EnumLookup.GetInt(327428)) = AppHelpers.ManifestDataHolder.GetString2(4555)
                             Dim sqlCells As Object = AppHelpers.NodeAccessor.GetCells(CalendarTree.CurrentNode)
                             Dim sqlArgs As Object() = New Object(AppHelpers.EnumLookup.GetInt(327436) - 1) {}
                             sqlArgs(AppHelpers.EnumLookup.GetInt(327440)) = AppHelpers.EnumLookup.GetInt(327444)
-                            sqlParts(AppHelpers.EnumLookup.GetInt(327432)) = AppHelpers.KeyConverter.ToKey(AppHelpers.MethodInvoker.InvokeGet(sqlCells, sqlArgs, Nothing))
+                            sqlParts(AppHelpers.EnumLookup.GetInt(327432)) = AppHelpers.KeyConverter.ToKey(AppHelpers.LateIndexReader.InvokeGet(sqlCells, sqlArgs, Nothing))
                             sqlParts(AppHelpers.EnumLookup.GetInt(327448)) = AppHelpers.ManifestDataHolder.GetString2(286000)
                             sqlParts(AppHelpers.EnumLookup.GetInt(327452)) = AppHelpers.SessionState.ToText(AppHelpers.StringConverter2.AsString(AppHelpers.SessionState.Clean(AppHelpers.TreeCellValueReader.ReadValue(AppHelpers.CellCollectionAccessor.GetCell(CalendarTree.CurrentNode.Cells, AppHelpers.EnumLookup.GetInt(327456))))))
                             sqlParts(AppHelpers.EnumLookup.GetInt(327460)) = AppHelpers.ManifestDataHolder.GetString2(322526)
@@ -377,7 +377,7 @@ Partial Public Class frm_TagNotes
                             Dim checkCells As Object = AppHelpers.NodeAccessor.GetCells(CalendarTree.CurrentNode)
                             Dim checkArgs As Object() = New Object(AppHelpers.EnumLookup.GetInt(327468) - 1) {}
                             checkArgs(AppHelpers.EnumLookup.GetInt(327472)) = AppHelpers.EnumLookup.GetInt(327476)
-                            If AppHelpers.RowSelector2.Select(checkTable, AppHelpers.FilterBuilder.BuildFilter(checkFilterStart, AppHelpers.KeyConverter.ToKey(AppHelpers.MethodInvoker.InvokeGet(checkCells, checkArgs, Nothing)))).Length = 0 Then
+                            If AppHelpers.RowSelector2.Select(checkTable, AppHelpers.FilterBuilder.BuildFilter(checkFilterStart, AppHelpers.KeyConverter.ToKey(AppHelpers.LateIndexReader.InvokeGet(checkCells, checkArgs, Nothing)))).Length = 0 Then
                                 Dim newRowServer As RemoteClass.RemoteServer = _remoteServer
                                 Dim newRowConnection As String = AppHelpers.AppSettings.Connection
                                 Dim newRowParts As String() = New String(AppHelpers.EnumLookup.GetInt(327480) - 1) {}
@@ -387,7 +387,7 @@ Partial Public Class frm_TagNotes
                                 Dim newRowCells As Object = AppHelpers.NodeAccessor.GetCells(CalendarTree.CurrentNode)
                                 Dim newRowArgs As Object() = New Object(AppHelpers.EnumLookup.GetInt(327504) - 1) {}
                                 newRowArgs(AppHelpers.EnumLookup.GetInt(327508)) = AppHelpers.EnumLookup.GetInt(327512)
-                                newRowParts(AppHelpers.EnumLookup.GetInt(327500)) = AppHelpers.KeyConverter.ToKey(AppHelpers.MethodInvoker.InvokeGet(newRowCells, newRowArgs, Nothing))
+                                newRowParts(AppHelpers.EnumLookup.GetInt(327500)) = AppHelpers.KeyConverter.ToKey(AppHelpers.LateIndexReader.InvokeGet(newRowCells, newRowArgs, Nothing))
                                 newRowParts(AppHelpers.EnumLookup.GetInt(327516)) = AppHelpers.ManifestDataHolder.GetString2(286000)
                                 newRowParts(AppHelpers.EnumLookup.GetInt(327520)) = AppHelpers.SessionState.ToText(AppHelpers.StringConverter2.AsString(AppHelpers.SessionState.Clean(AppHelpers.TreeCellValueReader.ReadValue(AppHelpers.CellCollectionAccessor.GetCell(CalendarTree.CurrentNode.Cells, AppHelpers.EnumLookup.GetInt(327524))))))
                                 newRowParts(AppHelpers.EnumLookup.GetInt(327528)) = AppHelpers.ManifestDataHolder.GetString2(322526)
@@ -397,12 +397,12 @@ Partial Public Class frm_TagNotes
                             End If
                             Dim sqlParts As String() = New String(AppHelpers.EnumLookup.GetInt(327544) - 1) {}
                             sqlParts(AppHelpers.EnumLookup.GetInt(327548)) = AppHelpers.ManifestDataHolder.GetString2(448081)
-                            sqlParts(AppHelpers.EnumLookup.GetInt(327552)) = AppHelpers.DoubleFormatter.ToText(AppHelpers.DoubleConverter.ToDouble(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.CellValueReader.GetCellValue(AppHelpers.GridCellLocator.GetGridCell(CalendarTree, AppHelpers.CellEventHelper.GetColumnIndex(e), AppHelpers.ColumnIndexGetter.GetRowIndex(e))))))
+                            sqlParts(AppHelpers.EnumLookup.GetInt(327552)) = AppHelpers.DoubleFormatter.ToText(AppHelpers.DoubleConverter.ToDouble(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.CellValueReader.GetCellValue(AppHelpers.GridCellLocator.GetGridCell(CalendarTree, AppHelpers.CellEventHelper.GetColumnIndex(e), AppHelpers.EventRowIndexReader.GetRowIndex(e))))))
                             sqlParts(AppHelpers.EnumLookup.GetInt(327556)) = AppHelpers.ManifestDataHolder.GetString2(4555)
                             Dim sqlCells As Object = AppHelpers.NodeAccessor.GetCells(CalendarTree.CurrentNode)
                             Dim sqlArgs As Object() = New Object(AppHelpers.EnumLookup.GetInt(327564) - 1) {}
                             sqlArgs(AppHelpers.EnumLookup.GetInt(327568)) = AppHelpers.EnumLookup.GetInt(327572)
-                            sqlParts(AppHelpers.EnumLookup.GetInt(327560)) = AppHelpers.KeyConverter.ToKey(AppHelpers.MethodInvoker.InvokeGet(sqlCells, sqlArgs, Nothing))
+                            sqlParts(AppHelpers.EnumLookup.GetInt(327560)) = AppHelpers.KeyConverter.ToKey(AppHelpers.LateIndexReader.InvokeGet(sqlCells, sqlArgs, Nothing))
                             sqlParts(AppHelpers.EnumLookup.GetInt(327576)) = AppHelpers.ManifestDataHolder.GetString2(286000)
                             sqlParts(AppHelpers.EnumLookup.GetInt(327580)) = AppHelpers.SessionState.ToText(AppHelpers.StringConverter2.AsString(AppHelpers.SessionState.Clean(AppHelpers.TreeCellValueReader.ReadValue(AppHelpers.CellCollectionAccessor.GetCell(CalendarTree.CurrentNode.Cells, AppHelpers.EnumLookup.GetInt(327584))))))
                             sqlParts(AppHelpers.EnumLookup.GetInt(327588)) = AppHelpers.ManifestDataHolder.GetString2(322526)
@@ -437,12 +437,12 @@ Partial Public Class frm_TagNotes
                             Dim parentCells As Object = AppHelpers.NodeAccessor.GetCells(CalendarTree.CurrentNode.Parent)
                             Dim parentArgs As Object() = New Object(AppHelpers.EnumLookup.GetInt(327736) - 1) {}
                             parentArgs(AppHelpers.EnumLookup.GetInt(327740)) = AppHelpers.EnumLookup.GetInt(327744)
-                            AppendNodeRows(CInt(AppHelpers.IntegerConverter.Round(AppHelpers.DoubleConverter.ToDouble(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.MethodInvoker.InvokeGet(parentCells, parentArgs, Nothing))))))
+                            AppendNodeRows(CInt(AppHelpers.IntegerConverter.Round(AppHelpers.DoubleConverter.ToDouble(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.LateIndexReader.InvokeGet(parentCells, parentArgs, Nothing))))))
                         Else
                             Dim nodeCells As Object = AppHelpers.NodeAccessor.GetCells(CalendarTree.CurrentNode)
                             Dim nodeArgs As Object() = New Object(AppHelpers.EnumLookup.GetInt(327748) - 1) {}
                             nodeArgs(AppHelpers.EnumLookup.GetInt(327752)) = AppHelpers.EnumLookup.GetInt(327756)
-                            WriteNodeAmounts(CInt(AppHelpers.IntegerConverter.Round(AppHelpers.DoubleConverter.ToDouble(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.MethodInvoker.InvokeGet(nodeCells, nodeArgs, Nothing))))), CalendarTree.CurrentNode)
+                            WriteNodeAmounts(CInt(AppHelpers.IntegerConverter.Round(AppHelpers.DoubleConverter.ToDouble(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.LateIndexReader.InvokeGet(nodeCells, nodeArgs, Nothing))))), CalendarTree.CurrentNode)
                             Dim totalCellValue As Object = AppHelpers.CellValueReader.GetCellValue(AppHelpers.CellCollectionAccessor.GetCell(ResolveTargetNode(CalendarTree.CurrentNode).Cells, AppHelpers.EnumLookup.GetInt(327760)))
                             Dim isSumRow As Boolean = AppHelpers.StringComparer.CompareString(AppHelpers.TextNormalizer.Normalize(AppHelpers.StringConverter2.AsString(AppHelpers.KeyConverter.ToKey(totalCellValue))), AppHelpers.TextNormalizer.NormalizeKey(AppHelpers.ManifestDataHolder.GetString2(447192)), AppHelpers.EnumLookup.GetInt(327764) <> 0) = AppHelpers.EnumLookup.GetInt(327768)
                             Dim typeCellValue As Object = AppHelpers.CellValueReader.GetCellValue(AppHelpers.CellCollectionAccessor.GetCell(ResolveTargetNode(CalendarTree.CurrentNode).Cells, AppHelpers.EnumLookup.GetInt(327772)))
@@ -478,15 +478,15 @@ Partial Public Class frm_TagNotes
                                         Dim clearTableCells1 As Object = AppHelpers.NodeAccessor.GetCells(labelTargetNode)
                                         Dim clearTableArgs1 As Object() = New Object(AppHelpers.EnumLookup.GetInt(327832) - 1) {}
                                         clearTableArgs1(AppHelpers.EnumLookup.GetInt(327836)) = AppHelpers.EnumLookup.GetInt(327840)
-                                        AppHelpers.DataTableClearer.Clear(AppHelpers.RowCollectionProvider.GetRows(AppHelpers.MethodInvoker.InvokeGet(clearTableCells1, clearTableArgs1, Nothing)))
+                                        AppHelpers.DataTableClearer.Clear(AppHelpers.RowCollectionProvider.GetRows(AppHelpers.LateIndexReader.InvokeGet(clearTableCells1, clearTableArgs1, Nothing)))
                                         Dim clearTableCells2 As Object = AppHelpers.NodeAccessor.GetCells(labelTargetNode)
                                         Dim clearTableArgs2 As Object() = New Object(AppHelpers.EnumLookup.GetInt(327844) - 1) {}
                                         clearTableArgs2(AppHelpers.EnumLookup.GetInt(327848)) = AppHelpers.EnumLookup.GetInt(327852)
-                                        AppHelpers.DataTableClearer.Clear(AppHelpers.RowCollectionProvider.GetRows(AppHelpers.MethodInvoker.InvokeGet(clearTableCells2, clearTableArgs2, Nothing)))
+                                        AppHelpers.DataTableClearer.Clear(AppHelpers.RowCollectionProvider.GetRows(AppHelpers.LateIndexReader.InvokeGet(clearTableCells2, clearTableArgs2, Nothing)))
                                         Dim firstCells As Object = AppHelpers.NodeAccessor.GetCells(labelTargetNode)
                                         Dim firstArgs As Object() = New Object(AppHelpers.EnumLookup.GetInt(327856) - 1) {}
                                         firstArgs(AppHelpers.EnumLookup.GetInt(327860)) = AppHelpers.EnumLookup.GetInt(327864)
-                                        Dim firstRows As DataRowCollection = AppHelpers.RowCollectionProvider.GetRows(AppHelpers.MethodInvoker.InvokeGet(firstCells, firstArgs, Nothing))
+                                        Dim firstRows As DataRowCollection = AppHelpers.RowCollectionProvider.GetRows(AppHelpers.LateIndexReader.InvokeGet(firstCells, firstArgs, Nothing))
                                         Dim firstValues As Object() = New Object(AppHelpers.EnumLookup.GetInt(327868) - 1) {}
                                         firstValues(AppHelpers.EnumLookup.GetInt(327872)) = AppHelpers.EnumLookup.GetInt(327876)
                                         Dim firstKeyCells As Object = AppHelpers.NodeAccessor.GetCells(labelTargetNode)
@@ -502,7 +502,7 @@ Partial Public Class frm_TagNotes
                                         Dim secondCells As Object = AppHelpers.NodeAccessor.GetCells(labelTargetNode)
                                         Dim secondArgs As Object() = New Object(AppHelpers.EnumLookup.GetInt(327920) - 1) {}
                                         secondArgs(AppHelpers.EnumLookup.GetInt(327924)) = AppHelpers.EnumLookup.GetInt(327928)
-                                        Dim secondRows As DataRowCollection = AppHelpers.RowCollectionProvider.GetRows(AppHelpers.MethodInvoker.InvokeGet(secondCells, secondArgs, Nothing))
+                                        Dim secondRows As DataRowCollection = AppHelpers.RowCollectionProvider.GetRows(AppHelpers.LateIndexReader.InvokeGet(secondCells, secondArgs, Nothing))
                                         Dim secondValues As Object() = New Object(AppHelpers.EnumLookup.GetInt(327932) - 1) {}
                                         secondValues(AppHelpers.EnumLookup.GetInt(327936)) = AppHelpers.EnumLookup.GetInt(327940)
                                         Dim secondKeyCells As Object = AppHelpers.NodeAccessor.GetCells(labelTargetNode)
@@ -520,7 +520,7 @@ Partial Public Class frm_TagNotes
                                         Dim prevDelCells As Object = AppHelpers.NodeAccessor.GetCells(labelTargetNode)
                                         Dim prevDelArgs As Object() = New Object(AppHelpers.EnumLookup.GetInt(327992) - 1) {}
                                         prevDelArgs(AppHelpers.EnumLookup.GetInt(327996)) = AppHelpers.EnumLookup.GetInt(328000)
-                                        prevDelValues(AppHelpers.EnumLookup.GetInt(327988)) = AppHelpers.DoubleConverter.ToDouble(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.MethodInvoker.InvokeGet(prevDelCells, prevDelArgs, Nothing)))
+                                        prevDelValues(AppHelpers.EnumLookup.GetInt(327988)) = AppHelpers.DoubleConverter.ToDouble(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.LateIndexReader.InvokeGet(prevDelCells, prevDelArgs, Nothing)))
                                         prevDelValues(AppHelpers.EnumLookup.GetInt(328004)) = ""
                                         Dim prevDelNewRow As DataRow = AppHelpers.RowAdder.AddRow(prevDelRows, prevDelValues)
                                         Dim delRows As DataRowCollection = AppHelpers.RowCollectionProvider.GetRows(DtDel)
@@ -528,7 +528,7 @@ Partial Public Class frm_TagNotes
                                         Dim delCells As Object = AppHelpers.NodeAccessor.GetCells(labelTargetNode)
                                         Dim delArgs As Object() = New Object(AppHelpers.EnumLookup.GetInt(328016) - 1) {}
                                         delArgs(AppHelpers.EnumLookup.GetInt(328020)) = AppHelpers.EnumLookup.GetInt(328024)
-                                        delValues(AppHelpers.EnumLookup.GetInt(328012)) = AppHelpers.DoubleConverter.ToDouble(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.MethodInvoker.InvokeGet(delCells, delArgs, Nothing)))
+                                        delValues(AppHelpers.EnumLookup.GetInt(328012)) = AppHelpers.DoubleConverter.ToDouble(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.LateIndexReader.InvokeGet(delCells, delArgs, Nothing)))
                                         delValues(AppHelpers.EnumLookup.GetInt(328028)) = ""
                                         Dim delNewRow As DataRow = AppHelpers.RowAdder.AddRow(delRows, delValues)
                                         Dim prevRows As DataRowCollection = AppHelpers.RowCollectionProvider.GetRows(Prevdt)
@@ -565,31 +565,31 @@ Partial Public Class frm_TagNotes
                         Dim highlightCells As Object = AppHelpers.NodeAccessor.GetCells(CalendarTree.CurrentNode)
                         Dim highlightArgs As Object() = New Object(AppHelpers.EnumLookup.GetInt(328140) - 1) {}
                         highlightArgs(AppHelpers.EnumLookup.GetInt(328144)) = AppHelpers.EnumLookup.GetInt(328148)
-                        Dim highlighted As Boolean = ApplyNodeHighlight(CInt(AppHelpers.IntegerConverter.Round(AppHelpers.DoubleConverter.ToDouble(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.MethodInvoker.InvokeGet(highlightCells, highlightArgs, Nothing))))))
+                        Dim highlighted As Boolean = ApplyNodeHighlight(CInt(AppHelpers.IntegerConverter.Round(AppHelpers.DoubleConverter.ToDouble(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.LateIndexReader.InvokeGet(highlightCells, highlightArgs, Nothing))))))
                         saveSelectedNode()
                     Else
                         Dim isFootNoteColumn As Boolean = AppHelpers.CellEventHelper.GetColumnIndex(e) = AppHelpers.EnumLookup.GetInt(328152)
-                        If isFootNoteColumn And AppHelpers.StringComparer.CompareString(AppHelpers.StringConverter2.AsString(AppHelpers.TextConverter.Normalize(AppHelpers.SessionState.Clean(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.CellValueReader.GetCellValue(AppHelpers.GridCellLocator.GetGridCell(CalendarTree, AppHelpers.CellEventHelper.GetColumnIndex(e), AppHelpers.ColumnIndexGetter.GetRowIndex(e))))))), _footNoteText, AppHelpers.EnumLookup.GetInt(328156) <> 0) <> AppHelpers.EnumLookup.GetInt(328160) Then
+                        If isFootNoteColumn And AppHelpers.StringComparer.CompareString(AppHelpers.StringConverter2.AsString(AppHelpers.TextConverter.Normalize(AppHelpers.SessionState.Clean(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.CellValueReader.GetCellValue(AppHelpers.GridCellLocator.GetGridCell(CalendarTree, AppHelpers.CellEventHelper.GetColumnIndex(e), AppHelpers.EventRowIndexReader.GetRowIndex(e))))))), _footNoteText, AppHelpers.EnumLookup.GetInt(328156) <> 0) <> AppHelpers.EnumLookup.GetInt(328160) Then
                             Dim firstServer As RemoteClass.RemoteServer = _remoteServer
                             Dim firstConnection As String = AppHelpers.AppSettings.Connection
                             Dim firstSqlStart As String = AppHelpers.ManifestDataHolder.GetString2(448215)
-                            Dim firstCellText As String = AppHelpers.SessionState.ToText(AppHelpers.KeyConverter.ToKey(AppHelpers.CellValueReader.GetCellValue(AppHelpers.GridCellLocator.GetGridCell(CalendarTree, AppHelpers.CellEventHelper.GetColumnIndex(e), AppHelpers.ColumnIndexGetter.GetRowIndex(e)))))
+                            Dim firstCellText As String = AppHelpers.SessionState.ToText(AppHelpers.KeyConverter.ToKey(AppHelpers.CellValueReader.GetCellValue(AppHelpers.GridCellLocator.GetGridCell(CalendarTree, AppHelpers.CellEventHelper.GetColumnIndex(e), AppHelpers.EventRowIndexReader.GetRowIndex(e)))))
                             Dim firstSqlEnd As String = AppHelpers.ManifestDataHolder.GetString2(448351)
                             Dim firstKeyCells As Object = AppHelpers.NodeAccessor.GetCells(CalendarTree.CurrentNode)
                             Dim firstKeyArgs As Object() = New Object(AppHelpers.EnumLookup.GetInt(328164) - 1) {}
                             firstKeyArgs(AppHelpers.EnumLookup.GetInt(328168)) = AppHelpers.EnumLookup.GetInt(328172)
-                            If Not (AppHelpers.IntConverter.ToInteger(firstServer.ExecuteNonQueryNew(firstConnection, AppHelpers.FilterBuilder2.Build(firstSqlStart, firstCellText, firstSqlEnd, AppHelpers.KeyConverter.ToKey(AppHelpers.MethodInvoker.InvokeGet(firstKeyCells, firstKeyArgs, Nothing))), AppHelpers.AppSettings.ConnectionStatus, Nothing)) > AppHelpers.EnumLookup.GetInt(328176) Or AppHelpers.StringComparer.CompareString(AppHelpers.StringConverter2.AsString(AppHelpers.AppSettings.ConnectionStatus), "", AppHelpers.EnumLookup.GetInt(328180) <> 0) = AppHelpers.EnumLookup.GetInt(328184)) Then
+                            If Not (AppHelpers.IntConverter.ToInteger(firstServer.ExecuteNonQueryNew(firstConnection, AppHelpers.FilterBuilder2.Build(firstSqlStart, firstCellText, firstSqlEnd, AppHelpers.KeyConverter.ToKey(AppHelpers.LateIndexReader.InvokeGet(firstKeyCells, firstKeyArgs, Nothing))), AppHelpers.AppSettings.ConnectionStatus, Nothing)) > AppHelpers.EnumLookup.GetInt(328176) Or AppHelpers.StringComparer.CompareString(AppHelpers.StringConverter2.AsString(AppHelpers.AppSettings.ConnectionStatus), "", AppHelpers.EnumLookup.GetInt(328180) <> 0) = AppHelpers.EnumLookup.GetInt(328184)) Then
                                 Dim firstResult As DialogResult = AppHelpers.MessageDisplayer.Display(AppHelpers.AppSettings.ConnectionStatus)
                             End If
                             Dim secondServer As RemoteClass.RemoteServer = _remoteServer
                             Dim secondConnection As String = AppHelpers.AppSettings.Connection
                             Dim secondSqlStart As String = AppHelpers.ManifestDataHolder.GetString2(448386)
-                            Dim secondCellText As String = AppHelpers.SessionState.ToText(AppHelpers.KeyConverter.ToKey(AppHelpers.CellValueReader.GetCellValue(AppHelpers.GridCellLocator.GetGridCell(CalendarTree, AppHelpers.CellEventHelper.GetColumnIndex(e), AppHelpers.ColumnIndexGetter.GetRowIndex(e)))))
+                            Dim secondCellText As String = AppHelpers.SessionState.ToText(AppHelpers.KeyConverter.ToKey(AppHelpers.CellValueReader.GetCellValue(AppHelpers.GridCellLocator.GetGridCell(CalendarTree, AppHelpers.CellEventHelper.GetColumnIndex(e), AppHelpers.EventRowIndexReader.GetRowIndex(e)))))
                             Dim secondSqlEnd As String = AppHelpers.ManifestDataHolder.GetString2(448351)
                             Dim secondKeyCells As Object = AppHelpers.NodeAccessor.GetCells(CalendarTree.CurrentNode)
                             Dim secondKeyArgs As Object() = New Object(AppHelpers.EnumLookup.GetInt(328188) - 1) {}
                             secondKeyArgs(AppHelpers.EnumLookup.GetInt(328192)) = AppHelpers.EnumLookup.GetInt(328196)
-                            If Not (AppHelpers.IntConverter.ToInteger(secondServer.ExecuteNonQueryNew(secondConnection, AppHelpers.FilterBuilder2.Build(secondSqlStart, secondCellText, secondSqlEnd, AppHelpers.KeyConverter.ToKey(AppHelpers.MethodInvoker.InvokeGet(secondKeyCells, secondKeyArgs, Nothing))), AppHelpers.AppSettings.ConnectionStatus, Nothing)) > AppHelpers.EnumLookup.GetInt(328200) Or AppHelpers.StringComparer.CompareString(AppHelpers.StringConverter2.AsString(AppHelpers.AppSettings.ConnectionStatus), "", AppHelpers.EnumLookup.GetInt(328204) <> 0) = AppHelpers.EnumLookup.GetInt(328208)) Then
+                            If Not (AppHelpers.IntConverter.ToInteger(secondServer.ExecuteNonQueryNew(secondConnection, AppHelpers.FilterBuilder2.Build(secondSqlStart, secondCellText, secondSqlEnd, AppHelpers.KeyConverter.ToKey(AppHelpers.LateIndexReader.InvokeGet(secondKeyCells, secondKeyArgs, Nothing))), AppHelpers.AppSettings.ConnectionStatus, Nothing)) > AppHelpers.EnumLookup.GetInt(328200) Or AppHelpers.StringComparer.CompareString(AppHelpers.StringConverter2.AsString(AppHelpers.AppSettings.ConnectionStatus), "", AppHelpers.EnumLookup.GetInt(328204) <> 0) = AppHelpers.EnumLookup.GetInt(328208)) Then
                                 Dim secondResult As DialogResult = AppHelpers.MessageDisplayer.Display(AppHelpers.AppSettings.ConnectionStatus)
                             End If
                         End If

@@ -17,7 +17,7 @@ Partial Class frm_TagNotes
             cellArgs(AppHelpers.EnumLookup.GetInt(336368)) = AppHelpers.EnumLookup.GetInt(336372)
             ' The cell value is parsed as a number, rounded and then truncated by Fix, so a
             ' value like 2.6 becomes 3 before it reaches ApplyNodeHighlight.
-            ApplyNodeHighlight(CInt(Fix(AppHelpers.IntegerConverter.Round(AppHelpers.DoubleConverter.ToDouble(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.MethodInvoker.InvokeGet(nodeCells, cellArgs, Nothing)))))))
+            ApplyNodeHighlight(CInt(Fix(AppHelpers.IntegerConverter.Round(AppHelpers.DoubleConverter.ToDouble(AppHelpers.ValueUnwrapper.GetObject(AppHelpers.LateIndexReader.InvokeGet(nodeCells, cellArgs, Nothing)))))))
         End If
     End Sub
 
@@ -45,7 +45,7 @@ Partial Class frm_TagNotes
                     ' exported file carries this state.
                     sheetEnumerator = AppHelpers.CollectionEnumeratorGetter.GetEnumerator(AppHelpers.SpreadsheetSheetGetter.GetSheets(AxSpreadsheet1))
                     While AppHelpers.EnumeratorMoveNext.MoveNext(sheetEnumerator)
-                        AppHelpers.Handler.SetSheetFlag(AppHelpers.ComObjectAccess.GetSheet(CType(AppHelpers.EnumeratorCurrent.GetCurrent(sheetEnumerator), OWC11.Worksheet)), AppHelpers.EnumLookup.GetInt(336380) <> 0)
+                        AppHelpers.SheetProtectionToggler.SetSheetFlag(AppHelpers.ComObjectAccess.GetSheet(CType(AppHelpers.EnumeratorCurrent.GetCurrent(sheetEnumerator), OWC11.Worksheet)), AppHelpers.EnumLookup.GetInt(336380) <> 0)
                     End While
                 Finally
                     ' The enumerator is disposed even when a protection call throws part way
@@ -103,7 +103,7 @@ Partial Class frm_TagNotes
                     ' carries this state. The same loop appears in ExportSpreadsheet.
                     sheetEnumerator = AppHelpers.CollectionEnumeratorGetter.GetEnumerator(AppHelpers.SpreadsheetSheetGetter.GetSheets(AxSpreadsheet1))
                     While AppHelpers.EnumeratorMoveNext.MoveNext(sheetEnumerator)
-                        AppHelpers.Handler.SetSheetFlag(AppHelpers.ComObjectAccess.GetSheet(CType(AppHelpers.EnumeratorCurrent.GetCurrent(sheetEnumerator), OWC11.Worksheet)), AppHelpers.EnumLookup.GetInt(336396) <> 0)
+                        AppHelpers.SheetProtectionToggler.SetSheetFlag(AppHelpers.ComObjectAccess.GetSheet(CType(AppHelpers.EnumeratorCurrent.GetCurrent(sheetEnumerator), OWC11.Worksheet)), AppHelpers.EnumLookup.GetInt(336396) <> 0)
                     End While
                 Finally
                     ' The enumerator is disposed even if setting protection throws part way
@@ -247,7 +247,7 @@ Partial Class frm_TagNotes
                                 ' length. Its result becomes the single value passed to the
                                 ' setter on the next line.
                                 setArgs(setSlot) = AppHelpers.MemberInvoker2.InvokeSheetMember(sourceCell, Nothing, AppHelpers.ManifestDataHolder.GetString2(6338), New Object(AppHelpers.EnumLookup.GetInt(336620) - 1) {}, Nothing, Nothing, Nothing)
-                                AppHelpers.ComMethodInvoker.SetMember(targetCell, Nothing, setMember, setArgs, Nothing, Nothing, AppHelpers.EnumLookup.GetInt(336624) <> 0, AppHelpers.EnumLookup.GetInt(336628) <> 0)
+                                AppHelpers.LateComplexSetter.SetMember(targetCell, Nothing, setMember, setArgs, Nothing, Nothing, AppHelpers.EnumLookup.GetInt(336624) <> 0, AppHelpers.EnumLookup.GetInt(336628) <> 0)
                                 Dim valueSheet As Object = workbook.Sheets(copySheetIndex)
                                 Dim valueCellMember As String = AppHelpers.ManifestDataHolder.GetString2(49567)
                                 Dim valueCellArgs As Object() = New Object(AppHelpers.EnumLookup.GetInt(336632) - 1) {}
@@ -427,7 +427,7 @@ Partial Class frm_TagNotes
     Private Sub LockRowCells(sender As Object, e As DataGridViewCellEventArgs)
         ' The node is found from the row index of the cell event. Every event for a row
         ' reapplies the same five read-only settings.
-        Dim node As AdvancedDataGridView.TreeGridNode = CalendarTree.GetNodeForRow(AppHelpers.GridRowGetter.GetRow(CalendarTree.Rows, AppHelpers.ColumnIndexGetter.GetRowIndex(e)))
+        Dim node As AdvancedDataGridView.TreeGridNode = CalendarTree.GetNodeForRow(AppHelpers.GridRowGetter.GetRow(CalendarTree.Rows, AppHelpers.EventRowIndexReader.GetRowIndex(e)))
         AppHelpers.NodeCellReadOnlySetter.SetReadOnly(AppHelpers.CellCollectionAccessor.GetCell(node.Cells, AppHelpers.EnumLookup.GetInt(336856)), AppHelpers.EnumLookup.GetInt(336860) <> 0)
         AppHelpers.NodeCellReadOnlySetter.SetReadOnly(AppHelpers.CellCollectionAccessor.GetCell(node.Cells, AppHelpers.EnumLookup.GetInt(336864)), AppHelpers.EnumLookup.GetInt(336868) <> 0)
         AppHelpers.NodeCellReadOnlySetter.SetReadOnly(AppHelpers.CellCollectionAccessor.GetCell(node.Cells, AppHelpers.EnumLookup.GetInt(336872)), AppHelpers.EnumLookup.GetInt(336876) <> 0)

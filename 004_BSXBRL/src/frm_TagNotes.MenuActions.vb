@@ -16,7 +16,7 @@ Partial Public Class frm_TagNotes
                 Dim cnt As OleDbConnection = New OleDbConnection(App.FilterBuilder3.BuildFilter(App.AppSettings.ConnectionString, App.AppSettings.CompanyId, App.ManifestDataHolder.GetString2(45517)))
                 Try
 
-                    App.AdapterFactory.ClearProjectError()
+                    App.ProjectErrorClearer.ClearProjectError()
                     Dim cmd As OleDbCommand = New OleDbCommand("", cnt)
                     If IsSubScheduleNode(Me.CalendarTree.CurrentNode) Then
                         Dim vid = Me.CalendarTree.CurrentNode.Tag

@@ -65,7 +65,7 @@ Partial Public Class frm_TagNotes
                 If ChkFlag = True Then
                     ChkFlag = False
                     Try
-                        AdapterFactory.ClearError()
+                        ProjectErrorClearer.ClearError()
                         Dim dR As DataRow
                         Dim cmd As New OleDbCommand("", Connection)
                         If MapStandardToTag(ReadNoteValue(CInt(e.Tag(24)))) = "" Then

@@ -21,13 +21,13 @@ Partial Public Class frm_TagNotes
 
         ' The selected rows serve only as a count to gate the loop. The rows walked come from the
         ' DataTable held in the current node's cell, not from dti.
-        If App.RowSelector2.Select(dti, App.FilterBuilder.BuildFilter(filterColumn, App.KeyConverter.ToKey(App.MethodInvoker.InvokeGet(filterCells, filterArgs, Nothing)))).Length > App.EnumLookup.GetInt(333052) Then
+        If App.RowSelector2.Select(dti, App.FilterBuilder.BuildFilter(filterColumn, App.KeyConverter.ToKey(App.LateIndexReader.InvokeGet(filterCells, filterArgs, Nothing)))).Length > App.EnumLookup.GetInt(333052) Then
             Dim rowCells As Object = App.NodeAccessor.GetCells(CalendarTree.CurrentNode)
             Dim rowArgs As Object() = New Object(App.EnumLookup.GetInt(333056) - 1) {}
             rowArgs(App.EnumLookup.GetInt(333060)) = App.EnumLookup.GetInt(333064)
             ' CType throws if the cell value is an object other than a DataTable. LoadNotes has no
             ' Try, so that exception reaches the caller.
-            For Each row As DataRow In App.RowCollectionProvider.GetRows(CType(App.MethodInvoker.InvokeGet(rowCells, rowArgs, Nothing), DataTable))
+            For Each row As DataRow In App.RowCollectionProvider.GetRows(CType(App.LateIndexReader.InvokeGet(rowCells, rowArgs, Nothing), DataTable))
                 li = App.StringConverter2.AsString(App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(row, App.ManifestDataHolder.GetString2(297277)))))
                 Dim tnoAr As String = App.StringConverter2.AsString(App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(row, App.ManifestDataHolder.GetString2(296138)))))
                 If App.StringComparer.CompareString(li, "", App.EnumLookup.GetInt(333068) <> 0) <> 0 Then
@@ -52,11 +52,11 @@ Partial Public Class frm_TagNotes
 
         ' The second table is filtered on the same column and the same node key as the first. Its
         ' values are appended after the first pass's values.
-        If App.RowSelector2.Select(tfxgh, App.FilterBuilder.BuildFilter(filterColumn2, App.KeyConverter.ToKey(App.MethodInvoker.InvokeGet(filterCells2, filterArgs2, Nothing)))).Length > App.EnumLookup.GetInt(333088) Then
+        If App.RowSelector2.Select(tfxgh, App.FilterBuilder.BuildFilter(filterColumn2, App.KeyConverter.ToKey(App.LateIndexReader.InvokeGet(filterCells2, filterArgs2, Nothing)))).Length > App.EnumLookup.GetInt(333088) Then
             Dim rowCells2 As Object = App.NodeAccessor.GetCells(CalendarTree.CurrentNode)
             Dim rowArgs2 As Object() = New Object(App.EnumLookup.GetInt(333092) - 1) {}
             rowArgs2(App.EnumLookup.GetInt(333096)) = App.EnumLookup.GetInt(333100)
-            For Each row As DataRow In App.RowCollectionProvider.GetRows(CType(App.MethodInvoker.InvokeGet(rowCells2, rowArgs2, Nothing), DataTable))
+            For Each row As DataRow In App.RowCollectionProvider.GetRows(CType(App.LateIndexReader.InvokeGet(rowCells2, rowArgs2, Nothing), DataTable))
                 lic = App.StringConverter2.AsString(App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(row, App.ManifestDataHolder.GetString2(297277)))))
                 Dim tnoAr As String = App.StringConverter2.AsString(App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(row, App.ManifestDataHolder.GetString2(296138)))))
                 If App.StringComparer.CompareString(lic, "", App.EnumLookup.GetInt(333104) <> 0) <> 0 Then
@@ -67,7 +67,7 @@ Partial Public Class frm_TagNotes
             Next
         End If
 
-        Dim result As Boolean = App.ComboValueReader2.Focus(AxSpreadsheet1)
+        Dim result As Boolean = App.ControlFocuser.Focus(AxSpreadsheet1)
     End Sub
 
     ''' <summary>
@@ -89,7 +89,7 @@ Partial Public Class frm_TagNotes
                 Dim alignMember As String = App.ManifestDataHolder.GetString2(295733)
                 Dim alignArgs As Object() = New Object(App.EnumLookup.GetInt(333124) - 1) {}
                 alignArgs(App.EnumLookup.GetInt(333128)) = App.EnumLookup.GetInt(333132) <> 0
-                App.ComMethodInvoker.SetMember(alignTarget, Nothing, alignMember, alignArgs, Nothing, Nothing, App.EnumLookup.GetInt(333136) <> 0, App.EnumLookup.GetInt(333140) <> 0)
+                App.LateComplexSetter.SetMember(alignTarget, Nothing, alignMember, alignArgs, Nothing, Nothing, App.EnumLookup.GetInt(333136) <> 0, App.EnumLookup.GetInt(333140) <> 0)
 
                 Dim sheetRow As Object = App.SheetRowGetter.GetRow(App.SpreadsheetSheetGetter.GetActiveSheet(AxSpreadsheet1), rowIndex)
                 Dim cellsMember As String = App.ManifestDataHolder.GetString2(295701)
@@ -113,7 +113,7 @@ Partial Public Class frm_TagNotes
                 Dim fontMember As String = App.ManifestDataHolder.GetString2(297337)
                 Dim fontArgs As Object() = New Object(App.EnumLookup.GetInt(333196) - 1) {}
                 fontArgs(App.EnumLookup.GetInt(333200)) = App.EnumLookup.GetInt(333204)
-                App.ComMethodInvoker.SetMember(font, Nothing, fontMember, fontArgs, Nothing, Nothing, App.EnumLookup.GetInt(333208) <> 0, App.EnumLookup.GetInt(333212) <> 0)
+                App.LateComplexSetter.SetMember(font, Nothing, fontMember, fontArgs, Nothing, Nothing, App.EnumLookup.GetInt(333208) <> 0, App.EnumLookup.GetInt(333212) <> 0)
 
                 ' The row-level member is set a second time after the font change. Its value comes
                 ' from a separate lookup, so it can differ from the first setting.
@@ -121,7 +121,7 @@ Partial Public Class frm_TagNotes
                 Dim alignMember2 As String = App.ManifestDataHolder.GetString2(295733)
                 Dim alignArgs2 As Object() = New Object(App.EnumLookup.GetInt(333220) - 1) {}
                 alignArgs2(App.EnumLookup.GetInt(333224)) = App.EnumLookup.GetInt(333228) <> 0
-                App.ComMethodInvoker.SetMember(alignTarget2, Nothing, alignMember2, alignArgs2, Nothing, Nothing, App.EnumLookup.GetInt(333232) <> 0, App.EnumLookup.GetInt(333236) <> 0)
+                App.LateComplexSetter.SetMember(alignTarget2, Nothing, alignMember2, alignArgs2, Nothing, Nothing, App.EnumLookup.GetInt(333232) <> 0, App.EnumLookup.GetInt(333236) <> 0)
             End If
         Catch ex As Exception
         End Try
@@ -145,7 +145,7 @@ Partial Public Class frm_TagNotes
                 Dim alignMember As String = App.ManifestDataHolder.GetString2(295733)
                 Dim alignArgs As Object() = New Object(App.EnumLookup.GetInt(333256) - 1) {}
                 alignArgs(App.EnumLookup.GetInt(333260)) = App.EnumLookup.GetInt(333264) <> 0
-                App.ComMethodInvoker.SetMember(alignTarget, Nothing, alignMember, alignArgs, Nothing, Nothing, App.EnumLookup.GetInt(333268) <> 0, App.EnumLookup.GetInt(333272) <> 0)
+                App.LateComplexSetter.SetMember(alignTarget, Nothing, alignMember, alignArgs, Nothing, Nothing, App.EnumLookup.GetInt(333268) <> 0, App.EnumLookup.GetInt(333272) <> 0)
 
                 Dim sheetRow As Object = App.SheetRowGetter.GetRow(App.SpreadsheetSheetGetter.GetActiveSheet(AxSpreadsheet1), rowIndex)
                 Dim cellsMember As String = App.ManifestDataHolder.GetString2(295701)
@@ -169,13 +169,13 @@ Partial Public Class frm_TagNotes
                 Dim fontMember As String = App.ManifestDataHolder.GetString2(69248)
                 Dim fontArgs As Object() = New Object(App.EnumLookup.GetInt(333328) - 1) {}
                 fontArgs(App.EnumLookup.GetInt(333332)) = App.ColorFactory4.FromRgb(App.EnumLookup.GetInt(333336), App.EnumLookup.GetInt(333340), App.EnumLookup.GetInt(333344))
-                App.ComMethodInvoker.SetMember(font, Nothing, fontMember, fontArgs, Nothing, Nothing, App.EnumLookup.GetInt(333348) <> 0, App.EnumLookup.GetInt(333352) <> 0)
+                App.LateComplexSetter.SetMember(font, Nothing, fontMember, fontArgs, Nothing, Nothing, App.EnumLookup.GetInt(333348) <> 0, App.EnumLookup.GetInt(333352) <> 0)
 
                 Dim alignTarget2 As Object = App.MemberInvoker2.InvokeSheetMember(App.SheetRowGetter.GetRow(App.SpreadsheetSheetGetter.GetActiveSheet(AxSpreadsheet1), rowIndex), Nothing, App.ManifestDataHolder.GetString2(295712), New Object(App.EnumLookup.GetInt(333356) - 1) {}, Nothing, Nothing, Nothing)
                 Dim alignMember2 As String = App.ManifestDataHolder.GetString2(295733)
                 Dim alignArgs2 As Object() = New Object(App.EnumLookup.GetInt(333360) - 1) {}
                 alignArgs2(App.EnumLookup.GetInt(333364)) = App.EnumLookup.GetInt(333368) <> 0
-                App.ComMethodInvoker.SetMember(alignTarget2, Nothing, alignMember2, alignArgs2, Nothing, Nothing, App.EnumLookup.GetInt(333372) <> 0, App.EnumLookup.GetInt(333376) <> 0)
+                App.LateComplexSetter.SetMember(alignTarget2, Nothing, alignMember2, alignArgs2, Nothing, Nothing, App.EnumLookup.GetInt(333372) <> 0, App.EnumLookup.GetInt(333376) <> 0)
             End If
         Catch ex As Exception
         End Try
@@ -236,7 +236,7 @@ Partial Public Class frm_TagNotes
             Dim alignMember As String = App.ManifestDataHolder.GetString2(295733)
             Dim alignArgs As Object() = New Object(App.EnumLookup.GetInt(333440) - 1) {}
             alignArgs(App.EnumLookup.GetInt(333444)) = App.EnumLookup.GetInt(333448) <> 0
-            App.ComMethodInvoker.SetMember(alignTarget, Nothing, alignMember, alignArgs, Nothing, Nothing, App.EnumLookup.GetInt(333452) <> 0, App.EnumLookup.GetInt(333456) <> 0)
+            App.LateComplexSetter.SetMember(alignTarget, Nothing, alignMember, alignArgs, Nothing, Nothing, App.EnumLookup.GetInt(333452) <> 0, App.EnumLookup.GetInt(333456) <> 0)
 
             ' The second range is built from startCol and endCol after the first range's
             ' copy-back. A change written back by the first call therefore carries into the range
@@ -261,13 +261,13 @@ Partial Public Class frm_TagNotes
             Dim fontMember As String = App.ManifestDataHolder.GetString2(297337)
             Dim fontArgs As Object() = New Object(App.EnumLookup.GetInt(333512) - 1) {}
             fontArgs(App.EnumLookup.GetInt(333516)) = App.EnumLookup.GetInt(333520)
-            App.ComMethodInvoker.SetMember(font, Nothing, fontMember, fontArgs, Nothing, Nothing, App.EnumLookup.GetInt(333524) <> 0, App.EnumLookup.GetInt(333528) <> 0)
+            App.LateComplexSetter.SetMember(font, Nothing, fontMember, fontArgs, Nothing, Nothing, App.EnumLookup.GetInt(333524) <> 0, App.EnumLookup.GetInt(333528) <> 0)
 
             Dim alignTarget2 As Object = App.MemberInvoker2.InvokeSheetMember(App.SheetRowGetter.GetRow(App.SpreadsheetSheetGetter.GetActiveSheet(AxSpreadsheet1), rowIndex), Nothing, App.ManifestDataHolder.GetString2(295712), New Object(App.EnumLookup.GetInt(333532) - 1) {}, Nothing, Nothing, Nothing)
             Dim alignMember2 As String = App.ManifestDataHolder.GetString2(295733)
             Dim alignArgs2 As Object() = New Object(App.EnumLookup.GetInt(333536) - 1) {}
             alignArgs2(App.EnumLookup.GetInt(333540)) = App.EnumLookup.GetInt(333544) <> 0
-            App.ComMethodInvoker.SetMember(alignTarget2, Nothing, alignMember2, alignArgs2, Nothing, Nothing, App.EnumLookup.GetInt(333548) <> 0, App.EnumLookup.GetInt(333552) <> 0)
+            App.LateComplexSetter.SetMember(alignTarget2, Nothing, alignMember2, alignArgs2, Nothing, Nothing, App.EnumLookup.GetInt(333548) <> 0, App.EnumLookup.GetInt(333552) <> 0)
         Catch ex As Exception
         End Try
 
@@ -287,7 +287,7 @@ Partial Public Class frm_TagNotes
             Dim alignMember As String = App.ManifestDataHolder.GetString2(295733)
             Dim alignArgs As Object() = New Object(App.EnumLookup.GetInt(333560) - 1) {}
             alignArgs(App.EnumLookup.GetInt(333564)) = App.EnumLookup.GetInt(333568) <> 0
-            App.ComMethodInvoker.SetMember(alignTarget, Nothing, alignMember, alignArgs, Nothing, Nothing, App.EnumLookup.GetInt(333572) <> 0, App.EnumLookup.GetInt(333576) <> 0)
+            App.LateComplexSetter.SetMember(alignTarget, Nothing, alignMember, alignArgs, Nothing, Nothing, App.EnumLookup.GetInt(333572) <> 0, App.EnumLookup.GetInt(333576) <> 0)
 
             Dim sheetRow As Object = App.SheetRowGetter.GetRow(App.SpreadsheetSheetGetter.GetActiveSheet(AxSpreadsheet1), rowIndex)
             Dim cellsMember As String = App.ManifestDataHolder.GetString2(295701)
@@ -311,13 +311,13 @@ Partial Public Class frm_TagNotes
             Dim fontMember As String = App.ManifestDataHolder.GetString2(297337)
             Dim fontArgs As Object() = New Object(App.EnumLookup.GetInt(333632) - 1) {}
             fontArgs(App.EnumLookup.GetInt(333636)) = App.EnumLookup.GetInt(333640)
-            App.ComMethodInvoker.SetMember(font, Nothing, fontMember, fontArgs, Nothing, Nothing, App.EnumLookup.GetInt(333644) <> 0, App.EnumLookup.GetInt(333648) <> 0)
+            App.LateComplexSetter.SetMember(font, Nothing, fontMember, fontArgs, Nothing, Nothing, App.EnumLookup.GetInt(333644) <> 0, App.EnumLookup.GetInt(333648) <> 0)
 
             Dim alignTarget2 As Object = App.MemberInvoker2.InvokeSheetMember(App.SheetRowGetter.GetRow(App.SpreadsheetSheetGetter.GetActiveSheet(AxSpreadsheet1), rowIndex), Nothing, App.ManifestDataHolder.GetString2(295712), New Object(App.EnumLookup.GetInt(333652) - 1) {}, Nothing, Nothing, Nothing)
             Dim alignMember2 As String = App.ManifestDataHolder.GetString2(295733)
             Dim alignArgs2 As Object() = New Object(App.EnumLookup.GetInt(333656) - 1) {}
             alignArgs2(App.EnumLookup.GetInt(333660)) = App.EnumLookup.GetInt(333664) <> 0
-            App.ComMethodInvoker.SetMember(alignTarget2, Nothing, alignMember2, alignArgs2, Nothing, Nothing, App.EnumLookup.GetInt(333668) <> 0, App.EnumLookup.GetInt(333672) <> 0)
+            App.LateComplexSetter.SetMember(alignTarget2, Nothing, alignMember2, alignArgs2, Nothing, Nothing, App.EnumLookup.GetInt(333668) <> 0, App.EnumLookup.GetInt(333672) <> 0)
         Catch ex As Exception
         End Try
 

@@ -37,11 +37,11 @@ Partial Public Class frm_TagNotes
             ' hold it. Repeated refreshes of the same node then add no duplicate entries.
             ' PrevDtDel is checked only through DtDel, so both logs must always be written
             ' together.
-            If RowSelector2.Select(DtDel, FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(46450), KeyConverter.ToKey(App.MethodInvoker.InvokeGet(NodeAccessor.GetCells(CalendarTree.CurrentNode), keyArgs, Nothing)))).Length = 0 Then
+            If RowSelector2.Select(DtDel, FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(46450), KeyConverter.ToKey(App.LateIndexReader.InvokeGet(NodeAccessor.GetCells(CalendarTree.CurrentNode), keyArgs, Nothing)))).Length = 0 Then
                 rowValues = New Object(ManifestKeyHolder.GetInt(325408) - 1) {}
                 keyArgs = New Object(ManifestKeyHolder.GetInt(325416) - 1) {}
                 keyArgs(ManifestKeyHolder.GetInt(325420)) = ManifestKeyHolder.GetInt(325424)
-                rowValues(ManifestKeyHolder.GetInt(325412)) = NumberConverter.Format(KeyConverter.ToKey(App.MethodInvoker.InvokeGet(NodeAccessor.GetCells(CalendarTree.CurrentNode), keyArgs, Nothing)))
+                rowValues(ManifestKeyHolder.GetInt(325412)) = NumberConverter.Format(KeyConverter.ToKey(App.LateIndexReader.InvokeGet(NodeAccessor.GetCells(CalendarTree.CurrentNode), keyArgs, Nothing)))
                 rowValues(ManifestKeyHolder.GetInt(325428)) = ""
                 RowAdder.AddRow(RowCollectionProvider.GetRows(DtDel), rowValues)
 
@@ -50,12 +50,12 @@ Partial Public Class frm_TagNotes
                 rowValues = New Object(ManifestKeyHolder.GetInt(325432) - 1) {}
                 keyArgs = New Object(ManifestKeyHolder.GetInt(325440) - 1) {}
                 keyArgs(ManifestKeyHolder.GetInt(325444)) = ManifestKeyHolder.GetInt(325448)
-                rowValues(ManifestKeyHolder.GetInt(325436)) = NumberConverter.Format(KeyConverter.ToKey(App.MethodInvoker.InvokeGet(NodeAccessor.GetCells(CalendarTree.CurrentNode), keyArgs, Nothing)))
+                rowValues(ManifestKeyHolder.GetInt(325436)) = NumberConverter.Format(KeyConverter.ToKey(App.LateIndexReader.InvokeGet(NodeAccessor.GetCells(CalendarTree.CurrentNode), keyArgs, Nothing)))
                 rowValues(ManifestKeyHolder.GetInt(325452)) = ""
                 RowAdder.AddRow(RowCollectionProvider.GetRows(PrevDtDel), rowValues)
             End If
 
-            textBoxTags = ColumnCollector.CopyTable(IndexedItemReader.GetItem(NodeAccessor.GetCells(CalendarTree.CurrentNode), ManifestKeyHolder.GetInt(325456)))
+            textBoxTags = DataTableDuplicator.CopyTable(IndexedItemReader.GetItem(NodeAccessor.GetCells(CalendarTree.CurrentNode), ManifestKeyHolder.GetInt(325456)))
             ' Each tag row is written on its own inside Try. A row whose value cannot be read or
             ' written is skipped without any message, and the rest are still written.
             For Each tagRow In RowCollectionProvider.GetRows(textBoxTags)
@@ -66,7 +66,7 @@ Partial Public Class frm_TagNotes
                 End Try
             Next
 
-            dropDownTags = ColumnCollector.CopyTable(IndexedItemReader.GetItem(NodeAccessor.GetCells(CalendarTree.CurrentNode), ManifestKeyHolder.GetInt(325460)))
+            dropDownTags = DataTableDuplicator.CopyTable(IndexedItemReader.GetItem(NodeAccessor.GetCells(CalendarTree.CurrentNode), ManifestKeyHolder.GetInt(325460)))
             ' Drop-down tags go through the same per-row handling as the text-box tags above.
             For Each dropDownRow In RowCollectionProvider.GetRows(dropDownTags)
                 Try
@@ -78,7 +78,7 @@ Partial Public Class frm_TagNotes
 
             keyArgs = New Object(ManifestKeyHolder.GetInt(325464) - 1) {}
             keyArgs(ManifestKeyHolder.GetInt(325468)) = ManifestKeyHolder.GetInt(325472)
-            For Each prevRow In RowSelector2.Select(Prevdt, FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43199), KeyConverter.ToKey(App.MethodInvoker.InvokeGet(NodeAccessor.GetCells(CalendarTree.CurrentNode), keyArgs, Nothing))))
+            For Each prevRow In RowSelector2.Select(Prevdt, FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43199), KeyConverter.ToKey(App.LateIndexReader.InvokeGet(NodeAccessor.GetCells(CalendarTree.CurrentNode), keyArgs, Nothing))))
                 DataRowImporter.ImportRow(RowCollectionProvider.GetRows(Prevdt), prevRow)
             Next
             ' The node's stored table is emptied here. The rows added below then replace its
@@ -87,7 +87,7 @@ Partial Public Class frm_TagNotes
 
             keyArgs = New Object(ManifestKeyHolder.GetInt(325488) - 1) {}
             keyArgs(ManifestKeyHolder.GetInt(325492)) = ManifestKeyHolder.GetInt(325496)
-            For Each curRow In RowSelector2.Select(TagTable, FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43199), KeyConverter.ToKey(App.MethodInvoker.InvokeGet(NodeAccessor.GetCells(CalendarTree.CurrentNode), keyArgs, Nothing))))
+            For Each curRow In RowSelector2.Select(TagTable, FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(43199), KeyConverter.ToKey(App.LateIndexReader.InvokeGet(NodeAccessor.GetCells(CalendarTree.CurrentNode), keyArgs, Nothing))))
                 DataRowImporter.ImportRow(RowCollectionProvider.GetRows(TagTable), curRow)
             Next
             ' This is a second stored table of the node, emptied for the same reason before it is
@@ -97,19 +97,19 @@ Partial Public Class frm_TagNotes
             ' The sheet flag is set around the change to the active cell's colour and to the
             ' offset cell. It is set again at the end of the change, so the two calls must stay
             ' paired around it.
-            Handler.SetSheetFlag(ComObjectAccess.GetSheet(SheetAccessor.GetWorksheet(AxSpreadsheet1)), ManifestKeyHolder.GetInt(325512) <> 0)
+            SheetProtectionToggler.SetSheetFlag(ComObjectAccess.GetSheet(SheetAccessor.GetWorksheet(AxSpreadsheet1)), ManifestKeyHolder.GetInt(325512) <> 0)
             InteriorColorSetter.SetColorIndex(InteriorGetter.GetInterior(ActiveRangeGetter.GetActiveCell(AxSpreadsheet1)), ManifestKeyHolder.GetInt(325516))
-            Handler.SetSheetFlag(ComObjectAccess.GetSheet(SheetAccessor.GetWorksheet(AxSpreadsheet1)), ManifestKeyHolder.GetInt(325520) <> 0)
-            Handler.SetSheetFlag(ComObjectAccess.GetSheet(SheetAccessor.GetWorksheet(AxSpreadsheet1)), ManifestKeyHolder.GetInt(325524) <> 0)
+            SheetProtectionToggler.SetSheetFlag(ComObjectAccess.GetSheet(SheetAccessor.GetWorksheet(AxSpreadsheet1)), ManifestKeyHolder.GetInt(325520) <> 0)
+            SheetProtectionToggler.SetSheetFlag(ComObjectAccess.GetSheet(SheetAccessor.GetWorksheet(AxSpreadsheet1)), ManifestKeyHolder.GetInt(325524) <> 0)
             ' The target cell is the active cell moved by AfterRow rows and AfterColumn columns.
             ' With the active cell at row 5, column 3 and AfterRow = 1, AfterColumn = 2, it is row
             ' 6, column 5. The rows stored below use the same offset, so the two must stay in
             ' step.
-            Dim targetCell As Object = MemberInvoker2.InvokeSheetMember(ComInvoker.GetItem(ControlHandleGetter.GetCells(SheetAccessor.GetWorksheet(AxSpreadsheet1)), CellTypeReader.GetRow(ActiveRangeGetter.GetActiveCell(AxSpreadsheet1)) + AfterRow, CellTypeResolver.GetColumn(ActiveRangeGetter.GetActiveCell(AxSpreadsheet1)) + AfterColumn), Nothing, ManifestDataHolder.GetString2(297320), New Object(ManifestKeyHolder.GetInt(325528) - 1) {}, Nothing, Nothing, Nothing)
+            Dim targetCell As Object = MemberInvoker2.InvokeSheetMember(ComInvoker.GetItem(SheetCellsGetter.GetCells(SheetAccessor.GetWorksheet(AxSpreadsheet1)), RangeRowInfoReader.GetRow(ActiveRangeGetter.GetActiveCell(AxSpreadsheet1)) + AfterRow, RangeColumnInfoReader.GetColumn(ActiveRangeGetter.GetActiveCell(AxSpreadsheet1)) + AfterColumn), Nothing, ManifestDataHolder.GetString2(297320), New Object(ManifestKeyHolder.GetInt(325528) - 1) {}, Nothing, Nothing, Nothing)
             Dim callArgs As Object() = New Object(ManifestKeyHolder.GetInt(325532) - 1) {}
             callArgs(ManifestKeyHolder.GetInt(325536)) = ManifestKeyHolder.GetInt(325540)
-            ComMethodInvoker.InvokeSet(targetCell, Nothing, ManifestDataHolder.GetString2(297337), callArgs, Nothing, Nothing, ManifestKeyHolder.GetInt(325544) <> 0, ManifestKeyHolder.GetInt(325548) <> 0)
-            Handler.SetSheetFlag(ComObjectAccess.GetSheet(SheetAccessor.GetWorksheet(AxSpreadsheet1)), ManifestKeyHolder.GetInt(325552) <> 0)
+            LateComplexSetter.InvokeSet(targetCell, Nothing, ManifestDataHolder.GetString2(297337), callArgs, Nothing, Nothing, ManifestKeyHolder.GetInt(325544) <> 0, ManifestKeyHolder.GetInt(325548) <> 0)
+            SheetProtectionToggler.SetSheetFlag(ComObjectAccess.GetSheet(SheetAccessor.GetWorksheet(AxSpreadsheet1)), ManifestKeyHolder.GetInt(325552) <> 0)
 
             ' Four rows are built next. The first two take their value and address from the offset
             ' cell and go to the node's table and Prevdt. The last two take them from the active
@@ -122,14 +122,14 @@ Partial Public Class frm_TagNotes
             ' The separator string is stripped from the cell text before it is formatted as a
             ' number. The same string joins the address parts below, so a value never carries that
             ' separator.
-            rowValues(ManifestKeyHolder.GetInt(325588)) = NumberConverter.Format(StringReplacer.Replace(StringConverter2.AsString(SessionState.Clean(MemberInvoker2.InvokeSheetMember(ComInvoker.GetItem(ControlHandleGetter.GetCells(SheetAccessor.GetWorksheet(AxSpreadsheet1)), CellTypeReader.GetRow(ActiveRangeGetter.GetActiveCell(AxSpreadsheet1)) + AfterRow, CellTypeResolver.GetColumn(ActiveRangeGetter.GetActiveCell(AxSpreadsheet1)) + AfterColumn), Nothing, ManifestDataHolder.GetString2(33016), New Object(ManifestKeyHolder.GetInt(325592) - 1) {}, Nothing, Nothing, Nothing))), ManifestDataHolder.GetString2(4555), ""))
+            rowValues(ManifestKeyHolder.GetInt(325588)) = NumberConverter.Format(StringReplacer.Replace(StringConverter2.AsString(SessionState.Clean(MemberInvoker2.InvokeSheetMember(ComInvoker.GetItem(SheetCellsGetter.GetCells(SheetAccessor.GetWorksheet(AxSpreadsheet1)), RangeRowInfoReader.GetRow(ActiveRangeGetter.GetActiveCell(AxSpreadsheet1)) + AfterRow, RangeColumnInfoReader.GetColumn(ActiveRangeGetter.GetActiveCell(AxSpreadsheet1)) + AfterColumn), Nothing, ManifestDataHolder.GetString2(33016), New Object(ManifestKeyHolder.GetInt(325592) - 1) {}, Nothing, Nothing, Nothing))), ManifestDataHolder.GetString2(4555), ""))
             ' The address is row, separator, column, second separator, then the sheet's column
             ' count, joined in that order. For row 6, column 5 on a 20-column sheet, the parts are
             ' 6, 5 and 20 with the two separators between them.
             addressParts = New String(ManifestKeyHolder.GetInt(325600) - 1) {}
-            addressParts(ManifestKeyHolder.GetInt(325604)) = IndexBoxer.ToText(CellTypeReader.GetRow(ActiveRangeGetter.GetActiveCell(AxSpreadsheet1)) + AfterRow)
+            addressParts(ManifestKeyHolder.GetInt(325604)) = IndexBoxer.ToText(RangeRowInfoReader.GetRow(ActiveRangeGetter.GetActiveCell(AxSpreadsheet1)) + AfterRow)
             addressParts(ManifestKeyHolder.GetInt(325608)) = ManifestDataHolder.GetString2(4555)
-            addressParts(ManifestKeyHolder.GetInt(325612)) = IndexBoxer.ToText(CellTypeResolver.GetColumn(ActiveRangeGetter.GetActiveCell(AxSpreadsheet1)) + AfterColumn)
+            addressParts(ManifestKeyHolder.GetInt(325612)) = IndexBoxer.ToText(RangeColumnInfoReader.GetColumn(ActiveRangeGetter.GetActiveCell(AxSpreadsheet1)) + AfterColumn)
             addressParts(ManifestKeyHolder.GetInt(325616)) = ManifestDataHolder.GetString2(285665)
             addressParts(ManifestKeyHolder.GetInt(325620)) = IndexBoxer.ToText(SheetColumnCount.GetCount(SheetAccessor.GetWorksheet(AxSpreadsheet1)))
             rowValues(ManifestKeyHolder.GetInt(325596)) = ArrayJoiner.JoinValues(addressParts)
@@ -146,11 +146,11 @@ Partial Public Class frm_TagNotes
             keyArgs = New Object(ManifestKeyHolder.GetInt(325656) - 1) {}
             keyArgs(ManifestKeyHolder.GetInt(325660)) = ManifestKeyHolder.GetInt(325664)
             rowValues(ManifestKeyHolder.GetInt(325652)) = NumberConverter.Format(KeyConverter.ToKey(MemberInvoker2.InvokeSheetMember(NodeAccessor.GetCells(CalendarTree.CurrentNode), Nothing, ManifestDataHolder.GetString2(446219), keyArgs, Nothing, Nothing, Nothing)))
-            rowValues(ManifestKeyHolder.GetInt(325668)) = NumberConverter.Format(StringReplacer.Replace(StringConverter2.AsString(SessionState.Clean(MemberInvoker2.InvokeSheetMember(ComInvoker.GetItem(ControlHandleGetter.GetCells(SheetAccessor.GetWorksheet(AxSpreadsheet1)), CellTypeReader.GetRow(ActiveRangeGetter.GetActiveCell(AxSpreadsheet1)) + AfterRow, CellTypeResolver.GetColumn(ActiveRangeGetter.GetActiveCell(AxSpreadsheet1)) + AfterColumn), Nothing, ManifestDataHolder.GetString2(33016), New Object(ManifestKeyHolder.GetInt(325672) - 1) {}, Nothing, Nothing, Nothing))), ManifestDataHolder.GetString2(4555), ""))
+            rowValues(ManifestKeyHolder.GetInt(325668)) = NumberConverter.Format(StringReplacer.Replace(StringConverter2.AsString(SessionState.Clean(MemberInvoker2.InvokeSheetMember(ComInvoker.GetItem(SheetCellsGetter.GetCells(SheetAccessor.GetWorksheet(AxSpreadsheet1)), RangeRowInfoReader.GetRow(ActiveRangeGetter.GetActiveCell(AxSpreadsheet1)) + AfterRow, RangeColumnInfoReader.GetColumn(ActiveRangeGetter.GetActiveCell(AxSpreadsheet1)) + AfterColumn), Nothing, ManifestDataHolder.GetString2(33016), New Object(ManifestKeyHolder.GetInt(325672) - 1) {}, Nothing, Nothing, Nothing))), ManifestDataHolder.GetString2(4555), ""))
             addressParts = New String(ManifestKeyHolder.GetInt(325680) - 1) {}
-            addressParts(ManifestKeyHolder.GetInt(325684)) = IndexBoxer.ToText(CellTypeReader.GetRow(ActiveRangeGetter.GetActiveCell(AxSpreadsheet1)) + AfterRow)
+            addressParts(ManifestKeyHolder.GetInt(325684)) = IndexBoxer.ToText(RangeRowInfoReader.GetRow(ActiveRangeGetter.GetActiveCell(AxSpreadsheet1)) + AfterRow)
             addressParts(ManifestKeyHolder.GetInt(325688)) = ManifestDataHolder.GetString2(4555)
-            addressParts(ManifestKeyHolder.GetInt(325692)) = IndexBoxer.ToText(CellTypeResolver.GetColumn(ActiveRangeGetter.GetActiveCell(AxSpreadsheet1)) + AfterColumn)
+            addressParts(ManifestKeyHolder.GetInt(325692)) = IndexBoxer.ToText(RangeColumnInfoReader.GetColumn(ActiveRangeGetter.GetActiveCell(AxSpreadsheet1)) + AfterColumn)
             addressParts(ManifestKeyHolder.GetInt(325696)) = ManifestDataHolder.GetString2(285665)
             addressParts(ManifestKeyHolder.GetInt(325700)) = IndexBoxer.ToText(SheetColumnCount.GetCount(SheetAccessor.GetWorksheet(AxSpreadsheet1)))
             rowValues(ManifestKeyHolder.GetInt(325676)) = ArrayJoiner.JoinValues(addressParts)
@@ -168,9 +168,9 @@ Partial Public Class frm_TagNotes
             ' Missing.Value is the COM way to leave an optional argument out of the value read.
             rowValues(ManifestKeyHolder.GetInt(325752)) = NumberConverter.Format(StringReplacer.Replace(StringConverter2.AsString(SessionState.Clean(RangeValueReader.GetValue(ActiveRangeGetter.GetActiveCell(AxSpreadsheet1), System.Reflection.Missing.Value))), ManifestDataHolder.GetString2(4555), ""))
             addressParts = New String(ManifestKeyHolder.GetInt(325760) - 1) {}
-            addressParts(ManifestKeyHolder.GetInt(325764)) = IndexBoxer.ToText(CellTypeReader.GetRow(ActiveRangeGetter.GetActiveCell(AxSpreadsheet1)))
+            addressParts(ManifestKeyHolder.GetInt(325764)) = IndexBoxer.ToText(RangeRowInfoReader.GetRow(ActiveRangeGetter.GetActiveCell(AxSpreadsheet1)))
             addressParts(ManifestKeyHolder.GetInt(325768)) = ManifestDataHolder.GetString2(4555)
-            addressParts(ManifestKeyHolder.GetInt(325772)) = IndexBoxer.ToText(CellTypeResolver.GetColumn(ActiveRangeGetter.GetActiveCell(AxSpreadsheet1)))
+            addressParts(ManifestKeyHolder.GetInt(325772)) = IndexBoxer.ToText(RangeColumnInfoReader.GetColumn(ActiveRangeGetter.GetActiveCell(AxSpreadsheet1)))
             addressParts(ManifestKeyHolder.GetInt(325776)) = ManifestDataHolder.GetString2(285665)
             addressParts(ManifestKeyHolder.GetInt(325780)) = IndexBoxer.ToText(SheetColumnCount.GetCount(SheetAccessor.GetWorksheet(AxSpreadsheet1)))
             rowValues(ManifestKeyHolder.GetInt(325756)) = ArrayJoiner.JoinValues(addressParts)
@@ -186,9 +186,9 @@ Partial Public Class frm_TagNotes
             rowValues(ManifestKeyHolder.GetInt(325812)) = NumberConverter.Format(KeyConverter.ToKey(MemberInvoker2.InvokeSheetMember(NodeAccessor.GetCells(CalendarTree.CurrentNode), Nothing, ManifestDataHolder.GetString2(446219), keyArgs, Nothing, Nothing, Nothing)))
             rowValues(ManifestKeyHolder.GetInt(325828)) = NumberConverter.Format(StringReplacer.Replace(StringConverter2.AsString(SessionState.Clean(RangeValueReader.GetValue(ActiveRangeGetter.GetActiveCell(AxSpreadsheet1), System.Reflection.Missing.Value))), ManifestDataHolder.GetString2(4555), ""))
             addressParts = New String(ManifestKeyHolder.GetInt(325836) - 1) {}
-            addressParts(ManifestKeyHolder.GetInt(325840)) = IndexBoxer.ToText(CellTypeReader.GetRow(ActiveRangeGetter.GetActiveCell(AxSpreadsheet1)))
+            addressParts(ManifestKeyHolder.GetInt(325840)) = IndexBoxer.ToText(RangeRowInfoReader.GetRow(ActiveRangeGetter.GetActiveCell(AxSpreadsheet1)))
             addressParts(ManifestKeyHolder.GetInt(325844)) = ManifestDataHolder.GetString2(4555)
-            addressParts(ManifestKeyHolder.GetInt(325848)) = IndexBoxer.ToText(CellTypeResolver.GetColumn(ActiveRangeGetter.GetActiveCell(AxSpreadsheet1)))
+            addressParts(ManifestKeyHolder.GetInt(325848)) = IndexBoxer.ToText(RangeColumnInfoReader.GetColumn(ActiveRangeGetter.GetActiveCell(AxSpreadsheet1)))
             addressParts(ManifestKeyHolder.GetInt(325852)) = ManifestDataHolder.GetString2(285665)
             addressParts(ManifestKeyHolder.GetInt(325856)) = IndexBoxer.ToText(SheetColumnCount.GetCount(SheetAccessor.GetWorksheet(AxSpreadsheet1)))
             rowValues(ManifestKeyHolder.GetInt(325832)) = ArrayJoiner.JoinValues(addressParts)
@@ -201,7 +201,7 @@ Partial Public Class frm_TagNotes
             CellWriter.SetValue(CellCollectionAccessor.GetCell(CalendarTree.CurrentNode.Cells, ManifestKeyHolder.GetInt(325876)), RoundAmountByLevel(DoubleFormatter.FormatAmount(NumberConverter.Format(StringReplacer.Replace(StringConverter2.AsString(SessionState.Clean(RangeValueReader.GetValue(ActiveRangeGetter.GetActiveCell(AxSpreadsheet1), System.Reflection.Missing.Value))), ManifestDataHolder.GetString2(4555), "")))))
             ' The offset cell is read here through a different member than the one used for the
             ' stored rows above.
-            CellWriter.SetValue(CellCollectionAccessor.GetCell(CalendarTree.CurrentNode.Cells, ManifestKeyHolder.GetInt(325880)), RoundAmountByLevel(DoubleFormatter.FormatAmount(NumberConverter.Format(StringReplacer.Replace(StringConverter2.AsString(SessionState.Clean(MemberInvoker2.InvokeSheetMember(ComInvoker.GetItem(ControlHandleGetter.GetCells(SheetAccessor.GetWorksheet(AxSpreadsheet1)), CellTypeReader.GetRow(ActiveRangeGetter.GetActiveCell(AxSpreadsheet1)) + AfterRow, CellTypeResolver.GetColumn(ActiveRangeGetter.GetActiveCell(AxSpreadsheet1)) + AfterColumn), Nothing, ManifestDataHolder.GetString2(6338), New Object(ManifestKeyHolder.GetInt(325884) - 1) {}, Nothing, Nothing, Nothing))), ManifestDataHolder.GetString2(4555), "")))))
+            CellWriter.SetValue(CellCollectionAccessor.GetCell(CalendarTree.CurrentNode.Cells, ManifestKeyHolder.GetInt(325880)), RoundAmountByLevel(DoubleFormatter.FormatAmount(NumberConverter.Format(StringReplacer.Replace(StringConverter2.AsString(SessionState.Clean(MemberInvoker2.InvokeSheetMember(ComInvoker.GetItem(SheetCellsGetter.GetCells(SheetAccessor.GetWorksheet(AxSpreadsheet1)), RangeRowInfoReader.GetRow(ActiveRangeGetter.GetActiveCell(AxSpreadsheet1)) + AfterRow, RangeColumnInfoReader.GetColumn(ActiveRangeGetter.GetActiveCell(AxSpreadsheet1)) + AfterColumn), Nothing, ManifestDataHolder.GetString2(6338), New Object(ManifestKeyHolder.GetInt(325884) - 1) {}, Nothing, Nothing, Nothing))), ManifestDataHolder.GetString2(4555), "")))))
             CellWriter.SetValue(CellCollectionAccessor.GetCell(CalendarTree.CurrentNode.Cells, ManifestKeyHolder.GetInt(325888)), ListAccess.GetItem(sheetValues, ManifestKeyHolder.GetInt(325892)))
 
             ' VB's Or and And do not short-circuit, so every comparison here is always evaluated.
@@ -224,7 +224,7 @@ Partial Public Class frm_TagNotes
                 ' For a matching node, the parent's number goes to AppendNodeRows, and the method
                 ' returns. It skips WriteNodeAmounts and the linked-total carry below. CInt throws
                 ' if the parsed value falls outside the Int32 range.
-                AppendNodeRows(CInt(IntegerConverter.ToWhole(DoubleConverter.ToDouble(App.MethodInvoker.InvokeGet(NodeAccessor.GetCells(CalendarTree.CurrentNode.Parent), keyArgs, Nothing)))))
+                AppendNodeRows(CInt(IntegerConverter.ToWhole(DoubleConverter.ToDouble(App.LateIndexReader.InvokeGet(NodeAccessor.GetCells(CalendarTree.CurrentNode.Parent), keyArgs, Nothing)))))
                 Return
             End If
 
@@ -232,7 +232,7 @@ Partial Public Class frm_TagNotes
             keyArgs(ManifestKeyHolder.GetInt(326044)) = ManifestKeyHolder.GetInt(326048)
             ' Nodes that did not match above have their amounts written through WriteNodeAmounts,
             ' using the node's own number.
-            WriteNodeAmounts(CInt(IntegerConverter.ToWhole(DoubleConverter.ToDouble(App.MethodInvoker.InvokeGet(NodeAccessor.GetCells(CalendarTree.CurrentNode), keyArgs, Nothing)))), CalendarTree.CurrentNode)
+            WriteNodeAmounts(CInt(IntegerConverter.ToWhole(DoubleConverter.ToDouble(App.LateIndexReader.InvokeGet(NodeAccessor.GetCells(CalendarTree.CurrentNode), keyArgs, Nothing)))), CalendarTree.CurrentNode)
 
             ' Linked totals are carried only when the resolved target node matches one of these
             ' two names.
@@ -265,17 +265,17 @@ Partial Public Class frm_TagNotes
                         ' Both stored tables of the target node are emptied before one fresh row
                         ' is added to each. Running the carry again then replaces the rows instead
                         ' of stacking them.
-                        DataTableClearer.Clear(RowCollectionProvider.GetRows(App.MethodInvoker.InvokeGet(NodeAccessor.GetCells(targetNode), keyArgs, Nothing)))
+                        DataTableClearer.Clear(RowCollectionProvider.GetRows(App.LateIndexReader.InvokeGet(NodeAccessor.GetCells(targetNode), keyArgs, Nothing)))
                         keyArgs = New Object(ManifestKeyHolder.GetInt(326136) - 1) {}
                         keyArgs(ManifestKeyHolder.GetInt(326140)) = ManifestKeyHolder.GetInt(326144)
-                        DataTableClearer.Clear(RowCollectionProvider.GetRows(App.MethodInvoker.InvokeGet(NodeAccessor.GetCells(targetNode), keyArgs, Nothing)))
+                        DataTableClearer.Clear(RowCollectionProvider.GetRows(App.LateIndexReader.InvokeGet(NodeAccessor.GetCells(targetNode), keyArgs, Nothing)))
 
                         ' The rows added to the target's tables and to Prevdt and TagTable all
                         ' share one layout. They hold the key, the amount, an empty field, the
                         ' text value, and a final empty field.
                         keyArgs = New Object(ManifestKeyHolder.GetInt(326148) - 1) {}
                         keyArgs(ManifestKeyHolder.GetInt(326152)) = ManifestKeyHolder.GetInt(326156)
-                        Dim targetRows As DataRowCollection = RowCollectionProvider.GetRows(App.MethodInvoker.InvokeGet(NodeAccessor.GetCells(targetNode), keyArgs, Nothing))
+                        Dim targetRows As DataRowCollection = RowCollectionProvider.GetRows(App.LateIndexReader.InvokeGet(NodeAccessor.GetCells(targetNode), keyArgs, Nothing))
                         rowValues = New Object(ManifestKeyHolder.GetInt(326160) - 1) {}
                         rowValues(ManifestKeyHolder.GetInt(326164)) = ManifestKeyHolder.GetInt(326168)
                         keyArgs = New Object(ManifestKeyHolder.GetInt(326176) - 1) {}
@@ -289,7 +289,7 @@ Partial Public Class frm_TagNotes
 
                         keyArgs = New Object(ManifestKeyHolder.GetInt(326212) - 1) {}
                         keyArgs(ManifestKeyHolder.GetInt(326216)) = ManifestKeyHolder.GetInt(326220)
-                        targetRows = RowCollectionProvider.GetRows(App.MethodInvoker.InvokeGet(NodeAccessor.GetCells(targetNode), keyArgs, Nothing))
+                        targetRows = RowCollectionProvider.GetRows(App.LateIndexReader.InvokeGet(NodeAccessor.GetCells(targetNode), keyArgs, Nothing))
                         rowValues = New Object(ManifestKeyHolder.GetInt(326224) - 1) {}
                         rowValues(ManifestKeyHolder.GetInt(326228)) = ManifestKeyHolder.GetInt(326232)
                         keyArgs = New Object(ManifestKeyHolder.GetInt(326240) - 1) {}
@@ -307,14 +307,14 @@ Partial Public Class frm_TagNotes
                         rowValues = New Object(ManifestKeyHolder.GetInt(326276) - 1) {}
                         keyArgs = New Object(ManifestKeyHolder.GetInt(326284) - 1) {}
                         keyArgs(ManifestKeyHolder.GetInt(326288)) = ManifestKeyHolder.GetInt(326292)
-                        rowValues(ManifestKeyHolder.GetInt(326280)) = DoubleConverter.ToDouble(App.MethodInvoker.InvokeGet(NodeAccessor.GetCells(targetNode), keyArgs, Nothing))
+                        rowValues(ManifestKeyHolder.GetInt(326280)) = DoubleConverter.ToDouble(App.LateIndexReader.InvokeGet(NodeAccessor.GetCells(targetNode), keyArgs, Nothing))
                         rowValues(ManifestKeyHolder.GetInt(326296)) = ""
                         RowAdder.AddRow(RowCollectionProvider.GetRows(PrevDtDel), rowValues)
 
                         rowValues = New Object(ManifestKeyHolder.GetInt(326300) - 1) {}
                         keyArgs = New Object(ManifestKeyHolder.GetInt(326308) - 1) {}
                         keyArgs(ManifestKeyHolder.GetInt(326312)) = ManifestKeyHolder.GetInt(326316)
-                        rowValues(ManifestKeyHolder.GetInt(326304)) = DoubleConverter.ToDouble(App.MethodInvoker.InvokeGet(NodeAccessor.GetCells(targetNode), keyArgs, Nothing))
+                        rowValues(ManifestKeyHolder.GetInt(326304)) = DoubleConverter.ToDouble(App.LateIndexReader.InvokeGet(NodeAccessor.GetCells(targetNode), keyArgs, Nothing))
                         rowValues(ManifestKeyHolder.GetInt(326320)) = ""
                         RowAdder.AddRow(RowCollectionProvider.GetRows(DtDel), rowValues)
 

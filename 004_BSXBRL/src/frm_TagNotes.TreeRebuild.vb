@@ -22,7 +22,7 @@ Partial Public Class frm_TagNotes
                     End If
                     Dim root As AdvancedDataGridView.TreeGridNode = GetNode(calId, Nothing)
                     root.Cells(EnumLookup.GetInt(333720)).Style.Font = New Font(ManifestDataHolder.GetString2(33193), EnumLookup.DecodeFloat(333724), CType(EnumLookup.GetInt(333728), FontStyle))
-                    NodeExpander.AddNode(root.Cells(EnumLookup.GetInt(333732)).Style, ForeColorProvider.GetColor())
+                    ChildNodeAdder.AddNode(root.Cells(EnumLookup.GetInt(333732)).Style, ForeColorProvider.GetColor())
                 End If
                 cmd.CommandText = ManifestDataHolder.GetString2(451124) & CStr(node.Tag(EnumLookup.GetInt(333744)))
                 cmd.CommandType = CType(EnumLookup.GetInt(333748), CommandType)
@@ -92,9 +92,9 @@ Partial Public Class frm_TagNotes
                     Dim root As AdvancedDataGridView.TreeGridNode = GetNode(prevCalId, Nothing)
                     root.Cells(EnumLookup.GetInt(333996)).Value = ""
                     root.Cells(EnumLookup.GetInt(334000)).Style.Font = New Font(ManifestDataHolder.GetString2(33193), EnumLookup.DecodeFloat(334004), CType(EnumLookup.GetInt(334008), FontStyle))
-                    NodeExpander.AddNode(root.Cells(EnumLookup.GetInt(334012)).Style, ForeColorProvider.GetColor())
+                    ChildNodeAdder.AddNode(root.Cells(EnumLookup.GetInt(334012)).Style, ForeColorProvider.GetColor())
                     node.Cells(EnumLookup.GetInt(334016)).Style.Font = New Font(ManifestDataHolder.GetString2(33193), EnumLookup.DecodeFloat(334020), CType(EnumLookup.GetInt(334024), FontStyle))
-                    NodeExpander.AddNode(node.Cells(EnumLookup.GetInt(334028)).Style, ForeColorProvider.GetColor())
+                    ChildNodeAdder.AddNode(node.Cells(EnumLookup.GetInt(334028)).Style, ForeColorProvider.GetColor())
                 End If
                 OleDbCmd.CommandText = ManifestDataHolder.GetString2(451290) & calFilter
                 OleDbCmd.CommandType = CType(EnumLookup.GetInt(334032), CommandType)

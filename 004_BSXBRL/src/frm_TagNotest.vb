@@ -18,24 +18,24 @@ Partial Public Class frm_TagNotes
         ' this list, so it must hold an entry at every position they read.
         Dim Prd As List(Of String) = CollectSheetValues()
 
-        Dim dttemp As DataTable = AppHelpers.ColumnCollector.CopyTable(CType(AppHelpers.IndexedItemReader.GetItem(CType(AppHelpers.NodeAccessor.GetCells(e), ArrayList), AppHelpers.EnumLookup.GetInt(340072)), DataTable))
+        Dim dttemp As DataTable = AppHelpers.DataTableDuplicator.CopyTable(CType(AppHelpers.IndexedItemReader.GetItem(CType(AppHelpers.NodeAccessor.GetCells(e), ArrayList), AppHelpers.EnumLookup.GetInt(340072)), DataTable))
         ' The active cell's interior is changed between calls that set a sheet flag. The flag is
         ' set once more after the late-bound call on the concept cell, and that last call decides
         ' the state it is left in.
-        AppHelpers.Handler.SetSheetFlag(AppHelpers.ComObjectAccess.GetSheetObject(AppHelpers.SheetAccessor.GetWorksheet(AxSpreadsheet1)), AppHelpers.EnumLookup.GetInt(340076) <> 0)
+        AppHelpers.SheetProtectionToggler.SetSheetFlag(AppHelpers.ComObjectAccess.GetSheetObject(AppHelpers.SheetAccessor.GetWorksheet(AxSpreadsheet1)), AppHelpers.EnumLookup.GetInt(340076) <> 0)
         AppHelpers.InteriorColorSetter.ApplyValue(AppHelpers.InteriorGetter.GetInterior(AppHelpers.ActiveRangeGetter.GetActiveCell(AxSpreadsheet1)), AppHelpers.EnumLookup.GetInt(340080))
-        AppHelpers.Handler.SetSheetFlag(AppHelpers.ComObjectAccess.GetSheetObject(AppHelpers.SheetAccessor.GetWorksheet(AxSpreadsheet1)), AppHelpers.EnumLookup.GetInt(340084) <> 0)
-        AppHelpers.Handler.SetSheetFlag(AppHelpers.ComObjectAccess.GetSheetObject(AppHelpers.SheetAccessor.GetWorksheet(AxSpreadsheet1)), AppHelpers.EnumLookup.GetInt(340088) <> 0)
+        AppHelpers.SheetProtectionToggler.SetSheetFlag(AppHelpers.ComObjectAccess.GetSheetObject(AppHelpers.SheetAccessor.GetWorksheet(AxSpreadsheet1)), AppHelpers.EnumLookup.GetInt(340084) <> 0)
+        AppHelpers.SheetProtectionToggler.SetSheetFlag(AppHelpers.ComObjectAccess.GetSheetObject(AppHelpers.SheetAccessor.GetWorksheet(AxSpreadsheet1)), AppHelpers.EnumLookup.GetInt(340088) <> 0)
 
         ' The concept cell lies AfterRow rows and AfterColumn columns away from the active cell.
         ' Its members are reached by name through late binding, so a wrong member name fails only
         ' at run time.
-        Dim ConceptCell As Object = AppHelpers.MemberInvoker2.InvokeSheetMember(AppHelpers.ComInvoker.GetIndexedItem(AppHelpers.ControlHandleGetter.GetSheetCells(AppHelpers.SheetAccessor.GetWorksheet(AxSpreadsheet1)), AppHelpers.CellTypeReader.GetRow(AppHelpers.ActiveRangeGetter.GetActiveCell(AxSpreadsheet1)) + AfterRow, AppHelpers.CellTypeResolver.GetColumn(AppHelpers.ActiveRangeGetter.GetActiveCell(AxSpreadsheet1)) + AfterColumn), Nothing, AppHelpers.ManifestDataHolder.GetString2(297320), New Object(AppHelpers.EnumLookup.GetInt(340092) - 1) {}, Nothing, Nothing, Nothing)
+        Dim ConceptCell As Object = AppHelpers.MemberInvoker2.InvokeSheetMember(AppHelpers.ComInvoker.GetIndexedItem(AppHelpers.SheetCellsGetter.GetSheetCells(AppHelpers.SheetAccessor.GetWorksheet(AxSpreadsheet1)), AppHelpers.RangeRowInfoReader.GetRow(AppHelpers.ActiveRangeGetter.GetActiveCell(AxSpreadsheet1)) + AfterRow, AppHelpers.RangeColumnInfoReader.GetColumn(AppHelpers.ActiveRangeGetter.GetActiveCell(AxSpreadsheet1)) + AfterColumn), Nothing, AppHelpers.ManifestDataHolder.GetString2(297320), New Object(AppHelpers.EnumLookup.GetInt(340092) - 1) {}, Nothing, Nothing, Nothing)
         Dim ConceptMember As String = AppHelpers.ManifestDataHolder.GetString2(297337)
         Dim ConceptArgs As Object() = New Object(AppHelpers.EnumLookup.GetInt(340096) - 1) {}
         ConceptArgs(AppHelpers.EnumLookup.GetInt(340100)) = AppHelpers.EnumLookup.GetInt(340104)
-        AppHelpers.ComMethodInvoker.InvokeSet(ConceptCell, Nothing, ConceptMember, ConceptArgs, Nothing, Nothing, AppHelpers.EnumLookup.GetInt(340108) <> 0, AppHelpers.EnumLookup.GetInt(340112) <> 0)
-        AppHelpers.Handler.SetSheetFlag(AppHelpers.ComObjectAccess.GetSheetObject(AppHelpers.SheetAccessor.GetWorksheet(AxSpreadsheet1)), AppHelpers.EnumLookup.GetInt(340116) <> 0)
+        AppHelpers.LateComplexSetter.InvokeSet(ConceptCell, Nothing, ConceptMember, ConceptArgs, Nothing, Nothing, AppHelpers.EnumLookup.GetInt(340108) <> 0, AppHelpers.EnumLookup.GetInt(340112) <> 0)
+        AppHelpers.SheetProtectionToggler.SetSheetFlag(AppHelpers.ComObjectAccess.GetSheetObject(AppHelpers.SheetAccessor.GetWorksheet(AxSpreadsheet1)), AppHelpers.EnumLookup.GetInt(340116) <> 0)
 
         ' Four rows are written for each tag. The first two go into a table from this node's cells
         ' and into Prevdt, and describe the cell offset by AfterRow and AfterColumn from the
@@ -51,11 +51,11 @@ Partial Public Class frm_TagNotes
         NewroweValues(AppHelpers.EnumLookup.GetInt(340136)) = AppHelpers.NumberConverter.Format(AppHelpers.KeyConverter.ToKey(AppHelpers.MemberInvoker2.InvokeSheetMember(AppHelpers.NodeAccessor.GetCells(e), Nothing, AppHelpers.ManifestDataHolder.GetString2(446219), NewroweTagArgs, Nothing, Nothing, Nothing)))
         ' The text placed between row and column in the address is stripped from the cell value
         ' before it is formatted.
-        NewroweValues(AppHelpers.EnumLookup.GetInt(340152)) = AppHelpers.NumberConverter.Format(AppHelpers.StringReplacer.Replace(AppHelpers.StringConverter2.AsString(AppHelpers.SessionState.Clean(AppHelpers.MemberInvoker2.InvokeSheetMember(AppHelpers.ComInvoker.GetIndexedItem(AppHelpers.ControlHandleGetter.GetSheetCells(AppHelpers.SheetAccessor.GetWorksheet(AxSpreadsheet1)), AppHelpers.CellTypeReader.GetRow(AppHelpers.ActiveRangeGetter.GetActiveCell(AxSpreadsheet1)) + AfterRow, AppHelpers.CellTypeResolver.GetColumn(AppHelpers.ActiveRangeGetter.GetActiveCell(AxSpreadsheet1)) + AfterColumn), Nothing, AppHelpers.ManifestDataHolder.GetString2(33016), New Object(AppHelpers.EnumLookup.GetInt(340156) - 1) {}, Nothing, Nothing, Nothing))), AppHelpers.ManifestDataHolder.GetString2(4555), ""))
+        NewroweValues(AppHelpers.EnumLookup.GetInt(340152)) = AppHelpers.NumberConverter.Format(AppHelpers.StringReplacer.Replace(AppHelpers.StringConverter2.AsString(AppHelpers.SessionState.Clean(AppHelpers.MemberInvoker2.InvokeSheetMember(AppHelpers.ComInvoker.GetIndexedItem(AppHelpers.SheetCellsGetter.GetSheetCells(AppHelpers.SheetAccessor.GetWorksheet(AxSpreadsheet1)), AppHelpers.RangeRowInfoReader.GetRow(AppHelpers.ActiveRangeGetter.GetActiveCell(AxSpreadsheet1)) + AfterRow, AppHelpers.RangeColumnInfoReader.GetColumn(AppHelpers.ActiveRangeGetter.GetActiveCell(AxSpreadsheet1)) + AfterColumn), Nothing, AppHelpers.ManifestDataHolder.GetString2(33016), New Object(AppHelpers.EnumLookup.GetInt(340156) - 1) {}, Nothing, Nothing, Nothing))), AppHelpers.ManifestDataHolder.GetString2(4555), ""))
         Dim NewroweAddress As String() = New String(AppHelpers.EnumLookup.GetInt(340164) - 1) {}
-        NewroweAddress(AppHelpers.EnumLookup.GetInt(340168)) = AppHelpers.IndexBoxer.ToText(AppHelpers.CellTypeReader.GetRow(AppHelpers.ActiveRangeGetter.GetActiveCell(AxSpreadsheet1)) + AfterRow)
+        NewroweAddress(AppHelpers.EnumLookup.GetInt(340168)) = AppHelpers.IndexBoxer.ToText(AppHelpers.RangeRowInfoReader.GetRow(AppHelpers.ActiveRangeGetter.GetActiveCell(AxSpreadsheet1)) + AfterRow)
         NewroweAddress(AppHelpers.EnumLookup.GetInt(340172)) = AppHelpers.ManifestDataHolder.GetString2(4555)
-        NewroweAddress(AppHelpers.EnumLookup.GetInt(340176)) = AppHelpers.IndexBoxer.ToText(AppHelpers.CellTypeResolver.GetColumn(AppHelpers.ActiveRangeGetter.GetActiveCell(AxSpreadsheet1)) + AfterColumn)
+        NewroweAddress(AppHelpers.EnumLookup.GetInt(340176)) = AppHelpers.IndexBoxer.ToText(AppHelpers.RangeColumnInfoReader.GetColumn(AppHelpers.ActiveRangeGetter.GetActiveCell(AxSpreadsheet1)) + AfterColumn)
         NewroweAddress(AppHelpers.EnumLookup.GetInt(340180)) = AppHelpers.ManifestDataHolder.GetString2(285665)
         NewroweAddress(AppHelpers.EnumLookup.GetInt(340184)) = AppHelpers.IndexBoxer.ToText(AppHelpers.SheetColumnCount.GetCount(AppHelpers.SheetAccessor.GetWorksheet(AxSpreadsheet1)))
         ' The address joins five parts: row, separator, column, a second separator, and the
@@ -74,11 +74,11 @@ Partial Public Class frm_TagNotes
         ' This reads the same offset cell as the node-table row above, but through a different
         ' member. Prevdt therefore receives a different property of that cell than the node table
         ' does.
-        NewrowPrevdValues(AppHelpers.EnumLookup.GetInt(340232)) = AppHelpers.NumberConverter.Format(AppHelpers.StringReplacer.Replace(AppHelpers.StringConverter2.AsString(AppHelpers.SessionState.Clean(AppHelpers.MemberInvoker2.InvokeSheetMember(AppHelpers.ComInvoker.GetIndexedItem(AppHelpers.ControlHandleGetter.GetSheetCells(AppHelpers.SheetAccessor.GetWorksheet(AxSpreadsheet1)), AppHelpers.CellTypeReader.GetRow(AppHelpers.ActiveRangeGetter.GetActiveCell(AxSpreadsheet1)) + AfterRow, AppHelpers.CellTypeResolver.GetColumn(AppHelpers.ActiveRangeGetter.GetActiveCell(AxSpreadsheet1)) + AfterColumn), Nothing, AppHelpers.ManifestDataHolder.GetString2(6338), New Object(AppHelpers.EnumLookup.GetInt(340236) - 1) {}, Nothing, Nothing, Nothing))), AppHelpers.ManifestDataHolder.GetString2(4555), ""))
+        NewrowPrevdValues(AppHelpers.EnumLookup.GetInt(340232)) = AppHelpers.NumberConverter.Format(AppHelpers.StringReplacer.Replace(AppHelpers.StringConverter2.AsString(AppHelpers.SessionState.Clean(AppHelpers.MemberInvoker2.InvokeSheetMember(AppHelpers.ComInvoker.GetIndexedItem(AppHelpers.SheetCellsGetter.GetSheetCells(AppHelpers.SheetAccessor.GetWorksheet(AxSpreadsheet1)), AppHelpers.RangeRowInfoReader.GetRow(AppHelpers.ActiveRangeGetter.GetActiveCell(AxSpreadsheet1)) + AfterRow, AppHelpers.RangeColumnInfoReader.GetColumn(AppHelpers.ActiveRangeGetter.GetActiveCell(AxSpreadsheet1)) + AfterColumn), Nothing, AppHelpers.ManifestDataHolder.GetString2(6338), New Object(AppHelpers.EnumLookup.GetInt(340236) - 1) {}, Nothing, Nothing, Nothing))), AppHelpers.ManifestDataHolder.GetString2(4555), ""))
         Dim NewrowPrevdAddress As String() = New String(AppHelpers.EnumLookup.GetInt(340244) - 1) {}
-        NewrowPrevdAddress(AppHelpers.EnumLookup.GetInt(340248)) = AppHelpers.IndexBoxer.ToText(AppHelpers.CellTypeReader.GetRow(AppHelpers.ActiveRangeGetter.GetActiveCell(AxSpreadsheet1)) + AfterRow)
+        NewrowPrevdAddress(AppHelpers.EnumLookup.GetInt(340248)) = AppHelpers.IndexBoxer.ToText(AppHelpers.RangeRowInfoReader.GetRow(AppHelpers.ActiveRangeGetter.GetActiveCell(AxSpreadsheet1)) + AfterRow)
         NewrowPrevdAddress(AppHelpers.EnumLookup.GetInt(340252)) = AppHelpers.ManifestDataHolder.GetString2(4555)
-        NewrowPrevdAddress(AppHelpers.EnumLookup.GetInt(340256)) = AppHelpers.IndexBoxer.ToText(AppHelpers.CellTypeResolver.GetColumn(AppHelpers.ActiveRangeGetter.GetActiveCell(AxSpreadsheet1)) + AfterColumn)
+        NewrowPrevdAddress(AppHelpers.EnumLookup.GetInt(340256)) = AppHelpers.IndexBoxer.ToText(AppHelpers.RangeColumnInfoReader.GetColumn(AppHelpers.ActiveRangeGetter.GetActiveCell(AxSpreadsheet1)) + AfterColumn)
         NewrowPrevdAddress(AppHelpers.EnumLookup.GetInt(340260)) = AppHelpers.ManifestDataHolder.GetString2(285665)
         NewrowPrevdAddress(AppHelpers.EnumLookup.GetInt(340264)) = AppHelpers.IndexBoxer.ToText(AppHelpers.SheetColumnCount.GetCount(AppHelpers.SheetAccessor.GetWorksheet(AxSpreadsheet1)))
         NewrowPrevdValues(AppHelpers.EnumLookup.GetInt(340240)) = AppHelpers.ArrayJoiner.JoinValues(NewrowPrevdAddress)
@@ -96,9 +96,9 @@ Partial Public Class frm_TagNotes
         ' ignore AfterRow and AfterColumn.
         NewrowdValues(AppHelpers.EnumLookup.GetInt(340316)) = AppHelpers.NumberConverter.Format(AppHelpers.StringReplacer.Replace(AppHelpers.StringConverter2.AsString(AppHelpers.SessionState.Clean(AppHelpers.RangeValueReader.GetRangeValue(AppHelpers.ActiveRangeGetter.GetActiveCell(AxSpreadsheet1), System.Reflection.Missing.Value))), AppHelpers.ManifestDataHolder.GetString2(4555), ""))
         Dim NewrowdAddress As String() = New String(AppHelpers.EnumLookup.GetInt(340324) - 1) {}
-        NewrowdAddress(AppHelpers.EnumLookup.GetInt(340328)) = AppHelpers.IndexBoxer.ToText(AppHelpers.CellTypeReader.GetRow(AppHelpers.ActiveRangeGetter.GetActiveCell(AxSpreadsheet1)))
+        NewrowdAddress(AppHelpers.EnumLookup.GetInt(340328)) = AppHelpers.IndexBoxer.ToText(AppHelpers.RangeRowInfoReader.GetRow(AppHelpers.ActiveRangeGetter.GetActiveCell(AxSpreadsheet1)))
         NewrowdAddress(AppHelpers.EnumLookup.GetInt(340332)) = AppHelpers.ManifestDataHolder.GetString2(4555)
-        NewrowdAddress(AppHelpers.EnumLookup.GetInt(340336)) = AppHelpers.IndexBoxer.ToText(AppHelpers.CellTypeResolver.GetColumn(AppHelpers.ActiveRangeGetter.GetActiveCell(AxSpreadsheet1)))
+        NewrowdAddress(AppHelpers.EnumLookup.GetInt(340336)) = AppHelpers.IndexBoxer.ToText(AppHelpers.RangeColumnInfoReader.GetColumn(AppHelpers.ActiveRangeGetter.GetActiveCell(AxSpreadsheet1)))
         NewrowdAddress(AppHelpers.EnumLookup.GetInt(340340)) = AppHelpers.ManifestDataHolder.GetString2(285665)
         NewrowdAddress(AppHelpers.EnumLookup.GetInt(340344)) = AppHelpers.IndexBoxer.ToText(AppHelpers.SheetColumnCount.GetCount(AppHelpers.SheetAccessor.GetWorksheet(AxSpreadsheet1)))
         NewrowdValues(AppHelpers.EnumLookup.GetInt(340320)) = AppHelpers.ArrayJoiner.JoinValues(NewrowdAddress)
@@ -114,9 +114,9 @@ Partial Public Class frm_TagNotes
         NewrowAValues(AppHelpers.EnumLookup.GetInt(340376)) = AppHelpers.NumberConverter.Format(AppHelpers.KeyConverter.ToKey(AppHelpers.MemberInvoker2.InvokeSheetMember(AppHelpers.NodeAccessor.GetCells(e), Nothing, AppHelpers.ManifestDataHolder.GetString2(446219), NewrowATagArgs, Nothing, Nothing, Nothing)))
         NewrowAValues(AppHelpers.EnumLookup.GetInt(340392)) = AppHelpers.NumberConverter.Format(AppHelpers.StringReplacer.Replace(AppHelpers.StringConverter2.AsString(AppHelpers.SessionState.Clean(AppHelpers.RangeValueReader.GetRangeValue(AppHelpers.ActiveRangeGetter.GetActiveCell(AxSpreadsheet1), System.Reflection.Missing.Value))), AppHelpers.ManifestDataHolder.GetString2(4555), ""))
         Dim NewrowAAddress As String() = New String(AppHelpers.EnumLookup.GetInt(340400) - 1) {}
-        NewrowAAddress(AppHelpers.EnumLookup.GetInt(340404)) = AppHelpers.IndexBoxer.ToText(AppHelpers.CellTypeReader.GetRow(AppHelpers.ActiveRangeGetter.GetActiveCell(AxSpreadsheet1)))
+        NewrowAAddress(AppHelpers.EnumLookup.GetInt(340404)) = AppHelpers.IndexBoxer.ToText(AppHelpers.RangeRowInfoReader.GetRow(AppHelpers.ActiveRangeGetter.GetActiveCell(AxSpreadsheet1)))
         NewrowAAddress(AppHelpers.EnumLookup.GetInt(340408)) = AppHelpers.ManifestDataHolder.GetString2(4555)
-        NewrowAAddress(AppHelpers.EnumLookup.GetInt(340412)) = AppHelpers.IndexBoxer.ToText(AppHelpers.CellTypeResolver.GetColumn(AppHelpers.ActiveRangeGetter.GetActiveCell(AxSpreadsheet1)))
+        NewrowAAddress(AppHelpers.EnumLookup.GetInt(340412)) = AppHelpers.IndexBoxer.ToText(AppHelpers.RangeColumnInfoReader.GetColumn(AppHelpers.ActiveRangeGetter.GetActiveCell(AxSpreadsheet1)))
         NewrowAAddress(AppHelpers.EnumLookup.GetInt(340416)) = AppHelpers.ManifestDataHolder.GetString2(285665)
         NewrowAAddress(AppHelpers.EnumLookup.GetInt(340420)) = AppHelpers.IndexBoxer.ToText(AppHelpers.SheetColumnCount.GetCount(AppHelpers.SheetAccessor.GetWorksheet(AxSpreadsheet1)))
         NewrowAValues(AppHelpers.EnumLookup.GetInt(340396)) = AppHelpers.ArrayJoiner.JoinValues(NewrowAAddress)
@@ -127,7 +127,7 @@ Partial Public Class frm_TagNotes
         Dim NodeIndexArgs As Object() = New Object(AppHelpers.EnumLookup.GetInt(340440) - 1) {}
         NodeIndexArgs(AppHelpers.EnumLookup.GetInt(340444)) = AppHelpers.EnumLookup.GetInt(340448)
         ' This runs before the branch below on every call, whichever way the branch goes.
-        FillNodeCells(CInt(AppHelpers.IntegerConverter.ToInteger(AppHelpers.DoubleConverter.ToDouble(AppHelpers.MethodInvoker.InvokeGet(AppHelpers.NodeAccessor.GetCells(e), NodeIndexArgs, Nothing)))), e)
+        FillNodeCells(CInt(AppHelpers.IntegerConverter.ToInteger(AppHelpers.DoubleConverter.ToDouble(AppHelpers.LateIndexReader.InvokeGet(AppHelpers.NodeAccessor.GetCells(e), NodeIndexArgs, Nothing)))), e)
 
         ' VB's Or and And do not short-circuit, so every comparison here runs even after one has
         ' matched. e.Parent must therefore be set for any node passed in, and ResolveTargetNode(e)
@@ -148,13 +148,13 @@ Partial Public Class frm_TagNotes
             Dim ParentIndexArgs As Object() = New Object(AppHelpers.EnumLookup.GetInt(340584) - 1) {}
             ParentIndexArgs(AppHelpers.EnumLookup.GetInt(340588)) = AppHelpers.EnumLookup.GetInt(340592)
             ' In this branch, rows are appended under the parent's index, not this node's.
-            AppendNodeRows(CInt(AppHelpers.IntegerConverter.ToInteger(AppHelpers.DoubleConverter.ToDouble(AppHelpers.MethodInvoker.InvokeGet(AppHelpers.NodeAccessor.GetCells(e.Parent), ParentIndexArgs, Nothing)))))
+            AppendNodeRows(CInt(AppHelpers.IntegerConverter.ToInteger(AppHelpers.DoubleConverter.ToDouble(AppHelpers.LateIndexReader.InvokeGet(AppHelpers.NodeAccessor.GetCells(e.Parent), ParentIndexArgs, Nothing)))))
         Else
             Dim AmountIndexArgs As Object() = New Object(AppHelpers.EnumLookup.GetInt(340596) - 1) {}
             AmountIndexArgs(AppHelpers.EnumLookup.GetInt(340600)) = AppHelpers.EnumLookup.GetInt(340604)
             ' Here this node's amounts are written before the check that decides whether
             ' prior-year values are combined into it.
-            WriteNodeAmounts(CInt(AppHelpers.IntegerConverter.ToInteger(AppHelpers.DoubleConverter.ToDouble(AppHelpers.MethodInvoker.InvokeGet(AppHelpers.NodeAccessor.GetCells(e), AmountIndexArgs, Nothing)))), e)
+            WriteNodeAmounts(CInt(AppHelpers.IntegerConverter.ToInteger(AppHelpers.DoubleConverter.ToDouble(AppHelpers.LateIndexReader.InvokeGet(AppHelpers.NodeAccessor.GetCells(e), AmountIndexArgs, Nothing)))), e)
             ' Combining happens only when the target node's cell matches one of these two keys.
             If AppHelpers.StringComparer.CompareString(AppHelpers.TextNormalizer.Normalize(AppHelpers.StringConverter2.AsString(AppHelpers.KeyConverter.ToKey(AppHelpers.CellValueReader.GetCellValue(AppHelpers.CellCollectionAccessor.GetCell(ResolveTargetNode(e).Cells, AppHelpers.EnumLookup.GetInt(340608)))))), AppHelpers.TextNormalizer.NormalizeKey(AppHelpers.ManifestDataHolder.GetString2(447192)), AppHelpers.EnumLookup.GetInt(340612) <> 0) = AppHelpers.EnumLookup.GetInt(340616) Or
                 AppHelpers.StringComparer.CompareString(AppHelpers.TextNormalizer.Normalize(AppHelpers.StringConverter2.AsString(AppHelpers.KeyConverter.ToKey(AppHelpers.CellValueReader.GetCellValue(AppHelpers.CellCollectionAccessor.GetCell(ResolveTargetNode(e).Cells, AppHelpers.EnumLookup.GetInt(340620)))))), AppHelpers.TextNormalizer.NormalizeKey(AppHelpers.ManifestDataHolder.GetString2(447257)), AppHelpers.EnumLookup.GetInt(340624) <> 0) = AppHelpers.EnumLookup.GetInt(340628) Then
@@ -189,16 +189,16 @@ Partial Public Class frm_TagNotes
                         ' Both tables held in PrevYearNode's cells are emptied before one row is
                         ' added to each. After this block each table holds only that row, so
                         ' tagging the same total again replaces its rows instead of stacking them.
-                        AppHelpers.DataTableClearer.Clear(AppHelpers.RowCollectionProvider.GetRows(CType(AppHelpers.MethodInvoker.InvokeGet(AppHelpers.NodeAccessor.GetCells(PrevYearNode), ClearArgs, Nothing), DataTable)))
+                        AppHelpers.DataTableClearer.Clear(AppHelpers.RowCollectionProvider.GetRows(CType(AppHelpers.LateIndexReader.InvokeGet(AppHelpers.NodeAccessor.GetCells(PrevYearNode), ClearArgs, Nothing), DataTable)))
                         Dim ClearPrevArgs As Object() = New Object(AppHelpers.EnumLookup.GetInt(340692) - 1) {}
                         ClearPrevArgs(AppHelpers.EnumLookup.GetInt(340696)) = AppHelpers.EnumLookup.GetInt(340700)
-                        AppHelpers.DataTableClearer.Clear(AppHelpers.RowCollectionProvider.GetRows(CType(AppHelpers.MethodInvoker.InvokeGet(AppHelpers.NodeAccessor.GetCells(PrevYearNode), ClearPrevArgs, Nothing), DataTable)))
+                        AppHelpers.DataTableClearer.Clear(AppHelpers.RowCollectionProvider.GetRows(CType(AppHelpers.LateIndexReader.InvokeGet(AppHelpers.NodeAccessor.GetCells(PrevYearNode), ClearPrevArgs, Nothing), DataTable)))
 
                         ' Each new row takes PrevYearNode's id and values read back from the cells
                         ' just written. Two of its fields are left empty.
                         Dim AggrTableArgs As Object() = New Object(AppHelpers.EnumLookup.GetInt(340704) - 1) {}
                         AggrTableArgs(AppHelpers.EnumLookup.GetInt(340708)) = AppHelpers.EnumLookup.GetInt(340712)
-                        Dim AggrRows As DataRowCollection = AppHelpers.RowCollectionProvider.GetRows(CType(AppHelpers.MethodInvoker.InvokeGet(AppHelpers.NodeAccessor.GetCells(PrevYearNode), AggrTableArgs, Nothing), DataTable))
+                        Dim AggrRows As DataRowCollection = AppHelpers.RowCollectionProvider.GetRows(CType(AppHelpers.LateIndexReader.InvokeGet(AppHelpers.NodeAccessor.GetCells(PrevYearNode), AggrTableArgs, Nothing), DataTable))
                         Dim AggrValues As Object() = New Object(AppHelpers.EnumLookup.GetInt(340716) - 1) {}
                         AggrValues(AppHelpers.EnumLookup.GetInt(340720)) = AppHelpers.EnumLookup.GetInt(340724)
                         Dim AggrTagArgs As Object() = New Object(AppHelpers.EnumLookup.GetInt(340732) - 1) {}
@@ -212,7 +212,7 @@ Partial Public Class frm_TagNotes
 
                         Dim AggrPrevTableArgs As Object() = New Object(AppHelpers.EnumLookup.GetInt(340768) - 1) {}
                         AggrPrevTableArgs(AppHelpers.EnumLookup.GetInt(340772)) = AppHelpers.EnumLookup.GetInt(340776)
-                        Dim AggrPrevRows As DataRowCollection = AppHelpers.RowCollectionProvider.GetRows(CType(AppHelpers.MethodInvoker.InvokeGet(AppHelpers.NodeAccessor.GetCells(PrevYearNode), AggrPrevTableArgs, Nothing), DataTable))
+                        Dim AggrPrevRows As DataRowCollection = AppHelpers.RowCollectionProvider.GetRows(CType(AppHelpers.LateIndexReader.InvokeGet(AppHelpers.NodeAccessor.GetCells(PrevYearNode), AggrPrevTableArgs, Nothing), DataTable))
                         Dim AggrPrevValues As Object() = New Object(AppHelpers.EnumLookup.GetInt(340780) - 1) {}
                         AggrPrevValues(AppHelpers.EnumLookup.GetInt(340784)) = AppHelpers.EnumLookup.GetInt(340788)
                         Dim AggrPrevTagArgs As Object() = New Object(AppHelpers.EnumLookup.GetInt(340796) - 1) {}
@@ -231,7 +231,7 @@ Partial Public Class frm_TagNotes
                         Dim PrevDelValues As Object() = New Object(AppHelpers.EnumLookup.GetInt(340832) - 1) {}
                         Dim PrevDelArgs As Object() = New Object(AppHelpers.EnumLookup.GetInt(340840) - 1) {}
                         PrevDelArgs(AppHelpers.EnumLookup.GetInt(340844)) = AppHelpers.EnumLookup.GetInt(340848)
-                        PrevDelValues(AppHelpers.EnumLookup.GetInt(340836)) = AppHelpers.DoubleConverter.ToDouble(AppHelpers.MethodInvoker.InvokeGet(AppHelpers.NodeAccessor.GetCells(PrevYearNode), PrevDelArgs, Nothing))
+                        PrevDelValues(AppHelpers.EnumLookup.GetInt(340836)) = AppHelpers.DoubleConverter.ToDouble(AppHelpers.LateIndexReader.InvokeGet(AppHelpers.NodeAccessor.GetCells(PrevYearNode), PrevDelArgs, Nothing))
                         PrevDelValues(AppHelpers.EnumLookup.GetInt(340852)) = ""
                         Dim PrevDelnewrow As DataRow = AppHelpers.RowAdder.AddRow(PrevDelRows, PrevDelValues)
 
@@ -239,7 +239,7 @@ Partial Public Class frm_TagNotes
                         Dim DelValues As Object() = New Object(AppHelpers.EnumLookup.GetInt(340856) - 1) {}
                         Dim DelArgs As Object() = New Object(AppHelpers.EnumLookup.GetInt(340864) - 1) {}
                         DelArgs(AppHelpers.EnumLookup.GetInt(340868)) = AppHelpers.EnumLookup.GetInt(340872)
-                        DelValues(AppHelpers.EnumLookup.GetInt(340860)) = AppHelpers.DoubleConverter.ToDouble(AppHelpers.MethodInvoker.InvokeGet(AppHelpers.NodeAccessor.GetCells(PrevYearNode), DelArgs, Nothing))
+                        DelValues(AppHelpers.EnumLookup.GetInt(340860)) = AppHelpers.DoubleConverter.ToDouble(AppHelpers.LateIndexReader.InvokeGet(AppHelpers.NodeAccessor.GetCells(PrevYearNode), DelArgs, Nothing))
                         DelValues(AppHelpers.EnumLookup.GetInt(340876)) = ""
                         Dim Delnewrow As DataRow = AppHelpers.RowAdder.AddRow(DelRows, DelValues)
 
@@ -323,7 +323,7 @@ Partial Public Class frm_TagNotes
         If IsSubScheduleNode(CalendarTree.CurrentNode) Or IsLinkedNode(CalendarTree.CurrentNode) Then
             Dim CurrentIndexArgs As Object() = New Object(AppHelpers.EnumLookup.GetInt(341040) - 1) {}
             CurrentIndexArgs(AppHelpers.EnumLookup.GetInt(341044)) = AppHelpers.EnumLookup.GetInt(341048)
-            Dim Highlighted As Boolean = ApplyNodeHighlight(CInt(AppHelpers.IntegerConverter.ToInteger(AppHelpers.DoubleConverter.ToDouble(AppHelpers.MethodInvoker.InvokeGet(AppHelpers.NodeAccessor.GetCells(CalendarTree.CurrentNode), CurrentIndexArgs, Nothing)))))
+            Dim Highlighted As Boolean = ApplyNodeHighlight(CInt(AppHelpers.IntegerConverter.ToInteger(AppHelpers.DoubleConverter.ToDouble(AppHelpers.LateIndexReader.InvokeGet(AppHelpers.NodeAccessor.GetCells(CalendarTree.CurrentNode), CurrentIndexArgs, Nothing)))))
         End If
 
     End Sub

@@ -147,7 +147,7 @@ Partial Public Class frm_TagTrial
                 Exit Try
             End If
 
-            Dim cpyentrow As DataTable = ColumnCollector.CopyTable(MainDataSet.Tables("tbl_savedentitymaster"))
+            Dim cpyentrow As DataTable = DataTableDuplicator.CopyTable(MainDataSet.Tables("tbl_savedentitymaster"))
             ' Exits before any delete or clear when the year has no saved rows, so an empty year
             ' keeps its previous figures.
             If cpyentrow.Select("pk_CompanyEntityNameID=" & sy).Length > 0 Then
@@ -412,7 +412,7 @@ Partial Public Class frm_TagTrial
                 Next
             End If
             ' Runs inside the recursion, after this call's subtree has been reset.
-            ComboRefresher.SetSelectedIndex(WebCombo1, ComboSelectedIndexReader.GetWebComboHeader(WebCombo1))
+            ComboIndexSelector.SetSelectedIndex(WebCombo1, ComboSelectedIndexReader.GetWebComboHeader(WebCombo1))
         Catch myerror As Exception
             Dim ERR As Exception = myerror
         End Try

@@ -283,7 +283,7 @@ Partial Public Class frm_TagTrial
     ''' </summary>
     Private Sub LoadTallyRows()
         Try
-            ComboRefresher.SetSelectedIndex(WebCombo1, EnumLookup.GetInt(354936))
+            ComboIndexSelector.SetSelectedIndex(WebCombo1, EnumLookup.GetInt(354936))
             Dim tw As DataView = New DataView(MainDataSet.Tables(ManifestDataHolder.GetString2(307736)))
             Dim FinalTable As DataTable = tw.ToTable(EnumLookup.GetInt(354940) <> 0, ManifestDataHolder.GetString2(157765), ManifestDataHolder.GetString2(219702))
             Dim ARR As ArrayList = New ArrayList
@@ -324,7 +324,7 @@ Partial Public Class frm_TagTrial
     ''' and ancestors shared by several nodes are coloured again each time.
     ''' </summary>
     Private Sub ExpandNodePath(ByVal Node As TreeGridNode)
-        NodeExpander.AddNode(DefaultCellStyleReader.GetDefaultCellStyle(Node), AlertStyle.GetColor())
+        ChildNodeAdder.AddNode(DefaultCellStyleReader.GetDefaultCellStyle(Node), AlertStyle.GetColor())
         If Node.Parent IsNot Nothing Then
             ExpandNodePath(Node.Parent)
         End If
@@ -403,7 +403,7 @@ Partial Public Class frm_TagTrial
         ' The flag is set before and after the combo load so that handlers raised while the combo
         ' fills see the first value.
         _isScheduleLinked = EnumLookup.GetInt(355248) <> 0
-        ComboRefresher.SetSelectedIndex(cmb_LvlOfRounding, AppSettings.DayFilter)
+        ComboIndexSelector.SetSelectedIndex(cmb_LvlOfRounding, AppSettings.DayFilter)
         _isScheduleLinked = EnumLookup.GetInt(355252) <> 0
         SessionState.ToStr(ManifestDataHolder.GetString2(321362), EnumLookup.GetInt(355256), EnumLookup.GetInt(355260))
 
@@ -413,7 +413,7 @@ Partial Public Class frm_TagTrial
         End Try
         Call PopulateProductCombo()
         _isDirty = EnumLookup.GetInt(355264) <> 0
-        ComboRefresher.SetSelectedIndex(cmb_Year, EnumLookup.GetInt(355268))
+        ComboIndexSelector.SetSelectedIndex(cmb_Year, EnumLookup.GetInt(355268))
         _isDirty = EnumLookup.GetInt(355272) <> 0
         tgv_Taxonomy.Nodes.Clear()
 

@@ -15,7 +15,7 @@ Partial Public Class frm_TagTrial
                 ' parent.
                 PopulateNodes(child, parentOrdinate, sourceTable, keyTag, mode, parentId, groupValue, sourceValue)
                 If child.HasChildren Then
-                    NodeExpander.AddNode(DefaultCellStyleReader.GetDefaultCellStyle(child), NodeStyleColorProvider.CreateDefault())
+                    ChildNodeAdder.AddNode(DefaultCellStyleReader.GetDefaultCellStyle(child), NodeStyleColorProvider.CreateDefault())
                 End If
             Next
         ElseIf sourceTable.Select(ManifestDataHolder.GetString2(26021) & parentOrdinate).Length = ManifestKeyHolder.GetInt(345792) Then
@@ -23,7 +23,7 @@ Partial Public Class frm_TagTrial
             ' added for that row itself.
             PopulateNodes(node, IntConverter.ToInteger(sourceTable.Select(ManifestDataHolder.GetString2(26021) & parentOrdinate)(ManifestKeyHolder.GetInt(345796))(ManifestDataHolder.GetString2(26016))), sourceTable, keyTag, mode, parentId, groupValue, sourceValue)
             If node.HasChildren Then
-                NodeExpander.AddNode(DefaultCellStyleReader.GetDefaultCellStyle(node), NodeStyleColorProvider.CreateDefault())
+                ChildNodeAdder.AddNode(DefaultCellStyleReader.GetDefaultCellStyle(node), NodeStyleColorProvider.CreateDefault())
             End If
         ElseIf sourceTable.Select(ManifestDataHolder.GetString2(26021) & parentOrdinate).Length = ManifestKeyHolder.GetInt(345800) And mode = ManifestKeyHolder.GetInt(345804) Then
             ' In this mode the work goes to BuildTaxonomyTree, which gets the node's cell text as
@@ -101,7 +101,7 @@ Partial Public Class frm_TagTrial
                     ' The expander placeholder is added only when the row's column contains
                     ' neither marker.
                     If Not TextNormalizer.Normalize(StringConverter2.AsString(SessionState.Clean(row(ManifestDataHolder.GetString2(79519))))).Contains(ManifestDataHolder.GetString2(129509)) And Not TextNormalizer.Normalize(StringConverter2.AsString(SessionState.Clean(row(ManifestDataHolder.GetString2(79519))))).Contains(ManifestDataHolder.GetString2(158472)) Then
-                        NodeExpander.AddNode(DefaultCellStyleReader.GetDefaultCellStyle(newNode), NodeStyleColorProvider.CreateDefault())
+                        ChildNodeAdder.AddNode(DefaultCellStyleReader.GetDefaultCellStyle(newNode), NodeStyleColorProvider.CreateDefault())
                     End If
 
                     ' The Hashtable indexer returns Nothing for a missing key. Checking it first
@@ -128,12 +128,12 @@ Partial Public Class frm_TagTrial
                     dt_taxonomy.Rows.Add(_nodeCounter, DoubleConverter.ToDouble(row(ManifestDataHolder.GetString2(26016))), parentId, DoubleConverter.ToDouble(row(ManifestDataHolder.GetString2(128536))), row(ManifestDataHolder.GetString2(21130)), row(ManifestDataHolder.GetString2(128399)), row(ManifestDataHolder.GetString2(28060)), newNode.Tag(ManifestKeyHolder.GetInt(346592)), "", groupValue, sourceValue, NumberConverter.Format(SessionState.Clean(newNode.Cells(ManifestKeyHolder.GetInt(346612)).Value)), row(ManifestDataHolder.GetString2(27604)))
                     ' The table is saved after every row, so rows already added are kept if a
                     ' later row fails.
-                    TableRefresher.AcceptChanges(dt_taxonomy)
+                    TableChangesAccepter.AcceptChanges(dt_taxonomy)
                     ' Children are looked up by this row's key, and they inherit a keyTag taken
                     ' from this node's Tag.
                     PopulateNodes(newNode, IntConverter.ToInteger(row(ManifestDataHolder.GetString2(26016))), sourceTable, SessionState.Clean(newNode.Tag(ManifestKeyHolder.GetInt(346628))), mode, _nodeCounter, groupValue, sourceValue)
                     If newNode.HasChildren Then
-                        NodeExpander.AddNode(DefaultCellStyleReader.GetDefaultCellStyle(newNode), NodeStyleColorProvider.CreateDefault())
+                        ChildNodeAdder.AddNode(DefaultCellStyleReader.GetDefaultCellStyle(newNode), NodeStyleColorProvider.CreateDefault())
                     End If
                 Catch ex As Exception
                 End Try

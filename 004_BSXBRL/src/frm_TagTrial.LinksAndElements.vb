@@ -88,20 +88,20 @@ Partial Public Class frm_TagTrial
         ' The children get the default colour when a matching row exists, and the provider's fore
         ' colour otherwise.
         If MainDataSet.Tables(ManifestDataHolder.GetString2(307736)).Select(ManifestDataHolder.GetString2(360050) & SessionState.ToStr(node.Cells(EnumLookup.GetInt(360076)).Value) & "'").Length > 0 Then
-            NodeExpander.AddNode(DefaultCellStyleReader.GetDefaultCellStyle(node), NodeStyleColorProvider.CreateDefault())
+            ChildNodeAdder.AddNode(DefaultCellStyleReader.GetDefaultCellStyle(node), NodeStyleColorProvider.CreateDefault())
             Exit Sub
         End If
-        NodeExpander.AddNode(DefaultCellStyleReader.GetDefaultCellStyle(node), ForeColorProvider.GetForeColor())
+        ChildNodeAdder.AddNode(DefaultCellStyleReader.GetDefaultCellStyle(node), ForeColorProvider.GetForeColor())
     End Sub
     Private Sub VerifyNodeTallyLinkCopy(ByVal sender As Object, ByVal e As EventArgs)
         Me._currentNodeKey = CStr(tgv_Taxonomy.CurrentNode.Tag(EnumLookup.GetInt(360092)))
         SaveTaxonomyRecord()
         Dim node As TreeGridNode = tgv_Taxonomy.CurrentNode
         If MainDataSet.Tables(ManifestDataHolder.GetString2(307736)).Select(ManifestDataHolder.GetString2(360050) & SessionState.ToStr(node.Cells(EnumLookup.GetInt(360096)).Value) & "'").Length > 0 Then
-            NodeExpander.AddNode(DefaultCellStyleReader.GetDefaultCellStyle(node), NodeStyleColorProvider.CreateDefault())
+            ChildNodeAdder.AddNode(DefaultCellStyleReader.GetDefaultCellStyle(node), NodeStyleColorProvider.CreateDefault())
             Exit Sub
         End If
-        NodeExpander.AddNode(DefaultCellStyleReader.GetDefaultCellStyle(node), ForeColorProvider.GetForeColor())
+        ChildNodeAdder.AddNode(DefaultCellStyleReader.GetDefaultCellStyle(node), ForeColorProvider.GetForeColor())
     End Sub
     Private Sub MarkLinkScheduleNode(ByVal sender As Object, ByVal e As EventArgs) Handles LinkScheduleToolStripMenuItem.Click, LinkScheduleToolStripMenuItem1.Click
         LinkScheduleNode = tgv_Taxonomy.CurrentNode

@@ -60,12 +60,12 @@ Partial Public Class frm_TagTrial
                             indexArgs(ManifestKeyHolder.GetInt(348960)) = ManifestKeyHolder.GetInt(348964)
                             ' Nodes built by PopulateNodes get this call's parentId unchanged.
                             ' Unlike the other two modes, the counter is not advanced here.
-                            PopulateNodes(parentNode, childKey, table, SessionState.Clean(ValueUnwrapper.GetObject(Global.App.MethodInvoker.InvokeGet(NodeAccessor.GetCells(parentNode), indexArgs, Nothing))), ManifestKeyHolder.GetInt(348968), parentId, "", StringConverter.ToText(RowFieldReader.GetColumnValue(sourceRow, ManifestDataHolder.GetString2(21130))))
+                            PopulateNodes(parentNode, childKey, table, SessionState.Clean(ValueUnwrapper.GetObject(Global.App.LateIndexReader.InvokeGet(NodeAccessor.GetCells(parentNode), indexArgs, Nothing))), ManifestKeyHolder.GetInt(348968), parentId, "", StringConverter.ToText(RowFieldReader.GetColumnValue(sourceRow, ManifestDataHolder.GetString2(21130))))
                         Next
                         ' This check runs once per group. A parent that has children gets one
                         ' more default entry for each group processed.
                         If parentNode.HasChildren Then
-                            NodeExpander.AddNode(DefaultCellStyleReader.GetDefaultCellStyle(parentNode), NodeStyleColorProvider.CreateDefault())
+                            ChildNodeAdder.AddNode(DefaultCellStyleReader.GetDefaultCellStyle(parentNode), NodeStyleColorProvider.CreateDefault())
                         End If
                     Next
                     ' Returning here skips the ordinary child loop, so childRows goes unused
@@ -90,7 +90,7 @@ Partial Public Class frm_TagTrial
                             ' than taken from the Add call. Nothing may add to
                             ' parentNode.Nodes between these two lines.
                             Dim tagNode As AdvancedDataGridView.TreeGridNode = parentNode.Nodes(parentNode.Nodes.Count - ManifestKeyHolder.GetInt(349000))
-                            NodeStyler.SetTag(tagNode, ListFactory.CreateStyle())
+                            NodeTagSetter.SetTag(tagNode, ListFactory.CreateStyle())
 
                             callArgs = New Object(ManifestKeyHolder.GetInt(349004) - 1) {}
                             callArgs(ManifestKeyHolder.GetInt(349008)) = RowFieldReader.GetColumnValue(tagRow, ManifestDataHolder.GetString2(26016))
@@ -107,7 +107,7 @@ Partial Public Class frm_TagTrial
 
                             indexArgs = New Object(ManifestKeyHolder.GetInt(349036) - 1) {}
                             indexArgs(ManifestKeyHolder.GetInt(349040)) = ManifestKeyHolder.GetInt(349044)
-                            Dim elementId As String = StringConverter.ToText(Global.App.MethodInvoker.InvokeGet(NodeAccessor.GetCells(tagNode), indexArgs, Nothing))
+                            Dim elementId As String = StringConverter.ToText(Global.App.LateIndexReader.InvokeGet(NodeAccessor.GetCells(tagNode), indexArgs, Nothing))
                             CellWriter.SetValue(CellCollectionAccessor.GetCell(tagNode.Cells, ManifestKeyHolder.GetInt(349048)), ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(tagRow, ManifestDataHolder.GetString2(27604))))
 
                             ' The lookup runs twice with the same filter, once for the count
@@ -276,17 +276,17 @@ Partial Public Class frm_TagTrial
                             ' stored flags, and And evaluates both sides. The node gets an
                             ' extra default child entry only when both comparisons match.
                             If (If(StringMatcher.Contains(TextNormalizer.Normalize(StringConverter2.AsString(SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(tagRow, ManifestDataHolder.GetString2(79519)))))), ManifestDataHolder.GetString2(129509)), 1, 0) = ManifestKeyHolder.GetInt(349552)) And (If(StringMatcher.Contains(TextNormalizer.Normalize(StringConverter2.AsString(SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(tagRow, ManifestDataHolder.GetString2(79519)))))), ManifestDataHolder.GetString2(158472)), 1, 0) = ManifestKeyHolder.GetInt(349556)) Then
-                                NodeExpander.AddNode(DefaultCellStyleReader.GetDefaultCellStyle(tagNode), NodeStyleColorProvider.CreateDefault())
+                                ChildNodeAdder.AddNode(DefaultCellStyleReader.GetDefaultCellStyle(tagNode), NodeStyleColorProvider.CreateDefault())
                             End If
 
                             indexArgs = New Object(ManifestKeyHolder.GetInt(349560) - 1) {}
                             indexArgs(ManifestKeyHolder.GetInt(349564)) = ManifestKeyHolder.GetInt(349568)
                             ' The same first-wins rule applies to _nodeIndexPaths, keyed by
                             ' this node's cell value rather than by the row key.
-                            If HashLookup.GetValue(_nodeIndexPaths, KeyConverter.ToKey(Global.App.MethodInvoker.InvokeGet(NodeAccessor.GetCells(tagNode), indexArgs, Nothing))) Is Nothing Then
+                            If HashLookup.GetValue(_nodeIndexPaths, KeyConverter.ToKey(Global.App.LateIndexReader.InvokeGet(NodeAccessor.GetCells(tagNode), indexArgs, Nothing))) Is Nothing Then
                                 indexArgs = New Object(ManifestKeyHolder.GetInt(349572) - 1) {}
                                 indexArgs(ManifestKeyHolder.GetInt(349576)) = ManifestKeyHolder.GetInt(349580)
-                                HashAdder.AddEntry(_nodeIndexPaths, KeyConverter.ToKey(Global.App.MethodInvoker.InvokeGet(NodeAccessor.GetCells(tagNode), indexArgs, Nothing)), tgv_Taxonomy.FullIndexPath(tagNode))
+                                HashAdder.AddEntry(_nodeIndexPaths, KeyConverter.ToKey(Global.App.LateIndexReader.InvokeGet(NodeAccessor.GetCells(tagNode), indexArgs, Nothing)), tgv_Taxonomy.FullIndexPath(tagNode))
                             End If
                             ' The first node seen for a key claims its path in
                             ' ht_TaxonomyNodePath. Later nodes with the same key never
@@ -306,14 +306,14 @@ Partial Public Class frm_TagTrial
                             ' holds. With a start of 0 and matching amounts 150 and -40, the
                             ' cell ends at 110. When nothing matches, the cell is left as it
                             ' was.
-                            For Each amountRow As DataRow In RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(MainDataSet), ManifestDataHolder.GetString2(12130)), FilterBuilder2.BuildFilter(ManifestDataHolder.GetString2(12716), SessionState.ToStr(ValueUnwrapper.GetObject(Global.App.MethodInvoker.InvokeGet(NodeAccessor.GetCells(tagNode), indexArgs, Nothing))), ManifestDataHolder.GetString2(21329), AppSettings.Original))
+                            For Each amountRow As DataRow In RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(MainDataSet), ManifestDataHolder.GetString2(12130)), FilterBuilder2.BuildFilter(ManifestDataHolder.GetString2(12716), SessionState.ToStr(ValueUnwrapper.GetObject(Global.App.LateIndexReader.InvokeGet(NodeAccessor.GetCells(tagNode), indexArgs, Nothing))), ManifestDataHolder.GetString2(21329), AppSettings.Original))
                                 CellWriter.SetValue(CellCollectionAccessor.GetCell(tagNode.Cells, ManifestKeyHolder.GetInt(349604)), DoubleConverter.ToDouble(ValueUnwrapper.GetObject(CellValueReader.GetCellValue(CellCollectionAccessor.GetCell(tagNode.Cells, ManifestKeyHolder.GetInt(349608))))) + DoubleConverter.ToDouble(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(amountRow, ManifestDataHolder.GetString2(21383)))))
                             Next
                             indexArgs = New Object(ManifestKeyHolder.GetInt(349616) - 1) {}
                             indexArgs(ManifestKeyHolder.GetInt(349620)) = ManifestKeyHolder.GetInt(349624)
                             ' The same accumulation is done for the Current setting, into its
                             ' own cell.
-                            For Each amountRow As DataRow In RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(MainDataSet), ManifestDataHolder.GetString2(12130)), FilterBuilder2.BuildFilter(ManifestDataHolder.GetString2(12716), SessionState.ToStr(ValueUnwrapper.GetObject(Global.App.MethodInvoker.InvokeGet(NodeAccessor.GetCells(tagNode), indexArgs, Nothing))), ManifestDataHolder.GetString2(21329), AppSettings.Current))
+                            For Each amountRow As DataRow In RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(MainDataSet), ManifestDataHolder.GetString2(12130)), FilterBuilder2.BuildFilter(ManifestDataHolder.GetString2(12716), SessionState.ToStr(ValueUnwrapper.GetObject(Global.App.LateIndexReader.InvokeGet(NodeAccessor.GetCells(tagNode), indexArgs, Nothing))), ManifestDataHolder.GetString2(21329), AppSettings.Current))
                                 CellWriter.SetValue(CellCollectionAccessor.GetCell(tagNode.Cells, ManifestKeyHolder.GetInt(349632)), DoubleConverter.ToDouble(ValueUnwrapper.GetObject(CellValueReader.GetCellValue(CellCollectionAccessor.GetCell(tagNode.Cells, ManifestKeyHolder.GetInt(349636))))) + DoubleConverter.ToDouble(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(amountRow, ManifestDataHolder.GetString2(21383)))))
                             Next
 
@@ -331,7 +331,7 @@ Partial Public Class frm_TagTrial
                             rowValues(ManifestKeyHolder.GetInt(349680)) = RowFieldReader.GetColumnValue(tagRow, ManifestDataHolder.GetString2(28060))
                             indexArgs = New Object(ManifestKeyHolder.GetInt(349688) - 1) {}
                             indexArgs(ManifestKeyHolder.GetInt(349692)) = ManifestKeyHolder.GetInt(349696)
-                            rowValues(ManifestKeyHolder.GetInt(349684)) = Global.App.MethodInvoker.InvokeGet(NodeAccessor.GetCells(tagNode), indexArgs, Nothing)
+                            rowValues(ManifestKeyHolder.GetInt(349684)) = Global.App.LateIndexReader.InvokeGet(NodeAccessor.GetCells(tagNode), indexArgs, Nothing)
                             rowValues(ManifestKeyHolder.GetInt(349700)) = ""
                             rowValues(ManifestKeyHolder.GetInt(349704)) = ""
                             ' In this mode the source row's label is stored in this slot. The
@@ -340,13 +340,13 @@ Partial Public Class frm_TagTrial
                             rowValues(ManifestKeyHolder.GetInt(349712)) = NumberConverter.Format(SessionState.Clean(ValueUnwrapper.GetObject(CellValueReader.GetCellValue(CellCollectionAccessor.GetCell(tagNode.Cells, ManifestKeyHolder.GetInt(349716))))))
                             rowValues(ManifestKeyHolder.GetInt(349720)) = RowFieldReader.GetColumnValue(tagRow, ManifestDataHolder.GetString2(27604))
                             RowAdder.AddRow(RowCollectionProvider.GetRows(dt_taxonomy), rowValues)
-                            TableRefresher.AcceptChanges(dt_taxonomy)
+                            TableChangesAccepter.AcceptChanges(dt_taxonomy)
                             ' The recursion passes the section's order value and uses the
                             ' counter just assigned as the parent id, so nested rows point at
                             ' this tag row.
                             LoadTaxonomyNodes(tagNode, IntConverter.ToInteger(RowFieldReader.GetColumnValue(tagRow, ManifestDataHolder.GetString2(26016))), table, IntConverter.ToInteger(RowFieldReader.GetColumnValue(sectionRow, ManifestDataHolder.GetString2(128536))), _nodeCounter, "", StringConverter.ToText(RowFieldReader.GetColumnValue(sourceRow, ManifestDataHolder.GetString2(21130))))
                             If tagNode.HasChildren Then
-                                NodeExpander.AddNode(DefaultCellStyleReader.GetDefaultCellStyle(tagNode), NodeStyleColorProvider.CreateDefault())
+                                ChildNodeAdder.AddNode(DefaultCellStyleReader.GetDefaultCellStyle(tagNode), NodeStyleColorProvider.CreateDefault())
                             End If
                         Next
                     Next
@@ -387,7 +387,7 @@ Partial Public Class frm_TagTrial
                         nodeText = StringConverter2.AsString(StringSlicer.Substring(nodeText, IndexFinder.IndexOf(nodeText, ManifestDataHolder.GetString2(26361)) + ManifestKeyHolder.GetInt(349752)))
                     End If
                     CellWriter.SetValue(CellCollectionAccessor.GetCell(childNode.Cells, ManifestKeyHolder.GetInt(349756)), nodeText)
-                    NodeStyler.SetTag(childNode, ListFactory.CreateStyle())
+                    NodeTagSetter.SetTag(childNode, ListFactory.CreateStyle())
 
                     callArgs = New Object(ManifestKeyHolder.GetInt(349760) - 1) {}
                     callArgs(ManifestKeyHolder.GetInt(349764)) = RowFieldReader.GetColumnValue(childRow, ManifestDataHolder.GetString2(26016))
@@ -400,7 +400,7 @@ Partial Public Class frm_TagTrial
 
                     indexArgs = New Object(ManifestKeyHolder.GetInt(349792) - 1) {}
                     indexArgs(ManifestKeyHolder.GetInt(349796)) = ManifestKeyHolder.GetInt(349800)
-                    Dim elementId As String = StringConverter.ToText(Global.App.MethodInvoker.InvokeGet(NodeAccessor.GetCells(childNode), indexArgs, Nothing))
+                    Dim elementId As String = StringConverter.ToText(Global.App.LateIndexReader.InvokeGet(NodeAccessor.GetCells(childNode), indexArgs, Nothing))
                     ' A failure in this block leaves the node in the grid with only some cells
                     ' set and skips the path registration. The amount block below still runs.
                     Try
@@ -539,10 +539,10 @@ Partial Public Class frm_TagTrial
                         LoadNodeCellValue(childNode)
                         indexArgs = New Object(ManifestKeyHolder.GetInt(350252) - 1) {}
                         indexArgs(ManifestKeyHolder.GetInt(350256)) = ManifestKeyHolder.GetInt(350260)
-                        If HashLookup.GetValue(_nodeIndexPaths, KeyConverter.ToKey(Global.App.MethodInvoker.InvokeGet(NodeAccessor.GetCells(childNode), indexArgs, Nothing))) Is Nothing Then
+                        If HashLookup.GetValue(_nodeIndexPaths, KeyConverter.ToKey(Global.App.LateIndexReader.InvokeGet(NodeAccessor.GetCells(childNode), indexArgs, Nothing))) Is Nothing Then
                             indexArgs = New Object(ManifestKeyHolder.GetInt(350264) - 1) {}
                             indexArgs(ManifestKeyHolder.GetInt(350268)) = ManifestKeyHolder.GetInt(350272)
-                            HashAdder.AddEntry(_nodeIndexPaths, KeyConverter.ToKey(Global.App.MethodInvoker.InvokeGet(NodeAccessor.GetCells(childNode), indexArgs, Nothing)), tgv_Taxonomy.FullIndexPath(childNode))
+                            HashAdder.AddEntry(_nodeIndexPaths, KeyConverter.ToKey(Global.App.LateIndexReader.InvokeGet(NodeAccessor.GetCells(childNode), indexArgs, Nothing)), tgv_Taxonomy.FullIndexPath(childNode))
                         End If
                         If HashLookup.GetValue(ht_TaxonomyNodePath, KeyConverter.ToKey(RowFieldReader.GetColumnValue(childRow, ManifestDataHolder.GetString2(26016)))) Is Nothing Then
                             HashAdder.AddEntry(ht_TaxonomyNodePath, KeyConverter.ToKey(RowFieldReader.GetColumnValue(childRow, ManifestDataHolder.GetString2(26016))), tgv_Taxonomy.FullIndexPath(childNode))
@@ -597,25 +597,25 @@ Partial Public Class frm_TagTrial
                                 CellWriter.SetValue(CellCollectionAccessor.GetCell(childNode.Cells, ManifestKeyHolder.GetInt(350384)), "")
                                 indexArgs = New Object(ManifestKeyHolder.GetInt(350388) - 1) {}
                                 indexArgs(ManifestKeyHolder.GetInt(350392)) = ManifestKeyHolder.GetInt(350396)
-                                If RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(MainDataSet), ManifestDataHolder.GetString2(19827)), FilterBuilder3.BuildFilter(ManifestDataHolder.GetString2(12716), SessionState.ToStr(ValueUnwrapper.GetObject(Global.App.MethodInvoker.InvokeGet(NodeAccessor.GetCells(childNode), indexArgs, Nothing))), ManifestDataHolder.GetString2(12688))).Length > ManifestKeyHolder.GetInt(350400) Then
+                                If RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(MainDataSet), ManifestDataHolder.GetString2(19827)), FilterBuilder3.BuildFilter(ManifestDataHolder.GetString2(12716), SessionState.ToStr(ValueUnwrapper.GetObject(Global.App.LateIndexReader.InvokeGet(NodeAccessor.GetCells(childNode), indexArgs, Nothing))), ManifestDataHolder.GetString2(12688))).Length > ManifestKeyHolder.GetInt(350400) Then
                                     indexArgs = New Object(ManifestKeyHolder.GetInt(350404) - 1) {}
                                     indexArgs(ManifestKeyHolder.GetInt(350408)) = ManifestKeyHolder.GetInt(350412)
-                                    Dim detailRow As DataRow = RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(MainDataSet), ManifestDataHolder.GetString2(19827)), FilterBuilder3.BuildFilter(ManifestDataHolder.GetString2(12716), SessionState.ToStr(ValueUnwrapper.GetObject(Global.App.MethodInvoker.InvokeGet(NodeAccessor.GetCells(childNode), indexArgs, Nothing))), ManifestDataHolder.GetString2(12688)))(ManifestKeyHolder.GetInt(350416))
+                                    Dim detailRow As DataRow = RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(MainDataSet), ManifestDataHolder.GetString2(19827)), FilterBuilder3.BuildFilter(ManifestDataHolder.GetString2(12716), SessionState.ToStr(ValueUnwrapper.GetObject(Global.App.LateIndexReader.InvokeGet(NodeAccessor.GetCells(childNode), indexArgs, Nothing))), ManifestDataHolder.GetString2(12688)))(ManifestKeyHolder.GetInt(350416))
                                     CellWriter.SetValue(CellCollectionAccessor.GetCell(childNode.Cells, ManifestKeyHolder.GetInt(350420)), StringConverter2.AsString(SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(detailRow, ManifestDataHolder.GetString2(19943))))))
                                 End If
                             Catch ex As Exception
                             End Try
-                            NodeExpander.AddNode(DefaultCellStyleReader.GetDefaultCellStyle(childNode), NodeStyleColorProvider.CreateDefault())
+                            ChildNodeAdder.AddNode(DefaultCellStyleReader.GetDefaultCellStyle(childNode), NodeStyleColorProvider.CreateDefault())
                         End If
 
                         indexArgs = New Object(ManifestKeyHolder.GetInt(350424) - 1) {}
                         indexArgs(ManifestKeyHolder.GetInt(350428)) = ManifestKeyHolder.GetInt(350432)
-                        For Each amountRow As DataRow In RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(MainDataSet), ManifestDataHolder.GetString2(12130)), FilterBuilder2.BuildFilter(ManifestDataHolder.GetString2(12716), SessionState.ToStr(ValueUnwrapper.GetObject(Global.App.MethodInvoker.InvokeGet(NodeAccessor.GetCells(childNode), indexArgs, Nothing))), ManifestDataHolder.GetString2(21329), AppSettings.Original))
+                        For Each amountRow As DataRow In RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(MainDataSet), ManifestDataHolder.GetString2(12130)), FilterBuilder2.BuildFilter(ManifestDataHolder.GetString2(12716), SessionState.ToStr(ValueUnwrapper.GetObject(Global.App.LateIndexReader.InvokeGet(NodeAccessor.GetCells(childNode), indexArgs, Nothing))), ManifestDataHolder.GetString2(21329), AppSettings.Original))
                             CellWriter.SetValue(CellCollectionAccessor.GetCell(childNode.Cells, ManifestKeyHolder.GetInt(350440)), DoubleConverter.ToDouble(ValueUnwrapper.GetObject(CellValueReader.GetCellValue(CellCollectionAccessor.GetCell(childNode.Cells, ManifestKeyHolder.GetInt(350444))))) + DoubleConverter.ToDouble(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(amountRow, ManifestDataHolder.GetString2(21383)))))
                         Next
                         indexArgs = New Object(ManifestKeyHolder.GetInt(350452) - 1) {}
                         indexArgs(ManifestKeyHolder.GetInt(350456)) = ManifestKeyHolder.GetInt(350460)
-                        For Each amountRow As DataRow In RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(MainDataSet), ManifestDataHolder.GetString2(12130)), FilterBuilder2.BuildFilter(ManifestDataHolder.GetString2(12716), SessionState.ToStr(ValueUnwrapper.GetObject(Global.App.MethodInvoker.InvokeGet(NodeAccessor.GetCells(childNode), indexArgs, Nothing))), ManifestDataHolder.GetString2(21329), AppSettings.Current))
+                        For Each amountRow As DataRow In RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(MainDataSet), ManifestDataHolder.GetString2(12130)), FilterBuilder2.BuildFilter(ManifestDataHolder.GetString2(12716), SessionState.ToStr(ValueUnwrapper.GetObject(Global.App.LateIndexReader.InvokeGet(NodeAccessor.GetCells(childNode), indexArgs, Nothing))), ManifestDataHolder.GetString2(21329), AppSettings.Current))
                             CellWriter.SetValue(CellCollectionAccessor.GetCell(childNode.Cells, ManifestKeyHolder.GetInt(350468)), DoubleConverter.ToDouble(ValueUnwrapper.GetObject(CellValueReader.GetCellValue(CellCollectionAccessor.GetCell(childNode.Cells, ManifestKeyHolder.GetInt(350472))))) + DoubleConverter.ToDouble(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(amountRow, ManifestDataHolder.GetString2(21383)))))
                         Next
                     Catch ex As Exception
@@ -636,14 +636,14 @@ Partial Public Class frm_TagTrial
                     rowValues(ManifestKeyHolder.GetInt(350516)) = RowFieldReader.GetColumnValue(childRow, ManifestDataHolder.GetString2(28060))
                     indexArgs = New Object(ManifestKeyHolder.GetInt(350524) - 1) {}
                     indexArgs(ManifestKeyHolder.GetInt(350528)) = ManifestKeyHolder.GetInt(350532)
-                    rowValues(ManifestKeyHolder.GetInt(350520)) = Global.App.MethodInvoker.InvokeGet(NodeAccessor.GetCells(childNode), indexArgs, Nothing)
+                    rowValues(ManifestKeyHolder.GetInt(350520)) = Global.App.LateIndexReader.InvokeGet(NodeAccessor.GetCells(childNode), indexArgs, Nothing)
                     rowValues(ManifestKeyHolder.GetInt(350536)) = ""
                     rowValues(ManifestKeyHolder.GetInt(350540)) = ""
                     rowValues(ManifestKeyHolder.GetInt(350544)) = ""
                     rowValues(ManifestKeyHolder.GetInt(350548)) = NumberConverter.Format(SessionState.Clean(ValueUnwrapper.GetObject(CellValueReader.GetCellValue(CellCollectionAccessor.GetCell(childNode.Cells, ManifestKeyHolder.GetInt(350552))))))
                     rowValues(ManifestKeyHolder.GetInt(350556)) = RowFieldReader.GetColumnValue(childRow, ManifestDataHolder.GetString2(27604))
                     RowAdder.AddRow(RowCollectionProvider.GetRows(dt_taxonomy), rowValues)
-                    TableRefresher.AcceptChanges(dt_taxonomy)
+                    TableChangesAccepter.AcceptChanges(dt_taxonomy)
                     ' Recursion for the ordinary mode. The counter value just stored as this
                     ' row's id becomes parentId for the next level. With the counter at 12
                     ' after the increment, every row added below this node carries 12 as its
@@ -652,7 +652,7 @@ Partial Public Class frm_TagTrial
                     If childNode.HasChildren Then
                         ' This runs after the recursion, so only a node that received children
                         ' from the deeper call gets the extra default entry.
-                        NodeExpander.AddNode(DefaultCellStyleReader.GetDefaultCellStyle(childNode), NodeStyleColorProvider.CreateDefault())
+                        ChildNodeAdder.AddNode(DefaultCellStyleReader.GetDefaultCellStyle(childNode), NodeStyleColorProvider.CreateDefault())
                     End If
                 Catch ex As Exception
                 End Try

@@ -329,7 +329,7 @@ Partial Public Class frm_TagTrial
                 .CommandText = ManifestDataHolder.GetString2(465615) & SessionState.ToStr(_currentNodeKey) & ManifestDataHolder.GetString2(465716) & SessionState.ToStr(_currentNodeKey) & "'"
             End With
             _remoteServer.InitialiseConn(AppSettings.Connection, AppSettings.ConnectionString & AppSettings.SourcePath, AppPaths2.DTyp_Corp, EnumLookup.GetInt(359860))
-            If CInt(_remoteServer.ExecuteNonQueryNew(AppSettings.Connection, _accessCommand.CommandText, AppSettings.ConnectionStatus, Nothing)) > EnumLookup.GetInt(359864) Or (CommandTypeLookup.GetValue(StringConverter2.AsString(AppSettings.ConnectionStatus)) = EnumLookup.GetConstant(359868)) = (EnumLookup.GetInt(359876) <> 0) Then
+            If CInt(_remoteServer.ExecuteNonQueryNew(AppSettings.Connection, _accessCommand.CommandText, AppSettings.ConnectionStatus, Nothing)) > EnumLookup.GetInt(359864) Or (TextNumberParser.GetValue(StringConverter2.AsString(AppSettings.ConnectionStatus)) = EnumLookup.GetConstant(359868)) = (EnumLookup.GetInt(359876) <> 0) Then
                 _accessAdapter = New OleDbDataAdapter(ManifestDataHolder.GetString2(359377), _accessConnection)
                 MainDataSet.Tables(ManifestDataHolder.GetString2(359358)).Clear()
                 _remoteServer.GetDataSet(AppSettings.Connection, ManifestDataHolder.GetString2(359377), AppSettings.ConnectionStatus, MainDataSet, ManifestDataHolder.GetString2(359358))

@@ -32,7 +32,7 @@ Partial Public Class frm_TagTrial
 
                         ' The node just added is the last child of e.
                         n = e.Nodes(e.Nodes.Count - EnumLookup.GetInt(351576))
-                        NodeStyler.SetTag(n, ListFactory.CreateStyle())
+                        NodeTagSetter.SetTag(n, ListFactory.CreateStyle())
 
                         CallByName(NodeAccessor.GetCells(n), ManifestDataHolder.GetString2(218048), CallType.Method, dRow(ManifestDataHolder.GetString2(26016)))
                         CallByName(NodeAccessor.GetCells(n), ManifestDataHolder.GetString2(218048), CallType.Method, dRow(ManifestDataHolder.GetString2(390365)))
@@ -63,12 +63,12 @@ Partial Public Class frm_TagTrial
                             Dim bw As Double = EnumLookup.GetConstant(351688)
                             Dim by As Double = EnumLookup.GetConstant(351696)
                             Try
-                                bw = CommandTypeLookup.ParseAmount(GetDisplayAmount(CStr(NumberConverter.Format(SessionState.Clean(mdl_Voucher.Tables(ManifestDataHolder.GetString2(391525)).Compute(ManifestDataHolder.GetString2(437528), ManifestDataHolder.GetString2(458811) & ResolveTagPath(KeyConverter.ToKey(n.Cells(EnumLookup.GetInt(351704)).Value)) & ManifestDataHolder.GetString2(21329) & amt))))))
+                                bw = TextNumberParser.ParseAmount(GetDisplayAmount(CStr(NumberConverter.Format(SessionState.Clean(mdl_Voucher.Tables(ManifestDataHolder.GetString2(391525)).Compute(ManifestDataHolder.GetString2(437528), ManifestDataHolder.GetString2(458811) & ResolveTagPath(KeyConverter.ToKey(n.Cells(EnumLookup.GetInt(351704)).Value)) & ManifestDataHolder.GetString2(21329) & amt))))))
                             Catch ex As Exception
                                 bw = EnumLookup.GetConstant(351708)
                             End Try
                             Try
-                                by = CommandTypeLookup.ParseAmount(GetDisplayAmount(CStr(NumberConverter.Format(SessionState.Clean(mdl_Voucher.Tables(ManifestDataHolder.GetString2(391525)).Compute(ManifestDataHolder.GetString2(437528), ManifestDataHolder.GetString2(458880) & ResolveTagPath(KeyConverter.ToKey(n.Cells(EnumLookup.GetInt(351716)).Value)) & ManifestDataHolder.GetString2(21329) & amt))))))
+                                by = TextNumberParser.ParseAmount(GetDisplayAmount(CStr(NumberConverter.Format(SessionState.Clean(mdl_Voucher.Tables(ManifestDataHolder.GetString2(391525)).Compute(ManifestDataHolder.GetString2(437528), ManifestDataHolder.GetString2(458880) & ResolveTagPath(KeyConverter.ToKey(n.Cells(EnumLookup.GetInt(351716)).Value)) & ManifestDataHolder.GetString2(21329) & amt))))))
                             Catch ex As Exception
                                 by = EnumLookup.GetConstant(351720)
                             End Try
@@ -250,7 +250,7 @@ Partial Public Class frm_TagTrial
                             For Each oldRow As DataRow In _tallyTable.Select(ManifestDataHolder.GetString2(12716) & SessionState.ToStr(NodeAccessor.GetCells(node)(EnumLookup.GetInt(352060))) & ManifestDataHolder.GetString2(12688))
                                 RowDeleter.DeleteRow(oldRow)
                             Next
-                            TableRefresher.AcceptChanges(_tallyTable)
+                            TableChangesAccepter.AcceptChanges(_tallyTable)
                             _tallyTable.Rows.Add("", NodeAccessor.GetCells(node)(EnumLookup.GetInt(352092)), "", "", dblTotal, intYear)
                         Else
                             node.Cells(intCol).Value = ""

@@ -28,7 +28,7 @@ Partial Public Class frm_TagTrial
                 Dim cellsObj As Object = NodeAccessor.GetCells(i_ParentNode)
                 Dim idxArgs As Object() = New Object(ManifestKeyHolder.GetInt(348176) - 1) {}
                 idxArgs(ManifestKeyHolder.GetInt(348180)) = ManifestKeyHolder.GetInt(348184)
-                Dim isTopLevel As Boolean = NullChecker.ObjectEquals(App.MethodInvoker.InvokeGet(cellsObj, idxArgs, Nothing), ManifestKeyHolder.GetInt(348188), ManifestKeyHolder.GetInt(348192) <> 0)
+                Dim isTopLevel As Boolean = ConditionalEqualityChecker.ObjectEquals(App.LateIndexReader.InvokeGet(cellsObj, idxArgs, Nothing), ManifestKeyHolder.GetInt(348188), ManifestKeyHolder.GetInt(348192) <> 0)
                 ' Each row has its own Try. A failure while building one node is logged and the
                 ' loop moves on to the next row. Nodes already added stay in place.
                 Try
@@ -56,7 +56,7 @@ Partial Public Class frm_TagTrial
                         ' this last marker. A skipped row gets no node, no dt_taxonomy row and no
                         ' recursion into its children. This test is reached only when all seven
                         ' checks above matched.
-                        If BoolConverter2.ToBoolean(BoolPairOperator.AndObject(BoolPairOperator.AndObject(ruleMatch, FlagComparer.CompareEqual(App.MethodInvoker.InvokeGet(ruleCells, ruleArgs, Nothing), ManifestKeyHolder.GetInt(348264), ManifestKeyHolder.GetInt(348268) <> 0)), If(StringMatcher.Contains(TextNormalizer.Normalize(StringConverter2.AsString(SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(dr, ManifestDataHolder.GetString2(79519)))))), TextNormalizer.NormalizeKey(ManifestDataHolder.GetString2(213846))), 1, 0) = ManifestKeyHolder.GetInt(348272))) Then
+                        If BoolConverter2.ToBoolean(BoolPairOperator.AndObject(BoolPairOperator.AndObject(ruleMatch, FlagComparer.CompareEqual(App.LateIndexReader.InvokeGet(ruleCells, ruleArgs, Nothing), ManifestKeyHolder.GetInt(348264), ManifestKeyHolder.GetInt(348268) <> 0)), If(StringMatcher.Contains(TextNormalizer.Normalize(StringConverter2.AsString(SessionState.Clean(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(dr, ManifestDataHolder.GetString2(79519)))))), TextNormalizer.NormalizeKey(ManifestDataHolder.GetString2(213846))), 1, 0) = ManifestKeyHolder.GetInt(348272))) Then
                             Continue For
                         End If
                     End If
@@ -83,14 +83,14 @@ Partial Public Class frm_TagTrial
                     ' keeps the text starting at the marker's index plus a fixed offset. For
                     ' example, a marker at index 4 with an offset of 1 keeps the name from index 5
                     ' on.
-                    If NullChecker.ObjectEquals(App.MethodInvoker.InvokeGet(parentCells, parentArgs, Nothing), ManifestKeyHolder.GetInt(348296), ManifestKeyHolder.GetInt(348300) <> 0) Then
+                    If ConditionalEqualityChecker.ObjectEquals(App.LateIndexReader.InvokeGet(parentCells, parentArgs, Nothing), ManifestKeyHolder.GetInt(348296), ManifestKeyHolder.GetInt(348300) <> 0) Then
                         _lastNodeCode = StringConverter.ToText(RowFieldReader.GetColumnValue(dr, ManifestDataHolder.GetString2(27604)))
                         If Checks.ContainsText(str_Name, ManifestDataHolder.GetString2(26358)) Then
                             str_Name = StringConverter2.AsString(StringSlicer.Substring(str_Name, IndexFinder.IndexOf(str_Name, ManifestDataHolder.GetString2(26361)) + ManifestKeyHolder.GetInt(348304)))
                         End If
                     End If
                     CellWriter.SetValue(CellCollectionAccessor.GetCell(tgnNew.Cells, ManifestKeyHolder.GetInt(348308)), str_Name)
-                    NodeStyler.SetTag(tgnNew, ListFactory.CreateStyle())
+                    NodeTagSetter.SetTag(tgnNew, ListFactory.CreateStyle())
 
                     Dim nodeCells As Object = NodeAccessor.GetCells(tgnNew)
                     Dim str_Member As String = ManifestDataHolder.GetString2(218048)
@@ -234,7 +234,7 @@ Partial Public Class frm_TagTrial
                         amtArgs(ManifestKeyHolder.GetInt(348568)) = ManifestKeyHolder.GetInt(348572)
                         ' Amounts are matched on the node's key cell against the amounts table.
                         ' This pass uses the date format in its filter.
-                        Dim dr_Original As DataRow() = RowSelector2.Select(tblAmounts, FilterBuilder2.BuildFilter(str_KeyColumn, SessionState.ToStr(ValueUnwrapper.GetObject(App.MethodInvoker.InvokeGet(amtCells, amtArgs, Nothing))), ManifestDataHolder.GetString2(21329), AppSettings.DefaultDateFormat))
+                        Dim dr_Original As DataRow() = RowSelector2.Select(tblAmounts, FilterBuilder2.BuildFilter(str_KeyColumn, SessionState.ToStr(ValueUnwrapper.GetObject(App.LateIndexReader.InvokeGet(amtCells, amtArgs, Nothing))), ManifestDataHolder.GetString2(21329), AppSettings.DefaultDateFormat))
                         For Each dr_Amount As DataRow In dr_Original
                             CellWriter.SetValue(CellCollectionAccessor.GetCell(tgnNew.Cells, ManifestKeyHolder.GetInt(348580)), DoubleConverter.ToDouble(ValueUnwrapper.GetObject(CellValueReader.GetCellValue(CellCollectionAccessor.GetCell(tgnNew.Cells, ManifestKeyHolder.GetInt(348584))))) + DoubleConverter.ToDouble(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(dr_Amount, ManifestDataHolder.GetString2(21383)))))
                         Next
@@ -245,7 +245,7 @@ Partial Public Class frm_TagTrial
                         curArgs(ManifestKeyHolder.GetInt(348596)) = ManifestKeyHolder.GetInt(348600)
                         ' The second pass reads the same table and key column. It uses a different
                         ' filter part and the number format, and sums into its own cell.
-                        Dim dr_Current As DataRow() = RowSelector2.Select(tblCurrent, FilterBuilder2.BuildFilter(str_CurrentKey, SessionState.ToStr(ValueUnwrapper.GetObject(App.MethodInvoker.InvokeGet(curCells, curArgs, Nothing))), ManifestDataHolder.GetString2(372121), AppSettings.DefaultNumberFormat))
+                        Dim dr_Current As DataRow() = RowSelector2.Select(tblCurrent, FilterBuilder2.BuildFilter(str_CurrentKey, SessionState.ToStr(ValueUnwrapper.GetObject(App.LateIndexReader.InvokeGet(curCells, curArgs, Nothing))), ManifestDataHolder.GetString2(372121), AppSettings.DefaultNumberFormat))
                         For Each dr_CurAmount As DataRow In dr_Current
                             CellWriter.SetValue(CellCollectionAccessor.GetCell(tgnNew.Cells, ManifestKeyHolder.GetInt(348608)), DoubleConverter.ToDouble(ValueUnwrapper.GetObject(CellValueReader.GetCellValue(CellCollectionAccessor.GetCell(tgnNew.Cells, ManifestKeyHolder.GetInt(348612))))) + DoubleConverter.ToDouble(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(dr_CurAmount, ManifestDataHolder.GetString2(21383)))))
                         Next
@@ -282,7 +282,7 @@ Partial Public Class frm_TagTrial
                     levelArgs(ManifestKeyHolder.GetInt(348676)) = ManifestKeyHolder.GetInt(348680)
                     ' valuesRef is the same array as rowValues, so this writes the node's level
                     ' cell straight into the row being built.
-                    valuesRef(valueIndex) = App.MethodInvoker.InvokeGet(levelCells, levelArgs, Nothing)
+                    valuesRef(valueIndex) = App.LateIndexReader.InvokeGet(levelCells, levelArgs, Nothing)
                     rowValues(ManifestKeyHolder.GetInt(348684)) = RowFieldReader.GetColumnValue(dr, ManifestDataHolder.GetString2(81708))
                     rowValues(ManifestKeyHolder.GetInt(348688)) = RowFieldReader.GetColumnValue(dr, ManifestDataHolder.GetString2(81691))
                     rowValues(ManifestKeyHolder.GetInt(348692)) = RowFieldReader.GetColumnValue(dr, ManifestDataHolder.GetString2(81672))
@@ -297,7 +297,7 @@ Partial Public Class frm_TagTrial
 
                     ''' avoid to add child empty node in parent node
                     If tgnNew.HasChildren Then
-                        NodeExpander.AddNode(DefaultCellStyleReader.GetDefaultCellStyle(tgnNew), NodeStyleColorProvider.CreateDefault())
+                        ChildNodeAdder.AddNode(DefaultCellStyleReader.GetDefaultCellStyle(tgnNew), NodeStyleColorProvider.CreateDefault())
                         Dim indexTable As Hashtable = _nodeIndexPaths
                         Dim indexCells As Object = NodeAccessor.GetCells(tgnNew)
                         Dim indexArgs As Object() = New Object(ManifestKeyHolder.GetInt(348708) - 1) {}
@@ -305,12 +305,12 @@ Partial Public Class frm_TagTrial
                         ' A key that is already present keeps its first index path. Later nodes
                         ' with the same key are not recorded, and re-running the build does not
                         ' overwrite an entry.
-                        If HashLookup.GetValue(indexTable, KeyConverter.ToKey(App.MethodInvoker.InvokeGet(indexCells, indexArgs, Nothing))) Is Nothing Then
+                        If HashLookup.GetValue(indexTable, KeyConverter.ToKey(App.LateIndexReader.InvokeGet(indexCells, indexArgs, Nothing))) Is Nothing Then
                             Dim indexAddTable As Hashtable = _nodeIndexPaths
                             Dim indexAddCells As Object = NodeAccessor.GetCells(tgnNew)
                             Dim indexAddArgs As Object() = New Object(ManifestKeyHolder.GetInt(348720) - 1) {}
                             indexAddArgs(ManifestKeyHolder.GetInt(348724)) = ManifestKeyHolder.GetInt(348728)
-                            HashAdder.AddEntry(indexAddTable, KeyConverter.ToKey(App.MethodInvoker.InvokeGet(indexAddCells, indexAddArgs, Nothing)), tgv_Taxonomy.FullIndexPath(tgnNew))
+                            HashAdder.AddEntry(indexAddTable, KeyConverter.ToKey(App.LateIndexReader.InvokeGet(indexAddCells, indexAddArgs, Nothing)), tgv_Taxonomy.FullIndexPath(tgnNew))
                         End If
                         Dim pathKeyTable As Hashtable = ht_TaxonomyNodePath
                         Dim pathKeyCells As Object = NodeAccessor.GetCells(tgnNew)
@@ -319,12 +319,12 @@ Partial Public Class frm_TagTrial
                         ' ht_TaxonomyNodePath follows the same first-wins rule. The value stored
                         ' is the current _lastTaxonomyPath, which may have been inherited from an
                         ' earlier row.
-                        If HashLookup.GetValue(pathKeyTable, KeyConverter.ToKey(App.MethodInvoker.InvokeGet(pathKeyCells, pathKeyArgs, Nothing))) Is Nothing Then
+                        If HashLookup.GetValue(pathKeyTable, KeyConverter.ToKey(App.LateIndexReader.InvokeGet(pathKeyCells, pathKeyArgs, Nothing))) Is Nothing Then
                             Dim pathAddTable As Hashtable = ht_TaxonomyNodePath
                             Dim pathAddCells As Object = NodeAccessor.GetCells(tgnNew)
                             Dim pathAddArgs As Object() = New Object(ManifestKeyHolder.GetInt(348744) - 1) {}
                             pathAddArgs(ManifestKeyHolder.GetInt(348748)) = ManifestKeyHolder.GetInt(348752)
-                            HashAdder.AddEntry(pathAddTable, KeyConverter.ToKey(App.MethodInvoker.InvokeGet(pathAddCells, pathAddArgs, Nothing)), _lastTaxonomyPath)
+                            HashAdder.AddEntry(pathAddTable, KeyConverter.ToKey(App.LateIndexReader.InvokeGet(pathAddCells, pathAddArgs, Nothing)), _lastTaxonomyPath)
                         End If
                     ElseIf removeEmpty Then
                         Dim removed As Boolean = i_ParentNode.Nodes.Remove(tgnNew)
@@ -333,23 +333,23 @@ Partial Public Class frm_TagTrial
                         Dim indexCells As Object = NodeAccessor.GetCells(tgnNew)
                         Dim indexArgs As Object() = New Object(ManifestKeyHolder.GetInt(348756) - 1) {}
                         indexArgs(ManifestKeyHolder.GetInt(348760)) = ManifestKeyHolder.GetInt(348764)
-                        If HashLookup.GetValue(indexTable, KeyConverter.ToKey(App.MethodInvoker.InvokeGet(indexCells, indexArgs, Nothing))) Is Nothing Then
+                        If HashLookup.GetValue(indexTable, KeyConverter.ToKey(App.LateIndexReader.InvokeGet(indexCells, indexArgs, Nothing))) Is Nothing Then
                             Dim indexAddTable As Hashtable = _nodeIndexPaths
                             Dim indexAddCells As Object = NodeAccessor.GetCells(tgnNew)
                             Dim indexAddArgs As Object() = New Object(ManifestKeyHolder.GetInt(348768) - 1) {}
                             indexAddArgs(ManifestKeyHolder.GetInt(348772)) = ManifestKeyHolder.GetInt(348776)
-                            HashAdder.AddEntry(indexAddTable, KeyConverter.ToKey(App.MethodInvoker.InvokeGet(indexAddCells, indexAddArgs, Nothing)), tgv_Taxonomy.FullIndexPath(tgnNew))
+                            HashAdder.AddEntry(indexAddTable, KeyConverter.ToKey(App.LateIndexReader.InvokeGet(indexAddCells, indexAddArgs, Nothing)), tgv_Taxonomy.FullIndexPath(tgnNew))
                         End If
                         Dim pathKeyTable As Hashtable = ht_TaxonomyNodePath
                         Dim pathKeyCells As Object = NodeAccessor.GetCells(tgnNew)
                         Dim pathKeyArgs As Object() = New Object(ManifestKeyHolder.GetInt(348780) - 1) {}
                         pathKeyArgs(ManifestKeyHolder.GetInt(348784)) = ManifestKeyHolder.GetInt(348788)
-                        If HashLookup.GetValue(pathKeyTable, KeyConverter.ToKey(App.MethodInvoker.InvokeGet(pathKeyCells, pathKeyArgs, Nothing))) Is Nothing Then
+                        If HashLookup.GetValue(pathKeyTable, KeyConverter.ToKey(App.LateIndexReader.InvokeGet(pathKeyCells, pathKeyArgs, Nothing))) Is Nothing Then
                             Dim pathAddTable As Hashtable = ht_TaxonomyNodePath
                             Dim pathAddCells As Object = NodeAccessor.GetCells(tgnNew)
                             Dim pathAddArgs As Object() = New Object(ManifestKeyHolder.GetInt(348792) - 1) {}
                             pathAddArgs(ManifestKeyHolder.GetInt(348796)) = ManifestKeyHolder.GetInt(348800)
-                            HashAdder.AddEntry(pathAddTable, KeyConverter.ToKey(App.MethodInvoker.InvokeGet(pathAddCells, pathAddArgs, Nothing)), _lastTaxonomyPath)
+                            HashAdder.AddEntry(pathAddTable, KeyConverter.ToKey(App.LateIndexReader.InvokeGet(pathAddCells, pathAddArgs, Nothing)), _lastTaxonomyPath)
                         End If
                     End If
                 Catch ex As Exception
@@ -384,7 +384,7 @@ Partial Public Class frm_TagTrial
                 Dim amtCells As Object = NodeAccessor.GetCells(tgn_Child)
                 Dim amtArgs As Object() = New Object(ManifestKeyHolder.GetInt(348828) - 1) {}
                 amtArgs(ManifestKeyHolder.GetInt(348832)) = ManifestKeyHolder.GetInt(348836)
-                Dim dr_Original As DataRow() = RowSelector2.Select(tblAmounts, FilterBuilder2.BuildFilter(str_KeyColumn, SessionState.ToStr(ValueUnwrapper.GetObject(App.MethodInvoker.InvokeGet(amtCells, amtArgs, Nothing))), ManifestDataHolder.GetString2(21329), AppSettings.DefaultDateFormat))
+                Dim dr_Original As DataRow() = RowSelector2.Select(tblAmounts, FilterBuilder2.BuildFilter(str_KeyColumn, SessionState.ToStr(ValueUnwrapper.GetObject(App.LateIndexReader.InvokeGet(amtCells, amtArgs, Nothing))), ManifestDataHolder.GetString2(21329), AppSettings.DefaultDateFormat))
                 For Each dr_Amount As DataRow In dr_Original
                     CellWriter.SetValue(CellCollectionAccessor.GetCell(tgn_Child.Cells, ManifestKeyHolder.GetInt(348844)), DoubleConverter.ToDouble(ValueUnwrapper.GetObject(CellValueReader.GetCellValue(CellCollectionAccessor.GetCell(tgn_Child.Cells, ManifestKeyHolder.GetInt(348848))))) + DoubleConverter.ToDouble(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(dr_Amount, ManifestDataHolder.GetString2(21383)))))
                 Next
@@ -395,7 +395,7 @@ Partial Public Class frm_TagTrial
                 curArgs(ManifestKeyHolder.GetInt(348860)) = ManifestKeyHolder.GetInt(348864)
                 ' Unlike the build, this pass uses the same filter part as the first pass,
                 ' combined with the number format.
-                Dim dr_Current As DataRow() = RowSelector2.Select(tblCurrent, FilterBuilder2.BuildFilter(str_CurrentKey, SessionState.ToStr(ValueUnwrapper.GetObject(App.MethodInvoker.InvokeGet(curCells, curArgs, Nothing))), ManifestDataHolder.GetString2(21329), AppSettings.DefaultNumberFormat))
+                Dim dr_Current As DataRow() = RowSelector2.Select(tblCurrent, FilterBuilder2.BuildFilter(str_CurrentKey, SessionState.ToStr(ValueUnwrapper.GetObject(App.LateIndexReader.InvokeGet(curCells, curArgs, Nothing))), ManifestDataHolder.GetString2(21329), AppSettings.DefaultNumberFormat))
                 For Each dr_CurAmount As DataRow In dr_Current
                     CellWriter.SetValue(CellCollectionAccessor.GetCell(tgn_Child.Cells, ManifestKeyHolder.GetInt(348872)), DoubleConverter.ToDouble(ValueUnwrapper.GetObject(CellValueReader.GetCellValue(CellCollectionAccessor.GetCell(tgn_Child.Cells, ManifestKeyHolder.GetInt(348876))))) + DoubleConverter.ToDouble(ValueUnwrapper.GetObject(RowFieldReader.GetColumnValue(dr_CurAmount, ManifestDataHolder.GetString2(21383)))))
                 Next

@@ -23,7 +23,7 @@ Partial Public Class frm_cstmTagging
                 ' Each existing child is expanded after its own recursive fill, when it has
                 ' children by then.
                 If childNode.HasChildren Then
-                    NodeExpander.AddNode(DefaultCellStyleReader.GetDefaultCellStyle(childNode), NodeStyleColorProvider.CreateDefault())
+                    ChildNodeAdder.AddNode(DefaultCellStyleReader.GetDefaultCellStyle(childNode), NodeStyleColorProvider.CreateDefault())
                 End If
 
             Next
@@ -33,7 +33,7 @@ Partial Public Class frm_cstmTagging
             ' selected row at this level, read from the same column used as the child key at 347.
             PopulateNodes(parentNode, IntConverter.ToInteger(RowFieldReader.GetColumnValue(RowSelector2.[Select](taxonomyTable, FilterBuilder.BuildFilter(ManifestDataHolder.GetString2(26021), IndexFormatter.ToText(levelNumber)))(ManifestKeyHolder.GetInt(263812)), ManifestDataHolder.GetString2(26016))), taxonomyTable, nodeType, mode, parentId, groupName, roleName)
             If parentNode.HasChildren Then
-                NodeExpander.AddNode(DefaultCellStyleReader.GetDefaultCellStyle(parentNode), NodeStyleColorProvider.CreateDefault())
+                ChildNodeAdder.AddNode(DefaultCellStyleReader.GetDefaultCellStyle(parentNode), NodeStyleColorProvider.CreateDefault())
                 Exit Sub
             End If
 
@@ -60,7 +60,7 @@ Partial Public Class frm_cstmTagging
                     nodeValues(ManifestKeyHolder.GetInt(263844)) = RowFieldReader.GetColumnValue(taxonomyRow, ManifestDataHolder.GetString2(21130))
                     Dim addedNode As TreeGridNode = childNodes.Add(nodeValues)
                     Dim newNode As TreeGridNode = parentNode.Nodes(parentNode.Nodes.Count - ManifestKeyHolder.GetInt(263848))
-                    NodeStyler.SetTag(newNode, ListFactory.CreateStyle())
+                    NodeTagSetter.SetTag(newNode, ListFactory.CreateStyle())
 
                     Dim callTarget As Object
                     Dim callArgs As Object()
@@ -87,7 +87,7 @@ Partial Public Class frm_cstmTagging
                     indexArgs = New Object(ManifestKeyHolder.GetInt(263884) - 1) {}
                     indexArgs(ManifestKeyHolder.GetInt(263888)) = ManifestKeyHolder.GetInt(263892)
                     ' conceptCode read from the new cell is the key for the detail lookup at 81.
-                    conceptCode = StringConverter.ToText(MethodInvoker.InvokeGet(callTarget, indexArgs, Nothing))
+                    conceptCode = StringConverter.ToText(LateIndexReader.InvokeGet(callTarget, indexArgs, Nothing))
                     CellWriter.SetValue(CellCollectionAccessor.GetCell(newNode.Cells, ManifestKeyHolder.GetInt(263896)), TextNormalizer.Normalize(StringConverter2.AsString(KeyConverter.ToKey(RowFieldReader.GetColumnValue(taxonomyRow, ManifestDataHolder.GetString2(27604))))))
 
                     Dim detailRow As DataRow
@@ -303,7 +303,7 @@ Partial Public Class frm_cstmTagging
                     ' new node is expanded here only when each result, taken as 1 or 0, equals its
                     ' configured value.
                     If (If(StringMatcher.Contains(TextNormalizer.Normalize(StringConverter2.AsString(SessionState.Clean(RowFieldReader.GetColumnValue(taxonomyRow, ManifestDataHolder.GetString2(79519))))), ManifestDataHolder.GetString2(129509)), 1, 0) = ManifestKeyHolder.GetInt(264480)) And (If(StringMatcher.Contains(TextNormalizer.Normalize(StringConverter2.AsString(SessionState.Clean(RowFieldReader.GetColumnValue(taxonomyRow, ManifestDataHolder.GetString2(79519))))), ManifestDataHolder.GetString2(158472)), 1, 0) = ManifestKeyHolder.GetInt(264484)) And (If(StringMatcher.Contains(TextNormalizer.Normalize(StringConverter2.AsString(SessionState.Clean(RowFieldReader.GetColumnValue(taxonomyRow, ManifestDataHolder.GetString2(79519))))), ManifestDataHolder.GetString2(158501)), 1, 0) = ManifestKeyHolder.GetInt(264488)) Then
-                        NodeExpander.AddNode(DefaultCellStyleReader.GetDefaultCellStyle(newNode), NodeStyleColorProvider.CreateDefault())
+                        ChildNodeAdder.AddNode(DefaultCellStyleReader.GetDefaultCellStyle(newNode), NodeStyleColorProvider.CreateDefault())
                     End If
 
                     Dim isTagged As Boolean = StringMatcher.Contains(TextNormalizer.Normalize(KeyConverter.ToKey(CellValueReader.GetCellValue(CellCollectionAccessor.GetCell(newNode.Cells, ManifestKeyHolder.GetInt(264492))))), TextNormalizer.NormalizeKey(ManifestDataHolder.GetString2(368631)))
@@ -315,12 +315,12 @@ Partial Public Class frm_cstmTagging
                     ' The first node with a given cell key keeps its path. Later nodes with the
                     ' same key leave the stored entry unchanged. Hashtable lookup gives Nothing
                     ' for a key it does not hold.
-                    If HashLookup.GetValue(pathIndex, KeyConverter.ToKey(MethodInvoker.InvokeGet(callTarget, indexArgs, Nothing))) Is Nothing Then
+                    If HashLookup.GetValue(pathIndex, KeyConverter.ToKey(LateIndexReader.InvokeGet(callTarget, indexArgs, Nothing))) Is Nothing Then
                         pathIndex = LabelPathIndex
                         callTarget = NodeAccessor.GetCells(newNode)
                         indexArgs = New Object(ManifestKeyHolder.GetInt(264508) - 1) {}
                         indexArgs(ManifestKeyHolder.GetInt(264512)) = ManifestKeyHolder.GetInt(264516)
-                        HashAdder.AddEntry(pathIndex, KeyConverter.ToKey(MethodInvoker.InvokeGet(callTarget, indexArgs, Nothing)), tgv_Taxonomy.FullIndexPath(newNode))
+                        HashAdder.AddEntry(pathIndex, KeyConverter.ToKey(LateIndexReader.InvokeGet(callTarget, indexArgs, Nothing)), tgv_Taxonomy.FullIndexPath(newNode))
                     End If
 
                     ' The amount table is looked up by name in the current DataSet view on each
@@ -332,7 +332,7 @@ Partial Public Class frm_cstmTagging
                     callTarget = NodeAccessor.GetCells(newNode)
                     indexArgs = New Object(ManifestKeyHolder.GetInt(264532) - 1) {}
                     indexArgs(ManifestKeyHolder.GetInt(264536)) = ManifestKeyHolder.GetInt(264540)
-                    filterParts(partIndex) = SessionState.ToStr(MethodInvoker.InvokeGet(callTarget, indexArgs, Nothing))
+                    filterParts(partIndex) = SessionState.ToStr(LateIndexReader.InvokeGet(callTarget, indexArgs, Nothing))
                     filterParts(ManifestKeyHolder.GetInt(264544)) = ManifestDataHolder.GetString2(387351)
                     filterParts(ManifestKeyHolder.GetInt(264548)) = KeyConverter.ToKey(IndexedItemReader.GetItemData(cmb_Name.ItemData1, ComboSelectedIndexReader.GetSelectedIndex(cmb_Name)))
                     filterParts(ManifestKeyHolder.GetInt(264552)) = ManifestDataHolder.GetString2(21329)
@@ -356,7 +356,7 @@ Partial Public Class frm_cstmTagging
                     callTarget = NodeAccessor.GetCells(newNode)
                     indexArgs = New Object(ManifestKeyHolder.GetInt(264588) - 1) {}
                     indexArgs(ManifestKeyHolder.GetInt(264592)) = ManifestKeyHolder.GetInt(264596)
-                    filterParts(partIndex) = SessionState.ToStr(MethodInvoker.InvokeGet(callTarget, indexArgs, Nothing))
+                    filterParts(partIndex) = SessionState.ToStr(LateIndexReader.InvokeGet(callTarget, indexArgs, Nothing))
                     filterParts(ManifestKeyHolder.GetInt(264600)) = ManifestDataHolder.GetString2(387351)
                     filterParts(ManifestKeyHolder.GetInt(264604)) = KeyConverter.ToKey(IndexedItemReader.GetItemData(cmb_Name.ItemData1, ComboSelectedIndexReader.GetSelectedIndex(cmb_Name)))
                     filterParts(ManifestKeyHolder.GetInt(264608)) = ManifestDataHolder.GetString2(21329)
@@ -389,7 +389,7 @@ Partial Public Class frm_cstmTagging
                     callTarget = NodeAccessor.GetCells(newNode)
                     indexArgs = New Object(ManifestKeyHolder.GetInt(264672) - 1) {}
                     indexArgs(ManifestKeyHolder.GetInt(264676)) = ManifestKeyHolder.GetInt(264680)
-                    rowValues(valueIndex) = MethodInvoker.InvokeGet(callTarget, indexArgs, Nothing)
+                    rowValues(valueIndex) = LateIndexReader.InvokeGet(callTarget, indexArgs, Nothing)
                     ' This column is always stored empty.
                     rowValues(ManifestKeyHolder.GetInt(264684)) = ""
                     rowValues(ManifestKeyHolder.GetInt(264688)) = groupName
@@ -399,7 +399,7 @@ Partial Public Class frm_cstmTagging
                     rowValues(ManifestKeyHolder.GetInt(264696)) = NumberConverter.Format(SessionState.Clean(CellValueReader.GetCellValue(CellCollectionAccessor.GetCell(newNode.Cells, ManifestKeyHolder.GetInt(264700)))))
                     rowValues(ManifestKeyHolder.GetInt(264704)) = RowFieldReader.GetColumnValue(taxonomyRow, ManifestDataHolder.GetString2(27604))
                     Dim addedRow As DataRow = RowAdder.AddRow(taxonomyRows, rowValues)
-                    TableRefresher.AcceptChanges(dt_taxonomy)
+                    TableChangesAccepter.AcceptChanges(dt_taxonomy)
 
                     ' The child level is this row's value from the same column stored at 328 (read
                     ' with ToInteger here and ToDouble there). Child rows are those whose
@@ -412,11 +412,11 @@ Partial Public Class frm_cstmTagging
                     ' Children receive nodeType read from a cell of the new node, not this call's
                     ' nodeType. They also receive RowSequence as parentId, while mode, groupName
                     ' and roleName pass through unchanged.
-                    PopulateNodes(newNode, childKey, taxonomyTable, SessionState.Clean(MethodInvoker.InvokeGet(callTarget, indexArgs, Nothing)), mode, RowSequence, groupName, roleName)
+                    PopulateNodes(newNode, childKey, taxonomyTable, SessionState.Clean(LateIndexReader.InvokeGet(callTarget, indexArgs, Nothing)), mode, RowSequence, groupName, roleName)
                     ' Expansion comes after the recursive fill, so it only applies once children
                     ' exist.
                     If newNode.HasChildren Then
-                        NodeExpander.AddNode(DefaultCellStyleReader.GetDefaultCellStyle(newNode), NodeStyleColorProvider.CreateDefault())
+                        ChildNodeAdder.AddNode(DefaultCellStyleReader.GetDefaultCellStyle(newNode), NodeStyleColorProvider.CreateDefault())
                     End If
                 Catch ex As Exception
                 End Try

@@ -70,7 +70,7 @@ Partial Public Class frm_cstmTagging
 
                     ' The deletions are persisted before the replacement rows are added.
                     ' Reordering these steps changes what AcceptChanges receives.
-                    TableRefresher.AcceptChanges(dt_SaveData)
+                    TableChangesAccepter.AcceptChanges(dt_SaveData)
 
                     ' The debit total goes with DefaultDateFormat and the credit total with
                     ' DefaultNumberFormat. These pairs must match the filters above, or the next
@@ -99,7 +99,7 @@ Partial Public Class frm_cstmTagging
                         xrow.Delete()
                     Next
                 End If
-                TableRefresher.AcceptChanges(dt_SaveData)
+                TableChangesAccepter.AcceptChanges(dt_SaveData)
 
                 ' Each call recomputes the next level up from that level's children.
                 UpdateNodeTotals(e.Parent)
@@ -110,7 +110,7 @@ Partial Public Class frm_cstmTagging
             ' Other lines find their related rows in the model table by a cell of e and its
             ' secondary label, and each related line receives the same totals.
             Dim strKey As String = GetSecondaryLabel(e)
-            If Not NullChecker.IsMatch(e.Cells(ManifestKeyHolder.GetInt(260540)).Value, ManifestDataHolder.GetString2(361634), ManifestKeyHolder.GetInt(260544) <> 0) Then
+            If Not ConditionalEqualityChecker.IsMatch(e.Cells(ManifestKeyHolder.GetInt(260540)).Value, ManifestDataHolder.GetString2(361634), ManifestKeyHolder.GetInt(260544) <> 0) Then
                 For Each drow As DataRow In ModelDataSet.Tables(ManifestDataHolder.GetString2(20559)).Select(StringConverter.ToText(StringJoiner2.Join(StringJoiner2.Join(StringJoiner2.Join(StringJoiner2.Join(ManifestDataHolder.GetString2(28257), e.Cells(ManifestKeyHolder.GetInt(260548)).Value), ManifestDataHolder.GetString2(360137)), SessionState.ToStr(strKey)), ManifestDataHolder.GetString2(12688))))
                     Dim node2 As AdvancedDataGridView.TreeGridNode = ResolveNode(IntConverter.ToInteger(drow(ManifestDataHolder.GetString2(26016))), StringConverter.ToText(drow(ManifestDataHolder.GetString2(21113))))
                     ' Model rows whose node cannot be resolved are skipped.
@@ -136,7 +136,7 @@ Partial Public Class frm_cstmTagging
                                 xrow.Delete()
                             Next
 
-                            TableRefresher.AcceptChanges(dt_SaveData)
+                            TableChangesAccepter.AcceptChanges(dt_SaveData)
 
                             dt_SaveData.Rows.Add("", NodeAccessor.GetCells(node2)(ManifestKeyHolder.GetInt(260760)), "", "", sDrCt, AppSettings.DefaultDateFormat)
 
@@ -161,7 +161,7 @@ Partial Public Class frm_cstmTagging
                             Next
                         End If
                         ' Saved once per related line, after either the write or the clear.
-                        TableRefresher.AcceptChanges(dt_SaveData)
+                        TableChangesAccepter.AcceptChanges(dt_SaveData)
 
                         ' Both branches refresh the taxonomy row, each from a different cell of
                         ' node2, depending on whether the taxonomy lookup returns non-empty text.

@@ -50,7 +50,7 @@ Partial Public Class frm_cstmTagging
                     ' The node used from here on is read back by its position counted from the end
                     ' of parentNode.Nodes. This depends on the Add above having appended it last.
                     Dim a_CurrentChild As AdvancedDataGridView.TreeGridNode = parentNode.Nodes(parentNode.Nodes.Count - App.ManifestKeyHolder.GetInt(265732))
-                    App.NodeStyler.SetTag(a_CurrentChild, App.ListFactory.CreateStyle())
+                    App.NodeTagSetter.SetTag(a_CurrentChild, App.ListFactory.CreateStyle())
                     Dim callArgs As Object()
                     Dim copyBack As Boolean()
 
@@ -73,7 +73,7 @@ Partial Public Class frm_cstmTagging
                     Dim rnd As String
                     callArgs = New Object(App.ManifestKeyHolder.GetInt(265768) - 1) {}
                     callArgs(App.ManifestKeyHolder.GetInt(265772)) = App.ManifestKeyHolder.GetInt(265776)
-                    rnd = App.StringConverter.ToText(App.MethodInvoker.InvokeGet(App.NodeAccessor.GetCells(a_CurrentChild), callArgs, Nothing))
+                    rnd = App.StringConverter.ToText(App.LateIndexReader.InvokeGet(App.NodeAccessor.GetCells(a_CurrentChild), callArgs, Nothing))
                     App.CellWriter.SetValue(App.CellCollectionAccessor.GetCell(a_CurrentChild.Cells, App.ManifestKeyHolder.GetInt(265780)), App.TextNormalizer.Normalize(App.StringConverter2.AsString(App.KeyConverter.ToKey(App.RowFieldReader.GetColumnValue(d, App.ManifestDataHolder.GetString2(27604))))))
                     ' The same filtered Select runs twice, once to count and once to take the
                     ' first match. Any change to the filter has to be made in both places. When
@@ -227,10 +227,10 @@ Partial Public Class frm_cstmTagging
                     ' Only the first node seen with a given key is recorded. A later node with the
                     ' same key keeps the earlier node's index path, so lookups by label resolve to
                     ' the first occurrence in build order.
-                    If App.HashLookup.GetValue(LabelPathIndex, App.KeyConverter.ToKey(App.MethodInvoker.InvokeGet(App.NodeAccessor.GetCells(a_CurrentChild), callArgs, Nothing))) Is Nothing Then
+                    If App.HashLookup.GetValue(LabelPathIndex, App.KeyConverter.ToKey(App.LateIndexReader.InvokeGet(App.NodeAccessor.GetCells(a_CurrentChild), callArgs, Nothing))) Is Nothing Then
                         callArgs = New Object(App.ManifestKeyHolder.GetInt(266296) - 1) {}
                         callArgs(App.ManifestKeyHolder.GetInt(266300)) = App.ManifestKeyHolder.GetInt(266304)
-                        App.HashAdder.AddEntry(LabelPathIndex, App.KeyConverter.ToKey(App.MethodInvoker.InvokeGet(App.NodeAccessor.GetCells(a_CurrentChild), callArgs, Nothing)), tgv_Taxonomy.FullIndexPath(a_CurrentChild))
+                        App.HashAdder.AddEntry(LabelPathIndex, App.KeyConverter.ToKey(App.LateIndexReader.InvokeGet(App.NodeAccessor.GetCells(a_CurrentChild), callArgs, Nothing)), tgv_Taxonomy.FullIndexPath(a_CurrentChild))
                     End If
                     ' CodePathIndex follows the same first-wins rule, keyed on the row's code
                     ' column.
@@ -248,7 +248,7 @@ Partial Public Class frm_cstmTagging
                         callArgs(App.ManifestKeyHolder.GetInt(266320)) = App.ManifestKeyHolder.GetInt(266324)
                         ' The two selects use the same table and filter column and differ only in
                         ' the format argument passed last. Each one accumulates into its own cell.
-                        valueRows = App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.GetTables(ModelDataSet), App.ManifestDataHolder.GetString2(12130)), App.FilterBuilder2.BuildFilter(App.ManifestDataHolder.GetString2(12716), App.SessionState.ToStr(App.ValueUnwrapper.GetObject(App.MethodInvoker.InvokeGet(App.NodeAccessor.GetCells(a_CurrentChild), callArgs, Nothing))), App.ManifestDataHolder.GetString2(21329), App.AppSettings.DefaultDateFormat))
+                        valueRows = App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.GetTables(ModelDataSet), App.ManifestDataHolder.GetString2(12130)), App.FilterBuilder2.BuildFilter(App.ManifestDataHolder.GetString2(12716), App.SessionState.ToStr(App.ValueUnwrapper.GetObject(App.LateIndexReader.InvokeGet(App.NodeAccessor.GetCells(a_CurrentChild), callArgs, Nothing))), App.ManifestDataHolder.GetString2(21329), App.AppSettings.DefaultDateFormat))
                         For i11 As Integer = App.ManifestKeyHolder.GetInt(266328) To valueRows.Length - 1 Step App.ManifestKeyHolder.GetInt(266340)
                             ' This is a running sum kept in the cell itself: read the cell, parse
                             ' it, add the row's amount, write it back. If the cell holds 100 and
@@ -258,7 +258,7 @@ Partial Public Class frm_cstmTagging
                         Dim validateRows As DataRow()
                         callArgs = New Object(App.ManifestKeyHolder.GetInt(266344) - 1) {}
                         callArgs(App.ManifestKeyHolder.GetInt(266348)) = App.ManifestKeyHolder.GetInt(266352)
-                        validateRows = App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.GetTables(ModelDataSet), App.ManifestDataHolder.GetString2(12130)), App.FilterBuilder2.BuildFilter(App.ManifestDataHolder.GetString2(12716), App.SessionState.ToStr(App.ValueUnwrapper.GetObject(App.MethodInvoker.InvokeGet(App.NodeAccessor.GetCells(a_CurrentChild), callArgs, Nothing))), App.ManifestDataHolder.GetString2(21329), App.AppSettings.DefaultNumberFormat))
+                        validateRows = App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.GetTables(ModelDataSet), App.ManifestDataHolder.GetString2(12130)), App.FilterBuilder2.BuildFilter(App.ManifestDataHolder.GetString2(12716), App.SessionState.ToStr(App.ValueUnwrapper.GetObject(App.LateIndexReader.InvokeGet(App.NodeAccessor.GetCells(a_CurrentChild), callArgs, Nothing))), App.ManifestDataHolder.GetString2(21329), App.AppSettings.DefaultNumberFormat))
                         For i10 As Integer = App.ManifestKeyHolder.GetInt(266356) To validateRows.Length - 1 Step App.ManifestKeyHolder.GetInt(266368)
                             App.CellWriter.SetValue(App.CellCollectionAccessor.GetCell(a_CurrentChild.Cells, App.ManifestKeyHolder.GetInt(266360)), (App.DoubleConverter.ToDouble(App.ValueUnwrapper.GetObject(App.CellValueReader.GetCellValue(App.CellCollectionAccessor.GetCell(a_CurrentChild.Cells, App.ManifestKeyHolder.GetInt(266364))))) + App.DoubleConverter.ToDouble(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(validateRows(i10), App.ManifestDataHolder.GetString2(21383))))))
                         Next
@@ -279,7 +279,7 @@ Partial Public Class frm_cstmTagging
                     rowValues(App.ManifestKeyHolder.GetInt(266404)) = App.RowFieldReader.GetColumnValue(d, App.ManifestDataHolder.GetString2(28060))
                     callArgs = New Object(App.ManifestKeyHolder.GetInt(266412) - 1) {}
                     callArgs(App.ManifestKeyHolder.GetInt(266416)) = App.ManifestKeyHolder.GetInt(266420)
-                    rowValues(App.ManifestKeyHolder.GetInt(266408)) = App.MethodInvoker.InvokeGet(App.NodeAccessor.GetCells(a_CurrentChild), callArgs, Nothing)
+                    rowValues(App.ManifestKeyHolder.GetInt(266408)) = App.LateIndexReader.InvokeGet(App.NodeAccessor.GetCells(a_CurrentChild), callArgs, Nothing)
                     rowValues(App.ManifestKeyHolder.GetInt(266424)) = groupText
                     rowValues(App.ManifestKeyHolder.GetInt(266428)) = ""
                     rowValues(App.ManifestKeyHolder.GetInt(266432)) = sectionText
@@ -288,7 +288,7 @@ Partial Public Class frm_cstmTagging
                     ' One taxonomy row is written per node that reaches this point. AcceptChanges runs
                     ' after every row, not once at the end.
                     App.RowAdder.AddRow(App.RowCollectionProvider.GetRows(dt_taxonomy), rowValues)
-                    App.TableRefresher.AcceptChanges(dt_taxonomy)
+                    App.TableChangesAccepter.AcceptChanges(dt_taxonomy)
 
                     ' Recursing here, after this node's table row exists and RowSequence holds its
                     ' number, gives each child that number as its parent sequence. The next level
@@ -298,7 +298,7 @@ Partial Public Class frm_cstmTagging
                     ' This check runs after the recursive call, so HasChildren reflects the
                     ' children just added one level down.
                     If a_CurrentChild.HasChildren Then
-                        App.NodeExpander.AddNode(App.DefaultCellStyleReader.GetDefaultCellStyle(a_CurrentChild), App.NodeStyleColorProvider.CreateDefault())
+                        App.ChildNodeAdder.AddNode(App.DefaultCellStyleReader.GetDefaultCellStyle(a_CurrentChild), App.NodeStyleColorProvider.CreateDefault())
                     Else
                         ' Only leaves reach here. The state is applied only when the flag was left
                         ' set for this row.
@@ -335,15 +335,15 @@ Partial Public Class frm_cstmTagging
                         ' The tail is taken from the marker's index onward, so it includes the
                         ' marker itself. Only the text before the marker is kept in the result.
                         If App.NumberConverter.Format(App.StringSlicer.Substring(valueText, App.CharIndexFinder.IndexOf(valueText, App.ManifestDataHolder.GetString2(3022)))) >= App.ManifestKeyHolder.GetConstant(266472) Then
-                            Return (App.NumberConverter.Format(App.StringReplacer2.Slice(valueText, App.ManifestKeyHolder.GetInt(266480), App.CharIndexFinder.IndexOf(valueText, App.ManifestDataHolder.GetString2(3022)))) + App.ManifestKeyHolder.GetConstant(266484))
+                            Return (App.NumberConverter.Format(App.SubstringExtractor.Slice(valueText, App.ManifestKeyHolder.GetInt(266480), App.CharIndexFinder.IndexOf(valueText, App.ManifestDataHolder.GetString2(3022)))) + App.ManifestKeyHolder.GetConstant(266484))
                         Else
-                            Return (App.NumberConverter.Format(App.StringReplacer2.Slice(valueText, App.ManifestKeyHolder.GetInt(266492), App.CharIndexFinder.IndexOf(valueText, App.ManifestDataHolder.GetString2(3022)))))
+                            Return (App.NumberConverter.Format(App.SubstringExtractor.Slice(valueText, App.ManifestKeyHolder.GetInt(266492), App.CharIndexFinder.IndexOf(valueText, App.ManifestDataHolder.GetString2(3022)))))
                         End If
                     Else
                         If App.NumberConverter.Format(App.StringSlicer.Substring(valueText, App.CharIndexFinder.IndexOf(valueText, App.ManifestDataHolder.GetString2(3022)))) >= App.ManifestKeyHolder.GetConstant(266496) Then
-                            Return (App.NumberConverter.Format(App.StringReplacer2.Slice(valueText, App.ManifestKeyHolder.GetInt(266504), App.CharIndexFinder.IndexOf(valueText, App.ManifestDataHolder.GetString2(3022)))) - App.ManifestKeyHolder.GetConstant(266508))
+                            Return (App.NumberConverter.Format(App.SubstringExtractor.Slice(valueText, App.ManifestKeyHolder.GetInt(266504), App.CharIndexFinder.IndexOf(valueText, App.ManifestDataHolder.GetString2(3022)))) - App.ManifestKeyHolder.GetConstant(266508))
                         Else
-                            Return (App.NumberConverter.Format(App.StringReplacer2.Slice(valueText, App.ManifestKeyHolder.GetInt(266516), App.CharIndexFinder.IndexOf(valueText, App.ManifestDataHolder.GetString2(3022)))))
+                            Return (App.NumberConverter.Format(App.SubstringExtractor.Slice(valueText, App.ManifestKeyHolder.GetInt(266516), App.CharIndexFinder.IndexOf(valueText, App.ManifestDataHolder.GetString2(3022)))))
                         End If
                     End If
                 Else
@@ -359,15 +359,15 @@ Partial Public Class frm_cstmTagging
                         If App.NumberConverter.Format(App.StringSlicer.Substring(valueText, App.CharIndexFinder.IndexOf(valueText, App.ManifestDataHolder.GetString2(3022)))) >= App.ManifestKeyHolder.GetConstant(266536) Then
                             ' The adjusted part before the marker is divided by a configured
                             ' constant, which moves the scaled value back down after rounding.
-                            Return ((App.NumberConverter.Format(App.StringReplacer2.Slice(valueText, App.ManifestKeyHolder.GetInt(266544), App.CharIndexFinder.IndexOf(valueText, App.ManifestDataHolder.GetString2(3022)))) + App.ManifestKeyHolder.GetConstant(266548)) / App.ManifestKeyHolder.GetConstant(266556))
+                            Return ((App.NumberConverter.Format(App.SubstringExtractor.Slice(valueText, App.ManifestKeyHolder.GetInt(266544), App.CharIndexFinder.IndexOf(valueText, App.ManifestDataHolder.GetString2(3022)))) + App.ManifestKeyHolder.GetConstant(266548)) / App.ManifestKeyHolder.GetConstant(266556))
                         Else
-                            Return ((App.NumberConverter.Format(App.StringReplacer2.Slice(valueText, App.ManifestKeyHolder.GetInt(266564), App.CharIndexFinder.IndexOf(valueText, App.ManifestDataHolder.GetString2(3022)))) / App.ManifestKeyHolder.GetConstant(266568)))
+                            Return ((App.NumberConverter.Format(App.SubstringExtractor.Slice(valueText, App.ManifestKeyHolder.GetInt(266564), App.CharIndexFinder.IndexOf(valueText, App.ManifestDataHolder.GetString2(3022)))) / App.ManifestKeyHolder.GetConstant(266568)))
                         End If
                     Else
                         If App.NumberConverter.Format(App.StringSlicer.Substring(valueText, App.CharIndexFinder.IndexOf(valueText, App.ManifestDataHolder.GetString2(3022)))) >= App.ManifestKeyHolder.GetConstant(266576) Then
-                            Return ((App.NumberConverter.Format(App.StringReplacer2.Slice(valueText, App.ManifestKeyHolder.GetInt(266584), App.CharIndexFinder.IndexOf(valueText, App.ManifestDataHolder.GetString2(3022)))) - App.ManifestKeyHolder.GetConstant(266588)) / App.ManifestKeyHolder.GetConstant(266596))
+                            Return ((App.NumberConverter.Format(App.SubstringExtractor.Slice(valueText, App.ManifestKeyHolder.GetInt(266584), App.CharIndexFinder.IndexOf(valueText, App.ManifestDataHolder.GetString2(3022)))) - App.ManifestKeyHolder.GetConstant(266588)) / App.ManifestKeyHolder.GetConstant(266596))
                         Else
-                            Return ((App.NumberConverter.Format(App.StringReplacer2.Slice(valueText, App.ManifestKeyHolder.GetInt(266604), App.CharIndexFinder.IndexOf(valueText, App.ManifestDataHolder.GetString2(3022)))) / App.ManifestKeyHolder.GetConstant(266608)))
+                            Return ((App.NumberConverter.Format(App.SubstringExtractor.Slice(valueText, App.ManifestKeyHolder.GetInt(266604), App.CharIndexFinder.IndexOf(valueText, App.ManifestDataHolder.GetString2(3022)))) / App.ManifestKeyHolder.GetConstant(266608)))
                         End If
                     End If
                 Else
@@ -384,15 +384,15 @@ Partial Public Class frm_cstmTagging
                 If App.StringMatcher.Contains(valueText, App.ManifestDataHolder.GetString2(3022)) Then
                     If (App.NumberConverter.Format(valueText) >= App.ManifestKeyHolder.GetConstant(266632)) Then
                         If App.NumberConverter.Format(App.StringSlicer.Substring(valueText, App.CharIndexFinder.IndexOf(valueText, App.ManifestDataHolder.GetString2(3022)))) >= App.ManifestKeyHolder.GetConstant(266640) Then
-                            Return (App.NumberConverter.Format(App.StringReplacer2.Slice(valueText, App.ManifestKeyHolder.GetInt(266648), App.CharIndexFinder.IndexOf(valueText, App.ManifestDataHolder.GetString2(3022)))) + App.ManifestKeyHolder.GetConstant(266652))
+                            Return (App.NumberConverter.Format(App.SubstringExtractor.Slice(valueText, App.ManifestKeyHolder.GetInt(266648), App.CharIndexFinder.IndexOf(valueText, App.ManifestDataHolder.GetString2(3022)))) + App.ManifestKeyHolder.GetConstant(266652))
                         Else
-                            Return (App.NumberConverter.Format(App.StringReplacer2.Slice(valueText, App.ManifestKeyHolder.GetInt(266660), App.CharIndexFinder.IndexOf(valueText, App.ManifestDataHolder.GetString2(3022)))))
+                            Return (App.NumberConverter.Format(App.SubstringExtractor.Slice(valueText, App.ManifestKeyHolder.GetInt(266660), App.CharIndexFinder.IndexOf(valueText, App.ManifestDataHolder.GetString2(3022)))))
                         End If
                     Else
                         If App.NumberConverter.Format(App.StringSlicer.Substring(valueText, App.CharIndexFinder.IndexOf(valueText, App.ManifestDataHolder.GetString2(3022)))) >= App.ManifestKeyHolder.GetConstant(266664) Then
-                            Return (App.NumberConverter.Format(App.StringReplacer2.Slice(valueText, App.ManifestKeyHolder.GetInt(266672), App.CharIndexFinder.IndexOf(valueText, App.ManifestDataHolder.GetString2(3022)))) - App.ManifestKeyHolder.GetConstant(266676))
+                            Return (App.NumberConverter.Format(App.SubstringExtractor.Slice(valueText, App.ManifestKeyHolder.GetInt(266672), App.CharIndexFinder.IndexOf(valueText, App.ManifestDataHolder.GetString2(3022)))) - App.ManifestKeyHolder.GetConstant(266676))
                         Else
-                            Return (App.NumberConverter.Format(App.StringReplacer2.Slice(valueText, App.ManifestKeyHolder.GetInt(266684), App.CharIndexFinder.IndexOf(valueText, App.ManifestDataHolder.GetString2(3022)))))
+                            Return (App.NumberConverter.Format(App.SubstringExtractor.Slice(valueText, App.ManifestKeyHolder.GetInt(266684), App.CharIndexFinder.IndexOf(valueText, App.ManifestDataHolder.GetString2(3022)))))
                         End If
                     End If
                 Else
@@ -405,15 +405,15 @@ Partial Public Class frm_cstmTagging
                 If App.StringMatcher.Contains(valueText, App.ManifestDataHolder.GetString2(3022)) Then
                     If (App.NumberConverter.Format(valueText) >= App.ManifestKeyHolder.GetConstant(266696)) Then
                         If App.NumberConverter.Format(App.StringSlicer.Substring(valueText, App.CharIndexFinder.IndexOf(valueText, App.ManifestDataHolder.GetString2(3022)))) >= App.ManifestKeyHolder.GetConstant(266704) Then
-                            Return ((App.NumberConverter.Format(App.StringReplacer2.Slice(valueText, App.ManifestKeyHolder.GetInt(266712), App.CharIndexFinder.IndexOf(valueText, App.ManifestDataHolder.GetString2(3022)))) + App.ManifestKeyHolder.GetConstant(266716)) / App.ManifestKeyHolder.GetConstant(266724))
+                            Return ((App.NumberConverter.Format(App.SubstringExtractor.Slice(valueText, App.ManifestKeyHolder.GetInt(266712), App.CharIndexFinder.IndexOf(valueText, App.ManifestDataHolder.GetString2(3022)))) + App.ManifestKeyHolder.GetConstant(266716)) / App.ManifestKeyHolder.GetConstant(266724))
                         Else
-                            Return ((App.NumberConverter.Format(App.StringReplacer2.Slice(valueText, App.ManifestKeyHolder.GetInt(266732), App.CharIndexFinder.IndexOf(valueText, App.ManifestDataHolder.GetString2(3022)))) / App.ManifestKeyHolder.GetConstant(266736)))
+                            Return ((App.NumberConverter.Format(App.SubstringExtractor.Slice(valueText, App.ManifestKeyHolder.GetInt(266732), App.CharIndexFinder.IndexOf(valueText, App.ManifestDataHolder.GetString2(3022)))) / App.ManifestKeyHolder.GetConstant(266736)))
                         End If
                     Else
                         If App.NumberConverter.Format(App.StringSlicer.Substring(valueText, App.CharIndexFinder.IndexOf(valueText, App.ManifestDataHolder.GetString2(3022)))) >= App.ManifestKeyHolder.GetConstant(266744) Then
-                            Return ((App.NumberConverter.Format(App.StringReplacer2.Slice(valueText, App.ManifestKeyHolder.GetInt(266752), App.CharIndexFinder.IndexOf(valueText, App.ManifestDataHolder.GetString2(3022)))) - App.ManifestKeyHolder.GetConstant(266756)) / App.ManifestKeyHolder.GetConstant(266764))
+                            Return ((App.NumberConverter.Format(App.SubstringExtractor.Slice(valueText, App.ManifestKeyHolder.GetInt(266752), App.CharIndexFinder.IndexOf(valueText, App.ManifestDataHolder.GetString2(3022)))) - App.ManifestKeyHolder.GetConstant(266756)) / App.ManifestKeyHolder.GetConstant(266764))
                         Else
-                            Return ((App.NumberConverter.Format(App.StringReplacer2.Slice(valueText, App.ManifestKeyHolder.GetInt(266772), App.CharIndexFinder.IndexOf(valueText, App.ManifestDataHolder.GetString2(3022)))) / App.ManifestKeyHolder.GetConstant(266776)))
+                            Return ((App.NumberConverter.Format(App.SubstringExtractor.Slice(valueText, App.ManifestKeyHolder.GetInt(266772), App.CharIndexFinder.IndexOf(valueText, App.ManifestDataHolder.GetString2(3022)))) / App.ManifestKeyHolder.GetConstant(266776)))
                         End If
                     End If
                 Else

@@ -51,21 +51,21 @@ Partial Public Class frm_cstmTagging
             If App.RowCounter.Count(App.RowCollectionProvider.GetRows(dt_SaveData)) > App.ManifestKeyHolder.GetInt(261944) Then
                 Dim chgM, chgTxnElang, chgTxnJlang, chgTyp, chgTxnVal, chgTaxo As OleDbParameter
                 chgM = App.TypedParameterAdder.AddParameter(App.CommandAccessor.GetParameters(cmd_Post), App.ManifestDataHolder.GetString2(329971), CType(App.ManifestKeyHolder.GetInt(261948), OleDbType), App.ManifestKeyHolder.GetInt(261952))
-                chgTxnElang = App.ParameterFactory2.AddWithValue(App.CommandAccessor.GetParameters(cmd_Post), App.ManifestDataHolder.GetString2(37901), "")
+                chgTxnElang = App.ParameterValueAdder.AddWithValue(App.CommandAccessor.GetParameters(cmd_Post), App.ManifestDataHolder.GetString2(37901), "")
                 chgTxnJlang = App.TypedParameterAdder.AddParameter(App.CommandAccessor.GetParameters(cmd_Post), App.ManifestDataHolder.GetString2(330705), CType(App.ManifestKeyHolder.GetInt(261956), OleDbType), App.ManifestKeyHolder.GetInt(261960))
                 chgTyp = App.TypedParameterAdder.AddParameter(App.CommandAccessor.GetParameters(cmd_Post), App.ManifestDataHolder.GetString2(28440), CType(App.ManifestKeyHolder.GetInt(261964), OleDbType), App.ManifestKeyHolder.GetInt(261968))
                 chgTxnVal = App.TypedParameterAdder.AddParameter(App.CommandAccessor.GetParameters(cmd_Post), App.ManifestDataHolder.GetString2(131109), CType(App.ManifestKeyHolder.GetInt(261972), OleDbType), App.ManifestKeyHolder.GetInt(261976))
                 chgTaxo = App.TypedParameterAdder.AddParameter(App.CommandAccessor.GetParameters(cmd_Post), App.ManifestDataHolder.GetString2(37937), CType(App.ManifestKeyHolder.GetInt(261980), OleDbType), App.ManifestKeyHolder.GetInt(261984))
 
                 For Each Drw As DataRow In App.RowCollectionProvider.GetRows(dt_SaveData)
-                    App.ParameterSetter.SetValue(App.CommandParameterFactory.GetParameter(App.CommandAccessor.GetParameters(cmd_Post), App.ManifestDataHolder.GetString2(329971)), App.KeyConverter.ToKey(App.RowFieldReader.GetColumnValue(Drw, App.ManifestDataHolder.GetString2(218258))))
-                    App.ParameterSetter.SetValue(App.CommandParameterFactory.GetParameter(App.CommandAccessor.GetParameters(cmd_Post), App.ManifestDataHolder.GetString2(37901)), App.KeyConverter.ToKey(App.RowFieldReader.GetColumnValue(Drw, App.ManifestDataHolder.GetString2(135666))))
-                    App.ParameterSetter.SetValue(App.CommandParameterFactory.GetParameter(App.CommandAccessor.GetParameters(cmd_Post), App.ManifestDataHolder.GetString2(330705)), App.KeyConverter.ToKey(App.RowFieldReader.GetColumnValue(Drw, App.ManifestDataHolder.GetString2(219197))))
-                    App.ParameterSetter.SetValue(App.CommandParameterFactory.GetParameter(App.CommandAccessor.GetParameters(cmd_Post), App.ManifestDataHolder.GetString2(28440)), App.KeyConverter.ToKey(App.IndexedItemReader.GetItem(cmb_Name.ItemData1, App.ComboSelectedIndexReader.GetSelectedIndex(cmb_Name))))
-                    App.ParameterSetter.SetValue(App.CommandParameterFactory.GetParameter(App.CommandAccessor.GetParameters(cmd_Post), App.ManifestDataHolder.GetString2(131109)), App.DoubleConverter.ToDouble(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(Drw, App.ManifestDataHolder.GetString2(21383)))))
-                    App.ParameterSetter.SetValue(App.CommandParameterFactory.GetParameter(App.CommandAccessor.GetParameters(cmd_Post), App.ManifestDataHolder.GetString2(37937)), App.DoubleConverter.ToDouble(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(Drw, App.ManifestDataHolder.GetString2(45848)))))
+                    App.ParameterSetter.SetValue(App.CommandParameterReader.GetParameter(App.CommandAccessor.GetParameters(cmd_Post), App.ManifestDataHolder.GetString2(329971)), App.KeyConverter.ToKey(App.RowFieldReader.GetColumnValue(Drw, App.ManifestDataHolder.GetString2(218258))))
+                    App.ParameterSetter.SetValue(App.CommandParameterReader.GetParameter(App.CommandAccessor.GetParameters(cmd_Post), App.ManifestDataHolder.GetString2(37901)), App.KeyConverter.ToKey(App.RowFieldReader.GetColumnValue(Drw, App.ManifestDataHolder.GetString2(135666))))
+                    App.ParameterSetter.SetValue(App.CommandParameterReader.GetParameter(App.CommandAccessor.GetParameters(cmd_Post), App.ManifestDataHolder.GetString2(330705)), App.KeyConverter.ToKey(App.RowFieldReader.GetColumnValue(Drw, App.ManifestDataHolder.GetString2(219197))))
+                    App.ParameterSetter.SetValue(App.CommandParameterReader.GetParameter(App.CommandAccessor.GetParameters(cmd_Post), App.ManifestDataHolder.GetString2(28440)), App.KeyConverter.ToKey(App.IndexedItemReader.GetItem(cmb_Name.ItemData1, App.ComboSelectedIndexReader.GetSelectedIndex(cmb_Name))))
+                    App.ParameterSetter.SetValue(App.CommandParameterReader.GetParameter(App.CommandAccessor.GetParameters(cmd_Post), App.ManifestDataHolder.GetString2(131109)), App.DoubleConverter.ToDouble(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(Drw, App.ManifestDataHolder.GetString2(21383)))))
+                    App.ParameterSetter.SetValue(App.CommandParameterReader.GetParameter(App.CommandAccessor.GetParameters(cmd_Post), App.ManifestDataHolder.GetString2(37937)), App.DoubleConverter.ToDouble(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(Drw, App.ManifestDataHolder.GetString2(45848)))))
                     App.CommandTextSetter.SetCommandText(cmd_Post, App.ManifestDataHolder.GetString2(392869))
-                    If Not (App.IntConverter.ToInteger(_remoteServer.ExecuteNonQueryNew(App.AppSettings.ReportSubtitle, App.CommandArgs.GetCommandText(cmd_Post), App.AppSettings.LastMessage, App.SessionState.ToBytes(cmd_Post))) > App.ManifestKeyHolder.GetInt(261988) Or App.StringComparer.CompareString(App.StringConverter2.AsString(App.AppSettings.LastMessage), "", App.ManifestKeyHolder.GetInt(261992) <> 0) = App.ManifestKeyHolder.GetInt(261996)) Then
+                    If Not (App.IntConverter.ToInteger(_remoteServer.ExecuteNonQueryNew(App.AppSettings.ReportSubtitle, App.CommandTextReader.GetCommandText(cmd_Post), App.AppSettings.LastMessage, App.SessionState.ToBytes(cmd_Post))) > App.ManifestKeyHolder.GetInt(261988) Or App.StringComparer.CompareString(App.StringConverter2.AsString(App.AppSettings.LastMessage), "", App.ManifestKeyHolder.GetInt(261992) <> 0) = App.ManifestKeyHolder.GetInt(261996)) Then
                         App.MessageBoxHelper.Show(App.AppSettings.LastMessage, CType(App.ManifestKeyHolder.GetInt(262000), MsgBoxStyle), Nothing)
                     End If
                 Next
@@ -97,7 +97,7 @@ Partial Public Class frm_cstmTagging
     End Sub
     Private Function GetRowIndex(ByVal ipt_csref As String) As Integer
         Try
-            GetRowIndex = CInt(App.IntegerConverter.Round(App.NumberConverter.Format(App.StringReplacer2.Slice(ipt_csref, App.IndexFinder.IndexOf(ipt_csref, App.ManifestDataHolder.GetString2(4555)) + App.ManifestKeyHolder.GetInt(262020), App.CharIndexFinder.Find(ipt_csref, App.ManifestDataHolder.GetString2(285665)) - (App.IndexFinder.IndexOf(ipt_csref, App.ManifestDataHolder.GetString2(4555)) + App.ManifestKeyHolder.GetInt(262024)))) - App.ManifestKeyHolder.GetConstant(262028)))
+            GetRowIndex = CInt(App.IntegerConverter.Round(App.NumberConverter.Format(App.SubstringExtractor.Slice(ipt_csref, App.IndexFinder.IndexOf(ipt_csref, App.ManifestDataHolder.GetString2(4555)) + App.ManifestKeyHolder.GetInt(262020), App.CharIndexFinder.Find(ipt_csref, App.ManifestDataHolder.GetString2(285665)) - (App.IndexFinder.IndexOf(ipt_csref, App.ManifestDataHolder.GetString2(4555)) + App.ManifestKeyHolder.GetInt(262024)))) - App.ManifestKeyHolder.GetConstant(262028)))
         Catch ex As Exception
         End Try
     End Function
@@ -112,7 +112,7 @@ Partial Public Class frm_cstmTagging
     Private Function GetRowCount(ByVal ipt_csref As String) As Integer
         Dim int_colval As Integer
         Try
-            int_colval = CInt(App.IntegerConverter.Round(App.NumberConverter.Format(App.StringReplacer2.Slice(ipt_csref, App.IndexFinder.IndexOf(ipt_csref, App.ManifestDataHolder.GetString2(59025)) + App.ManifestKeyHolder.GetInt(262048), App.IndexFinder.IndexOf(ipt_csref, App.ManifestDataHolder.GetString2(4555)))) - App.ManifestKeyHolder.GetConstant(262052)))
+            int_colval = CInt(App.IntegerConverter.Round(App.NumberConverter.Format(App.SubstringExtractor.Slice(ipt_csref, App.IndexFinder.IndexOf(ipt_csref, App.ManifestDataHolder.GetString2(59025)) + App.ManifestKeyHolder.GetInt(262048), App.IndexFinder.IndexOf(ipt_csref, App.ManifestDataHolder.GetString2(4555)))) - App.ManifestKeyHolder.GetConstant(262052)))
         Catch ex As Exception
         End Try
         Return int_colval
@@ -127,46 +127,46 @@ Partial Public Class frm_cstmTagging
         End Try
     End Sub
     Private Sub SyncNodeTags(ByVal ipt_row As AdvancedDataGridView.TreeGridNode)
-        If (App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.GetTables(ModelDataSet), App.ManifestDataHolder.GetString2(12130)), App.ArrayJoiner.JoinValues(New String() {App.ManifestDataHolder.GetString2(12716), App.SessionState.ToStr(App.ValueUnwrapper.GetObject(App.MethodInvoker.InvokeGet(App.NodeAccessor.GetCells(ipt_row), New Object() {App.ManifestKeyHolder.GetInt(262080)}, Nothing))), App.ManifestDataHolder.GetString2(387351), App.KeyConverter.ToKey(App.IndexedItemReader.GetItem(cmb_Name.ItemData1, App.ComboSelectedIndexReader.GetSelectedIndex(cmb_Name))), App.ManifestDataHolder.GetString2(12688)})).Length > App.ManifestKeyHolder.GetInt(262096)) Or (App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.GetTables(ModelDataSet), App.ManifestDataHolder.GetString2(19827)), App.FilterBuilder3.BuildFilter(App.ManifestDataHolder.GetString2(12716), App.SessionState.ToStr(App.ValueUnwrapper.GetObject(App.MethodInvoker.InvokeGet(App.NodeAccessor.GetCells(ipt_row), New Object() {App.ManifestKeyHolder.GetInt(262108)}, Nothing))), App.ManifestDataHolder.GetString2(12688))).Length > App.ManifestKeyHolder.GetInt(262112)) Then
-            For Each Drw As DataRow In App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.GetTables(ModelDataSet), App.ManifestDataHolder.GetString2(12130)), App.ArrayJoiner.JoinValues(New String() {App.ManifestDataHolder.GetString2(12716), App.SessionState.ToStr(App.ValueUnwrapper.GetObject(App.MethodInvoker.InvokeGet(App.NodeAccessor.GetCells(ipt_row), New Object() {App.ManifestKeyHolder.GetInt(262136)}, Nothing))), App.ManifestDataHolder.GetString2(387351), App.KeyConverter.ToKey(App.IndexedItemReader.GetItem(cmb_Name.ItemData1, App.ComboSelectedIndexReader.GetSelectedIndex(cmb_Name))), App.ManifestDataHolder.GetString2(12688)}))
+        If (App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.GetTables(ModelDataSet), App.ManifestDataHolder.GetString2(12130)), App.ArrayJoiner.JoinValues(New String() {App.ManifestDataHolder.GetString2(12716), App.SessionState.ToStr(App.ValueUnwrapper.GetObject(App.LateIndexReader.InvokeGet(App.NodeAccessor.GetCells(ipt_row), New Object() {App.ManifestKeyHolder.GetInt(262080)}, Nothing))), App.ManifestDataHolder.GetString2(387351), App.KeyConverter.ToKey(App.IndexedItemReader.GetItem(cmb_Name.ItemData1, App.ComboSelectedIndexReader.GetSelectedIndex(cmb_Name))), App.ManifestDataHolder.GetString2(12688)})).Length > App.ManifestKeyHolder.GetInt(262096)) Or (App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.GetTables(ModelDataSet), App.ManifestDataHolder.GetString2(19827)), App.FilterBuilder3.BuildFilter(App.ManifestDataHolder.GetString2(12716), App.SessionState.ToStr(App.ValueUnwrapper.GetObject(App.LateIndexReader.InvokeGet(App.NodeAccessor.GetCells(ipt_row), New Object() {App.ManifestKeyHolder.GetInt(262108)}, Nothing))), App.ManifestDataHolder.GetString2(12688))).Length > App.ManifestKeyHolder.GetInt(262112)) Then
+            For Each Drw As DataRow In App.RowSelector2.Select(App.TableLookup.GetTable(App.DataSetAccessor.GetTables(ModelDataSet), App.ManifestDataHolder.GetString2(12130)), App.ArrayJoiner.JoinValues(New String() {App.ManifestDataHolder.GetString2(12716), App.SessionState.ToStr(App.ValueUnwrapper.GetObject(App.LateIndexReader.InvokeGet(App.NodeAccessor.GetCells(ipt_row), New Object() {App.ManifestKeyHolder.GetInt(262136)}, Nothing))), App.ManifestDataHolder.GetString2(387351), App.KeyConverter.ToKey(App.IndexedItemReader.GetItem(cmb_Name.ItemData1, App.ComboSelectedIndexReader.GetSelectedIndex(cmb_Name))), App.ManifestDataHolder.GetString2(12688)}))
                 If App.StringComparer.CompareString(App.StringConverter2.AsString(App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(Drw, App.ManifestDataHolder.GetString2(219197))))), "", App.ManifestKeyHolder.GetInt(262156) <> 0) <> 0 Then
                     WriteCellText(App.SessionState.Clean(App.ValueUnwrapper.GetObject(App.RowFieldReader.GetColumnValue(Drw, App.ManifestDataHolder.GetString2(219197)))))
                 End If
             Next
             Dim oldValues(App.ManifestKeyHolder.GetInt(262164) - 1) As Object
             oldValues(App.ManifestKeyHolder.GetInt(262168)) = ""
-            oldValues(App.ManifestKeyHolder.GetInt(262172)) = App.MethodInvoker.InvokeGet(App.NodeAccessor.GetCells(ipt_row), New Object() {App.ManifestKeyHolder.GetInt(262184)}, Nothing)
+            oldValues(App.ManifestKeyHolder.GetInt(262172)) = App.LateIndexReader.InvokeGet(App.NodeAccessor.GetCells(ipt_row), New Object() {App.ManifestKeyHolder.GetInt(262184)}, Nothing)
             oldValues(App.ManifestKeyHolder.GetInt(262188)) = ""
             oldValues(App.ManifestKeyHolder.GetInt(262192)) = ""
             oldValues(App.ManifestKeyHolder.GetInt(262196)) = App.AppSettings.DefaultDateFormat
             App.RowAdder.AddRow(App.RowCollectionProvider.GetRows(_workTable), oldValues)
             Dim newValues(App.ManifestKeyHolder.GetInt(262200) - 1) As Object
             newValues(App.ManifestKeyHolder.GetInt(262204)) = ""
-            newValues(App.ManifestKeyHolder.GetInt(262208)) = App.MethodInvoker.InvokeGet(App.NodeAccessor.GetCells(ipt_row), New Object() {App.ManifestKeyHolder.GetInt(262220)}, Nothing)
+            newValues(App.ManifestKeyHolder.GetInt(262208)) = App.LateIndexReader.InvokeGet(App.NodeAccessor.GetCells(ipt_row), New Object() {App.ManifestKeyHolder.GetInt(262220)}, Nothing)
             newValues(App.ManifestKeyHolder.GetInt(262224)) = ""
             newValues(App.ManifestKeyHolder.GetInt(262228)) = ""
             newValues(App.ManifestKeyHolder.GetInt(262232)) = App.AppSettings.DefaultNumberFormat
             App.RowAdder.AddRow(App.RowCollectionProvider.GetRows(_workTable), newValues)
-            For Each Drw As DataRow In App.RowSelector2.Select(dt_SaveData, App.FilterBuilder3.BuildFilter(App.ManifestDataHolder.GetString2(12716), App.SessionState.ToStr(App.ValueUnwrapper.GetObject(App.MethodInvoker.InvokeGet(App.NodeAccessor.GetCells(ipt_row), New Object() {App.ManifestKeyHolder.GetInt(262244)}, Nothing))), App.ManifestDataHolder.GetString2(12688)))
+            For Each Drw As DataRow In App.RowSelector2.Select(dt_SaveData, App.FilterBuilder3.BuildFilter(App.ManifestDataHolder.GetString2(12716), App.SessionState.ToStr(App.ValueUnwrapper.GetObject(App.LateIndexReader.InvokeGet(App.NodeAccessor.GetCells(ipt_row), New Object() {App.ManifestKeyHolder.GetInt(262244)}, Nothing))), App.ManifestDataHolder.GetString2(12688)))
                 App.RowDeleter.Delete(Drw)
             Next
-            App.TableRefresher.AcceptChanges(dt_SaveData)
+            App.TableChangesAccepter.AcceptChanges(dt_SaveData)
 
             App.CellWriter.SetValue(App.CellCollectionAccessor.GetCell(ipt_row.Cells, App.ManifestKeyHolder.GetInt(262256)), "")
             App.CellWriter.SetValue(App.CellCollectionAccessor.GetCell(ipt_row.Cells, App.ManifestKeyHolder.GetInt(262260)), "")
 
-            If App.StringMatcher.Contains(App.TextNormalizer.Normalize(App.KeyConverter.ToKey(App.MethodInvoker.InvokeGet(App.NodeAccessor.GetCells(tgv_Taxonomy.CurrentNode), New Object() {App.ManifestKeyHolder.GetInt(262272)}, Nothing))), App.ManifestDataHolder.GetString2(158472)) Then
+            If App.StringMatcher.Contains(App.TextNormalizer.Normalize(App.KeyConverter.ToKey(App.LateIndexReader.InvokeGet(App.NodeAccessor.GetCells(tgv_Taxonomy.CurrentNode), New Object() {App.ManifestKeyHolder.GetInt(262272)}, Nothing))), App.ManifestDataHolder.GetString2(158472)) Then
                 UpdateNodeTotals(tgv_Taxonomy.CurrentNode.Parent)
-                If App.StringComparer.CompareString(App.StringConverter2.AsString(LookupTaxonomyField(App.StringConverter.ToText(App.MethodInvoker.InvokeGet(App.NodeAccessor.GetCells(ipt_row), New Object() {App.ManifestKeyHolder.GetInt(262284)}, Nothing)))), "", App.ManifestKeyHolder.GetInt(262288) <> 0) <> 0 Then
-                    RefreshTaxonomyRow(App.ValueTextConverter.AsText(App.MethodInvoker.InvokeGet(App.NodeAccessor.GetCells(ipt_row), New Object() {App.ManifestKeyHolder.GetInt(262300)}, Nothing)))
+                If App.StringComparer.CompareString(App.StringConverter2.AsString(LookupTaxonomyField(App.StringConverter.ToText(App.LateIndexReader.InvokeGet(App.NodeAccessor.GetCells(ipt_row), New Object() {App.ManifestKeyHolder.GetInt(262284)}, Nothing)))), "", App.ManifestKeyHolder.GetInt(262288) <> 0) <> 0 Then
+                    RefreshTaxonomyRow(App.ValueTextConverter.AsText(App.LateIndexReader.InvokeGet(App.NodeAccessor.GetCells(ipt_row), New Object() {App.ManifestKeyHolder.GetInt(262300)}, Nothing)))
                 Else
-                    RefreshTaxonomyRow(App.ValueTextConverter.AsText(App.MethodInvoker.InvokeGet(App.NodeAccessor.GetCells(ipt_row), New Object() {App.ManifestKeyHolder.GetInt(262312)}, Nothing)))
+                    RefreshTaxonomyRow(App.ValueTextConverter.AsText(App.LateIndexReader.InvokeGet(App.NodeAccessor.GetCells(ipt_row), New Object() {App.ManifestKeyHolder.GetInt(262312)}, Nothing)))
                 End If
             Else
-                If App.StringComparer.CompareString(App.StringConverter2.AsString(LookupTaxonomyField(App.StringConverter.ToText(App.MethodInvoker.InvokeGet(App.NodeAccessor.GetCells(ipt_row), New Object() {App.ManifestKeyHolder.GetInt(262324)}, Nothing)))), "", App.ManifestKeyHolder.GetInt(262328) <> 0) <> 0 Then
-                    RefreshTaxonomyRow(App.ValueTextConverter.AsText(App.MethodInvoker.InvokeGet(App.NodeAccessor.GetCells(ipt_row), New Object() {App.ManifestKeyHolder.GetInt(262340)}, Nothing)))
+                If App.StringComparer.CompareString(App.StringConverter2.AsString(LookupTaxonomyField(App.StringConverter.ToText(App.LateIndexReader.InvokeGet(App.NodeAccessor.GetCells(ipt_row), New Object() {App.ManifestKeyHolder.GetInt(262324)}, Nothing)))), "", App.ManifestKeyHolder.GetInt(262328) <> 0) <> 0 Then
+                    RefreshTaxonomyRow(App.ValueTextConverter.AsText(App.LateIndexReader.InvokeGet(App.NodeAccessor.GetCells(ipt_row), New Object() {App.ManifestKeyHolder.GetInt(262340)}, Nothing)))
                 Else
-                    RefreshTaxonomyRow(App.ValueTextConverter.AsText(App.MethodInvoker.InvokeGet(App.NodeAccessor.GetCells(ipt_row), New Object() {App.ManifestKeyHolder.GetInt(262352)}, Nothing)))
+                    RefreshTaxonomyRow(App.ValueTextConverter.AsText(App.LateIndexReader.InvokeGet(App.NodeAccessor.GetCells(ipt_row), New Object() {App.ManifestKeyHolder.GetInt(262352)}, Nothing)))
                 End If
             End If
             HandleNodeChanged(ipt_row)
@@ -177,18 +177,18 @@ Partial Public Class frm_cstmTagging
     Private Sub LoadReferenceTables(Optional ByRef ipt_conn As OleDbConnection = Nothing)
         Dim dt_Mtx As DataTable
         dt_Mtx = _remoteServer.GetDataTableNew1(App.AppSettings.ReportSubtitle, App.ManifestDataHolder.GetString2(11584), App.AppSettings.LastMessage)
-        App.ColumnTagger.SetName(dt_Mtx, App.ManifestDataHolder.GetString2(12130))
-        If App.TableHasColumn.Check(App.DataSetAccessor.GetTables(ModelDataSet), App.ManifestDataHolder.GetString2(12130)) Then
-            App.ColumnRemover.Remove(App.DataSetAccessor.GetTables(ModelDataSet), App.ManifestDataHolder.GetString2(12130))
+        App.DataTableNameSetter.SetName(dt_Mtx, App.ManifestDataHolder.GetString2(12130))
+        If App.TableExistenceChecker.Check(App.DataSetAccessor.GetTables(ModelDataSet), App.ManifestDataHolder.GetString2(12130)) Then
+            App.DataTableRemover.Remove(App.DataSetAccessor.GetTables(ModelDataSet), App.ManifestDataHolder.GetString2(12130))
             App.TableCleaner.Apply(ModelDataSet)
         End If
         App.TableAdder.Add(App.DataSetAccessor.GetTables(ModelDataSet), dt_Mtx)
         App.TableCleaner.Apply(ModelDataSet)
         Dim dt_ConMst As DataTable
         dt_ConMst = _remoteServer.GetDataTableNew1(App.AppSettings.ReportSubtitle, App.ManifestDataHolder.GetString2(218339), App.AppSettings.LastMessage)
-        App.ColumnTagger.SetName(dt_ConMst, App.ManifestDataHolder.GetString2(19827))
-        If App.TableHasColumn.Check(App.DataSetAccessor.GetTables(ModelDataSet), App.ManifestDataHolder.GetString2(19827)) Then
-            App.ColumnRemover.Remove(App.DataSetAccessor.GetTables(ModelDataSet), App.ManifestDataHolder.GetString2(19827))
+        App.DataTableNameSetter.SetName(dt_ConMst, App.ManifestDataHolder.GetString2(19827))
+        If App.TableExistenceChecker.Check(App.DataSetAccessor.GetTables(ModelDataSet), App.ManifestDataHolder.GetString2(19827)) Then
+            App.DataTableRemover.Remove(App.DataSetAccessor.GetTables(ModelDataSet), App.ManifestDataHolder.GetString2(19827))
             App.TableCleaner.Apply(ModelDataSet)
         End If
         App.TableAdder.Add(App.DataSetAccessor.GetTables(ModelDataSet), dt_ConMst)

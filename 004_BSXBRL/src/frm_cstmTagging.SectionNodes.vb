@@ -85,7 +85,7 @@ Partial Public Class frm_cstmTagging
                         label = StringConverter2.AsString(StringSlicer.Substring(label, IndexFinder.IndexOf(label, ManifestDataHolder.GetString2(26361)) + ManifestKeyHolder.GetInt(266884)))
                     End If
                     CellWriter.SetValue(CellCollectionAccessor.GetCell(node.Cells, ManifestKeyHolder.GetInt(266888)), label)
-                    NodeStyler.SetTag(node, ListFactory.CreateStyle())
+                    NodeTagSetter.SetTag(node, ListFactory.CreateStyle())
                     Dim args As Object() = New Object(ManifestKeyHolder.GetInt(266892) - 1) {}
                     args(ManifestKeyHolder.GetInt(266896)) = RowFieldReader.GetColumnValue(row, ManifestDataHolder.GetString2(26016))
                     ' The copy-back flags go with the late-bound call. When the callee reports
@@ -253,7 +253,7 @@ Partial Public Class frm_cstmTagging
                                 filterParts(ManifestKeyHolder.GetInt(267396)) = ManifestDataHolder.GetString2(12716)
                                 Dim indexArgs As Object() = New Object(ManifestKeyHolder.GetInt(267404) - 1) {}
                                 indexArgs(ManifestKeyHolder.GetInt(267408)) = ManifestKeyHolder.GetInt(267412)
-                                filterParts(ManifestKeyHolder.GetInt(267400)) = SessionState.ToStr(MethodInvoker.InvokeGet(NodeAccessor.GetCells(node), indexArgs, Nothing))
+                                filterParts(ManifestKeyHolder.GetInt(267400)) = SessionState.ToStr(LateIndexReader.InvokeGet(NodeAccessor.GetCells(node), indexArgs, Nothing))
                                 filterParts(ManifestKeyHolder.GetInt(267416)) = ManifestDataHolder.GetString2(387351)
                                 filterParts(ManifestKeyHolder.GetInt(267420)) = KeyConverter.ToKey(IndexedItemReader.GetItem(cmb_Name.ItemData1, ComboSelectedIndexReader.GetSelectedIndex(cmb_Name)))
                                 filterParts(ManifestKeyHolder.GetInt(267424)) = ManifestDataHolder.GetString2(21329)
@@ -270,7 +270,7 @@ Partial Public Class frm_cstmTagging
                                 filterParts(ManifestKeyHolder.GetInt(267452)) = ManifestDataHolder.GetString2(12716)
                                 indexArgs = New Object(ManifestKeyHolder.GetInt(267460) - 1) {}
                                 indexArgs(ManifestKeyHolder.GetInt(267464)) = ManifestKeyHolder.GetInt(267468)
-                                filterParts(ManifestKeyHolder.GetInt(267456)) = SessionState.ToStr(MethodInvoker.InvokeGet(NodeAccessor.GetCells(node), indexArgs, Nothing))
+                                filterParts(ManifestKeyHolder.GetInt(267456)) = SessionState.ToStr(LateIndexReader.InvokeGet(NodeAccessor.GetCells(node), indexArgs, Nothing))
                                 filterParts(ManifestKeyHolder.GetInt(267472)) = ManifestDataHolder.GetString2(387351)
                                 filterParts(ManifestKeyHolder.GetInt(267476)) = KeyConverter.ToKey(IndexedItemReader.GetItem(cmb_Name.ItemData1, ComboSelectedIndexReader.GetSelectedIndex(cmb_Name)))
                                 filterParts(ManifestKeyHolder.GetInt(267480)) = ManifestDataHolder.GetString2(372121)
@@ -302,7 +302,7 @@ Partial Public Class frm_cstmTagging
                         values(ManifestKeyHolder.GetInt(267540)) = RowFieldReader.GetColumnValue(row, ManifestDataHolder.GetString2(28060))
                         Dim cellArgs As Object() = New Object(ManifestKeyHolder.GetInt(267548) - 1) {}
                         cellArgs(ManifestKeyHolder.GetInt(267552)) = ManifestKeyHolder.GetInt(267556)
-                        values(ManifestKeyHolder.GetInt(267544)) = MethodInvoker.InvokeGet(NodeAccessor.GetCells(node), cellArgs, Nothing)
+                        values(ManifestKeyHolder.GetInt(267544)) = LateIndexReader.InvokeGet(NodeAccessor.GetCells(node), cellArgs, Nothing)
                         values(ManifestKeyHolder.GetInt(267560)) = RowFieldReader.GetColumnValue(row, ManifestDataHolder.GetString2(81708))
                         values(ManifestKeyHolder.GetInt(267564)) = RowFieldReader.GetColumnValue(row, ManifestDataHolder.GetString2(81691))
                         values(ManifestKeyHolder.GetInt(267568)) = SessionState.Clean(RowFieldReader.GetColumnValue(row, ManifestDataHolder.GetString2(81672)))
@@ -323,42 +323,42 @@ Partial Public Class frm_cstmTagging
                         ' rows to this one.
                         AddTaxonomyNodes(row, node, sourceTable, "", RowSequence)
                         If node.HasChildren Then
-                            NodeExpander.AddNode(DefaultCellStyleReader.GetDefaultCellStyle(node), NodeStyleColorProvider.CreateDefault())
+                            ChildNodeAdder.AddNode(DefaultCellStyleReader.GetDefaultCellStyle(node), NodeStyleColorProvider.CreateDefault())
                             cellArgs = New Object(ManifestKeyHolder.GetInt(267584) - 1) {}
                             cellArgs(ManifestKeyHolder.GetInt(267588)) = ManifestKeyHolder.GetInt(267592)
                             ' Both indices keep the first entry for a key, and later nodes
                             ' with the same key are ignored. The path is taken after
                             ' recursion, so it reflects the node once its subtree is built.
-                            If HashLookup.GetValue(LabelPathIndex, KeyConverter.ToKey(MethodInvoker.InvokeGet(NodeAccessor.GetCells(node), cellArgs, Nothing))) Is Nothing Then
+                            If HashLookup.GetValue(LabelPathIndex, KeyConverter.ToKey(LateIndexReader.InvokeGet(NodeAccessor.GetCells(node), cellArgs, Nothing))) Is Nothing Then
                                 cellArgs = New Object(ManifestKeyHolder.GetInt(267596) - 1) {}
                                 cellArgs(ManifestKeyHolder.GetInt(267600)) = ManifestKeyHolder.GetInt(267604)
-                                HashAdder.AddEntry(LabelPathIndex, KeyConverter.ToKey(MethodInvoker.InvokeGet(NodeAccessor.GetCells(node), cellArgs, Nothing)), tgv_Taxonomy.FullIndexPath(node))
+                                HashAdder.AddEntry(LabelPathIndex, KeyConverter.ToKey(LateIndexReader.InvokeGet(NodeAccessor.GetCells(node), cellArgs, Nothing)), tgv_Taxonomy.FullIndexPath(node))
                             End If
                             cellArgs = New Object(ManifestKeyHolder.GetInt(267608) - 1) {}
                             cellArgs(ManifestKeyHolder.GetInt(267612)) = ManifestKeyHolder.GetInt(267616)
-                            If HashLookup.GetValue(CodePathIndex, KeyConverter.ToKey(MethodInvoker.InvokeGet(NodeAccessor.GetCells(node), cellArgs, Nothing))) Is Nothing Then
+                            If HashLookup.GetValue(CodePathIndex, KeyConverter.ToKey(LateIndexReader.InvokeGet(NodeAccessor.GetCells(node), cellArgs, Nothing))) Is Nothing Then
                                 cellArgs = New Object(ManifestKeyHolder.GetInt(267620) - 1) {}
                                 cellArgs(ManifestKeyHolder.GetInt(267624)) = ManifestKeyHolder.GetInt(267628)
                                 ' CodePathIndex stores rowFootNote, this row's own note
                                 ' (see the note above).
-                                HashAdder.AddEntry(CodePathIndex, KeyConverter.ToKey(MethodInvoker.InvokeGet(NodeAccessor.GetCells(node), cellArgs, Nothing)), rowFootNote)
+                                HashAdder.AddEntry(CodePathIndex, KeyConverter.ToKey(LateIndexReader.InvokeGet(NodeAccessor.GetCells(node), cellArgs, Nothing)), rowFootNote)
                             End If
                         ElseIf removeWhenEmpty Then
                             Dim removed As Boolean = parentNode.Nodes.Remove(node)
                         Else
                             cellArgs = New Object(ManifestKeyHolder.GetInt(267632) - 1) {}
                             cellArgs(ManifestKeyHolder.GetInt(267636)) = ManifestKeyHolder.GetInt(267640)
-                            If HashLookup.GetValue(LabelPathIndex, KeyConverter.ToKey(MethodInvoker.InvokeGet(NodeAccessor.GetCells(node), cellArgs, Nothing))) Is Nothing Then
+                            If HashLookup.GetValue(LabelPathIndex, KeyConverter.ToKey(LateIndexReader.InvokeGet(NodeAccessor.GetCells(node), cellArgs, Nothing))) Is Nothing Then
                                 cellArgs = New Object(ManifestKeyHolder.GetInt(267644) - 1) {}
                                 cellArgs(ManifestKeyHolder.GetInt(267648)) = ManifestKeyHolder.GetInt(267652)
-                                HashAdder.AddEntry(LabelPathIndex, KeyConverter.ToKey(MethodInvoker.InvokeGet(NodeAccessor.GetCells(node), cellArgs, Nothing)), tgv_Taxonomy.FullIndexPath(node))
+                                HashAdder.AddEntry(LabelPathIndex, KeyConverter.ToKey(LateIndexReader.InvokeGet(NodeAccessor.GetCells(node), cellArgs, Nothing)), tgv_Taxonomy.FullIndexPath(node))
                             End If
                             cellArgs = New Object(ManifestKeyHolder.GetInt(267656) - 1) {}
                             cellArgs(ManifestKeyHolder.GetInt(267660)) = ManifestKeyHolder.GetInt(267664)
-                            If HashLookup.GetValue(CodePathIndex, KeyConverter.ToKey(MethodInvoker.InvokeGet(NodeAccessor.GetCells(node), cellArgs, Nothing))) Is Nothing Then
+                            If HashLookup.GetValue(CodePathIndex, KeyConverter.ToKey(LateIndexReader.InvokeGet(NodeAccessor.GetCells(node), cellArgs, Nothing))) Is Nothing Then
                                 cellArgs = New Object(ManifestKeyHolder.GetInt(267668) - 1) {}
                                 cellArgs(ManifestKeyHolder.GetInt(267672)) = ManifestKeyHolder.GetInt(267676)
-                                HashAdder.AddEntry(CodePathIndex, KeyConverter.ToKey(MethodInvoker.InvokeGet(NodeAccessor.GetCells(node), cellArgs, Nothing)), rowFootNote)
+                                HashAdder.AddEntry(CodePathIndex, KeyConverter.ToKey(LateIndexReader.InvokeGet(NodeAccessor.GetCells(node), cellArgs, Nothing)), rowFootNote)
                             End If
                         End If
                         SetCellFont(node)

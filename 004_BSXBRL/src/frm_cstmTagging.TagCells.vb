@@ -282,7 +282,7 @@ Partial Public Class frm_cstmTagging
     ''' </summary>
     Private Sub InitializeTables()
 
-        dt_SaveData = ConnectionFactory.CreateTable()
+        dt_SaveData = DataTableFactory.CreateTable()
         ' Every key that WriteTagNode writes through RowValueWriter refers to a column in this
         ' table. Renaming a key here without changing it there breaks the writes.
         ColumnFactory.AddColumn(SchemaReader.ColumnsOf(dt_SaveData), ManifestDataHolder.GetString2(218258), TypeResolver2.ResolveType(ManifestDataHolder.GetString2(12530)))
@@ -291,11 +291,11 @@ Partial Public Class frm_cstmTagging
         ColumnFactory.AddColumn(SchemaReader.ColumnsOf(dt_SaveData), ManifestDataHolder.GetString2(28060), TypeResolver2.ResolveType(ManifestDataHolder.GetString2(12530)))
         ColumnFactory.AddColumn(SchemaReader.ColumnsOf(dt_SaveData), ManifestDataHolder.GetString2(21383), TypeResolver2.ResolveType(ManifestDataHolder.GetString2(76066)))
         ColumnFactory.AddColumn(SchemaReader.ColumnsOf(dt_SaveData), ManifestDataHolder.GetString2(45848), TypeResolver2.ResolveType(ManifestDataHolder.GetString2(76066)))
-        TableRefresher.AcceptChanges(dt_SaveData)
+        TableChangesAccepter.AcceptChanges(dt_SaveData)
 
         ' The work table has the same columns as dt_SaveData except the tag value column, and
-        ' unlike the other two it is not passed to TableRefresher.AcceptChanges.
-        _workTable = ConnectionFactory.CreateTable()
+        ' unlike the other two it is not passed to TableChangesAccepter.AcceptChanges.
+        _workTable = DataTableFactory.CreateTable()
         ColumnFactory.AddColumn(SchemaReader.ColumnsOf(_workTable), ManifestDataHolder.GetString2(218258), TypeResolver2.ResolveType(ManifestDataHolder.GetString2(12530)))
         ColumnFactory.AddColumn(SchemaReader.ColumnsOf(_workTable), ManifestDataHolder.GetString2(135666), TypeResolver2.ResolveType(ManifestDataHolder.GetString2(12530)))
         ColumnFactory.AddColumn(SchemaReader.ColumnsOf(_workTable), ManifestDataHolder.GetString2(219197), TypeResolver2.ResolveType(ManifestDataHolder.GetString2(12530)))
@@ -305,7 +305,7 @@ Partial Public Class frm_cstmTagging
 
         ' The taxonomy table reuses several of the dt_SaveData keys, including the tag value
         ' column with the same resolved type.
-        dt_taxonomy = ConnectionFactory.CreateTable()
+        dt_taxonomy = DataTableFactory.CreateTable()
         ColumnFactory.AddColumn(SchemaReader.ColumnsOf(dt_taxonomy), ManifestDataHolder.GetString2(26016), TypeResolver2.ResolveType(ManifestDataHolder.GetString2(76066)))
         ColumnFactory.AddColumn(SchemaReader.ColumnsOf(dt_taxonomy), ManifestDataHolder.GetString2(219181), TypeResolver2.ResolveType(ManifestDataHolder.GetString2(76066)))
         ColumnFactory.AddColumn(SchemaReader.ColumnsOf(dt_taxonomy), ManifestDataHolder.GetString2(128536), TypeResolver2.ResolveType(ManifestDataHolder.GetString2(76066)))
@@ -319,6 +319,6 @@ Partial Public Class frm_cstmTagging
         ColumnFactory.AddColumn(SchemaReader.ColumnsOf(dt_taxonomy), ManifestDataHolder.GetString2(36402), TypeResolver2.ResolveType(ManifestDataHolder.GetString2(12530)))
         ColumnFactory.AddColumn(SchemaReader.ColumnsOf(dt_taxonomy), ManifestDataHolder.GetString2(21383), TypeResolver2.ResolveType(ManifestDataHolder.GetString2(76066)))
         ColumnFactory.AddColumn(SchemaReader.ColumnsOf(dt_taxonomy), ManifestDataHolder.GetString2(27604), TypeResolver2.ResolveType(ManifestDataHolder.GetString2(12530)))
-        TableRefresher.AcceptChanges(dt_taxonomy)
+        TableChangesAccepter.AcceptChanges(dt_taxonomy)
     End Sub
 End Class

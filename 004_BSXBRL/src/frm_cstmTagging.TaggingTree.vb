@@ -56,13 +56,13 @@ Partial Public Class frm_cstmTagging
                             ' PopulateNodes runs once per column code in _changeList, each with
                             ' that code's parent key. The same nodeRow cell value and parent label
                             ' are passed every time.
-                            PopulateNodes(nodeRow, periodId, dt, SessionState.Clean(MethodInvoker.InvokeGet(NodeAccessor.GetCells(nodeRow), New Object() {GetInt(267728)}, Nothing)),
+                            PopulateNodes(nodeRow, periodId, dt, SessionState.Clean(LateIndexReader.InvokeGet(NodeAccessor.GetCells(nodeRow), New Object() {GetInt(267728)}, Nothing)),
                                           GetInt(267732), intVal, "", StringConverter.ToText(GetColumnValue(row, GetString2(21130))))
                         Next
                         ' This check sits inside the row_ph loop. When there are several period
                         ' rows, it can add to the same nodeRow's children more than once.
                         If nodeRow.HasChildren Then
-                            NodeExpander.AddNode(DefaultCellStyleReader.GetDefaultCellStyle(nodeRow), NodeStyleColorProvider.CreateDefault())
+                            ChildNodeAdder.AddNode(DefaultCellStyleReader.GetDefaultCellStyle(nodeRow), NodeStyleColorProvider.CreateDefault())
                         End If
                     Next
                     ' Leaves the outer Try, so the general row loop below never runs for this row.
@@ -104,7 +104,7 @@ Partial Public Class frm_cstmTagging
                             ' Nodes.Add appends, so the last node is the one just added. Inserting
                             ' anywhere else would style and fill the wrong node.
                             Dim nrow As AdvancedDataGridView.TreeGridNode = nodeRow.Nodes(nodeRow.Nodes.Count - GetInt(267800))
-                            NodeStyler.SetTag(nrow, ListFactory.CreateStyle())
+                            NodeTagSetter.SetTag(nrow, ListFactory.CreateStyle())
                             rowRef = dt_child
                             ' The member is called late-bound with its argument passed by
                             ' reference. When copyBack(0) comes back true, the callee's value is
@@ -240,8 +240,8 @@ Partial Public Class frm_cstmTagging
                             ' Only the first node for a given key is indexed. Later nodes with a
                             ' duplicate label or code keep the path of the first one and are not
                             ' reachable through the index.
-                            If HashLookup.GetValue(LabelPathIndex, KeyConverter.ToKey(MethodInvoker.InvokeGet(NodeAccessor.GetCells(nrow), New Object() {GetInt(268348)}, Nothing))) Is Nothing Then
-                                HashAdder.AddEntry(LabelPathIndex, KeyConverter.ToKey(MethodInvoker.InvokeGet(NodeAccessor.GetCells(nrow), New Object() {GetInt(268360)}, Nothing)), tgv_Taxonomy.FullIndexPath(nrow))
+                            If HashLookup.GetValue(LabelPathIndex, KeyConverter.ToKey(LateIndexReader.InvokeGet(NodeAccessor.GetCells(nrow), New Object() {GetInt(268348)}, Nothing))) Is Nothing Then
+                                HashAdder.AddEntry(LabelPathIndex, KeyConverter.ToKey(LateIndexReader.InvokeGet(NodeAccessor.GetCells(nrow), New Object() {GetInt(268360)}, Nothing)), tgv_Taxonomy.FullIndexPath(nrow))
                             End If
                             If HashLookup.GetValue(CodePathIndex, KeyConverter.ToKey(GetColumnValue(dt_child, GetString2(26016)))) Is Nothing Then
                                 HashAdder.AddEntry(CodePathIndex, KeyConverter.ToKey(GetColumnValue(dt_child, GetString2(26016))), tgv_Taxonomy.FullIndexPath(nrow))
@@ -255,7 +255,7 @@ Partial Public Class frm_cstmTagging
                                 ' last value passed, which is AppSettings.DefaultDateFormat here
                                 ' and AppSettings.DefaultNumberFormat for the second.
                                 Dim dcOriginal As DataRow() = RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(ModelDataSet), GetString2(12130)),
-                                                                                  FilterBuilder2.BuildFilter(GetString2(12716), SessionState.ToStr(MethodInvoker.InvokeGet(NodeAccessor.GetCells(nrow), New Object() {GetInt(268380)}, Nothing)), GetString2(21329), AppSettings.DefaultDateFormat))
+                                                                                  FilterBuilder2.BuildFilter(GetString2(12716), SessionState.ToStr(LateIndexReader.InvokeGet(NodeAccessor.GetCells(nrow), New Object() {GetInt(268380)}, Nothing)), GetString2(21329), AppSettings.DefaultDateFormat))
                                 For Each row_org As DataRow In dcOriginal
                                     ' Running total: each matching row's amount is parsed with
                                     ' DoubleConverter.ToDouble and added to the cell. For example,
@@ -264,7 +264,7 @@ Partial Public Class frm_cstmTagging
                                                         DoubleConverter.ToDouble(CellValueReader.GetCellValue(CellCollectionAccessor.GetCell(nrow.Cells, GetInt(268392)))) + DoubleConverter.ToDouble(GetColumnValue(row_org, GetString2(21383))))
                                 Next
                                 Dim dcCurrent As DataRow() = RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(ModelDataSet), GetString2(12130)),
-                                                                                 FilterBuilder2.BuildFilter(GetString2(12716), SessionState.ToStr(MethodInvoker.InvokeGet(NodeAccessor.GetCells(nrow), New Object() {GetInt(268408)}, Nothing)), GetString2(21329), AppSettings.DefaultNumberFormat))
+                                                                                 FilterBuilder2.BuildFilter(GetString2(12716), SessionState.ToStr(LateIndexReader.InvokeGet(NodeAccessor.GetCells(nrow), New Object() {GetInt(268408)}, Nothing)), GetString2(21329), AppSettings.DefaultNumberFormat))
                                 For Each row_cur As DataRow In dcCurrent
                                     CellWriter.SetValue(CellCollectionAccessor.GetCell(nrow.Cells, GetInt(268416)),
                                                         DoubleConverter.ToDouble(CellValueReader.GetCellValue(CellCollectionAccessor.GetCell(nrow.Cells, GetInt(268420)))) + DoubleConverter.ToDouble(GetColumnValue(row_cur, GetString2(21383))))
@@ -285,7 +285,7 @@ Partial Public Class frm_cstmTagging
                                 GetColumnValue(dt_child, GetString2(21130)),
                                 CellValueReader.GetCellValue(CellCollectionAccessor.GetCell(nodeRow.Cells, GetInt(268460))),
                                 GetColumnValue(dt_child, GetString2(28060)),
-                                MethodInvoker.InvokeGet(NodeAccessor.GetCells(nrow), New Object() {GetInt(268480)}, Nothing),
+                                LateIndexReader.InvokeGet(NodeAccessor.GetCells(nrow), New Object() {GetInt(268480)}, Nothing),
                                 "",
                                 "",
                                 GetColumnValue(row, GetString2(21130)),
@@ -293,7 +293,7 @@ Partial Public Class frm_cstmTagging
                                 GetColumnValue(dt_child, GetString2(27604))})
                             ' Saved after every node, so a failure later in the walk still leaves
                             ' earlier rows in dt_taxonomy.
-                            TableRefresher.AcceptChanges(dt_taxonomy)
+                            TableChangesAccepter.AcceptChanges(dt_taxonomy)
                             ' Statement children are expanded by BuildTaxonomyTree rather than by
                             ' recursing into this method. It receives the statement's parent key
                             ' and the current RowSequence.
@@ -303,7 +303,7 @@ Partial Public Class frm_cstmTagging
                             ' A node that got children is given the default child. A restricted
                             ' node left without children is set expanded instead.
                             If nrow.HasChildren Then
-                                NodeExpander.AddNode(DefaultCellStyleReader.GetDefaultCellStyle(nrow), NodeStyleColorProvider.CreateDefault())
+                                ChildNodeAdder.AddNode(DefaultCellStyleReader.GetDefaultCellStyle(nrow), NodeStyleColorProvider.CreateDefault())
                             ElseIf isRestricted Then
                                 TreeNodeExpander.SetExpanded(nrow, GetInt(268508) <> 0)
                             End If
@@ -358,7 +358,7 @@ Partial Public Class frm_cstmTagging
                         row_lbl = StringConverter2.AsString(StringSlicer.Substring(row_lbl, IndexFinder.IndexOf(row_lbl, GetString2(26361)) + GetInt(268576)))
                     End If
                     CellWriter.SetValue(CellCollectionAccessor.GetCell(nrow.Cells, GetInt(268580)), row_lbl)
-                    NodeStyler.SetTag(nrow, ListFactory.CreateStyle())
+                    NodeTagSetter.SetTag(nrow, ListFactory.CreateStyle())
                     rowRef = dt_child
                     args = New Object() {GetColumnValue(rowRef, GetString2(26016))}
                     copyBack = New Boolean() {GetInt(268600) <> 0}
@@ -468,8 +468,8 @@ Partial Public Class frm_cstmTagging
                         ' RefreshNodeValue runs before the index entries and sums, which read
                         ' cells from nrow afterwards.
                         RefreshNodeValue(nrow)
-                        If HashLookup.GetValue(LabelPathIndex, KeyConverter.ToKey(MethodInvoker.InvokeGet(NodeAccessor.GetCells(nrow), New Object() {GetInt(269076)}, Nothing))) Is Nothing Then
-                            HashAdder.AddEntry(LabelPathIndex, KeyConverter.ToKey(MethodInvoker.InvokeGet(NodeAccessor.GetCells(nrow), New Object() {GetInt(269088)}, Nothing)), tgv_Taxonomy.FullIndexPath(nrow))
+                        If HashLookup.GetValue(LabelPathIndex, KeyConverter.ToKey(LateIndexReader.InvokeGet(NodeAccessor.GetCells(nrow), New Object() {GetInt(269076)}, Nothing))) Is Nothing Then
+                            HashAdder.AddEntry(LabelPathIndex, KeyConverter.ToKey(LateIndexReader.InvokeGet(NodeAccessor.GetCells(nrow), New Object() {GetInt(269088)}, Nothing)), tgv_Taxonomy.FullIndexPath(nrow))
                         End If
                         If HashLookup.GetValue(CodePathIndex, KeyConverter.ToKey(GetColumnValue(dt_child, GetString2(26016)))) Is Nothing Then
                             HashAdder.AddEntry(CodePathIndex, KeyConverter.ToKey(GetColumnValue(dt_child, GetString2(26016))), tgv_Taxonomy.FullIndexPath(nrow))
@@ -506,13 +506,13 @@ Partial Public Class frm_cstmTagging
                                 ' cells hold, parsed with DoubleConverter.ToDouble. For example,
                                 ' rows of 40 and 60 give 100.
                                 Dim dcOriginal As DataRow() = RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(ModelDataSet), GetString2(12130)),
-                                                                                  FilterBuilder2.BuildFilter(GetString2(12716), SessionState.ToStr(MethodInvoker.InvokeGet(NodeAccessor.GetCells(nrow), New Object() {GetInt(269196)}, Nothing)), GetString2(21329), AppSettings.DefaultDateFormat))
+                                                                                  FilterBuilder2.BuildFilter(GetString2(12716), SessionState.ToStr(LateIndexReader.InvokeGet(NodeAccessor.GetCells(nrow), New Object() {GetInt(269196)}, Nothing)), GetString2(21329), AppSettings.DefaultDateFormat))
                                 For Each row_org As DataRow In dcOriginal
                                     CellWriter.SetValue(CellCollectionAccessor.GetCell(nrow.Cells, GetInt(269204)),
                                                         DoubleConverter.ToDouble(CellValueReader.GetCellValue(CellCollectionAccessor.GetCell(nrow.Cells, GetInt(269208)))) + DoubleConverter.ToDouble(GetColumnValue(row_org, GetString2(21383))))
                                 Next
                                 Dim dcCurrent As DataRow() = RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(ModelDataSet), GetString2(12130)),
-                                                                                 FilterBuilder2.BuildFilter(GetString2(12716), SessionState.ToStr(MethodInvoker.InvokeGet(NodeAccessor.GetCells(nrow), New Object() {GetInt(269224)}, Nothing)), GetString2(21329), AppSettings.DefaultNumberFormat))
+                                                                                 FilterBuilder2.BuildFilter(GetString2(12716), SessionState.ToStr(LateIndexReader.InvokeGet(NodeAccessor.GetCells(nrow), New Object() {GetInt(269224)}, Nothing)), GetString2(21329), AppSettings.DefaultNumberFormat))
                                 For Each row_cur As DataRow In dcCurrent
                                     CellWriter.SetValue(CellCollectionAccessor.GetCell(nrow.Cells, GetInt(269232)),
                                                         DoubleConverter.ToDouble(CellValueReader.GetCellValue(CellCollectionAccessor.GetCell(nrow.Cells, GetInt(269236)))) + DoubleConverter.ToDouble(GetColumnValue(row_cur, GetString2(21383))))
@@ -536,7 +536,7 @@ Partial Public Class frm_cstmTagging
                         GetColumnValue(dt_child, GetString2(21130)),
                         CellValueReader.GetCellValue(CellCollectionAccessor.GetCell(nodeRow.Cells, GetInt(269276))),
                         GetColumnValue(dt_child, GetString2(28060)),
-                        MethodInvoker.InvokeGet(NodeAccessor.GetCells(nrow), New Object() {GetInt(269296)}, Nothing),
+                        LateIndexReader.InvokeGet(NodeAccessor.GetCells(nrow), New Object() {GetInt(269296)}, Nothing),
                         "",
                         "",
                         "",
@@ -544,7 +544,7 @@ Partial Public Class frm_cstmTagging
                         GetColumnValue(dt_child, GetString2(27604))})
                     ' Saved once per node before its children are built, so the rows are written
                     ' in parent-before-child order.
-                    TableRefresher.AcceptChanges(dt_taxonomy)
+                    TableChangesAccepter.AcceptChanges(dt_taxonomy)
                     ' Passes this row's RowSequence as intVal, so each child's taxonomy row
                     ' records its parent's sequence number. strPath is always empty here, so every
                     ' deeper level selects its rows with the filter on the empty-path branch. A
@@ -553,7 +553,7 @@ Partial Public Class frm_cstmTagging
                     ' Same rule as in the statement branch: a node with children gets the default
                     ' child, and a restricted node with none is set expanded.
                     If nrow.HasChildren Then
-                        NodeExpander.AddNode(DefaultCellStyleReader.GetDefaultCellStyle(nrow), NodeStyleColorProvider.CreateDefault())
+                        ChildNodeAdder.AddNode(DefaultCellStyleReader.GetDefaultCellStyle(nrow), NodeStyleColorProvider.CreateDefault())
                     ElseIf isRestricted Then
                         TreeNodeExpander.SetExpanded(nrow, GetInt(269324) <> 0)
                     End If

@@ -13,14 +13,14 @@ Partial Public Class frm_cstmTagging
         ' An existing tagging window that is still open is brought forward and restored. The
         ' handler then returns without downloading the template again.
         If CType(FormRegistry.SharedObject, Frm_CstmTaggingWord) IsNot Nothing Then
-            If TaggingGuard.IsOpen(CType(FormRegistry.SharedObject, Frm_CstmTaggingWord)) Then
-                Dim activated As Boolean = ComboValueReader2.Activate(CType(FormRegistry.SharedObject, Frm_CstmTaggingWord))
+            If FormShownChecker.IsOpen(CType(FormRegistry.SharedObject, Frm_CstmTaggingWord)) Then
+                Dim activated As Boolean = ControlFocuser.Activate(CType(FormRegistry.SharedObject, Frm_CstmTaggingWord))
                 ControlRefresher2.Refresh(CType(FormRegistry.SharedObject, Frm_CstmTaggingWord))
                 Exit Sub
             End If
         End If
         Try
-            Dim dtpmain As DataTable = ConnectionFactory.CreateTable()
+            Dim dtpmain As DataTable = DataTableFactory.CreateTable()
 
             ' The wait indicator is shown before the remote call and hidden again at the end of
             ' each branch that opens a window.
@@ -57,7 +57,7 @@ Partial Public Class frm_cstmTagging
                     Dim userMember As String = ManifestDataHolder.GetString2(345287)
                     Dim userArgs As Object() = New Object(ManifestKeyHolder.GetInt(273580) - 1) {}
                     userArgs(ManifestKeyHolder.GetInt(273584)) = FormRegistry.MainForm
-                    ObjectInitializer.SetMember(userTarget, Nothing, userMember, userArgs, Nothing, Nothing)
+                    LateMemberSetter.SetMember(userTarget, Nothing, userMember, userArgs, Nothing, Nothing)
                     Dim optionTarget As Object = FormRegistry.SharedObject
                     Dim optionMember As String = ManifestDataHolder.GetString2(345306)
                     Dim optionArgs As Object() = New Object(ManifestKeyHolder.GetInt(273588) - 1) {}
@@ -98,7 +98,7 @@ Partial Public Class frm_cstmTagging
                     Dim userMember As String = ManifestDataHolder.GetString2(345287)
                     Dim userArgs As Object() = New Object(ManifestKeyHolder.GetInt(273696) - 1) {}
                     userArgs(ManifestKeyHolder.GetInt(273700)) = FormRegistry.MainForm
-                    ObjectInitializer.SetMember(userTarget, Nothing, userMember, userArgs, Nothing, Nothing)
+                    LateMemberSetter.SetMember(userTarget, Nothing, userMember, userArgs, Nothing, Nothing)
                     Dim optionTarget As Object = FormRegistry.SharedObject
                     Dim optionMember As String = ManifestDataHolder.GetString2(345306)
                     Dim optionArgs As Object() = New Object(ManifestKeyHolder.GetInt(273704) - 1) {}
@@ -134,7 +134,7 @@ Partial Public Class frm_cstmTagging
                     FormRegistry.WorddocForm.sendoption(ManifestKeyHolder.GetInt(273780), ManifestKeyHolder.GetInt(273784))
                     Dim drword As DialogResult = DialogRunner.ShowDialog(FormRegistry.WorddocForm)
                 Else
-                    Dim activated As Boolean = ComboValueReader2.Activate(FormRegistry.WorddocForm)
+                    Dim activated As Boolean = ControlFocuser.Activate(FormRegistry.WorddocForm)
                 End If
 
             End If

@@ -533,7 +533,7 @@ Partial Public Class FrmfixedassetsL2015
 
         Try
             Dim query As String = AppHelpers.FilterBuilder2.Build(AppHelpers.ManifestDataHolder.GetString2(48987), FieldLabel, AppHelpers.ManifestDataHolder.GetString2(49012), AppHelpers.IndexBoxer.Box(sheetType))
-            If Not AppHelpers.BoolConverter2.ToBoolean(AppHelpers.BoolConverter.Combine(AppHelpers.Coalesce.AreEqual(server.ExecuteNonQueryNew(AppHelpers.AppSettings.Connection, query, AppHelpers.AppSettings.ConnectionStatus, Nothing), AppHelpers.EnumLookup.GetInt(53980), AppHelpers.EnumLookup.GetInt(53984) <> 0), AppHelpers.StringComparer.CompareString(AppHelpers.StringConverter2.AsString(AppHelpers.AppSettings.ConnectionStatus), "", AppHelpers.EnumLookup.GetInt(53988) <> 0) = AppHelpers.EnumLookup.GetInt(53992))) Then
+            If Not AppHelpers.BoolConverter2.ToBoolean(AppHelpers.BoolConverter.Combine(AppHelpers.OperatorEqualityComparer.AreEqual(server.ExecuteNonQueryNew(AppHelpers.AppSettings.Connection, query, AppHelpers.AppSettings.ConnectionStatus, Nothing), AppHelpers.EnumLookup.GetInt(53980), AppHelpers.EnumLookup.GetInt(53984) <> 0), AppHelpers.StringComparer.CompareString(AppHelpers.StringConverter2.AsString(AppHelpers.AppSettings.ConnectionStatus), "", AppHelpers.EnumLookup.GetInt(53988) <> 0) = AppHelpers.EnumLookup.GetInt(53992))) Then
                 Dim answer As System.Windows.Forms.DialogResult = AppHelpers.MessageDisplayer.Show(AppHelpers.AppSettings.ConnectionStatus)
             End If
         Catch ex As Exception

@@ -1,7 +1,0 @@
-Namespace Global.App
-    Public NotInheritable Class ButtonImageAlignSetter
-        Public Shared Sub SetImage(button, image)
-            button.Image = image
-        End Sub
-    End Class
-End Namespace

@@ -1,0 +1,7 @@
+Namespace Global.App
+    Public NotInheritable Class ChildNodeAdder
+        Public Shared Function AddNode(nodes, item)
+            Return nodes.Add(item)
+        End Function
+    End Class
+End Namespace

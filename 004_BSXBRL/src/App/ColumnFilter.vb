@@ -1,7 +1,0 @@
-Namespace Global.App
-    Public NotInheritable Class ColumnFilter
-        Public Shared Function ComputeSum(table, column, filter)
-            Return table.Compute("Sum(" & column & ")", filter)
-        End Function
-    End Class
-End Namespace

@@ -1,7 +1,0 @@
-Namespace Global.App
-    Public NotInheritable Class EmptyArgsProvider
-        Public Shared Function GetValue() As Color
-            Return Color.Empty
-        End Function
-    End Class
-End Namespace

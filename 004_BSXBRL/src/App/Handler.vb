@@ -1,7 +1,0 @@
-Namespace Global.App
-    Public NotInheritable Class Handler
-        Public Shared Sub SetSheetFlag(sheet, value)
-            sheet.Protection.Enabled = value
-        End Sub
-    End Class
-End Namespace

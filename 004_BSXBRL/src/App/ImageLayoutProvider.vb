@@ -1,7 +1,0 @@
-Namespace Global.App
-    Public NotInheritable Class ImageLayoutProvider
-        Public Shared Function GetColor() As Color
-            Return Color.Magenta
-        End Function
-    End Class
-End Namespace

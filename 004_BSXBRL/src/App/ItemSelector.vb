@@ -1,8 +1,0 @@
-Namespace Global.App
-    ''' <summary>The sub-items of a list item.</summary>
-    Public NotInheritable Class ItemSelector
-        Public Shared Function GetSubItems(item)
-            Return item.SubItems
-        End Function
-    End Class
-End Namespace

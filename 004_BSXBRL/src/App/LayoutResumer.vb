@@ -1,7 +1,0 @@
-Namespace Global.App
-    Public NotInheritable Class LayoutResumer
-        Public Shared Sub Apply(control)
-            CType(control, System.ComponentModel.ISupportInitialize).EndInit()
-        End Sub
-    End Class
-End Namespace

@@ -1,0 +1,7 @@
+Namespace Global.App
+    Public NotInheritable Class MenuItemBackColorReader
+        Public Shared Function GetColor(item) As Color
+            Return item.BackColor
+        End Function
+    End Class
+End Namespace

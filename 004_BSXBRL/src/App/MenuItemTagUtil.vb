@@ -1,7 +1,0 @@
-Namespace Global.App
-    Public NotInheritable Class MenuItemTagUtil
-        Public Shared Function GetColor(item) As Color
-            Return item.BackColor
-        End Function
-    End Class
-End Namespace

@@ -1,7 +1,0 @@
-Namespace Global.App
-    Public NotInheritable Class MessageFactory
-        Public Shared Function CreateFont(name, size) As Font
-            Return New Font(CStr(name), CSng(size))
-        End Function
-    End Class
-End Namespace

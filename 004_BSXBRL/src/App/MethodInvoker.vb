@@ -1,7 +1,0 @@
-Namespace Global.App
-    Public NotInheritable Class MethodInvoker
-        Public Shared Function InvokeGet(target, args, names)
-            Return Microsoft.VisualBasic.CompilerServices.NewLateBinding.LateIndexGet(target, args, names)
-        End Function
-    End Class
-End Namespace

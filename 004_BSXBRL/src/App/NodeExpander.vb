@@ -1,7 +1,0 @@
-Namespace Global.App
-    Public NotInheritable Class NodeExpander
-        Public Shared Function AddNode(nodes, item)
-            Return nodes.Add(item)
-        End Function
-    End Class
-End Namespace

@@ -1,7 +1,0 @@
-Namespace Global.App
-    Public NotInheritable Class NodeStyler
-        Public Shared Sub SetTag(node, value)
-            node.Tag = value
-        End Sub
-    End Class
-End Namespace

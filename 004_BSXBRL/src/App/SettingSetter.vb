@@ -1,7 +1,0 @@
-Namespace Global.App
-    Public NotInheritable Class SettingSetter
-        Public Shared Sub Apply(editor As Object, color As Object)
-            editor.EditorForeColor = color
-        End Sub
-    End Class
-End Namespace

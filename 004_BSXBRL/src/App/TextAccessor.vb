@@ -1,7 +1,0 @@
-Namespace Global.App
-    Public NotInheritable Class TextAccessor
-        Public Shared Function [Get](editor)
-            Return editor.Toolbar1
-        End Function
-    End Class
-End Namespace

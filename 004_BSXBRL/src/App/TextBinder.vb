@@ -1,7 +1,0 @@
-Namespace Global.App
-    Public NotInheritable Class TextBinder
-        Public Shared Sub Apply(control, name)
-            control.Name = name
-        End Sub
-    End Class
-End Namespace

@@ -1,7 +1,0 @@
-Namespace Global.App
-    Public NotInheritable Class ToolStripItemCollectionFactory
-        Public Shared Function GetItems(menu) As ToolStripItemCollection
-            Return menu.Items
-        End Function
-    End Class
-End Namespace
