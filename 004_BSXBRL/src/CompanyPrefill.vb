@@ -101,11 +101,11 @@ Public Class CompanyPrefill
                 ' stored under the field named by StringValue. Otherwise the cell becomes the new
                 ' StringValue. StringValue carries over from row to row, and tempVar is set True
                 ' again at the start of each non-empty row.
-                For iRow As Integer = CInt(0) To CInt(CInt(MytTable.ChildNodes.Count) - 1)
+                For iRow As Integer = 0 To CInt(CInt(MytTable.ChildNodes.Count) - 1)
                     If [String].Compare(MytTable.ChildNodes(iRow).InnerText.ToCStr, "", True) <> 0 Then
                         tempVar = True
 
-                        For CellLength As Integer = CInt(0) To CInt(CInt(MytTable.ChildNodes(iRow).ChildNodes.Count) - 1)
+                        For CellLength As Integer = 0 To CInt(CInt(MytTable.ChildNodes(iRow).ChildNodes.Count) - 1)
                             If [String].Compare(MytTable.ChildNodes(iRow).ChildNodes(CellLength).InnerText.ToCStr, "", True) <> 0 Then
                                 If [String].Compare(MytTable.ChildNodes(iRow).ChildNodes(CellLength).InnerText.ToCStr, "", True) <> 0 Then
                                     If tempVar Then
@@ -207,7 +207,7 @@ Public Class CompanyPrefill
                                                 ' Even count: the halves are equal. Odd count: the
                                                 ' loops below give the first line cn + 1 pieces.
                                                 If cn * 2 = word.Length Then
-                                                    For count As Integer = CInt(0) To CInt(CInt(cn) - 1)
+                                                    For count As Integer = 0 To CInt(CInt(cn) - 1)
                                                         ' Every appended piece is prefixed with a comma, so
                                                         ' a built line always starts with ','.
                                                         comPrefil.AddLine1 &= "," & word(count).ToCStr
@@ -216,10 +216,10 @@ Public Class CompanyPrefill
                                                         comPrefil.AddLine2 &= "," & word(count).ToCStr
                                                     Next
                                                 Else
-                                                    For count As Integer = CInt(0) To CInt(cn)
+                                                    For count As Integer = 0 To CInt(cn)
                                                         comPrefil.AddLine1 &= "," & word(count).ToCStr
                                                     Next
-                                                    For count As Integer = CInt(cn) + CInt(1) To CInt(CInt(word.Length) - 1)
+                                                    For count As Integer = CInt(cn) + 1 To CInt(CInt(word.Length) - 1)
                                                         comPrefil.AddLine2 &= "," & word(count).ToCStr
                                                     Next
                                                 End If
@@ -271,13 +271,13 @@ Public Class CompanyPrefill
             Dim MytTable As HtmlNode = GetTR_WithBalue(ss, "City or Town")
 
             If Not MytTable Is Nothing Then
-                For iRow As Integer = CInt(0) To CInt(CInt(MytTable.ChildNodes.Count) - 1)
+                For iRow As Integer = 0 To CInt(CInt(MytTable.ChildNodes.Count) - 1)
                     If [String].Compare(MytTable.ChildNodes(iRow).InnerText.ToCStr, "", True) <> 0 Then
                         ' Declared inside the row loop, so every non-empty row starts expecting a
                         ' value for the label held over from earlier rows.
                         Dim tempVar As Boolean = True
 
-                        For CellLength As Integer = CInt(0) To CInt(CInt(MytTable.ChildNodes(iRow).ChildNodes.Count) - 1)
+                        For CellLength As Integer = 0 To CInt(CInt(MytTable.ChildNodes(iRow).ChildNodes.Count) - 1)
                             If [String].Compare(MytTable.ChildNodes(iRow).ChildNodes(CellLength).InnerText.ToCStr, "", True) <> 0 Then
                                 If [String].Compare(MytTable.ChildNodes(iRow).ChildNodes(CellLength).InnerText.ToCStr, "", True) <> 0 Then
                                     If tempVar = True Then
@@ -357,17 +357,17 @@ Public Class CompanyPrefill
                                                     cn = n.ToString.ToInt
                                                 End If
                                                 If cn * 2 = word.Length Then
-                                                    For count As Integer = CInt(0) To CInt(CInt(cn) - 1)
+                                                    For count As Integer = 0 To CInt(CInt(cn) - 1)
                                                         comPrefil.AddLine1 &= "," & word(count).ToCStr
                                                     Next
                                                     For count As Integer = CInt(cn) To CInt(CInt(word.Length) - 1)
                                                         comPrefil.AddLine2 &= "," & word(count).ToCStr
                                                     Next
                                                 Else
-                                                    For count As Integer = CInt(0) To CInt(cn)
+                                                    For count As Integer = 0 To CInt(cn)
                                                         comPrefil.AddLine1 &= "," & word(count).ToCStr
                                                     Next
-                                                    For count As Integer = CInt(cn) + CInt(1) To CInt(CInt(word.Length) - 1)
+                                                    For count As Integer = CInt(cn) + 1 To CInt(CInt(word.Length) - 1)
                                                         comPrefil.AddLine2 &= "," & word(count).ToCStr
                                                     Next
                                                 End If
@@ -498,7 +498,7 @@ Public Class CompanyPrefill
         Dim MytTable As HtmlNode = GetTR_WithBalue(ccc, "Appointment End Date")
         If Not MytTable Is Nothing Then
 
-            For iRow As Integer = CInt(0) To CInt(CInt(MytTable.ChildNodes.Count) - 1)
+            For iRow As Integer = 0 To CInt(CInt(MytTable.ChildNodes.Count) - 1)
                 If [String].Compare(MytTable.ChildNodes(iRow).InnerText.ToCStr, "", True) <> 0 Then
 
                     ' table header report name 
@@ -508,7 +508,7 @@ Public Class CompanyPrefill
                         ' date.
                         Dim headerColCount As Integer = 0
                         Dim Director As Cls_ComDirPrefil = New Cls_ComDirPrefil()
-                        For CellLength As Integer = CInt(0) To CInt(CInt(MytTable.ChildNodes(iRow).ChildNodes.Count) - 1)
+                        For CellLength As Integer = 0 To CInt(CInt(MytTable.ChildNodes(iRow).ChildNodes.Count) - 1)
                             Dim CellValue As String = MytTable.ChildNodes(iRow).ChildNodes(CellLength).InnerText.ToCStr
                             If [String].Compare(CellValue, "", True) <> 0 Then
                                 If headerColCount = 0 Then
@@ -599,12 +599,12 @@ ReEnter:
             ' name is extracted from it.
             MytTable = GetTR_WithBalue(ss, "Membership Number")
             If Not MytTable Is Nothing Then
-                For iRow As Integer = CInt(0) To CInt(CInt(MytTable.ChildNodes.Count) - 1)
+                For iRow As Integer = 0 To CInt(CInt(MytTable.ChildNodes.Count) - 1)
                     If [String].Compare(MytTable.ChildNodes(iRow).InnerText.ToCStr, "", True) <> 0 Then
 
                         If MytTable.ChildNodes(iRow).InnerHtml.ToCStr.Contains("Membership Number") Then
 
-                            For CellLength As Integer = CInt(0) To CInt(CInt(MytTable.ChildNodes(iRow).ChildNodes.Count) - 1)
+                            For CellLength As Integer = 0 To CInt(CInt(MytTable.ChildNodes(iRow).ChildNodes.Count) - 1)
 
                                 Dim CellValue As String = MytTable.ChildNodes(iRow).ChildNodes(CellLength).InnerText.ToCStr
                                 If ClsStringExtension.ToLower(CellValue.ToCStr).Contains(ClsStringExtension.ToLower("<th> Name of the member </th>")) Then
@@ -691,14 +691,14 @@ ReEnter:
             MytTable = GetTR_WithBalue(ss, "Name")
             If Not MytTable Is Nothing Then
 
-                For iRow As Integer = CInt(0) To CInt(CInt(MytTable.ChildNodes.Count) - 1)
+                For iRow As Integer = 0 To CInt(CInt(MytTable.ChildNodes.Count) - 1)
                     If [String].Compare(MytTable.ChildNodes(iRow).InnerText.ToCStr, "", True) <> 0 Then
 
                         ' table header report name 
                         If Not MytTable.ChildNodes(iRow).InnerText.ToCStr.Contains(" DIN/PAN Details of all the Directors of the Company ") Then
                             Dim headerColCount As Integer = 0
                             Dim Director As Cls_SignatoriesPrefil = New Cls_SignatoriesPrefil()
-                            For CellLength As Integer = CInt(0) To CInt(CInt(MytTable.ChildNodes(iRow).ChildNodes.Count) - 1)
+                            For CellLength As Integer = 0 To CInt(CInt(MytTable.ChildNodes(iRow).ChildNodes.Count) - 1)
                                 Dim CellValue As String = MytTable.ChildNodes(iRow).ChildNodes(CellLength).InnerText.ToCStr
                                 ' Read for every cell; a row with fewer than three child nodes
                                 ' throws here and ends the whole listing through the outer Catch.
@@ -910,7 +910,7 @@ ReEnter:
                 MytTable = GetTR_WithBalue(ss, "Name")
                 If Not MytTable Is Nothing Then
 
-                    For iRow As Integer = CInt(0) To CInt(CInt(MytTable.ChildNodes.Count) - 1)
+                    For iRow As Integer = 0 To CInt(CInt(MytTable.ChildNodes.Count) - 1)
                         If [String].Compare(MytTable.ChildNodes(iRow).InnerText.ToCStr, "", True) <> 0 Then
 
                             ' table header report name 
@@ -946,17 +946,17 @@ ReEnter:
                                                 cn = n.ToString.ToInt
                                             End If
                                             If cn * 2 = word.Length Then
-                                                For count As Integer = CInt(0) To CInt(CInt(cn) - 1)
+                                                For count As Integer = 0 To CInt(CInt(cn) - 1)
                                                     lst_CompDir.AddLine1 = lst_CompDir.AddLine1 & "," & word(count).ToCStr
                                                 Next
                                                 For count As Integer = CInt(cn) To CInt(CInt(word.Length) - 1)
                                                     lst_CompDir.AddLine2 = lst_CompDir.AddLine2 & "," & word(count).ToCStr
                                                 Next
                                             Else
-                                                For count As Integer = CInt(0) To CInt(cn)
+                                                For count As Integer = 0 To CInt(cn)
                                                     lst_CompDir.AddLine1 = lst_CompDir.AddLine1 & "," & word(count).ToCStr
                                                 Next
-                                                For count As Integer = CInt(cn) + CInt(1) To CInt(CInt(word.Length) - 1)
+                                                For count As Integer = CInt(cn) + 1 To CInt(CInt(word.Length) - 1)
                                                     lst_CompDir.AddLine2 = lst_CompDir.AddLine2 & "," & word(count).ToCStr
                                                 Next
                                             End If
@@ -1017,7 +1017,7 @@ ReEnter:
 
         MytTable = GetTR_WithBalue(ss, "CIN/FCRN of the Company")
         If Not MytTable Is Nothing Then
-            For iRow As Integer = CInt(0) To CInt(CInt(MytTable.ChildNodes.Count) - 1)
+            For iRow As Integer = 0 To CInt(CInt(MytTable.ChildNodes.Count) - 1)
                 If [String].Compare(MytTable.ChildNodes(iRow).InnerText.ToCStr, "", True) <> 0 Then
 
                     ' table header report name 
@@ -1027,7 +1027,7 @@ ReEnter:
                         ' non-empty cell is reached.
                         Dim headerColCount As Integer = 0
                         Dim CompDirPrefil As Cls_DirectoryPrefil = New Cls_DirectoryPrefil()
-                        For CellLength As Integer = CInt(0) To CInt(CInt(MytTable.ChildNodes(iRow).ChildNodes.Count) - 1)
+                        For CellLength As Integer = 0 To CInt(CInt(MytTable.ChildNodes(iRow).ChildNodes.Count) - 1)
                             Dim CellValue As String = MytTable.ChildNodes(iRow).ChildNodes(CellLength).InnerText.ToCStr
                             If [String].Compare(CellValue, "", True) <> 0 Then
 

@@ -128,7 +128,7 @@ Public Class DownloadProcess
                         End Try
                     Loop
                     If clsZip.IsZipCorrepted(destPath) Then
-                        If iweb > CInt(1) Then
+                        If iweb > 1 Then
                             Dim RT As DialogResult = MessageBox.Show("Updated Files or Zip From Server Is Corrected." & _
                                   "" & vbCrLf & "Updated is not completed" & vbCrLf & "Press OK to Abort", "File Corrected", MessageBoxButtons.OK, MessageBoxIcon.Error)
                             End

@@ -261,7 +261,7 @@ Public Class FrmVoucherDetails
             MultiVoucherForm = New Frm_MultiVoucher
 
             MultiVoucherForm.SendOption1(Me.yyyy)
-            MultiVoucherForm.SendOption(CInt(3), xcrAcc, CInt(2))
+            MultiVoucherForm.SendOption(3, xcrAcc, 2)
             Dim eg As DialogResult = MultiVoucherForm.ShowDialog()
         End If
 

@@ -165,8 +165,8 @@ Partial Public Class Frm_MultiVoucher
 
     End Function
     Private Sub UpdateDifferenceDisplay(Index As Integer, TotalCol As Integer)
-        Dim DrSum As Double = CInt(0)
-        Dim crSum As Double = CInt(0)
+        Dim DrSum As Double = 0
+        Dim crSum As Double = 0
         Dim txtname1 As String = "txt_Debit_Amount" & Val(Index).ToString("")
         Dim txtname2 As String = "txt_Credit_Amount" & Val(Index).ToString("")
         ' Any failure to total the column counts as 0, so a missing table or an uncomputable sum

@@ -238,13 +238,13 @@ Partial Public Class frm_GenerateXml2011
         _columnIndexes = New ArrayList
 
         ' The list was just created empty, so each of these searches runs on an empty list.
-        Dim i1 As Integer = _columnIndexes.BinarySearch(CInt(1))
-        Dim i2 As Integer = _columnIndexes.BinarySearch(CInt(2))
-        Dim i3 As Integer = _columnIndexes.BinarySearch(CInt(3))
-        Dim i4 As Integer = _columnIndexes.BinarySearch(CInt(4))
-        Dim i5 As Integer = _columnIndexes.BinarySearch(CInt(5))
-        Dim i6 As Integer = _columnIndexes.BinarySearch(CInt(6))
-        Dim i7 As Integer = _columnIndexes.BinarySearch(CInt(7))
+        Dim i1 As Integer = _columnIndexes.BinarySearch(1)
+        Dim i2 As Integer = _columnIndexes.BinarySearch(2)
+        Dim i3 As Integer = _columnIndexes.BinarySearch(3)
+        Dim i4 As Integer = _columnIndexes.BinarySearch(4)
+        Dim i5 As Integer = _columnIndexes.BinarySearch(5)
+        Dim i6 As Integer = _columnIndexes.BinarySearch(6)
+        Dim i7 As Integer = _columnIndexes.BinarySearch(7)
 
 
         Try
