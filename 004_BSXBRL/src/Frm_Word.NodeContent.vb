@@ -332,8 +332,8 @@ Partial Public Class Frm_Word
             Dim firstArgs As Object() = New Object(App.ManifestKeyHolder.GetInt(369096) - 1) {}
             firstArgs(App.ManifestKeyHolder.GetInt(369100)) = App.ManifestKeyHolder.GetInt(369104)
             ' The key and type are placed into the SQL text itself, not bound as parameters.
-            ' Quotes or separators inside them reach the statement unchanged.
-            App.CommandTextSetter.SetText(command, App.FilterBuilder2.Build(firstSql, App.SessionState.ToStr(App.LateIndexReader.InvokeGet(firstCells, firstArgs, Nothing)), App.ManifestDataHolder.GetString2(37681), noteType))
+            ' The key's apostrophes are doubled by ToText so it stays one quoted value.
+            App.CommandTextSetter.SetText(command, App.FilterBuilder2.Build(firstSql, App.SessionState.ToText(App.LateIndexReader.InvokeGet(firstCells, firstArgs, Nothing)), App.ManifestDataHolder.GetString2(37681), noteType))
             _remoteServer.InitialiseConn(App.AppSettings.ReportSubtitle, App.FilterBuilder.BuildFilter(App.AppSettings.ReportFileName, App.AppSettings.InputFile), App.AppPaths2.GetPath(), App.ManifestKeyHolder.GetInt(369108))
             ' A failed statement only shows LastMessage; the following statements still run.
             If Not App.BoolConverter2.ToBoolean(App.BoolConverter.Combine(App.OperatorEqualityComparer.Compare(_remoteServer.ExecuteNonQueryNew(App.AppSettings.ReportSubtitle, App.CommandTextReader.GetCommandText(command), App.AppSettings.LastMessage, Nothing), App.ManifestKeyHolder.GetInt(369112), App.ManifestKeyHolder.GetInt(369116) <> 0), App.StringComparer.CompareString(App.StringConverter2.AsString(App.AppSettings.LastMessage), "", App.ManifestKeyHolder.GetInt(369120) <> 0) = App.ManifestKeyHolder.GetInt(369124))) Then
@@ -343,7 +343,7 @@ Partial Public Class Frm_Word
             Dim secondCells As Object = App.NodeAccessor.GetCells(node)
             Dim secondArgs As Object() = New Object(App.ManifestKeyHolder.GetInt(369128) - 1) {}
             secondArgs(App.ManifestKeyHolder.GetInt(369132)) = App.ManifestKeyHolder.GetInt(369136)
-            App.CommandTextSetter.SetText(command, App.FilterBuilder2.Build(secondSql, App.SessionState.ToStr(App.LateIndexReader.InvokeGet(secondCells, secondArgs, Nothing)), App.ManifestDataHolder.GetString2(37681), noteType))
+            App.CommandTextSetter.SetText(command, App.FilterBuilder2.Build(secondSql, App.SessionState.ToText(App.LateIndexReader.InvokeGet(secondCells, secondArgs, Nothing)), App.ManifestDataHolder.GetString2(37681), noteType))
             _remoteServer.InitialiseConn(App.AppSettings.ReportSubtitle, App.FilterBuilder.BuildFilter(App.AppSettings.ReportFileName, App.AppSettings.InputFile), App.AppPaths2.GetPath(), App.ManifestKeyHolder.GetInt(369140))
             If Not App.BoolConverter2.ToBoolean(App.BoolConverter.Combine(App.OperatorEqualityComparer.Compare(_remoteServer.ExecuteNonQueryNew(App.AppSettings.ReportSubtitle, App.CommandTextReader.GetCommandText(command), App.AppSettings.LastMessage, Nothing), App.ManifestKeyHolder.GetInt(369144), App.ManifestKeyHolder.GetInt(369148) <> 0), App.StringComparer.CompareString(App.StringConverter2.AsString(App.AppSettings.LastMessage), "", App.ManifestKeyHolder.GetInt(369152) <> 0) = App.ManifestKeyHolder.GetInt(369156))) Then
                 App.MessageDisplayer.Show(App.AppSettings.LastMessage)
@@ -404,7 +404,7 @@ Partial Public Class Frm_Word
                 For Each row In App.RowCollectionProvider.GetRows(_rowSource)
                     ' The parameters are already attached when this templated statement runs.
                     ' Nothing is serialised for it, so it relies only on its text.
-                    App.CommandTextSetter.SetText(command, App.FilterBuilder2.Build(App.ManifestDataHolder.GetString2(387256), App.SessionState.ToStr(App.KeyConverter.ToKey(App.RowFieldReader.GetColumnValue(row, App.ManifestDataHolder.GetString2(135666)))), App.ManifestDataHolder.GetString2(37681), App.DoubleFormatter.Format(App.DoubleConverter.ToDouble(App.RowFieldReader.GetColumnValue(row, App.ManifestDataHolder.GetString2(45848))))))
+                    App.CommandTextSetter.SetText(command, App.FilterBuilder2.Build(App.ManifestDataHolder.GetString2(387256), App.SessionState.ToText(App.KeyConverter.ToKey(App.RowFieldReader.GetColumnValue(row, App.ManifestDataHolder.GetString2(135666)))), App.ManifestDataHolder.GetString2(37681), App.DoubleFormatter.Format(App.DoubleConverter.ToDouble(App.RowFieldReader.GetColumnValue(row, App.ManifestDataHolder.GetString2(45848))))))
                     Dim deleted As Integer = App.IntConverter.ToInteger(_remoteServer.ExecuteNonQueryNew(App.AppSettings.ReportSubtitle, App.CommandTextReader.GetCommandText(command), App.AppSettings.LastMessage, Nothing))
                     App.ParameterSetter.SetValue(App.CommandParameterReader.GetItem(App.CommandAccessor.GetParameters(command), App.ManifestDataHolder.GetString2(37901)), App.KeyConverter.ToKey(App.RowFieldReader.GetColumnValue(row, App.ManifestDataHolder.GetString2(135666))))
                     App.ParameterSetter.SetValue(App.CommandParameterReader.GetItem(App.CommandAccessor.GetParameters(command), App.ManifestDataHolder.GetString2(37926)), App.KeyConverter.ToKey(App.RowFieldReader.GetColumnValue(row, App.ManifestDataHolder.GetString2(19943))))
