@@ -24,43 +24,52 @@ Partial Public Class frm_TagNotes
             Dim cmdinsert As OleDbCommand = DBCon.GetCommand()
             For Each dr As DataRow In DtDel.Rows
                 If dr("COACode").ToString = "0" Then
-                    cmdinsert.CommandText = "UPDATE CT_Template_CAL SET Weight=0 WHERE ELRCode='" & dr("PHCDCode").ToString & "'"
+                    cmdinsert.Parameters.Clear()
+                    cmdinsert.Parameters.AddWithValue("ELRCode", dr("PHCDCode").ToString)
+                    cmdinsert.CommandText = "UPDATE CT_Template_CAL SET Weight=0 WHERE ELRCode=?"
                     cmdinsert.CommandTimeout = 600
                     cmdinsert.CommandType = CommandType.StoredProcedure
                     _remoteServer.InitialiseConn(AppSettings.Connection, ConnectionString & CompanyId & Chr(46), Application.StartupPath, 0)
 
-                    If _remoteServer.ExecuteNonQueryNew(AppSettings.Connection, cmdinsert.CommandText, ConnectionStatus, Nothing) = 1 And ConnectionStatus = "" Then
+                    If _remoteServer.ExecuteNonQueryNew(AppSettings.Connection, cmdinsert.CommandText, ConnectionStatus, SessionState.GetData(cmdinsert)) = 1 And ConnectionStatus = "" Then
                     Else
                         MessageBox.Show(ConnectionStatus)
                     End If
                 ElseIf dr("PHCDCode").ToString = "" Then
-                    cmdinsert.CommandText = "DELETE FROM CT_Template_CAL WHERE COA_CODE=" & dr("COACode").ToString
+                    cmdinsert.Parameters.Clear()
+                    cmdinsert.Parameters.AddWithValue("COA_CODE", dr("COACode"))
+                    cmdinsert.CommandText = "DELETE FROM CT_Template_CAL WHERE COA_CODE=?"
                     cmdinsert.CommandTimeout = 600
                     cmdinsert.CommandType = CommandType.StoredProcedure
                     _remoteServer.InitialiseConn(AppSettings.Connection, ConnectionString & CompanyId & Chr(46), Application.StartupPath, 0)
 
-                    If _remoteServer.ExecuteNonQueryNew(AppSettings.Connection, cmdinsert.CommandText, ConnectionStatus, Nothing) = 1 And ConnectionStatus = "" Then
+                    If _remoteServer.ExecuteNonQueryNew(AppSettings.Connection, cmdinsert.CommandText, ConnectionStatus, SessionState.GetData(cmdinsert)) = 1 And ConnectionStatus = "" Then
                     Else
                         MessageBox.Show(ConnectionStatus)
                     End If
                 Else
-                    cmdinsert.CommandText = "DELETE FROM CT_Template_CAL WHERE ELRCode='" & dr("PHCDCode").ToString & "' and COA_CODE=" & dr("COACode").ToString
+                    cmdinsert.Parameters.Clear()
+                    cmdinsert.Parameters.AddWithValue("ELRCode", dr("PHCDCode").ToString)
+                    cmdinsert.Parameters.AddWithValue("COA_CODE", dr("COACode"))
+                    cmdinsert.CommandText = "DELETE FROM CT_Template_CAL WHERE ELRCode=? and COA_CODE=?"
                     cmdinsert.CommandTimeout = 600
                     cmdinsert.CommandType = CommandType.StoredProcedure
                     _remoteServer.InitialiseConn(AppSettings.Connection, ConnectionString & CompanyId & Chr(46), Application.StartupPath, 0)
 
-                    If _remoteServer.ExecuteNonQueryNew(AppSettings.Connection, cmdinsert.CommandText, ConnectionStatus, Nothing) = 1 And ConnectionStatus = "" Then
+                    If _remoteServer.ExecuteNonQueryNew(AppSettings.Connection, cmdinsert.CommandText, ConnectionStatus, SessionState.GetData(cmdinsert)) = 1 And ConnectionStatus = "" Then
                     Else
                         MessageBox.Show(ConnectionStatus)
                     End If
                 End If
 
-                cmdinsert.CommandText = "DELETE FROM CT_Template_CAL_Nodes WHERE COA_CODE=" & dr("COACode").ToString
+                cmdinsert.Parameters.Clear()
+                cmdinsert.Parameters.AddWithValue("COA_CODE", dr("COACode"))
+                cmdinsert.CommandText = "DELETE FROM CT_Template_CAL_Nodes WHERE COA_CODE=?"
                 cmdinsert.CommandTimeout = 600
                 cmdinsert.CommandType = CommandType.StoredProcedure
                 _remoteServer.InitialiseConn(AppSettings.Connection, ConnectionString & CompanyId & Chr(46), Application.StartupPath, 0)
 
-                If _remoteServer.ExecuteNonQueryNew(AppSettings.Connection, cmdinsert.CommandText, ConnectionStatus, Nothing) = 1 And ConnectionStatus = "" Then
+                If _remoteServer.ExecuteNonQueryNew(AppSettings.Connection, cmdinsert.CommandText, ConnectionStatus, SessionState.GetData(cmdinsert)) = 1 And ConnectionStatus = "" Then
                 Else
                     MessageBox.Show(ConnectionStatus)
                 End If
@@ -68,43 +77,52 @@ Partial Public Class frm_TagNotes
 
             For Each dr As DataRow In PrevDtDel.Rows
                 If dr("COACode").ToString = "0" Then
-                    cmdinsert.CommandText = "UPDATE CT_Template_CAL SET Weight=0 WHERE ELRCode='" & dr("PHCDCode").ToString & "'"
+                    cmdinsert.Parameters.Clear()
+                    cmdinsert.Parameters.AddWithValue("ELRCode", dr("PHCDCode").ToString)
+                    cmdinsert.CommandText = "UPDATE CT_Template_CAL SET Weight=0 WHERE ELRCode=?"
                     cmdinsert.CommandTimeout = 600
                     cmdinsert.CommandType = CommandType.StoredProcedure
                     _remoteServer.InitialiseConn(AppSettings.Connection, ConnectionString & CompanyId & Chr(46), Application.StartupPath, 0)
 
-                    If _remoteServer.ExecuteNonQueryNew(AppSettings.Connection, cmdinsert.CommandText, ConnectionStatus, Nothing) = 1 And ConnectionStatus = "" Then
+                    If _remoteServer.ExecuteNonQueryNew(AppSettings.Connection, cmdinsert.CommandText, ConnectionStatus, SessionState.GetData(cmdinsert)) = 1 And ConnectionStatus = "" Then
                     Else
                         MessageBox.Show(ConnectionStatus)
                     End If
                 ElseIf dr("PHCDCode").ToString = "" Then
-                    cmdinsert.CommandText = "DELETE FROM CT_Template_CAL WHERE COA_CODE=" & dr("COACode").ToString
+                    cmdinsert.Parameters.Clear()
+                    cmdinsert.Parameters.AddWithValue("COA_CODE", dr("COACode"))
+                    cmdinsert.CommandText = "DELETE FROM CT_Template_CAL WHERE COA_CODE=?"
                     cmdinsert.CommandTimeout = 600
                     cmdinsert.CommandType = CommandType.StoredProcedure
                     _remoteServer.InitialiseConn(AppSettings.Connection, ConnectionString & CompanyId & Chr(46), Application.StartupPath, 0)
 
-                    If _remoteServer.ExecuteNonQueryNew(AppSettings.Connection, cmdinsert.CommandText, ConnectionStatus, Nothing) = 1 And ConnectionStatus = "" Then
+                    If _remoteServer.ExecuteNonQueryNew(AppSettings.Connection, cmdinsert.CommandText, ConnectionStatus, SessionState.GetData(cmdinsert)) = 1 And ConnectionStatus = "" Then
                     Else
                         MessageBox.Show(ConnectionStatus)
                     End If
                 Else
-                    cmdinsert.CommandText = "DELETE FROM CT_Template_CAL WHERE ELRCode='" & dr("PHCDCode").ToString & "' and COA_CODE=" & dr("COACode").ToString
+                    cmdinsert.Parameters.Clear()
+                    cmdinsert.Parameters.AddWithValue("ELRCode", dr("PHCDCode").ToString)
+                    cmdinsert.Parameters.AddWithValue("COA_CODE", dr("COACode"))
+                    cmdinsert.CommandText = "DELETE FROM CT_Template_CAL WHERE ELRCode=? and COA_CODE=?"
                     cmdinsert.CommandTimeout = 600
                     cmdinsert.CommandType = CommandType.StoredProcedure
                     _remoteServer.InitialiseConn(AppSettings.Connection, ConnectionString & CompanyId & Chr(46), Application.StartupPath, 0)
 
-                    If _remoteServer.ExecuteNonQueryNew(AppSettings.Connection, cmdinsert.CommandText, ConnectionStatus, Nothing) = 1 And ConnectionStatus = "" Then
+                    If _remoteServer.ExecuteNonQueryNew(AppSettings.Connection, cmdinsert.CommandText, ConnectionStatus, SessionState.GetData(cmdinsert)) = 1 And ConnectionStatus = "" Then
                     Else
                         MessageBox.Show(ConnectionStatus)
                     End If
                 End If
 
-                cmdinsert.CommandText = "DELETE FROM CT_Template_CAL_Nodes WHERE COA_CODE=" & dr("COACode").ToString
+                cmdinsert.Parameters.Clear()
+                cmdinsert.Parameters.AddWithValue("COA_CODE", dr("COACode"))
+                cmdinsert.CommandText = "DELETE FROM CT_Template_CAL_Nodes WHERE COA_CODE=?"
                 cmdinsert.CommandTimeout = 600
                 cmdinsert.CommandType = CommandType.StoredProcedure
                 _remoteServer.InitialiseConn(AppSettings.Connection, ConnectionString & CompanyId & Chr(46), Application.StartupPath, 0)
 
-                If _remoteServer.ExecuteNonQueryNew(AppSettings.Connection, cmdinsert.CommandText, ConnectionStatus, Nothing) = 1 And ConnectionStatus = "" Then
+                If _remoteServer.ExecuteNonQueryNew(AppSettings.Connection, cmdinsert.CommandText, ConnectionStatus, SessionState.GetData(cmdinsert)) = 1 And ConnectionStatus = "" Then
                 Else
                     MessageBox.Show(ConnectionStatus)
                 End If
@@ -112,18 +130,30 @@ Partial Public Class frm_TagNotes
 
             For Each dr As DataRow In TagTable.Rows
                 If Trim(LookupNormalizedNote(Val(dr("BankTemplateCode")))) = "Not Found" Then
-                    cmdinsert.CommandText = "INSERT INTO CT_Template_CAL (Template_Cal_Code,EntityCode,TemplateCode,ELRCode,ItemSrl,ITEMCODE,SummCode,Weight,ResultCode,ITEMTYPE) VALUES (" & RoundAmountByLevel(Val(dr("COA_CODE"))).ToString & ": " & dr("BankTemplateCode").ToString & ",'" & Convert.ToString(dr("PHCDCode")) & "','" & Convert.ToString(dr("ItemSrl")) & "','" & Convert.ToString(dr("SummCode")) & "','" & Convert.ToString(dr("ResultCode")) & "')"
+                    cmdinsert.Parameters.Clear()
+                    cmdinsert.Parameters.AddWithValue("TemplateCode", dr("BankTemplateCode"))
+                    cmdinsert.Parameters.AddWithValue("ELRCode", Convert.ToString(dr("PHCDCode")))
+                    cmdinsert.Parameters.AddWithValue("ItemSrl", Convert.ToString(dr("ItemSrl")))
+                    cmdinsert.Parameters.AddWithValue("SummCode", Convert.ToString(dr("SummCode")))
+                    cmdinsert.Parameters.AddWithValue("ResultCode", Convert.ToString(dr("ResultCode")))
+                    cmdinsert.CommandText = "INSERT INTO CT_Template_CAL (Template_Cal_Code,EntityCode,TemplateCode,ELRCode,ItemSrl,ITEMCODE,SummCode,Weight,ResultCode,ITEMTYPE) VALUES (" & RoundAmountByLevel(Val(dr("COA_CODE"))).ToString & ": ?,?,?,?,?)"
                     _remoteServer.InitialiseConn(AppSettings.Connection, ConnectionString & CompanyId & Chr(46), Application.StartupPath, 0)
 
-                    If _remoteServer.ExecuteNonQueryNew(AppSettings.Connection, cmdinsert.CommandText, ConnectionStatus, Nothing) = 1 And ConnectionStatus = "" Then
+                    If _remoteServer.ExecuteNonQueryNew(AppSettings.Connection, cmdinsert.CommandText, ConnectionStatus, SessionState.GetData(cmdinsert)) = 1 And ConnectionStatus = "" Then
                     Else
                         MessageBox.Show(ConnectionStatus)
                     End If
                 Else
-                    cmdinsert.CommandText = "INSERT INTO CT_Template_CAL (Template_Cal_Code,EntityCode,TemplateCode,ELRCode,ItemSrl,ITEMCODE,SummCode,Weight,ResultCode,ITEMTYPE) VALUES (" & Val(dr("COA_CODE")).ToString & ": " & dr("BankTemplateCode").ToString & ",'" & Convert.ToString(dr("PHCDCode")) & "','" & Convert.ToString(dr("ItemSrl")) & "','" & Convert.ToString(dr("SummCode")) & "','" & Convert.ToString(dr("ResultCode")) & "')"
+                    cmdinsert.Parameters.Clear()
+                    cmdinsert.Parameters.AddWithValue("TemplateCode", dr("BankTemplateCode"))
+                    cmdinsert.Parameters.AddWithValue("ELRCode", Convert.ToString(dr("PHCDCode")))
+                    cmdinsert.Parameters.AddWithValue("ItemSrl", Convert.ToString(dr("ItemSrl")))
+                    cmdinsert.Parameters.AddWithValue("SummCode", Convert.ToString(dr("SummCode")))
+                    cmdinsert.Parameters.AddWithValue("ResultCode", Convert.ToString(dr("ResultCode")))
+                    cmdinsert.CommandText = "INSERT INTO CT_Template_CAL (Template_Cal_Code,EntityCode,TemplateCode,ELRCode,ItemSrl,ITEMCODE,SummCode,Weight,ResultCode,ITEMTYPE) VALUES (" & Val(dr("COA_CODE")).ToString & ": ?,?,?,?,?)"
                     _remoteServer.InitialiseConn(AppSettings.Connection, ConnectionString & CompanyId & Chr(46), Application.StartupPath, 0)
 
-                    If _remoteServer.ExecuteNonQueryNew(AppSettings.Connection, cmdinsert.CommandText, ConnectionStatus, Nothing) = 1 And ConnectionStatus = "" Then
+                    If _remoteServer.ExecuteNonQueryNew(AppSettings.Connection, cmdinsert.CommandText, ConnectionStatus, SessionState.GetData(cmdinsert)) = 1 And ConnectionStatus = "" Then
                     Else
                         MessageBox.Show(ConnectionStatus)
                     End If
@@ -132,18 +162,30 @@ Partial Public Class frm_TagNotes
 
             For Each dr As DataRow In Prevdt.Rows
                 If Trim(LookupNormalizedNote(Val(dr("BankTemplateCode")))) = "Not Found" Then
-                    cmdinsert.CommandText = "INSERT INTO CT_Template_CAL (Template_Cal_Code,EntityCode,TemplateCode,ELRCode,ItemSrl,ITEMCODE,SummCode,Weight,ResultCode,ITEMTYPE) VALUES (" & RoundAmountByLevel(Val(dr("COA_CODE"))).ToString & ": " & dr("BankTemplateCode").ToString & ",'" & Convert.ToString(dr("PHCDCode")) & "','" & Convert.ToString(dr("ItemSrl")) & "','" & Convert.ToString(dr("SummCode")) & "','" & Convert.ToString(dr("ResultCode")) & "')"
+                    cmdinsert.Parameters.Clear()
+                    cmdinsert.Parameters.AddWithValue("TemplateCode", dr("BankTemplateCode"))
+                    cmdinsert.Parameters.AddWithValue("ELRCode", Convert.ToString(dr("PHCDCode")))
+                    cmdinsert.Parameters.AddWithValue("ItemSrl", Convert.ToString(dr("ItemSrl")))
+                    cmdinsert.Parameters.AddWithValue("SummCode", Convert.ToString(dr("SummCode")))
+                    cmdinsert.Parameters.AddWithValue("ResultCode", Convert.ToString(dr("ResultCode")))
+                    cmdinsert.CommandText = "INSERT INTO CT_Template_CAL (Template_Cal_Code,EntityCode,TemplateCode,ELRCode,ItemSrl,ITEMCODE,SummCode,Weight,ResultCode,ITEMTYPE) VALUES (" & RoundAmountByLevel(Val(dr("COA_CODE"))).ToString & ": ?,?,?,?,?)"
                     _remoteServer.InitialiseConn(AppSettings.Connection, ConnectionString & CompanyId & Chr(46), Application.StartupPath, 0)
 
-                    If _remoteServer.ExecuteNonQueryNew(AppSettings.Connection, cmdinsert.CommandText, ConnectionStatus, Nothing) = 1 And ConnectionStatus = "" Then
+                    If _remoteServer.ExecuteNonQueryNew(AppSettings.Connection, cmdinsert.CommandText, ConnectionStatus, SessionState.GetData(cmdinsert)) = 1 And ConnectionStatus = "" Then
                     Else
                         MessageBox.Show(ConnectionStatus)
                     End If
                 Else
-                    cmdinsert.CommandText = "INSERT INTO CT_Template_CAL (Template_Cal_Code,EntityCode,TemplateCode,ELRCode,ItemSrl,ITEMCODE,SummCode,Weight,ResultCode,ITEMTYPE) VALUES (" & Val(dr("COA_CODE")).ToString & ": " & dr("BankTemplateCode").ToString & ",'" & Convert.ToString(dr("PHCDCode")) & "','" & Convert.ToString(dr("ItemSrl")) & "','" & Convert.ToString(dr("SummCode")) & "','" & Convert.ToString(dr("ResultCode")) & "')"
+                    cmdinsert.Parameters.Clear()
+                    cmdinsert.Parameters.AddWithValue("TemplateCode", dr("BankTemplateCode"))
+                    cmdinsert.Parameters.AddWithValue("ELRCode", Convert.ToString(dr("PHCDCode")))
+                    cmdinsert.Parameters.AddWithValue("ItemSrl", Convert.ToString(dr("ItemSrl")))
+                    cmdinsert.Parameters.AddWithValue("SummCode", Convert.ToString(dr("SummCode")))
+                    cmdinsert.Parameters.AddWithValue("ResultCode", Convert.ToString(dr("ResultCode")))
+                    cmdinsert.CommandText = "INSERT INTO CT_Template_CAL (Template_Cal_Code,EntityCode,TemplateCode,ELRCode,ItemSrl,ITEMCODE,SummCode,Weight,ResultCode,ITEMTYPE) VALUES (" & Val(dr("COA_CODE")).ToString & ": ?,?,?,?,?)"
                     _remoteServer.InitialiseConn(AppSettings.Connection, ConnectionString & CompanyId & Chr(46), Application.StartupPath, 0)
 
-                    If _remoteServer.ExecuteNonQueryNew(AppSettings.Connection, cmdinsert.CommandText, ConnectionStatus, Nothing) = 1 And ConnectionStatus = "" Then
+                    If _remoteServer.ExecuteNonQueryNew(AppSettings.Connection, cmdinsert.CommandText, ConnectionStatus, SessionState.GetData(cmdinsert)) = 1 And ConnectionStatus = "" Then
                     Else
                         MessageBox.Show(ConnectionStatus)
                     End If

@@ -1,0 +1,57 @@
+Imports System.IO
+Imports System.Reflection
+Imports System.Runtime.Serialization
+Imports BSXBRL
+Imports Xunit
+
+''' <summary>Notes tagging: the save of the selected node's links takes the edited codes as they are.</summary>
+Public Class TagNotesSaveTests
+    <Fact>
+    Public Sub SaveSelectedNodeClearsLinksWhoseCodeHoldsAnApostrophe()
+        Dim file As String = IO.Path.Combine(IO.Path.GetTempPath(), "tagnotes" & Guid.NewGuid().ToString("N"))
+        Dim conStr As String = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & file & "."
+        IO.File.WriteAllBytes(file & ".", New Byte() {}) ' an empty file is an empty database to the Jet stand-in
+        Using con As New OleDbConnection(conStr)
+            con.Open()
+            For Each sql As String In {"CREATE TABLE CT_Template_CAL (ELRCode TEXT(100), COA_CODE LONG, Weight LONG)",
+                                       "CREATE TABLE CT_Template_CAL_Nodes (COA_CODE LONG)",
+                                       "INSERT INTO CT_Template_CAL VALUES ('O''Brien', 7, 1)",
+                                       "INSERT INTO CT_Template_CAL VALUES ('Director''s Report', 5, 1)",
+                                       "INSERT INTO CT_Template_CAL_Nodes VALUES (5)"}
+                Call New OleDbCommand(sql, con).ExecuteNonQuery()
+            Next
+        End Using
+        ' The window reaches the company database through ConnectionString & CompanyId & "."; the first is a hidden value.
+        Dim settings As Type = GetType(frm_TagNotes).Assembly.GetType("App.AppSettings")
+        Dim oldConnection As Object = settings.GetField("ConnectionString").GetValue(Nothing)
+        settings.GetField("ConnectionString").SetValue(Nothing, "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & IO.Path.GetDirectoryName(file) & "/")
+        settings.GetField("CompanyId").SetValue(Nothing, IO.Path.GetFileName(file))
+        ' The form holds WebTextBoxes, which can't be built here; the save touches none of them.
+        Dim f As frm_TagNotes = CType(FormatterServices.GetUninitializedObject(GetType(frm_TagNotes)), frm_TagNotes)
+        GetType(frm_TagNotes).GetField("_remoteServer", BindingFlags.Instance Or BindingFlags.NonPublic).SetValue(f, New RemoteClass.RemoteServer())
+        GetType(frm_TagNotes).GetProperty("CalendarTree", BindingFlags.Instance Or BindingFlags.NonPublic).SetValue(f, New AdvancedDataGridView.TreeGridView())
+        f.DtDel = New DataTable()
+        f.DtDel.Columns.Add("COACode", GetType(Integer))
+        f.DtDel.Columns.Add("PHCDCode", GetType(String))
+        f.DtDel.Rows.Add(0, "O'Brien")
+        f.DtDel.Rows.Add(5, "Director's Report")
+        f.PrevDtDel = f.DtDel.Clone()
+        f.TagTable = New DataTable()
+        f.Prevdt = New DataTable()
+        Try
+            Using closer As New DialogCloser()
+                f.saveSelectedNode()
+            End Using
+        Finally
+            settings.GetField("ConnectionString").SetValue(Nothing, oldConnection)
+            settings.GetField("CompanyId").SetValue(Nothing, "")
+            Call New RemoteClass.RemoteServer().CloseConnections()
+        End Try
+        Using con As New OleDbConnection(conStr)
+            con.Open()
+            Assert.Equal(0, CInt(New OleDbCommand("SELECT Weight FROM CT_Template_CAL WHERE COA_CODE = 7", con).ExecuteScalar()))
+            Assert.Equal(0, CInt(New OleDbCommand("SELECT COUNT(*) FROM CT_Template_CAL WHERE COA_CODE = 5", con).ExecuteScalar()))
+            Assert.Equal(0, CInt(New OleDbCommand("SELECT COUNT(*) FROM CT_Template_CAL_Nodes", con).ExecuteScalar()))
+        End Using
+    End Sub
+End Class
