@@ -594,8 +594,8 @@ Public Class FrmDirectorList
             cmd.Parameters.Clear()
             If AppSettings.DetailTable IsNot Nothing Then
                 For Each row As DataRow In AppSettings.DetailTable.Rows
-                    If row("State").ToLower() = LCase("ORISSA") Then
-                        row("State") = "Odisha"
+                    If row("Company_STATE").ToLower() = LCase("ORISSA") Then
+                        row("Company_STATE") = "Odisha"
                     End If
                     cmd.Parameters.AddWithValue("@CompanyName", CStr(row("DirectorDocs_COMPANY_NAME")))
                     cmd.Parameters.AddWithValue("@Address1", CStr(row("Address")))
