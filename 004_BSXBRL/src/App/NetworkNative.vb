@@ -14,7 +14,7 @@ Partial Friend Module NetworkNative
     ''' The system allocates the buffer returned in bufptr, and it must be released with
     ''' NetApiBufferFree after the entries are read.
     ''' </summary>
-    Public Declare Unicode Function NetServerEnum Lib "Netapi32.dll" Alias "NetServerEnum" (ByVal servername As IntPtr, ByVal level As Int32, ByRef bufptr As IntPtr, ByVal prefmaxlen As Int32, ByRef entriesread As Int32, ByRef totalentries As Int32, ByVal servertype As Int32, ByVal domain As String, ByRef resume_handle As Int32) As Int32
+    Public Declare Unicode Function NetServerEnum Lib "Netapi32.dll" Alias "NetServerEnum" (ByVal servername As Int32, ByVal level As Int32, ByRef bufptr As IntPtr, ByVal prefmaxlen As Int32, ByRef entriesread As Int32, ByRef totalentries As Int32, ByVal servertype As Int32, ByVal domain As String, ByRef resume_handle As Int32) As Int32
 
     Public Declare Function NetApiBufferFree Lib "Netapi32.dll" Alias "NetApiBufferFree" (ByVal bufptr As IntPtr) As Int32
 

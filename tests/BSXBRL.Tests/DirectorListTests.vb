@@ -5,7 +5,7 @@ Imports BSXBRL
 Imports Xunit
 
 ''' <summary>Director list: saving the fetched company address to the company database.</summary>
-Public Class TreeAndDirectorTests
+Public Class DirectorListTests
     <Fact>
     Public Sub SavedAddressTakesTheFetchedCompanyState()
         Dim folder As String = Path.GetTempPath()
