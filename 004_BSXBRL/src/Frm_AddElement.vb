@@ -217,7 +217,7 @@ Public Class frm_AddElement
             Nde.Tag.Add("")
             Nde.Tag.Add("")
 
-            MyCmd.CommandText = "Insert Into CFILRF Values('" & SessionState.ToStr(trv.SelectedNode.Text & " [Abstract]") & "','" & SessionState.ToStr(txt_LabelName.Text) & "','" _
+            MyCmd.CommandText = "Insert Into CFILRF(EntMSC_Name,Entity_Name,EntMSC_SNLabel,EntMSC_DT,EntMSC_BS,EntMSC_RoleName,EntMSC_PerT,EntMSC_Path,EntMSC_Abstract) Values('" & SessionState.ToStr(trv.SelectedNode.Text & " [Abstract]") & "','" & SessionState.ToStr(txt_LabelName.Text) & "','" _
                                      & SessionState.ToStr(trv.SelectedNode.Tag(1) & "Abstract") & "','Text Block','none','" & SessionState.ToStr(txt_LabelName.Text) & "','duration','" _
                                      & SessionState.ToStr(trv.SelectedNode.Text & " [Abstract]" & BuildTreePath(Nde)) & "','1')"
             MyCmd.ExecuteNonQuery()
@@ -234,7 +234,7 @@ Public Class frm_AddElement
             AbsNode.Tag.Add("none")
             AbsNode.Tag.Add("duration")
 
-            MyCmd.CommandText = "Insert Into CFILRF Values('" & SessionState.ToStr(trv.SelectedNode.Text) & "','" & SessionState.ToStr(trv.SelectedNode.Tag(1) & "Abstract") & "','" & SessionState.ToStr(trv.SelectedNode.Tag(1)) & "','" _
+            MyCmd.CommandText = "Insert Into CFILRF(EntMSC_Name,Entity_Name,EntMSC_SNLabel,EntMSC_DT,EntMSC_BS,EntMSC_RoleName,EntMSC_PerT,EntMSC_Path,EntMSC_Abstract) Values('" & SessionState.ToStr(trv.SelectedNode.Text) & "','" & SessionState.ToStr(trv.SelectedNode.Tag(1) & "Abstract") & "','" & SessionState.ToStr(trv.SelectedNode.Tag(1)) & "','" _
                                      & SessionState.ToStr(trv.SelectedNode.Tag(4)) & "','" & SessionState.ToStr(trv.SelectedNode.Tag(5)) & "','" & SessionState.ToStr(txt_LabelName.Text) & "','instant','" _
                                      & SessionState.ToStr(trv.SelectedNode.Text & BuildTreePath(AbsNode)) & "','" & GetAbstract() & "')"
             MyCmd.ExecuteNonQuery()
@@ -251,7 +251,7 @@ Public Class frm_AddElement
             LineNode.Tag.Add(trv.SelectedNode.Tag(5))
             LineNode.Tag.Add(trv.SelectedNode.Tag(6))
 
-            MyCmd.CommandText = "Insert Into CFIPRF Values('" & SessionState.ToStr(txt_DisplayName.Text) & "','" & SessionState.ToStr(txt_ParentName.Text) & "','" & SessionState.ToStr(txt_LabelName.Text) & "','" & SessionState.ToStr(cmb_DataType.Text) & "','" _
+            MyCmd.CommandText = "Insert Into CFIPRF(EntMSC_Name,Entity_Name,EntMSC_SNLabel,EntMSC_DT,EntMSC_BS,EntMSC_PerT,EntMSC_RoleName,EntMSC_SNOrd,EntMSC_Custom,EntMSC_Weight) Values('" & SessionState.ToStr(txt_DisplayName.Text) & "','" & SessionState.ToStr(txt_ParentName.Text) & "','" & SessionState.ToStr(txt_LabelName.Text) & "','" & SessionState.ToStr(cmb_DataType.Text) & "','" _
                                      & SessionState.ToStr(cmb_BalType.Text) & "','" & SessionState.ToStr(cmb_PeriodType.Text) & "','" & SessionState.ToStr(txt_RoleName.Text) & "'," & trv2.Nodes(0).Nodes.Count & ",'','0')"
             MyCmd.ExecuteNonQuery()
             MyAdp = New OleDbDataAdapter("Select Max(EntMSC_Id) From CFIPRF", MyConn)
@@ -267,7 +267,7 @@ Public Class frm_AddElement
             PresNode.Tag.Add("")
             PresNode.Tag.Add("")
 
-            MyCmd.CommandText = "Insert Into CFIPRF Values('" & SessionState.ToStr(trv.SelectedNode.Text) & "','" & SessionState.ToStr(txt_LabelName.Text) & "','" & SessionState.ToStr(trv.SelectedNode.Tag(1)) & "','" _
+            MyCmd.CommandText = "Insert Into CFIPRF(EntMSC_Name,Entity_Name,EntMSC_SNLabel,EntMSC_DT,EntMSC_BS,EntMSC_RoleName,EntMSC_PerT,EntMSC_Path,EntMSC_Abstract) Values('" & SessionState.ToStr(trv.SelectedNode.Text) & "','" & SessionState.ToStr(txt_LabelName.Text) & "','" & SessionState.ToStr(trv.SelectedNode.Tag(1)) & "','" _
                                      & SessionState.ToStr(trv.SelectedNode.Tag(4)) & "','" & SessionState.ToStr(trv.SelectedNode.Tag(5)) & "','" & SessionState.ToStr(txt_LabelName.Text) & "','instant','" _
                                      & SessionState.ToStr(trv.SelectedNode.Text & BuildTreePath(PresNode)) & "','" & GetAbstract() & "')"
             MyCmd.ExecuteNonQuery()
