@@ -198,8 +198,8 @@ Public Class frm_AddElement
             MyConn = New OleDbConnection(AppSettings.ConnectionString & AppSettings.SourcePath)
             MyCmd = New OleDbCommand("", MyConn)
             MyCmd.CommandText = "Insert Into CFILRF(EntMSC_Name,Entity_Name,EntMSC_SNLabel,EntMSC_DT,EntMSC_BS,EntMSC_PerT,EntMSC_RoleName,EntMSC_SNOrd,EntMSC_Custom,EntMSC_Weight,EntMSC_Abstract,BalanceGroup) Values('" _
-                                     & SessionState.ToStr(txt_DisplayName.Text) & "','" & SessionState.ToStr(txt_ParentName.Text) & "','" & SessionState.ToStr(txt_LabelName.Text) & "','" & SessionState.ToStr(cmb_DataType.Text) & "','" _
-                                     & SessionState.ToStr(cmb_BalType.Text) & "','" & SessionState.ToStr(cmb_PeriodType.Text) & "','" & SessionState.ToStr(txt_RoleName.Text) & "'," & trv.Nodes(0).Nodes.Count & ",'" _
+                                     & SessionState.ToText(txt_DisplayName.Text) & "','" & SessionState.ToText(txt_ParentName.Text) & "','" & SessionState.ToText(txt_LabelName.Text) & "','" & SessionState.ToText(cmb_DataType.Text) & "','" _
+                                     & SessionState.ToText(cmb_BalType.Text) & "','" & SessionState.ToText(cmb_PeriodType.Text) & "','" & SessionState.ToText(txt_RoleName.Text) & "'," & trv.Nodes(0).Nodes.Count & ",'" _
                                      & IIf(AddElment, "Y", "N") & "'," & getWeightValue() & ",'" & GetAbstract() & "'," & GroupId.ToString & ")"
             MyConn.Open()
             Try
@@ -217,9 +217,9 @@ Public Class frm_AddElement
             Nde.Tag.Add("")
             Nde.Tag.Add("")
 
-            MyCmd.CommandText = "Insert Into CFILRF(EntMSC_Name,Entity_Name,EntMSC_SNLabel,EntMSC_DT,EntMSC_BS,EntMSC_RoleName,EntMSC_PerT,EntMSC_Path,EntMSC_Abstract) Values('" & SessionState.ToStr(trv.SelectedNode.Text & " [Abstract]") & "','" & SessionState.ToStr(txt_LabelName.Text) & "','" _
-                                     & SessionState.ToStr(trv.SelectedNode.Tag(1) & "Abstract") & "','Text Block','none','" & SessionState.ToStr(txt_LabelName.Text) & "','duration','" _
-                                     & SessionState.ToStr(trv.SelectedNode.Text & " [Abstract]" & BuildTreePath(Nde)) & "','1')"
+            MyCmd.CommandText = "Insert Into CFILRF(EntMSC_Name,Entity_Name,EntMSC_SNLabel,EntMSC_DT,EntMSC_BS,EntMSC_RoleName,EntMSC_PerT,EntMSC_Path,EntMSC_Abstract) Values('" & SessionState.ToText(trv.SelectedNode.Text & " [Abstract]") & "','" & SessionState.ToText(txt_LabelName.Text) & "','" _
+                                     & SessionState.ToText(trv.SelectedNode.Tag(1) & "Abstract") & "','Text Block','none','" & SessionState.ToText(txt_LabelName.Text) & "','duration','" _
+                                     & SessionState.ToText(trv.SelectedNode.Text & " [Abstract]" & BuildTreePath(Nde)) & "','1')"
             MyCmd.ExecuteNonQuery()
             MyAdp = New OleDbDataAdapter("Select Max(EntMSC_Id) From CFILRF", MyConn)
             dt = New DataTable
@@ -234,9 +234,9 @@ Public Class frm_AddElement
             AbsNode.Tag.Add("none")
             AbsNode.Tag.Add("duration")
 
-            MyCmd.CommandText = "Insert Into CFILRF(EntMSC_Name,Entity_Name,EntMSC_SNLabel,EntMSC_DT,EntMSC_BS,EntMSC_RoleName,EntMSC_PerT,EntMSC_Path,EntMSC_Abstract) Values('" & SessionState.ToStr(trv.SelectedNode.Text) & "','" & SessionState.ToStr(trv.SelectedNode.Tag(1) & "Abstract") & "','" & SessionState.ToStr(trv.SelectedNode.Tag(1)) & "','" _
-                                     & SessionState.ToStr(trv.SelectedNode.Tag(4)) & "','" & SessionState.ToStr(trv.SelectedNode.Tag(5)) & "','" & SessionState.ToStr(txt_LabelName.Text) & "','instant','" _
-                                     & SessionState.ToStr(trv.SelectedNode.Text & BuildTreePath(AbsNode)) & "','" & GetAbstract() & "')"
+            MyCmd.CommandText = "Insert Into CFILRF(EntMSC_Name,Entity_Name,EntMSC_SNLabel,EntMSC_DT,EntMSC_BS,EntMSC_RoleName,EntMSC_PerT,EntMSC_Path,EntMSC_Abstract) Values('" & SessionState.ToText(trv.SelectedNode.Text) & "','" & SessionState.ToText(trv.SelectedNode.Tag(1) & "Abstract") & "','" & SessionState.ToText(trv.SelectedNode.Tag(1)) & "','" _
+                                     & SessionState.ToText(trv.SelectedNode.Tag(4)) & "','" & SessionState.ToText(trv.SelectedNode.Tag(5)) & "','" & SessionState.ToText(txt_LabelName.Text) & "','instant','" _
+                                     & SessionState.ToText(trv.SelectedNode.Text & BuildTreePath(AbsNode)) & "','" & GetAbstract() & "')"
             MyCmd.ExecuteNonQuery()
             MyAdp = New OleDbDataAdapter("Select Max(EntMSC_Id) From CFILRF", MyConn)
             dt = New DataTable
@@ -251,8 +251,8 @@ Public Class frm_AddElement
             LineNode.Tag.Add(trv.SelectedNode.Tag(5))
             LineNode.Tag.Add(trv.SelectedNode.Tag(6))
 
-            MyCmd.CommandText = "Insert Into CFIPRF(EntMSC_Name,Entity_Name,EntMSC_SNLabel,EntMSC_DT,EntMSC_BS,EntMSC_PerT,EntMSC_RoleName,EntMSC_SNOrd,EntMSC_Custom,EntMSC_Weight) Values('" & SessionState.ToStr(txt_DisplayName.Text) & "','" & SessionState.ToStr(txt_ParentName.Text) & "','" & SessionState.ToStr(txt_LabelName.Text) & "','" & SessionState.ToStr(cmb_DataType.Text) & "','" _
-                                     & SessionState.ToStr(cmb_BalType.Text) & "','" & SessionState.ToStr(cmb_PeriodType.Text) & "','" & SessionState.ToStr(txt_RoleName.Text) & "'," & trv2.Nodes(0).Nodes.Count & ",'','0')"
+            MyCmd.CommandText = "Insert Into CFIPRF(EntMSC_Name,Entity_Name,EntMSC_SNLabel,EntMSC_DT,EntMSC_BS,EntMSC_PerT,EntMSC_RoleName,EntMSC_SNOrd,EntMSC_Custom,EntMSC_Weight) Values('" & SessionState.ToText(txt_DisplayName.Text) & "','" & SessionState.ToText(txt_ParentName.Text) & "','" & SessionState.ToText(txt_LabelName.Text) & "','" & SessionState.ToText(cmb_DataType.Text) & "','" _
+                                     & SessionState.ToText(cmb_BalType.Text) & "','" & SessionState.ToText(cmb_PeriodType.Text) & "','" & SessionState.ToText(txt_RoleName.Text) & "'," & trv2.Nodes(0).Nodes.Count & ",'','0')"
             MyCmd.ExecuteNonQuery()
             MyAdp = New OleDbDataAdapter("Select Max(EntMSC_Id) From CFIPRF", MyConn)
             dt = New DataTable
@@ -267,9 +267,9 @@ Public Class frm_AddElement
             PresNode.Tag.Add("")
             PresNode.Tag.Add("")
 
-            MyCmd.CommandText = "Insert Into CFIPRF(EntMSC_Name,Entity_Name,EntMSC_SNLabel,EntMSC_DT,EntMSC_BS,EntMSC_RoleName,EntMSC_PerT,EntMSC_Path,EntMSC_Abstract) Values('" & SessionState.ToStr(trv.SelectedNode.Text) & "','" & SessionState.ToStr(txt_LabelName.Text) & "','" & SessionState.ToStr(trv.SelectedNode.Tag(1)) & "','" _
-                                     & SessionState.ToStr(trv.SelectedNode.Tag(4)) & "','" & SessionState.ToStr(trv.SelectedNode.Tag(5)) & "','" & SessionState.ToStr(txt_LabelName.Text) & "','instant','" _
-                                     & SessionState.ToStr(trv.SelectedNode.Text & BuildTreePath(PresNode)) & "','" & GetAbstract() & "')"
+            MyCmd.CommandText = "Insert Into CFIPRF(EntMSC_Name,Entity_Name,EntMSC_SNLabel,EntMSC_DT,EntMSC_BS,EntMSC_RoleName,EntMSC_PerT,EntMSC_Path,EntMSC_Abstract) Values('" & SessionState.ToText(trv.SelectedNode.Text) & "','" & SessionState.ToText(txt_LabelName.Text) & "','" & SessionState.ToText(trv.SelectedNode.Tag(1)) & "','" _
+                                     & SessionState.ToText(trv.SelectedNode.Tag(4)) & "','" & SessionState.ToText(trv.SelectedNode.Tag(5)) & "','" & SessionState.ToText(txt_LabelName.Text) & "','instant','" _
+                                     & SessionState.ToText(trv.SelectedNode.Text & BuildTreePath(PresNode)) & "','" & GetAbstract() & "')"
             MyCmd.ExecuteNonQuery()
             MyAdp = New OleDbDataAdapter("Select Max(EntMSC_Id) From CFIPRF", MyConn)
             dt = New DataTable
@@ -302,9 +302,9 @@ Public Class frm_AddElement
                 remoteInterface.InitialiseConn(AppSettings.Connection, AppSettings.ConnectionString & AppSettings.SourcePath, Application.StartupPath, 0)
                 MyCmd = New OleDbCommand("")
                 MyCmd.CommandText = "Insert Into " & ElmntTp & "(EntMSC_Name,Entity_Name,EntMSC_SNLabel,EntMSC_DT,EntMSC_BS,EntMSC_PerT,EntMSC_RoleName,EntMSC_SNOrd,EntMSC_Custom,EntMSC_Weight,EntMSC_Path,EntMSC_Abstract,BalanceGroup) Values('" _
-                                         & SessionState.ToStr(txt_DisplayName.Text) & "','" & SessionState.ToStr(txt_ParentName.Text) & "','" & SessionState.ToStr(txt_LabelName.Text) & "','" & SessionState.ToStr(cmb_DataType.Text) & "','" _
-                                         & SessionState.ToStr(cmb_BalType.Text) & "','" & SessionState.ToStr(cmb_PeriodType.Text) & "','" & SessionState.ToStr(txt_RoleName.Text) & "'," & trv.SelectedNode.Nodes.Count & ",'" _
-                                         & IIf(AddElment, "Y", "N") & "'," & getWeightValue() & ",'" & SessionState.ToStr(txt_DisplayName.Text & BuildTreePath(trv.SelectedNode)) & "','" & GetAbstract() & "'," & GroupId.ToString & ")"
+                                         & SessionState.ToText(txt_DisplayName.Text) & "','" & SessionState.ToText(txt_ParentName.Text) & "','" & SessionState.ToText(txt_LabelName.Text) & "','" & SessionState.ToText(cmb_DataType.Text) & "','" _
+                                         & SessionState.ToText(cmb_BalType.Text) & "','" & SessionState.ToText(cmb_PeriodType.Text) & "','" & SessionState.ToText(txt_RoleName.Text) & "'," & trv.SelectedNode.Nodes.Count & ",'" _
+                                         & IIf(AddElment, "Y", "N") & "'," & getWeightValue() & ",'" & SessionState.ToText(txt_DisplayName.Text & BuildTreePath(trv.SelectedNode)) & "','" & GetAbstract() & "'," & GroupId.ToString & ")"
                 Dim Result As Integer = CInt(remoteInterface.ExecuteNonQueryNew(AppSettings.Connection, MyCmd.CommandText, AppSettings.ConnectionStatus, Nothing))
                 If Not (Result > 0 Or AppSettings.ConnectionStatus = "") Then
                     Dim MsgRslt As DialogResult = MessageBox.Show(AppSettings.ConnectionStatus)
