@@ -15,7 +15,7 @@ Module mdl_Network
     <DllImport("Netapi32.dll", CharSet:=CharSet.Unicode, ExactSpelling:=True, SetLastError:=True, EntryPoint:="NetServerEnum")> _
     Public Function NetServerEnum(ByVal Servername As Integer, _
     ByVal level As Integer, _
-    ByRef buffer As Integer, _
+    ByRef buffer As IntPtr, _
     ByVal PrefMaxLen As Integer, _
     ByRef EntriesRead As Integer, _
     ByRef TotalEntries As Integer, _
@@ -25,7 +25,7 @@ Module mdl_Network
     End Function
 
     <DllImport("Netapi32.dll", ExactSpelling:=True, SetLastError:=True, CharSet:=CharSet.Ansi)> _
-    Public Function NetApiBufferFree(ByVal lpBuffer As Integer) As Integer
+    Public Function NetApiBufferFree(ByVal lpBuffer As IntPtr) As Integer
     End Function
 
     Public Sub FillAllNetworkComputers(ByRef CMB As ListView)
@@ -43,7 +43,7 @@ Module mdl_Network
                     Dim nPrefMaxLen As Integer
                     Dim nEntriesRead As Integer
                     Dim nTotalEntries As Integer
-                    Dim nBufferPtr As Integer
+                    Dim nBufferPtr As IntPtr
                     Dim nStructSize As Integer
                     Dim nResumeHandle As Integer
                     Dim nRes As Integer
@@ -69,10 +69,10 @@ Module mdl_Network
                     If nRes = 0 Then
                         ' The start address is kept because nBufferPtr is advanced through the
                         ' entries, and NetApiBufferFree needs the address NetServerEnum returned.
-                        Dim nBufferStart As Integer = nBufferPtr
+                        Dim nBufferStart As IntPtr = nBufferPtr
                         Dim serverinfo As Computer_info_101
                         For i = 0 To nEntriesRead - 1
-                            serverinfo = Marshal.PtrToStructure(New IntPtr(nBufferPtr), GetType(Computer_info_101))
+                            serverinfo = Marshal.PtrToStructure(nBufferPtr, GetType(Computer_info_101))
                             nBufferPtr = nBufferPtr + Marshal.SizeOf(GetType(Computer_info_101))
                             CMB.Items.Add(serverinfo.Name.ToUpper)
                         Next
