@@ -265,7 +265,7 @@ Partial Public Class Frm_CstmTaggingWord
             indexArgs(ManifestKeyHolder.GetInt(246860)) = ManifestKeyHolder.GetInt(246864)
             strSQLStmt(ManifestKeyHolder.GetInt(246852)) = SessionState.ToText(ValueUnwrapper.GetObject(App.LateIndexReader.InvokeGet(cells, indexArgs, Nothing)))
             strSQLStmt(ManifestKeyHolder.GetInt(246868)) = ManifestDataHolder.GetString2(387351)
-            strSQLStmt(ManifestKeyHolder.GetInt(246872)) = App.KeyConverter.ToKey(IndexedItemReader.Resolve(cmb_Name.ItemData1, ComboSelectedIndexReader.GetSelectedIndex(cmb_Name)))
+            strSQLStmt(ManifestKeyHolder.GetInt(246872)) = App.KeyConverter.ToKey(IndexedItemReader.GetItem(cmb_Name.ItemData1, ComboSelectedIndexReader.GetSelectedIndex(cmb_Name)))
             strSQLStmt(ManifestKeyHolder.GetInt(246876)) = ManifestDataHolder.GetString2(21329)
             strSQLStmt(ManifestKeyHolder.GetInt(246880)) = DoubleFormatter.Format(tagType)
             CommandTextSetter.SetText(textCmd, ArrayJoiner.JoinValues(strSQLStmt))
@@ -309,7 +309,7 @@ Partial Public Class Frm_CstmTaggingWord
         indexArgs(ManifestKeyHolder.GetInt(246940)) = ManifestKeyHolder.GetInt(246944)
         strSQLStmt(ManifestKeyHolder.GetInt(246932)) = SessionState.Format(ValueUnwrapper.GetObject(App.LateIndexReader.InvokeGet(cells, indexArgs, Nothing)))
         strSQLStmt(ManifestKeyHolder.GetInt(246948)) = ManifestDataHolder.GetString2(387351)
-        strSQLStmt(ManifestKeyHolder.GetInt(246952)) = App.KeyConverter.ToKey(IndexedItemReader.Resolve(cmb_Name.ItemData1, ComboSelectedIndexReader.GetSelectedIndex(cmb_Name)))
+        strSQLStmt(ManifestKeyHolder.GetInt(246952)) = App.KeyConverter.ToKey(IndexedItemReader.GetItem(cmb_Name.ItemData1, ComboSelectedIndexReader.GetSelectedIndex(cmb_Name)))
         strSQLStmt(ManifestKeyHolder.GetInt(246956)) = ManifestDataHolder.GetString2(12688)
         If RowSelector2.Select(objDatatable, ArrayJoiner.JoinValues(strSQLStmt)).Length > ManifestKeyHolder.GetInt(246960) Then
             HasExistingNote = ManifestKeyHolder.GetInt(246964) <> 0

@@ -12,8 +12,5 @@ Namespace Global.App
         Public Shared Function GetItemData(itemData As Object, index As Object) As Object
             Return itemData(index)
         End Function
-        Public Shared Function Resolve(itemData As Object, key As Object) As Object
-            Return itemData(key)
-        End Function
     End Class
 End Namespace
