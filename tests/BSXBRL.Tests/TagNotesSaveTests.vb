@@ -54,4 +54,27 @@ Public Class TagNotesSaveTests
             Assert.Equal(0, CInt(New OleDbCommand("SELECT COUNT(*) FROM CT_Template_CAL_Nodes", con).ExecuteScalar()))
         End Using
     End Sub
+
+    <Fact>
+    Public Sub LoadCurrentNodeRowsReadsTheSelectedNodesLinks()
+        Dim f As frm_TagNotes = CType(FormatterServices.GetUninitializedObject(GetType(frm_TagNotes)), frm_TagNotes)
+        Dim tree As New AdvancedDataGridView.TreeGridView()
+        tree.Columns.Add("Name", "Name")
+        GetType(frm_TagNotes).GetProperty("CalendarTree", BindingFlags.Instance Or BindingFlags.NonPublic).SetValue(f, tree)
+        Dim links As New DataTable()
+        For Each column As String In {"COACode", "BankTemplateCode", "ELRCode", "Weight", "ItemSrl", "SummCode", "ItemType", "TAG"}
+            links.Columns.Add(column)
+        Next
+        links.Rows.Add(7, 1, 2, 1, "1", "", "", "Revenue")
+        links.Rows.Add(8, 1, 2, 1, "2", "", "", "Expenses")
+        f.TagData = New DataSet()
+        links.TableName = "Elements"
+        f.TagData.Tables.Add(links)
+        f.TagData.Tables.Add("Elements_Variables").Columns.Add("TAG")
+        Dim node As AdvancedDataGridView.TreeGridNode = tree.Nodes.Add("Revenue")
+        node.Tag = New Object() {"Revenue", links.Clone(), New DataTable()}
+        tree.CurrentCell = node.Cells(0)
+        GetType(frm_TagNotes).GetMethod("LoadCurrentNodeRows", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(f, Nothing)
+        Assert.Equal("7", CType(node.Tag(1), DataTable).Rows.Cast(Of DataRow)().Single()("COACode"))
+    End Sub
 End Class
