@@ -612,9 +612,8 @@ Partial Public Class frm_Main
             End If
             _downloadProgress += read
             FileWriter.Write(_fileStream, _buffer, ManifestKeyHolder.GetInt(187620), read)
-            Dim LstAyr As Object() = New Object() {_downloadProgress}
 
-            Dim pm As Object = ControlBeginInvoker.BeginInvoke(Me, New ProgressDelegate(AddressOf ReportProgress), LstAyr)
+            Dim pm As Object = ControlBeginInvoker.BeginInvoke(Me, New ProgressDelegate(AddressOf ReportProgress), _downloadProgress)
             Dim readBytes As System.IAsyncResult = AsyncReadStarter.BeginRead(_downloadStream, _buffer, ManifestKeyHolder.GetInt(187632), ManifestKeyHolder.GetInt(187636), New System.AsyncCallback(AddressOf ReadDownloadChunk), Nothing)
 
         Catch ex As Exception
