@@ -86,7 +86,10 @@ RetryPeriods:
                 Dim dareclass() As DataRow = RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(_dataSet), ManifestDataHolder.GetString2(26277)), ManifestDataHolder.GetString2(28307) & SessionState.ToStr(uthm) & ManifestDataHolder.GetString2(12688))
                 daaclass = daaclass & ManifestDataHolder.GetString2(340441) & SessionState.ToText(RowFieldReader.GetColumnValue(dareclass(ManifestKeyHolder.GetInt(192728)), ManifestDataHolder.GetString2(21130))) & ManifestDataHolder.GetString2(340478)
             Next
-            Dim hh As DataRow() = RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(_dataSet), ManifestDataHolder.GetString2(26277)), ManifestDataHolder.GetString2(28307) & SessionState.ToStr(Entity) & ManifestDataHolder.GetString2(12688))
+            Dim hh As DataRow() = RowSelector2.Select(TableLookup.GetTable(DataSetAccessor.GetTables(_dataSet), ManifestDataHolder.GetString2(26277)), daaclass & ManifestDataHolder.GetString2(28307) & SessionState.ToStr(Entity) & ManifestDataHolder.GetString2(12688))
+            For Each hhRow As DataRow In hh
+                ListIndexer.AddItem(finalarray, hhRow)
+            Next
         End If
         Return finalarray
     End Function
