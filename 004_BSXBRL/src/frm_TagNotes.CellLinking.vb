@@ -303,6 +303,11 @@ Partial Public Class frm_TagNotes
                 SetRegularFont(CalendarTree.CurrentNode)
                 Call saveSelectedNode()
             ElseIf CInt(App.MessageBoxPresenter.ShowBox(App.ManifestDataHolder.GetString2(449285), App.ManifestDataHolder.GetString2(449404), CType(App.EnumLookup.GetInt(329748), MessageBoxButtons), CType(App.EnumLookup.GetInt(329752), MessageBoxIcon))) = App.EnumLookup.GetInt(329756) Then
+                ' The node that already holds this address is processed before the row check only
+                ' when it is the clicked node itself; any other node is processed after the check,
+                ' so a click that ends at the context menu leaves that node's link in place.
+                Dim foundNode As TreeGridNode = GetNode(intFoundLeft, Nothing)
+                If foundNode Is CalendarTree.CurrentNode Then ProcessNodeNotes(foundNode, App.ListAccess.GetItem(li_DelPeriod, App.EnumLookup.GetInt(329760)))
                 ' The row-count test here reads the node's tables through IndexedItemReader. The
                 ' unlinked path reads them through LateIndexReader. Both decide whether to show the
                 ' menu instead of writing.
@@ -310,9 +315,7 @@ Partial Public Class frm_TagNotes
                     App.ContextMenuShower.ShowMenu(ContextMenuStrip2, CalendarTree, MouseX, MouseY)
                     Exit Sub
                 End If
-                ' The node that already holds this address is processed only after the check above,
-                ' so a click that ends at the context menu leaves that node's link in place.
-                ProcessNodeNotes(GetNode(intFoundLeft, Nothing), App.ListAccess.GetItem(li_DelPeriod, App.EnumLookup.GetInt(329760)))
+                If foundNode IsNot CalendarTree.CurrentNode Then ProcessNodeNotes(foundNode, App.ListAccess.GetItem(li_DelPeriod, App.EnumLookup.GetInt(329760)))
                 ' From here to the save below, these are the same steps as the path where no node
                 ' is found. Keep the two in step when either changes.
                 Dim DtSpread As DataTable = App.DataTableDuplicator.Collect(CType(App.IndexedItemReader.GetItem(CType(App.NodeAccessor.GetCells(CalendarTree.CurrentNode), ArrayList), App.EnumLookup.GetInt(329780)), DataTable))
