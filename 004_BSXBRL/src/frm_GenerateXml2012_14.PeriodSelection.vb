@@ -29,7 +29,7 @@ Partial Public Class frm_GenerateXml2012_14
                     Call SAction.expandsAll(oNode, False)
                 End If
             Next
-        ElseIf WebCombo1.SelectedIndex = 0 Then
+        ElseIf WebCombo1.SelectedIndex = 2 Then
             Call SAction.expandsAll(tgv_Taxonomy.Nodes(3), False)
             tgv_Taxonomy.Nodes(0).Expand()
             For Each oNode As TreeGridNode In tgv_Taxonomy.Nodes(0).Nodes

@@ -63,4 +63,25 @@ Public Class GenerateValidateTests
         End Try
     End Sub
 
+    <Fact>
+    Public Sub PeriodComboThirdEntryOpensTheAbridgedSections()
+        ' The form holds a WebTextBox, so the handler runs on an unbuilt instance with its tree and combo set.
+        Dim f As Object = System.Runtime.Serialization.FormatterServices.GetUninitializedObject(GetType(frm_GenerateXml2012_14))
+        Dim grid As New AdvancedDataGridView.TreeGridView()
+        grid.Columns.Add("sAttrib", "sAttrib")
+        For i As Integer = 0 To 3
+            grid.Nodes.Add("")
+        Next
+        Dim section As AdvancedDataGridView.TreeGridNode = grid.Nodes(0).Nodes.Add("2")
+        section.Nodes.Add("1")
+        Dim combo As New WebControl.WebCombo()
+        combo.Items.AddRange({"Yearly", "Half-yearly", "Abridged"})
+        combo.SelectedIndex = 2
+        Dim flags As BindingFlags = BindingFlags.Instance Or BindingFlags.NonPublic
+        GetType(frm_GenerateXml2012_14).GetField("_tgv_Taxonomy", flags).SetValue(f, grid)
+        GetType(frm_GenerateXml2012_14).GetField("_WebCombo1", flags).SetValue(f, combo)
+        GetType(frm_GenerateXml2012_14).GetMethod("ApplyPeriodSelection", flags).Invoke(f, {combo, EventArgs.Empty})
+        Assert.True(section.Expanded)
+    End Sub
+
 End Class
