@@ -279,7 +279,7 @@ Partial Public Class frm_GenerateXml2012_14
                 Dim tn As TreeGridNode
                 tn = tgv_Taxonomy.Nodes.Add("")
                 Dim tn_RplcCtxtNde As New TreeNode
-                tn = tgv_Taxonomy.Nodes.Item(0)
+                tn = tgv_Taxonomy.Nodes.Item(tgv_Taxonomy.Nodes.Count - 1)
 
                 NodeTagSetter.SetTag(tn, New ArrayList)
                 CallByName(NodeAccessor.GetCells(tn), ManifestDataHolder.GetString2(32923), CallType.Method, lDR_Row(DataDictionaryName.DisplayName))
