@@ -354,7 +354,7 @@ Partial Public Class frm_FillTouple
     Private _cachedDataSet As DataSet
     Private _fillIndex As Integer = 0
     Private _isClosing As Boolean = False
-    Private _scaleFactor As Double = CDbl(App.AppSettings.DefaultDateFormat)
+    Private _scaleFactor As Double = App.TextNumberParser.ToNumber(App.AppSettings.DefaultDateFormat)
     Private _fillTable As DataTable
     Private _columnList As ArrayList
     Private _allowedCodes As ArrayList
