@@ -104,9 +104,9 @@ Partial Public Class Frm_WordRev
     <System.Diagnostics.DebuggerNonUserCode()> _
     Protected Overrides Sub Dispose(ByVal disposing As Boolean)
 
-        ' This runs before the disposing check, so it runs on every Dispose call, including when
-        ' disposing is False. It also runs before MyBase.Dispose tears down the child controls.
-        WordControl.ControlClose()
+        ' Only on an explicit Dispose, never from the finalizer thread, and before MyBase.Dispose
+        ' tears down the child controls.
+        If disposing Then WordControl.ControlClose()
         If disposing Then
             ' _components may be Nothing when the designer added no components.
             If Not (_components Is Nothing) Then

@@ -1,10 +1,14 @@
+Imports System.Reflection
+Imports System.Runtime.Serialization
 Imports System.Windows.Forms
 Imports AdvancedDataGridView
 Imports BSXBRL
 Imports Xunit
 
-''' <summary>The custom calculation schema form of the Report menu (issue 15).</summary>
+''' <summary>The custom calculation schema form of the Report menu (issue 15) and the Word design forms.</summary>
 Public Class WordDesignTests
+    Private Const Hidden As BindingFlags = BindingFlags.Instance Or BindingFlags.NonPublic
+
     <Fact>
     Public Sub CustomCalSchemaShowsTheTaxonomyAndItsSavedCalculation()
         Dim ds As New DataSet
@@ -29,5 +33,13 @@ Public Class WordDesignTests
         Assert.Equal("OtherIncome", CStr(calc.Rows(0).Cells(0).Value))
         Assert.True(CBool(calc.Rows(0).Cells(1).Value))
         f.Dispose()
+    End Sub
+
+    <Fact>
+    Public Sub WordRevFinalizedUnbuiltLeavesTheWordControlAlone()
+        ' A form whose build stopped (here at its WebTextBox) is finalized with disposing False.
+        Dim f As Object = FormatterServices.GetUninitializedObject(GetType(Frm_WordRev))
+        GC.SuppressFinalize(f)
+        GetType(Frm_WordRev).GetMethod("Dispose", Hidden, Nothing, {GetType(Boolean)}, Nothing).Invoke(f, New Object() {False})
     End Sub
 End Class
