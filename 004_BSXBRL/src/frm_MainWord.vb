@@ -25,10 +25,10 @@ Public Class frm_MainWord
                 AxFramerControl1.Open(GN_AppPath + "\BlankDocument.doc")
             Else
                 If Directory.Exists(GN_AppPath & "\Templates") Then
-                    File.Copy(GN_AppPath + "\BlankDocument.doc", "")
+                    File.Copy(GN_AppPath & "\Templates\BlankDocument.doc", GN_AppPath + "\BlankDocument.doc")
                 Else
                     Dim fol As DirectoryInfo = Directory.CreateDirectory(GN_AppPath & "\Templates")
-                    File.Copy(GN_AppPath + "\BlankDocument.doc", "")
+                    File.Copy(GN_AppPath & "\Templates\BlankDocument.doc", GN_AppPath + "\BlankDocument.doc")
                 End If
                 AxFramerControl1.Open(GN_AppPath + "\BlankDocument.doc")
             End If

@@ -42,4 +42,24 @@ Public Class WordDesignTests
         GC.SuppressFinalize(f)
         GetType(Frm_WordRev).GetMethod("Dispose", Hidden, Nothing, {GetType(Boolean)}, Nothing).Invoke(f, New Object() {False})
     End Sub
+
+    <Fact>
+    Public Sub BlankWordDocumentIsTakenFromTheTemplates()
+        Dim templates As String = IO.Path.Combine(Application.StartupPath, "Templates")
+        Dim made As Boolean = Not IO.Directory.Exists(templates)
+        Dim blank As String = IO.Path.Combine(Application.StartupPath, "BlankDocument.doc")
+        IO.Directory.CreateDirectory(templates)
+        IO.File.WriteAllText(IO.Path.Combine(templates, "BlankDocument.doc"), "")
+        Dim f As New frm_MainWord()
+        Try
+            f.OpenBlankDoc()
+            Assert.True(IO.File.Exists(blank))
+            Assert.True(GetType(frm_MainWord).GetProperty("AxFramerControl1", Hidden).GetValue(f).DocumentOpened)
+        Finally
+            f.Dispose()
+            IO.File.Delete(blank)
+            IO.File.Delete(IO.Path.Combine(templates, "BlankDocument.doc"))
+            If made Then IO.Directory.Delete(templates)
+        End Try
+    End Sub
 End Class
