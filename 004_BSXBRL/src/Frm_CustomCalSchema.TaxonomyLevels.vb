@@ -17,9 +17,8 @@ Partial Public Class Frm_CustomCalSchema
         ' built from 4.
         If chngNode.HasChildren Then
             For Each chind_node As TreeGridNode In chngNode.Nodes
-                ' Only row_type is passed on, so row_open_close, the category name and the
-                ' orientation fall back to their defaults from here down.
-                BuildTaxonomyNodes(chind_node, cmbIndex, dtRow, current_dim_dt, row_type)
+                ' The parent row number, category name and orientation go down with the leaves.
+                BuildTaxonomyNodes(chind_node, cmbIndex, dtRow, current_dim_dt, row_type, row_open_close, mlndCatName, mlndOrientation)
                 If chind_node.HasChildren Then
                     chind_node.DefaultCellStyle.BackColor = Color.LightGray
                 End If

@@ -36,6 +36,36 @@ Public Class WordDesignTests
     End Sub
 
     <Fact>
+    Public Sub CustomCalSchemaMembersBesideBuiltOnesKeepTheirHeadingRow()
+        Dim f As New Frm_CustomCalSchema()
+        Dim t As Type = GetType(Frm_CustomCalSchema)
+        Dim schema As New DataTable
+        For i As Integer = 0 To 11
+            schema.Columns.Add()
+        Next
+        t.GetField("_schemaTable", Hidden).SetValue(f, schema)
+        t.GetField("_hashtable3", Hidden).SetValue(f, New Hashtable)
+        Dim rows As New DataTable
+        rows.Columns.Add(Constants.mcontCol_MemberName, GetType(Integer))
+        rows.Columns.Add(Constants.mcontCol_DimensionDepth, GetType(Integer))
+        For Each c In {Constants.mcontCol_DomainMember, Constants.mcontCol_Dimension, Constants.mcontCol_DomainMemberName, Constants.mcontCol_TaxonomyConcept, Constants.mcontCol_Ordinal, Constants.mcontCol_Label, Constants.mcontCol_Name}
+            rows.Columns.Add(c)
+        Next
+        rows.Rows.Add(7, 71, "Equity share capital", "", "", "", "1", "", "")
+        rows.Rows.Add(7, 72, "Reserves", "", "", "", "2", "", "")
+        ' A heading whose first id has already put a member under it.
+        Dim tree As TreeGridView = CType(f.Controls.Find("tgv_taxonomy", True)(0), TreeGridView)
+        Dim heading As TreeGridNode = tree.Nodes.Add("Heading")
+        heading.Nodes.Add("Opening balance")
+        t.GetMethod("BuildTaxonomyNodes", Hidden).Invoke(f, New Object() {heading, 7, rows, "", 2, 5, "Heading", "Row"})
+        Assert.Equal(2, schema.Rows.Count)
+        Assert.Equal("5", CStr(schema.Rows(0)(2)))
+        Assert.Equal("Heading", CStr(schema.Rows(0)(9)))
+        Assert.Equal("Row", CStr(schema.Rows(0)(10)))
+        f.Dispose()
+    End Sub
+
+    <Fact>
     Public Sub WordRevFinalizedUnbuiltLeavesTheWordControlAlone()
         ' A form whose build stopped (here at its WebTextBox) is finalized with disposing False.
         Dim f As Object = FormatterServices.GetUninitializedObject(GetType(Frm_WordRev))
