@@ -258,7 +258,7 @@ Partial Public Class Frm_Word
                     m3c.Cells(TaxonomyCellName("ParentChild")).Value = kii("ParentChild")
                     m3c.Cells(TaxonomyCellName("rid")).Value = kii("rid")
                     m3c.Cells(TaxonomyCellName("GuidId")).Value = kii("GuidId")
-                    m3c.Cells(TaxonomyCellName("accName")).Value = kii("accName")
+                    m3c.Cells(TaxonomyCellName("accName")).Value = n2
                     m3c.Cells(TaxonomyCellName("id")).Value = kii("id")
                     m3c.Cells(TaxonomyCellName("abstract")).Value = kii("abstract")
                     m3c.Cells(TaxonomyCellName("period")).Value = kii("period")

@@ -66,6 +66,28 @@ Public Class WordDesignTests
     End Sub
 
     <Fact>
+    Public Sub WordTreeRowShowsTheDerivedName()
+        ' The form holds a WebTextBox, which can't be built here; the tree load touches only the grid.
+        Dim f As Object = FormatterServices.GetUninitializedObject(GetType(Frm_Word))
+        Dim grid As New TreeGridView
+        grid.Columns.Add(New TreeGridColumn With {.Name = "accName"})
+        For Each c In {"sno", "ParentSno", "ParentChild", "rid", "GuidId"}
+            grid.Columns.Add(New DataGridViewTextBoxColumn With {.Name = c})
+        Next
+        GetType(Frm_Word).GetProperty("tgv_Taxonomy", Hidden).SetValue(f, grid)
+        Dim table As New DataTable
+        For Each c In {"sno", "ParentSno", "ParentChild", "cdr_add", "accName", "abstract", "cdr_TypeOf", "cdr_RoleSno", "cdr_name", "cdr_idref", "rid", "GuidId"}
+            table.Columns.Add(c)
+        Next
+        Dim parentRow As DataRow = table.Rows.Add("1", "0", "", "n", "Root", "false", "", "", "Root", "", "", "")
+        table.Rows.Add("2", "1", "", "n", "RevenueFromOperations", "false", "ToMonetaryItem", "Role1", "Revenue from operations", "", "", "")
+        Dim root As TreeGridNode = grid.Nodes.Add("Root")
+        root.Expand()
+        GetType(Frm_Word).GetMethod("PopulateTreeNodes", Hidden).Invoke(f, New Object() {parentRow, root, table, "", 0})
+        Assert.Equal("Revenue from operations", CStr(root.Nodes(0).Cells("accName").Value))
+    End Sub
+
+    <Fact>
     Public Sub WordRevFinalizedUnbuiltLeavesTheWordControlAlone()
         ' A form whose build stopped (here at its WebTextBox) is finalized with disposing False.
         Dim f As Object = FormatterServices.GetUninitializedObject(GetType(Frm_WordRev))
