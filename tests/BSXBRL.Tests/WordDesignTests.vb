@@ -39,11 +39,8 @@ Public Class WordDesignTests
     Public Sub CustomCalSchemaMembersBesideBuiltOnesKeepTheirHeadingRow()
         Dim f As New Frm_CustomCalSchema()
         Dim t As Type = GetType(Frm_CustomCalSchema)
-        Dim schema As New DataTable
-        For i As Integer = 0 To 11
-            schema.Columns.Add()
-        Next
-        t.GetField("_schemaTable", Hidden).SetValue(f, schema)
+        t.GetMethod("LoadSchemaTables", Hidden).Invoke(f, Nothing)
+        Dim schema As DataTable = CType(t.GetField("_schemaTable", Hidden).GetValue(f), DataTable)
         t.GetField("_hashtable3", Hidden).SetValue(f, New Hashtable)
         Dim rows As New DataTable
         rows.Columns.Add(Constants.mcontCol_MemberName, GetType(Integer))
