@@ -134,7 +134,7 @@ Public Class Frm_ShowDetailsNew
                 ' Current-period rows are loaded into both value cells, so the previous value
                 ' equals the current one until a previous-period row matches.
                 For Each dr As DataRow In closingBalance
-                    Dim rowCount As Integer = dgv_Detail.Rows.Count
+                    Dim rowCount As Integer = dgv_Detail.Rows.Add()
                     dgv_Detail.Rows(incr).Cells(0).Value = StringConverter2.AsString(SessionState.Clean(dr.Item("Tag_Code")))
                     dgv_Detail.Rows(incr).Cells(1).Value = CDbl(SessionState.Clean(dr.Item("Value")))
                     dgv_Detail.Rows(incr).Cells(2).Value = CDbl(SessionState.Clean(dr.Item("Value")))
@@ -165,7 +165,7 @@ Public Class Frm_ShowDetailsNew
                             End If
                         End If
                     Next
-                    Dim rowCount As Integer = dgv_Detail.Rows.Count
+                    Dim rowCount As Integer = dgv_Detail.Rows.Add()
                     dgv_Detail.Rows(incr).Cells(0).Value = StringConverter2.AsString(SessionState.Clean(dr.Item("Tag_Code")))
                     dgv_Detail.Rows(incr).Cells(2).Value = CDbl(SessionState.Clean(dr.Item("Value")))
                     dgv_Detail.Rows(incr).Cells(4).Value = StringConverter2.AsString(SessionState.Clean(dr.Item("Tag_Code")))
@@ -185,7 +185,7 @@ Jump:
                 ' skipped in this branch.
                 If openingBalance.Length > closingBalance.Length Then
                     For Each dr As DataRow In openingBalance
-                        Dim rowCount As Integer = dgv_Detail.Rows.Count
+                        Dim rowCount As Integer = dgv_Detail.Rows.Add()
                         dgv_Detail.Rows(incr).Cells(0).Value = StringConverter2.AsString(SessionState.Clean(dr.Item("Tag_Code")))
                         dgv_Detail.Rows(incr).Cells(1).Value = CDbl(SessionState.Clean(dr.Item("Value")))
                         dgv_Detail.Rows(incr).Cells(2).Value = CDbl(SessionState.Clean(dr.Item("Value")))
@@ -215,7 +215,7 @@ Jump:
                 Dim drsP() As DataRow = previousTable.Select("z_Row_Index = " & SessionState.ToStr(MyNode.Tag(0)) & " AND z_Context = " & AppSettings.DefaultNumberFormat, "z_Row_Index")
 
                 For Each dr As DataRow In drsC
-                    Dim rowCount As Integer = dgv_Detail.Rows.Count
+                    Dim rowCount As Integer = dgv_Detail.Rows.Add()
                     dgv_Detail.Rows(incr).Cells(0).Value = StringConverter2.AsString(SessionState.Clean(dr.Item("Tag_Code")))
                     dgv_Detail.Rows(incr).Cells(1).Value = CDbl(SessionState.Clean(dr.Item("Value")))
                     dgv_Detail.Rows(incr).Cells(2).Value = CDbl(SessionState.Clean(dr.Item("Value")))
@@ -259,7 +259,7 @@ Jump:
                                 End If
                             End If
                         Next
-                        Dim rowCount As Integer = dgv_Detail.Rows.Count
+                        Dim rowCount As Integer = dgv_Detail.Rows.Add()
                         dgv_Detail.Rows(incr).Cells(0).Value = StringConverter2.AsString(SessionState.Clean(prndr1.Item("Tag_Code")))
                         dgv_Detail.Rows(incr).Cells(2).Value = CDbl(SessionState.Clean(prndr1.Item("Value")))
                         dgv_Detail.Rows(incr).Cells(4).Value = StringConverter2.AsString(SessionState.Clean(prndr1.Item("Tag_Code")))

@@ -71,6 +71,35 @@ Public Class TaggingDialogsTests
     End Sub
 
     <Fact>
+    Public Sub DetailsOfANodeListEachOfItsCurrentPeriodRows()
+        Dim t As New DataTable("z_List_New")
+        For Each c In {"Tag_Code", "UOM", "z_Hierarchy"}
+            t.Columns.Add(c)
+        Next
+        t.Columns.Add("z_Row_Index", GetType(Integer)) : t.Columns.Add("z_Context", GetType(Integer)) : t.Columns.Add("Value", GetType(Double))
+        t.Rows.Add("Cash", "INR", "", 5, 1, 10) : t.Rows.Add("Bank", "INR", "", 5, 1, 20)
+        Dim ds As New DataSet : ds.Tables.Add(t)
+        Dim settings As Type = GetType(Frm_ShowDetailsNew).Assembly.GetType("App.AppSettings")
+        Dim names As String() = {"DefaultDateFormat", "DefaultNumberFormat", "DefaultCurrencyFormat"}
+        Dim saved As Object() = names.Select(Function(n) settings.GetField(n).GetValue(Nothing)).ToArray()
+        Try
+            For i As Integer = 0 To 2
+                settings.GetField(names(i)).SetValue(Nothing, CStr(i + 1))
+            Next
+            Dim nd As New TreeGridNode With {.Tag = New Object() {5}}
+            Dim f As New Frm_ShowDetailsNew()
+            Using New DialogCloser()
+                f.SendOption(ds, nd, 2)
+            End Using
+            Assert.Equal({"Cash=10", "Bank=20"}, GridValues(f, "dgv_Detail"))
+        Finally
+            For i As Integer = 0 To 2
+                settings.GetField(names(i)).SetValue(Nothing, saved(i))
+            Next
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub EditedFootNoteReplacesTheNoteOfItsNodeAndYear()
         Dim path As String = IO.Path.Combine(IO.Path.GetTempPath(), "c2notes" & Guid.NewGuid().ToString("N") & ".mdb")
         Dim conStr As String = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & path
