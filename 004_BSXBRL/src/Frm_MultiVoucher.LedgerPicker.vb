@@ -425,11 +425,14 @@ Partial Public Class Frm_MultiVoucher
                 End Try
             Else
                 If (CInt(KeyCodeReader.GetKeyCode(e)) = GetInt(531340) Or CInt(KeyCodeReader.GetKeyCode(e)) = GetInt(531344)) And CompareString(StringConverter2.AsString(TextBoxReader.GetText(box)), "", GetInt(531348) <> 0) = GetInt(531352) Then
-                    If CompareString(ControlLookup.GetTag(box), GetString2(597165), GetInt(531356) <> 0) = GetInt(531360) And (openfile = GetInt(531364) Or openfile = GetInt(531368)) And CompareString(StringConverter2.AsString(ValueConverter.Convert(SubItemTextReader.GetSubItemText(SubItemsReader.GetSubItems(IndexGetter.GetAt(ListViewItemsGetter.GetItems(box.ListView), GetInt(531372))), GetInt(531376)))), GetString2(45514), GetInt(531380) <> 0) = GetInt(531384) And CInt(KeyCodeReader.GetKeyCode(e)) = GetInt(531388) Then
-                        AppSettings.HelpTooltip.ShowToolTip(box, GetString2(146469), GetString2(602100), GetInt(531392), CType(GetInt(531396), ToolTipIcon))
-                        ControlFocuser.Focus(box)
-                        Exit Sub
-                    End If
+                    Try
+                        If CompareString(ControlLookup.GetTag(box), GetString2(597165), GetInt(531356) <> 0) = GetInt(531360) And (openfile = GetInt(531364) Or openfile = GetInt(531368)) And CompareString(StringConverter2.AsString(ValueConverter.Convert(SubItemTextReader.GetSubItemText(SubItemsReader.GetSubItems(IndexGetter.GetAt(ListViewItemsGetter.GetItems(box.ListView), GetInt(531372))), GetInt(531376)))), GetString2(45514), GetInt(531380) <> 0) = GetInt(531384) And CInt(KeyCodeReader.GetKeyCode(e)) = GetInt(531388) Then
+                            AppSettings.HelpTooltip.ShowToolTip(box, GetString2(146469), GetString2(602100), GetInt(531392), CType(GetInt(531396), ToolTipIcon))
+                            ControlFocuser.Focus(box)
+                            Exit Sub
+                        End If
+                    Catch ex As Exception
+                    End Try
                     If openfile = GetInt(531400) Or openfile = GetInt(531404) Or openfile = GetInt(531408) Or CompareString(ControlLookup.GetTag(box), GetString2(597196), GetInt(531412) <> 0) = GetInt(531416) Or CompareString(ControlLookup.GetTag(box), GetString2(597165), GetInt(531420) <> 0) = GetInt(531424) Then
                         ControlFocuser.Focus(box)
                         Exit Sub
