@@ -10,7 +10,7 @@ Public Class frm_FooterMaster
     Private Sub frm_FooterMaster_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         Try
             objRemote.InitialiseConn(AppSettings.ReportSubtitle, AppSettings.ReportFileName & AppSettings.InputFile, Application.StartupPath, enmSearchNameOrCode.NAME)
-            Dim bytesData() As Byte = objRemote.GetDataTableNew(AppSettings.ReportSubtitle, "select cm_id,cm_name from t_company where cm_submitted=1 and cm_id in (select cm_id from t_template_master where cm_id is not null)", AppSettings.LastMessage)
+            Dim bytesData() As Byte = objRemote.GetDataTableNew(AppSettings.ReportSubtitle, "select * from t_footer", AppSettings.LastMessage)
             Dim dt As DataTable
             Dim dtsubnode As DataTable
             Dim intpos As Integer = 0
@@ -200,7 +200,7 @@ Public Class frm_FooterMaster
     End Sub
 
     Private Sub footer_load()
-        Dim bytesData() As Byte = objRemote.GetDataTableNew(AppSettings.ReportSubtitle, "select cm_id,cm_name from t_company where cm_submitted=1 and cm_id in (select cm_id from t_template_master where cm_id is not null)", AppSettings.LastMessage)
+        Dim bytesData() As Byte = objRemote.GetDataTableNew(AppSettings.ReportSubtitle, "select * from t_footer", AppSettings.LastMessage)
         Dim dt As DataTable
         Dim dtsubnodes As DataTable
         Dim intpos As Integer = 0

@@ -136,4 +136,27 @@ Public Class CompanyMastersTests
         Assert.True(CType(again.Controls.Find("RadBtn_Alb_Yes", True)(0), RadioButton).Checked)
         again.Close()
     End Sub
+    <Fact>
+    Public Sub FooterMasterListsTheFootersOfItsDatabase()
+        Dim mdb As String = Path.Combine(Path.GetTempPath(), "bhfoot" & Guid.NewGuid().ToString("N") & ".mdb")
+        File.WriteAllBytes(mdb, New Byte() {})
+        Dim conStr As String = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & mdb
+        Using con As New OleDbConnection(conStr)
+            con.Open()
+            For Each sql As String In {"CREATE TABLE t_footer (ft_id INTEGER, ft_name TEXT(50), ft_data MEMO, ft_flag INTEGER, cm_id INTEGER)",
+                                       "CREATE TABLE t_footer_subnodes (fsn_subnodes TEXT(50), fsn_name TEXT(50), fsn_node TEXT(50))",
+                                       "INSERT INTO t_footer VALUES (4, 'Signature', '<p>For the board</p>', 0, 0)"}
+                Call New OleDbCommand(sql, con).ExecuteNonQuery()
+            Next
+        End Using
+        Dim key As String = ""
+        Call New RemoteClass.RemoteServer().InitialiseConn(key, conStr, Application.StartupPath)
+        GetType(frm_FooterMaster).Assembly.GetType("App.AppSettings").GetField("ReportSubtitle").SetValue(Nothing, key)
+        Using f As New frm_FooterMaster()
+            ' The reload after a save or a delete.
+            GetType(frm_FooterMaster).GetMethod("footer_load", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f, Nothing)
+            Dim list As ListView = CType(f.Controls.Find("lst_footers", True)(0), ListView)
+            Assert.Equal({"4|Signature"}, list.Items.Cast(Of ListViewItem)().Select(Function(i) i.Text & "|" & i.SubItems(1).Text))
+        End Using
+    End Sub
 End Class
