@@ -131,7 +131,7 @@ Public Class frm_FooterMaster
             End If
         End If
         If btn_Save.Text = "Update" Then
-            If dtsFoot.Tables(0).Select("ft_name = '" & SessionState.ToStr(Trim(txt_TempName.Text)) & "' and cm_id<>" & intcdnm.ToString()).Length > 0 Then
+            If dtsFoot.Tables(0).Select("ft_name = '" & SessionState.ToStr(Trim(txt_TempName.Text)) & "' and ft_id<>" & intcdnm.ToString()).Length > 0 Then
                 MessageBox.Show("Footer Name : " & Trim(txt_TempName.Text) & " Already Exists, Try another name")
                 txt_TempName.Focus()
                 Return False
@@ -184,7 +184,7 @@ Public Class frm_FooterMaster
                 Dim pft_tempname As OleDbParameter = cmd.Parameters.AddWithValue("ft_name", Trim(txt_TempName.Text))
 
                 Dim strUpdate As String
-                strUpdate = "update t_footer set ft_data=? , ft_name=? where cm_id=" & intcdnm.ToString()
+                strUpdate = "update t_footer set ft_data=? , ft_name=? where ft_id=" & intcdnm.ToString()
 
                 Dim objsaveid As Object
                 objsaveid = objRemote.ExecuteNonQueryNew(AppSettings.ReportSubtitle, strUpdate, AppSettings.LastMessage, SessionState.GetParametersInBytes(cmd))

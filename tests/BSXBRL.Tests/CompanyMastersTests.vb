@@ -157,6 +157,13 @@ Public Class CompanyMastersTests
             GetType(frm_FooterMaster).GetMethod("footer_load", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f, Nothing)
             Dim list As ListView = CType(f.Controls.Find("lst_footers", True)(0), ListView)
             Assert.Equal({"4|Signature"}, list.Items.Cast(Of ListViewItem)().Select(Function(i) i.Text & "|" & i.SubItems(1).Text))
+            ' The chosen footer, updated under its own name, is no duplicate of itself.
+            CType(f.Controls.Find("btn_Save", True)(0), Button).Text = "Update"
+            CType(f.Controls.Find("txt_TempName", True)(0), TextBox).Text = "Signature"
+            GetType(frm_FooterMaster).GetField("intcdnm", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).SetValue(f, 4)
+            Using New DialogCloser()
+                Assert.True(CBool(GetType(frm_FooterMaster).GetMethod("valid", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f, Nothing)))
+            End Using
         End Using
     End Sub
 End Class
