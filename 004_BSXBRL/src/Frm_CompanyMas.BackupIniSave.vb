@@ -65,8 +65,9 @@ Partial Public Class Frm_CompanyMas
                         comptype = 0
                     End If
                     _cmd2.CommandText = "Insert into tbl_CompanyMas (Name,CIN,AddLine1,AddLine2,City,Distict,State,Country, " & _
-                                 "PinCode,CompanyType,PrefixNominal,CamRibbon,IsHolding,ConsolidatedList,CamYo,SubsidiaryAvailable,CompanyPAN, CamYearly)" & _
-                                  " Values (?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?)"
+                                 "PinCode,CompanyType,PrefixNominal,CamRibbon,StateID,CountryID,IsHolding,ConsolidatedList,CamYo,SubsidiaryAvailable, " & _
+                                 "NatureOfReportDesc,TypeOfIncomeStatementDesc,TypeOfBalanceSheetDesc,TypeOfCashFlowDesc,CompanyPAN, CamYearly)" & _
+                                  " Values (?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?)"
                     _cmd2.CommandTimeout = 0
                     _cmd2.CommandType = CommandType.Text
                     Dim prmName As OleDbParameter = _cmd2.Parameters.AddWithValue("Name", Trim(txt_Name.Text))
@@ -82,9 +83,9 @@ Partial Public Class Frm_CompanyMas
                     Dim prmPrefixNominal As OleDbParameter = _cmd2.Parameters.AddWithValue("PrefixNominal", CDec(Trim(txt_PrefNominal.Text)))
                     Dim prmSubsidiary As OleDbParameter = _cmd2.Parameters.AddWithValue("CamRibbon", subsidaveal)
                     If cmb_country.Text = "India" Then
-                        Dim stateid As OleDbParameter = _cmd2.Parameters.AddWithValue("CamYo", cmb_state.ItemData(cmb_state.SelectedIndex))
+                        Dim stateid As OleDbParameter = _cmd2.Parameters.AddWithValue("StateID", cmb_state.ItemData(cmb_state.SelectedIndex))
                     Else
-                        Dim stateid As OleDbParameter = _cmd2.Parameters.AddWithValue("CamYo", 0)
+                        Dim stateid As OleDbParameter = _cmd2.Parameters.AddWithValue("StateID", 0)
                     End If
                     Dim strPathNew2 As String
                     Dim _cmd5 As OleDbCommand
@@ -96,7 +97,7 @@ Partial Public Class Frm_CompanyMas
                     Dim prmListedCompany As OleDbParameter = _cmd2.Parameters.AddWithValue("IsHolding", cinNotLisCom)
                     Dim prmHolding As OleDbParameter = _cmd2.Parameters.AddWithValue("ConsolidatedList", pages)
                     Dim prmRelatedParty As OleDbParameter = _cmd2.Parameters.AddWithValue("CamYo", consol)
-                    Dim prmSubCompany As OleDbParameter = _cmd2.Parameters.AddWithValue("CamRibbon", cameo)
+                    Dim prmSubCompany As OleDbParameter = _cmd2.Parameters.AddWithValue("SubsidiaryAvailable", cameo)
                     Dim prmNatureOfReport As OleDbParameter = _cmd2.Parameters.AddWithValue("NatureOfReportDesc", Trim(cmb_NatureOfReport.Text))
                     Dim prmIncomeStatement As OleDbParameter = _cmd2.Parameters.AddWithValue("TypeOfIncomeStatementDesc", Trim(cmb_TypeOfIncomeStatement.Text))
                     Dim prmBalanceSheet As OleDbParameter = _cmd2.Parameters.AddWithValue("TypeOfBalanceSheetDesc", Trim(cmb_TypeOfBalanceSheet.Text))
@@ -226,8 +227,9 @@ Partial Public Class Frm_CompanyMas
                         comptype = 0
                     End If
                     _cmd2.CommandText = "Insert into tbl_CompanyMas (Name,CIN,AddLine1,AddLine2,City,Distict,State,Country, " & _
-                                 "PinCode,CompanyType,PrefixNominal,CamRibbon,IsHolding,ConsolidatedList,CamYo,SubsidiaryAvailable,CompanyPAN, CamYearly)" & _
-                                  " Values (?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?)"
+                                 "PinCode,CompanyType,PrefixNominal,CamRibbon,StateID,CountryID,IsHolding,ConsolidatedList,CamYo,SubsidiaryAvailable, " & _
+                                 "NatureOfReportDesc,TypeOfIncomeStatementDesc,TypeOfBalanceSheetDesc,TypeOfCashFlowDesc,CompanyPAN, CamYearly)" & _
+                                  " Values (?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?,?)"
                     _cmd2.CommandTimeout = 0
                     _cmd2.CommandType = CommandType.Text
                     Dim prmName As OleDbParameter = _cmd2.Parameters.AddWithValue("Name", Trim(txt_Name.Text))
@@ -243,9 +245,9 @@ Partial Public Class Frm_CompanyMas
                     Dim prmPrefixNominal As OleDbParameter = _cmd2.Parameters.AddWithValue("PrefixNominal", CDec(Trim(txt_PrefNominal.Text)))
                     Dim prmSubsidiary As OleDbParameter = _cmd2.Parameters.AddWithValue("CamRibbon", subsidaveal)
                     If cmb_country.Text = "India" Then
-                        Dim stateid As OleDbParameter = _cmd2.Parameters.AddWithValue("CamYo", cmb_state.ItemData(cmb_state.SelectedIndex))
+                        Dim stateid As OleDbParameter = _cmd2.Parameters.AddWithValue("StateID", cmb_state.ItemData(cmb_state.SelectedIndex))
                     Else
-                        Dim stateid As OleDbParameter = _cmd2.Parameters.AddWithValue("CamYo", 0)
+                        Dim stateid As OleDbParameter = _cmd2.Parameters.AddWithValue("StateID", 0)
                     End If
                     Dim strPathNew2 As String
                     Dim _cmd5 As OleDbCommand
@@ -257,7 +259,7 @@ Partial Public Class Frm_CompanyMas
                     Dim prmListedCompany As OleDbParameter = _cmd2.Parameters.AddWithValue("IsHolding", cinNotLisCom)
                     Dim prmHolding As OleDbParameter = _cmd2.Parameters.AddWithValue("ConsolidatedList", pages)
                     Dim prmRelatedParty As OleDbParameter = _cmd2.Parameters.AddWithValue("CamYo", consol)
-                    Dim prmSubCompany As OleDbParameter = _cmd2.Parameters.AddWithValue("CamRibbon", cameo)
+                    Dim prmSubCompany As OleDbParameter = _cmd2.Parameters.AddWithValue("SubsidiaryAvailable", cameo)
                     Dim prmNatureOfReport As OleDbParameter = _cmd2.Parameters.AddWithValue("NatureOfReportDesc", Trim(cmb_NatureOfReport.Text))
                     Dim prmIncomeStatement As OleDbParameter = _cmd2.Parameters.AddWithValue("TypeOfIncomeStatementDesc", Trim(cmb_TypeOfIncomeStatement.Text))
                     Dim prmBalanceSheet As OleDbParameter = _cmd2.Parameters.AddWithValue("TypeOfBalanceSheetDesc", Trim(cmb_TypeOfBalanceSheet.Text))
