@@ -220,10 +220,9 @@ Partial Public Class ReoGridForm
                                 _isDirty = False
                             End If
                         End If
-                        ' Runs the same checks again with this row's column-6 cell as the
-                        ' trigger. The recursion ends only when one of the guards above stops
-                        ' it for that cell.
-                        ProcessCell(lstRow(6))
+                        ' Runs the same checks once more with this row's column-6 cell as the
+                        ' trigger, unless that cell is already the trigger.
+                        If lstRow(6).Column <> e.Column Then ProcessCell(lstRow(6))
                     End If
                 End If
             End If

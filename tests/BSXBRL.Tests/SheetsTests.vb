@@ -25,4 +25,24 @@ Public Class SheetsTests
             Assert.Equal("Sheet1!D7", source.CellRef)
         End Using
     End Sub
+
+    <Fact>
+    Public Sub EditingTheColumn6CellOfARowSetsItsStatusOnce()
+        Using form As New ReoGridForm()
+            Dim sheet As unvell.ReoGrid.Worksheet = CType(GetType(ReoGridForm).GetProperty("ReoGridControl1", Flags).GetValue(form), unvell.ReoGrid.ReoGridControl).CurrentWorksheet
+            ' A row whose element has a parent, selected over twelve cells.
+            sheet.Cells(1, 0).Tag = New ElementNode() With {.ParentNode = New ElementNode()}
+            GetType(ReoGridForm).GetField("_selectedRange", Flags).SetValue(form, sheet.Ranges(1, 0, 1, 12))
+            sheet.Cells(1, 8).Data = "-"
+            sheet.Cells(1, 6).Data = "5"
+            ' Each pass writes the status once; a second write means the cell is processed again.
+            Dim writes As Integer = 0
+            AddHandler sheet.CellDataChanged, Sub(s, ev)
+                                                  writes += 1
+                                                  If writes > 1 Then Throw New InvalidOperationException("processed again")
+                                              End Sub
+            GetType(ReoGridForm).GetMethod("ProcessCell", Flags).Invoke(form, {sheet.Cells(1, 6)})
+            Assert.Equal("Continuously meets the criteria ", CStr(sheet.Cells(1, 10).Data))
+        End Using
+    End Sub
 End Class
