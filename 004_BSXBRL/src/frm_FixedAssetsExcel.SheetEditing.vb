@@ -400,11 +400,11 @@ Partial Public Class frm_FixedAssetsExcel
     Private Sub HandleKeyPress(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs)
         Try
             ' One key code, and one key in one column of ExcelObj, return here before any sheet's
-            ' protection is touched.
-            If CInt(AppHelpers.KeyCodeReader.GetKeyCode(e)) = AppHelpers.EnumLookup.GetInt(292264) Then
+            ' protection is touched. Without key arguments neither check applies.
+            If e IsNot Nothing AndAlso CInt(AppHelpers.KeyCodeReader.GetKeyCode(e)) = AppHelpers.EnumLookup.GetInt(292264) Then
                 Exit Sub
             End If
-            If AppHelpers.RangeColumnInfoReader.GetColumn(AppHelpers.ActiveRangeGetter.GetActiveCell(ExcelObj)) = AppHelpers.EnumLookup.GetInt(292268) And CInt(AppHelpers.KeyCodeReader.GetKeyCode(e)) = AppHelpers.EnumLookup.GetInt(292272) Then
+            If e IsNot Nothing AndAlso (AppHelpers.RangeColumnInfoReader.GetColumn(AppHelpers.ActiveRangeGetter.GetActiveCell(ExcelObj)) = AppHelpers.EnumLookup.GetInt(292268) And CInt(AppHelpers.KeyCodeReader.GetKeyCode(e)) = AppHelpers.EnumLookup.GetInt(292272)) Then
                 Exit Sub
             End If
             If AppHelpers.ControlFocusChecker.IsFocused(Excel_AI) Then

@@ -33,4 +33,25 @@ Public Class FixedAssetsTests
             File.Delete(template)
         End Try
     End Sub
+
+    <Fact>
+    Public Sub FixedAssetsClickOnTheSheetSetsItsProtection()
+        ' The form's designer fonts can't be made here: its three sheets are set on a bare instance.
+        Dim form As Object = Runtime.Serialization.FormatterServices.GetUninitializedObject(GetType(frm_FixedAssetsExcel))
+        Dim sheet As New AxOWC11.AxSpreadsheet()
+        For Each name As String In {"Excel_AI", "AxSpreadsheet1", "ExcelObj"}
+            GetType(frm_FixedAssetsExcel).GetProperty(name, BindingFlags.Instance Or BindingFlags.NonPublic).SetValue(form, If(name = "ExcelObj", sheet, New AxOWC11.AxSpreadsheet()))
+        Next
+        Using host As New Form()
+            host.Controls.Add(sheet)
+            ' The focus goes to the sheet itself, not to the stand-in's inner grid.
+            sheet.Controls.Clear()
+            host.Show()
+            sheet.Focus()
+            sheet.ActiveSheet.Protection.Enabled = True
+            ' A click passes no key arguments.
+            GetType(frm_FixedAssetsExcel).GetMethod("HandleMouseClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(form, {sheet, Nothing})
+            Assert.False(sheet.ActiveSheet.Protection.Enabled)
+        End Using
+    End Sub
 End Class
