@@ -94,6 +94,9 @@ Partial Public Class frm_FixedAssetsExcel2
                     If strescapecode = ManifestDataHolder.GetString2(45917) Then
                         If CStr(dr1.Item(ManifestDataHolder.GetString2(45964))).Contains(ManifestDataHolder.GetString2(45917)) Then
                             strsqlco = ManifestDataHolder.GetString2(45985) & CStr(CDbl(dr1.Item(ManifestDataHolder.GetString2(26016))))
+                            If Not (_remoteServer2.ExecuteNonQueryNew(AppSettings.Connection, strsqlco, AppSettings.ConnectionStatus, Nothing) = 1 And Trim(AppSettings.ConnectionStatus) = "") Then
+                                Dim Result As DialogResult = MessageDisplayer.ShowMessage(AppSettings.ConnectionStatus)
+                            End If
                             _remoteServer2.InitialiseConn(AppSettings.Connection, AppSettings.ConnectionString & AppSettings.CompanyId & ManifestDataHolder.GetString2(45517), AppPaths2.GetServerName(), ManifestKeyHolder.GetInt(296764))
                             ' The row id goes through CDbl and CStr, so an id of 12 is written
                             ' as "12". Value is formatted using the invariant culture.
