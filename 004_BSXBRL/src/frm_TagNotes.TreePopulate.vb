@@ -48,7 +48,7 @@ Partial Public Class frm_TagNotes
                     Else
                         Dim rows As DataRow() = TagData.Tables("Calendar").Select("ParentCalendarElementId=" & drChild("CalendarElementId"))
                         For Each row As DataRow In rows
-                            dc.Cells(4).Value = NvlString(dc.Cells(4).Value) + NvlInteger(row("Value"))
+                            dc.Cells(4).Value = NvlInteger(dc.Cells(4).Value) + NvlInteger(row("Value"))
                             ' Labels are joined with one space only when both sides are non-empty,
                             ' e.g. "Cash", "" and "Net" give "Cash Net".
                             dc.Cells(3).Value = IIf(NvlString(dc.Cells(3).Value) <> "" And NvlString(row("Label")) <> "", NvlString(dc.Cells(3).Value) & " ", NvlString(dc.Cells(3).Value)) & NvlString(row("Label"))
@@ -62,7 +62,6 @@ Partial Public Class frm_TagNotes
                         ' The same child rows are read again to fill the target table.
                         rows = TagData.Tables("Calendar").Select("ParentCalendarElementId=" & drChild("CalendarElementId"))
                         For Each row As DataRow In rows
-                            dc.Cells(4).Value = NvlString(dc.Cells(4).Value) + NvlInteger(row("Value"))
                             If NvlString(row("DeletedFlag")) <> "" Then
                                 SetModifiedFont(dc, 4)
                             End If

@@ -4,7 +4,7 @@ Imports System.Runtime.Serialization
 Imports BSXBRL
 Imports Xunit
 
-''' <summary>Notes tagging: the save of the selected node's links takes the edited codes as they are.</summary>
+''' <summary>Notes tagging: the save of the selected node's links takes the edited codes as they are; the tree shows each node's values.</summary>
 Public Class TagNotesSaveTests
     <Fact>
     Public Sub SaveSelectedNodeClearsLinksWhoseCodeHoldsAnApostrophe()
@@ -76,5 +76,42 @@ Public Class TagNotesSaveTests
         tree.CurrentCell = node.Cells(0)
         GetType(frm_TagNotes).GetMethod("LoadCurrentNodeRows", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(f, Nothing)
         Assert.Equal("7", CType(node.Tag(1), DataTable).Rows.Cast(Of DataRow)().Single()("COACode"))
+    End Sub
+
+    ''' <summary>A nine-column tree set on the window, holding one node with the given values.</summary>
+    Private Shared Function TagNotesWithNode(ByVal f As frm_TagNotes, ParamArray values As Object()) As AdvancedDataGridView.TreeGridNode
+        Dim tree As New AdvancedDataGridView.TreeGridView()
+        For i As Integer = 0 To 8
+            tree.Columns.Add("c" & i, "c" & i)
+        Next
+        GetType(frm_TagNotes).GetProperty("CalendarTree", BindingFlags.Instance Or BindingFlags.NonPublic).SetValue(f, tree)
+        Return tree.Nodes.Add(values)
+    End Function
+
+    <Fact>
+    Public Sub DeiChildShowsTheSumOfItsRowsOnce()
+        Dim f As frm_TagNotes = CType(FormatterServices.GetUninitializedObject(GetType(frm_TagNotes)), frm_TagNotes)
+        Dim root As AdvancedDataGridView.TreeGridNode = TagNotesWithNode(f, "DEI")
+        f.TagTable = New DataTable()
+        For i As Integer = 1 To 7
+            f.TagTable.Columns.Add("t" & i)
+        Next
+        f.Prevdt = f.TagTable.Clone()
+        Dim calendar As New DataTable("Calendar")
+        For Each column As String In {"ParentCalendarElementId", "CalendarElementId", "ElementId", "Value", "Level", "Label", "RoleId", "DeletedFlag", "Description"}
+            calendar.Columns.Add(column)
+        Next
+        calendar.Rows.Add(2, 10, 1, 40, 1, "Cash", 1, "")
+        calendar.Rows.Add(2, 11, 1, 2, 1, "Bank", 1, "")
+        f.TagData = New DataSet()
+        f.TagData.Tables.Add(calendar)
+        Dim dei As New DataTable("DEI")
+        For Each column As String In {"CalendarElementId", "TaxonomyElementId", "TaxonomyElementSubItem", "TaxonomyElementParent", "Sequence", "Virtualreference", "ColumnContextRef", "Alignment", "Original", "Version"}
+            dei.Columns.Add(column)
+        Next
+        dei.Rows.Add(1, "root", "", 0, 1)
+        dei.Rows.Add(2, "cash", "", 1, 1)
+        f.PopulateTree(dei.Rows(0), root, dei, "Parent")
+        Assert.Equal("42", CStr(root.Nodes(0).Cells(4).Value))
     End Sub
 End Class
