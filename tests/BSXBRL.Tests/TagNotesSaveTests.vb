@@ -89,6 +89,17 @@ Public Class TagNotesSaveTests
     End Function
 
     <Fact>
+    Public Sub ValidatingANoteTitleRowAsksForAChildCell()
+        Dim f As frm_TagNotes = CType(FormatterServices.GetUninitializedObject(GetType(frm_TagNotes)), frm_TagNotes)
+        Dim node As AdvancedDataGridView.TreeGridNode = TagNotesWithNode(f, "Title", "", "", "", "", "", "Note Title ")
+        node.DataGridView.CurrentCell = node.Cells(0)
+        Using closer As New DialogCloser()
+            GetType(frm_TagNotes).GetMethod("ValidateCurrentNode", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(f, {Nothing, EventArgs.Empty})
+            Assert.Single(closer.Closed)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub DeiChildShowsTheSumOfItsRowsOnce()
         Dim f As frm_TagNotes = CType(FormatterServices.GetUninitializedObject(GetType(frm_TagNotes)), frm_TagNotes)
         Dim root As AdvancedDataGridView.TreeGridNode = TagNotesWithNode(f, "DEI")
