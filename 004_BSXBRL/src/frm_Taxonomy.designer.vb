@@ -85,7 +85,7 @@ Partial Class frm_Taxonomy
         Me.GroupBox1.Dock = System.Windows.Forms.DockStyle.Top
         Me.GroupBox1.Location = New System.Drawing.Point(0, 0)
         Me.GroupBox1.Name = "GroupBox1"
-        Me.GroupBox1.Size = New System.Drawing.Size(540, 46)
+        Me.GroupBox1.Size = New System.Drawing.Size(540, 71)
         Me.GroupBox1.TabIndex = 5
         Me.GroupBox1.TabStop = False
         Me.GroupBox1.Text = "ผังบัญชีภาษาไทย"
@@ -125,7 +125,7 @@ Partial Class frm_Taxonomy
         'rdb_CI
         '
         Me.rdb_CI.AutoSize = True
-        Me.rdb_CI.Location = New System.Drawing.Point(150, 17)
+        Me.rdb_CI.Location = New System.Drawing.Point(6, 42)
         Me.rdb_CI.Name = "rdb_CI"
         Me.rdb_CI.Size = New System.Drawing.Size(139, 21)
         Me.rdb_CI.TabIndex = 0

@@ -79,4 +79,15 @@ Public Class TaggingTests
             Assert.Equal("Equity", TreeText(tree.Nodes))
         End Using
     End Sub
+
+    <Fact>
+    Public Sub TheCiVariantButtonCanBeClicked()
+        Using f As New frm_Taxonomy()
+            Dim box As Control = f.Controls.Find("GroupBox1", True)(0)
+            Dim ci As Control = box.Controls("rdb_CI")
+            Dim circle As New Drawing.Point(ci.Left + 4, ci.Top + ci.Height \ 2)
+            Assert.True(box.ClientRectangle.Contains(circle))
+            Assert.Same(ci, box.GetChildAtPoint(circle))
+        End Using
+    End Sub
 End Class
