@@ -350,12 +350,12 @@ Partial Public Class frm_cstmTagging
             Try
                 Do
                     If columnIndex > SheetIndexReader.GetIndex(SpreadsheetPartReader.GetActiveSheet(Spreadsheet)) Then
-                        SheetSwitcher.CopyFrom(WorksheetLookup.GetRange(SpreadsheetPartReader.GetActiveSheet(Spreadsheet), IndexFormatter.ToText(columnIndex)), WorksheetLookup.GetRange(SpreadsheetPartReader.GetActiveSheet(Spreadsheet), IndexFormatter.ToText(columnIndex + EnumLookup.GetInt(263168))))
+                        ActiveSheetSetter.SetActiveSheet(WorkbookSheetsAccessor.GetWorksheets(SpreadsheetDocumentGetter.GetDocument(Spreadsheet)), IndexedSheetReader.GetSheet(WorkbookSheetsAccessor.GetWorksheets(SpreadsheetDocumentGetter.GetDocument(Spreadsheet)), columnIndex))
                     Else
                         If columnIndex >= SheetIndexReader.GetIndex(SpreadsheetPartReader.GetActiveSheet(Spreadsheet)) Then
                             Exit Do
                         End If
-                        SheetSwitcher.CopyFrom(WorksheetLookup.GetRange(SpreadsheetPartReader.GetActiveSheet(Spreadsheet), IndexFormatter.ToText(columnIndex)), WorksheetLookup.GetRange(SpreadsheetPartReader.GetActiveSheet(Spreadsheet), IndexFormatter.ToText(columnIndex - EnumLookup.GetInt(263172))))
+                        ActiveSheetSetter.SetActiveSheet(WorkbookSheetsAccessor.GetWorksheets(SpreadsheetDocumentGetter.GetDocument(Spreadsheet)), IndexedSheetReader.GetSheet(WorkbookSheetsAccessor.GetWorksheets(SpreadsheetDocumentGetter.GetDocument(Spreadsheet)), columnIndex))
                     End If
                 Loop
             Catch ex As Exception
