@@ -853,9 +853,9 @@ Public Class FrmDirectorList
     Private Function validatedata() As Boolean
         validatedata = False
         For i As Integer = 0 To gdv_DirList.Rows.Count - 1
-            ' Stops at the first row whose designation text is exactly "Select", selects it and
-            ' returns False, so nothing is saved.
-            If gdv_DirList.Rows(i).Cells(4).Value.ToString() = "Select" Then
+            ' Stops at the first row whose designation is still the "--Select--" item, selects it
+            ' and returns False, so nothing is saved.
+            If gdv_DirList.Rows(i).Cells(4).Value.ToString() = "--Select--" Then
                 gdv_DirList.Rows(i).Selected = True
                 Exit Function
             End If

@@ -53,4 +53,17 @@ Public Class DirectorListTests
             Assert.Equal(1, CInt(r(3)))
         End Using
     End Sub
+
+    <Fact>
+    Public Sub SaveCheckStopsOnARowLeftOnTheSelectItem()
+        Dim t As Type = GetType(FrmDirectorList)
+        Dim f As Object = FormatterServices.GetUninitializedObject(t)
+        Dim grid As New GenericDataGridView.GenericDataGridView()
+        For i As Integer = 0 To 4
+            grid.Columns.Add("c" & i, "c" & i)
+        Next
+        grid.Rows.Add(True, "12345678", "A B", "", "--Select--")
+        t.GetProperty("gdv_DirList", BindingFlags.Instance Or BindingFlags.NonPublic).SetValue(f, grid)
+        Assert.False(CBool(t.GetMethod("validatedata", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(f, Nothing)))
+    End Sub
 End Class
