@@ -45,4 +45,41 @@ Public Class SheetsTests
             Assert.Equal("Continuously meets the criteria ", CStr(sheet.Cells(1, 10).Data))
         End Using
     End Sub
+
+    <Fact>
+    Public Sub Reo2SaveReplacesTheTablesRowsWithTheFilledCells()
+        Dim file As String = IO.Path.Combine(IO.Path.GetTempPath(), "reo2" & Guid.NewGuid().ToString("N") & ".mdb")
+        IO.File.WriteAllBytes(file, New Byte() {}) ' an empty file is an empty database to the Jet stand-in
+        Using con As New OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & file)
+            con.Open()
+            Call New OleDbCommand("CREATE TABLE TDDX_DATA (TDDX_TYPE TEXT(255), TDDX_ELM_ID TEXT(255), TDDX_TABLE TEXT(255), HORIZONTAL_TABLE TEXT(255), TDDX_VALUES TEXT(255), TDDX_INDENT LONG)", con).ExecuteNonQuery()
+            Call New OleDbCommand("INSERT INTO TDDX_DATA VALUES ('Revenue', '1', 'Segments', NULL, '400', 0)", con).ExecuteNonQuery()
+        End Using
+        Dim settings As Type = GetType(frm_reo2).Assembly.GetType("App.AppSettings")
+        Dim oldConnection As Object = settings.GetField("ConnectionString").GetValue(Nothing)
+        settings.GetField("ConnectionString").SetValue(Nothing, "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=")
+        settings.GetField("SourcePath").SetValue(Nothing, file)
+        Try
+            Using form As New frm_reo2(), closer As New DialogCloser(form)
+                Dim sheet As unvell.ReoGrid.Worksheet = CType(GetType(frm_reo2).GetProperty("ReoGridControl1", Flags).GetValue(form), unvell.ReoGrid.ReoGridControl).CurrentWorksheet
+                ' What AddTables leaves: the corner cell, the cursors one past the data region, a tagged entry cell.
+                GetType(frm_reo2).GetField("TableName", Flags).SetValue(form, "Segments")
+                GetType(frm_reo2).GetField("CellLast", Flags).SetValue(form, sheet.Cells(0, 0))
+                GetType(frm_reo2).GetField("RowIndex", Flags).SetValue(form, 3)
+                GetType(frm_reo2).GetField("ColIndex", Flags).SetValue(form, 2)
+                sheet.Cells(1, 1).Tag = New ArrayList From {New List(Of ElementNode) From {New ElementNode(), New ElementNode() With {.ElementName = "Revenue"}}, "1"}
+                sheet.Cells(1, 1).Data = "500"
+                Dim save As Button = CType(GetType(frm_reo2).GetProperty("btn_Save", Flags).GetValue(form), Button)
+                GetType(Button).GetMethod("OnClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(save, {EventArgs.Empty})
+            End Using
+        Finally
+            settings.GetField("ConnectionString").SetValue(Nothing, oldConnection)
+            settings.GetField("SourcePath").SetValue(Nothing, "")
+            Call New RemoteClass.RemoteServer().CloseConnections()
+        End Try
+        Using con As New OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & file)
+            con.Open()
+            Assert.Equal("500", CStr(New OleDbCommand("SELECT TDDX_VALUES FROM TDDX_DATA WHERE TDDX_TABLE = 'Segments'", con).ExecuteScalar()))
+        End Using
+    End Sub
 End Class
