@@ -182,10 +182,10 @@ Partial Public Class Frm_spreadbalancesheet
                                 ' command. The second runs even when the first reports
                                 ' failure.
                                 If Val IsNot Nothing Then
-                                    ' SavedValues is updated before either command runs,
-                                    ' whatever their outcome. A later save with the same Val
-                                    ' for this Formula then takes the unchanged path at the
-                                    ' comparison above.
+                                    ' SavedValues is updated before either command runs. A
+                                    ' failed value command puts the earlier value back, so a
+                                    ' later save with the same Val sends the cell again.
+                                    Dim prevVal As Object = App.HashLookup.GetValue(SavedValues, Formula)
                                     App.KeyedValueSetter.SetItem(SavedValues, Formula, Val) '''Save Val
                                     ' Fresh commands for the same reason as above: each must
                                     ' carry only this cell's parameters.
@@ -222,6 +222,7 @@ Partial Public Class Frm_spreadbalancesheet
                                         IsLockedData = (App.ManifestKeyHolder.GetInt(318936) And &HFF) <> 0
                                     Else
                                         IsLockedData = (App.ManifestKeyHolder.GetInt(318940) And &HFF) <> 0
+                                        App.KeyedValueSetter.SetItem(SavedValues, Formula, prevVal)
                                         Dim l_DialogResult As DialogResult = App.MessageDisplayer.Show(App.AppSettings.ConnectionStatus)
                                     End If
                                 Else
@@ -328,6 +329,7 @@ Partial Public Class Frm_spreadbalancesheet
                             If drf.Length <= App.ManifestKeyHolder.GetInt(319124) Then
                                 If Val IsNot Nothing Then
 
+                                    Dim prevVal As Object = App.HashLookup.GetValue(SavedValues, Formula)
                                     App.KeyedValueSetter.SetItem(SavedValues, Formula, Val) '''Save Val
                                     updatecmd = App.CommandFactory.Create()
                                     updatecmd1 = App.CommandFactory.Create()
@@ -352,6 +354,7 @@ Partial Public Class Frm_spreadbalancesheet
                                         IsLockedData = (App.ManifestKeyHolder.GetInt(319156) And &HFF) <> 0
                                     Else
                                         IsLockedData = (App.ManifestKeyHolder.GetInt(319160) And &HFF) <> 0
+                                        App.KeyedValueSetter.SetItem(SavedValues, Formula, prevVal)
                                         Dim l_DialogResult As DialogResult = App.MessageDisplayer.Show(App.AppSettings.ConnectionStatus)
                                     End If
                                 Else
