@@ -37,7 +37,7 @@ Partial Public Class FrmfixedassetsL2015
                 hc.GetDataSet(AppSettings.Connection, sqlstr, AppSettings.ConnectionStatus, H_DataSet, FieldLabel)
                 ' A value in this cell that CDbl cannot read, or a filter that matches no row,
                 ' throws to the outer Catch. That ends the whole loop, so the remaining groups are
-                ' not sent and no message is shown.
+                ' not sent, and the error is shown.
                 col = CDbl(SessionState.Clean(AssetDataSet.Tables(EnumLookup.GetInt(56360)).Select(CStr(ManifestDataHolder.GetString2(55172) & RowList(t)))(EnumLookup.GetInt(56364))(ManifestDataHolder.GetString2(55183))))
                 ' add_period and cur_period are only read under this test, and they are only used
                 ' by the second command form.
@@ -142,6 +142,7 @@ Partial Public Class FrmfixedassetsL2015
                 hc.GetDataSet(AppSettings.Connection, sqlstr, AppSettings.ConnectionStatus, H_DataSet, FieldLabel)
             Next
         Catch ex As Exception
+            MessageBox.Show(ex.Message)
         End Try
 
     End Sub

@@ -54,4 +54,20 @@ Public Class FixedAssetsTests
             Assert.False(sheet.ActiveSheet.Protection.Enabled)
         End Using
     End Sub
+
+    <Fact>
+    Public Sub FixedAssets2015SaveShowsTheErrorOfAGroupMissingFromTheAssetTable()
+        ' The form holds WebTextBoxes, which can't be built here; the save reads the fields set below.
+        Dim form As Object = Runtime.Serialization.FormatterServices.GetUninitializedObject(GetType(FrmfixedassetsL2015))
+        Dim flags As BindingFlags = BindingFlags.Instance Or BindingFlags.NonPublic
+        GetType(FrmfixedassetsL2015).GetProperty("WebCombo1", flags).SetValue(form, New WebControl.WebCombo())
+        GetType(FrmfixedassetsL2015).GetField("RowList", flags).SetValue(form, New ArrayList From {""})
+        Dim assets As New DataSet()
+        assets.Tables.Add("Assets")
+        GetType(FrmfixedassetsL2015).GetField("AssetDataSet", flags).SetValue(form, assets)
+        Using closer As New DialogCloser()
+            GetType(FrmfixedassetsL2015).GetMethod("SaveAssetsToServer", flags).Invoke(form, {New RemoteClass.RemoteServer()})
+            Assert.Single(closer.Closed)
+        End Using
+    End Sub
 End Class
