@@ -164,6 +164,7 @@ Partial Public Class BalanceSheetForm
             _remoteServer.InitialiseConn(AppSettings.Connection, AppSettings.ConnectionString & AppSettings.SourcePath, Application.StartupPath, EnumLookup.GetInt(159124))
             _dataSet = _remoteServer.GetLedgerDataset(AppSettings.Connection, AppSettings.ConnectionStatus)
         Catch ex As Exception
+            MessageBox.Show(ex.Message)
         End Try
     End Sub
 
@@ -263,14 +264,14 @@ Partial Public Class BalanceSheetForm
         _nodeKeyTable = New Hashtable
         TreeGridView1.Nodes.Clear()
         TreeGridView2.Nodes.Clear()
-        If _dataSet.Tables(_assetsSourceTable).Rows.Count > EnumLookup.GetInt(159272) Then
+        If _dataSet.Tables.Contains(_assetsSourceTable) AndAlso _dataSet.Tables(_assetsSourceTable).Rows.Count > EnumLookup.GetInt(159272) Then
             BuildTree(_dataSet.Tables(_assetsSourceTable), ManifestDataHolder.GetString2(265407))
         Else
             ' An empty side still gets one blank row, so PopulateTree always has a last row to
             ' remove.
             TreeGridView1.Nodes.Add(New Object(EnumLookup.GetInt(159276) - 1) {})
         End If
-        If _dataSet.Tables(_liabilitiesSourceTable).Rows.Count > EnumLookup.GetInt(159280) Then
+        If _dataSet.Tables.Contains(_liabilitiesSourceTable) AndAlso _dataSet.Tables(_liabilitiesSourceTable).Rows.Count > EnumLookup.GetInt(159280) Then
             BuildTree(_dataSet.Tables(_liabilitiesSourceTable), ManifestDataHolder.GetString2(265459))
         Else
             TreeGridView2.Nodes.Add(New Object(EnumLookup.GetInt(159284) - 1) {})

@@ -64,4 +64,19 @@ Public Class StartTests
             main.Dispose()
         End Try
     End Sub
+
+    <Fact>
+    Public Sub BalanceSheetShowsAnUnreachableSourceAndStillLoadsBlankTrees()
+        Dim flags As Reflection.BindingFlags = Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Public
+        Using f As New BalanceSheetForm(), closer As New DialogCloser(f)
+            ' A server proxy with no server behind it: every call through it throws, as when the source is unreachable.
+            GetType(BalanceSheetForm).GetField("_remoteServer", flags).SetValue(f, Activator.GetObject(GetType(RemoteClass.RemoteServer), "tcp://127.0.0.1:1/RemoteServer"))
+            ' The steps of the form's Load.
+            GetType(BalanceSheetForm).GetMethod("GetData", flags).Invoke(f, Nothing)
+            GetType(BalanceSheetForm).GetMethod("ReloadTrees", flags).Invoke(f, Nothing)
+            Assert.Equal(1, closer.Closed.Count)
+            Dim tree As AdvancedDataGridView.TreeGridView = CType(GetType(BalanceSheetForm).GetProperty("TreeGridView1", flags).GetValue(f), AdvancedDataGridView.TreeGridView)
+            Assert.Equal(1, tree.Nodes.Count)
+        End Using
+    End Sub
 End Class
