@@ -371,7 +371,8 @@ Partial Public Class BalanceSheetForm
             Try
                 ' The loop starts near the end of the split parts. Blank parts, such as those left
                 ' by a leading or trailing separator, are skipped. An index that no longer exists
-                ' throws here and is swallowed, leaving node at the deepest level reached.
+                ' throws here and is swallowed, leaving node at the deepest level reached, or
+                ' Nothing when the first index is gone.
                 For index As Integer = parts.Length - EnumLookup.GetInt(159372) To EnumLookup.GetInt(159384) Step EnumLookup.GetInt(159380)
                     If CStr(SessionState.Clean(parts.GetValue(index))) <> "" Then
                         If node IsNot Nothing Then
@@ -383,7 +384,7 @@ Partial Public Class BalanceSheetForm
                 Next
             Catch ex As Exception
             End Try
-            If node.Tag = code Then
+            If node IsNot Nothing AndAlso node.Tag = code Then
                 result = node
             Else
                 result = Nothing
