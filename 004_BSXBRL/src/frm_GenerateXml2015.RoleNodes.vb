@@ -15,9 +15,9 @@ Partial Public Class frm_GenerateXml2015
             Dim drChields() As DataRow
             If roleType = "" Then
                 ' Children are ordered by Srno, so tree and table order follow Srno.
-                drChields = taxonomyRows.Select("Parent=" & CDec(row("SRNO")) & "", "Srno")
+                drChields = taxonomyRows.Select("[Parent]=" & CDec(row("SRNO")) & "", "Srno")
             Else
-                drChields = taxonomyRows.Select("RoleType='" & "" & roleType & "" & "' AND Parent=" & CDec(row("SRNO")) & "", "Srno")
+                drChields = taxonomyRows.Select("RoleType='" & "" & roleType & "" & "' AND [Parent]=" & CDec(row("SRNO")) & "", "Srno")
             End If
 
             For Each drChild As DataRow In drChields

@@ -84,4 +84,38 @@ Public Class GenerateValidateTests
         Assert.True(section.Expanded)
     End Sub
 
+    ''' <summary>Runs the 2015 taxonomy tree builder on an unbuilt form (it holds a WebTextBox) over a root row and one child row.</summary>
+    Private Shared Function BuildTaxonomyChild(ByVal tag As String, ByVal domain As String) As AdvancedDataGridView.TreeGridNode
+        Dim f As Object = System.Runtime.Serialization.FormatterServices.GetUninitializedObject(GetType(frm_GenerateXml2015))
+        Dim flags As BindingFlags = BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public
+        Dim setField = Sub(name As String, value As Object) GetType(frm_GenerateXml2015).GetField(name, flags).SetValue(f, value)
+        Dim grid As New AdvancedDataGridView.TreeGridView()
+        grid.Columns.Add("c0", "c0") : grid.Columns.Add("c1", "c1")
+        Dim saved As New DataTable
+        For i As Integer = 1 To 18
+            saved.Columns.Add()
+        Next
+        setField("_columnList", New ArrayList) : setField("_WebCombo1", New WebControl.WebCombo()) : setField("_tgv_Taxonomy", grid)
+        setField("dt_taxonomy", saved) : setField("_itemIndexes", New Hashtable) : setField("_conceptIndexes", New Hashtable)
+        Dim rows As New DataTable
+        rows.Columns.Add("SRNO", GetType(Integer)) : rows.Columns.Add("Parent", GetType(Integer))
+        For Each name As String In "ispure rik statement refNo Tag Domain RoleType label srNumber Balance elementName isAbstract isAdditional SchemaInstanceId InstanceId ForOfficeUse periodType".Split(" "c)
+            rows.Columns.Add(name)
+        Next
+        Dim root As DataRow = rows.Rows.Add(1, 0, "0", "0", "4022", "r1", "<b>Assets</b>", "NO", "", "Assets", "1", "", "Assets", "1", "0", "i", "i", "0", "duration")
+        rows.Rows.Add(2, 1, "0", "0", "4022", "r2", tag, domain, "role", "Cash", "2", "debit", "Cash", "0", "0", "i", "i", "0", "instant")
+        Dim rootNode As AdvancedDataGridView.TreeGridNode = grid.Nodes.Add("r1")
+        GetType(frm_GenerateXml2015).GetMethod("PopulateTreeNodes", flags).Invoke(f, {root, rootNode, rows, "", 0})
+        Return rootNode
+    End Function
+
+    <Fact>
+    Public Sub TaxonomyTreeAddsTheChildRowsOfARoot()
+        Using closer As New DialogCloser()
+            Dim rootNode As AdvancedDataGridView.TreeGridNode = BuildTaxonomyChild("<b>Cash</b>", "NO")
+            Assert.Empty(closer.Closed)
+            Assert.Equal("r2", rootNode.Nodes(0).Cells(0).Value)
+        End Using
+    End Sub
+
 End Class
