@@ -21,8 +21,8 @@ Partial Public Class frm_GenerateXml2015
             End If
 
             For Each drChild As DataRow In drChields
-                ' A failure on one child is swallowed here, so that child is skipped and its
-                ' siblings are still processed.
+                ' A failure on one child is shown here; that child is skipped and its siblings
+                ' are still processed.
                 Try
                     Dim addchild As Boolean = True
 
@@ -76,11 +76,12 @@ Partial Public Class frm_GenerateXml2015
                         End If
                     End If
                 Catch ex As Exception
+                    MessageBox.Show(ex.Message)
                 End Try
             Next
         Catch ex As Exception
-            ' LoadTaxonomyTree and the per-child Catch above both drop exceptions, so a failed
-            ' child selection is shown here rather than leaving this subtree silently missing.
+            ' LoadTaxonomyTree drops exceptions, so a failed child selection is shown here rather
+            ' than leaving this subtree silently missing.
             MessageBox.Show(ex.Message)
         End Try
     End Sub

@@ -118,4 +118,12 @@ Public Class GenerateValidateTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub TaxonomyTreeShowsWhyADomainChildWithoutABoldLabelWasNotBuilt()
+        Using closer As New DialogCloser()
+            BuildTaxonomyChild("Segment", "YES")
+            Assert.Equal(1, closer.Closed.Count)
+        End Using
+    End Sub
+
 End Class
