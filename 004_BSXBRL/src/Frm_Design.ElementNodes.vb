@@ -476,6 +476,7 @@ Partial Public Class Frm_Design
                     End If
 
                 Catch ex As Exception
+                    System.Diagnostics.Trace.TraceError("PopulateNodes: child row " & rowIndex.ToString() & " and its subtree were not fully loaded. " & ex.ToString())
                 End Try
                 ' The index advances outside the per-child Try, so a child that throws does not
                 ' repeat or stall the loop.
