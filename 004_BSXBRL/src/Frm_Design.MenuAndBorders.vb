@@ -34,9 +34,9 @@ Partial Public Class Frm_Design
                     Return False
                 Else
                     search_qury.CommandText = "insert into label (uid,lbl,roleuri) values (@uid,@lbl,@roleuri)"
-                    Dim array As OleDbParameter = search_qury.Parameters.AddWithValue("@roleuri", LabelRole)
                     Dim uid As OleDbParameter = search_qury.Parameters.AddWithValue("@uid", lbl)
                     Dim LabelParam As OleDbParameter = search_qury.Parameters.AddWithValue("@lbl", newlbl)
+                    Dim array As OleDbParameter = search_qury.Parameters.AddWithValue("@roleuri", LabelRole)
                     _remoteServer.InitialiseConn(AppSettings.Connection, AppSettings.ConnectionString & AppSettings.SourcePath, strPassword)
                     If CInt(_remoteServer.ExecuteNonQueryNew(AppSettings.Connection, search_qury.CommandText, AppSettings.ConnectionStatus, ExecuteNonQueryNewParam(search_qury))) > 0 Then
                         Return True
