@@ -14,9 +14,9 @@ Friend Module LocaleNative
     ''' <summary>
     ''' Declare without Unicode passes String as ANSI, which matches the A entry point.
     ''' </summary>
-    Public Declare Function SetLocaleInfo Lib "kernel32" Alias "SetLocaleInfoA" (ByVal Locale As Long, ByVal LCType As Long, ByVal lpLCData As String) As Boolean
+    Public Declare Function SetLocaleInfo Lib "kernel32" Alias "SetLocaleInfoA" (ByVal Locale As UInteger, ByVal LCType As UInteger, ByVal lpLCData As String) As Boolean
 
-    Public Declare Function PostMessage Lib "user32" Alias "PostMessageA" (ByVal hwnd As Long, ByVal wMsg As Long, ByVal wParam As Long, ByVal lParam As Long) As Long
+    Public Declare Function PostMessage Lib "user32" Alias "PostMessageA" (ByVal hwnd As IntPtr, ByVal wMsg As UInteger, ByVal wParam As IntPtr, ByVal lParam As IntPtr) As Integer
 
     ''' <summary>
     ''' Overloads are chosen by argument type.
