@@ -527,35 +527,43 @@ Public Class Frm_worddoc
                                 FormRegistry.ExcelForm.sendoption(s, CInt(CDbl(Lst_Doc.SelectedItems(0).SubItems(3).Text)))
                             ElseIf LoadMailClient Then
                                 If LCase(Lst_Doc.SelectedItems(0).SubItems(2).Text).Contains("doc") Then
+                                    Dim frmDoc As Object
                                     If XBRL.ProductType = XBRL.PType.Review Then
                                         FormRegistry.WordRevForm = New Frm_WordRev
+                                        frmDoc = FormRegistry.WordRevForm
                                     Else
                                         If XBRL.ProductType = XBRL.PType.Base And LimitHTML() = 1 Then
                                             FormRegistry.WordRevForm = New Frm_WordRev
+                                            frmDoc = FormRegistry.WordRevForm
                                         Else
                                             FormRegistry.WordForm = New Frm_Word
+                                            frmDoc = FormRegistry.WordForm
                                         End If
                                     End If
-                                    FormRegistry.WordForm.MdiParent = FormRegistry.MainForm
-                                    FormRegistry.WordForm.SendOption1(1)
+                                    frmDoc.MdiParent = FormRegistry.MainForm
+                                    frmDoc.SendOption1(1)
                                     ToStr("CST Tagging Screen", 0, 0)
-                                    FormRegistry.WordForm.Show()
-                                    FormRegistry.WordForm.sendoption(s, CInt(CDbl(Lst_Doc.SelectedItems(0).SubItems(3).Text)))
+                                    frmDoc.Show()
+                                    frmDoc.sendoption(s, CInt(CDbl(Lst_Doc.SelectedItems(0).SubItems(3).Text)))
                                 Else
+                                    Dim frmDoc As Object
                                     If XBRL.ProductType = XBRL.PType.Review Then
                                         FormRegistry.WordRevForm = New Frm_WordRev
+                                        frmDoc = FormRegistry.WordRevForm
                                     Else
                                         If XBRL.ProductType = XBRL.PType.Base And LimitHTML() = 1 Then
                                             FormRegistry.WordRevForm = New Frm_WordRev
+                                            frmDoc = FormRegistry.WordRevForm
                                         Else
                                             FormRegistry.WordForm = New Frm_Word
+                                            frmDoc = FormRegistry.WordForm
                                         End If
                                     End If
-                                    FormRegistry.WordForm.MdiParent = FormRegistry.MainForm
-                                    FormRegistry.WordForm.SendOption1(0)
+                                    frmDoc.MdiParent = FormRegistry.MainForm
+                                    frmDoc.SendOption1(0)
                                     ToStr("CST Tagging Screen", 0, 0)
-                                    FormRegistry.WordForm.Show()
-                                    FormRegistry.WordForm.sendoption(s, CInt(CDbl(Lst_Doc.SelectedItems(0).SubItems(3).Text)))
+                                    frmDoc.Show()
+                                    frmDoc.sendoption(s, CInt(CDbl(Lst_Doc.SelectedItems(0).SubItems(3).Text)))
                                 End If
                             ElseIf XBRLUploader Then
                                 FormRegistry.ExcelForm = New Frm_Excel
