@@ -10,7 +10,7 @@ Partial Public Class Frm_Detailsofsharecapital
 
     ''' <summary>
     ''' Inserts one share capital record built from the form fields. Any exception ends the save
-    ''' with no message and leaves the fields as typed.
+    ''' with its message shown and leaves the fields as typed.
     ''' </summary>
     Private Sub SaveShareCapital()
         Try
@@ -97,6 +97,7 @@ Partial Public Class Frm_Detailsofsharecapital
             End If
 
         Catch ex As Exception
+            MsgBox(ex.Message, MsgBoxStyle.Critical)
         End Try
     End Sub
     ''' <summary>
@@ -189,12 +190,13 @@ Partial Public Class Frm_Detailsofsharecapital
                 MessageBox.Show(AppSettings.ConnectionStatus)
             End If
         Catch ex As Exception
+            MsgBox(ex.Message, MsgBoxStyle.Critical)
         End Try
     End Sub
 
     ''' <summary>
     ''' Updates the existing record whose Col_Id equals _pageCount with the current form values. An
-    ''' exception ends the update silently and leaves the fields unchanged.
+    ''' exception ends the update with its message shown and leaves the fields unchanged.
     ''' </summary>
     Private Sub SaveShareCapital2()
         Try
@@ -261,6 +263,7 @@ Partial Public Class Frm_Detailsofsharecapital
                 MessageBox.Show(AppSettings.ConnectionStatus)
             End If
         Catch ex As Exception
+            MsgBox(ex.Message, MsgBoxStyle.Critical)
         End Try
     End Sub
 

@@ -66,4 +66,15 @@ Public Class DirectorListTests
         t.GetProperty("gdv_DirList", BindingFlags.Instance Or BindingFlags.NonPublic).SetValue(f, grid)
         Assert.False(CBool(t.GetMethod("validatedata", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(f, Nothing)))
     End Sub
+
+    <Fact>
+    Public Sub ShareCapitalSaveShowsTheErrorThatStopsTheInsert()
+        ' The form holds WebTextBoxes, which can't be built here; on the unbuilt form the insert fails while it is built.
+        Dim t As Type = GetType(Frm_Detailsofsharecapital)
+        Dim f As Object = FormatterServices.GetUninitializedObject(t)
+        Using closer As New DialogCloser()
+            t.GetMethod("SaveShareCapital", BindingFlags.Instance Or BindingFlags.NonPublic, Nothing, Type.EmptyTypes, Nothing).Invoke(f, Nothing)
+            Assert.Single(closer.Closed)
+        End Using
+    End Sub
 End Class
