@@ -82,4 +82,19 @@ Public Class SheetsTests
             Assert.Equal("500", CStr(New OleDbCommand("SELECT TDDX_VALUES FROM TDDX_DATA WHERE TDDX_TABLE = 'Segments'", con).ExecuteScalar()))
         End Using
     End Sub
+
+    <Fact>
+    Public Sub Reo2SaveShowsTheErrorOfACellItCannotSave()
+        Using form As New frm_reo2(), closer As New DialogCloser(form)
+            Dim sheet As unvell.ReoGrid.Worksheet = CType(GetType(frm_reo2).GetProperty("ReoGridControl1", Flags).GetValue(form), unvell.ReoGrid.ReoGridControl).CurrentWorksheet
+            GetType(frm_reo2).GetField("CellLast", Flags).SetValue(form, sheet.Cells(0, 0))
+            GetType(frm_reo2).GetField("RowIndex", Flags).SetValue(form, 3)
+            GetType(frm_reo2).GetField("ColIndex", Flags).SetValue(form, 2)
+            ' A value typed into a cell of the data region that carries no element.
+            sheet.Cells(1, 1).Data = "500"
+            Dim save As Button = CType(GetType(frm_reo2).GetProperty("btn_Save", Flags).GetValue(form), Button)
+            GetType(Button).GetMethod("OnClick", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(save, {EventArgs.Empty})
+            Assert.Single(closer.Closed)
+        End Using
+    End Sub
 End Class
