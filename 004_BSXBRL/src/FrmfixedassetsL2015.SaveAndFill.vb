@@ -51,8 +51,8 @@ Partial Public Class FrmfixedassetsL2015
 
                         Try
                             ' A DBNull in any field read below makes CStr or CDbl throw. The inner
-                            ' Catch then skips only this group, and the loop goes on to the next
-                            ' one.
+                            ' Catch then shows the error and skips only this group, and the loop
+                            ' goes on to the next one.
                             Dim Dr_FOA As DataRow = H_DataSet.Tables(EnumLookup.GetInt(56408)).Select(CStr(ManifestDataHolder.GetString2(55200) & RowList(t) & ManifestDataHolder.GetString2(55229) & wTDType))(EnumLookup.GetInt(56412))
 
                             ' When H_DataSet already holds a row for col and wTDType, the first
@@ -132,6 +132,7 @@ Partial Public Class FrmfixedassetsL2015
                             End If
 
                         Catch ex As Exception
+                            MessageBox.Show(ex.Message)
                         End Try
 
                     End If
