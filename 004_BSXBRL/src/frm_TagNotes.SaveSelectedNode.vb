@@ -14,7 +14,7 @@ Partial Public Class frm_TagNotes
             Next
 
             For Each result As DataRow In TagData.Tables("Elements_Variables").Select("TAG='" & CalendarTree.CurrentNode.Tag(0) & "'")
-                CType(CalendarTree.CurrentNode.Tag(1), DataTable).Rows.Add(Val(result.Item("COACode")), Val(result.Item("BankTemplateCode")), Val(result.Item("ELRCode")), result.Item("Weight"), result.Item("ItemSrl"), result.Item("SummCode"), result.Item("ItemType"))
+                CType(CalendarTree.CurrentNode.Tag(2), DataTable).Rows.Add(Val(result.Item("COACode")), Val(result.Item("BankTemplateCode")), Val(result.Item("ELRCode")), result.Item("Weight"), result.Item("ItemSrl"), result.Item("SummCode"), result.Item("ItemType"))
             Next
         End If
     End Sub

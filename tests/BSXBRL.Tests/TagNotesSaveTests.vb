@@ -78,6 +78,31 @@ Public Class TagNotesSaveTests
         Assert.Equal("7", CType(node.Tag(1), DataTable).Rows.Cast(Of DataRow)().Single()("COACode"))
     End Sub
 
+    <Fact>
+    Public Sub LoadCurrentNodeRowsKeepsTheVariableLinksInTheSecondTable()
+        Dim f As frm_TagNotes = CType(FormatterServices.GetUninitializedObject(GetType(frm_TagNotes)), frm_TagNotes)
+        Dim tree As New AdvancedDataGridView.TreeGridView()
+        tree.Columns.Add("Name", "Name")
+        GetType(frm_TagNotes).GetProperty("CalendarTree", BindingFlags.Instance Or BindingFlags.NonPublic).SetValue(f, tree)
+        Dim links As New DataTable("Elements")
+        For Each column As String In {"COACode", "BankTemplateCode", "ELRCode", "Weight", "ItemSrl", "SummCode", "ItemType", "TAG"}
+            links.Columns.Add(column)
+        Next
+        links.Rows.Add(7, 1, 2, 1, "1", "", "", "Revenue")
+        Dim variables As DataTable = links.Clone()
+        variables.TableName = "Elements_Variables"
+        variables.Rows.Add(9, 1, 2, 1, "3", "", "", "Revenue")
+        f.TagData = New DataSet()
+        f.TagData.Tables.Add(links)
+        f.TagData.Tables.Add(variables)
+        Dim node As AdvancedDataGridView.TreeGridNode = tree.Nodes.Add("Revenue")
+        node.Tag = New Object() {"Revenue", links.Clone(), links.Clone()}
+        tree.CurrentCell = node.Cells(0)
+        GetType(frm_TagNotes).GetMethod("LoadCurrentNodeRows", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(f, Nothing)
+        Assert.Equal("7", CType(node.Tag(1), DataTable).Rows.Cast(Of DataRow)().Single()("COACode"))
+        Assert.Equal("9", CType(node.Tag(2), DataTable).Rows.Cast(Of DataRow)().Single()("COACode"))
+    End Sub
+
     ''' <summary>A nine-column tree set on the window, holding one node with the given values.</summary>
     Private Shared Function TagNotesWithNode(ByVal f As frm_TagNotes, ParamArray values As Object()) As AdvancedDataGridView.TreeGridNode
         Dim tree As New AdvancedDataGridView.TreeGridView()
