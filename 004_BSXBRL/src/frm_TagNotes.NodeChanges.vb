@@ -36,17 +36,22 @@ Partial Public Class frm_TagNotes
                             dR = TagData.Tables("Gaap").Select("DataKey='" & MapStandardToTag(ReadNoteValue(CInt(e.Tag(24)))) & "'")(0)
                         End If
 
-                        cmd.CommandText = "update TaxonmyFile set SchNo='" & SessionState.ToStr(SchNo) & "' where RDFAbout='" & CStr(e.Tag(24))
+                        cmd.CommandText = "update TaxonmyFile set SchNo=? where RDFAbout=?"
+                        cmd.Parameters.AddWithValue("SchNo", SessionState.ToStr(SchNo))
+                        cmd.Parameters.AddWithValue("RDFAbout", CStr(e.Tag(24)))
                         cmd.CommandType = CommandType.Text
                         _remoteServer.InitialiseConn(AppSettings.Connection, AppSettings.ConnectionString & AppSettings.CompanyId & "", AppPaths2.StartupPath(), 0)
-                        If Not (_remoteServer.ExecuteNonQueryNew(AppSettings.Connection, cmd.CommandText, AppSettings.ConnectionStatus, Nothing) = 1 And Trim(AppSettings.ConnectionStatus) = "") Then
+                        If Not (_remoteServer.ExecuteNonQueryNew(AppSettings.Connection, cmd.CommandText, AppSettings.ConnectionStatus, SessionState.GetData(cmd)) = 1 And Trim(AppSettings.ConnectionStatus) = "") Then
                             Dim dgr = MessageBox.Show(AppSettings.ConnectionStatus)
                         End If
                         e.Cells(3).Value = Trim(SchNo)
-                        cmd.CommandText = "Update Gaap set  Mergeas='" & SessionState.ToStr(Trim(SchNo) & "" & e.Cells(3).Value) & "' where DataKey= '" & CStr(dR("DataKey"))
+                        cmd.CommandText = "Update Gaap set  Mergeas=? where DataKey=?"
+                        cmd.Parameters.Clear()
+                        cmd.Parameters.AddWithValue("Mergeas", SessionState.ToStr(Trim(SchNo) & "" & e.Cells(3).Value))
+                        cmd.Parameters.AddWithValue("DataKey", CStr(dR("DataKey")))
                         cmd.CommandType = CommandType.Text
                         _remoteServer.InitialiseConn(AppSettings.Connection, AppSettings.ConnectionString & AppSettings.CompanyId & "", AppPaths2.StartupPath(), 0)
-                        If Not (_remoteServer.ExecuteNonQueryNew(AppSettings.Connection, cmd.CommandText, AppSettings.ConnectionStatus, Nothing) = 1 And Trim(AppSettings.ConnectionStatus) = "") Then
+                        If Not (_remoteServer.ExecuteNonQueryNew(AppSettings.Connection, cmd.CommandText, AppSettings.ConnectionStatus, SessionState.GetData(cmd)) = 1 And Trim(AppSettings.ConnectionStatus) = "") Then
                             Dim dgr = MessageBox.Show(AppSettings.ConnectionStatus)
                         End If
                         GetNode(CInt(dR("DataKey")), Nothing).Cells(3).Value = "Technical " & Trim(SchNo) & "" & e.Cells(3).Value & ""
@@ -74,10 +79,12 @@ Partial Public Class frm_TagNotes
                                 If Trim(UCase(CStr(e.Cells(6).Value))) = Trim(UCase("Note Number ")) Then
 
 
-                                    cmd.CommandText = "Update TaxonmyFile set SchNo='" & SessionState.ToStr(SchNo) & "' , NetPresAbs='Training Course' where RDFAbout='" & CStr(e.Tag(24))
+                                    cmd.CommandText = "Update TaxonmyFile set SchNo=? , NetPresAbs='Training Course' where RDFAbout=?"
+                                    cmd.Parameters.AddWithValue("SchNo", SessionState.ToStr(SchNo))
+                                    cmd.Parameters.AddWithValue("RDFAbout", CStr(e.Tag(24)))
                                     cmd.CommandType = CommandType.Text
                                     _remoteServer.InitialiseConn(AppSettings.Connection, AppSettings.ConnectionString & AppSettings.CompanyId & "", AppPaths2.StartupPath(), 0)
-                                    If Not (_remoteServer.ExecuteNonQueryNew(AppSettings.Connection, cmd.CommandText, AppSettings.ConnectionStatus, Nothing) = 1 And Trim(AppSettings.ConnectionStatus) = "") Then
+                                    If Not (_remoteServer.ExecuteNonQueryNew(AppSettings.Connection, cmd.CommandText, AppSettings.ConnectionStatus, SessionState.GetData(cmd)) = 1 And Trim(AppSettings.ConnectionStatus) = "") Then
                                         Dim dgr = MessageBox.Show(AppSettings.ConnectionStatus)
                                     End If
                                     e.Cells(3).Value = Trim(SchNo)
@@ -88,10 +95,13 @@ Partial Public Class frm_TagNotes
                                 End If
                             Else
                                 dR = TagData.Tables("Gaap").Select("DataKey='" & GetNonEmptyCellText(e) & "'")(0)
-                                cmd.CommandText = "Update TaxonmyFile set SchNo='" & SessionState.ToStr(SchNo) & "' , NetPresAbs='Training Course',[FromRDFID]='" & CStr(dR("DataKey")) & "' where RDFAbout='" & CStr(e.Tag(24))
+                                cmd.CommandText = "Update TaxonmyFile set SchNo=? , NetPresAbs='Training Course',[FromRDFID]=? where RDFAbout=?"
+                                cmd.Parameters.AddWithValue("SchNo", SessionState.ToStr(SchNo))
+                                cmd.Parameters.AddWithValue("FromRDFID", CStr(dR("DataKey")))
+                                cmd.Parameters.AddWithValue("RDFAbout", CStr(e.Tag(24)))
                                 cmd.CommandType = CommandType.Text
                                 _remoteServer.InitialiseConn(AppSettings.Connection, AppSettings.ConnectionString & AppSettings.CompanyId & "", AppPaths2.StartupPath(), 0)
-                                If Not (_remoteServer.ExecuteNonQueryNew(AppSettings.Connection, cmd.CommandText, AppSettings.ConnectionStatus, Nothing) = 1 And Trim(AppSettings.ConnectionStatus) = "") Then
+                                If Not (_remoteServer.ExecuteNonQueryNew(AppSettings.Connection, cmd.CommandText, AppSettings.ConnectionStatus, SessionState.GetData(cmd)) = 1 And Trim(AppSettings.ConnectionStatus) = "") Then
                                     Dim dgr = MessageBox.Show(AppSettings.ConnectionStatus)
                                 End If
                                 e.Cells(3).Value = Trim(SchNo)
@@ -112,10 +122,13 @@ Partial Public Class frm_TagNotes
                         Else
 
                             dR = TagData.Tables("Gaap").Select("DataKey='" & MapStandardToTag(ReadNoteValue(CInt(e.Tag(24)))) & "'")(0)
-                            cmd.CommandText = "Update TaxonmyFile set SchNo='" & SessionState.ToStr(SchNo) & "' , NetPresAbs='Training Course',[FromRDFID]='" & CStr(dR("DataKey")) & "' where RDFAbout='" & CStr(e.Tag(24))
+                            cmd.CommandText = "Update TaxonmyFile set SchNo=? , NetPresAbs='Training Course',[FromRDFID]=? where RDFAbout=?"
+                            cmd.Parameters.AddWithValue("SchNo", SessionState.ToStr(SchNo))
+                            cmd.Parameters.AddWithValue("FromRDFID", CStr(dR("DataKey")))
+                            cmd.Parameters.AddWithValue("RDFAbout", CStr(e.Tag(24)))
                             cmd.CommandType = CommandType.Text
                             _remoteServer.InitialiseConn(AppSettings.Connection, AppSettings.ConnectionString & AppSettings.CompanyId & "", AppPaths2.StartupPath(), 0)
-                            If Not (_remoteServer.ExecuteNonQueryNew(AppSettings.Connection, cmd.CommandText, AppSettings.ConnectionStatus, Nothing) = 1 And Trim(AppSettings.ConnectionStatus) = "") Then
+                            If Not (_remoteServer.ExecuteNonQueryNew(AppSettings.Connection, cmd.CommandText, AppSettings.ConnectionStatus, SessionState.GetData(cmd)) = 1 And Trim(AppSettings.ConnectionStatus) = "") Then
                                 Dim dgr = MessageBox.Show(AppSettings.ConnectionStatus)
                             End If
 
