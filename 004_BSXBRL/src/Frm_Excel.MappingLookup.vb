@@ -300,7 +300,7 @@ Partial Public Class Frm_Excel
                             RecalculateTaxonomyTotals(CStr(node.Tag(0)))
                         Else
                             ' Tag(0) has to convert to a number on this path. Any exception ends
-                            ' the whole method silently, and rows already removed stay removed.
+                            ' the whole method with its message shown, and rows already removed stay removed.
                             RefreshGroupTotals(CDbl(node.Tag(0)))
                         End If
 
@@ -387,7 +387,7 @@ Partial Public Class Frm_Excel
             End If
 
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message, "Message")
         End Try
     End Sub
 
