@@ -158,7 +158,6 @@ Public Class Frm_ShowDetailsNew
                         If dgvr.Cells(4).Value = StringConverter2.AsString(SessionState.Clean(dr.Item("Tag_Code"))) Then
                             If hash_Footnote.Item(SessionState.Clean(dr.Item("Tag_Code")) & "~" & dgvr.Index) Is Nothing Then
                                 hash_Footnote.Add(SessionState.Clean(dr.Item("Tag_Code")) & "~" & dgvr.Index, "")
-                                dgvr.Cells(1).Value = CDbl(SessionState.Clean(dr.Item("Value")))
                                 dgvr.Cells(2).Value = CDbl(SessionState.Clean(dr.Item("Value")))
                                 dgvr.Cells(3).Value = SessionState.Clean(dr.Item("UOM"))
                                 GoTo Jump
@@ -201,7 +200,6 @@ Jump:
                         ' Extra rows beyond the grid row count are dropped.
                         If incr > closingIndex Then
                             dgv_Detail.Rows(closingIndex).Cells(1).Value = CDbl(SessionState.Clean(dr.Item("Value")))
-                            dgv_Detail.Rows(closingIndex).Cells(2).Value = CDbl(SessionState.Clean(dr.Item("Value")))
                             dgv_Detail.Rows(closingIndex).Cells(3).Value = SessionState.Clean(dr.Item("UOM"))
                             closingIndex += 1
                         End If
@@ -232,7 +230,6 @@ Jump:
                 ' count are ignored.
                 For Each dr As DataRow In drsP
                     If incr > previousIndex Then
-                        dgv_Detail.Rows(previousIndex).Cells(1).Value = CDbl(SessionState.Clean(dr.Item("Value")))
                         dgv_Detail.Rows(previousIndex).Cells(2).Value = CDbl(SessionState.Clean(dr.Item("Value")))
                         dgv_Detail.Rows(previousIndex).Cells(3).Value = SessionState.Clean(dr.Item("UOM"))
                         previousIndex += 1

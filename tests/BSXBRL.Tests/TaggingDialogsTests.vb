@@ -223,6 +223,35 @@ Public Class TaggingDialogsTests
     End Sub
 
     <Fact>
+    Public Sub DetailsOfANodeKeepTheCurrentValueBesideThePreviousOne()
+        Dim t As New DataTable("z_List_New")
+        For Each c In {"Tag_Code", "UOM", "z_Hierarchy"}
+            t.Columns.Add(c)
+        Next
+        t.Columns.Add("z_Row_Index", GetType(Integer)) : t.Columns.Add("z_Context", GetType(Integer)) : t.Columns.Add("Value", GetType(Double))
+        t.Rows.Add("Cash", "INR", "", 5, 1, 10) : t.Rows.Add("Cash", "INR", "", 5, 2, 8)
+        Dim ds As New DataSet : ds.Tables.Add(t)
+        Dim settings As Type = GetType(Frm_ShowDetailsNew).Assembly.GetType("App.AppSettings")
+        Dim names As String() = {"DefaultDateFormat", "DefaultNumberFormat"}
+        Dim saved As Object() = names.Select(Function(n) settings.GetField(n).GetValue(Nothing)).ToArray()
+        Try
+            For i As Integer = 0 To 1
+                settings.GetField(names(i)).SetValue(Nothing, CStr(i + 1))
+            Next
+            Dim f As New Frm_ShowDetailsNew()
+            Using New DialogCloser()
+                f.SendOption(ds, New TreeGridNode With {.Tag = New Object() {5}}, 2)
+            End Using
+            Dim row As DataGridViewRow = CType(f.Controls.Find("dgv_Detail", True)(0), DataGridView).Rows(0)
+            Assert.Equal({10.0, 8.0}, {CDbl(row.Cells(1).Value), CDbl(row.Cells(2).Value)})
+        Finally
+            For i As Integer = 0 To 1
+                settings.GetField(names(i)).SetValue(Nothing, saved(i))
+            Next
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub TrialTaggingKeysWithNoCurrentNodeRunTheirOwnAction()
         Dim registry As Type = GetType(frm_TagTrial).Assembly.GetType("App.FormRegistry")
         Dim customCalc As Reflection.FieldInfo = registry.GetField("CustomCalcForm", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Public Or Reflection.BindingFlags.Static)
