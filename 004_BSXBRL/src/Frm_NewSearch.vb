@@ -138,16 +138,16 @@ Public Class Frm_NewSearch
 
     Private Sub ListView1_DoubleClick(sender As Object, e As EventArgs) Handles ListView1.DoubleClick
         If ListView1.SelectedItems.Count > 0 Then
-            FindNode(CInt(ListView1.SelectedItems(0).SubItems(3).Text))
-            Dim focused As Boolean = tvw_Account.Focus()
+            TagNotesForm.FocusNode(CInt(ListView1.SelectedItems(0).SubItems(3).Text))
+            Dim focused As Boolean = TagNotesForm.CalendarTree.Focus()
             CloseForm(Me)
         End If
     End Sub
 
     Private Sub ListView1_KeyDown(sender As Object, e As KeyEventArgs) Handles ListView1.KeyDown
         If e.KeyCode = Keys.Enter And ListView1.SelectedItems.Count > 0 Then
-            FindNode(CInt(ListView1.SelectedItems(0).SubItems(3).Text))
-            Dim focused As Boolean = tvw_Account.Focus()
+            TagNotesForm.FocusNode(CInt(ListView1.SelectedItems(0).SubItems(3).Text))
+            Dim focused As Boolean = TagNotesForm.CalendarTree.Focus()
             CloseForm(Me)
         End If
     End Sub

@@ -252,6 +252,39 @@ Public Class TaggingDialogsTests
     End Sub
 
     <Fact>
+    Public Sub AccountSearchDoubleClickFocusesTheRowInTheNotesTree()
+        Dim ds As New DataSet
+        For i As Integer = 0 To 4
+            Dim t As DataTable = ds.Tables.Add("T" & i)
+            For Each c In {"Rowid", "AccountCode", "AccountHead", "ParentCode"}
+                t.Columns.Add(c)
+            Next
+        Next
+        ds.Tables(2).Rows.Add("7", "A7", "Cash", "1")
+        ' The notes window holds WebTextBoxes, which can't be built here; the focus step touches only its tree.
+        Dim notes As frm_TagNotes = CType(Runtime.Serialization.FormatterServices.GetUninitializedObject(GetType(frm_TagNotes)), frm_TagNotes)
+        Dim tree As New TreeGridView()
+        tree.Columns.Add(New TreeGridColumn With {.Name = "Name"}) : tree.Columns.Add("Code", "Code")
+        GetType(frm_TagNotes).GetProperty("CalendarTree", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).SetValue(notes, tree)
+        tree.Nodes.Add("Notes", "").Tag = New Object() {1}
+        tree.Nodes.Add("Cash", "A7").Tag = New Object() {7}
+        GetType(frm_TagNotes).GetMethod("BuildRowLookup", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(notes, Nothing)
+        Dim registry As Reflection.FieldInfo = GetType(frm_TagNotes).Assembly.GetType("App.FormRegistry").GetField("TagNotesForm")
+        registry.SetValue(Nothing, notes)
+        Try
+            Using f As New Frm_NewSearch()
+                f.SendOption(ds, ConsolidationNode(New TreeGridView, "Other"), 0)
+                f.Show()
+                CType(f.Controls.Find("txt_Search", True)(0), TextBox).Text = "7"
+                GetType(Frm_NewSearch).GetMethod("ListView1_DoubleClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(f, {Nothing, EventArgs.Empty})
+            End Using
+            Assert.Equal(1, tree.CurrentCell.RowIndex)
+        Finally
+            registry.SetValue(Nothing, Nothing)
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub TrialTaggingKeysWithNoCurrentNodeRunTheirOwnAction()
         Dim registry As Type = GetType(frm_TagTrial).Assembly.GetType("App.FormRegistry")
         Dim customCalc As Reflection.FieldInfo = registry.GetField("CustomCalcForm", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Public Or Reflection.BindingFlags.Static)
