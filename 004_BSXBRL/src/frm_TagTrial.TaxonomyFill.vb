@@ -62,8 +62,6 @@ Partial Public Class frm_TagTrial
                     NodeX.ImageIndex = 2
                 End If
 
-                parentNode.Nodes.Add(New AdvancedDataGridView.TreeGridNode)
-
                 'Label
                 Try
                     ' A failure here is ignored, so the row still gets its image and child tags.
