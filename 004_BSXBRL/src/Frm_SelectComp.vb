@@ -163,8 +163,8 @@ Public Class Frm_SelectComp
         Dim dt_South As DataTable
         dt_South = New DataTable
 
-        ' This always connects with ConnectionString & SourcePath, even when SourcePath is empty.
-        rmt_Server.InitialiseConn(App.AppSettings.Connection, App.AppSettings.ConnectionString & App.AppSettings.SourcePath,
+        ' An empty SourcePath connects from CompanyName2, as the double-click does.
+        rmt_Server.InitialiseConn(App.AppSettings.Connection, App.AppSettings.ConnectionString & If(App.AppSettings.SourcePath.ToString = "", App.AppSettings.CompanyName2 & "", App.AppSettings.SourcePath),
     MainClassCS.key2, 250)
         Dim Comp_Def() As Byte = rmt_Server.GetDataTableNew(App.AppSettings.Connection, "Company_Details", App.AppSettings.ConnectionStatus)
         Dim Comp_DefStart As Integer = 0

@@ -166,4 +166,18 @@ Public Class CompanyMastersTests
             End Using
         End Using
     End Sub
+    <Fact>
+    Public Sub SelectCompanySettingsReadTheCompanyDatabaseWhenTheRowHasNoPath()
+        Dim mdb As String = Path.Combine(Path.GetTempPath(), "bhsel" & Guid.NewGuid().ToString("N") & ".mdb")
+        File.WriteAllBytes(mdb, New Byte() {})
+        Dim settings As Type = GetType(Frm_SelectComp).Assembly.GetType("App.AppSettings")
+        settings.GetField("ConnectionString").SetValue(Nothing, "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=")
+        settings.GetField("SourcePath").SetValue(Nothing, "")
+        settings.GetField("CompanyName2").SetValue(Nothing, mdb)
+        Using f As New Frm_SelectComp()
+            GetType(Frm_SelectComp).GetMethod("Update_Tax", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f, Nothing)
+        End Using
+        ' The settings are read over the company database the double-click connected to, not an empty one.
+        Assert.EndsWith(mdb.ToLower(), CStr(settings.GetField("Connection").GetValue(Nothing)))
+    End Sub
 End Class
