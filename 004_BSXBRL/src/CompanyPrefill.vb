@@ -607,15 +607,15 @@ ReEnter:
                             For CellLength As Integer = 0 To CInt(CInt(MytTable.ChildNodes(iRow).ChildNodes.Count) - 1)
 
                                 Dim CellValue As String = MytTable.ChildNodes(iRow).ChildNodes(CellLength).InnerText.ToCStr
-                                If ClsStringExtension.ToLower(CellValue.ToCStr).Contains(ClsStringExtension.ToLower("<th> Name of the member </th>")) Then
+                                If ClsStringExtension.ToLower(CellValue.ToCStr).Contains(ClsStringExtension.ToLower("Name of the member")) Then
 
                                     Dim TextMember_Name As String = CellValue.ToCStr
                                     Dim strings(0) As String
-                                    strings(0) = ""
+                                    strings(0) = "Name of the member"
                                     Dim names() As String = TextMember_Name.Split(strings, StringSplitOptions.RemoveEmptyEntries)
 
                                     If names.Length > 1 Then
-                                        AuditorName = names(1)
+                                        AuditorName = names(1).Trim
                                         Exit For
                                     End If
                                 End If

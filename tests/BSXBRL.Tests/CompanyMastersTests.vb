@@ -167,6 +167,23 @@ Public Class CompanyMastersTests
         End Using
     End Sub
     <Fact>
+    Public Sub AuditorLookupReadsTheMemberNameFromTheResultTable()
+        Dim portal As New PortalStandIn With {.Page =
+            "<html><body><table><tr><td><table><tr><th> Membership Number </th><td>123456</td></tr>" &
+            "<tr><th> Name of the member </th><td>RAVI KUMAR</td></tr></table></td></tr></table></body></html>"}
+        portal.Start()
+        ToLoopback.Port = CType(portal.Listener.LocalEndpoint, IPEndPoint).Port
+        WebRequest.RegisterPrefix("https://www.mca.gov.in/", New ToLoopback())
+        WebRequest.RegisterPrefix("https://www.icai.org/", New ToLoopback())
+        Try
+            Using New DialogCloser()
+                Assert.Equal("RAVI KUMAR", New CompanyPrefill().GetAuditorNameByMembershipNo("123456"))
+            End Using
+        Finally
+            portal.Listener.Stop()
+        End Try
+    End Sub
+    <Fact>
     Public Sub SelectCompanySettingsReadTheCompanyDatabaseWhenTheRowHasNoPath()
         Dim mdb As String = Path.Combine(Path.GetTempPath(), "bhsel" & Guid.NewGuid().ToString("N") & ".mdb")
         File.WriteAllBytes(mdb, New Byte() {})
