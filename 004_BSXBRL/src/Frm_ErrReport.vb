@@ -551,18 +551,22 @@ Public Class Frm_ErrReport
                                         fs.Close()
                                     End Try
                                     Dim docText As String = SessionState.ReadDocument(Base64Encoder.Encode(CStr(AppPaths2.AppPath() & GetString2(3019) & dr(GetString2(321669)) & GetString2(156087))))
+                                    Dim frmDoc As Object
                                     If XBRL.ProductType = GetInt(505332) Then
                                         FormRegistry.WordRevForm = New Frm_WordRev
+                                        frmDoc = FormRegistry.WordRevForm
                                     ElseIf XBRL.ProductType = GetInt(505336) And FindPreviousStatus() = GetInt(505340) Then
                                         FormRegistry.WordRevForm = New Frm_WordRev
+                                        frmDoc = FormRegistry.WordRevForm
                                     Else
                                         FormRegistry.WordForm = New Frm_Word
+                                        frmDoc = FormRegistry.WordForm
                                     End If
-                                    FormRegistry.WordForm.MdiParent = FormRegistry.MainForm
-                                    FormRegistry.WordForm.SendOption1(GetInt(505344))
+                                    frmDoc.MdiParent = FormRegistry.MainForm
+                                    frmDoc.SendOption1(GetInt(505344))
                                     SessionState.ToStr(GetString2(82547), GetInt(505348), GetInt(505352))
-                                    FormRegistry.WordForm.Show()
-                                    FormRegistry.WordForm.sendoption(docText, CInt(Val(dr(GetString2(26016)))))
+                                    frmDoc.Show()
+                                    frmDoc.sendoption(docText, CInt(Val(dr(GetString2(26016)))))
                                     SessionState.HideProgress()
                                 ElseIf TextNormalizer.Normalize(CStr(dr(GetString2(321913)))) = GetString2(275026) Or TextNormalizer.Normalize(CStr(dr(GetString2(321913)))) = GetString2(275017) Or TextNormalizer.Normalize(CStr(dr(GetString2(321913)))) = GetString2(38302) Then
                                     SessionState.ToStr(GetString2(321630), GetInt(505380), GetInt(505384))
@@ -574,18 +578,22 @@ Public Class Frm_ErrReport
                                         fs.Close()
                                     End Try
                                     Dim docText As String = SessionState.ReadDocument(Base64Encoder.Encode(CStr(AppPaths2.AppPath() & GetString2(3019) & dr(GetString2(321669)) & GetString2(156087))))
+                                    Dim frmDoc As Object
                                     If XBRL.ProductType = GetInt(505396) Then
                                         FormRegistry.WordRevForm = New Frm_WordRev
+                                        frmDoc = FormRegistry.WordRevForm
                                     ElseIf XBRL.ProductType = GetInt(505400) And FindPreviousStatus() = GetInt(505404) Then
                                         FormRegistry.WordRevForm = New Frm_WordRev
+                                        frmDoc = FormRegistry.WordRevForm
                                     Else
                                         FormRegistry.WordForm = New Frm_Word
+                                        frmDoc = FormRegistry.WordForm
                                     End If
-                                    FormRegistry.WordForm.MdiParent = FormRegistry.MainForm
-                                    FormRegistry.WordForm.SendOption1(GetInt(505408))
+                                    frmDoc.MdiParent = FormRegistry.MainForm
+                                    frmDoc.SendOption1(GetInt(505408))
                                     SessionState.ToStr(GetString2(82547), GetInt(505412), GetInt(505416))
-                                    FormRegistry.WordForm.Show()
-                                    FormRegistry.WordForm.sendoption(docText, CInt(Val(dr(GetString2(26016)))))
+                                    frmDoc.Show()
+                                    frmDoc.sendoption(docText, CInt(Val(dr(GetString2(26016)))))
                                     SessionState.HideProgress()
                                 End If
                             Else
