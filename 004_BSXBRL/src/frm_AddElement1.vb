@@ -282,16 +282,17 @@ Public Class frm_AddElement1
 
             ' Reads entries 1, 4, 5 and 6 of the selected node's Tag, so that Tag must be a list
             ' with at least seven items.
-            CMD.CommandText = "insert into Elements(dispName,ParentName,LabelName,DataType,BalanceType,PeriodType,RoleName,SubstitutionGroup,IsExist,BalanceIndicator,Abstract) values('" _
-                    & SessionState.ToStr(mapTree.SelectedNode.Text) & "','" _
-                    & SessionState.ToStr(mapTree.SelectedNode.Tag(1) & "Table") & "','" _
-                    & SessionState.ToStr(mapTree.SelectedNode.Tag(4)) & "','stringItemType','" _
-                    & SessionState.ToStr(mapTree.SelectedNode.Tag(5)) & "','" _
-                    & SessionState.ToStr(mapTree.SelectedNode.Tag(6)) & "','" _
-                    & SessionState.ToStr(txt_LabelName.Text) & "',0,False,'" _
-                    & SessionState.ToStr(mapTree.SelectedNode.Text & getFullNode(labelNode)) & "','" _
-                    & getAbs() & "')"
+            CMD.CommandText = "insert into Elements(dispName,ParentName,LabelName,DataType,BalanceType,PeriodType,RoleName,SubstitutionGroup,IsExist,BalanceIndicator,ElementId,Abstract) values(?,?,?,'stringItemType',?,?,?,0,False,0,?,?)"
+            CMD.Parameters.AddWithValue("@dispName", SessionState.ToStr(mapTree.SelectedNode.Text))
+            CMD.Parameters.AddWithValue("@ParentName", SessionState.ToStr(mapTree.SelectedNode.Tag(1) & "Table"))
+            CMD.Parameters.AddWithValue("@LabelName", SessionState.ToStr(mapTree.SelectedNode.Tag(4)))
+            CMD.Parameters.AddWithValue("@BalanceType", SessionState.ToStr(mapTree.SelectedNode.Tag(5)))
+            CMD.Parameters.AddWithValue("@PeriodType", SessionState.ToStr(mapTree.SelectedNode.Tag(6)))
+            CMD.Parameters.AddWithValue("@RoleName", SessionState.ToStr(txt_LabelName.Text))
+            CMD.Parameters.AddWithValue("@ElementId", SessionState.ToStr(mapTree.SelectedNode.Text & getFullNode(labelNode)))
+            CMD.Parameters.AddWithValue("@Abstract", getAbs())
             count = CMD.ExecuteNonQuery()
+            CMD.Parameters.Clear()
             Adp = New OleDbDataAdapter("select * from Elements", Conn)
             tbl = New DataTable
             count = Adp.Fill(tbl)
@@ -330,15 +331,15 @@ Public Class frm_AddElement1
             dimElementNode.Tag.Add("")
             dimElementNode.Tag.Add("")
 
-            CMD.CommandText = "insert into Dimensions(dispName,ParentName,LabelName,DataType,BalanceType,PeriodType,RoleName,SubstitutionGroup,IsExist,BalanceIndicator,Abstract) values('" _
-                    & SessionState.ToStr(mapTree.SelectedNode.Text) & "','" _
-                    & SessionState.ToStr(txt_LabelName.Text) & "','" _
-                    & SessionState.ToStr(mapTree.SelectedNode.Tag(4)) & "','stringItemType','" _
-                    & SessionState.ToStr(mapTree.SelectedNode.Tag(5)) & "','" _
-                    & SessionState.ToStr(mapTree.SelectedNode.Tag(6)) & "','" _
-                    & SessionState.ToStr(txt_LabelName.Text) & "',0,False,'" _
-                    & SessionState.ToStr(mapTree.SelectedNode.Text & getFullNode(dimElementNode)) & "','" _
-                    & getAbs() & "')"
+            CMD.CommandText = "insert into Dimensions(dispName,ParentName,LabelName,DataType,BalanceType,PeriodType,RoleName,SubstitutionGroup,IsExist,BalanceIndicator,ElementId,Abstract) values(?,?,?,'stringItemType',?,?,?,0,False,0,?,?)"
+            CMD.Parameters.AddWithValue("@dispName", SessionState.ToStr(mapTree.SelectedNode.Text))
+            CMD.Parameters.AddWithValue("@ParentName", SessionState.ToStr(txt_LabelName.Text))
+            CMD.Parameters.AddWithValue("@LabelName", SessionState.ToStr(mapTree.SelectedNode.Tag(4)))
+            CMD.Parameters.AddWithValue("@BalanceType", SessionState.ToStr(mapTree.SelectedNode.Tag(5)))
+            CMD.Parameters.AddWithValue("@PeriodType", SessionState.ToStr(mapTree.SelectedNode.Tag(6)))
+            CMD.Parameters.AddWithValue("@RoleName", SessionState.ToStr(txt_LabelName.Text))
+            CMD.Parameters.AddWithValue("@ElementId", SessionState.ToStr(mapTree.SelectedNode.Text & getFullNode(dimElementNode)))
+            CMD.Parameters.AddWithValue("@Abstract", getAbs())
             count = CMD.ExecuteNonQuery()
             Adp = New OleDbDataAdapter("select * from Dimensions", Conn)
             tbl = New DataTable

@@ -56,4 +56,58 @@ Public Class MandatoryElementTests
             r.Close()
         End Using
     End Sub
+
+    <Fact>
+    Public Sub AddedElementKeepsItsPathInElementIdAndNotInTheBalanceIndicator()
+        Dim mdb As String = IO.Path.Combine(IO.Path.GetTempPath(), "g5elm" & Guid.NewGuid().ToString("N") & ".mdb")
+        IO.File.WriteAllBytes(mdb, New Byte() {})
+        Dim conStr As String = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & mdb
+        Using con As New OleDbConnection(conStr)
+            con.Open()
+            For Each table As String In {"Elements", "Dimensions"}
+                Call New OleDbCommand("CREATE TABLE " & table & " (Id AUTOINCREMENT, dispName TEXT(255), ParentName TEXT(255), LabelName TEXT(255), DataType TEXT(50), BalanceType TEXT(50), PeriodType TEXT(50), RoleName TEXT(255), SubstitutionGroup INTEGER, IsExist BIT, BalanceIndicator INTEGER, ElementId TEXT(255), Abstract TEXT(255))", con).ExecuteNonQuery()
+            Next
+        End Using
+        ' The form holds WebTextBoxes, whose own constructor stops on hidden values, so the save runs on an
+        ' unbuilt instance given plain-built boxes and the trees.
+        Dim t As Type = GetType(frm_AddElement1)
+        Dim flags As Reflection.BindingFlags = Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic
+        Dim f As Object = Runtime.Serialization.FormatterServices.GetUninitializedObject(t)
+        For Each name As String In {"txt_DisplayName", "txt_ParentName", "txt_LabelName", "txt_RoleName", "cmb_DataType", "cmb_BalType", "cmb_PeriodType", "RadBtn_Add", "RadBtn_Sub", "Chk_Abs"}
+            Dim box As Object
+            If name.StartsWith("txt") Then
+                box = Runtime.Serialization.FormatterServices.GetUninitializedObject(GetType(Microsoft.Web.WebUtil.WebTextBox))
+                GetType(TextBox).GetConstructor(Type.EmptyTypes).Invoke(box, Nothing)
+            Else
+                box = Activator.CreateInstance(t.GetProperty(name, flags).PropertyType)
+            End If
+            t.GetField("_" & name, flags).SetValue(f, box)
+        Next
+        CType(t.GetField("_txt_DisplayName", flags).GetValue(f), Control).Text = "Sales"
+        Dim tree As New TreeView
+        Dim selected As TreeNode = tree.Nodes.Add("Root").Nodes.Add("Revenue")
+        selected.Tag = New ArrayList From {1, "Rev", 0, "role", "Revenue", "credit", "duration"}
+        tree.SelectedNode = selected
+        Dim dims As New TreeView
+        dims.Nodes.Add("Root")
+        t.GetField("mapTree", flags).SetValue(f, tree)
+        t.GetField("labelTree", flags).SetValue(f, dims)
+        t.GetField("Conn", flags).SetValue(f, New OleDbConnection(conStr))
+        Try
+            t.GetMethod("Load_To_DataTable", flags).Invoke(f, Nothing)
+        Catch ex As Reflection.TargetInvocationException When TypeOf ex.InnerException Is NullReferenceException
+            ' Closing the unbuilt form at the end fails; the rows are written by then.
+        End Try
+        Using con As New OleDbConnection(conStr)
+            con.Open()
+            For Each row As String() In {New String() {"Elements", "Revenue\RevenueAbstract\Sales\Root"}, New String() {"Dimensions", "Revenue\Sales\Root"}}
+                Dim r As OleDbDataReader = New OleDbCommand("SELECT ElementId, BalanceIndicator FROM " & row(0) & " WHERE DataType = 'stringItemType'", con).ExecuteReader()
+                Assert.True(r.Read())
+                Assert.Equal(row(1), CStr(r(0)))
+                Assert.Equal(0, CInt(r(1)))
+                r.Close()
+            Next
+        End Using
+    End Sub
+
 End Class
