@@ -310,7 +310,7 @@ Partial Public Class Frm_Design
     Private Sub DrawBottomBorder(e As DataGridViewCellPaintingEventArgs)
         ' Only the content background is repainted before the strip is drawn.
         e.Paint(e.CellBounds, DataGridViewPaintParts.ContentBackground)
-        Using p As New Pen(Brushes.Transparent)
+        Using p As New Pen(Brushes.Black)
             Dim rt As Rectangle
             rt = e.CellBounds
             ' This is the same geometry as DrawTopBorder, so the strip sits at the cell's top
@@ -322,7 +322,7 @@ Partial Public Class Frm_Design
 
     Private Sub DrawTopBorder(e As DataGridViewCellPaintingEventArgs)
         e.Paint(e.CellBounds, DataGridViewPaintParts.ContentBackground)
-        Using p As New Pen(Brushes.Transparent)
+        Using p As New Pen(Brushes.Black)
             Dim rt As Rectangle
             rt = e.CellBounds
             rt.Height = 1
@@ -332,7 +332,7 @@ Partial Public Class Frm_Design
 
     Private Sub DrawRightBorder(e As DataGridViewCellPaintingEventArgs)
         e.Paint(e.CellBounds, DataGridViewPaintParts.ContentBackground)
-        Using p As New Pen(Brushes.Transparent)
+        Using p As New Pen(Brushes.Black)
             Dim rt As Rectangle
             rt = e.CellBounds
             ' The strip is moved to the last two pixel rows. For example, Y=100 and Height=22 give
@@ -345,7 +345,7 @@ Partial Public Class Frm_Design
 
     Private Sub DrawLeftBorder(e As DataGridViewCellPaintingEventArgs)
         e.Paint(e.CellBounds, DataGridViewPaintParts.ContentBackground)
-        Using p As New Pen(Brushes.Transparent)
+        Using p As New Pen(Brushes.Black)
             Dim rt As Rectangle
             rt = e.CellBounds
             rt.Width = 1
@@ -355,7 +355,7 @@ Partial Public Class Frm_Design
 
     Private Sub DrawIndentedBorder(e As DataGridViewCellPaintingEventArgs)
         e.Paint(e.CellBounds, DataGridViewPaintParts.ContentBackground)
-        Using p As New Pen(Brushes.Transparent)
+        Using p As New Pen(Brushes.Black)
             Dim rt As Rectangle
             rt = e.CellBounds
             ' The strip is moved to the last two pixel columns. For example, X=50 and Width=80
@@ -368,7 +368,7 @@ Partial Public Class Frm_Design
 
     Private Sub DrawInnerCorner(e As DataGridViewCellPaintingEventArgs)
         e.Paint(e.CellBounds, DataGridViewPaintParts.ContentBackground)
-        Using p As New Pen(Brushes.Transparent)
+        Using p As New Pen(Brushes.Black)
             Dim rt As Rectangle
             rt = e.CellBounds
             ' DrawRectangle spans Width+1 by Height+1 pixels, so shrinking by 1 keeps the outline
@@ -381,7 +381,7 @@ Partial Public Class Frm_Design
 
     Private Sub DrawTopAndRightBorders(e As DataGridViewCellPaintingEventArgs)
         e.Paint(e.CellBounds, DataGridViewPaintParts.ContentBackground)
-        Using p As New Pen(Brushes.Transparent)
+        Using p As New Pen(Brushes.Black)
             Dim rt As Rectangle
             rt = e.CellBounds
             rt.Height = 1
@@ -390,7 +390,7 @@ Partial Public Class Frm_Design
 
         ' The second strip uses the same bottom-edge offset as DrawRightBorder, so both strips are
         ' drawn over one background paint.
-        Using p As New Pen(Brushes.Transparent)
+        Using p As New Pen(Brushes.Black)
             Dim rt As Rectangle
             rt = e.CellBounds
             rt.Y = rt.Y + e.CellBounds.Height - 2

@@ -110,4 +110,19 @@ Public Class MandatoryElementTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub DesignTopBorderIsDrawnInAVisibleColour()
+        Dim grid As New DataGridView
+        grid.Columns.Add("c", "c")
+        grid.Rows.Add("33")
+        Dim bmp As New Drawing.Bitmap(100, 30)
+        Using g As Drawing.Graphics = Drawing.Graphics.FromImage(bmp)
+            g.Clear(Drawing.Color.White)
+            Dim bounds As New Drawing.Rectangle(0, 0, 80, 22)
+            Dim e As New DataGridViewCellPaintingEventArgs(grid, g, bounds, bounds, 0, 0, DataGridViewElementStates.None, "33", "33", "", grid.DefaultCellStyle, New DataGridViewAdvancedBorderStyle(), DataGridViewPaintParts.All)
+            Dim f As Object = Runtime.Serialization.FormatterServices.GetUninitializedObject(GetType(Frm_Design))
+            GetType(Frm_Design).GetMethod("DrawTopBorder", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(f, {e})
+        End Using
+        Assert.Equal(Drawing.Color.Black.ToArgb(), bmp.GetPixel(40, 0).ToArgb())
+    End Sub
 End Class
