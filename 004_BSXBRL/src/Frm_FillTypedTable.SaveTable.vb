@@ -160,8 +160,10 @@ Partial Public Class Frm_FillTypedTable
             End If
             FormRegistry.LicenseConfig.FillTablemenu()
         Catch ex As Exception
+            MessageBox.Show(ex.Message)
+            Exit Sub
         End Try
-        ' Runs after any caught error, but not after the early Exit Sub returns above.
+        ' Runs only when the save above got through, not after an error or the early Exit Sub returns.
         AppSettings.SaveFlag = True
     End Sub
     Public Sub PopupBalloon(ByVal _Message As String, _

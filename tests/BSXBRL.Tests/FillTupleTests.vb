@@ -13,4 +13,18 @@ Public Class FillTupleTests
         Assert.True(CBool(isNumericList.Invoke(f, {"1˃˃2,5"})))
         Assert.False(CBool(isNumericList.Invoke(f, {"1˃˃x"})))
     End Sub
+
+    <Fact>
+    Public Sub TypedTableSaveThatFailsShowsTheErrorAndLeavesTheSaveFlagUnset()
+        ' An unbuilt instance has no sheet and no server, so the save fails.
+        Dim f As Object = FormatterServices.GetUninitializedObject(GetType(Frm_FillTypedTable))
+        GetType(Frm_FillTypedTable).GetField("_reportType", BindingFlags.Instance Or BindingFlags.NonPublic).SetValue(f, "")
+        Dim saveFlag As FieldInfo = GetType(Frm_FillTypedTable).Assembly.GetType("App.AppSettings").GetField("SaveFlag")
+        saveFlag.SetValue(Nothing, False)
+        Using closer As New DialogCloser()
+            GetType(Frm_FillTypedTable).GetMethod("SaveTypedTable", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(f, {Nothing, EventArgs.Empty})
+            Assert.Single(closer.Closed)
+        End Using
+        Assert.False(CBool(saveFlag.GetValue(Nothing)))
+    End Sub
 End Class
