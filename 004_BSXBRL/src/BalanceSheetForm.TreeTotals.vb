@@ -26,6 +26,11 @@ Partial Public Class BalanceSheetForm
         Else
             AccumulateNodeTotals(node)
         End If
+        ' A removal moves the rows after it up, so the key table is built again from the current
+        ' row positions, as after a reorder.
+        _nodeKeyTable = New Hashtable
+        RecordNodeKeys(TreeGridView1)
+        RecordNodeKeys(TreeGridView2)
         Return Nothing
     End Function
 
@@ -354,8 +359,8 @@ Partial Public Class BalanceSheetForm
     End Function
 
     ''' <summary>
-    ''' Paths in _nodeKeyTable are stored when a node is added and are not refreshed when earlier
-    ''' siblings are removed, so a stored path can lead to a different node. The Tag check below
+    ''' Paths in _nodeKeyTable are stored when a node is added and built again after each removal
+    ''' or reorder. Should a stored path still lead to a different node, the Tag check below
     ''' returns Nothing in that case instead of the wrong node.
     ''' </summary>
     Private Function FindNodeByPath(code As String, grid As TreeGridView) As TreeGridNode
